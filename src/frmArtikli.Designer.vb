@@ -1,0 +1,51 @@
+Partial Class frmArtikli
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents btnNoviUnos As System.Windows.Forms.Button
+    Friend WithEvents nudIDartikla As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtNaziv As System.Windows.Forms.TextBox
+    Friend WithEvents txtNazivKasa As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cboOdjel As System.Windows.Forms.ComboBox
+    Friend WithEvents cboPDV As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cboPP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cboPrinter As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents btnSpremi As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents btnOdustani As System.Windows.Forms.Button
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents nudCijena As System.Windows.Forms.NumericUpDown
+    Friend WithEvents btnMPC1 As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents btnMPC3 As System.Windows.Forms.Button
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents nudMPC3 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents btnMPC4 As System.Windows.Forms.Button
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents nudMPC4 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents btnMPC5 As System.Windows.Forms.Button
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents nudMPC5 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents rbProdajni As System.Windows.Forms.RadioButton
+    Friend WithEvents rbSastojak As System.Windows.Forms.RadioButton
+    Friend WithEvents btnDown As System.Windows.Forms.Button
+    Friend WithEvents btnUp As System.Windows.Forms.Button
+    Friend WithEvents btnOpcije As System.Windows.Forms.Button
+    Friend WithEvents chkDozvoljenPopust As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPolaPola As System.Windows.Forms.CheckBox
+    Friend WithEvents rbUsluga As System.Windows.Forms.RadioButton
+    Friend WithEvents chkOtvorenaCijena As System.Windows.Forms.CheckBox
+    Friend WithEvents btnBrisanje As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmArtikliTrg
+    Inherits System.Windows.Forms.Form
+
+End Class

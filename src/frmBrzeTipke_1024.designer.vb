@@ -1,0 +1,52 @@
+Partial Class frmBrzeTipke_1024
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents RadioButton115 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton114 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton113 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton112 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton111 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton110 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton109 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton108 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton107 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton106 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton105 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton104 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton103 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton102 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton101 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton100 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton99 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton98 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton97 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton96 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton95 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton94 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton93 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton92 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton91 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton90 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton89 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton88 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton87 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton86 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton85 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton84 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton83 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton82 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton81 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton80 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton79 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton78 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton77 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton76 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton75 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton74 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton73 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton72 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton71 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton70 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton69 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton68 As System.Windows.Forms.RadioButton
+End Class

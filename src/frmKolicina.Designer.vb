@@ -1,0 +1,643 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmKolicina
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmKolicina))
+        Dim CBlendItems2 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems3 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems4 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems5 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems6 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems7 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems8 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems9 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems10 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems11 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems12 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems13 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems14 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems15 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems16 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems17 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems18 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems19 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Dim CBlendItems20 As CButtonLib.cBlendItems = New CButtonLib.cBlendItems()
+        Me.txtNum = New System.Windows.Forms.TextBox()
+        Me.lblNaziv = New System.Windows.Forms.Label()
+        Me.chkJMJDodatno = New System.Windows.Forms.CheckBox()
+        Me.btn1 = New CButtonLib.CButton()
+        Me.btn0 = New CButtonLib.CButton()
+        Me.btn9 = New CButtonLib.CButton()
+        Me.btn8 = New CButtonLib.CButton()
+        Me.btn7 = New CButtonLib.CButton()
+        Me.btn6 = New CButtonLib.CButton()
+        Me.btn5 = New CButtonLib.CButton()
+        Me.btn4 = New CButtonLib.CButton()
+        Me.btn3 = New CButtonLib.CButton()
+        Me.btn2 = New CButtonLib.CButton()
+        Me.btnZarez = New CButtonLib.CButton()
+        Me.btnPolovica = New CButtonLib.CButton()
+        Me.btnCetvrtina = New CButtonLib.CButton()
+        Me.btnOsmina = New CButtonLib.CButton()
+        Me.btnJMJDodatno = New CButtonLib.CButton()
+        Me.btnBackspace = New CButtonLib.CButton()
+        Me.btnPlusMinus = New CButtonLib.CButton()
+        Me.btnOK = New CButtonLib.CButton()
+        Me.btnOdustani = New CButtonLib.CButton()
+        Me.SuspendLayout()
+        '
+        'txtNum
+        '
+        Me.txtNum.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        resources.ApplyResources(Me.txtNum, "txtNum")
+        Me.txtNum.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.txtNum.Name = "txtNum"
+        '
+        'lblNaziv
+        '
+        Me.lblNaziv.BackColor = System.Drawing.Color.Transparent
+        resources.ApplyResources(Me.lblNaziv, "lblNaziv")
+        Me.lblNaziv.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.lblNaziv.Name = "lblNaziv"
+        '
+        'chkJMJDodatno
+        '
+        Me.chkJMJDodatno.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.chkJMJDodatno.Cursor = System.Windows.Forms.Cursors.Hand
+        resources.ApplyResources(Me.chkJMJDodatno, "chkJMJDodatno")
+        Me.chkJMJDodatno.ForeColor = System.Drawing.Color.White
+        Me.chkJMJDodatno.Name = "chkJMJDodatno"
+        Me.chkJMJDodatno.TabStop = False
+        Me.chkJMJDodatno.UseVisualStyleBackColor = False
+        '
+        'btn1
+        '
+        Me.btn1.BorderColor = System.Drawing.Color.Gray
+        Me.btn1.BorderShow = False
+        CBlendItems2.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems2.iPoint = New Single() {0.0!, 1.0!}
+        Me.btn1.ColorFillBlend = CBlendItems2
+        Me.btn1.Corners.All = CType(15, Short)
+        Me.btn1.Corners.LowerLeft = CType(15, Short)
+        Me.btn1.Corners.LowerRight = CType(15, Short)
+        Me.btn1.Corners.UpperLeft = CType(15, Short)
+        Me.btn1.Corners.UpperRight = CType(15, Short)
+        Me.btn1.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btn1.DesignerSelected = False
+        Me.btn1.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btn1.FocalPoints.CenterPtX = 0.4745763!
+        Me.btn1.FocalPoints.CenterPtY = 0.52!
+        resources.ApplyResources(Me.btn1, "btn1")
+        Me.btn1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btn1.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btn1.ImageIndex = 0
+        Me.btn1.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btn1.Name = "btn1"
+        Me.btn1.TabStop = False
+        Me.btn1.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btn0
+        '
+        Me.btn0.BorderColor = System.Drawing.Color.Gray
+        Me.btn0.BorderShow = False
+        CBlendItems3.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems3.iPoint = New Single() {0.0!, 1.0!}
+        Me.btn0.ColorFillBlend = CBlendItems3
+        Me.btn0.Corners.LowerLeft = CType(15, Short)
+        Me.btn0.Corners.LowerRight = CType(15, Short)
+        Me.btn0.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btn0.DesignerSelected = False
+        Me.btn0.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btn0.FocalPoints.CenterPtX = 0.4947917!
+        Me.btn0.FocalPoints.CenterPtY = 0.4634146!
+        resources.ApplyResources(Me.btn0, "btn0")
+        Me.btn0.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btn0.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btn0.ImageIndex = 0
+        Me.btn0.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btn0.Name = "btn0"
+        Me.btn0.TabStop = False
+        Me.btn0.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btn9
+        '
+        Me.btn9.BorderColor = System.Drawing.Color.Gray
+        Me.btn9.BorderShow = False
+        CBlendItems4.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems4.iPoint = New Single() {0.0!, 1.0!}
+        Me.btn9.ColorFillBlend = CBlendItems4
+        Me.btn9.Corners.All = CType(15, Short)
+        Me.btn9.Corners.LowerLeft = CType(15, Short)
+        Me.btn9.Corners.LowerRight = CType(15, Short)
+        Me.btn9.Corners.UpperLeft = CType(15, Short)
+        Me.btn9.Corners.UpperRight = CType(15, Short)
+        Me.btn9.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btn9.DesignerSelected = False
+        Me.btn9.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btn9.FocalPoints.CenterPtX = 0.4745763!
+        Me.btn9.FocalPoints.CenterPtY = 0.48!
+        resources.ApplyResources(Me.btn9, "btn9")
+        Me.btn9.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btn9.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btn9.ImageIndex = 0
+        Me.btn9.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btn9.Name = "btn9"
+        Me.btn9.TabStop = False
+        Me.btn9.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btn8
+        '
+        Me.btn8.BorderColor = System.Drawing.Color.Gray
+        Me.btn8.BorderShow = False
+        CBlendItems5.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems5.iPoint = New Single() {0.0!, 1.0!}
+        Me.btn8.ColorFillBlend = CBlendItems5
+        Me.btn8.Corners.All = CType(15, Short)
+        Me.btn8.Corners.LowerLeft = CType(15, Short)
+        Me.btn8.Corners.LowerRight = CType(15, Short)
+        Me.btn8.Corners.UpperLeft = CType(15, Short)
+        Me.btn8.Corners.UpperRight = CType(15, Short)
+        Me.btn8.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btn8.DesignerSelected = False
+        Me.btn8.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btn8.FocalPoints.CenterPtY = 0.483871!
+        resources.ApplyResources(Me.btn8, "btn8")
+        Me.btn8.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btn8.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btn8.ImageIndex = 0
+        Me.btn8.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btn8.Name = "btn8"
+        Me.btn8.TabStop = False
+        Me.btn8.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btn7
+        '
+        Me.btn7.BorderColor = System.Drawing.Color.Gray
+        Me.btn7.BorderShow = False
+        CBlendItems6.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems6.iPoint = New Single() {0.0!, 1.0!}
+        Me.btn7.ColorFillBlend = CBlendItems6
+        Me.btn7.Corners.All = CType(15, Short)
+        Me.btn7.Corners.LowerLeft = CType(15, Short)
+        Me.btn7.Corners.LowerRight = CType(15, Short)
+        Me.btn7.Corners.UpperLeft = CType(15, Short)
+        Me.btn7.Corners.UpperRight = CType(15, Short)
+        Me.btn7.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btn7.DesignerSelected = False
+        Me.btn7.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btn7.FocalPoints.CenterPtX = 0.4576271!
+        Me.btn7.FocalPoints.CenterPtY = 0.48!
+        resources.ApplyResources(Me.btn7, "btn7")
+        Me.btn7.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btn7.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btn7.ImageIndex = 0
+        Me.btn7.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btn7.Name = "btn7"
+        Me.btn7.TabStop = False
+        Me.btn7.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btn6
+        '
+        Me.btn6.BorderColor = System.Drawing.Color.Gray
+        Me.btn6.BorderShow = False
+        CBlendItems7.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems7.iPoint = New Single() {0.0!, 1.0!}
+        Me.btn6.ColorFillBlend = CBlendItems7
+        Me.btn6.Corners.All = CType(15, Short)
+        Me.btn6.Corners.LowerLeft = CType(15, Short)
+        Me.btn6.Corners.LowerRight = CType(15, Short)
+        Me.btn6.Corners.UpperLeft = CType(15, Short)
+        Me.btn6.Corners.UpperRight = CType(15, Short)
+        Me.btn6.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btn6.DesignerSelected = False
+        Me.btn6.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btn6.FocalPoints.CenterPtX = 0.4583333!
+        Me.btn6.FocalPoints.CenterPtY = 0.6129032!
+        resources.ApplyResources(Me.btn6, "btn6")
+        Me.btn6.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btn6.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btn6.ImageIndex = 0
+        Me.btn6.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btn6.Name = "btn6"
+        Me.btn6.TabStop = False
+        Me.btn6.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btn5
+        '
+        Me.btn5.BorderColor = System.Drawing.Color.Gray
+        Me.btn5.BorderShow = False
+        CBlendItems8.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems8.iPoint = New Single() {0.0!, 1.0!}
+        Me.btn5.ColorFillBlend = CBlendItems8
+        Me.btn5.Corners.All = CType(15, Short)
+        Me.btn5.Corners.LowerLeft = CType(15, Short)
+        Me.btn5.Corners.LowerRight = CType(15, Short)
+        Me.btn5.Corners.UpperLeft = CType(15, Short)
+        Me.btn5.Corners.UpperRight = CType(15, Short)
+        Me.btn5.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btn5.DesignerSelected = False
+        Me.btn5.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btn5.FocalPoints.CenterPtX = 0.5084746!
+        resources.ApplyResources(Me.btn5, "btn5")
+        Me.btn5.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btn5.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btn5.ImageIndex = 0
+        Me.btn5.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btn5.Name = "btn5"
+        Me.btn5.TabStop = False
+        Me.btn5.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btn4
+        '
+        Me.btn4.BorderColor = System.Drawing.Color.Gray
+        Me.btn4.BorderShow = False
+        CBlendItems9.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems9.iPoint = New Single() {0.0!, 1.0!}
+        Me.btn4.ColorFillBlend = CBlendItems9
+        Me.btn4.Corners.All = CType(15, Short)
+        Me.btn4.Corners.LowerLeft = CType(15, Short)
+        Me.btn4.Corners.LowerRight = CType(15, Short)
+        Me.btn4.Corners.UpperLeft = CType(15, Short)
+        Me.btn4.Corners.UpperRight = CType(15, Short)
+        Me.btn4.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btn4.DesignerSelected = False
+        Me.btn4.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btn4.FocalPoints.CenterPtX = 0.5416667!
+        Me.btn4.FocalPoints.CenterPtY = 0.5645161!
+        resources.ApplyResources(Me.btn4, "btn4")
+        Me.btn4.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btn4.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btn4.ImageIndex = 0
+        Me.btn4.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btn4.Name = "btn4"
+        Me.btn4.TabStop = False
+        Me.btn4.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btn3
+        '
+        Me.btn3.BorderColor = System.Drawing.Color.Gray
+        Me.btn3.BorderShow = False
+        CBlendItems10.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems10.iPoint = New Single() {0.0!, 1.0!}
+        Me.btn3.ColorFillBlend = CBlendItems10
+        Me.btn3.Corners.All = CType(15, Short)
+        Me.btn3.Corners.LowerLeft = CType(15, Short)
+        Me.btn3.Corners.LowerRight = CType(15, Short)
+        Me.btn3.Corners.UpperLeft = CType(15, Short)
+        Me.btn3.Corners.UpperRight = CType(15, Short)
+        Me.btn3.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btn3.DesignerSelected = False
+        Me.btn3.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btn3.FocalPoints.CenterPtX = 0.4915254!
+        Me.btn3.FocalPoints.CenterPtY = 0.54!
+        resources.ApplyResources(Me.btn3, "btn3")
+        Me.btn3.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btn3.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btn3.ImageIndex = 0
+        Me.btn3.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btn3.Name = "btn3"
+        Me.btn3.TabStop = False
+        Me.btn3.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btn2
+        '
+        Me.btn2.BorderColor = System.Drawing.Color.Gray
+        Me.btn2.BorderShow = False
+        CBlendItems11.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems11.iPoint = New Single() {0.0!, 1.0!}
+        Me.btn2.ColorFillBlend = CBlendItems11
+        Me.btn2.Corners.All = CType(15, Short)
+        Me.btn2.Corners.LowerLeft = CType(15, Short)
+        Me.btn2.Corners.LowerRight = CType(15, Short)
+        Me.btn2.Corners.UpperLeft = CType(15, Short)
+        Me.btn2.Corners.UpperRight = CType(15, Short)
+        Me.btn2.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btn2.DesignerSelected = True
+        Me.btn2.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btn2.FocalPoints.CenterPtX = 0.4745763!
+        Me.btn2.FocalPoints.CenterPtY = 0.44!
+        resources.ApplyResources(Me.btn2, "btn2")
+        Me.btn2.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btn2.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btn2.ImageIndex = 0
+        Me.btn2.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btn2.Name = "btn2"
+        Me.btn2.TabStop = False
+        Me.btn2.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btnZarez
+        '
+        Me.btnZarez.BorderColor = System.Drawing.Color.Gray
+        Me.btnZarez.BorderShow = False
+        CBlendItems12.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems12.iPoint = New Single() {0.0!, 1.0!}
+        Me.btnZarez.ColorFillBlend = CBlendItems12
+        Me.btnZarez.Corners.All = CType(15, Short)
+        Me.btnZarez.Corners.LowerLeft = CType(15, Short)
+        Me.btnZarez.Corners.LowerRight = CType(15, Short)
+        Me.btnZarez.Corners.UpperLeft = CType(15, Short)
+        Me.btnZarez.Corners.UpperRight = CType(15, Short)
+        Me.btnZarez.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnZarez.DesignerSelected = False
+        Me.btnZarez.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btnZarez.FocalPoints.CenterPtX = 0.5416667!
+        Me.btnZarez.FocalPoints.CenterPtY = 0.483871!
+        resources.ApplyResources(Me.btnZarez, "btnZarez")
+        Me.btnZarez.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnZarez.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btnZarez.ImageIndex = 0
+        Me.btnZarez.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btnZarez.Name = "btnZarez"
+        Me.btnZarez.TabStop = False
+        Me.btnZarez.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.btnZarez.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btnPolovica
+        '
+        Me.btnPolovica.BorderColor = System.Drawing.Color.Gray
+        Me.btnPolovica.BorderShow = False
+        CBlendItems13.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems13.iPoint = New Single() {0.0!, 1.0!}
+        Me.btnPolovica.ColorFillBlend = CBlendItems13
+        Me.btnPolovica.Corners.All = CType(15, Short)
+        Me.btnPolovica.Corners.LowerLeft = CType(15, Short)
+        Me.btnPolovica.Corners.LowerRight = CType(15, Short)
+        Me.btnPolovica.Corners.UpperLeft = CType(15, Short)
+        Me.btnPolovica.Corners.UpperRight = CType(15, Short)
+        Me.btnPolovica.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnPolovica.DesignerSelected = False
+        Me.btnPolovica.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btnPolovica.FocalPoints.CenterPtX = 0.4166667!
+        Me.btnPolovica.FocalPoints.CenterPtY = 0.4193548!
+        resources.ApplyResources(Me.btnPolovica, "btnPolovica")
+        Me.btnPolovica.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnPolovica.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btnPolovica.ImageIndex = 0
+        Me.btnPolovica.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btnPolovica.Name = "btnPolovica"
+        Me.btnPolovica.TabStop = False
+        Me.btnPolovica.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btnCetvrtina
+        '
+        Me.btnCetvrtina.BorderColor = System.Drawing.Color.Gray
+        Me.btnCetvrtina.BorderShow = False
+        CBlendItems14.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems14.iPoint = New Single() {0.0!, 1.0!}
+        Me.btnCetvrtina.ColorFillBlend = CBlendItems14
+        Me.btnCetvrtina.Corners.All = CType(15, Short)
+        Me.btnCetvrtina.Corners.LowerLeft = CType(15, Short)
+        Me.btnCetvrtina.Corners.LowerRight = CType(15, Short)
+        Me.btnCetvrtina.Corners.UpperLeft = CType(15, Short)
+        Me.btnCetvrtina.Corners.UpperRight = CType(15, Short)
+        Me.btnCetvrtina.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnCetvrtina.DesignerSelected = False
+        Me.btnCetvrtina.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btnCetvrtina.FocalPoints.CenterPtX = 0.4576271!
+        Me.btnCetvrtina.FocalPoints.CenterPtY = 0.48!
+        resources.ApplyResources(Me.btnCetvrtina, "btnCetvrtina")
+        Me.btnCetvrtina.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnCetvrtina.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btnCetvrtina.ImageIndex = 0
+        Me.btnCetvrtina.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btnCetvrtina.Name = "btnCetvrtina"
+        Me.btnCetvrtina.TabStop = False
+        Me.btnCetvrtina.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btnOsmina
+        '
+        Me.btnOsmina.BorderColor = System.Drawing.Color.Gray
+        Me.btnOsmina.BorderShow = False
+        CBlendItems15.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems15.iPoint = New Single() {0.0!, 1.0!}
+        Me.btnOsmina.ColorFillBlend = CBlendItems15
+        Me.btnOsmina.Corners.All = CType(15, Short)
+        Me.btnOsmina.Corners.LowerLeft = CType(15, Short)
+        Me.btnOsmina.Corners.LowerRight = CType(15, Short)
+        Me.btnOsmina.Corners.UpperLeft = CType(15, Short)
+        Me.btnOsmina.Corners.UpperRight = CType(15, Short)
+        Me.btnOsmina.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnOsmina.DesignerSelected = False
+        Me.btnOsmina.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btnOsmina.FocalPoints.CenterPtX = 0.4576271!
+        Me.btnOsmina.FocalPoints.CenterPtY = 0.48!
+        resources.ApplyResources(Me.btnOsmina, "btnOsmina")
+        Me.btnOsmina.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnOsmina.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btnOsmina.ImageIndex = 0
+        Me.btnOsmina.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btnOsmina.Name = "btnOsmina"
+        Me.btnOsmina.TabStop = False
+        Me.btnOsmina.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btnJMJDodatno
+        '
+        Me.btnJMJDodatno.BorderColor = System.Drawing.Color.Gray
+        Me.btnJMJDodatno.BorderShow = False
+        CBlendItems16.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems16.iPoint = New Single() {0.0!, 1.0!}
+        Me.btnJMJDodatno.ColorFillBlend = CBlendItems16
+        Me.btnJMJDodatno.Corners.All = CType(15, Short)
+        Me.btnJMJDodatno.Corners.LowerLeft = CType(15, Short)
+        Me.btnJMJDodatno.Corners.LowerRight = CType(15, Short)
+        Me.btnJMJDodatno.Corners.UpperLeft = CType(15, Short)
+        Me.btnJMJDodatno.Corners.UpperRight = CType(15, Short)
+        Me.btnJMJDodatno.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnJMJDodatno.DesignerSelected = False
+        Me.btnJMJDodatno.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btnJMJDodatno.FocalPoints.CenterPtX = 0.4861111!
+        Me.btnJMJDodatno.FocalPoints.CenterPtY = 0.516129!
+        resources.ApplyResources(Me.btnJMJDodatno, "btnJMJDodatno")
+        Me.btnJMJDodatno.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnJMJDodatno.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btnJMJDodatno.ImageIndex = 0
+        Me.btnJMJDodatno.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btnJMJDodatno.Name = "btnJMJDodatno"
+        Me.btnJMJDodatno.TabStop = False
+        Me.btnJMJDodatno.TextShadow = System.Drawing.Color.PaleGoldenrod
+        '
+        'btnBackspace
+        '
+        Me.btnBackspace.BorderColor = System.Drawing.Color.Gray
+        Me.btnBackspace.BorderShow = False
+        CBlendItems17.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems17.iPoint = New Single() {0.0!, 1.0!}
+        Me.btnBackspace.ColorFillBlend = CBlendItems17
+        Me.btnBackspace.Corners.All = CType(15, Short)
+        Me.btnBackspace.Corners.LowerLeft = CType(15, Short)
+        Me.btnBackspace.Corners.LowerRight = CType(15, Short)
+        Me.btnBackspace.Corners.UpperLeft = CType(15, Short)
+        Me.btnBackspace.Corners.UpperRight = CType(15, Short)
+        Me.btnBackspace.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnBackspace.DesignerSelected = False
+        Me.btnBackspace.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btnBackspace.FocalPoints.CenterPtX = 0.4745763!
+        Me.btnBackspace.FocalPoints.CenterPtY = 0.52!
+        resources.ApplyResources(Me.btnBackspace, "btnBackspace")
+        Me.btnBackspace.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnBackspace.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btnBackspace.ImageIndex = 0
+        Me.btnBackspace.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btnBackspace.Name = "btnBackspace"
+        Me.btnBackspace.TabStop = False
+        Me.btnBackspace.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btnPlusMinus
+        '
+        Me.btnPlusMinus.BorderColor = System.Drawing.Color.Gray
+        Me.btnPlusMinus.BorderShow = False
+        CBlendItems18.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems18.iPoint = New Single() {0.0!, 1.0!}
+        Me.btnPlusMinus.ColorFillBlend = CBlendItems18
+        Me.btnPlusMinus.Corners.All = CType(15, Short)
+        Me.btnPlusMinus.Corners.LowerLeft = CType(15, Short)
+        Me.btnPlusMinus.Corners.LowerRight = CType(15, Short)
+        Me.btnPlusMinus.Corners.UpperLeft = CType(15, Short)
+        Me.btnPlusMinus.Corners.UpperRight = CType(15, Short)
+        Me.btnPlusMinus.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnPlusMinus.DesignerSelected = False
+        Me.btnPlusMinus.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btnPlusMinus.FocalPoints.CenterPtX = 0.4597701!
+        Me.btnPlusMinus.FocalPoints.CenterPtY = 0.4032258!
+        resources.ApplyResources(Me.btnPlusMinus, "btnPlusMinus")
+        Me.btnPlusMinus.ForeColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnPlusMinus.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.btnPlusMinus.ImageIndex = 0
+        Me.btnPlusMinus.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btnPlusMinus.Name = "btnPlusMinus"
+        Me.btnPlusMinus.TabStop = False
+        Me.btnPlusMinus.TextShadow = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        '
+        'btnOK
+        '
+        Me.btnOK.BorderColor = System.Drawing.Color.PaleGoldenrod
+        CBlendItems19.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(211, Byte), Integer), CType(CType(211, Byte), Integer), CType(CType(211, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems19.iPoint = New Single() {0.0!, 0.03726708!, 0.5123457!, 1.0!}
+        Me.btnOK.ColorFillBlend = CBlendItems19
+        Me.btnOK.Corners.All = CType(5, Short)
+        Me.btnOK.Corners.LowerLeft = CType(5, Short)
+        Me.btnOK.Corners.LowerRight = CType(5, Short)
+        Me.btnOK.Corners.UpperLeft = CType(5, Short)
+        Me.btnOK.Corners.UpperRight = CType(5, Short)
+        Me.btnOK.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnOK.DesignerSelected = False
+        Me.btnOK.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btnOK.FillTypeLinear = System.Drawing.Drawing2D.LinearGradientMode.Horizontal
+        Me.btnOK.FocalPoints.CenterPtX = 0.2272727!
+        Me.btnOK.FocalPoints.CenterPtY = 0.5103448!
+        resources.ApplyResources(Me.btnOK, "btnOK")
+        Me.btnOK.ForeColor = System.Drawing.Color.LightGray
+        Me.btnOK.ImageIndex = 0
+        Me.btnOK.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btnOK.Name = "btnOK"
+        Me.btnOK.Shape = CButtonLib.CButton.eShape.Preso
+        Me.btnOK.TabStop = False
+        Me.btnOK.TextShadowShow = False
+        '
+        'btnOdustani
+        '
+        Me.btnOdustani.BorderColor = System.Drawing.Color.PaleGoldenrod
+        CBlendItems20.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer)), System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(170, Byte), Integer))}
+        CBlendItems20.iPoint = New Single() {0.0!, 0.5!, 1.0!}
+        Me.btnOdustani.ColorFillBlend = CBlendItems20
+        Me.btnOdustani.Corners.All = CType(5, Short)
+        Me.btnOdustani.Corners.LowerLeft = CType(5, Short)
+        Me.btnOdustani.Corners.LowerRight = CType(5, Short)
+        Me.btnOdustani.Corners.UpperLeft = CType(5, Short)
+        Me.btnOdustani.Corners.UpperRight = CType(5, Short)
+        Me.btnOdustani.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnOdustani.DesignerSelected = False
+        Me.btnOdustani.FillType = CButtonLib.CButton.eFillType.GradientPath
+        Me.btnOdustani.FillTypeLinear = System.Drawing.Drawing2D.LinearGradientMode.Horizontal
+        Me.btnOdustani.FocalPoints.CenterPtX = 0.8181818!
+        Me.btnOdustani.FocalPoints.CenterPtY = 0.4965517!
+        Me.btnOdustani.FocalPoints.FocusPtY = 0.1310345!
+        resources.ApplyResources(Me.btnOdustani, "btnOdustani")
+        Me.btnOdustani.ForeColor = System.Drawing.Color.PaleGoldenrod
+        Me.btnOdustani.ImageIndex = 0
+        Me.btnOdustani.ImageSize = New System.Drawing.Size(32, 32)
+        Me.btnOdustani.Name = "btnOdustani"
+        Me.btnOdustani.Shape = CButtonLib.CButton.eShape.Octagon
+        Me.btnOdustani.TabStop = False
+        Me.btnOdustani.TextShadowShow = False
+        '
+        'frmKolicina
+        '
+        resources.ApplyResources(Me, "$this")
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.ControlBox = False
+        Me.Controls.Add(Me.btnOK)
+        Me.Controls.Add(Me.btnOdustani)
+        Me.Controls.Add(Me.btnPlusMinus)
+        Me.Controls.Add(Me.btnBackspace)
+        Me.Controls.Add(Me.btnJMJDodatno)
+        Me.Controls.Add(Me.btnOsmina)
+        Me.Controls.Add(Me.btnCetvrtina)
+        Me.Controls.Add(Me.btnPolovica)
+        Me.Controls.Add(Me.btnZarez)
+        Me.Controls.Add(Me.btn0)
+        Me.Controls.Add(Me.btn9)
+        Me.Controls.Add(Me.btn8)
+        Me.Controls.Add(Me.btn7)
+        Me.Controls.Add(Me.btn6)
+        Me.Controls.Add(Me.btn5)
+        Me.Controls.Add(Me.btn4)
+        Me.Controls.Add(Me.btn3)
+        Me.Controls.Add(Me.btn2)
+        Me.Controls.Add(Me.btn1)
+        Me.Controls.Add(Me.chkJMJDodatno)
+        Me.Controls.Add(Me.lblNaziv)
+        Me.Controls.Add(Me.txtNum)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.KeyPreview = True
+        Me.Name = "frmKolicina"
+        Me.TopMost = True
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents txtNum As System.Windows.Forms.TextBox
+    Friend WithEvents lblNaziv As System.Windows.Forms.Label
+    Friend WithEvents chkJMJDodatno As System.Windows.Forms.CheckBox
+    Friend WithEvents btn1 As CButtonLib.CButton
+    Friend WithEvents btn0 As CButtonLib.CButton
+    Friend WithEvents btn9 As CButtonLib.CButton
+    Friend WithEvents btn8 As CButtonLib.CButton
+    Friend WithEvents btn7 As CButtonLib.CButton
+    Friend WithEvents btn6 As CButtonLib.CButton
+    Friend WithEvents btn5 As CButtonLib.CButton
+    Friend WithEvents btn4 As CButtonLib.CButton
+    Friend WithEvents btn3 As CButtonLib.CButton
+    Friend WithEvents btn2 As CButtonLib.CButton
+    Friend WithEvents btnZarez As CButtonLib.CButton
+    Friend WithEvents btnPolovica As CButtonLib.CButton
+    Friend WithEvents btnCetvrtina As CButtonLib.CButton
+    Friend WithEvents btnOsmina As CButtonLib.CButton
+    Friend WithEvents btnJMJDodatno As CButtonLib.CButton
+    Friend WithEvents btnBackspace As CButtonLib.CButton
+    Friend WithEvents btnPlusMinus As CButtonLib.CButton
+    Friend WithEvents btnOK As CButtonLib.CButton
+    Friend WithEvents btnOdustani As CButtonLib.CButton
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmMT
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents dtpPonDo As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpPonOd As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Button26 As System.Windows.Forms.Button
+    Friend WithEvents Button25 As System.Windows.Forms.Button
+    Friend WithEvents Button24 As System.Windows.Forms.Button
+    Friend WithEvents Button23 As System.Windows.Forms.Button
+    Friend WithEvents Button22 As System.Windows.Forms.Button
+    Friend WithEvents Button21 As System.Windows.Forms.Button
+    Friend WithEvents Button20 As System.Windows.Forms.Button
+    Friend WithEvents Button19 As System.Windows.Forms.Button
+    Friend WithEvents Button18 As System.Windows.Forms.Button
+    Friend WithEvents Button17 As System.Windows.Forms.Button
+    Friend WithEvents Button16 As System.Windows.Forms.Button
+    Friend WithEvents Button15 As System.Windows.Forms.Button
+    Friend WithEvents Button14 As System.Windows.Forms.Button
+    Friend WithEvents Button13 As System.Windows.Forms.Button
+    Friend WithEvents gbOsnPodaci As System.Windows.Forms.GroupBox
+    Friend WithEvents lblNacinRada As System.Windows.Forms.Label
+    Friend WithEvents cboNacinRada As System.Windows.Forms.ComboBox
+    Friend WithEvents btnSaljiRadnoVrijeme As System.Windows.Forms.Button
+    Friend WithEvents dtpDatumPrimjene As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents chkOstaliTipovi As System.Windows.Forms.CheckBox
+    Friend WithEvents chkZatvoriPP As System.Windows.Forms.CheckBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtOpisRadnoVrijeme As System.Windows.Forms.TextBox
+    Friend WithEvents Button27 As System.Windows.Forms.Button
+    Friend WithEvents Button28 As System.Windows.Forms.Button
+    Friend WithEvents Button29 As System.Windows.Forms.Button
+    Friend WithEvents txtFiskalnaOznaka As System.Windows.Forms.TextBox
+    Friend WithEvents txtPokretna As System.Windows.Forms.TextBox
+    Friend WithEvents lblPokretna As System.Windows.Forms.Label
+    Friend WithEvents txtPodCestica As System.Windows.Forms.TextBox
+    Friend WithEvents lblPodCestica As System.Windows.Forms.Label
+    Friend WithEvents txtCestica As System.Windows.Forms.TextBox
+    Friend WithEvents lblCestica As System.Windows.Forms.Label
+    Friend WithEvents txtkatOpcina As System.Windows.Forms.TextBox
+    Friend WithEvents lblKatOpcina As System.Windows.Forms.Label
+    Friend WithEvents Button34 As System.Windows.Forms.Button
+    Friend WithEvents Button33 As System.Windows.Forms.Button
+    Friend WithEvents Button32 As System.Windows.Forms.Button
+    Friend WithEvents Button31 As System.Windows.Forms.Button
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents pnlSLO As System.Windows.Forms.Panel
+End Class

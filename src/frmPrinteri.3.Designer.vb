@@ -1,0 +1,4 @@
+Partial Class frmPrinteri
+    Inherits System.Windows.Forms.Form
+
+End Class
