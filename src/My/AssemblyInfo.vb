@@ -1,0 +1,1 @@
+<Assembly: Global.System.Runtime.CompilerServices.InternalsVisibleTo("SmartPOS.Tests")>
