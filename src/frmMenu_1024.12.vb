@@ -199,7 +199,7 @@ Partial Public Class frmMenu_1024
                     PrikazNarudzbe()
                     IznosNarudzbe()
                 Catch ex As Exception
-                    moj_msgbox(GREŠKA_PRI_FUNKCIJI_UZMI_MPC, NARUDZBA)
+                    moj_msgbox(GREŠKA_PRI_FUNKCIJI_UZMI_MPC, My.Resources.NARUDZBA)
                 End Try
             End If
 

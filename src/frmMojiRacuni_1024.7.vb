@@ -82,7 +82,7 @@ Partial Public Class frmMojiRacuni_1024
         End If
 
         If dt1.Rows(0)("Storno") <> 0 Then
-            moj_msgbox(ODABRANI_RAČUN_JE_STORNIRAN, STORNO, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+            moj_msgbox(ODABRANI_RAČUN_JE_STORNIRAN, My.Resources.STORNO, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If
 

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 
 Partial Module modFiskalniIspis
 
-    Private Function ProvjeraFiskalnogOdgovora(ByVal IDRacuna As Long, ByVal mStorno As Boolean) As Boolean
+    Private Function ProvjeraFiskalnogOdgovora_5(ByVal IDRacuna As Long, ByVal mStorno As Boolean) As Boolean
 
         Try
 
@@ -71,7 +71,7 @@ Partial Module modFiskalniIspis
                             ' 12240050420001234 and the leading zero is dropped.
                             Dim noviID As Long = CLng(mGodina + mGodina2 + mMestoTroska + mZadnjiZ + mCounter)
 
-                            ' IDOrg stored here is the value that FiskalniIspisFiskalniRacun
+                            ' IDOrg stored here is the value that FiskalniIspisFiskalniRacun_6
                             ' matches against StornoVezaID when it prints a refund of this
                             ' receipt.
                             raz = " UPDATE RacuniG SET BrRacuna = @BrRacuna, IDOrg=" & noviID & " where ID = " & IDRacuna
@@ -102,7 +102,7 @@ Partial Module modFiskalniIspis
     ''' True only after the fiscal number from the printer reply has been written to the
     ''' database.
     ''' </summary>
-    Function FiskalniIspisFiskalniRacun(ByVal IDRacuna As Long, ByVal mkopija As Boolean) As Boolean
+    Function FiskalniIspisFiskalniRacun_6(ByVal IDRacuna As Long, ByVal mkopija As Boolean) As Boolean
 
         Dim stornoOrg As Boolean = False
         Dim stornoBrTrans As Integer = 0
@@ -317,7 +317,7 @@ Partial Module modFiskalniIspis
                     mKasaOdgovor = pr.StampatiReklamiraniRacun(mRacun)
                 End If
 
-                If mKasaOdgovor.VrstaOdgovora = VrsteOdgovora.ODGOVOR_OK Then
+                If mKasaOdgovor.VrstaOdgovora = VrsteOdgovora.GRESKA Then
 
                     For i As Integer = 0 To mKasaOdgovor.BrojOdgovora() - 1
                         System.Diagnostics.Debug.WriteLine(String.Format("{0}:{1}", mKasaOdgovor.Odgovori(i).Naziv, mKasaOdgovor.Odgovori(i).Vrijednost.ToString()))
