@@ -46,7 +46,7 @@ Partial Public Class cls_SmartPrint
                         If Not bez_ispisa() Then
                             ' The loop runs from 0 to the stored count inclusive, so the default
                             ' of 1 prints two copies and a stored 0 prints one.
-                            For mKopijaPrinter = 0 To GetSetting(myEXEname, "Param", "BrKopijaPrinter" & mBrojPrintera.ToString(), "1")
+                            For mKopijaPrinter As Integer = 0 To GetSetting(myEXEname, "Param", "BrKopijaPrinter" & mBrojPrintera.ToString(), "1")
                                 prnt.Print()
                             Next
                         End If
@@ -56,7 +56,7 @@ Partial Public Class cls_SmartPrint
                     prnt.PrinterSettings.PrinterName = GetSetting(myEXEname, "Param", "KuhinjskiPrinter1", "")
                     yPos = 0
                     If Not bez_ispisa() Then
-                        For mKopijaPrinter = 0 To GetSetting(myEXEname, "Param", "BrKopijaPrinter1", "1")
+                        For mKopijaPrinter As Integer = 0 To GetSetting(myEXEname, "Param", "BrKopijaPrinter1", "1")
                             prnt.Print()
                         Next
                     End If

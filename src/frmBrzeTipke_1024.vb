@@ -16,6 +16,7 @@ Partial Public Class frmBrzeTipke_1024
     Friend WithEvents cboFunk1 As System.Windows.Forms.ComboBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents btn_predef_tipke As System.Windows.Forms.Button
+    Private mButton(134) As System.Windows.Forms.RadioButton
 
     Private Sub frmFavoritiMali_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim dtArtikli As DataTable

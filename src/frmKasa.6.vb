@@ -166,7 +166,7 @@ Partial Public Class frmKasa
                             Blank = SelectResult("Select Kupac from RacuniG where ID=" & nudIDRacuna.Value, False, Nothing)
                             If Blank.Rows.Count > 0 Then
                                 If Blank.Rows(0)("Kupac") = 0 Then
-                                    mIDKupac = frmFindKupacTrg.FindKupac(False, False, True)
+                                    mIDKupac = frmFindKupac.FindKupac(False, False)
                                     If mIDKupac <> 0 Then
                                         Stringic = "UPDATE RacuniG SET Kupac=" & mIDKupac & " where ID=" & nudIDRacuna.Value
                                         myComm.CommandText = Stringic

@@ -221,7 +221,7 @@ Partial Public Class frmKasa
             End If
 
             'Nadji partnera
-            IDPartnera = My.Forms.frmFindKupacTrg.FindKupac(True, False, False)
+            IDPartnera = My.Forms.frmFindKupac.FindKupac(True, False)
             ' Zero from FindKupac means the search was left without a choice. All partner fields
             ' are then cleared.
             If IDPartnera = 0 Then

@@ -143,7 +143,7 @@ Partial Public Class frmKasaUgo_1024
             Case 9
                 FunkDodatneOpcijeArtikala1()
             Case 10
-                FunkDodatneOpcijeArtikala2()
+                FunkSveOpcije()
             Case 11
                 FunkBrisiSveStavke()
             Case 12

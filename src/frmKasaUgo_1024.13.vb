@@ -164,7 +164,7 @@ Partial Public Class frmKasaUgo_1024
                     If read_opt(1, 201, False) = "1" Then
                         MenuArtikl = frmFindAtiklIzMenua.FindMenu(IDArtikla, dtPLU.Rows(0)("Naziv"))
                     Else
-                        MenuArtikl = frm_find_menu.FindMenu2(IDArtikla, dtPLU.Rows(0)("Naziv"))
+                        MenuArtikl = frmFindAtiklIzMenua.FindMenu(IDArtikla, dtPLU.Rows(0)("Naziv"))
                     End If
                 Else
                     MenuArtikl = SelectResult("Select IDMenu,IDArtikla,Kolicina,Grupa,Porez as PDVID, PP as PPID from MenuDesigner INNER JOIN Artikli ON Menudesigner.IDArtikla=Artikli.ID where MenuDesigner.IDMenu=" & IDArtikla, False, Nothing)

@@ -8,7 +8,7 @@ Partial Public Class frmKasaUgo_1024
         Try
             ' A result of 0 means no article was picked. The scan field is cleared and nothing is
             ' ordered.
-            Dim IDArtikla = frm_find_plu_touch.find("0,4,9,96")
+            Dim IDArtikla = frmFindPLU.FindPLUUGO(0, 4, 9, "", 96, True)
             If IDArtikla = 0 Then
                 Me.txtEAN.Clear()
                 Exit Sub

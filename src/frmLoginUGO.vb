@@ -636,7 +636,7 @@ Partial Public Class frmLoginUGO
         ' and choose the till, the graphic table plan or the table form from BezStolova, Dostava
         ' and GrafickiPrikazStolova.
         If GetSetting(myEXEname, "Param", "NacinRada", "1") = "2" Then
-            frmKasaUgo_NoTOUCH.Show()
+            frmKasaUgo_1024.Show()
             Me.Close()
         Else
             If GetSetting(myEXEname, "Param", "NacinRada", "1") = "0" Then

@@ -147,7 +147,7 @@ Partial Public Class frmMenu_1024
                         dt_menu = frmFindAtiklIzMenua.FindMenu(IDArtikla, menu.Rows(0).Item("Naziv"))
                     Else
 
-                        dt_menu = frm_find_menu.FindMenu2(IDArtikla, menu.Rows(0).Item("Naziv"))
+                        dt_menu = frmFindAtiklIzMenua.FindMenu(IDArtikla, menu.Rows(0).Item("Naziv"))
                     End If
                 Else
                     dt_menu = SelectResult("Select IDMenu,IDArtikla,Kolicina,Grupa,Porez as PDVID, PP as PPID from MenuDesigner INNER JOIN Artikli ON Menudesigner.IDArtikla=Artikli.ID where MenuDesigner.IDMenu=" & IDArtikla, False, Nothing)

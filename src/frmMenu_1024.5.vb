@@ -42,7 +42,7 @@ Partial Public Class frmMenu_1024
     ''' <summary>
     ''' Rebuilds the article buttons for one department and one 50-row layer.
     ''' </summary>
-    Private Sub PrikažiOdjel(ByVal IDodjela As Integer, ByVal Layer As Integer)
+    Private Sub PrikažiOdjel(ByVal IDodjela As Integer, Optional ByVal Layer As Integer = 0)
         LogoutTimer()
         Dim redak As Integer = 1
         Dim stupac As Integer = 0

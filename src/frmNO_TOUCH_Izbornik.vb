@@ -80,7 +80,7 @@ Public Class frmNO_TOUCH_Izbornik
         Prodaja()
     End Sub
     Sub Prodaja()
-        frmKasaUgo_NoTOUCH.Show()
+        frmKasaUgo_1024.Show()
         Me.Close()
     End Sub
 

@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports SmartPOS.Dozvole
 
 ''' <summary>
 ''' Back-office menu. Most handlers open the chosen form and close this menu. Those using
@@ -235,7 +236,7 @@ Public Class frmOstaleFunkcije
 
             strIspis += My.Resources.Kasa0 & GetSetting(myEXEname, "Param", "BrKase", "0").ToString & vbLf
 
-            strIspis += My.Resources.Datum_ispisa & Format(Now, "dd.MM.yyyy HH:mm:ss") & vbLf
+            strIspis += My.Resources.Datum_ispisa & Strings.Format(Now, "dd.MM.yyyy HH:mm:ss") & vbLf
 
             strIspis += My.Resources.Ispisao & myName & vbLf
 
@@ -299,7 +300,7 @@ Public Class frmOstaleFunkcije
 
             p.Print(My.Resources.Kasa & GetSetting(myEXEname, "Param", "BrKase", "0").ToString.PadRight(5))
 
-            p.Print(My.Resources.Datum_ispisa0 & Format(Now, "dd.MM.yyyy HH:mm:ss"))
+            p.Print(My.Resources.Datum_ispisa0 & Strings.Format(Now, "dd.MM.yyyy HH:mm:ss"))
 
             p.Print(My.Resources.Ispisao & myName)
 

@@ -267,7 +267,7 @@ Public Class frmPlanStolova
 
             ' PrijavaDjelatnikaNakonOdabiraGrafickogStola = "0" opens the table at once and closes
             ' this form only when frmStol.Potvrda succeeds. Otherwise staff log in first through
-            ' frmLogin2.
+            ' frmLoginUGO.
             If GetSetting(myEXEname, "Param", "PrijavaDjelatnikaNakonOdabiraGrafickogStola", "0") = "0" Then
                 ' Clearing the flag here keeps the long-press balance popup from opening after an
                 ' ordinary click.
@@ -277,8 +277,8 @@ Public Class frmPlanStolova
             Else
 
                 cekaj_dugi_klik = False
-                frmLogin2.lblStol.Text = CType(CType(sender, System.Windows.Forms.Button).Tag, Long)
-                frmLogin2.ShowDialog()
+                frmLoginUGO.lblStol.Text = CType(CType(sender, System.Windows.Forms.Button).Tag, Long)
+                frmLoginUGO.ShowDialog()
 
             End If
         End If

@@ -383,7 +383,7 @@ Public Class frmPrimka
             End If
         End If
         If GetSetting(myEXEname, "Param", "NacinRada", "1") = "0" Then
-            nudDobavljac.Value = frmFindKupacTrg.FindKupac(True, True, True)
+            nudDobavljac.Value = frmFindKupac.FindKupac(True, True)
         Else
             nudDobavljac.Value = frmFindKupac.FindKupac(True, True)
         End If

@@ -13,7 +13,7 @@ Partial Public Class frmRacunSplit_1024
     ''' register and clears loyalty discounts. Renumbering only runs when the Drzava setting is "1",
     ''' the register was switched, and TmpMT is set.
     ''' </summary>
-    Private Sub btnNazad_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnNazad_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnNazad.MouseUp
         Dim strIns As String
         Dim myCook As SqlCommand
         If GetSetting(myEXEname, "Param", "Drzava", "0") = "1" Then
@@ -130,7 +130,7 @@ Partial Public Class frmRacunSplit_1024
         Me.Close()
     End Sub
 
-    Private Sub btnR1_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnR1_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnR1.MouseUp
 
         Dim pCO As New CButtonLib.cBlendItems
         ' Tag "0"/"1" records the R1 state; the button texts come from the hidden labels.

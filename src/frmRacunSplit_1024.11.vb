@@ -292,7 +292,7 @@ Partial Public Class frmRacunSplit_1024
         End If
     End Function
 
-    Private Sub btnPlacanje1_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnPlacanje1_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnPlacanje1.MouseUp, btnPlacanje2.MouseUp, btnPlacanje3.MouseUp, btnPlacanje4.MouseUp, btnPlacanje5.MouseUp, btnPlacanje6.MouseUp, btnPlacanje7.MouseUp, btnPlacanje8.MouseUp, btnPlacanje9.MouseUp
         Odradi_placanje(Sender)
     End Sub
 

@@ -23,7 +23,7 @@ Partial Public Class frmRacunSplit_1024
     ''' Tag holds the guest type code: Nothing or 1 means regular price. Any other value means a
     ''' type is active, and pressing again drops it and returns to the table screen.
     ''' </summary>
-    Private Sub btnCentTipGosta_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnCentTipGosta_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnCentTipGosta.MouseUp
         If dgvZaNaplatu.RowCount = 0 Then
             Exit Sub
         End If
@@ -331,7 +331,7 @@ Partial Public Class frmRacunSplit_1024
 
 #End Region
 
-    Private Sub btnLoyality_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnLoyality_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnLoyality.MouseUp
         ' Permission 228 is checked before anything on the bill changes.
         If DozvolaOK(228, myID, True) = False Then
             Exit Sub
@@ -423,7 +423,7 @@ Partial Public Class frmRacunSplit_1024
 
     End Sub
 
-    Private Sub btnDostavaDrugiPorez_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnDostavaDrugiPorez_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnDostavaDrugiPorez.MouseUp
 
         Dim CbrDostavaDrugiPorez As New CButtonLib.cBlendItems
         ' Tag "0" means no delivery tax mode; each press flips between "0" and "1".
@@ -448,7 +448,7 @@ Partial Public Class frmRacunSplit_1024
         End If
     End Sub
 
-    Private Sub btnOslobođenoPoreza_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnOslobođenoPoreza_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnOslobođenoPoreza.MouseUp
         If dgvZaNaplatu.RowCount = 0 Then
             Exit Sub
         End If

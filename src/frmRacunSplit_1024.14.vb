@@ -7,7 +7,7 @@ Partial Public Class frmRacunSplit_1024
     Friend WithEvents RB As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Popust1 As System.Windows.Forms.DataGridViewButtonColumn
 
-    Private Sub btnStavkeDetaljno_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub btnStavkeDetaljno_MouseUp(sender As Object, e As MouseEventArgs) Handles btnStavkeDetaljno.MouseUp
         Dim col As New CButtonLib.cBlendItems
 
         ' Tag toggles between "1" (green centre) and "0" (red centre), so the fill colour shows
@@ -27,7 +27,7 @@ Partial Public Class frmRacunSplit_1024
         End If
     End Sub
 
-    Private Sub btnUP_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub btnUP_MouseUp(sender As Object, e As MouseEventArgs) Handles btnUP.MouseUp
         Dim PrviVidljivi As Integer
 
         If dgvNaStolu.RowCount = 0 Then Exit Sub
@@ -41,7 +41,7 @@ Partial Public Class frmRacunSplit_1024
         End If
     End Sub
 
-    Private Sub btnDown_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub btnDown_MouseUp(sender As Object, e As MouseEventArgs) Handles btnDown.MouseUp
         If dgvNaStolu.RowCount = 0 Then Exit Sub
 
 
@@ -51,7 +51,7 @@ Partial Public Class frmRacunSplit_1024
 
     End Sub
 
-    Private Sub btnUP1_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub btnUP1_MouseUp(sender As Object, e As MouseEventArgs) Handles btnUP1.MouseUp
         If dgvZaNaplatu.RowCount = 0 Then Exit Sub
         Dim PrviVidljivi As Integer
 
@@ -63,7 +63,7 @@ Partial Public Class frmRacunSplit_1024
         End If
     End Sub
 
-    Private Sub btnDown1_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub btnDown1_MouseUp(sender As Object, e As MouseEventArgs) Handles btnDown1.MouseUp
 
         If dgvZaNaplatu.RowCount = 0 Then Exit Sub
         If dgvZaNaplatu.FirstDisplayedScrollingRowIndex + 16 >= dgvZaNaplatu.Rows.Count Then Exit Sub
@@ -72,7 +72,7 @@ Partial Public Class frmRacunSplit_1024
 
     End Sub
 
-    Private Sub dgvZaNaplatu_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgvZaNaplatu_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvZaNaplatu.CellContentClick
 
         ' No item discount while tax exemption is on (Tag "1") or when the Cent setting is 1.
         If btnOslobođenoPoreza.Tag = "1" Then Exit Sub
@@ -147,7 +147,7 @@ Partial Public Class frmRacunSplit_1024
     ''' and disables it on MouseUp. Disabling it first makes one long press trigger at most one
     ''' transfer.
     ''' </summary>
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         Timer1.Enabled = False
 
         PrebacajKase()
@@ -256,7 +256,7 @@ Partial Public Class frmRacunSplit_1024
         End If
     End Sub
 
-    Private Sub lblIznos_Click(sender As Object, e As EventArgs)
+    Private Sub lblIznos_Click(sender As Object, e As EventArgs) Handles lblIznos.Click
         Dim objStr As System.IO.StreamReader
         Dim UpListuProdajnihMjesta(1)
         Dim PML As String
@@ -279,7 +279,7 @@ Partial Public Class frmRacunSplit_1024
 
     End Sub
 
-    Private Sub lblIznos_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub lblIznos_MouseDown(sender As Object, e As MouseEventArgs) Handles lblIznos.MouseDown
         If dgvZaNaplatu.RowCount = 0 Then
             Exit Sub
         End If
@@ -289,7 +289,7 @@ Partial Public Class frmRacunSplit_1024
         End If
     End Sub
 
-    Private Sub lblIznos_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub lblIznos_MouseUp(sender As Object, e As MouseEventArgs) Handles lblIznos.MouseUp
         If dgvZaNaplatu.RowCount = 0 Then
             Exit Sub
         End If

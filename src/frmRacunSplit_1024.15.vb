@@ -9,7 +9,7 @@ Partial Public Class frmRacunSplit_1024
     ''' Toggles the voucher on the pay list. It does nothing when the pay list is empty or when the
     ''' Cent setting is "1".
     ''' </summary>
-    Private Sub btnMojCaffe_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub btnMojCaffe_MouseUp(sender As Object, e As MouseEventArgs) Handles btnMojCaffe.MouseUp
         If Me.dgvZaNaplatu.RowCount = 0 Then Exit Sub
         If GetSetting(myEXEname, "Param", "Cent", "0") = "1" Then
             Return
@@ -147,7 +147,7 @@ Partial Public Class frmRacunSplit_1024
 
     End Sub
 
-    Private Sub btn_pice_hrana_ClickButtonArea(Sender As Object, e As MouseEventArgs)
+    Private Sub btn_pice_hrana_ClickButtonArea(Sender As Object, e As MouseEventArgs) Handles btn_pice_hrana.ClickButtonArea
         ' 0 moves drinks and 1 would move food.
         prebaci_pice_hrana(0)
     End Sub

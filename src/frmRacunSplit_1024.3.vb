@@ -23,7 +23,7 @@ Partial Public Class frmRacunSplit_1024
 
         ' The values are positional and must follow the grid's column order. Decimal dots become
         ' commas. The amount is rounded to 2 places, e.g. 2 × 3.455 gives 6,91.
-        dgvZaNaplatu.Rows.Add(dgvZaNaplatu.Rows(mIndex).Cells("N1").Value, dgvZaNaplatu.Rows.Count + 1, dgvZaNaplatu.Rows(mIndex).Cells("IDArtikla1").Value, dgvZaNaplatu.Rows(mIndex).Cells("Naziv1").Value, Replace(mKolicina, ".", ","), Replace(Math.Round(mKolicina * mCijena, 2), ".", ","), mID, dgvZaNaplatu.Rows(mIndex).Cells("IDVeza1").Value, nGratis)
+        dgvZaNaplatu.Rows.Add(dgvZaNaplatu.Rows(mIndex).Cells("N1").Value, dgvZaNaplatu.Rows.Count + 1, dgvZaNaplatu.Rows(mIndex).Cells("IDArtikla1").Value, dgvZaNaplatu.Rows(mIndex).Cells("Naziv1").Value, Strings.Replace(mKolicina, ".", ","), Strings.Replace(Math.Round(mKolicina * mCijena, 2), ".", ","), mID, dgvZaNaplatu.Rows(mIndex).Cells("IDVeza1").Value, nGratis)
 
         dgvZaNaplatu.ClearSelection()
         Iznos()
@@ -88,7 +88,7 @@ Partial Public Class frmRacunSplit_1024
                 Dim TabelaBodovi As DataTable = Nothing
                 Dim TabelaPostavke As DataTable = Nothing
 
-                Tabela = SelectResult("Select LoyalityCard.SkupljaBodove, LoyalityCard.NazivKorisnika,LoyalityCard.AdresaKorisnika, LoyalityCard.PTT, LoyalityCard.Grad, LoyalityCard.EmailKorisnika, LoyalityCard.VrijediDo, LoyalityCard.Napomena from LoyalityCard where Kartica='" & Replace(Kartica, "'", "''") & "'", False, Nothing)
+                Tabela = SelectResult("Select LoyalityCard.SkupljaBodove, LoyalityCard.NazivKorisnika,LoyalityCard.AdresaKorisnika, LoyalityCard.PTT, LoyalityCard.Grad, LoyalityCard.EmailKorisnika, LoyalityCard.VrijediDo, LoyalityCard.Napomena from LoyalityCard where Kartica='" & Strings.Replace(Kartica, "'", "''") & "'", False, Nothing)
 
                 If Tabela.Rows.Count > 0 Then
                     If Tabela.Rows(0).Item("SkupljaBodove") = True Then
@@ -103,7 +103,7 @@ Partial Public Class frmRacunSplit_1024
 
                         ' When several settings rows cover DatumZBO(), only the one with the
                         ' highest ID is used.
-                        TabelaPostavke = SelectResult("Select * from LoyalityPostavkeBodovi where Kartica='" & Replace(Kartica, "'", "''") & "' and '" & Format(DatumZBO(), "yyyy-MM-dd") & "' >= VrijediOd and '" & Format(DatumZBO(), "yyyy-MM-dd") & "' <= VrijediDo order by ID DESC", False, Nothing)
+                        TabelaPostavke = SelectResult("Select * from LoyalityPostavkeBodovi where Kartica='" & Strings.Replace(Kartica, "'", "''") & "' and '" & Format(DatumZBO(), "yyyy-MM-dd") & "' >= VrijediOd and '" & Format(DatumZBO(), "yyyy-MM-dd") & "' <= VrijediDo order by ID DESC", False, Nothing)
 
                         If TabelaPostavke.Rows.Count = 0 Then
                             modPCKasa.Poruka(My.Resources.NEMA_LOYALITY_POSTAVKI_BODOVAN + vbNewLine + vbNewLine + My.Resources.BODOVI_NEĆE_BITI_PRIDODANI)
@@ -113,7 +113,7 @@ Partial Public Class frmRacunSplit_1024
 
                         iznNaKarto1 = TabelaPostavke.Rows(0).Item("BodUlaz")
 
-                        TabelaBodovi = SelectResult("Select LoyalityBodovi.UkupnoBodova from LoyalityBodovi where LoyalityBodovi.MT = " & nudMT.Value & " and LoyalityBodovi.Kartica='" & Replace(Kartica, "'", "''") & "'", False, Nothing)
+                        TabelaBodovi = SelectResult("Select LoyalityBodovi.UkupnoBodova from LoyalityBodovi where LoyalityBodovi.MT = " & nudMT.Value & " and LoyalityBodovi.Kartica='" & Strings.Replace(Kartica, "'", "''") & "'", False, Nothing)
 
                         iznNaKarto = TabelaPostavke.Rows(0).Item("MinPotrosnja")
                         Izlaz = TabelaPostavke.Rows(0).Item("BodIzlaz")

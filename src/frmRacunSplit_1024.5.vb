@@ -316,7 +316,7 @@ Izlaz:
 
         If GetSetting(myEXEname, "Param", "LoyalityGameWorld", "0") = "1" Then
             Dim mRezultatRada As Integer
-            mRezultatRada = NaplatiLoyalityGameWorld()
+            mRezultatRada = NaplatiLoyalityCysaVel()
 
             If mRezultatRada = -1 Or mRezultatRada = 1 Or mRezultatRada = 100 Then
                 If mVirman Then

@@ -108,7 +108,7 @@ Partial Public Class frmRacunSplit_1024
         Iznos()
 
     End Sub
-    Private Sub btnSveDodaj_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnSveDodaj_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnSveDodaj.MouseUp
         DodajSve()
         Grid()
     End Sub
@@ -149,7 +149,7 @@ Partial Public Class frmRacunSplit_1024
         Iznos()
 
     End Sub
-    Private Sub btnSveVrati_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnSveVrati_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnSveVrati.MouseUp
         Dim MyArray() As Object
         Dim I As Integer = 0
 
@@ -178,7 +178,7 @@ Partial Public Class frmRacunSplit_1024
         Grid()
         Iznos()
     End Sub
-    Private Sub btnKolicinaDodaj_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnKolicinaDodaj_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnKolicinaDodaj.MouseUp
         Dim MyArray() As Object
         Dim Cijena1 As Decimal
         Dim Kol As Integer
@@ -289,7 +289,7 @@ Partial Public Class frmRacunSplit_1024
 
         Iznos()
     End Sub
-    Private Sub btnNarudzbaVrati_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnNarudzbaVrati_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnNarudzbaVrati.MouseUp
         Dim MyArray() As Object
         Dim Brojac As Integer
         Dim Narudzba As Integer
@@ -338,7 +338,7 @@ Partial Public Class frmRacunSplit_1024
         Grid()
         Iznos()
     End Sub
-    Private Sub btnNarudzbaDodaj_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnNarudzbaDodaj_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnNarudzbaDodaj.MouseUp
         Dim MyArray() As Object
         Dim Brojac As Integer
         Dim Narudzba As Integer

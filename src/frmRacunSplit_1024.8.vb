@@ -34,7 +34,7 @@ Partial Public Class frmRacunSplit_1024
 
     End Sub
 
-    Private Sub btnSvaPlacanja_MouseUp(ByVal Sender As Object, ByVal e As MouseEventArgs)
+    Private Sub btnSvaPlacanja_MouseUp(ByVal Sender As Object, ByVal e As MouseEventArgs) Handles btnSvaPlacanja.MouseUp
 
         If GetSetting(myEXEname, "Param", "Drzava", "0") = "0" Or GetSetting(myEXEname, "Param", "Drzava", "0") = "2" Then
             If Not myFiskalizirano Then

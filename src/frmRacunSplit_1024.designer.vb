@@ -1426,4 +1426,30 @@ Partial Class frmRacunSplit_1024
 
     End Sub
 
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Odjel1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents btnArtiklDodaj As CButtonLib.CButton
+    Friend WithEvents btnArtiklVrati As CButtonLib.CButton
+    Friend WithEvents btnDown As CButtonLib.CButton
+    Friend WithEvents btnDown1 As CButtonLib.CButton
+    Friend WithEvents btnKolicinaDodaj As CButtonLib.CButton
+    Friend WithEvents btnNarudzbaDodaj As CButtonLib.CButton
+    Friend WithEvents btnNarudzbaVrati As CButtonLib.CButton
+    Friend WithEvents btnNazad As CButtonLib.CButton
+    Friend WithEvents btnPredracun As CButtonLib.CButton
+    Friend WithEvents btnSvaPlacanja As CButtonLib.CButton
+    Friend WithEvents btnSveDodaj As CButtonLib.CButton
+    Friend WithEvents btnSveVrati As CButtonLib.CButton
+    Friend WithEvents btnUP As CButtonLib.CButton
+    Friend WithEvents btnUP1 As CButtonLib.CButton
+    Friend WithEvents btn_pice_hrana As CButtonLib.CButton
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents lblKonobar As System.Windows.Forms.Label
+    Friend WithEvents lblNazivStola As System.Windows.Forms.Label
 End Class

@@ -6,13 +6,13 @@ Partial Public Class frmStol
     Dim Seconds As Integer
     Dim cekaj_dugi_klik As Boolean
 
-    Private Sub frmStol_Activated(sender As Object, e As System.EventArgs)
+    Private Sub frmStol_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
         Timer1.Enabled = True
     End Sub
-    Private Sub frmStol_Click(sender As Object, e As System.EventArgs)
+    Private Sub frmStol_Click(sender As Object, e As System.EventArgs) Handles Me.Click
         LogoutTimer()
     End Sub
-    Private Sub frmStol_Deactivate(sender As Object, e As System.EventArgs)
+    Private Sub frmStol_Deactivate(sender As Object, e As System.EventArgs) Handles Me.Deactivate
         Timer1.Enabled = False
     End Sub
 
@@ -236,11 +236,11 @@ Partial Public Class frmStol
         End If
     End Sub
 
-    Private Sub frmStol_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmStol_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Timer1.Enabled = False
     End Sub
 
-    Private Sub frmStol_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub frmStol_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         PrikaziStolove()
         ' myZalokaniStol set to -1 means no table is held locked. Any other value is unlocked once
         ' the list has been loaded.

@@ -328,9 +328,9 @@ Partial Class frmStol
     End Sub
 
     ''' <summary>
-    ''' There is no Handles clause, so this runs only if attached with AddHandler.
+    ''' The designer opens the form fully transparent; it becomes visible once it is shown.
     ''' </summary>
-    Private Sub frmStol_Shown(sender As Object, e As EventArgs)
+    Private Sub frmStol_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Me.Opacity = 1
     End Sub
 

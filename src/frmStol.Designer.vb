@@ -1035,4 +1035,5 @@ Partial Class frmStol
 
     End Sub
 
+    Private components As System.ComponentModel.IContainer
 End Class

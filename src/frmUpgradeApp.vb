@@ -97,7 +97,6 @@ Public Class frmUpgradeApp
         frmLogin.Hide()
         frmKasa.Hide()
         frmKasaUgo_1024.Hide()
-        frmKasaUgo_NoTOUCH.Hide()
         frmRacunSplit_1024.Hide()
         frmStol.Hide()
         frmIzbornik.Hide()

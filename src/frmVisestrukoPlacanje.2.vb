@@ -6,7 +6,7 @@ Partial Public Class frmVisestrukoPlacanje
 
 #Region "Methods"
 
-    Private Sub frmVisestrukoPlacanje_Activated(sender As Object, e As System.EventArgs)
+    Private Sub frmVisestrukoPlacanje_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
 
         btnPotvrda.Enabled = True
         ' Only the first row with Vrsta 0 is hidden. The current cell is cleared first because the
@@ -47,7 +47,7 @@ Partial Public Class frmVisestrukoPlacanje
     End Sub
 
 
-    Private Sub frmVisestrukoPlacanje_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub frmVisestrukoPlacanje_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         nudPopustCijeliRacun.Value = 0
         ' The range is widened before the value is reset to 0, because Activated may have left a
         ' negative range that excludes 0. The next Activated sets the real limits again.
@@ -58,7 +58,7 @@ Partial Public Class frmVisestrukoPlacanje
         CloseMySerialPort()
     End Sub
 
-    Private Sub frmVisestrukoPlacanje_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmVisestrukoPlacanje_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             PosDisp("", "", "", "", "", False)
             mbCancel = True

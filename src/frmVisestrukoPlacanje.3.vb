@@ -6,7 +6,7 @@ Partial Public Class frmVisestrukoPlacanje
     ''' operating mode, shows the enabled card-terminal buttons and binds the payment methods the
     ''' cashier may combine.
     ''' </summary>
-    Private Sub frmVisestrukoPlacanje_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmVisestrukoPlacanje_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim dt, dtLoyalty As DataTable
         Dim bEFT As Boolean

@@ -59,7 +59,7 @@ Partial Public Class frmVisestrukoPlacanje
         ' When NacinRada is missing, the default "0" applies here, so a customer must be chosen
         ' before the transfer is accepted.
         If GetSetting(myEXEname, "Param", "NacinRada", "0") = "0" Then
-            Dim iIDPartner As Int64 = frmFindKupacTrg.FindKupac(True, False, False)
+            Dim iIDPartner As Int64 = frmFindKupac.FindKupac(True, False)
             ' A partner id of 0 means no customer was chosen. Every row is reset and the selection
             ' cleared, and the dialog stays open.
             If iIDPartner = 0 Then

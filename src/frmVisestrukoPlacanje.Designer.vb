@@ -838,4 +838,5 @@ Partial Class frmVisestrukoPlacanje
         Me.PerformLayout()
 
     End Sub
+    Private components As System.ComponentModel.IContainer
 End Class

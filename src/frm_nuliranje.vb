@@ -37,7 +37,7 @@ Public Class frm_nuliranje
         Dim dt As DataTable
         dt = Nothing
     
-        For t = 0 To dg.Rows.Count - 1
+        For t As Integer = 0 To dg.Rows.Count - 1
             If dg.Rows(t).Cells("odabir").Value = 1 Then
 
                 ' A failure on one table is shown and the loop continues with the next one, and

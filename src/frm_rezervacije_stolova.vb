@@ -40,7 +40,7 @@ Public Class frm_rezervacije_stolova
         Dim i As Integer
 
         ' The time defaults to noon today.
-        time_picker.Value = Date.Now.Date & Format(Date.Now, " 12:00")
+        time_picker.Value = Date.Now.Date & Strings.Format(Date.Now, " 12:00")
         mCal.SelectionRange.Start = Date.Now.Date
         PreVentFlicker()
         Dim myFVI As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(Application.ExecutablePath)
@@ -129,7 +129,7 @@ Public Class frm_rezervacije_stolova
         ' The date comes from the calendar and the time from time_picker. A row matches when the
         ' chosen moment lies between datum and datum_do, inclusive, meaning the table is occupied
         ' right then.
-        sSQL = "select * from rezervacije where Stol=" & BrStola & " and datum <= '" & Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Format(time_picker.Value, "HH:mm") & "' and datum_do >= '" & Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Format(time_picker.Value, "HH:mm") & "'"
+        sSQL = "select * from rezervacije where Stol=" & BrStola & " and datum <= '" & Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "HH:mm") & "' and datum_do >= '" & Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "HH:mm") & "'"
 
         dtSlike = SelectResult(sSQL, False, Nothing)
 
@@ -149,7 +149,7 @@ Public Class frm_rezervacije_stolova
 
 
             Sloboda = False
-            MyControlArrayTM.AddNewButton(mXPos, mYPos, mHeight, mWidth, dtSlike.Rows(0).Item("naziv") & vbLf & Format(dtSlike.Rows(0).Item("datum"), "HH:mm") & vbLf & Format(dtSlike.Rows(0).Item("datum_do"), "HH:mm"), MyControlArrayTM.Count + 1)
+            MyControlArrayTM.AddNewButton(mXPos, mYPos, mHeight, mWidth, dtSlike.Rows(0).Item("naziv") & vbLf & Strings.Format(dtSlike.Rows(0).Item("datum"), "HH:mm") & vbLf & Strings.Format(dtSlike.Rows(0).Item("datum_do"), "HH:mm"), MyControlArrayTM.Count + 1)
 
             cmd.CommandText = "select SlikaPun from PlanStolovaSlike where ID=" & IDSlike
 
@@ -183,19 +183,19 @@ Public Class frm_rezervacije_stolova
         ' This finds the first reservation starting from the chosen time to the end of that day.
         ' If one exists, its guest and times replace the label set above, so the button shows the
         ' upcoming booking.
-        sSQL = "select * from rezervacije where Stol=" & BrStola & " and datum >= '" & Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Format(time_picker.Value, "HH:mm") & "' and datum <= '" & Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Format(time_picker.Value, "23:59") & "' order by datum"
+        sSQL = "select * from rezervacije where Stol=" & BrStola & " and datum >= '" & Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "HH:mm") & "' and datum <= '" & Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "23:59") & "' order by datum"
 
         dtSlike = SelectResult(sSQL, False, Nothing)
 
         If dtSlike.Rows.Count > 0 Then
 
-            MyControlArrayTM.Item(MyControlArrayTM.Count - 1).Text = dtSlike.Rows(0).Item("naziv") & vbLf & Format(dtSlike.Rows(0).Item("datum"), "HH:mm") & vbLf & Format(dtSlike.Rows(0).Item("datum_do"), "HH:mm")
+            MyControlArrayTM.Item(MyControlArrayTM.Count - 1).Text = dtSlike.Rows(0).Item("naziv") & vbLf & Strings.Format(dtSlike.Rows(0).Item("datum"), "HH:mm") & vbLf & Strings.Format(dtSlike.Rows(0).Item("datum_do"), "HH:mm")
 
 
             ' Yellow marks a table whose next reservation starts more than 0 and at most 60
             ' minutes after the chosen time. With 18:00 chosen, a start at 18:45 gives 45 and
             ' 19:00 gives 60, both yellow; a start at exactly 18:00 gives 0 and stays transparent.
-            If (DateDiff(DateInterval.Minute, (Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Format(time_picker.Value, "HH:mm")), dtSlike.Rows(0).Item("Datum")) <= 60 And DateDiff(DateInterval.Minute, (Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Format(time_picker.Value, "HH:mm")), dtSlike.Rows(0).Item("Datum")) > 0) Then
+            If (DateDiff(DateInterval.Minute, CDate(Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "HH:mm")), dtSlike.Rows(0).Item("Datum")) <= 60 And DateDiff(DateInterval.Minute, CDate(Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "HH:mm")), dtSlike.Rows(0).Item("Datum")) > 0) Then
 
 
                 MyControlArrayTM.Item(MyControlArrayTM.Count - 1).BackColor = Color.Yellow

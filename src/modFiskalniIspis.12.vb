@@ -245,7 +245,7 @@ Partial Module modFiskalniIspis
     ''' Writes a report request. mObracun equal to 0 asks for the daily Z report, and any other
     ''' number asks for the interim X report. The printer's reply is not checked here.
     ''' </summary>
-    Function FiskalniIspisObracun_1(ByVal mObracun As String) As Boolean
+    Function FiskalniIspisObracun_1(Optional ByVal mObracun As String = "0") As Boolean
         Try
             Dim mIOSANumber As String
 

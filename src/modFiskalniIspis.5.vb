@@ -102,7 +102,7 @@ Partial Module modFiskalniIspis
     ''' True only after the fiscal number from the printer reply has been written to the
     ''' database.
     ''' </summary>
-    Function FiskalniIspisFiskalniRacun_6(ByVal IDRacuna As Long, ByVal mkopija As Boolean) As Boolean
+    Function FiskalniIspisFiskalniRacun_6(ByVal IDRacuna As Long, Optional ByVal mkopija As Boolean = False) As Boolean
 
         Dim stornoOrg As Boolean = False
         Dim stornoBrTrans As Integer = 0

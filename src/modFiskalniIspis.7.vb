@@ -434,7 +434,7 @@ Partial Module modFiskalniIspis
 
         End Try
     End Sub
-    Public Function FiskalniIspisObracun_6(ByVal mObracun As String) As Boolean
+    Public Function FiskalniIspisObracun_6(Optional ByVal mObracun As String = "0") As Boolean
         Dim status As New Tring.Fiscal.Driver.KasaOdgovor
         ' The connection is initialised only while statusServera is False, so once it succeeds,
         ' later calls reuse it.

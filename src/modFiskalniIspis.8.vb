@@ -8,7 +8,7 @@ Partial Module modFiskalniIspis
    ''' Writes a report command to the send file and runs the configured sender on COM1 at 115200.
    ''' Returns False when IOSA or the send file name is missing, or on any exception.
    ''' </summary>
-   Public Function FiskalniIspisObracun_0(ByVal mObracun As String) As Boolean
+   Public Function FiskalniIspisObracun_0(Optional ByVal mObracun As String = "0") As Boolean
       Try
          'STAMPANJE ODABRANOG IZVJESTAJA MIKROELEKTRONIKA
          If GetSetting(myEXEname, "Param", "IOSA", "") = "" Then
@@ -61,7 +61,7 @@ Partial Module modFiskalniIspis
    ''' <summary>
    ''' Same as FiskalniIspisObracun_0, except no "A" field follows the report code.
    ''' </summary>
-   Public Function FiskalniIspisObracun_7(ByVal mObracun As String) As Boolean
+   Public Function FiskalniIspisObracun_7(Optional ByVal mObracun As String = "0") As Boolean
       Try
          'STAMPANJE ODABRANOG IZVJESTAJA MIKROELEKTRONIKA
          If GetSetting(myEXEname, "Param", "IOSA", "") = "" Then
@@ -105,7 +105,7 @@ Partial Module modFiskalniIspis
       End Try
    End Function
 
-   Public Function FiskalniIspisObracun_2(ByVal mObracun As String) As Boolean
+   Public Function FiskalniIspisObracun_2(Optional ByVal mObracun As String = "0") As Boolean
       Try
          'STAMPANJE ODABRANOG IZVJESTAJA MIKROELEKTRONIKA
          If GetSetting(myEXEname, "Param", "IOSA", "") = "" Then
@@ -154,7 +154,7 @@ Partial Module modFiskalniIspis
       End Try
    End Function
 
-   Public Function FiskalniIspisObracun_3(ByVal mObracun As String) As Boolean
+   Public Function FiskalniIspisObracun_3(Optional ByVal mObracun As String = "0") As Boolean
       Try
          'STAMPANJE ODABRANOG IZVJESTAJA MIKROELEKTRONIKA
          If GetSetting(myEXEname, "Param", "IOSA", "") = "" Then
@@ -203,7 +203,7 @@ Partial Module modFiskalniIspis
    ''' Builds a Tremol XML request for a daily X or Z report and saves it in the SALJI folder. No
    ''' program is started.
    ''' </summary>
-   Public Function FiskalniIspisObracun_4(ByVal mObracun As String) As Boolean
+   Public Function FiskalniIspisObracun_4(Optional ByVal mObracun As String = "0") As Boolean
       Try
 
 

@@ -33,10 +33,10 @@ Partial Module modFiskalniIspis
         End Try
     End Function
 
-    Private Function ProvjeraFiskalnogOdgovora(ByVal IDRacuna As Long, ByVal mStorno As Boolean) As Boolean
+    Private Function ProvjeraFiskalnogOdgovora_0(ByVal IDRacuna As Long, ByVal mStorno As Boolean) As Boolean
 
         ' ***************************************************************
-        ' Procedura: ProvjeraFiskalnogOdgovora()
+        ' Procedura: ProvjeraFiskalnogOdgovora_0()
         ' Opis     : Čitanje FISKALNA.DAT datoteke SALJI 
         ' ***************************************************************
 
@@ -127,10 +127,10 @@ Partial Module modFiskalniIspis
             End If
 
 
-            ProvjeraFiskalnogOdgovora = True
+            ProvjeraFiskalnogOdgovora_0 = True
         Catch ex As Exception
             moj_msgbox("GREŠKA PRI PROVJERI ODGOVORA" + vbNewLine + ex.Message, "FISKALNI RAČUN", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
-            ProvjeraFiskalnogOdgovora = False
+            ProvjeraFiskalnogOdgovora_0 = False
         End Try
     End Function
 

@@ -137,7 +137,7 @@ Partial Module modNarudzbeRAW
                     ' Continue For skips the whole row, item text included, not just the header.
                     ' TrenutniPrinter is already set at this point, so later rows of the same
                     ' printer do not enter the header block again.
-                    If IsNothing(POSNar) Or (PrinterPostoji = False) Then Continue For
+                    If IsNothing(PosPrinter) Or (PrinterPostoji = False) Then Continue For
 
                     '-- Ispis aplikacijskog naziva na narudžbam
                     If GetSetting(myEXEname, "Param", "IspisZaglavljaNaNarudzbi", "0") = "1" Then

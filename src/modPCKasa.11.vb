@@ -16,7 +16,7 @@ Imports SmartPOS.DatabaseConfig
 Imports DevExpress.XtraReports.UI
 
 Partial Module modPCKasa
-    Public myEXEname As String
+    ' Public myEXEname As String (declared with its value in modPCKasa.vb)
 
     Public Function RFIDConvert(ByVal mTekst As String) As String
         Dim sTmp, sMessage As String

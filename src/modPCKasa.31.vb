@@ -348,7 +348,7 @@ Partial Module modPCKasa
     ''' Returns -1 if the local activation failed, -2 if the local one succeeded but head office did
     ''' not, and 0 if head office succeeded.
     ''' </summary>
-    Public Function aktivacija_podataka(mt As Integer, kasa As Integer, datum_aktivacije As Date, user_aktivacije As String, aktivacija_cjenika As Boolean, aktivacija_menu_designera As Boolean, id_kalkulacije As Long, id_zapisnika As Long, id_proizv_kalkulacije As Long, samo_u_centrali As Boolean) As Integer
+    Public Function aktivacija_podataka(mt As Integer, kasa As Integer, datum_aktivacije As Date, user_aktivacije As String, Optional aktivacija_cjenika As Boolean = False, Optional aktivacija_menu_designera As Boolean = False, Optional id_kalkulacije As Long = -1, Optional id_zapisnika As Long = -1, Optional id_proizv_kalkulacije As Long = -1, Optional samo_u_centrali As Boolean = False) As Integer
         Dim parametri(9) As SqlParameter
         Dim dtRet As DataTable = Nothing
         Dim vrati As Integer = -1

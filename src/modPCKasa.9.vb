@@ -102,7 +102,7 @@ Partial Module modPCKasa
 
     End Function
 
-    Public Sub ProvjeriVerziju(ProvjeraNakonRacuna As Boolean, Optional SamoUPDATEDB As Boolean = False, Optional PrvoPokretanje As Boolean = False)
+    Public Sub ProvjeriVerziju(Optional ProvjeraNakonRacuna As Boolean = True, Optional SamoUPDATEDB As Boolean = False, Optional PrvoPokretanje As Boolean = False)
         Dim dt As DataTable
         Dim komanda2 As SqlCommand
         Dim verzije0 As Integer = 0

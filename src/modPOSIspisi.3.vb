@@ -184,7 +184,7 @@ Partial Module modPOSIspisi
     End Function
 
 
-    Public Function POS_Sredina(ByVal tekst As String, ByVal Bold As Boolean, ByVal Znakova As Integer, Optional ByVal IspisPonudeRaw As Boolean = False, Optional ByVal Narudzba As Boolean = False) As String
+    Public Function POS_Sredina(ByVal tekst As String, Optional ByVal Bold As Boolean = False, Optional ByVal Znakova As Integer = 0, Optional ByVal IspisPonudeRaw As Boolean = False, Optional ByVal Narudzba As Boolean = False) As String
         Dim duzina As Integer = 0
         Dim rez As String = ""
 

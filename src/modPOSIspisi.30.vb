@@ -6,7 +6,7 @@ Partial Module modPOSIspisi
     ''' exceptions, so a short date or time field, or a track without a caret, throws to the caller
     ''' and nothing is printed.
     ''' </summary>
-    Public Sub IspisSlipaZaMOL_Karticu(ByRef MOL_Odgovor As MolDLL.WebReference.TransactionResponse, ByVal tip_transakcije As String)
+    Public Sub IspisSlipaZaMOL_Karticu(ByRef MOL_Odgovor As MolDLL.WebReference.TransactionResponse, Optional ByVal tip_transakcije As String = "PRODAJA/SALE")
         If GetSetting(myEXEname, "Param", "RacuniRAWIspis", "1") = "1" Then
         Else
         End If

@@ -7,7 +7,7 @@ Partial Module modPOSIspisi
     ''' reads the closed-sale tables (MPRGlava, MPRStavke, MPRPlacanja, MPRPorezi).
     ''' IspisiVPRacunNaEkran sends the report to the screen or the printer.
     ''' </summary>
-    Public Sub IspisRacunaA4(ByVal mMT As Long, ByVal mIDRacuna As Long, ByVal mBrKase As Integer, ByVal Kopija As Boolean, Optional ByVal mZakljuceni As Boolean = False)
+    Public Sub IspisRacunaA4(ByVal mMT As Long, ByVal mIDRacuna As Long, ByVal mBrKase As Integer, Optional ByVal Kopija As Boolean = False, Optional ByVal mZakljuceni As Boolean = False)
         Dim tmpData As Data.DataTable = Nothing
         Dim tmpData1 As Data.DataTable = Nothing
         Dim tmpData2 As Data.DataTable = Nothing

@@ -94,7 +94,7 @@ Partial Module modPOSIspisi
     End Function
 
 
-    Public Function FiscalSLO_QR(ByVal ID As Long, ByVal zakljuceni As Boolean) As String
+    Public Function FiscalSLO_QR(ByVal ID As Long, Optional ByVal zakljuceni As Boolean = False) As String
         Dim partBARCODE As String = ""
         Dim dtRcT As DataTable = Nothing
         Dim ZKI As String = ""

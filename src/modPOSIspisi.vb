@@ -1,10 +1,10 @@
 Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
 
 Partial Module modPOSIspisi
-    Public Hea1 As String = Nothing, Hea2 As String = Nothing, Hea3 As String = Nothing, Hea4 As String = Nothing, Hea5 As String = Nothing
-    Public BoldHea1 As Boolean = False, BoldHea2 As Boolean = False, BoldHea3 As Boolean = False, BoldHea4 As Boolean = False, BoldHea5 As Boolean = False
-    Public Tra1 As String = Nothing, Tra2 As String = Nothing, Tra3 As String = Nothing, Tra4 As String = Nothing, Tra5 As String = Nothing
-    Public BoldTra1 As Boolean = False, BoldTra2 As Boolean = False, BoldTra3 As Boolean = False, BoldTra4 As Boolean = False, BoldTra5 As Boolean = False
+    Public Hea1 As String = Nothing
+    Public BoldHea1 As Boolean = False
+    Public Tra1 As String = Nothing
+    Public BoldTra1 As Boolean = False
     Public Init = Nothing
     Public mPrinter As Integer = 1
     Public Prije_01072013 As Boolean = True
@@ -114,7 +114,7 @@ Partial Module modPOSIspisi
         ' The trailing line feed makes the printer output the barcode.
         Return s & vbLf
     End Function
-    Sub POSCrtaWIN(ByVal Dupla As Boolean)
+    Sub POSCrtaWIN(Optional ByVal Dupla As Boolean = False)
         p.CurrentX = 0
         p.CurrentY = p.CurrentY + 80
         p.Line(p.ScaleWidth, p.CurrentY)

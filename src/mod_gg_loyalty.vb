@@ -7,7 +7,7 @@ Module mod_gg_loyalty
         If GetSetting(myEXEname, "Param", "PrepaidURL", "") = "GG_GRUPA" Then
             Return PrepaidGGGrupa(BrojKartice, VrstaPoruke, Djelatnik, mIznosUplate, ZKI, JIR, provjera_prije_naplate, iznos_racuna)
         Else
-            Return PrepaidEtranet(BrojKartice, VrstaPoruke, Djelatnik, mIznosUplate, ZKI, JIR, provjera_prije_naplate, iznos_racuna)
+            Return PrepaidNorletix(BrojKartice, VrstaPoruke, Djelatnik, mIznosUplate, ZKI, JIR, provjera_prije_naplate, iznos_racuna)
         End If
     End Function
 

@@ -66,7 +66,7 @@ Namespace DailyX
                 Dim xmlWriterSettings As New XmlWriterSettings With {
                     .Encoding = encoding
                 }
-                Dim xmlWriter = XmlWriter.Create(memoryStream, xmlWriterSettings)
+                Dim xmlWriter = Global.System.Xml.XmlWriter.Create(memoryStream, xmlWriterSettings)
                 Serializer.Serialize(xmlWriter, Me, namespaces)
                 memoryStream.Seek(0, SeekOrigin.Begin)
 

@@ -86,7 +86,7 @@ Namespace Polog
                 Dim xmlWriterSettings As New XmlWriterSettings With {
                     .Encoding = encoding
                 }
-                Dim xmlWriter = XmlWriter.Create(memoryStream, xmlWriterSettings)
+                Dim xmlWriter = Global.System.Xml.XmlWriter.Create(memoryStream, xmlWriterSettings)
                 Serializer.Serialize(xmlWriter, Me, namespaces)
                 memoryStream.Seek(0, SeekOrigin.Begin)
 
@@ -279,7 +279,7 @@ Namespace Polog
                 Dim xmlWriterSettings As New XmlWriterSettings With {
                     .Encoding = encoding
                 }
-                Dim xmlWriter = XmlWriter.Create(memoryStream, xmlWriterSettings)
+                Dim xmlWriter = Global.System.Xml.XmlWriter.Create(memoryStream, xmlWriterSettings)
                 ' No empty namespace list is passed, so standalone output carries xmlns:xsi and
                 ' xmlns:xsd on the root, unlike TremolFpServer.
                 Serializer.Serialize(xmlWriter, Me)
