@@ -133,192 +133,79 @@ Partial Class frmArtikli
         Me.Ambalaza = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.StraniNaziv = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Slika = New System.Windows.Forms.DataGridViewCheckBoxColumn()
-        CType(Me.nud_gantner_id, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nud_gantner_id_artikla_prekoracenja, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.gantner_max_kol, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.gantner_min_kol, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nud_multiplikator_kolicine, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudIDartikla, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.nud_vanjski_id, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudCijena, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudMPC3, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudMPC4, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudMPC5, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudAmbalaza, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.nud_multiplikator_kolicine, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picKasa, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picAktivan, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picNeaktivan, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nud_vanjski_id, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.Smartnet.SuspendLayout()
-        Me.GroupBox3.SuspendLayout()
+        CType(Me.nud_gantner_id, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.nud_gantner_id_artikla_prekoracenja, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.gantner_min_kol, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.gantner_max_kol, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TabControl1.SuspendLayout()
         Me.TabPage1.SuspendLayout()
         Me.TabPage2.SuspendLayout()
-        Me.TabControl1.SuspendLayout()
         Me.TabPage3.SuspendLayout()
+        Me.Smartnet.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox4.SuspendLayout()
         Me.SuspendLayout()
         '
-        'txt_podbroj_kase
+        'Label21
         '
-        Me.txt_podbroj_kase.Location = New System.Drawing.Point(132, 178)
-        Me.txt_podbroj_kase.Name = "txt_podbroj_kase"
-        Me.txt_podbroj_kase.Size = New System.Drawing.Size(120, 21)
-        Me.txt_podbroj_kase.TabIndex = 0
+        Me.Label21.Location = New System.Drawing.Point(12, 15)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(70, 20)
+        Me.Label21.TabIndex = 0
+        Me.Label21.Text = "Vrsta:"
         '
-        'lbl_podbroj_kase
+        'cboSortVrstaArtikla
         '
-        Me.lbl_podbroj_kase.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.lbl_podbroj_kase.Location = New System.Drawing.Point(8, 181)
-        Me.lbl_podbroj_kase.Name = "lbl_podbroj_kase"
-        Me.lbl_podbroj_kase.Size = New System.Drawing.Size(120, 20)
-        Me.lbl_podbroj_kase.TabIndex = 1
-        Me.lbl_podbroj_kase.Text = "Podbroj kase:"
+        Me.cboSortVrstaArtikla.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboSortVrstaArtikla.Items.AddRange(New Object() {"Svi artikli", "Vrsta 0", "Vrsta 1", "Vrsta 2", "Vrsta 3", "Vrsta 4", "Vrsta 5", "Dnevna ponuda", "Vrsta 9"})
+        Me.cboSortVrstaArtikla.Location = New System.Drawing.Point(85, 12)
+        Me.cboSortVrstaArtikla.Name = "cboSortVrstaArtikla"
+        Me.cboSortVrstaArtikla.Size = New System.Drawing.Size(200, 21)
+        Me.cboSortVrstaArtikla.TabIndex = 1
         '
-        'Smartnet
+        'btnSviArtikli
         '
-        Me.Smartnet.Controls.Add(Me.nud_gantner_id)
-        Me.Smartnet.Controls.Add(Me.Label24)
-        Me.Smartnet.Controls.Add(Me.Label26)
-        Me.Smartnet.Controls.Add(Me.chk_obavezna_registracija_medija)
-        Me.Smartnet.Controls.Add(Me.btn_gantner)
-        Me.Smartnet.Controls.Add(Me.chk_gantner_postpaid)
-        Me.Smartnet.Controls.Add(Me.Button6)
-        Me.Smartnet.Controls.Add(Me.nud_gantner_id_artikla_prekoracenja)
-        Me.Smartnet.Controls.Add(Me.gantner_max_kol)
-        Me.Smartnet.Controls.Add(Me.Label28)
-        Me.Smartnet.Controls.Add(Me.gantner_min_kol)
-        Me.Smartnet.Controls.Add(Me.Label27)
-        Me.Smartnet.Location = New System.Drawing.Point(4, 22)
-        Me.Smartnet.Name = "Smartnet"
-        Me.Smartnet.Size = New System.Drawing.Size(472, 566)
-        Me.Smartnet.TabIndex = 2
-        Me.Smartnet.Text = "Smartnet"
+        Me.btnSviArtikli.Location = New System.Drawing.Point(295, 10)
+        Me.btnSviArtikli.Name = "btnSviArtikli"
+        Me.btnSviArtikli.Size = New System.Drawing.Size(120, 25)
+        Me.btnSviArtikli.TabIndex = 2
+        Me.btnSviArtikli.Text = "Svi artikli"
         '
-        'nud_gantner_id
+        'txtInput
         '
-        Me.nud_gantner_id.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
-        Me.nud_gantner_id.Location = New System.Drawing.Point(152, 10)
-        Me.nud_gantner_id.Name = "nud_gantner_id"
-        Me.nud_gantner_id.Size = New System.Drawing.Size(120, 21)
-        Me.nud_gantner_id.TabIndex = 3
+        Me.txtInput.Location = New System.Drawing.Point(12, 42)
+        Me.txtInput.Name = "txtInput"
+        Me.txtInput.Size = New System.Drawing.Size(300, 20)
+        Me.txtInput.TabIndex = 3
         '
-        'Label24
+        'Button2
         '
-        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label24.Location = New System.Drawing.Point(8, 13)
-        Me.Label24.Name = "Label24"
-        Me.Label24.Size = New System.Drawing.Size(140, 20)
-        Me.Label24.TabIndex = 4
-        Me.Label24.Text = "Gantner ID:"
+        Me.Button2.Location = New System.Drawing.Point(318, 40)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(45, 25)
+        Me.Button2.TabIndex = 4
+        Me.Button2.Text = "ABC"
         '
-        'Label26
+        'Button5
         '
-        Me.Label26.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label26.Location = New System.Drawing.Point(8, 41)
-        Me.Label26.Name = "Label26"
-        Me.Label26.Size = New System.Drawing.Size(140, 20)
-        Me.Label26.TabIndex = 5
-        Me.Label26.Text = "Artikl prekoračenja:"
-        '
-        'chk_obavezna_registracija_medija
-        '
-        Me.chk_obavezna_registracija_medija.Location = New System.Drawing.Point(152, 122)
-        Me.chk_obavezna_registracija_medija.Name = "chk_obavezna_registracija_medija"
-        Me.chk_obavezna_registracija_medija.Size = New System.Drawing.Size(300, 22)
-        Me.chk_obavezna_registracija_medija.TabIndex = 6
-        Me.chk_obavezna_registracija_medija.Text = "Obavezna registracija medija"
-        '
-        'btn_gantner
-        '
-        Me.btn_gantner.Location = New System.Drawing.Point(278, 9)
-        Me.btn_gantner.Name = "btn_gantner"
-        Me.btn_gantner.Size = New System.Drawing.Size(45, 23)
-        Me.btn_gantner.TabIndex = 7
-        Me.btn_gantner.Text = "..."
-        '
-        'chk_gantner_postpaid
-        '
-        Me.chk_gantner_postpaid.Location = New System.Drawing.Point(152, 148)
-        Me.chk_gantner_postpaid.Name = "chk_gantner_postpaid"
-        Me.chk_gantner_postpaid.Size = New System.Drawing.Size(300, 22)
-        Me.chk_gantner_postpaid.TabIndex = 8
-        Me.chk_gantner_postpaid.Text = "Postpaid"
-        '
-        'Button6
-        '
-        Me.Button6.Location = New System.Drawing.Point(278, 37)
-        Me.Button6.Name = "Button6"
-        Me.Button6.Size = New System.Drawing.Size(45, 23)
-        Me.Button6.TabIndex = 9
-        Me.Button6.Text = "..."
-        '
-        'nud_gantner_id_artikla_prekoracenja
-        '
-        Me.nud_gantner_id_artikla_prekoracenja.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
-        Me.nud_gantner_id_artikla_prekoracenja.Location = New System.Drawing.Point(152, 38)
-        Me.nud_gantner_id_artikla_prekoracenja.Name = "nud_gantner_id_artikla_prekoracenja"
-        Me.nud_gantner_id_artikla_prekoracenja.Size = New System.Drawing.Size(120, 21)
-        Me.nud_gantner_id_artikla_prekoracenja.TabIndex = 10
-        '
-        'gantner_max_kol
-        '
-        Me.gantner_max_kol.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
-        Me.gantner_max_kol.Location = New System.Drawing.Point(152, 94)
-        Me.gantner_max_kol.Name = "gantner_max_kol"
-        Me.gantner_max_kol.Size = New System.Drawing.Size(120, 21)
-        Me.gantner_max_kol.TabIndex = 11
-        '
-        'Label28
-        '
-        Me.Label28.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label28.Location = New System.Drawing.Point(8, 97)
-        Me.Label28.Name = "Label28"
-        Me.Label28.Size = New System.Drawing.Size(140, 20)
-        Me.Label28.TabIndex = 12
-        Me.Label28.Text = "Max. količina:"
-        '
-        'gantner_min_kol
-        '
-        Me.gantner_min_kol.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
-        Me.gantner_min_kol.Location = New System.Drawing.Point(152, 66)
-        Me.gantner_min_kol.Name = "gantner_min_kol"
-        Me.gantner_min_kol.Size = New System.Drawing.Size(120, 21)
-        Me.gantner_min_kol.TabIndex = 13
-        '
-        'Label27
-        '
-        Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label27.Location = New System.Drawing.Point(8, 69)
-        Me.Label27.Name = "Label27"
-        Me.Label27.Size = New System.Drawing.Size(140, 20)
-        Me.Label27.TabIndex = 14
-        Me.Label27.Text = "Min. količina:"
-        '
-        'nud_multiplikator_kolicine
-        '
-        Me.nud_multiplikator_kolicine.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
-        Me.nud_multiplikator_kolicine.Location = New System.Drawing.Point(132, 150)
-        Me.nud_multiplikator_kolicine.Name = "nud_multiplikator_kolicine"
-        Me.nud_multiplikator_kolicine.Size = New System.Drawing.Size(120, 21)
-        Me.nud_multiplikator_kolicine.TabIndex = 15
-        '
-        'Label25
-        '
-        Me.Label25.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label25.Location = New System.Drawing.Point(8, 153)
-        Me.Label25.Name = "Label25"
-        Me.Label25.Size = New System.Drawing.Size(120, 20)
-        Me.Label25.TabIndex = 16
-        Me.Label25.Text = "Multiplikator količine:"
-        '
-        'chk_dozvoljena_pansionska_prehrana
-        '
-        Me.chk_dozvoljena_pansionska_prehrana.Location = New System.Drawing.Point(132, 388)
-        Me.chk_dozvoljena_pansionska_prehrana.Name = "chk_dozvoljena_pansionska_prehrana"
-        Me.chk_dozvoljena_pansionska_prehrana.Size = New System.Drawing.Size(300, 22)
-        Me.chk_dozvoljena_pansionska_prehrana.TabIndex = 17
-        Me.chk_dozvoljena_pansionska_prehrana.Text = "Dozvoljena pansionska prehrana"
+        Me.Button5.Location = New System.Drawing.Point(368, 40)
+        Me.Button5.Name = "Button5"
+        Me.Button5.Size = New System.Drawing.Size(45, 25)
+        Me.Button5.TabIndex = 5
+        Me.Button5.Text = "X"
         '
         'DataGridView1
         '
@@ -333,23 +220,158 @@ Partial Class frmArtikli
         Me.DataGridView1.Location = New System.Drawing.Point(12, 72)
         Me.DataGridView1.Name = "DataGridView1"
         Me.DataGridView1.Size = New System.Drawing.Size(460, 560)
-        Me.DataGridView1.TabIndex = 18
+        Me.DataGridView1.TabIndex = 6
         '
-        'btnNoviUnos
+        'btnUp
         '
-        Me.btnNoviUnos.Location = New System.Drawing.Point(530, 640)
-        Me.btnNoviUnos.Name = "btnNoviUnos"
-        Me.btnNoviUnos.Size = New System.Drawing.Size(110, 36)
-        Me.btnNoviUnos.TabIndex = 19
-        Me.btnNoviUnos.Text = "Novi unos"
+        Me.btnUp.Location = New System.Drawing.Point(478, 72)
+        Me.btnUp.Name = "btnUp"
+        Me.btnUp.Size = New System.Drawing.Size(40, 40)
+        Me.btnUp.TabIndex = 7
+        Me.btnUp.Text = "▲"
         '
-        'nudIDartikla
+        'btnDown
         '
-        Me.nudIDartikla.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
-        Me.nudIDartikla.Location = New System.Drawing.Point(132, 10)
-        Me.nudIDartikla.Name = "nudIDartikla"
-        Me.nudIDartikla.Size = New System.Drawing.Size(100, 21)
-        Me.nudIDartikla.TabIndex = 20
+        Me.btnDown.Location = New System.Drawing.Point(478, 592)
+        Me.btnDown.Name = "btnDown"
+        Me.btnDown.Size = New System.Drawing.Size(40, 40)
+        Me.btnDown.TabIndex = 8
+        Me.btnDown.Text = "▼"
+        '
+        'lblIDArtikla
+        '
+        Me.lblIDArtikla.Location = New System.Drawing.Point(540, 12)
+        Me.lblIDArtikla.Name = "lblIDArtikla"
+        Me.lblIDArtikla.Size = New System.Drawing.Size(300, 20)
+        Me.lblIDArtikla.TabIndex = 9
+        Me.lblIDArtikla.Text = ""
+        '
+        'TabControl1
+        '
+        Me.TabControl1.Controls.Add(Me.TabPage1)
+        Me.TabControl1.Controls.Add(Me.TabPage2)
+        Me.TabControl1.Controls.Add(Me.TabPage3)
+        Me.TabControl1.Controls.Add(Me.Smartnet)
+        Me.TabControl1.Location = New System.Drawing.Point(530, 40)
+        Me.TabControl1.Name = "TabControl1"
+        Me.TabControl1.Size = New System.Drawing.Size(480, 592)
+        Me.TabControl1.TabIndex = 10
+        '
+        'TabPage1
+        '
+        Me.TabPage1.Controls.Add(Me.Label1)
+        Me.TabPage1.Controls.Add(Me.nudIDartikla)
+        Me.TabPage1.Controls.Add(Me.Label2)
+        Me.TabPage1.Controls.Add(Me.txtNaziv)
+        Me.TabPage1.Controls.Add(Me.Button3)
+        Me.TabPage1.Controls.Add(Me.Label3)
+        Me.TabPage1.Controls.Add(Me.txtNazivKasa)
+        Me.TabPage1.Controls.Add(Me.Button4)
+        Me.TabPage1.Controls.Add(Me.Label20)
+        Me.TabPage1.Controls.Add(Me.txtStraniNaziv)
+        Me.TabPage1.Controls.Add(Me.Button1)
+        Me.TabPage1.Controls.Add(Me.Label4)
+        Me.TabPage1.Controls.Add(Me.cboOdjel)
+        Me.TabPage1.Controls.Add(Me.Label5)
+        Me.TabPage1.Controls.Add(Me.cboPDV)
+        Me.TabPage1.Controls.Add(Me.Label18)
+        Me.TabPage1.Controls.Add(Me.cboPDV2)
+        Me.TabPage1.Controls.Add(Me.Label6)
+        Me.TabPage1.Controls.Add(Me.cboPP)
+        Me.TabPage1.Controls.Add(Me.Label7)
+        Me.TabPage1.Controls.Add(Me.cboPrinter)
+        Me.TabPage1.Controls.Add(Me.Label22)
+        Me.TabPage1.Controls.Add(Me.cboJMJ)
+        Me.TabPage1.Controls.Add(Me.Label17)
+        Me.TabPage1.Controls.Add(Me.txtEAN)
+        Me.TabPage1.Controls.Add(Me.btnEAN)
+        Me.TabPage1.Controls.Add(Me.Label23)
+        Me.TabPage1.Controls.Add(Me.nud_vanjski_id)
+        Me.TabPage1.Controls.Add(Me.lblPPStopa)
+        Me.TabPage1.Controls.Add(Me.GroupBox3)
+        Me.TabPage1.Controls.Add(Me.GroupBox1)
+        Me.TabPage1.Controls.Add(Me.GroupBox4)
+        Me.TabPage1.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage1.Name = "TabPage1"
+        Me.TabPage1.Size = New System.Drawing.Size(472, 566)
+        Me.TabPage1.TabIndex = 11
+        Me.TabPage1.Text = "Osnovni podaci"
+        '
+        'TabPage2
+        '
+        Me.TabPage2.Controls.Add(Me.Label8)
+        Me.TabPage2.Controls.Add(Me.nudCijena)
+        Me.TabPage2.Controls.Add(Me.btnMPC1)
+        Me.TabPage2.Controls.Add(Me.Label14)
+        Me.TabPage2.Controls.Add(Me.nudMPC3)
+        Me.TabPage2.Controls.Add(Me.btnMPC3)
+        Me.TabPage2.Controls.Add(Me.Label15)
+        Me.TabPage2.Controls.Add(Me.nudMPC4)
+        Me.TabPage2.Controls.Add(Me.btnMPC4)
+        Me.TabPage2.Controls.Add(Me.Label16)
+        Me.TabPage2.Controls.Add(Me.nudMPC5)
+        Me.TabPage2.Controls.Add(Me.btnMPC5)
+        Me.TabPage2.Controls.Add(Me.Label19)
+        Me.TabPage2.Controls.Add(Me.nudAmbalaza)
+        Me.TabPage2.Controls.Add(Me.btnAmbalaza)
+        Me.TabPage2.Controls.Add(Me.Label25)
+        Me.TabPage2.Controls.Add(Me.nud_multiplikator_kolicine)
+        Me.TabPage2.Controls.Add(Me.lbl_podbroj_kase)
+        Me.TabPage2.Controls.Add(Me.txt_podbroj_kase)
+        Me.TabPage2.Controls.Add(Me.chkDozvoljenPopust)
+        Me.TabPage2.Controls.Add(Me.chkPolaPola)
+        Me.TabPage2.Controls.Add(Me.chkOtvorenaCijena)
+        Me.TabPage2.Controls.Add(Me.chkOrderman)
+        Me.TabPage2.Controls.Add(Me.chkOtvoreniOpis)
+        Me.TabPage2.Controls.Add(Me.chkArtiklKaoPoruka)
+        Me.TabPage2.Controls.Add(Me.chkMiniBar)
+        Me.TabPage2.Controls.Add(Me.chk_dozvoljena_pansionska_prehrana)
+        Me.TabPage2.Controls.Add(Me.btnOpcije)
+        Me.TabPage2.Controls.Add(Me.Label9)
+        Me.TabPage2.Controls.Add(Me.Label10)
+        Me.TabPage2.Controls.Add(Me.Label11)
+        Me.TabPage2.Controls.Add(Me.Label12)
+        Me.TabPage2.Controls.Add(Me.Label13)
+        Me.TabPage2.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage2.Name = "TabPage2"
+        Me.TabPage2.Size = New System.Drawing.Size(472, 566)
+        Me.TabPage2.TabIndex = 12
+        Me.TabPage2.Text = "Cijene i opcije"
+        '
+        'TabPage3
+        '
+        Me.TabPage3.Controls.Add(Me.chkSlike)
+        Me.TabPage3.Controls.Add(Me.picKasa)
+        Me.TabPage3.Controls.Add(Me.btnSlike)
+        Me.TabPage3.Controls.Add(Me.btnBrisiSliku)
+        Me.TabPage3.Controls.Add(Me.lblSlika)
+        Me.TabPage3.Controls.Add(Me.picAktivan)
+        Me.TabPage3.Controls.Add(Me.picNeaktivan)
+        Me.TabPage3.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage3.Name = "TabPage3"
+        Me.TabPage3.Size = New System.Drawing.Size(472, 566)
+        Me.TabPage3.TabIndex = 13
+        Me.TabPage3.Text = "Slika"
+        '
+        'Smartnet
+        '
+        Me.Smartnet.Controls.Add(Me.Label24)
+        Me.Smartnet.Controls.Add(Me.nud_gantner_id)
+        Me.Smartnet.Controls.Add(Me.btn_gantner)
+        Me.Smartnet.Controls.Add(Me.Label26)
+        Me.Smartnet.Controls.Add(Me.nud_gantner_id_artikla_prekoracenja)
+        Me.Smartnet.Controls.Add(Me.Button6)
+        Me.Smartnet.Controls.Add(Me.Label27)
+        Me.Smartnet.Controls.Add(Me.gantner_min_kol)
+        Me.Smartnet.Controls.Add(Me.Label28)
+        Me.Smartnet.Controls.Add(Me.gantner_max_kol)
+        Me.Smartnet.Controls.Add(Me.chk_obavezna_registracija_medija)
+        Me.Smartnet.Controls.Add(Me.chk_gantner_postpaid)
+        Me.Smartnet.Location = New System.Drawing.Point(4, 22)
+        Me.Smartnet.Name = "Smartnet"
+        Me.Smartnet.Size = New System.Drawing.Size(472, 566)
+        Me.Smartnet.TabIndex = 14
+        Me.Smartnet.Text = "Smartnet"
         '
         'Label1
         '
@@ -357,8 +379,16 @@ Partial Class frmArtikli
         Me.Label1.Location = New System.Drawing.Point(8, 13)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(120, 20)
-        Me.Label1.TabIndex = 21
+        Me.Label1.TabIndex = 15
         Me.Label1.Text = "ID:"
+        '
+        'nudIDartikla
+        '
+        Me.nudIDartikla.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
+        Me.nudIDartikla.Location = New System.Drawing.Point(132, 10)
+        Me.nudIDartikla.Name = "nudIDartikla"
+        Me.nudIDartikla.Size = New System.Drawing.Size(100, 21)
+        Me.nudIDartikla.TabIndex = 16
         '
         'Label2
         '
@@ -366,8 +396,23 @@ Partial Class frmArtikli
         Me.Label2.Location = New System.Drawing.Point(8, 41)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(120, 20)
-        Me.Label2.TabIndex = 22
+        Me.Label2.TabIndex = 17
         Me.Label2.Text = "Naziv:"
+        '
+        'txtNaziv
+        '
+        Me.txtNaziv.Location = New System.Drawing.Point(132, 38)
+        Me.txtNaziv.Name = "txtNaziv"
+        Me.txtNaziv.Size = New System.Drawing.Size(260, 21)
+        Me.txtNaziv.TabIndex = 18
+        '
+        'Button3
+        '
+        Me.Button3.Location = New System.Drawing.Point(398, 37)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(45, 23)
+        Me.Button3.TabIndex = 19
+        Me.Button3.Text = "ABC"
         '
         'Label3
         '
@@ -375,22 +420,47 @@ Partial Class frmArtikli
         Me.Label3.Location = New System.Drawing.Point(8, 69)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(120, 20)
-        Me.Label3.TabIndex = 23
+        Me.Label3.TabIndex = 20
         Me.Label3.Text = "Naziv kasa:"
-        '
-        'txtNaziv
-        '
-        Me.txtNaziv.Location = New System.Drawing.Point(132, 38)
-        Me.txtNaziv.Name = "txtNaziv"
-        Me.txtNaziv.Size = New System.Drawing.Size(260, 21)
-        Me.txtNaziv.TabIndex = 24
         '
         'txtNazivKasa
         '
         Me.txtNazivKasa.Location = New System.Drawing.Point(132, 66)
         Me.txtNazivKasa.Name = "txtNazivKasa"
         Me.txtNazivKasa.Size = New System.Drawing.Size(260, 21)
-        Me.txtNazivKasa.TabIndex = 25
+        Me.txtNazivKasa.TabIndex = 21
+        '
+        'Button4
+        '
+        Me.Button4.Location = New System.Drawing.Point(398, 65)
+        Me.Button4.Name = "Button4"
+        Me.Button4.Size = New System.Drawing.Size(45, 23)
+        Me.Button4.TabIndex = 22
+        Me.Button4.Text = "ABC"
+        '
+        'Label20
+        '
+        Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label20.Location = New System.Drawing.Point(8, 97)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(120, 20)
+        Me.Label20.TabIndex = 23
+        Me.Label20.Text = "Strani naziv:"
+        '
+        'txtStraniNaziv
+        '
+        Me.txtStraniNaziv.Location = New System.Drawing.Point(132, 94)
+        Me.txtStraniNaziv.Name = "txtStraniNaziv"
+        Me.txtStraniNaziv.Size = New System.Drawing.Size(260, 21)
+        Me.txtStraniNaziv.TabIndex = 24
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(398, 93)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(45, 23)
+        Me.Button1.TabIndex = 25
+        Me.Button1.Text = "ABC"
         '
         'Label4
         '
@@ -409,30 +479,39 @@ Partial Class frmArtikli
         Me.cboOdjel.Size = New System.Drawing.Size(200, 21)
         Me.cboOdjel.TabIndex = 27
         '
-        'cboPDV
-        '
-        Me.cboPDV.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboPDV.Location = New System.Drawing.Point(132, 150)
-        Me.cboPDV.Name = "cboPDV"
-        Me.cboPDV.Size = New System.Drawing.Size(200, 21)
-        Me.cboPDV.TabIndex = 28
-        '
         'Label5
         '
         Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.Label5.Location = New System.Drawing.Point(8, 153)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(120, 20)
-        Me.Label5.TabIndex = 29
+        Me.Label5.TabIndex = 28
         Me.Label5.Text = "PDV:"
         '
-        'cboPP
+        'cboPDV
         '
-        Me.cboPP.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboPP.Location = New System.Drawing.Point(132, 206)
-        Me.cboPP.Name = "cboPP"
-        Me.cboPP.Size = New System.Drawing.Size(200, 21)
-        Me.cboPP.TabIndex = 30
+        Me.cboPDV.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboPDV.Location = New System.Drawing.Point(132, 150)
+        Me.cboPDV.Name = "cboPDV"
+        Me.cboPDV.Size = New System.Drawing.Size(200, 21)
+        Me.cboPDV.TabIndex = 29
+        '
+        'Label18
+        '
+        Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label18.Location = New System.Drawing.Point(8, 181)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(120, 20)
+        Me.Label18.TabIndex = 30
+        Me.Label18.Text = "PDV 2:"
+        '
+        'cboPDV2
+        '
+        Me.cboPDV2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboPDV2.Location = New System.Drawing.Point(132, 178)
+        Me.cboPDV2.Name = "cboPDV2"
+        Me.cboPDV2.Size = New System.Drawing.Size(200, 21)
+        Me.cboPDV2.TabIndex = 31
         '
         'Label6
         '
@@ -440,16 +519,16 @@ Partial Class frmArtikli
         Me.Label6.Location = New System.Drawing.Point(8, 209)
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(120, 20)
-        Me.Label6.TabIndex = 31
+        Me.Label6.TabIndex = 32
         Me.Label6.Text = "PP:"
         '
-        'cboPrinter
+        'cboPP
         '
-        Me.cboPrinter.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboPrinter.Location = New System.Drawing.Point(132, 234)
-        Me.cboPrinter.Name = "cboPrinter"
-        Me.cboPrinter.Size = New System.Drawing.Size(200, 21)
-        Me.cboPrinter.TabIndex = 32
+        Me.cboPP.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboPP.Location = New System.Drawing.Point(132, 206)
+        Me.cboPP.Name = "cboPP"
+        Me.cboPP.Size = New System.Drawing.Size(200, 21)
+        Me.cboPP.TabIndex = 33
         '
         'Label7
         '
@@ -457,280 +536,33 @@ Partial Class frmArtikli
         Me.Label7.Location = New System.Drawing.Point(8, 237)
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(120, 20)
-        Me.Label7.TabIndex = 33
+        Me.Label7.TabIndex = 34
         Me.Label7.Text = "Printer:"
         '
-        'btnSpremi
+        'cboPrinter
         '
-        Me.btnSpremi.Location = New System.Drawing.Point(652, 640)
-        Me.btnSpremi.Name = "btnSpremi"
-        Me.btnSpremi.Size = New System.Drawing.Size(110, 36)
-        Me.btnSpremi.TabIndex = 34
-        Me.btnSpremi.Text = "Spremi"
+        Me.cboPrinter.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboPrinter.Location = New System.Drawing.Point(132, 234)
+        Me.cboPrinter.Name = "cboPrinter"
+        Me.cboPrinter.Size = New System.Drawing.Size(200, 21)
+        Me.cboPrinter.TabIndex = 35
         '
-        'Button3
+        'Label22
         '
-        Me.Button3.Location = New System.Drawing.Point(398, 37)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(45, 23)
-        Me.Button3.TabIndex = 35
-        Me.Button3.Text = "ABC"
+        Me.Label22.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label22.Location = New System.Drawing.Point(8, 265)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(120, 20)
+        Me.Label22.TabIndex = 36
+        Me.Label22.Text = "JMJ:"
         '
-        'Button4
+        'cboJMJ
         '
-        Me.Button4.Location = New System.Drawing.Point(398, 65)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(45, 23)
-        Me.Button4.TabIndex = 36
-        Me.Button4.Text = "ABC"
-        '
-        'btnOdustani
-        '
-        Me.btnOdustani.Location = New System.Drawing.Point(896, 640)
-        Me.btnOdustani.Name = "btnOdustani"
-        Me.btnOdustani.Size = New System.Drawing.Size(110, 36)
-        Me.btnOdustani.TabIndex = 37
-        Me.btnOdustani.Text = "Odustani"
-        '
-        'Label8
-        '
-        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label8.Location = New System.Drawing.Point(8, 13)
-        Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(120, 20)
-        Me.Label8.TabIndex = 38
-        Me.Label8.Text = "Cijena (MPC1):"
-        '
-        'nudCijena
-        '
-        Me.nudCijena.DecimalPlaces = 2
-        Me.nudCijena.Maximum = New Decimal(New Integer() {999999, 0, 0, 0})
-        Me.nudCijena.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.nudCijena.Location = New System.Drawing.Point(132, 10)
-        Me.nudCijena.Name = "nudCijena"
-        Me.nudCijena.Size = New System.Drawing.Size(120, 21)
-        Me.nudCijena.TabIndex = 39
-        '
-        'btnMPC1
-        '
-        Me.btnMPC1.Location = New System.Drawing.Point(258, 9)
-        Me.btnMPC1.Name = "btnMPC1"
-        Me.btnMPC1.Size = New System.Drawing.Size(45, 23)
-        Me.btnMPC1.TabIndex = 40
-        Me.btnMPC1.Text = "..."
-        '
-        'Label9
-        '
-        Me.Label9.Visible = False
-        Me.Label9.Location = New System.Drawing.Point(8, 458)
-        Me.Label9.Name = "Label9"
-        Me.Label9.Size = New System.Drawing.Size(4, 4)
-        Me.Label9.TabIndex = 41
-        Me.Label9.Text = ""
-        '
-        'Label10
-        '
-        Me.Label10.Visible = False
-        Me.Label10.Location = New System.Drawing.Point(8, 462)
-        Me.Label10.Name = "Label10"
-        Me.Label10.Size = New System.Drawing.Size(4, 4)
-        Me.Label10.TabIndex = 42
-        Me.Label10.Text = ""
-        '
-        'Label11
-        '
-        Me.Label11.Visible = False
-        Me.Label11.Location = New System.Drawing.Point(8, 466)
-        Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(4, 4)
-        Me.Label11.TabIndex = 43
-        Me.Label11.Text = ""
-        '
-        'Label12
-        '
-        Me.Label12.Visible = False
-        Me.Label12.Location = New System.Drawing.Point(8, 470)
-        Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(4, 4)
-        Me.Label12.TabIndex = 44
-        Me.Label12.Text = ""
-        '
-        'Label13
-        '
-        Me.Label13.Visible = False
-        Me.Label13.Location = New System.Drawing.Point(8, 474)
-        Me.Label13.Name = "Label13"
-        Me.Label13.Size = New System.Drawing.Size(4, 4)
-        Me.Label13.TabIndex = 45
-        Me.Label13.Text = ""
-        '
-        'btnMPC3
-        '
-        Me.btnMPC3.Location = New System.Drawing.Point(258, 37)
-        Me.btnMPC3.Name = "btnMPC3"
-        Me.btnMPC3.Size = New System.Drawing.Size(45, 23)
-        Me.btnMPC3.TabIndex = 46
-        Me.btnMPC3.Text = "..."
-        '
-        'Label14
-        '
-        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label14.Location = New System.Drawing.Point(8, 41)
-        Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(120, 20)
-        Me.Label14.TabIndex = 47
-        Me.Label14.Text = "MPC3:"
-        '
-        'nudMPC3
-        '
-        Me.nudMPC3.DecimalPlaces = 2
-        Me.nudMPC3.Maximum = New Decimal(New Integer() {999999, 0, 0, 0})
-        Me.nudMPC3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.nudMPC3.Location = New System.Drawing.Point(132, 38)
-        Me.nudMPC3.Name = "nudMPC3"
-        Me.nudMPC3.Size = New System.Drawing.Size(120, 21)
-        Me.nudMPC3.TabIndex = 48
-        '
-        'btnMPC4
-        '
-        Me.btnMPC4.Location = New System.Drawing.Point(258, 65)
-        Me.btnMPC4.Name = "btnMPC4"
-        Me.btnMPC4.Size = New System.Drawing.Size(45, 23)
-        Me.btnMPC4.TabIndex = 49
-        Me.btnMPC4.Text = "..."
-        '
-        'Label15
-        '
-        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label15.Location = New System.Drawing.Point(8, 69)
-        Me.Label15.Name = "Label15"
-        Me.Label15.Size = New System.Drawing.Size(120, 20)
-        Me.Label15.TabIndex = 50
-        Me.Label15.Text = "MPC4:"
-        '
-        'nudMPC4
-        '
-        Me.nudMPC4.DecimalPlaces = 2
-        Me.nudMPC4.Maximum = New Decimal(New Integer() {999999, 0, 0, 0})
-        Me.nudMPC4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.nudMPC4.Location = New System.Drawing.Point(132, 66)
-        Me.nudMPC4.Name = "nudMPC4"
-        Me.nudMPC4.Size = New System.Drawing.Size(120, 21)
-        Me.nudMPC4.TabIndex = 51
-        '
-        'btnMPC5
-        '
-        Me.btnMPC5.Location = New System.Drawing.Point(258, 93)
-        Me.btnMPC5.Name = "btnMPC5"
-        Me.btnMPC5.Size = New System.Drawing.Size(45, 23)
-        Me.btnMPC5.TabIndex = 52
-        Me.btnMPC5.Text = "..."
-        '
-        'Label16
-        '
-        Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label16.Location = New System.Drawing.Point(8, 97)
-        Me.Label16.Name = "Label16"
-        Me.Label16.Size = New System.Drawing.Size(120, 20)
-        Me.Label16.TabIndex = 53
-        Me.Label16.Text = "MPC5:"
-        '
-        'nudMPC5
-        '
-        Me.nudMPC5.DecimalPlaces = 2
-        Me.nudMPC5.Maximum = New Decimal(New Integer() {999999, 0, 0, 0})
-        Me.nudMPC5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.nudMPC5.Location = New System.Drawing.Point(132, 94)
-        Me.nudMPC5.Name = "nudMPC5"
-        Me.nudMPC5.Size = New System.Drawing.Size(120, 21)
-        Me.nudMPC5.TabIndex = 54
-        '
-        'rbProdajni
-        '
-        Me.rbProdajni.Location = New System.Drawing.Point(10, 22)
-        Me.rbProdajni.Name = "rbProdajni"
-        Me.rbProdajni.Size = New System.Drawing.Size(105, 22)
-        Me.rbProdajni.TabIndex = 55
-        Me.rbProdajni.Text = "Prodajni"
-        '
-        'rbSastojak
-        '
-        Me.rbSastojak.Location = New System.Drawing.Point(120, 22)
-        Me.rbSastojak.Name = "rbSastojak"
-        Me.rbSastojak.Size = New System.Drawing.Size(105, 22)
-        Me.rbSastojak.TabIndex = 56
-        Me.rbSastojak.Text = "Sastojak"
-        '
-        'btnDown
-        '
-        Me.btnDown.Location = New System.Drawing.Point(478, 592)
-        Me.btnDown.Name = "btnDown"
-        Me.btnDown.Size = New System.Drawing.Size(40, 40)
-        Me.btnDown.TabIndex = 57
-        Me.btnDown.Text = "▼"
-        '
-        'btnUp
-        '
-        Me.btnUp.Location = New System.Drawing.Point(478, 72)
-        Me.btnUp.Name = "btnUp"
-        Me.btnUp.Size = New System.Drawing.Size(40, 40)
-        Me.btnUp.TabIndex = 58
-        Me.btnUp.Text = "▲"
-        '
-        'btnOpcije
-        '
-        Me.btnOpcije.Location = New System.Drawing.Point(132, 420)
-        Me.btnOpcije.Name = "btnOpcije"
-        Me.btnOpcije.Size = New System.Drawing.Size(150, 28)
-        Me.btnOpcije.TabIndex = 59
-        Me.btnOpcije.Text = "Opcije"
-        '
-        'chkDozvoljenPopust
-        '
-        Me.chkDozvoljenPopust.Location = New System.Drawing.Point(132, 206)
-        Me.chkDozvoljenPopust.Name = "chkDozvoljenPopust"
-        Me.chkDozvoljenPopust.Size = New System.Drawing.Size(300, 22)
-        Me.chkDozvoljenPopust.TabIndex = 60
-        Me.chkDozvoljenPopust.Text = "Dozvoljen popust"
-        '
-        'chkPolaPola
-        '
-        Me.chkPolaPola.Location = New System.Drawing.Point(132, 232)
-        Me.chkPolaPola.Name = "chkPolaPola"
-        Me.chkPolaPola.Size = New System.Drawing.Size(300, 22)
-        Me.chkPolaPola.TabIndex = 61
-        Me.chkPolaPola.Text = "Pola-pola"
-        '
-        'rbUsluga
-        '
-        Me.rbUsluga.Location = New System.Drawing.Point(230, 22)
-        Me.rbUsluga.Name = "rbUsluga"
-        Me.rbUsluga.Size = New System.Drawing.Size(105, 22)
-        Me.rbUsluga.TabIndex = 62
-        Me.rbUsluga.Text = "Usluga"
-        '
-        'chkOtvorenaCijena
-        '
-        Me.chkOtvorenaCijena.Location = New System.Drawing.Point(132, 258)
-        Me.chkOtvorenaCijena.Name = "chkOtvorenaCijena"
-        Me.chkOtvorenaCijena.Size = New System.Drawing.Size(300, 22)
-        Me.chkOtvorenaCijena.TabIndex = 63
-        Me.chkOtvorenaCijena.Text = "Otvorena cijena"
-        '
-        'btnBrisanje
-        '
-        Me.btnBrisanje.Location = New System.Drawing.Point(774, 640)
-        Me.btnBrisanje.Name = "btnBrisanje"
-        Me.btnBrisanje.Size = New System.Drawing.Size(110, 36)
-        Me.btnBrisanje.TabIndex = 64
-        Me.btnBrisanje.Text = "Briši"
-        '
-        'txtEAN
-        '
-        Me.txtEAN.Location = New System.Drawing.Point(132, 290)
-        Me.txtEAN.Name = "txtEAN"
-        Me.txtEAN.Size = New System.Drawing.Size(200, 21)
-        Me.txtEAN.TabIndex = 65
+        Me.cboJMJ.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboJMJ.Location = New System.Drawing.Point(132, 262)
+        Me.cboJMJ.Name = "cboJMJ"
+        Me.cboJMJ.Size = New System.Drawing.Size(200, 21)
+        Me.cboJMJ.TabIndex = 37
         '
         'Label17
         '
@@ -738,23 +570,47 @@ Partial Class frmArtikli
         Me.Label17.Location = New System.Drawing.Point(8, 293)
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(120, 20)
-        Me.Label17.TabIndex = 66
+        Me.Label17.TabIndex = 38
         Me.Label17.Text = "EAN:"
+        '
+        'txtEAN
+        '
+        Me.txtEAN.Location = New System.Drawing.Point(132, 290)
+        Me.txtEAN.Name = "txtEAN"
+        Me.txtEAN.Size = New System.Drawing.Size(200, 21)
+        Me.txtEAN.TabIndex = 39
         '
         'btnEAN
         '
         Me.btnEAN.Location = New System.Drawing.Point(338, 289)
         Me.btnEAN.Name = "btnEAN"
         Me.btnEAN.Size = New System.Drawing.Size(70, 23)
-        Me.btnEAN.TabIndex = 67
+        Me.btnEAN.TabIndex = 40
         Me.btnEAN.Text = "EAN"
+        '
+        'Label23
+        '
+        Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label23.Location = New System.Drawing.Point(8, 321)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(120, 20)
+        Me.Label23.TabIndex = 41
+        Me.Label23.Text = "Vanjski ID:"
+        '
+        'nud_vanjski_id
+        '
+        Me.nud_vanjski_id.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
+        Me.nud_vanjski_id.Location = New System.Drawing.Point(132, 318)
+        Me.nud_vanjski_id.Name = "nud_vanjski_id"
+        Me.nud_vanjski_id.Size = New System.Drawing.Size(100, 21)
+        Me.nud_vanjski_id.TabIndex = 42
         '
         'lblPPStopa
         '
         Me.lblPPStopa.Location = New System.Drawing.Point(345, 207)
         Me.lblPPStopa.Name = "lblPPStopa"
         Me.lblPPStopa.Size = New System.Drawing.Size(100, 20)
-        Me.lblPPStopa.TabIndex = 68
+        Me.lblPPStopa.TabIndex = 43
         Me.lblPPStopa.Text = ""
         '
         'GroupBox3
@@ -766,158 +622,209 @@ Partial Class frmArtikli
         Me.GroupBox3.Location = New System.Drawing.Point(8, 346)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New System.Drawing.Size(456, 76)
-        Me.GroupBox3.TabIndex = 69
+        Me.GroupBox3.TabIndex = 44
         Me.GroupBox3.Text = "Vrsta artikla"
         '
-        'cboSortVrstaArtikla
+        'rbProdajni
         '
-        Me.cboSortVrstaArtikla.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboSortVrstaArtikla.Items.AddRange(New Object() {"Svi artikli", "Vrsta 0", "Vrsta 1", "Vrsta 2", "Vrsta 3", "Vrsta 4", "Vrsta 5", "Dnevna ponuda", "Vrsta 9"})
-        Me.cboSortVrstaArtikla.Location = New System.Drawing.Point(85, 12)
-        Me.cboSortVrstaArtikla.Name = "cboSortVrstaArtikla"
-        Me.cboSortVrstaArtikla.Size = New System.Drawing.Size(200, 21)
-        Me.cboSortVrstaArtikla.TabIndex = 70
+        Me.rbProdajni.Location = New System.Drawing.Point(10, 22)
+        Me.rbProdajni.Name = "rbProdajni"
+        Me.rbProdajni.Size = New System.Drawing.Size(105, 22)
+        Me.rbProdajni.TabIndex = 45
+        Me.rbProdajni.Text = "Prodajni"
         '
-        'lblIDArtikla
+        'rbSastojak
         '
-        Me.lblIDArtikla.Location = New System.Drawing.Point(540, 12)
-        Me.lblIDArtikla.Name = "lblIDArtikla"
-        Me.lblIDArtikla.Size = New System.Drawing.Size(300, 20)
-        Me.lblIDArtikla.TabIndex = 71
-        Me.lblIDArtikla.Text = ""
+        Me.rbSastojak.Location = New System.Drawing.Point(120, 22)
+        Me.rbSastojak.Name = "rbSastojak"
+        Me.rbSastojak.Size = New System.Drawing.Size(105, 22)
+        Me.rbSastojak.TabIndex = 46
+        Me.rbSastojak.Text = "Sastojak"
         '
-        'chkOrderman
+        'rbUsluga
         '
-        Me.chkOrderman.Location = New System.Drawing.Point(132, 284)
-        Me.chkOrderman.Name = "chkOrderman"
-        Me.chkOrderman.Size = New System.Drawing.Size(300, 22)
-        Me.chkOrderman.TabIndex = 72
-        Me.chkOrderman.Text = "Orderman"
-        '
-        'cboPDV2
-        '
-        Me.cboPDV2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboPDV2.Location = New System.Drawing.Point(132, 178)
-        Me.cboPDV2.Name = "cboPDV2"
-        Me.cboPDV2.Size = New System.Drawing.Size(200, 21)
-        Me.cboPDV2.TabIndex = 73
-        '
-        'Label18
-        '
-        Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label18.Location = New System.Drawing.Point(8, 181)
-        Me.Label18.Name = "Label18"
-        Me.Label18.Size = New System.Drawing.Size(120, 20)
-        Me.Label18.TabIndex = 74
-        Me.Label18.Text = "PDV 2:"
-        '
-        'chkOtvoreniOpis
-        '
-        Me.chkOtvoreniOpis.Location = New System.Drawing.Point(132, 310)
-        Me.chkOtvoreniOpis.Name = "chkOtvoreniOpis"
-        Me.chkOtvoreniOpis.Size = New System.Drawing.Size(300, 22)
-        Me.chkOtvoreniOpis.TabIndex = 75
-        Me.chkOtvoreniOpis.Text = "Otvoreni opis"
+        Me.rbUsluga.Location = New System.Drawing.Point(230, 22)
+        Me.rbUsluga.Name = "rbUsluga"
+        Me.rbUsluga.Size = New System.Drawing.Size(105, 22)
+        Me.rbUsluga.TabIndex = 47
+        Me.rbUsluga.Text = "Usluga"
         '
         'rbTrgovacki
         '
         Me.rbTrgovacki.Location = New System.Drawing.Point(340, 22)
         Me.rbTrgovacki.Name = "rbTrgovacki"
         Me.rbTrgovacki.Size = New System.Drawing.Size(105, 22)
-        Me.rbTrgovacki.TabIndex = 76
+        Me.rbTrgovacki.TabIndex = 48
         Me.rbTrgovacki.Text = "Trgovacki"
         '
-        'TabPage1
+        'GroupBox1
         '
-        Me.TabPage1.Controls.Add(Me.nudIDartikla)
-        Me.TabPage1.Controls.Add(Me.Label1)
-        Me.TabPage1.Controls.Add(Me.Label2)
-        Me.TabPage1.Controls.Add(Me.Label3)
-        Me.TabPage1.Controls.Add(Me.txtNaziv)
-        Me.TabPage1.Controls.Add(Me.txtNazivKasa)
-        Me.TabPage1.Controls.Add(Me.Label4)
-        Me.TabPage1.Controls.Add(Me.cboOdjel)
-        Me.TabPage1.Controls.Add(Me.cboPDV)
-        Me.TabPage1.Controls.Add(Me.Label5)
-        Me.TabPage1.Controls.Add(Me.cboPP)
-        Me.TabPage1.Controls.Add(Me.Label6)
-        Me.TabPage1.Controls.Add(Me.cboPrinter)
-        Me.TabPage1.Controls.Add(Me.Label7)
-        Me.TabPage1.Controls.Add(Me.Button3)
-        Me.TabPage1.Controls.Add(Me.Button4)
-        Me.TabPage1.Controls.Add(Me.txtEAN)
-        Me.TabPage1.Controls.Add(Me.Label17)
-        Me.TabPage1.Controls.Add(Me.btnEAN)
-        Me.TabPage1.Controls.Add(Me.lblPPStopa)
-        Me.TabPage1.Controls.Add(Me.GroupBox3)
-        Me.TabPage1.Controls.Add(Me.cboPDV2)
-        Me.TabPage1.Controls.Add(Me.Label18)
-        Me.TabPage1.Controls.Add(Me.txtStraniNaziv)
-        Me.TabPage1.Controls.Add(Me.Label20)
-        Me.TabPage1.Controls.Add(Me.Button1)
-        Me.TabPage1.Controls.Add(Me.GroupBox1)
-        Me.TabPage1.Controls.Add(Me.GroupBox4)
-        Me.TabPage1.Controls.Add(Me.cboJMJ)
-        Me.TabPage1.Controls.Add(Me.Label22)
-        Me.TabPage1.Controls.Add(Me.nud_vanjski_id)
-        Me.TabPage1.Controls.Add(Me.Label23)
-        Me.TabPage1.Location = New System.Drawing.Point(4, 22)
-        Me.TabPage1.Name = "TabPage1"
-        Me.TabPage1.Size = New System.Drawing.Size(472, 566)
-        Me.TabPage1.TabIndex = 77
-        Me.TabPage1.Text = "Osnovni podaci"
+        Me.GroupBox1.Controls.Add(Me.rbAktivanDA)
+        Me.GroupBox1.Controls.Add(Me.rbAktivanNE)
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 428)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(220, 56)
+        Me.GroupBox1.TabIndex = 49
+        Me.GroupBox1.Text = "Aktivan"
         '
-        'TabPage2
+        'rbAktivanDA
         '
-        Me.TabPage2.Controls.Add(Me.txt_podbroj_kase)
-        Me.TabPage2.Controls.Add(Me.lbl_podbroj_kase)
-        Me.TabPage2.Controls.Add(Me.nud_multiplikator_kolicine)
-        Me.TabPage2.Controls.Add(Me.Label25)
-        Me.TabPage2.Controls.Add(Me.chk_dozvoljena_pansionska_prehrana)
-        Me.TabPage2.Controls.Add(Me.Label8)
-        Me.TabPage2.Controls.Add(Me.nudCijena)
-        Me.TabPage2.Controls.Add(Me.btnMPC1)
-        Me.TabPage2.Controls.Add(Me.Label9)
-        Me.TabPage2.Controls.Add(Me.Label10)
-        Me.TabPage2.Controls.Add(Me.Label11)
-        Me.TabPage2.Controls.Add(Me.Label12)
-        Me.TabPage2.Controls.Add(Me.Label13)
-        Me.TabPage2.Controls.Add(Me.btnMPC3)
-        Me.TabPage2.Controls.Add(Me.Label14)
-        Me.TabPage2.Controls.Add(Me.nudMPC3)
-        Me.TabPage2.Controls.Add(Me.btnMPC4)
-        Me.TabPage2.Controls.Add(Me.Label15)
-        Me.TabPage2.Controls.Add(Me.nudMPC4)
-        Me.TabPage2.Controls.Add(Me.btnMPC5)
-        Me.TabPage2.Controls.Add(Me.Label16)
-        Me.TabPage2.Controls.Add(Me.nudMPC5)
-        Me.TabPage2.Controls.Add(Me.btnOpcije)
-        Me.TabPage2.Controls.Add(Me.chkDozvoljenPopust)
-        Me.TabPage2.Controls.Add(Me.chkPolaPola)
-        Me.TabPage2.Controls.Add(Me.chkOtvorenaCijena)
-        Me.TabPage2.Controls.Add(Me.chkOrderman)
-        Me.TabPage2.Controls.Add(Me.chkOtvoreniOpis)
-        Me.TabPage2.Controls.Add(Me.nudAmbalaza)
-        Me.TabPage2.Controls.Add(Me.Label19)
-        Me.TabPage2.Controls.Add(Me.btnAmbalaza)
-        Me.TabPage2.Controls.Add(Me.chkArtiklKaoPoruka)
-        Me.TabPage2.Controls.Add(Me.chkMiniBar)
-        Me.TabPage2.Location = New System.Drawing.Point(4, 22)
-        Me.TabPage2.Name = "TabPage2"
-        Me.TabPage2.Size = New System.Drawing.Size(472, 566)
-        Me.TabPage2.TabIndex = 78
-        Me.TabPage2.Text = "Cijene i opcije"
+        Me.rbAktivanDA.Location = New System.Drawing.Point(10, 22)
+        Me.rbAktivanDA.Name = "rbAktivanDA"
+        Me.rbAktivanDA.Size = New System.Drawing.Size(90, 22)
+        Me.rbAktivanDA.TabIndex = 50
+        Me.rbAktivanDA.Text = "DA"
         '
-        'TabControl1
+        'rbAktivanNE
         '
-        Me.TabControl1.Controls.Add(Me.Smartnet)
-        Me.TabControl1.Controls.Add(Me.TabPage1)
-        Me.TabControl1.Controls.Add(Me.TabPage2)
-        Me.TabControl1.Controls.Add(Me.TabPage3)
-        Me.TabControl1.Location = New System.Drawing.Point(530, 40)
-        Me.TabControl1.Name = "TabControl1"
-        Me.TabControl1.Size = New System.Drawing.Size(480, 592)
-        Me.TabControl1.TabIndex = 79
+        Me.rbAktivanNE.Location = New System.Drawing.Point(110, 22)
+        Me.rbAktivanNE.Name = "rbAktivanNE"
+        Me.rbAktivanNE.Size = New System.Drawing.Size(90, 22)
+        Me.rbAktivanNE.TabIndex = 51
+        Me.rbAktivanNE.Text = "NE"
+        '
+        'GroupBox4
+        '
+        Me.GroupBox4.Controls.Add(Me.rbHrana)
+        Me.GroupBox4.Controls.Add(Me.rbPice)
+        Me.GroupBox4.Location = New System.Drawing.Point(244, 428)
+        Me.GroupBox4.Name = "GroupBox4"
+        Me.GroupBox4.Size = New System.Drawing.Size(220, 56)
+        Me.GroupBox4.TabIndex = 52
+        Me.GroupBox4.Text = "Hrana / piće"
+        '
+        'rbHrana
+        '
+        Me.rbHrana.Location = New System.Drawing.Point(10, 22)
+        Me.rbHrana.Name = "rbHrana"
+        Me.rbHrana.Size = New System.Drawing.Size(90, 22)
+        Me.rbHrana.TabIndex = 53
+        Me.rbHrana.Text = "Hrana"
+        '
+        'rbPice
+        '
+        Me.rbPice.Location = New System.Drawing.Point(110, 22)
+        Me.rbPice.Name = "rbPice"
+        Me.rbPice.Size = New System.Drawing.Size(90, 22)
+        Me.rbPice.TabIndex = 54
+        Me.rbPice.Text = "Piće"
+        '
+        'Label8
+        '
+        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label8.Location = New System.Drawing.Point(8, 13)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(120, 20)
+        Me.Label8.TabIndex = 55
+        Me.Label8.Text = "Cijena (MPC1):"
+        '
+        'nudCijena
+        '
+        Me.nudCijena.DecimalPlaces = 2
+        Me.nudCijena.Maximum = New Decimal(New Integer() {999999, 0, 0, 0})
+        Me.nudCijena.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.nudCijena.Location = New System.Drawing.Point(132, 10)
+        Me.nudCijena.Name = "nudCijena"
+        Me.nudCijena.Size = New System.Drawing.Size(120, 21)
+        Me.nudCijena.TabIndex = 56
+        '
+        'btnMPC1
+        '
+        Me.btnMPC1.Location = New System.Drawing.Point(258, 9)
+        Me.btnMPC1.Name = "btnMPC1"
+        Me.btnMPC1.Size = New System.Drawing.Size(45, 23)
+        Me.btnMPC1.TabIndex = 57
+        Me.btnMPC1.Text = "..."
+        '
+        'Label14
+        '
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label14.Location = New System.Drawing.Point(8, 41)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(120, 20)
+        Me.Label14.TabIndex = 58
+        Me.Label14.Text = "MPC3:"
+        '
+        'nudMPC3
+        '
+        Me.nudMPC3.DecimalPlaces = 2
+        Me.nudMPC3.Maximum = New Decimal(New Integer() {999999, 0, 0, 0})
+        Me.nudMPC3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.nudMPC3.Location = New System.Drawing.Point(132, 38)
+        Me.nudMPC3.Name = "nudMPC3"
+        Me.nudMPC3.Size = New System.Drawing.Size(120, 21)
+        Me.nudMPC3.TabIndex = 59
+        '
+        'btnMPC3
+        '
+        Me.btnMPC3.Location = New System.Drawing.Point(258, 37)
+        Me.btnMPC3.Name = "btnMPC3"
+        Me.btnMPC3.Size = New System.Drawing.Size(45, 23)
+        Me.btnMPC3.TabIndex = 60
+        Me.btnMPC3.Text = "..."
+        '
+        'Label15
+        '
+        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label15.Location = New System.Drawing.Point(8, 69)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(120, 20)
+        Me.Label15.TabIndex = 61
+        Me.Label15.Text = "MPC4:"
+        '
+        'nudMPC4
+        '
+        Me.nudMPC4.DecimalPlaces = 2
+        Me.nudMPC4.Maximum = New Decimal(New Integer() {999999, 0, 0, 0})
+        Me.nudMPC4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.nudMPC4.Location = New System.Drawing.Point(132, 66)
+        Me.nudMPC4.Name = "nudMPC4"
+        Me.nudMPC4.Size = New System.Drawing.Size(120, 21)
+        Me.nudMPC4.TabIndex = 62
+        '
+        'btnMPC4
+        '
+        Me.btnMPC4.Location = New System.Drawing.Point(258, 65)
+        Me.btnMPC4.Name = "btnMPC4"
+        Me.btnMPC4.Size = New System.Drawing.Size(45, 23)
+        Me.btnMPC4.TabIndex = 63
+        Me.btnMPC4.Text = "..."
+        '
+        'Label16
+        '
+        Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label16.Location = New System.Drawing.Point(8, 97)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(120, 20)
+        Me.Label16.TabIndex = 64
+        Me.Label16.Text = "MPC5:"
+        '
+        'nudMPC5
+        '
+        Me.nudMPC5.DecimalPlaces = 2
+        Me.nudMPC5.Maximum = New Decimal(New Integer() {999999, 0, 0, 0})
+        Me.nudMPC5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.nudMPC5.Location = New System.Drawing.Point(132, 94)
+        Me.nudMPC5.Name = "nudMPC5"
+        Me.nudMPC5.Size = New System.Drawing.Size(120, 21)
+        Me.nudMPC5.TabIndex = 65
+        '
+        'btnMPC5
+        '
+        Me.btnMPC5.Location = New System.Drawing.Point(258, 93)
+        Me.btnMPC5.Name = "btnMPC5"
+        Me.btnMPC5.Size = New System.Drawing.Size(45, 23)
+        Me.btnMPC5.TabIndex = 66
+        Me.btnMPC5.Text = "..."
+        '
+        'Label19
+        '
+        Me.Label19.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label19.Location = New System.Drawing.Point(8, 125)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(120, 20)
+        Me.Label19.TabIndex = 67
+        Me.Label19.Text = "Ambalaža:"
         '
         'nudAmbalaza
         '
@@ -927,87 +834,182 @@ Partial Class frmArtikli
         Me.nudAmbalaza.Location = New System.Drawing.Point(132, 122)
         Me.nudAmbalaza.Name = "nudAmbalaza"
         Me.nudAmbalaza.Size = New System.Drawing.Size(120, 21)
-        Me.nudAmbalaza.TabIndex = 80
-        '
-        'Label19
-        '
-        Me.Label19.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label19.Location = New System.Drawing.Point(8, 125)
-        Me.Label19.Name = "Label19"
-        Me.Label19.Size = New System.Drawing.Size(120, 20)
-        Me.Label19.TabIndex = 81
-        Me.Label19.Text = "Ambalaža:"
+        Me.nudAmbalaza.TabIndex = 68
         '
         'btnAmbalaza
         '
         Me.btnAmbalaza.Location = New System.Drawing.Point(258, 121)
         Me.btnAmbalaza.Name = "btnAmbalaza"
         Me.btnAmbalaza.Size = New System.Drawing.Size(45, 23)
-        Me.btnAmbalaza.TabIndex = 82
+        Me.btnAmbalaza.TabIndex = 69
         Me.btnAmbalaza.Text = "..."
         '
-        'txtStraniNaziv
+        'Label25
         '
-        Me.txtStraniNaziv.Location = New System.Drawing.Point(132, 94)
-        Me.txtStraniNaziv.Name = "txtStraniNaziv"
-        Me.txtStraniNaziv.Size = New System.Drawing.Size(260, 21)
-        Me.txtStraniNaziv.TabIndex = 83
+        Me.Label25.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label25.Location = New System.Drawing.Point(8, 153)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(120, 20)
+        Me.Label25.TabIndex = 70
+        Me.Label25.Text = "Multiplikator količine:"
         '
-        'Label20
+        'nud_multiplikator_kolicine
         '
-        Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label20.Location = New System.Drawing.Point(8, 97)
-        Me.Label20.Name = "Label20"
-        Me.Label20.Size = New System.Drawing.Size(120, 20)
-        Me.Label20.TabIndex = 84
-        Me.Label20.Text = "Strani naziv:"
+        Me.nud_multiplikator_kolicine.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
+        Me.nud_multiplikator_kolicine.Location = New System.Drawing.Point(132, 150)
+        Me.nud_multiplikator_kolicine.Name = "nud_multiplikator_kolicine"
+        Me.nud_multiplikator_kolicine.Size = New System.Drawing.Size(120, 21)
+        Me.nud_multiplikator_kolicine.TabIndex = 71
         '
-        'Button1
+        'lbl_podbroj_kase
         '
-        Me.Button1.Location = New System.Drawing.Point(398, 93)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(45, 23)
-        Me.Button1.TabIndex = 85
-        Me.Button1.Text = "ABC"
+        Me.lbl_podbroj_kase.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lbl_podbroj_kase.Location = New System.Drawing.Point(8, 181)
+        Me.lbl_podbroj_kase.Name = "lbl_podbroj_kase"
+        Me.lbl_podbroj_kase.Size = New System.Drawing.Size(120, 20)
+        Me.lbl_podbroj_kase.TabIndex = 72
+        Me.lbl_podbroj_kase.Text = "Podbroj kase:"
+        '
+        'txt_podbroj_kase
+        '
+        Me.txt_podbroj_kase.Location = New System.Drawing.Point(132, 178)
+        Me.txt_podbroj_kase.Name = "txt_podbroj_kase"
+        Me.txt_podbroj_kase.Size = New System.Drawing.Size(120, 21)
+        Me.txt_podbroj_kase.TabIndex = 73
+        '
+        'chkDozvoljenPopust
+        '
+        Me.chkDozvoljenPopust.Location = New System.Drawing.Point(132, 206)
+        Me.chkDozvoljenPopust.Name = "chkDozvoljenPopust"
+        Me.chkDozvoljenPopust.Size = New System.Drawing.Size(300, 22)
+        Me.chkDozvoljenPopust.TabIndex = 74
+        Me.chkDozvoljenPopust.Text = "Dozvoljen popust"
+        '
+        'chkPolaPola
+        '
+        Me.chkPolaPola.Location = New System.Drawing.Point(132, 232)
+        Me.chkPolaPola.Name = "chkPolaPola"
+        Me.chkPolaPola.Size = New System.Drawing.Size(300, 22)
+        Me.chkPolaPola.TabIndex = 75
+        Me.chkPolaPola.Text = "Pola-pola"
+        '
+        'chkOtvorenaCijena
+        '
+        Me.chkOtvorenaCijena.Location = New System.Drawing.Point(132, 258)
+        Me.chkOtvorenaCijena.Name = "chkOtvorenaCijena"
+        Me.chkOtvorenaCijena.Size = New System.Drawing.Size(300, 22)
+        Me.chkOtvorenaCijena.TabIndex = 76
+        Me.chkOtvorenaCijena.Text = "Otvorena cijena"
+        '
+        'chkOrderman
+        '
+        Me.chkOrderman.Location = New System.Drawing.Point(132, 284)
+        Me.chkOrderman.Name = "chkOrderman"
+        Me.chkOrderman.Size = New System.Drawing.Size(300, 22)
+        Me.chkOrderman.TabIndex = 77
+        Me.chkOrderman.Text = "Orderman"
+        '
+        'chkOtvoreniOpis
+        '
+        Me.chkOtvoreniOpis.Location = New System.Drawing.Point(132, 310)
+        Me.chkOtvoreniOpis.Name = "chkOtvoreniOpis"
+        Me.chkOtvoreniOpis.Size = New System.Drawing.Size(300, 22)
+        Me.chkOtvoreniOpis.TabIndex = 78
+        Me.chkOtvoreniOpis.Text = "Otvoreni opis"
         '
         'chkArtiklKaoPoruka
         '
         Me.chkArtiklKaoPoruka.Location = New System.Drawing.Point(132, 336)
         Me.chkArtiklKaoPoruka.Name = "chkArtiklKaoPoruka"
         Me.chkArtiklKaoPoruka.Size = New System.Drawing.Size(300, 22)
-        Me.chkArtiklKaoPoruka.TabIndex = 86
+        Me.chkArtiklKaoPoruka.TabIndex = 79
         Me.chkArtiklKaoPoruka.Text = "Artikl kao poruka"
         '
-        'TabPage3
+        'chkMiniBar
         '
-        Me.TabPage3.Controls.Add(Me.btnBrisiSliku)
-        Me.TabPage3.Controls.Add(Me.lblSlika)
-        Me.TabPage3.Controls.Add(Me.btnSlike)
-        Me.TabPage3.Controls.Add(Me.picKasa)
-        Me.TabPage3.Controls.Add(Me.chkSlike)
-        Me.TabPage3.Controls.Add(Me.picAktivan)
-        Me.TabPage3.Controls.Add(Me.picNeaktivan)
-        Me.TabPage3.Location = New System.Drawing.Point(4, 22)
-        Me.TabPage3.Name = "TabPage3"
-        Me.TabPage3.Size = New System.Drawing.Size(472, 566)
-        Me.TabPage3.TabIndex = 87
-        Me.TabPage3.Text = "Slika"
+        Me.chkMiniBar.Location = New System.Drawing.Point(132, 362)
+        Me.chkMiniBar.Name = "chkMiniBar"
+        Me.chkMiniBar.Size = New System.Drawing.Size(300, 22)
+        Me.chkMiniBar.TabIndex = 80
+        Me.chkMiniBar.Text = "Mini bar"
         '
-        'btnBrisiSliku
+        'chk_dozvoljena_pansionska_prehrana
         '
-        Me.btnBrisiSliku.Location = New System.Drawing.Point(220, 74)
-        Me.btnBrisiSliku.Name = "btnBrisiSliku"
-        Me.btnBrisiSliku.Size = New System.Drawing.Size(120, 28)
-        Me.btnBrisiSliku.TabIndex = 88
-        Me.btnBrisiSliku.Text = "Briši sliku"
+        Me.chk_dozvoljena_pansionska_prehrana.Location = New System.Drawing.Point(132, 388)
+        Me.chk_dozvoljena_pansionska_prehrana.Name = "chk_dozvoljena_pansionska_prehrana"
+        Me.chk_dozvoljena_pansionska_prehrana.Size = New System.Drawing.Size(300, 22)
+        Me.chk_dozvoljena_pansionska_prehrana.TabIndex = 81
+        Me.chk_dozvoljena_pansionska_prehrana.Text = "Dozvoljena pansionska prehrana"
         '
-        'lblSlika
+        'btnOpcije
         '
-        Me.lblSlika.Location = New System.Drawing.Point(8, 248)
-        Me.lblSlika.Name = "lblSlika"
-        Me.lblSlika.Size = New System.Drawing.Size(450, 20)
-        Me.lblSlika.TabIndex = 89
-        Me.lblSlika.Text = ""
+        Me.btnOpcije.Location = New System.Drawing.Point(132, 420)
+        Me.btnOpcije.Name = "btnOpcije"
+        Me.btnOpcije.Size = New System.Drawing.Size(150, 28)
+        Me.btnOpcije.TabIndex = 82
+        Me.btnOpcije.Text = "Opcije"
+        '
+        'Label9
+        '
+        Me.Label9.Visible = False
+        Me.Label9.Location = New System.Drawing.Point(8, 458)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(4, 4)
+        Me.Label9.TabIndex = 83
+        Me.Label9.Text = ""
+        '
+        'Label10
+        '
+        Me.Label10.Visible = False
+        Me.Label10.Location = New System.Drawing.Point(8, 462)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(4, 4)
+        Me.Label10.TabIndex = 84
+        Me.Label10.Text = ""
+        '
+        'Label11
+        '
+        Me.Label11.Visible = False
+        Me.Label11.Location = New System.Drawing.Point(8, 466)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(4, 4)
+        Me.Label11.TabIndex = 85
+        Me.Label11.Text = ""
+        '
+        'Label12
+        '
+        Me.Label12.Visible = False
+        Me.Label12.Location = New System.Drawing.Point(8, 470)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(4, 4)
+        Me.Label12.TabIndex = 86
+        Me.Label12.Text = ""
+        '
+        'Label13
+        '
+        Me.Label13.Visible = False
+        Me.Label13.Location = New System.Drawing.Point(8, 474)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(4, 4)
+        Me.Label13.TabIndex = 87
+        Me.Label13.Text = ""
+        '
+        'chkSlike
+        '
+        Me.chkSlike.Location = New System.Drawing.Point(8, 10)
+        Me.chkSlike.Name = "chkSlike"
+        Me.chkSlike.Size = New System.Drawing.Size(200, 22)
+        Me.chkSlike.TabIndex = 88
+        Me.chkSlike.Text = "Slika na kasi"
+        '
+        'picKasa
+        '
+        Me.picKasa.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.picKasa.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.picKasa.Location = New System.Drawing.Point(8, 40)
+        Me.picKasa.Name = "picKasa"
+        Me.picKasa.Size = New System.Drawing.Size(200, 200)
+        Me.picKasa.TabIndex = 89
         '
         'btnSlike
         '
@@ -1017,22 +1019,21 @@ Partial Class frmArtikli
         Me.btnSlike.TabIndex = 90
         Me.btnSlike.Text = "Odaberi sliku"
         '
-        'picKasa
+        'btnBrisiSliku
         '
-        Me.picKasa.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.picKasa.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.picKasa.Location = New System.Drawing.Point(8, 40)
-        Me.picKasa.Name = "picKasa"
-        Me.picKasa.Size = New System.Drawing.Size(200, 200)
-        Me.picKasa.TabIndex = 91
+        Me.btnBrisiSliku.Location = New System.Drawing.Point(220, 74)
+        Me.btnBrisiSliku.Name = "btnBrisiSliku"
+        Me.btnBrisiSliku.Size = New System.Drawing.Size(120, 28)
+        Me.btnBrisiSliku.TabIndex = 91
+        Me.btnBrisiSliku.Text = "Briši sliku"
         '
-        'chkSlike
+        'lblSlika
         '
-        Me.chkSlike.Location = New System.Drawing.Point(8, 10)
-        Me.chkSlike.Name = "chkSlike"
-        Me.chkSlike.Size = New System.Drawing.Size(200, 22)
-        Me.chkSlike.TabIndex = 92
-        Me.chkSlike.Text = "Slika na kasi"
+        Me.lblSlika.Location = New System.Drawing.Point(8, 248)
+        Me.lblSlika.Name = "lblSlika"
+        Me.lblSlika.Size = New System.Drawing.Size(450, 20)
+        Me.lblSlika.TabIndex = 92
+        Me.lblSlika.Text = ""
         '
         'picAktivan
         '
@@ -1048,138 +1049,137 @@ Partial Class frmArtikli
         Me.picNeaktivan.Size = New System.Drawing.Size(32, 32)
         Me.picNeaktivan.TabIndex = 94
         '
-        'rbAktivanNE
+        'Label24
         '
-        Me.rbAktivanNE.Location = New System.Drawing.Point(110, 22)
-        Me.rbAktivanNE.Name = "rbAktivanNE"
-        Me.rbAktivanNE.Size = New System.Drawing.Size(90, 22)
-        Me.rbAktivanNE.TabIndex = 95
-        Me.rbAktivanNE.Text = "NE"
+        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label24.Location = New System.Drawing.Point(8, 13)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(140, 20)
+        Me.Label24.TabIndex = 95
+        Me.Label24.Text = "Gantner ID:"
         '
-        'rbAktivanDA
+        'nud_gantner_id
         '
-        Me.rbAktivanDA.Location = New System.Drawing.Point(10, 22)
-        Me.rbAktivanDA.Name = "rbAktivanDA"
-        Me.rbAktivanDA.Size = New System.Drawing.Size(90, 22)
-        Me.rbAktivanDA.TabIndex = 96
-        Me.rbAktivanDA.Text = "DA"
+        Me.nud_gantner_id.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
+        Me.nud_gantner_id.Location = New System.Drawing.Point(152, 10)
+        Me.nud_gantner_id.Name = "nud_gantner_id"
+        Me.nud_gantner_id.Size = New System.Drawing.Size(120, 21)
+        Me.nud_gantner_id.TabIndex = 96
         '
-        'Label21
+        'btn_gantner
         '
-        Me.Label21.Location = New System.Drawing.Point(12, 15)
-        Me.Label21.Name = "Label21"
-        Me.Label21.Size = New System.Drawing.Size(70, 20)
-        Me.Label21.TabIndex = 97
-        Me.Label21.Text = "Vrsta:"
+        Me.btn_gantner.Location = New System.Drawing.Point(278, 9)
+        Me.btn_gantner.Name = "btn_gantner"
+        Me.btn_gantner.Size = New System.Drawing.Size(45, 23)
+        Me.btn_gantner.TabIndex = 97
+        Me.btn_gantner.Text = "..."
         '
-        'GroupBox1
+        'Label26
         '
-        Me.GroupBox1.Controls.Add(Me.rbAktivanNE)
-        Me.GroupBox1.Controls.Add(Me.rbAktivanDA)
-        Me.GroupBox1.Location = New System.Drawing.Point(8, 428)
-        Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Size = New System.Drawing.Size(220, 56)
-        Me.GroupBox1.TabIndex = 98
-        Me.GroupBox1.Text = "Aktivan"
+        Me.Label26.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label26.Location = New System.Drawing.Point(8, 41)
+        Me.Label26.Name = "Label26"
+        Me.Label26.Size = New System.Drawing.Size(140, 20)
+        Me.Label26.TabIndex = 98
+        Me.Label26.Text = "Artikl prekoračenja:"
         '
-        'rbPice
+        'nud_gantner_id_artikla_prekoracenja
         '
-        Me.rbPice.Location = New System.Drawing.Point(110, 22)
-        Me.rbPice.Name = "rbPice"
-        Me.rbPice.Size = New System.Drawing.Size(90, 22)
-        Me.rbPice.TabIndex = 99
-        Me.rbPice.Text = "Piće"
+        Me.nud_gantner_id_artikla_prekoracenja.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
+        Me.nud_gantner_id_artikla_prekoracenja.Location = New System.Drawing.Point(152, 38)
+        Me.nud_gantner_id_artikla_prekoracenja.Name = "nud_gantner_id_artikla_prekoracenja"
+        Me.nud_gantner_id_artikla_prekoracenja.Size = New System.Drawing.Size(120, 21)
+        Me.nud_gantner_id_artikla_prekoracenja.TabIndex = 99
         '
-        'rbHrana
+        'Button6
         '
-        Me.rbHrana.Location = New System.Drawing.Point(10, 22)
-        Me.rbHrana.Name = "rbHrana"
-        Me.rbHrana.Size = New System.Drawing.Size(90, 22)
-        Me.rbHrana.TabIndex = 100
-        Me.rbHrana.Text = "Hrana"
+        Me.Button6.Location = New System.Drawing.Point(278, 37)
+        Me.Button6.Name = "Button6"
+        Me.Button6.Size = New System.Drawing.Size(45, 23)
+        Me.Button6.TabIndex = 100
+        Me.Button6.Text = "..."
         '
-        'GroupBox4
+        'Label27
         '
-        Me.GroupBox4.Controls.Add(Me.rbPice)
-        Me.GroupBox4.Controls.Add(Me.rbHrana)
-        Me.GroupBox4.Location = New System.Drawing.Point(244, 428)
-        Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New System.Drawing.Size(220, 56)
-        Me.GroupBox4.TabIndex = 101
-        Me.GroupBox4.Text = "Hrana / piće"
+        Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label27.Location = New System.Drawing.Point(8, 69)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Size = New System.Drawing.Size(140, 20)
+        Me.Label27.TabIndex = 101
+        Me.Label27.Text = "Min. količina:"
         '
-        'btnSviArtikli
+        'gantner_min_kol
         '
-        Me.btnSviArtikli.Location = New System.Drawing.Point(295, 10)
-        Me.btnSviArtikli.Name = "btnSviArtikli"
-        Me.btnSviArtikli.Size = New System.Drawing.Size(120, 25)
-        Me.btnSviArtikli.TabIndex = 102
-        Me.btnSviArtikli.Text = "Svi artikli"
+        Me.gantner_min_kol.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
+        Me.gantner_min_kol.Location = New System.Drawing.Point(152, 66)
+        Me.gantner_min_kol.Name = "gantner_min_kol"
+        Me.gantner_min_kol.Size = New System.Drawing.Size(120, 21)
+        Me.gantner_min_kol.TabIndex = 102
         '
-        'txtInput
+        'Label28
         '
-        Me.txtInput.Location = New System.Drawing.Point(12, 42)
-        Me.txtInput.Name = "txtInput"
-        Me.txtInput.Size = New System.Drawing.Size(300, 20)
-        Me.txtInput.TabIndex = 103
+        Me.Label28.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Label28.Location = New System.Drawing.Point(8, 97)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(140, 20)
+        Me.Label28.TabIndex = 103
+        Me.Label28.Text = "Max. količina:"
         '
-        'Button2
+        'gantner_max_kol
         '
-        Me.Button2.Location = New System.Drawing.Point(318, 40)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(45, 25)
-        Me.Button2.TabIndex = 104
-        Me.Button2.Text = "ABC"
+        Me.gantner_max_kol.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
+        Me.gantner_max_kol.Location = New System.Drawing.Point(152, 94)
+        Me.gantner_max_kol.Name = "gantner_max_kol"
+        Me.gantner_max_kol.Size = New System.Drawing.Size(120, 21)
+        Me.gantner_max_kol.TabIndex = 104
         '
-        'Button5
+        'chk_obavezna_registracija_medija
         '
-        Me.Button5.Location = New System.Drawing.Point(368, 40)
-        Me.Button5.Name = "Button5"
-        Me.Button5.Size = New System.Drawing.Size(45, 25)
-        Me.Button5.TabIndex = 105
-        Me.Button5.Text = "X"
+        Me.chk_obavezna_registracija_medija.Location = New System.Drawing.Point(152, 122)
+        Me.chk_obavezna_registracija_medija.Name = "chk_obavezna_registracija_medija"
+        Me.chk_obavezna_registracija_medija.Size = New System.Drawing.Size(300, 22)
+        Me.chk_obavezna_registracija_medija.TabIndex = 105
+        Me.chk_obavezna_registracija_medija.Text = "Obavezna registracija medija"
         '
-        'cboJMJ
+        'chk_gantner_postpaid
         '
-        Me.cboJMJ.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboJMJ.Location = New System.Drawing.Point(132, 262)
-        Me.cboJMJ.Name = "cboJMJ"
-        Me.cboJMJ.Size = New System.Drawing.Size(200, 21)
-        Me.cboJMJ.TabIndex = 106
+        Me.chk_gantner_postpaid.Location = New System.Drawing.Point(152, 148)
+        Me.chk_gantner_postpaid.Name = "chk_gantner_postpaid"
+        Me.chk_gantner_postpaid.Size = New System.Drawing.Size(300, 22)
+        Me.chk_gantner_postpaid.TabIndex = 106
+        Me.chk_gantner_postpaid.Text = "Postpaid"
         '
-        'Label22
+        'btnNoviUnos
         '
-        Me.Label22.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label22.Location = New System.Drawing.Point(8, 265)
-        Me.Label22.Name = "Label22"
-        Me.Label22.Size = New System.Drawing.Size(120, 20)
-        Me.Label22.TabIndex = 107
-        Me.Label22.Text = "JMJ:"
+        Me.btnNoviUnos.Location = New System.Drawing.Point(530, 640)
+        Me.btnNoviUnos.Name = "btnNoviUnos"
+        Me.btnNoviUnos.Size = New System.Drawing.Size(110, 36)
+        Me.btnNoviUnos.TabIndex = 107
+        Me.btnNoviUnos.Text = "Novi unos"
         '
-        'chkMiniBar
+        'btnSpremi
         '
-        Me.chkMiniBar.Location = New System.Drawing.Point(132, 362)
-        Me.chkMiniBar.Name = "chkMiniBar"
-        Me.chkMiniBar.Size = New System.Drawing.Size(300, 22)
-        Me.chkMiniBar.TabIndex = 108
-        Me.chkMiniBar.Text = "Mini bar"
+        Me.btnSpremi.Location = New System.Drawing.Point(652, 640)
+        Me.btnSpremi.Name = "btnSpremi"
+        Me.btnSpremi.Size = New System.Drawing.Size(110, 36)
+        Me.btnSpremi.TabIndex = 108
+        Me.btnSpremi.Text = "Spremi"
         '
-        'nud_vanjski_id
+        'btnBrisanje
         '
-        Me.nud_vanjski_id.Maximum = New Decimal(New Integer() {-1, 2147483647, 0, 0})
-        Me.nud_vanjski_id.Location = New System.Drawing.Point(132, 318)
-        Me.nud_vanjski_id.Name = "nud_vanjski_id"
-        Me.nud_vanjski_id.Size = New System.Drawing.Size(100, 21)
-        Me.nud_vanjski_id.TabIndex = 109
+        Me.btnBrisanje.Location = New System.Drawing.Point(774, 640)
+        Me.btnBrisanje.Name = "btnBrisanje"
+        Me.btnBrisanje.Size = New System.Drawing.Size(110, 36)
+        Me.btnBrisanje.TabIndex = 109
+        Me.btnBrisanje.Text = "Briši"
         '
-        'Label23
+        'btnOdustani
         '
-        Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label23.Location = New System.Drawing.Point(8, 321)
-        Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(120, 20)
-        Me.Label23.TabIndex = 110
-        Me.Label23.Text = "Vanjski ID:"
+        Me.btnOdustani.Location = New System.Drawing.Point(896, 640)
+        Me.btnOdustani.Name = "btnOdustani"
+        Me.btnOdustani.Size = New System.Drawing.Size(110, 36)
+        Me.btnOdustani.TabIndex = 110
+        Me.btnOdustani.Text = "Odustani"
         '
         'IDArtikla
         '
@@ -1333,21 +1333,21 @@ Partial Class frmArtikli
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1024, 690)
-        Me.Controls.Add(Me.DataGridView1)
-        Me.Controls.Add(Me.btnNoviUnos)
-        Me.Controls.Add(Me.btnSpremi)
-        Me.Controls.Add(Me.btnOdustani)
-        Me.Controls.Add(Me.btnDown)
-        Me.Controls.Add(Me.btnUp)
-        Me.Controls.Add(Me.btnBrisanje)
-        Me.Controls.Add(Me.cboSortVrstaArtikla)
-        Me.Controls.Add(Me.lblIDArtikla)
-        Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.Label21)
+        Me.Controls.Add(Me.cboSortVrstaArtikla)
         Me.Controls.Add(Me.btnSviArtikli)
         Me.Controls.Add(Me.txtInput)
         Me.Controls.Add(Me.Button2)
         Me.Controls.Add(Me.Button5)
+        Me.Controls.Add(Me.DataGridView1)
+        Me.Controls.Add(Me.btnUp)
+        Me.Controls.Add(Me.btnDown)
+        Me.Controls.Add(Me.lblIDArtikla)
+        Me.Controls.Add(Me.TabControl1)
+        Me.Controls.Add(Me.btnNoviUnos)
+        Me.Controls.Add(Me.btnSpremi)
+        Me.Controls.Add(Me.btnBrisanje)
+        Me.Controls.Add(Me.btnOdustani)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.KeyPreview = True
         Me.MaximizeBox = False
@@ -1356,28 +1356,28 @@ Partial Class frmArtikli
         Me.Text = "Artikli"
         Me.GroupBox4.ResumeLayout(False)
         Me.GroupBox1.ResumeLayout(False)
-        Me.TabPage3.ResumeLayout(False)
-        Me.TabControl1.ResumeLayout(False)
-        Me.TabPage2.ResumeLayout(False)
-        Me.TabPage1.ResumeLayout(False)
         Me.GroupBox3.ResumeLayout(False)
         Me.Smartnet.ResumeLayout(False)
-        CType(Me.nud_gantner_id, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nud_gantner_id_artikla_prekoracenja, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.gantner_max_kol, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.gantner_min_kol, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nud_multiplikator_kolicine, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TabPage3.ResumeLayout(False)
+        Me.TabPage2.ResumeLayout(False)
+        Me.TabPage1.ResumeLayout(False)
+        Me.TabControl1.ResumeLayout(False)
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudIDartikla, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nud_vanjski_id, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudCijena, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudMPC3, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudMPC4, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudMPC5, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudAmbalaza, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nud_multiplikator_kolicine, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picKasa, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picAktivan, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picNeaktivan, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nud_vanjski_id, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nud_gantner_id, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nud_gantner_id_artikla_prekoracenja, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.gantner_min_kol, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.gantner_max_kol, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

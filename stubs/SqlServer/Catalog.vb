@@ -387,7 +387,7 @@ Namespace SqlServer
         Private Function TokText(t As List(Of Token), a As Integer, b As Integer) As String
             Dim sb As New StringBuilder()
             For k = a To b - 1
-                If sb.Length > 0 AndAlso Not (t(k).IsSym(")") OrElse t(k).IsSym(",") OrElse t(k - 1).IsSym("(") OrElse t(k).IsSym("(") AndAlso t(k - 1).Kind = TK.Word) Then sb.Append(" ")
+                If sb.Length > 0 AndAlso Not (t(k).IsSym(")") OrElse t(k).IsSym(",") OrElse t(k - 1).IsSym("(") OrElse t(k).IsSym("(") AndAlso t(k - 1).Kind = TT.Word) Then sb.Append(" ")
                 sb.Append(t(k).ToString())
             Next
             Return sb.ToString()
@@ -431,7 +431,7 @@ Namespace SqlServer
                 SkipOptions(t, tr, i, b)
                 k.Cols = ColList(t, tr, i)
                 If k.Name Is Nothing Then k.Name = If(k.Kind = "PK", "PK__", "UQ__") & Left(def.Name, 8) & "__" & Guid.NewGuid().ToString("N").Substring(0, 16).ToUpperInvariant()
-                def.Cons.RemoveAll(Function(c) c.Kind = "PK" AndAlso k.Kind = "PK")
+                def.Cons.RemoveAll(Function(x) x.Kind = "PK" AndAlso k.Kind = "PK")
                 def.Cons.Add(k)
                 Return
             End If
@@ -544,9 +544,9 @@ Namespace SqlServer
 
         Public Sub ExecDdl(st As Stmt)
             Dim t = st.Toks
-            If t(t.Count - 1).Kind <> TK.EOF Then
+            If t(t.Count - 1).Kind <> TT.EOF Then
                 t = New List(Of Token)(t)
-                t.Add(New Token(TK.EOF, "", 0))
+                t.Add(New Token(TT.EOF, "", 0))
             End If
             Dim tr = New Translator(t, Nothing)
             Select Case t(0).Up
@@ -706,7 +706,7 @@ Namespace SqlServer
                         ParseTableItem(t, tr, r(0), r(1), def)
                         Dim nk = def.Cons(def.Cons.Count - 1)
                         If def.Cons.Take(def.Cons.Count - 1).Any(Function(c) c.Name.Equals(nk.Name, StringComparison.OrdinalIgnoreCase)) Then Throw New SqlError(2714, "There is already an object named '" & nk.Name & "' in the database.")
-                        If nk.Kind = "PK" AndAlso def.Cons.Count(Function(c) c.Kind = "PK") > 1 Then Throw New SqlError(1779, "Table '" & name & "' already has a primary key defined on it.")
+                        If nk.Kind = "PK" AndAlso def.Cons.Where(Function(c) c.Kind = "PK").Count() > 1 Then Throw New SqlError(1779, "Table '" & name & "' already has a primary key defined on it.")
                         If nk.Kind = "PK" OrElse nk.Kind = "UQ" Then fast = False
                         Continue For
                     End If
@@ -822,7 +822,7 @@ Namespace SqlServer
 
         Private Shared Function IsConstantDefault(text As String) As Boolean
             Dim toks = Lexer.Tokenize(text)
-            Return toks.All(Function(x) x.Kind = TK.Str OrElse x.Kind = TK.Num OrElse x.Kind = TK.EOF OrElse x.IsSym("(") OrElse x.IsSym(")") OrElse x.IsSym("-") OrElse x.IsWord("NULL"))
+            Return toks.All(Function(x) x.Kind = TT.Str OrElse x.Kind = TT.Num OrElse x.Kind = TT.EOF OrElse x.IsSym("(") OrElse x.IsSym(")") OrElse x.IsSym("-") OrElse x.IsWord("NULL"))
         End Function
 
         Public Sub Rename(oldName As String, newName As String, kind As String)
@@ -856,7 +856,7 @@ Namespace SqlServer
         Public Sub Backup(st As Stmt)
             Dim t = st.Toks
             Dim diskAt = t.FindIndex(Function(x) x.IsWord("DISK"))
-            If Not t(0).IsWord("BACKUP") OrElse diskAt < 0 OrElse t.Count <= diskAt + 2 OrElse t(diskAt + 2).Kind <> TK.Str Then Throw New SqlError(40000, "The SQL Server stand-in cannot translate this statement: " & st.Src)
+            If Not t(0).IsWord("BACKUP") OrElse diskAt < 0 OrElse t.Count <= diskAt + 2 OrElse t(diskAt + 2).Kind <> TT.Str Then Throw New SqlError(40000, "The SQL Server stand-in cannot translate this statement: " & st.Src)
             Dim target = t(diskAt + 2).Text.Replace("\", "/")
             E.Exec("VACUUM INTO " & Translator.Lit(target))
         End Sub
@@ -965,7 +965,7 @@ Namespace SqlServer
                     i += 1
                 Else
                     pe = i
-                    While Not (t(pe).IsWord("AS") OrElse t(pe).IsWord("WITH") OrElse t(pe).IsWord("RETURNS") OrElse t(pe).Kind = TK.EOF)
+                    While Not (t(pe).IsWord("AS") OrElse t(pe).IsWord("WITH") OrElse t(pe).IsWord("RETURNS") OrElse t(pe).Kind = TT.EOF)
                         pe += 1
                     End While
                 End If
@@ -977,7 +977,7 @@ Namespace SqlServer
                 i = If(paren, pe + 1, pe)
                 If t(i).IsWord("RETURNS") Then
                     i += 1
-                    If t(i).Kind = TK.Var Then
+                    If t(i).Kind = TT.Var Then
                         m.Type = "TF"
                         m.ReturnTable = t(i).Text
                         Dim s = i + 2
@@ -1078,9 +1078,9 @@ Namespace SqlServer
             mTvfSeq += 1
             Dim tname = "#tvf_" & name & "_" & mTvfSeq
             If m.Type = "TF" Then
-                Dim defToks = New List(Of Token) From {New Token(TK.Word, "CREATE", 0), New Token(TK.Word, "TABLE", 0), New Token(TK.QName, tname, 0)}
+                Dim defToks = New List(Of Token) From {New Token(TT.Word, "CREATE", 0), New Token(TT.Word, "TABLE", 0), New Token(TT.QName, tname, 0)}
                 defToks.AddRange(m.ReturnTableToks)
-                defToks.Add(New Token(TK.EOF, "", 0))
+                defToks.Add(New Token(TT.EOF, "", 0))
                 CreateTable(defToks, Nothing)
                 Dim frame = ps.ToDictionary(Function(p) p.Key, Function(p) p.Value)
                 frame(m.ReturnTable.ToLowerInvariant()) = New VarSlot With {.TableName = tname}
@@ -1093,7 +1093,7 @@ Namespace SqlServer
                 Dim b = bt.Count - 1
                 If bt(a).IsSym("(") Then a += 1 : b = New Translator(bt, Nothing).Match(a - 1)
                 Dim q = bt.GetRange(a, b - a)
-                q.Add(New Token(TK.EOF, "", 0))
+                q.Add(New Token(TT.EOF, "", 0))
                 Dim frame = ps.ToDictionary(Function(p) p.Key, Function(p) p.Value)
                 Dim into = New List(Of Token)
                 Dim selectToks = q
@@ -1111,17 +1111,17 @@ Namespace SqlServer
                 If tk.IsSym("(") Then d += 1
                 If tk.IsSym(")") Then d -= 1
                 If Not done AndAlso d = 0 AndAlso tk.IsWord("FROM") Then
-                    res.Add(New Token(TK.Word, "INTO", 0))
-                    res.Add(New Token(TK.QName, tname, 0))
+                    res.Add(New Token(TT.Word, "INTO", 0))
+                    res.Add(New Token(TT.QName, tname, 0))
                     done = True
                 End If
-                If tk.Kind <> TK.EOF Then res.Add(tk)
+                If tk.Kind <> TT.EOF Then res.Add(tk)
             Next
             If Not done Then
-                res.Add(New Token(TK.Word, "INTO", 0))
-                res.Add(New Token(TK.QName, tname, 0))
+                res.Add(New Token(TT.Word, "INTO", 0))
+                res.Add(New Token(TT.QName, tname, 0))
             End If
-            res.Add(New Token(TK.EOF, "", 0))
+            res.Add(New Token(TT.EOF, "", 0))
             Return res
         End Function
 

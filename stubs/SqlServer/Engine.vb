@@ -275,6 +275,20 @@ Namespace SqlServer
                             Catch
                             End Try
                             decl.Add(SqlType.FromDecl(dt))
+                            If dt IsNot Nothing AndAlso dt.Equals("INTEGER", StringComparison.OrdinalIgnoreCase) Then
+                                ' an identity column (rowid alias): its declared type is in the catalog
+                                Try
+                                    Dim st = r.GetSchemaTable()
+                                    Dim bt = TryCast(st.Rows(c)("BaseTableName"), String)
+                                    Dim bc = TryCast(st.Rows(c)("BaseColumnName"), String)
+                                    If bt IsNot Nothing AndAlso bc IsNot Nothing Then
+                                        Dim ct = Cat.ColumnType(bt, bc)
+                                        If ct IsNot Nothing Then decl(c) = ct
+                                    End If
+                                Catch ex As Exception
+                                    Console.Error.WriteLine("schema lookup: " & ex.Message)
+                                End Try
+                            End If
                         Next
                         While r.Read()
                             Dim row(r.FieldCount - 1) As Object
@@ -457,6 +471,10 @@ Namespace SqlServer
             Return rs.Rows(0)(0)
         End Function
 
+        Public Function EvalRange(tr As Translator, a As Integer, b As Integer) As Object
+            Return Eval(tr.T.GetRange(a, b - a))
+        End Function
+
         Public Function EvalTyped(toks As List(Of Token), ByRef t As SqlType) As Object
             Dim tr = TrFor(toks)
             Dim e = tr.Expr(0, toks.Count)
@@ -578,7 +596,7 @@ Namespace SqlServer
             If i < t.Count AndAlso t(i).IsWord("INTO") Then
                 i += 1
                 While i < t.Count
-                    If t(i).Kind = TK.Var Then targets.Add(t(i).Text)
+                    If t(i).Kind = TT.Var Then targets.Add(t(i).Text)
                     i += 1
                 End While
             End If
@@ -612,7 +630,7 @@ Namespace SqlServer
                 If d.TypeToks.Count > 0 AndAlso d.TypeToks(0).IsWord("TABLE") Then
                     mTempSeq += 1
                     Dim tname = "#tv_" & d.Name.TrimStart("@"c) & "_" & mTempSeq
-                    Dim defToks = New List(Of Token) From {New Token(TK.Word, "CREATE", 0), New Token(TK.Word, "TABLE", 0), New Token(TK.QName, tname, 0)}
+                    Dim defToks = New List(Of Token) From {New Token(TT.Word, "CREATE", 0), New Token(TT.Word, "TABLE", 0), New Token(TT.QName, tname, 0)}
                     defToks.AddRange(d.TypeToks.Skip(1))
                     Cat.CreateTable(defToks, New Stmt With {.Src = "DECLARE " & d.Name})
                     f(key) = New VarSlot With {.TableName = tname}
@@ -755,7 +773,7 @@ Namespace SqlServer
             For i = 1 To t.Count - 1
                 If t(i).IsSym("(") Then d += 1
                 If t(i).IsSym(")") Then d -= 1
-                If d = 0 AndAlso t(i).Kind = TK.Word Then
+                If d = 0 AndAlso t(i).Kind = TT.Word Then
                     If t(i).Up = "SELECT" Then Return True
                     If t(i).Up = "INSERT" OrElse t(i).Up = "UPDATE" OrElse t(i).Up = "DELETE" Then Return False
                 End If
@@ -857,12 +875,12 @@ Namespace SqlServer
                 Return
             End If
             Dim rcVar As String = Nothing
-            If t(i).Kind = TK.Var AndAlso i + 1 < t.Count AndAlso t(i + 1).IsSym("=") Then
+            If t(i).Kind = TT.Var AndAlso i + 1 < t.Count AndAlso t(i + 1).IsSym("=") Then
                 rcVar = t(i).Text
                 i += 2
             End If
             Dim procName As String
-            If t(i).Kind = TK.Var Then
+            If t(i).Kind = TT.Var Then
                 procName = ToText(FindVar(t(i).Text)?.Value)
                 i += 1
             Else
@@ -872,20 +890,20 @@ Namespace SqlServer
             ' arguments
             Dim args As New List(Of ExecArg)
             Dim trA = TrFor(t)
-            If i < t.Count AndAlso t(i).Kind <> TK.EOF Then
+            If i < t.Count AndAlso t(i).Kind <> TT.EOF Then
                 For Each r In trA.SplitTop(i, t.Count)
                     If r(1) <= r(0) Then Continue For
                     Dim a As New ExecArg()
                     Dim x = r(0), y = r(1)
                     If t(y - 1).IsWord("OUTPUT") OrElse t(y - 1).IsWord("OUT") Then a.IsOutput = True : y -= 1
-                    If t(x).Kind = TK.Var AndAlso x + 1 < y AndAlso t(x + 1).IsSym("=") Then
+                    If t(x).Kind = TT.Var AndAlso x + 1 < y AndAlso t(x + 1).IsSym("=") Then
                         a.Name = t(x).Text
                         x += 2
                     End If
                     If y - x = 1 AndAlso t(x).IsWord("DEFAULT") Then
                         a.IsDefault = True
                     Else
-                        If y - x = 1 AndAlso t(x).Kind = TK.Var AndAlso Not t(x).Text.StartsWith("@@") Then a.VarName = t(x).Text
+                        If y - x = 1 AndAlso t(x).Kind = TT.Var AndAlso Not t(x).Text.StartsWith("@@") Then a.VarName = t(x).Text
                         Dim ty As SqlType = Nothing
                         a.Value = EvalTyped(t.GetRange(x, y - x), ty)
                         a.Type = ty
@@ -950,7 +968,7 @@ Namespace SqlServer
                     If toks(k).IsSym("=") Then eqAt = k : Exit For
                 Next
                 Dim typeEnd = If(eqAt >= 0, eqAt, y)
-                Dim ty = SqlType.Parse(String.Concat(toks.GetRange(x, typeEnd - x).Select(Function(z) z.Text & If(z.Kind = TK.Word, " ", ""))).Replace(" (", "(").Trim())
+                Dim ty = SqlType.Parse(String.Concat(toks.GetRange(x, typeEnd - x).Select(Function(z) z.Text & If(z.Kind = TT.Word, " ", ""))).Replace(" (", "(").Trim())
                 Dim slot As New VarSlot With {.Type = ty, .IsOutput = isOut}
                 If eqAt >= 0 Then slot.Value = Coerce(Eval(toks.GetRange(eqAt + 1, y - eqAt - 1)), ty)
                 res.Add(New KeyValuePair(Of String, VarSlot)(name.ToLowerInvariant(), slot))

@@ -3,7 +3,7 @@ Imports System.Text
 
 Namespace SqlServer
 
-    Public Enum TK
+    Public Enum TT
         Word      ' identifier or keyword (also #temp names)
         QName     ' [bracketed] or "quoted" identifier; Text is the bare name
         Str       ' 'string' (N'..' too); Text is the value
@@ -15,33 +15,33 @@ Namespace SqlServer
     End Enum
 
     Public Class Token
-        Public Kind As TK
+        Public Kind As TT
         Public Text As String
         Public Up As String
         Public Pos As Integer
-        Public Sub New(k As TK, t As String, p As Integer)
+        Public Sub New(k As TT, t As String, p As Integer)
             Kind = k
             Text = t
             Up = t.ToUpperInvariant()
             Pos = p
         End Sub
         Public Function IsWord(w As String) As Boolean
-            Return Kind = TK.Word AndAlso Up = w
+            Return Kind = TT.Word AndAlso Up = w
         End Function
         Public Function IsSym(s As String) As Boolean
-            Return Kind = TK.Sym AndAlso Text = s
+            Return Kind = TT.Sym AndAlso Text = s
         End Function
         ''' <summary>An identifier (bare or quoted) with its name in upper case.</summary>
         Public ReadOnly Property IsName As Boolean
             Get
-                Return Kind = TK.Word OrElse Kind = TK.QName
+                Return Kind = TT.Word OrElse Kind = TT.QName
             End Get
         End Property
         Public Overrides Function ToString() As String
             Select Case Kind
-                Case TK.QName : Return "[" & Text & "]"
-                Case TK.Str : Return "'" & Text.Replace("'", "''") & "'"
-                Case TK.Hex : Return "0x" & Text
+                Case TT.QName : Return "[" & Text & "]"
+                Case TT.Str : Return "'" & Text.Replace("'", "''") & "'"
+                Case TT.Hex : Return "0x" & Text
                 Case Else : Return Text
             End Select
         End Function
@@ -93,7 +93,7 @@ Namespace SqlServer
                             sb.Append(sql(i)) : i += 1
                         End If
                     End While
-                    res.Add(New Token(TK.Str, sb.ToString(), start))
+                    res.Add(New Token(TT.Str, sb.ToString(), start))
                     Continue While
                 End If
                 If c = "["c Then
@@ -110,7 +110,7 @@ Namespace SqlServer
                             sb.Append(sql(i)) : i += 1
                         End If
                     End While
-                    res.Add(New Token(TK.QName, sb.ToString(), start))
+                    res.Add(New Token(TT.QName, sb.ToString(), start))
                     Continue While
                 End If
                 If c = """"c Then
@@ -127,7 +127,7 @@ Namespace SqlServer
                             sb.Append(sql(i)) : i += 1
                         End If
                     End While
-                    res.Add(New Token(TK.QName, sb.ToString(), start))
+                    res.Add(New Token(TT.QName, sb.ToString(), start))
                     Continue While
                 End If
                 If c = "0"c AndAlso i + 1 < n AndAlso (sql(i + 1) = "x"c OrElse sql(i + 1) = "X"c) Then
@@ -135,7 +135,7 @@ Namespace SqlServer
                     While i < n AndAlso Uri.IsHexDigit(sql(i))
                         i += 1
                     End While
-                    res.Add(New Token(TK.Hex, sql.Substring(start + 2, i - start - 2), start))
+                    res.Add(New Token(TT.Hex, sql.Substring(start + 2, i - start - 2), start))
                     Continue While
                 End If
                 If Char.IsDigit(c) OrElse (c = "."c AndAlso i + 1 < n AndAlso Char.IsDigit(sql(i + 1))) Then
@@ -148,7 +148,7 @@ Namespace SqlServer
                             i += 1
                         End While
                     End If
-                    res.Add(New Token(TK.Num, sql.Substring(start, i - start), start))
+                    res.Add(New Token(TT.Num, sql.Substring(start, i - start), start))
                     Continue While
                 End If
                 If c = "@"c Then
@@ -157,7 +157,7 @@ Namespace SqlServer
                     While i < n AndAlso (Char.IsLetterOrDigit(sql(i)) OrElse sql(i) = "_"c OrElse sql(i) = "#"c OrElse sql(i) = "$"c OrElse sql(i) = "@"c)
                         i += 1
                     End While
-                    res.Add(New Token(TK.Var, sql.Substring(start, i - start), start))
+                    res.Add(New Token(TT.Var, sql.Substring(start, i - start), start))
                     Continue While
                 End If
                 If Char.IsLetter(c) OrElse c = "_"c OrElse c = "#"c Then
@@ -165,20 +165,20 @@ Namespace SqlServer
                     While i < n AndAlso (Char.IsLetterOrDigit(sql(i)) OrElse sql(i) = "_"c OrElse sql(i) = "#"c OrElse sql(i) = "$"c OrElse sql(i) = "@"c)
                         i += 1
                     End While
-                    res.Add(New Token(TK.Word, sql.Substring(start, i - start), start))
+                    res.Add(New Token(TT.Word, sql.Substring(start, i - start), start))
                     Continue While
                 End If
                 Dim two = If(i + 1 < n, sql.Substring(i, 2), "")
                 Select Case two
                     Case "<=", ">=", "<>", "!=", "!<", "!>", "+=", "-=", "*=", "/=", "::", "||"
-                        res.Add(New Token(TK.Sym, two, start))
+                        res.Add(New Token(TT.Sym, two, start))
                         i += 2
                         Continue While
                 End Select
-                res.Add(New Token(TK.Sym, c.ToString(), start))
+                res.Add(New Token(TT.Sym, c.ToString(), start))
                 i += 1
             End While
-            res.Add(New Token(TK.EOF, "", n))
+            res.Add(New Token(TT.EOF, "", n))
             Return res
         End Function
     End Module

@@ -36,7 +36,7 @@ Namespace SqlServer
         Public Sub New(toks As List(Of Token), sqlText As String)
             Sql = sqlText
             T = New List(Of Token)(toks)
-            If T.Count = 0 OrElse T(T.Count - 1).Kind <> TK.EOF Then T.Add(New Token(TK.EOF, "", If(T.Count > 0, T(T.Count - 1).Pos + T(T.Count - 1).Text.Length, 0)))
+            If T.Count = 0 OrElse T(T.Count - 1).Kind <> TT.EOF Then T.Add(New Token(TT.EOF, "", If(T.Count > 0, T(T.Count - 1).Pos + T(T.Count - 1).Text.Length, 0)))
         End Sub
 
         Public ReadOnly Property Tokens As List(Of Token)
@@ -51,7 +51,7 @@ Namespace SqlServer
 
         Public Function ParseBatch() As List(Of Stmt)
             Dim res As New List(Of Stmt)
-            While Peek().Kind <> TK.EOF
+            While Peek().Kind <> TT.EOF
                 If Peek().IsSym(";") Then P += 1 : Continue While
                 If Peek().IsWord("END") OrElse Peek().IsWord("ELSE") Then Throw New SqlError(156, "Incorrect syntax near the keyword '" & Peek().Text & "'.")
                 res.Add(ParseStatement())
@@ -79,15 +79,15 @@ Namespace SqlServer
             Dim t0 = Peek()
             Dim start = P
             Dim st As New Stmt()
-            If t0.Kind = TK.EOF Then st.Kind = "nop" : Return st
-            If t0.Kind = TK.Word Then
+            If t0.Kind = TT.EOF Then st.Kind = "nop" : Return st
+            If t0.Kind = TT.Word Then
                 Select Case t0.Up
                     Case "BEGIN"
                         Dim nx = Peek(1)
                         If nx.IsWord("TRAN") OrElse nx.IsWord("TRANSACTION") OrElse (nx.IsWord("DISTRIBUTED")) Then
                             P += 2
                             If nx.IsWord("DISTRIBUTED") Then P += 1
-                            If Peek().Kind = TK.Word AndAlso Not StartWords.Contains(Peek().Up) OrElse Peek().Kind = TK.Var Then P += 1
+                            If Peek().Kind = TT.Word AndAlso Not StartWords.Contains(Peek().Up) OrElse Peek().Kind = TT.Var Then P += 1
                             st.Kind = "begintran"
                         ElseIf nx.IsWord("TRY") Then
                             P += 2
@@ -101,7 +101,7 @@ Namespace SqlServer
                             P += 1
                             st.Kind = "block"
                             While Not Peek().IsWord("END")
-                                If Peek().Kind = TK.EOF Then Throw New SqlError(102, "Incorrect syntax near '" & SrcOf(start, Math.Min(start + 3, T.Count - 1)) & "': BEGIN without END.")
+                                If Peek().Kind = TT.EOF Then Throw New SqlError(102, "Incorrect syntax near '" & SrcOf(start, Math.Min(start + 3, T.Count - 1)) & "': BEGIN without END.")
                                 If Peek().IsSym(";") Then P += 1 : Continue While
                                 st.Items.Add(ParseStatement())
                             End While
@@ -139,7 +139,7 @@ Namespace SqlServer
                             If Peek().IsWord("AS") Then P += 1
                             If Peek().IsWord("CURSOR") OrElse (Peek().IsWord("INSENSITIVE") OrElse Peek().IsWord("SCROLL")) AndAlso Peek(1).IsWord("CURSOR") Then
                                 d.IsCursor = True
-                                While Not Peek().IsWord("FOR") AndAlso Peek().Kind <> TK.EOF
+                                While Not Peek().IsWord("FOR") AndAlso Peek().Kind <> TT.EOF
                                     P += 1
                                 End While
                                 P += 1
@@ -177,7 +177,7 @@ Namespace SqlServer
                             If Peek().IsSym(",") Then P += 1 Else Exit Do
                         Loop
                     Case "SET"
-                        If Peek(1).Kind = TK.Var AndAlso Not Peek(1).Text.StartsWith("@@") Then
+                        If Peek(1).Kind = TT.Var AndAlso Not Peek(1).Text.StartsWith("@@") Then
                             st.Kind = "setvar"
                             P += 1
                             Dim e = ScanExpr(P)
@@ -208,7 +208,7 @@ Namespace SqlServer
                     Case "RETURN"
                         st.Kind = "return"
                         P += 1
-                        If Not (Peek().Kind = TK.EOF OrElse Peek().IsSym(";") OrElse (Peek().Kind = TK.Word AndAlso StartWords.Contains(Peek().Up))) Then
+                        If Not (Peek().Kind = TT.EOF OrElse Peek().IsSym(";") OrElse (Peek().Kind = TT.Word AndAlso StartWords.Contains(Peek().Up))) Then
                             Dim e = ScanExpr(P)
                             st.Cond = Slice(P, e)
                             P = e
@@ -229,7 +229,7 @@ Namespace SqlServer
                         st.Kind = If(t0.Up = "COMMIT", "commit", If(t0.Up = "ROLLBACK", "rollback", "save"))
                         P += 1
                         If Peek().IsWord("TRAN") OrElse Peek().IsWord("TRANSACTION") OrElse Peek().IsWord("WORK") Then P += 1
-                        If (Peek().Kind = TK.Word AndAlso Not StartWords.Contains(Peek().Up)) OrElse Peek().Kind = TK.Var OrElse Peek().Kind = TK.QName Then
+                        If (Peek().Kind = TT.Word AndAlso Not StartWords.Contains(Peek().Up)) OrElse Peek().Kind = TT.Var OrElse Peek().Kind = TT.QName Then
                             st.Cond = Slice(P, P + 1)
                             P += 1
                         End If
@@ -278,7 +278,7 @@ Namespace SqlServer
         Private Function ParseBlockUntil(word As String) As Stmt
             Dim b As New Stmt With {.Kind = "block"}
             While Not (Peek().IsWord("END") AndAlso Peek(1).IsWord(word))
-                If Peek().Kind = TK.EOF Then Throw New SqlError(102, "Incorrect syntax: END " & word & " expected.")
+                If Peek().Kind = TT.EOF Then Throw New SqlError(102, "Incorrect syntax: END " & word & " expected.")
                 If Peek().IsSym(";") Then P += 1 : Continue While
                 b.Items.Add(ParseStatement())
             End While
@@ -293,14 +293,14 @@ Namespace SqlServer
                 If T(i).IsSym("(") Then d += 1
                 If T(i).IsSym(")") Then d -= 1
                 i += 1
-            Loop While d > 0 AndAlso T(i).Kind <> TK.EOF
+            Loop While d > 0 AndAlso T(i).Kind <> TT.EOF
             Return i
         End Function
 
         ''' <summary>End of an expression: the first statement keyword (or ; or unbalanced ')') at depth 0.</summary>
         Public Function ScanExpr(i As Integer, Optional stopAtComma As Boolean = False) As Integer
             Dim depth = 0, cases = 0
-            While T(i).Kind <> TK.EOF
+            While T(i).Kind <> TT.EOF
                 Dim tk = T(i)
                 If tk.IsSym("(") Then
                     depth += 1
@@ -310,7 +310,7 @@ Namespace SqlServer
                 ElseIf depth = 0 AndAlso cases = 0 Then
                     If tk.IsSym(";") Then Exit While
                     If stopAtComma AndAlso tk.IsSym(",") Then Exit While
-                    If tk.Kind = TK.Word AndAlso StartWords.Contains(tk.Up) AndAlso Not (tk.Up = "UPDATE" AndAlso T(i + 1).IsSym("(")) Then
+                    If tk.Kind = TT.Word AndAlso StartWords.Contains(tk.Up) AndAlso Not (tk.Up = "UPDATE" AndAlso T(i + 1).IsSym("(")) Then
                         ' SET @v = (…) is closed by parens; a bare SELECT keyword starts the next statement.
                         If Not (tk.Up = "SELECT" AndAlso i > 0 AndAlso (T(i - 1).IsWord("UNION") OrElse T(i - 1).IsWord("ALL"))) Then Exit While
                     End If
@@ -330,7 +330,7 @@ Namespace SqlServer
             Dim depth = 0, cases = 0
             Dim seenSelect = False, seenSet = False, seenMain = False
             i += 1
-            While T(i).Kind <> TK.EOF
+            While T(i).Kind <> TT.EOF
                 Dim tk = T(i)
                 If tk.IsSym("(") Then
                     depth += 1
@@ -339,7 +339,7 @@ Namespace SqlServer
                     depth -= 1
                 ElseIf depth = 0 AndAlso cases = 0 Then
                     If tk.IsSym(";") Then Exit While
-                    If tk.Kind = TK.Word AndAlso StartWords.Contains(tk.Up) Then
+                    If tk.Kind = TT.Word AndAlso StartWords.Contains(tk.Up) Then
                         Dim prev = T(i - 1)
                         Dim nx = T(i + 1)
                         Dim cont = False

@@ -622,6 +622,21 @@ Namespace SqlServer
         End Function
     End Class
 
+    <SqliteFunction(Name:="tsql_dtnorm", Arguments:=1, FuncType:=FunctionType.Scalar)>
+    Public Class FDtNorm : Inherits SqliteFunction
+        Public Overrides Function Invoke(a As Object()) As Object
+            Dim v = a(0)
+            If TFuncs.IsNull(v) Then Return DBNull.Value
+            Dim d As DateTime
+            If TypeOf v Is String Then
+                If TryParseDate(CStr(v), d) Then Return FormatDate(d)
+                Return v
+            End If
+            If TypeOf v Is Long OrElse TypeOf v Is Double Then Return FormatDate(New DateTime(1900, 1, 1).AddDays(Convert.ToDouble(v)))
+            Return v
+        End Function
+    End Class
+
     <SqliteFunction(Name:="tsql_udf", Arguments:=-1, FuncType:=FunctionType.Scalar)>
     Public Class FUdf : Inherits SqliteFunction
         Public Overrides Function Invoke(a As Object()) As Object

@@ -104,6 +104,12 @@ Namespace SqlServer
             mNet.Flush()
         End Sub
 
+        Public Function TakeBuffer() As Byte()
+            Dim b = mOut.ToArray()
+            mOut.SetLength(0)
+            Return b
+        End Function
+
         Public ReadOnly Property Pending As Long
             Get
                 Return mOut.Length

@@ -29,15 +29,19 @@ Namespace SqlServer
 
         Public Sub New(toks As List(Of Token), ctx As Engine)
             T = toks
-            If T.Count = 0 OrElse T(T.Count - 1).Kind <> TK.EOF Then
+            If T.Count = 0 OrElse T(T.Count - 1).Kind <> TT.EOF Then
                 T = New List(Of Token)(toks)
-                T.Add(New Token(TK.EOF, "", 0))
+                T.Add(New Token(TT.EOF, "", 0))
             End If
             Me.Ctx = ctx
             CollectTables()
         End Sub
 
-        Private Function Tk(i As Integer) As Token
+        Private Function CtxIsFunc(name As String) As Boolean
+            Return Ctx IsNot Nothing AndAlso Ctx.IsFunction(name)
+        End Function
+
+        Private Function At(i As Integer) As Token
             If i < 0 Then Return T(T.Count - 1)
             Return T(Math.Min(i, T.Count - 1))
         End Function
@@ -97,7 +101,7 @@ Namespace SqlServer
                 If T(i).IsSym("(") Then i = Match(i) + 1 : Continue While
                 If T(i).IsWord("CASE") Then cases += 1
                 If T(i).IsWord("END") AndAlso cases > 0 Then cases -= 1
-                If cases = 0 AndAlso T(i).Kind = TK.Word AndAlso words.Contains(T(i).Up) Then Return i
+                If cases = 0 AndAlso T(i).Kind = TT.Word AndAlso words.Contains(T(i).Up) Then Return i
                 i += 1
             End While
             Return -1
@@ -116,15 +120,15 @@ Namespace SqlServer
             For i = 0 To T.Count - 2
                 Dim tk = T(i)
                 If Not tk.IsName Then Continue For
-                If Tk(i + 1).IsSym(".") Then Continue For
-                If Tk(i + 1).IsSym("(") AndAlso tk.Kind = TK.Word Then Continue For
+                If At(i + 1).IsSym(".") Then Continue For
+                If At(i + 1).IsSym("(") AndAlso tk.Kind = TT.Word Then Continue For
                 Dim nm = tk.Text
                 If Ctx IsNot Nothing AndAlso Ctx.IsTable(nm) Then
                     If Not Tables.Contains(nm, StringComparer.OrdinalIgnoreCase) Then Tables.Add(nm)
                     Dim j = i + 1
-                    If Tk(j).IsWord("AS") Then j += 1
-                    If (Tk(j).Kind = TK.Word AndAlso Not Keywords.Contains(Tk(j).Up) AndAlso Not Parser.StartWords.Contains(Tk(j).Up)) OrElse Tk(j).Kind = TK.QName Then
-                        Aliases(Tk(j).Text) = nm
+                    If At(j).IsWord("AS") Then j += 1
+                    If (At(j).Kind = TT.Word AndAlso Not Keywords.Contains(At(j).Up) AndAlso Not Parser.StartWords.Contains(At(j).Up)) OrElse At(j).Kind = TT.QName Then
+                        Aliases(At(j).Text) = nm
                     End If
                 End If
             Next
@@ -135,10 +139,10 @@ Namespace SqlServer
             Dim parts As New List(Of String)
             parts.Add(T(i).Text)
             i += 1
-            While Tk(i).IsSym(".")
+            While At(i).IsSym(".")
                 i += 1
-                If Tk(i).IsSym(".") Then parts.Add("dbo") : Continue While
-                parts.Add(Tk(i).Text)
+                If At(i).IsSym(".") Then parts.Add("dbo") : Continue While
+                parts.Add(At(i).Text)
                 i += 1
             End While
             Return parts(parts.Count - 1)
@@ -267,7 +271,7 @@ Namespace SqlServer
             For Each r In SplitTop(setStart, setEnd)
                 Dim k = r(0)
                 Dim col As String
-                If T(k).Kind = TK.Var Then
+                If T(k).Kind = TT.Var Then
                     Throw New SqlError(40000, "The SQL Server stand-in cannot translate UPDATE … SET @variable: " & Src(a, b))
                 End If
                 col = ReadObjectName(k)
@@ -292,7 +296,7 @@ Namespace SqlServer
             Dim ref = Q(target)
             Dim hasRef = False
             For j = fromAt + 1 To fromEnd - 1
-                If T(j).IsName AndAlso String.Equals(T(j).Text, target, StringComparison.OrdinalIgnoreCase) AndAlso Not Tk(j - 1).IsSym(".") Then hasRef = True
+                If T(j).IsName AndAlso String.Equals(T(j).Text, target, StringComparison.OrdinalIgnoreCase) AndAlso Not At(j - 1).IsSym(".") Then hasRef = True
             Next
             If Not hasRef Then fromSql = Q(realTable) & ", " & fromSql
             Dim sb2 As New StringBuilder("UPDATE " & Q(realTable) & " AS ""__u"" SET ")
@@ -327,13 +331,13 @@ Namespace SqlServer
             Dim joinAt = FindTop(i, If(whereAt >= 0, whereAt, b), "JOIN")
             If fromAt < 0 AndAlso joinAt < 0 Then
                 ' DELETE FROM t [alias] WHERE …
-                Dim alias As String = Nothing
-                If i < b AndAlso (T(i).Kind = TK.Word AndAlso Not Keywords.Contains(T(i).Up) OrElse T(i).IsWord("AS")) Then
+                Dim aliasName As String = Nothing
+                If i < b AndAlso (T(i).Kind = TT.Word AndAlso Not Keywords.Contains(T(i).Up) OrElse T(i).IsWord("AS")) Then
                     If T(i).IsWord("AS") Then i += 1
-                    alias = T(i).Text
+                    aliasName = T(i).Text
                 End If
                 Dim sb As New StringBuilder("DELETE FROM " & Q(realTable))
-                If alias IsNot Nothing Then sb.Append(" AS " & Q(alias))
+                If aliasName IsNot Nothing Then sb.Append(" AS " & Q(aliasName))
                 If whereAt >= 0 Then sb.Append(" WHERE " & Expr(whereAt + 1, b))
                 If lim IsNot Nothing Then sb.Append(" LIMIT " & lim)
                 Return sb.ToString()
@@ -410,13 +414,13 @@ Namespace SqlServer
             For Each r In SplitTop(i, listEnd)
                 Dim x = r(0), y = r(1)
                 If y <= x Then Continue For
-                If T(x).Kind = TK.Var AndAlso T(x + 1).IsSym("=") OrElse T(x).Kind = TK.Var AndAlso T(x + 1).Kind = TK.Sym AndAlso (T(x + 1).Text = "+=" OrElse T(x + 1).Text = "-=") Then
+                If T(x).Kind = TT.Var AndAlso T(x + 1).IsSym("=") OrElse T(x).Kind = TT.Var AndAlso T(x + 1).Kind = TT.Sym AndAlso (T(x + 1).Text = "+=" OrElse T(x + 1).Text = "-=") Then
                     If top Then Assign.Add(T(x).Text.ToLowerInvariant() & If(T(x + 1).Text = "=", "", T(x + 1).Text.Substring(0, 1)))
                     items.Add(Expr(x + 2, y))
                     If top Then ItemTypes.Add(InferType(x + 2, y))
                     Continue For
                 End If
-                If (T(x).Kind = TK.Word AndAlso Not Keywords.Contains(T(x).Up) OrElse T(x).Kind = TK.QName OrElse T(x).Kind = TK.Str) AndAlso T(x + 1).IsSym("=") AndAlso x + 2 < y Then
+                If (T(x).Kind = TT.Word AndAlso Not Keywords.Contains(T(x).Up) OrElse T(x).Kind = TT.QName OrElse T(x).Kind = TT.Str) AndAlso T(x + 1).IsSym("=") AndAlso x + 2 < y Then
                     items.Add(Expr(x + 2, y) & " AS " & Q(T(x).Text))
                     If top Then ItemTypes.Add(InferType(x + 2, y))
                     Continue For
@@ -424,19 +428,19 @@ Namespace SqlServer
                 ' expr [AS] alias
                 Dim e = y
                 Dim aliasName As String = Nothing
-                If y - x >= 2 AndAlso (T(y - 1).Kind = TK.QName OrElse T(y - 1).Kind = TK.Str OrElse (T(y - 1).Kind = TK.Word AndAlso Not Keywords.Contains(T(y - 1).Up))) Then
+                If y - x >= 2 AndAlso (T(y - 1).Kind = TT.QName OrElse T(y - 1).Kind = TT.Str OrElse (T(y - 1).Kind = TT.Word AndAlso Not Keywords.Contains(T(y - 1).Up))) Then
                     If T(y - 2).IsWord("AS") Then
                         aliasName = T(y - 1).Text : e = y - 2
-                    ElseIf EndsOperand(y - 2) AndAlso Not T(y - 2).IsSym(".") AndAlso Not (T(y - 1).Kind = TK.Str) Then
+                    ElseIf EndsOperand(y - 2) AndAlso Not T(y - 2).IsSym(".") AndAlso Not (T(y - 1).Kind = TT.Str) Then
                         aliasName = T(y - 1).Text : e = y - 1
-                    ElseIf T(y - 1).Kind = TK.Str AndAlso EndsOperand(y - 2) Then
+                    ElseIf T(y - 1).Kind = TT.Str AndAlso EndsOperand(y - 2) Then
                         aliasName = T(y - 1).Text : e = y - 1
                     End If
                 End If
                 Dim ex = Expr(x, e)
                 If aliasName IsNot Nothing Then
                     items.Add(ex & " AS " & Q(aliasName))
-                ElseIf e - x = 1 AndAlso T(x).Kind = TK.Var Then
+                ElseIf e - x = 1 AndAlso T(x).Kind = TT.Var Then
                     items.Add(ex & " AS " & Q(""))
                 ElseIf e - x >= 1 AndAlso Not (T(e - 1).IsName AndAlso (e - x = 1 OrElse T(e - 2).IsSym("."))) AndAlso Not T(e - 1).IsSym("*") Then
                     items.Add(ex & " AS " & Q(""))
@@ -467,9 +471,9 @@ Namespace SqlServer
             If i < 0 Then Return False
             Dim tk = T(i)
             Select Case tk.Kind
-                Case TK.QName, TK.Str, TK.Num, TK.Var, TK.Hex : Return True
-                Case TK.Word : Return Not Keywords.Contains(tk.Up) OrElse tk.Up = "END" OrElse tk.Up = "NULL"
-                Case TK.Sym : Return tk.Text = ")" OrElse tk.Text = "*"
+                Case TT.QName, TT.Str, TT.Num, TT.Var, TT.Hex : Return True
+                Case TT.Word : Return Not Keywords.Contains(tk.Up) OrElse tk.Up = "END" OrElse tk.Up = "NULL"
+                Case TT.Sym : Return tk.Text = ")" OrElse tk.Text = "*"
             End Select
             Return False
         End Function
@@ -515,13 +519,13 @@ Namespace SqlServer
         Private Function StartsOperand(i As Integer) As Boolean
             Dim tk = T(i)
             Select Case tk.Kind
-                Case TK.QName, TK.Str, TK.Num, TK.Var, TK.Hex : Return True
-                Case TK.Word
+                Case TT.QName, TT.Str, TT.Num, TT.Var, TT.Hex : Return True
+                Case TT.Word
                     If tk.Up = "CASE" OrElse tk.Up = "NULL" Then Return True
-                    If Keywords.Contains(tk.Up) Then Return FuncNames.Contains(tk.Up) AndAlso Tk(i + 1).IsSym("(")
+                    If Keywords.Contains(tk.Up) Then Return FuncNames.Contains(tk.Up) AndAlso At(i + 1).IsSym("(")
                     If Parser.StartWords.Contains(tk.Up) Then Return False
                     Return True
-                Case TK.Sym
+                Case TT.Sym
                     Return tk.Text = "(" OrElse tk.Text = "-" OrElse tk.Text = "+" OrElse tk.Text = "~"
             End Select
             Return False
@@ -531,13 +535,13 @@ Namespace SqlServer
         Private Function Primary(i As Integer, b As Integer) As Integer
             If i >= b Then Return i
             Dim tk = T(i)
-            If tk.Kind = TK.Sym AndAlso (tk.Text = "-" OrElse tk.Text = "+" OrElse tk.Text = "~") Then
+            If tk.Kind = TT.Sym AndAlso (tk.Text = "-" OrElse tk.Text = "+" OrElse tk.Text = "~") Then
                 Dim e = Primary(i + 1, b)
                 Return If(e = i + 1, i, e)
             End If
             If tk.IsSym("(") Then Return Match(i) + 1
             If tk.IsWord("CASE") Then Return MatchEnd(i, b)
-            If tk.Kind = TK.Str OrElse tk.Kind = TK.Num OrElse tk.Kind = TK.Var OrElse tk.Kind = TK.Hex Then Return i + 1
+            If tk.Kind = TT.Str OrElse tk.Kind = TT.Num OrElse tk.Kind = TT.Var OrElse tk.Kind = TT.Hex Then Return i + 1
             If tk.IsWord("NULL") Then Return i + 1
             If tk.IsName AndAlso StartsOperand(i) Then
                 Dim j = i + 1
@@ -559,12 +563,12 @@ Namespace SqlServer
             If e = i Then Return i
             Do
                 ' multiplicative chain
-                While e < b AndAlso T(e).Kind = TK.Sym AndAlso (T(e).Text = "*" OrElse T(e).Text = "/" OrElse T(e).Text = "%")
+                While e < b AndAlso T(e).Kind = TT.Sym AndAlso (T(e).Text = "*" OrElse T(e).Text = "/" OrElse T(e).Text = "%")
                     Dim e2 = Primary(e + 1, b)
                     If e2 = e + 1 Then Exit While
                     e = e2
                 End While
-                If e < b AndAlso T(e).Kind = TK.Sym AndAlso (T(e).Text = "+" OrElse T(e).Text = "-" OrElse T(e).Text = "&" OrElse T(e).Text = "|" OrElse T(e).Text = "^" OrElse T(e).Text = "||") Then
+                If e < b AndAlso T(e).Kind = TT.Sym AndAlso (T(e).Text = "+" OrElse T(e).Text = "-" OrElse T(e).Text = "&" OrElse T(e).Text = "|" OrElse T(e).Text = "^" OrElse T(e).Text = "||") Then
                     Dim e2 = Primary(e + 1, b)
                     If e2 = e + 1 Then Exit Do
                     terms.Add({s, e})
@@ -649,16 +653,16 @@ Namespace SqlServer
             Dim tk = T(i)
             nx = i + 1
             Select Case tk.Kind
-                Case TK.Str
+                Case TT.Str
                     Return Lit(tk.Text)
-                Case TK.Num
+                Case TT.Num
                     Return tk.Text
-                Case TK.Hex
+                Case TT.Hex
                     Return "X'" & If(tk.Text.Length Mod 2 = 1, "0", "") & tk.Text & "'"
-                Case TK.Var
+                Case TT.Var
                     If Ctx IsNot Nothing AndAlso Ctx.IsTableVar(tk.Text) Then Return Q(Ctx.TableVarName(tk.Text))
                     Return VarRef(tk.Text)
-                Case TK.Sym
+                Case TT.Sym
                     Select Case tk.Text
                         Case "("
                             Dim j = Match(i)
@@ -672,27 +676,27 @@ Namespace SqlServer
                         Case "!>" : Return "<="
                         Case Else : Return tk.Text
                     End Select
-                Case TK.QName, TK.Word
-                    If tk.IsWord("UPDATE") AndAlso Tk(i + 1).IsSym("(") AndAlso Ctx IsNot Nothing Then
+                Case TT.QName, TT.Word
+                    If tk.IsWord("UPDATE") AndAlso At(i + 1).IsSym("(") AndAlso Ctx IsNot Nothing Then
                         nx = Match(i + 1) + 1
                         Dim uc = Ctx.UpdatedColumns
-                        Return If(uc IsNot Nothing AndAlso uc.Contains(Tk(i + 2).Text, StringComparer.OrdinalIgnoreCase), "1", "0")
+                        Return If(uc IsNot Nothing AndAlso uc.Contains(At(i + 2).Text, StringComparer.OrdinalIgnoreCase), "1", "0")
                     End If
-                    If tk.Kind = TK.Word Then
+                    If tk.Kind = TT.Word Then
                         Select Case tk.Up
                             Case "WITH"
-                                If Tk(i + 1).IsSym("(") AndAlso Tk(i + 2).Kind = TK.Word AndAlso {"NOLOCK", "ROWLOCK", "UPDLOCK", "HOLDLOCK", "READPAST", "TABLOCK", "TABLOCKX", "XLOCK", "PAGLOCK", "READUNCOMMITTED", "READCOMMITTED", "INDEX", "NOWAIT", "SERIALIZABLE", "REPEATABLEREAD", "FORCESEEK"}.Contains(Tk(i + 2).Up) Then
+                                If At(i + 1).IsSym("(") AndAlso At(i + 2).Kind = TT.Word AndAlso {"NOLOCK", "ROWLOCK", "UPDLOCK", "HOLDLOCK", "READPAST", "TABLOCK", "TABLOCKX", "XLOCK", "PAGLOCK", "READUNCOMMITTED", "READCOMMITTED", "INDEX", "NOWAIT", "SERIALIZABLE", "REPEATABLEREAD", "FORCESEEK"}.Contains(At(i + 2).Up) Then
                                     nx = Match(i + 1) + 1
                                     Return ""
                                 End If
                                 Return tk.Text
                             Case "COLLATE"
                                 nx = i + 2
-                                Return If(Tk(i + 1).Up.Contains("_CS_") OrElse Tk(i + 1).Up.EndsWith("_BIN") OrElse Tk(i + 1).Up.EndsWith("_BIN2"), "COLLATE BINARY", "COLLATE NOCASE")
+                                Return If(At(i + 1).Up.Contains("_CS_") OrElse At(i + 1).Up.EndsWith("_BIN") OrElse At(i + 1).Up.EndsWith("_BIN2"), "COLLATE BINARY", "COLLATE NOCASE")
                             Case "CURRENT_TIMESTAMP"
                                 Return NowSql()
                             Case "CASE", "WHEN", "THEN", "ELSE", "END", "AND", "OR", "NOT", "IS", "NULL", "IN", "LIKE", "BETWEEN", "EXISTS", "AS", "ON", "JOIN", "INNER", "LEFT", "RIGHT", "OUTER", "FULL", "CROSS", "FROM", "WHERE", "GROUP", "BY", "ORDER", "HAVING", "ASC", "DESC", "DISTINCT", "ALL", "UNION", "EXCEPT", "INTERSECT", "ESCAPE", "OVER", "PARTITION", "ROWS", "RANGE", "PRECEDING", "FOLLOWING", "CURRENT", "ROW", "UNBOUNDED", "SELECT", "SET", "VALUES", "DEFAULT"
-                                If Tk(i + 1).IsSym("(") AndAlso FuncNames.Contains(tk.Up) Then Exit Select
+                                If At(i + 1).IsSym("(") AndAlso FuncNames.Contains(tk.Up) Then Exit Select
                                 If tk.Up = "SELECT" Then
                                     ' a query inside an expression range, e.g. after EXISTS without parens
                                     nx = b
@@ -707,7 +711,7 @@ Namespace SqlServer
                     Dim j = i + 1
                     While j + 1 < T.Count AndAlso T(j).IsSym(".") AndAlso (T(j + 1).IsName OrElse T(j + 1).IsSym("*") OrElse T(j + 1).IsSym("."))
                         If T(j + 1).IsSym(".") Then
-                            parts.Add(New Token(TK.Word, "dbo", 0))
+                            parts.Add(New Token(TT.Word, "dbo", 0))
                             j += 1
                         Else
                             parts.Add(T(j + 1))
@@ -715,11 +719,11 @@ Namespace SqlServer
                         End If
                     End While
                     nx = j
-                    If tk.Kind = TK.Word AndAlso T(j).IsSym("(") AndAlso Not Keywords.Contains(parts(parts.Count - 1).Up) OrElse (T(j).IsSym("(") AndAlso FuncNames.Contains(parts(parts.Count - 1).Up) AndAlso parts.Count = 1) Then
+                    If tk.Kind = TT.Word AndAlso T(j).IsSym("(") AndAlso Not Keywords.Contains(parts(parts.Count - 1).Up) OrElse (T(j).IsSym("(") AndAlso FuncNames.Contains(parts(parts.Count - 1).Up) AndAlso parts.Count = 1) Then
                         Dim k = Match(j)
                         nx = k + 1
                         Dim fname = parts(parts.Count - 1).Up
-                        Dim isUdf = parts.Count > 1 OrElse Ctx.IsFunction(fname)
+                        Dim isUdf = parts.Count > 1 OrElse CtxIsFunc(fname)
                         Return Func(fname, j, k, isUdf, parts)
                     End If
                     Return NameRef(parts)
@@ -787,7 +791,7 @@ Namespace SqlServer
                 If up = "SYSOBJECTS" Then Return Q("__sys_sysobjects")
                 If up = "SYSCOLUMNS" Then Return Q("__sys_syscolumns")
                 If up = "SYSDATABASES" Then Return Q("__sys_sysdatabases")
-                If parts(parts.Count - 1).Kind = TK.Word AndAlso Not names(0).StartsWith("#") Then Return names(0)
+                If parts(parts.Count - 1).Kind = TT.Word AndAlso Not names(0).StartsWith("#") Then Return names(0)
             End If
             Return String.Join(".", names.Select(Function(n) If(n = "*", n, Q(n))))
         End Function
@@ -818,7 +822,7 @@ Namespace SqlServer
             Dim sb As New StringBuilder()
             For i = a To b - 1
                 sb.Append(T(i).Text)
-                If T(i).Kind = TK.Word AndAlso i + 1 < b AndAlso T(i + 1).Kind = TK.Word Then sb.Append(" ")
+                If T(i).Kind = TT.Word AndAlso i + 1 < b AndAlso T(i + 1).Kind = TT.Word Then sb.Append(" ")
             Next
             Return sb.ToString()
         End Function
@@ -826,11 +830,11 @@ Namespace SqlServer
         Private Function Func(fname As String, j As Integer, k As Integer, isUdf As Boolean, parts As List(Of Token)) As String
             Dim ar = Args(j, k)
             Dim all = Function() String.Join(", ", ar.Select(Function(r) A(r)))
-            If Ctx IsNot Nothing AndAlso Ctx.IsFunction(fname) AndAlso Ctx.Cat.FunctionKind(fname) <> "FN" Then
+            If CtxIsFunc(fname) AndAlso Ctx.Cat.FunctionKind(fname) <> "FN" Then
                 Dim vals = ar.Select(Function(r) Ctx.EvalRange(Me, r(0), r(1))).ToArray()
                 Return Q(Ctx.Cat.MaterializeTvf(parts(parts.Count - 1).Text, vals))
             End If
-            If isUdf AndAlso Ctx.IsFunction(fname) Then
+            If isUdf AndAlso CtxIsFunc(fname) Then
                 Return "tsql_udf(" & Lit(parts(parts.Count - 1).Text) & If(ar.Count > 0, ", " & all(), "") & ")"
             End If
             Select Case fname
@@ -918,7 +922,7 @@ Namespace SqlServer
                 Case "STRING_AGG" : Return "group_concat(" & all() & ")"
                 Case "IDENTITY" : Throw New SqlError(40000, "The SQL Server stand-in cannot translate IDENTITY() in SELECT INTO.")
             End Select
-            If Ctx.IsFunction(fname) Then Return "tsql_udf(" & Lit(parts(parts.Count - 1).Text) & If(ar.Count > 0, ", " & all(), "") & ")"
+            If CtxIsFunc(fname) Then Return "tsql_udf(" & Lit(parts(parts.Count - 1).Text) & If(ar.Count > 0, ", " & all(), "") & ")"
             Throw New SqlError(195, "'" & parts(parts.Count - 1).Text & "' is not a recognized built-in function name.")
         End Function
 
@@ -989,7 +993,7 @@ Namespace SqlServer
 
         Private Function PrimaryType(a As Integer, b As Integer) As SqlType
             Dim tk = T(a)
-            If tk.Kind = TK.Sym AndAlso (tk.Text = "-" OrElse tk.Text = "+") Then Return PrimaryType(a + 1, b)
+            If tk.Kind = TT.Sym AndAlso (tk.Text = "-" OrElse tk.Text = "+") Then Return PrimaryType(a + 1, b)
             If tk.IsSym("(") Then
                 If T(a + 1).IsWord("SELECT") Then
                     Dim le = FindTop(a + 2, b - 1, "FROM", "WHERE", "GROUP", "ORDER", "FOR")
@@ -1006,8 +1010,8 @@ Namespace SqlServer
                 Return InferType(a + 1, b - 1)
             End If
             Select Case tk.Kind
-                Case TK.Str : Return New SqlType With {.Name = "varchar", .Length = Math.Max(1, tk.Text.Length)}
-                Case TK.Num
+                Case TT.Str : Return New SqlType With {.Name = "varchar", .Length = Math.Max(1, tk.Text.Length)}
+                Case TT.Num
                     If tk.Text.Contains(".") Then
                         Dim sc = tk.Text.Length - tk.Text.IndexOf("."c) - 1
                         Return New SqlType With {.Name = "numeric", .Precision = Math.Max(tk.Text.Length - 1, sc + 1), .Scale = sc}
@@ -1016,12 +1020,12 @@ Namespace SqlServer
                     Dim l As Long
                     If Long.TryParse(tk.Text, l) AndAlso l <= Integer.MaxValue Then Return New SqlType With {.Name = "int"}
                     Return New SqlType With {.Name = "bigint"}
-                Case TK.Var
+                Case TT.Var
                     Dim up = tk.Up
                     If up = "@@IDENTITY" Then Return New SqlType With {.Name = "numeric", .Precision = 38, .Scale = 0}
                     If up.StartsWith("@@") Then Return New SqlType With {.Name = "int"}
-                    Return Ctx.VarType(tk.Text)
-                Case TK.Hex : Return New SqlType With {.Name = "varbinary", .Length = -1}
+                    Return If(Ctx Is Nothing, Nothing, Ctx.VarType(tk.Text))
+                Case TT.Hex : Return New SqlType With {.Name = "varbinary", .Length = -1}
             End Select
             If tk.IsWord("NULL") Then Return Nothing
             If tk.IsWord("CASE") Then
