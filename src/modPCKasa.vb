@@ -49,7 +49,7 @@ Partial Module modPCKasa
     ''' ".vshost" is removed so the settings key is the same when the program runs under the
     ''' debugging host process.
     ''' </summary>
-    Public myEXEname As String = System.IO.Path.GetFileNameWithoutExtension(System.Diagnostics.Process.GetCurrentProcess().MainModule.FileName.Replace(".vshost", ""))
+    Public myEXEname As String = System.Diagnostics.Process.GetCurrentProcess().ProcessName.Replace(".vshost", "")
 
     Public myPrinter As ESC_Sekvence
     Public RezolucijaW As Integer = My.Computer.Screen.Bounds.Width
