@@ -1,0 +1,84 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports SmartPOS
+
+''' <summary>
+''' Hospitality tables: opening a table, ordering on it, sending the order to the kitchen printers,
+''' moving and handing tables over, through the program's own forms. Own numbers: operators with
+''' KratkaSifra 73xx, tables 730-799, articles named "JT ...".
+''' </summary>
+<Collection("Program")>
+Public Class TablesTests
+    Private ReadOnly db As ProgramDb
+
+    Public Sub New(db As ProgramDb)
+        Me.db = db
+    End Sub
+
+    ''' <summary>The program's default form instances (My.Forms).</summary>
+    Private Shared ReadOnly Property F As Global.SmartPOS.My.MyProject.MyForms
+        Get
+            Return Global.SmartPOS.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>A press on a touch button: mouse down and up in its middle, as a finger does.</summary>
+    Friend Shared Sub Klik(c As Control)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, Math.Max(1, c.Width \ 2), Math.Max(1, c.Height \ 2), 0)
+        Dim t = GetType(Control)
+        t.GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+        t.GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    ''' <summary>An operator of the test's own (admin, so every permission passes) and a logged-in session for it.</summary>
+    Private Function Prijava(sifra As String, ime As String, Optional admin As Integer = 1) As Integer
+        If CInt(db.Exec("SELECT COUNT(*) FROM Operateri WHERE KratkaSifra=@p0", sifra)) = 0 Then
+            db.Exec("INSERT INTO Operateri (Aktivno,KratkaSifra,Sifra,UserName,ImeOperatera,AD) VALUES (1,@p0,@p0,@p1,@p1,@p2)", sifra, ime, admin)
+            db.Exec("INSERT INTO MTOper (MT,IDOper) SELECT 1, ID FROM Operateri WHERE KratkaSifra=@p0", sifra)
+        End If
+        Return modPCKasa.LoginOK(True, sifra, "")
+    End Function
+
+    ''' <summary>An article in department Odjel with a price list row for till 1 of MT 1, printed on order printer Printer.</summary>
+    Private Function Artikl(naziv As String, cijena As Decimal, Optional printer As Integer = 1, Optional odjel As Integer = 73) As Long
+        db.Exec("INSERT INTO Artikli (Naziv,NAzivKasa,Sifra,Vrsta,Porez,PP,Aktivan,Odjel,Printer,Opcija1,Opcija2,Opcija3,Opcija4,Opcija5,Ambalaza) VALUES (@p0,@p0,@p0,0,1,0,1,@p1,@p2,0,0,0,0,0,0)", naziv, odjel, printer)
+        Dim id = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Naziv=@p0", naziv))
+        db.Exec("INSERT INTO Cjenik (MT,Kasa,IDArtikla,MPC1,MPC2,MPC3,MPC4,MPC5,Aktivan,OtvorenaCijena) VALUES (1,1,@p0,@p1,@p1,@p1,@p1,@p1,1,0)", id, cijena)
+        Return id
+    End Function
+
+    Private Function Spool(tekst As String) As String()
+        Return Directory.GetFiles(db.Spool, "*", SearchOption.AllDirectories).Where(Function(f) File.ReadAllText(f).Contains(tekst)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Table_opened_by_number_takes_an_order_from_the_menu_and_sends_it_to_the_kitchen()
+        Prijava("7301", "JT Konobar")
+        Dim pivo = Artikl("JT Pivo 731", 12.5D)
+        SaveSetting(modPCKasa.myEXEname, "Param", "IspisNarudzbi", "1")
+        Using d As New Dialogs()
+            F.frmStol.Show()
+            F.frmStol.txtStol.Text = "731"
+            Assert.True(F.frmStol.Potvrda())
+            Application.DoEvents()
+            Assert.Equal("731", F.frmKasaUgo_1024.lblStol.Text)
+
+            Klik(F.frmKasaUgo_1024.btnMenu)
+            Application.DoEvents()
+            Dim gumb = F.frmMenu_1024.Controls.OfType(Of CButtonLib.CButton)().FirstOrDefault(Function(b) CStr(b.Tag) = CStr(pivo))
+            Assert.NotNull(gumb)
+            Klik(gumb)
+            Klik(gumb)
+            Klik(F.frmMenu_1024.cbtnOK)
+            Application.DoEvents()
+            Assert.Equal(2D, CDec(db.Exec("SELECT SUM(Kolicina) FROM Narudzbe WHERE Stol=731 AND IDArtikla=@p0", pivo)))
+
+            Klik(F.frmKasaUgo_1024.btnKraj)
+            Application.DoEvents()
+            Console.WriteLine(String.Join(" | ", d.Messages))
+        End Using
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE Stol=731 AND Ispisano=0")))
+        Assert.NotEmpty(Spool("JT Pivo 731"))
+    End Sub
+End Class
