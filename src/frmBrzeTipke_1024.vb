@@ -18,7 +18,7 @@ Partial Public Class frmBrzeTipke_1024
     Friend WithEvents btn_predef_tipke As System.Windows.Forms.Button
     Private mButton(134) As System.Windows.Forms.RadioButton
 
-    Private Sub frmFavoritiMali_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmFavoritiMali_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim dtArtikli As DataTable
         dtArtikli = SelectResult("Select Artikli.ID as IDArtikla, Artikli.Naziv as NazivArtikla, Cjenik.MPC1 from Artikli inner join Cjenik on Cjenik.IDArtikla = Artikli.ID where Cjenik.MT=" & _
                         GetSetting(myEXEname, "Param", "MT", "0") & " and Cjenik.Kasa=" & _

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmRacunSplit_1024
     Inherits System.Windows.Forms.Form
 

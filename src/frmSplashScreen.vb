@@ -125,6 +125,7 @@ Public NotInheritable Class frmSplashScreen
             End Try
         End If
 
+        modNarudzbe.myMT = GetSetting(myEXEname, "Param", "MT", "0")
         modNarudzbe.myKasa = GetSetting(myEXEname, "Param", "BrKase", "1")
         modNarudzbe.myPodBrKase = GetSetting(myEXEname, "Param", "PodBrKase", "1")
 

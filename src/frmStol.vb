@@ -6,6 +6,7 @@ Imports System.Drawing.Printing
 Imports System.Threading
 
 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmStol
     Inherits System.Windows.Forms.Form
 

@@ -239,7 +239,7 @@ Partial Module modPCKasa
     Public Function HaveInternetConnection() As Boolean
         If My.Computer.Network.IsAvailable = False Then Return False
         Try
-            Return My.Computer.Network.Ping("8.8.8.8")
+            Return My.Computer.Network.Ping(GetSetting(myEXEname, "Param", "InternetPingHost", "8.8.8.8"))
         Catch
             Return False
         End Try
