@@ -27,6 +27,8 @@ Public Class ProgramDb
     End Property
 
     Public Sub New()
+        ' The program runs as SmartPOS.exe: its settings and its upgrade (modUpdateBaze) go by that name.
+        modPCKasa.myEXEname = "SmartPOS"
         DataDir = Path.Combine(Path.GetTempPath(), "smartpos-test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(DataDir)
         Spool = Path.Combine(DataDir, "spool")
