@@ -61,7 +61,7 @@ Partial Public Class frmKasaUgo_1024
                 btn = CType(gbGrid.Controls.Find("btn_podstol" & i, False).FirstOrDefault(), CButtonLib.CButton)
                 If btn Is Nothing Then Continue For
                 btn.Visible = (i <= BrojPodstolova)
-                Dim Naziv() As DataRow = Nazivi.Select("podstol=" & i)
+                Dim Naziv() As DataRow = If(prikazani_podstolovi, Nazivi.Select("podstol=" & i), New DataRow() {})
                 If Naziv.Length > 0 Then
                     btn.Font = New Font("Arial Black", 10)
                     btn.Text = "" & Naziv(0)("naziv")

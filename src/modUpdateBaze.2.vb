@@ -197,7 +197,7 @@ Partial Module modUpdateBaze
         Dim dt As DataTable = SelectResult("SELECT default_constraints.name FROM sys.all_columns INNER Join sys.tables ON all_columns.object_id = tables.object_id INNER Join sys.schemas  ON tables.schema_id = schemas.schema_id INNER Join sys.default_constraints ON all_columns.default_object_id = default_constraints.object_id WHERE schemas.name = 'dbo' AND tables.name = 'Narudzbe' AND all_columns.name = 'OmanFax'", False, Nothing)
         For i = 0 To dt.Rows.Count - 1
             Try
-                cmdSQL = "alter table Narudzbe drop constraint [" & dt.Rows(0)("name").ToString().Replace("]", "]]") & "]"
+                cmdSQL = "alter table Narudzbe drop constraint [" & dt.Rows(i)("name").ToString().Replace("]", "]]") & "]"
                 myCommand.CommandText = cmdSQL
                 myCommand.ExecuteNonQuery()
 

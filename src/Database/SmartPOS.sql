@@ -16,23 +16,23 @@ GO
 CREATE TABLE [dbo].[Adresar](
     [PB] [nvarchar](100) NULL,
     [Adresa] [nvarchar](500) NULL,
-    [PTT] [nvarchar](100) NULL,
+    [PTT] [nvarchar](50) NULL CONSTRAINT [DF_Adresar_PTT] DEFAULT (''),
     [Grad] [nvarchar](100) NULL,
     [Drzava] [nvarchar](100) NULL,
-    [VanjskiID] [int] NULL DEFAULT ((0)),
+    [VanjskiID] [int] NULL CONSTRAINT [DF_Adresar_VanjskiID] DEFAULT ((0)),
     [MB] [nvarchar](100) NULL,
     [NazivTvrtke] [nvarchar](100) NULL,
     [Tel1] [nvarchar](100) NULL,
     [Fax] [nvarchar](100) NULL,
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrojUgovora] [int] NULL DEFAULT ((0)),
-    [Rabat] [decimal](18, 4) NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_Adresar_ID] DEFAULT ((0)),
+    [BrojUgovora] [int] NULL CONSTRAINT [DF_Adresar_BrojUgovora] DEFAULT ((0)),
+    [Rabat] [decimal](18, 4) NULL CONSTRAINT [DF_Adresar_Rabat] DEFAULT ((0)),
     [Kupac] [nvarchar](100) NULL,
-    [Aktivan] [int] NULL DEFAULT ((0)),
+    [Aktivan] [int] NULL CONSTRAINT [DF_Adresar_Aktivan] DEFAULT ((0)),
     [Dobavljac] [nvarchar](100) NULL,
     [VrstaObveznika] [nvarchar](100) NULL,
     [Odgoda] [nvarchar](100) NULL,
-    [gg_uid] [int] NULL DEFAULT ((0)),
+    [gg_uid] [int] NULL CONSTRAINT [DF_Adresar_gg_uid] DEFAULT ((0)),
     [KontaktOsoba] [nvarchar](100) NULL,
     [Tel2] [nvarchar](100) NULL,
     [Tel3] [nvarchar](100) NULL,
@@ -42,11 +42,10 @@ CREATE TABLE [dbo].[Adresar](
     [Ziro2] [nvarchar](100) NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
-    [IDPartneraVanjski] [int] NULL DEFAULT ((0)),
+    [IDPartneraVanjski] [int] NULL CONSTRAINT [DF_Adresar_IDPartneraVanjski] DEFAULT ((0)),
     [RazlogNeaktivnosti] [nvarchar](100) NULL,
-    [IDPartneraVanjski2] [int] NULL DEFAULT ((0)),
+    [IDPartneraVanjski2] [int] NULL CONSTRAINT [DF_Adresar_IDPartneraVanjski2] DEFAULT ((0)),
     [UserLast] [nvarchar](100) NULL,
-    [id_partner] [int] NULL DEFAULT ((0)),
     [DatumLast] [datetime] NULL
 ) ON [PRIMARY]
 GO
@@ -56,9 +55,9 @@ CREATE TABLE [dbo].[AdresarEvidencijski](
     [PB] [nvarchar](100) NULL,
     [Adresa] [nvarchar](500) NULL,
     [Grad] [nvarchar](100) NULL,
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [PTT] [nvarchar](100) NULL,
-    [MT] [int] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_AdresarEvidencijski_ID] DEFAULT ((0)),
+    [PTT] [nvarchar](50) NULL CONSTRAINT [DF_AdresarEvidencijski_PTT] DEFAULT (''),
+    [MT] [int] NULL CONSTRAINT [DF_AdresarEvidencijski_MT] DEFAULT ((0)),
     [MB] [nvarchar](100) NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
@@ -72,148 +71,139 @@ CREATE TABLE [dbo].[Artikli](
     [PP] [nvarchar](100) NULL,
     [StraniNaziv] [nvarchar](100) NULL,
     [Sifra] [nvarchar](100) NULL,
-    [PPDa] [int] NULL DEFAULT ((0)),
+    [PPDa] [int] NULL CONSTRAINT [DF_Artikli_PPDa] DEFAULT ((0)),
     [Naziv] [nvarchar](100) NULL,
-    [Vrsta] [int] NULL DEFAULT ((0)),
+    [Vrsta] [int] NULL CONSTRAINT [DF_Artikli_Vrsta] DEFAULT ((0)),
     [NAzivKasa] [nvarchar](100) NULL,
-    [Porez] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Aktivan] [int] NULL DEFAULT ((0)),
-    [Slika] [int] NULL DEFAULT ((0)),
-    [Odjel] [int] NULL DEFAULT ((0)),
+    [Porez] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Porez] DEFAULT ((0)),
+    [Aktivan] [int] NULL CONSTRAINT [DF_Artikli_Aktivan] DEFAULT ((0)),
+    [Slika] [int] NULL CONSTRAINT [DF_Artikli_Slika] DEFAULT ((0)),
+    [Odjel] [int] NULL CONSTRAINT [DF_Artikli_Odjel] DEFAULT ((0)),
     [Picture] [nvarchar](100) NULL,
     [Opcija1] [nvarchar](100) NULL,
     [Opcija2] [nvarchar](100) NULL,
     [Opcija3] [nvarchar](100) NULL,
     [Opcija4] [nvarchar](100) NULL,
     [Opcija5] [nvarchar](100) NULL,
-    [VanjskiID] [int] NULL DEFAULT ((0)),
-    [Promjena] [int] NULL DEFAULT ((0)),
+    [VanjskiID] [int] NULL CONSTRAINT [DF_Artikli_VanjskiID] DEFAULT ((0)),
+    [Promjena] [int] NULL CONSTRAINT [DF_Artikli_Promjena] DEFAULT ((0)),
     [Opis] [nvarchar](500) NULL,
-    [Printer] [int] NULL DEFAULT ((0)),
-    [Iden1] [int] NULL DEFAULT ((0)),
-    [Iden2] [int] NULL DEFAULT ((0)),
-    [Iden3] [int] NULL DEFAULT ((0)),
-    [Iden4] [int] NULL DEFAULT ((0)),
-    [Iden5] [int] NULL DEFAULT ((0)),
+    [Printer] [int] NULL CONSTRAINT [DF_Artikli_Printer] DEFAULT ((0)),
+    [Iden1] [int] NULL CONSTRAINT [DF_Artikli_Iden1] DEFAULT ((0)),
+    [Iden2] [int] NULL CONSTRAINT [DF_Artikli_Iden2] DEFAULT ((0)),
+    [Iden3] [int] NULL CONSTRAINT [DF_Artikli_Iden3] DEFAULT ((0)),
+    [Iden4] [int] NULL CONSTRAINT [DF_Artikli_Iden4] DEFAULT ((0)),
+    [Iden5] [int] NULL CONSTRAINT [DF_Artikli_Iden5] DEFAULT ((0)),
     [Orderman] [nvarchar](100) NULL,
-    [Oman_ID] [int] NULL DEFAULT ((0)),
-    [Kalo] [int] NULL DEFAULT ((0)),
+    [Oman_ID] [int] NULL CONSTRAINT [DF_Artikli_Oman_ID] DEFAULT ((0)),
+    [Kalo] [int] NULL CONSTRAINT [DF_Artikli_Kalo] DEFAULT ((0)),
     [OpisJela] [nvarchar](500) NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     [Uskladjenje] [nvarchar](100) NULL,
     [RokUpotrebe] [nvarchar](100) NULL,
     [JMJ] [nvarchar](100) NULL,
-    [IDOdjelVanjski] [int] NULL DEFAULT ((0)),
+    [IDOdjelVanjski] [int] NULL CONSTRAINT [DF_Artikli_IDOdjelVanjski] DEFAULT ((0)),
     [Skladistenje] [nvarchar](100) NULL,
     [ObvezneOpcije] [nvarchar](100) NULL,
     [JMJDodatno] [nvarchar](100) NULL,
-    [KoefJMJDodatno] [decimal](18, 4) NULL DEFAULT ((0)),
+    [KoefJMJDodatno] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_KoefJMJDodatno] DEFAULT ((0)),
     [PredefPoruka] [nvarchar](500) NULL,
-    [IDArtiklaVanjski] [int] NULL DEFAULT ((0)),
+    [IDArtiklaVanjski] [int] NULL CONSTRAINT [DF_Artikli_IDArtiklaVanjski] DEFAULT ((0)),
     [UserLast] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Ambalaza] DEFAULT ((0)),
     [NazivTvrtke] [nvarchar](100) NULL,
     [PB] [nvarchar](100) NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Stol] [int] NULL DEFAULT ((0)),
-    [BrojNarudzbe] [int] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [id_inv_u] [int] NULL DEFAULT ((0)),
-    [idartikla] [bigint] NULL DEFAULT ((0)),
-    [vrstainventure] [nvarchar](100) NULL,
-    [Datum] [datetime] NULL,
-    [VrstaSkladista] [nvarchar](100) NULL,
     CONSTRAINT [PK_Artikli] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Artikli_Akcija](
-    [MPC1] [decimal](18, 4) NULL DEFAULT ((0)),
+    [MPC1] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Akcija_MPC1] DEFAULT ((0)),
     [Naziv] [nvarchar](100) NULL,
-    [PopustP] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
+    [PopustP] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Akcija_PopustP] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_Artikli_Akcija_MT] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_Artikli_Akcija_IDArtikla] DEFAULT ((0)),
     [DatumOd] [datetime] NULL,
     [DatumDo] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Artikli_Dobavljaci](
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [IDDobavljaca] [int] NULL DEFAULT ((0))
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_Artikli_Dobavljaci_IDArtikla] DEFAULT ((0)),
+    [IDDobavljaca] [int] NULL CONSTRAINT [DF_Artikli_Dobavljaci_IDDobavljaca] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Artikli_Dodatno](
-    [PolaPola] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [IdeNaVagu] [int] NULL DEFAULT ((0)),
-    [Hotel] [int] NULL DEFAULT ((0)),
-    [UnosMase] [int] NULL DEFAULT ((0)),
-    [DnevnaPonuda] [int] NULL DEFAULT ((0)),
-    [Keub] [int] NULL DEFAULT ((0)),
-    [GrupaKeub] [int] NULL DEFAULT ((0)),
-    [PodgrupaKeub] [int] NULL DEFAULT ((0)),
-    [DozvoljenPopustHAK] [decimal](18, 4) NULL DEFAULT ((0)),
-    [DozvoljenPopust] [decimal](18, 4) NULL DEFAULT ((0)),
+    [PolaPola] [int] NULL CONSTRAINT [DF_Artikli_Dodatno_PolaPola] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_Artikli_Dodatno_IDArtikla] DEFAULT ((0)),
+    [Hotel] [int] NULL CONSTRAINT [DF_Artikli_Dodatno_Hotel] DEFAULT ((0)),
+    [UnosMase] [int] NULL CONSTRAINT [DF_Artikli_Dodatno_UnosMase] DEFAULT ((0)),
+    [DnevnaPonuda] [int] NULL CONSTRAINT [DF_Artikli_Dodatno_DnevnaPonuda] DEFAULT ((0)),
+    [Keub] [int] NULL CONSTRAINT [DF_Artikli_Dodatno_Keub] DEFAULT ((0)),
+    [GrupaKeub] [int] NULL CONSTRAINT [DF_Artikli_Dodatno_GrupaKeub] DEFAULT ((0)),
+    [PodgrupaKeub] [int] NULL CONSTRAINT [DF_Artikli_Dodatno_PodgrupaKeub] DEFAULT ((0)),
+    [DozvoljenPopustHAK] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Dodatno_DozvoljenPopustHAK] DEFAULT ((0)),
+    [DozvoljenPopust] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Dodatno_DozvoljenPopust] DEFAULT ((0)),
     [MTCent] [nvarchar](100) NULL,
     [Proizvodjac] [nvarchar](100) NULL,
     [ZemljaPorijekla] [nvarchar](100) NULL,
     [Uvoznik] [nvarchar](100) NULL,
     [SifraNaVagi] [nvarchar](50) NULL,
+    [IdeNaVagu] [int] NULL CONSTRAINT [DF_Artikli_Dodatno_IdeNaVagu] DEFAULT ((0)),
     [DirTipkaVaga] [nvarchar](100) NULL,
-    [DozvoljenUnosCijeneUsluga] [decimal](18, 4) NULL DEFAULT ((0))
+    [DozvoljenUnosCijeneUsluga] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Dodatno_DozvoljenUnosCijeneUsluga] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Cjenik](
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Aktivan] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [MPC1] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC2] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC3] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC4] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC5] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Rabat] [decimal](18, 4) NULL DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_Cjenik_IDArtikla] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_Cjenik_MT] DEFAULT ((0)),
+    [Aktivan] [int] NULL CONSTRAINT [DF_Cjenik_Aktivan] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_Cjenik_Kasa] DEFAULT ((0)),
+    [MPC1] [decimal](18, 4) NULL CONSTRAINT [DF_Cjenik_MPC1] DEFAULT ((0)),
+    [MPC2] [decimal](18, 4) NULL CONSTRAINT [DF_Cjenik_MPC2] DEFAULT ((0)),
+    [MPC3] [decimal](18, 4) NULL CONSTRAINT [DF_Cjenik_MPC3] DEFAULT ((0)),
+    [MPC4] [decimal](18, 4) NULL CONSTRAINT [DF_Cjenik_MPC4] DEFAULT ((0)),
+    [MPC5] [decimal](18, 4) NULL CONSTRAINT [DF_Cjenik_MPC5] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_Cjenik_NC] DEFAULT ((0)),
+    [Rabat] [decimal](18, 4) NULL CONSTRAINT [DF_Cjenik_Rabat] DEFAULT ((0)),
     [UserKreiranja] [nvarchar](100) NULL,
     [DatumKreiranja] [datetime] NULL,
     [UserAktiviranja] [nvarchar](100) NULL,
-    [DatumAktiviranja] [datetime] NULL,
-    [IDZapisnika] [int] NULL DEFAULT ((0))
+    [DatumAktiviranja] [datetime] NULL
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[Cjenikarhiva](
+    [ID] [bigint] NULL CONSTRAINT [DF_Cjenikarhiva_ID] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[CjenikLoyality](
     [LoyalityKartica] [nvarchar](100) NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Odjel] [int] NULL DEFAULT ((0))
+    [MT] [int] NULL CONSTRAINT [DF_CjenikLoyality_MT] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_CjenikLoyality_IDArtikla] DEFAULT ((0)),
+    [Odjel] [int] NULL CONSTRAINT [DF_CjenikLoyality_Odjel] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[CjenikPriprema](
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [MPC1] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC2] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC3] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC4] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC5] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Rabat] [decimal](18, 4) NULL DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_CjenikPriprema_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_CjenikPriprema_Kasa] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_CjenikPriprema_IDArtikla] DEFAULT ((0)),
+    [MPC1] [decimal](18, 4) NULL CONSTRAINT [DF_CjenikPriprema_MPC1] DEFAULT ((0)),
+    [MPC2] [decimal](18, 4) NULL CONSTRAINT [DF_CjenikPriprema_MPC2] DEFAULT ((0)),
+    [MPC3] [decimal](18, 4) NULL CONSTRAINT [DF_CjenikPriprema_MPC3] DEFAULT ((0)),
+    [MPC4] [decimal](18, 4) NULL CONSTRAINT [DF_CjenikPriprema_MPC4] DEFAULT ((0)),
+    [MPC5] [decimal](18, 4) NULL CONSTRAINT [DF_CjenikPriprema_MPC5] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_CjenikPriprema_NC] DEFAULT ((0)),
+    [Rabat] [decimal](18, 4) NULL CONSTRAINT [DF_CjenikPriprema_Rabat] DEFAULT ((0)),
     [UserKreiranja] [nvarchar](100) NULL,
     [DatumKreiranja] [datetime] NULL,
-    [Poslano] [int] NULL DEFAULT ((0)),
-    [datumOd] [datetime] NULL,
-    [aktivacija_menu_designera] [int] NULL DEFAULT ((0)),
-    [idmenu] [int] NULL DEFAULT ((0))
+    [Poslano] [int] NULL CONSTRAINT [DF_CjenikPriprema_Poslano] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
@@ -225,21 +215,21 @@ CREATE TABLE [dbo].[Config](
 GO
 
 CREATE TABLE [dbo].[DnevnaPonuda](
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_DnevnaPonuda_IDArtikla] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_DnevnaPonuda_MT] DEFAULT ((0)),
     [datum] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Dostavljaci](
     [Ime] [nvarchar](100) NULL,
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [aktivan] [int] NULL DEFAULT ((0))
+    [ID] [bigint] NULL CONSTRAINT [DF_Dostavljaci_ID] DEFAULT ((0)),
+    [aktivan] [int] NULL CONSTRAINT [DF_Dostavljaci_aktivan] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Drzave](
-    [ID] [bigint] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_Drzave_ID] DEFAULT ((0)),
     [Drzava] [nvarchar](100) NULL,
     [Moneta] [nvarchar](100) NULL
 ) ON [PRIMARY]
@@ -247,8 +237,8 @@ GO
 
 CREATE TABLE [dbo].[EAN](
     [EAN] [nvarchar](100) NULL,
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [GlavniEAN] [int] NULL DEFAULT ((0))
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_EAN_IDArtikla] DEFAULT ((0)),
+    [GlavniEAN] [int] NULL CONSTRAINT [DF_EAN_GlavniEAN] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
@@ -258,10 +248,10 @@ CREATE TABLE [dbo].[EANZbirni](
 GO
 
 CREATE TABLE [dbo].[Favoriti](
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Mali] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_Favoriti_IDArtikla] DEFAULT ((0)),
+    [Mali] [int] NULL CONSTRAINT [DF_Favoriti_Mali] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_Favoriti_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_Favoriti_Kasa] DEFAULT ((0)),
     [Slika] [nvarchar](500) NULL,
     [Pozicija] [nvarchar](100) NULL,
     [Layer] [nvarchar](100) NULL,
@@ -288,17 +278,17 @@ CREATE TABLE [dbo].[Gosti](
 GO
 
 CREATE TABLE [dbo].[GostiPartneri](
-    [IDGosta] [int] NULL DEFAULT ((0)),
-    [IDPartnera] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Stol] [int] NULL DEFAULT ((0))
+    [IDGosta] [int] NULL CONSTRAINT [DF_GostiPartneri_IDGosta] DEFAULT ((0)),
+    [IDPartnera] [int] NULL CONSTRAINT [DF_GostiPartneri_IDPartnera] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_GostiPartneri_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_GostiPartneri_Kasa] DEFAULT ((0)),
+    [Stol] [int] NULL CONSTRAINT [DF_GostiPartneri_Stol] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[GrupeGastroArtikala](
     [NazivGrupe] [nvarchar](100) NULL,
-    [IDGrupe] [int] NULL DEFAULT ((0)),
+    [IDGrupe] [int] NULL CONSTRAINT [DF_GrupeGastroArtikala_IDGrupe] DEFAULT ((0)),
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     [VrstaArtikala] [nvarchar](100) NULL,
@@ -309,169 +299,168 @@ CREATE TABLE [dbo].[GrupeGastroArtikala](
 GO
 
 CREATE TABLE [dbo].[GrupeOpcija](
-    [IDGrupe] [int] NULL DEFAULT ((0)),
+    [IDGrupe] [int] NULL CONSTRAINT [DF_GrupeOpcija_IDGrupe] DEFAULT ((0)),
     [NazivGrupe] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[H_AktivneSobe](
-    [IDSobe] [int] NULL DEFAULT ((0)),
-    [IDRezervacije] [int] NULL DEFAULT ((0)),
+    [IDSobe] [int] NULL CONSTRAINT [DF_H_AktivneSobe_IDSobe] DEFAULT ((0)),
+    [IDRezervacije] [int] NULL CONSTRAINT [DF_H_AktivneSobe_IDRezervacije] DEFAULT ((0)),
     [NazivSobe] [nvarchar](100) NULL,
     [ImeGosta] [nvarchar](100) NULL,
-    [IDTag] [int] NULL DEFAULT ((0))
+    [IDTag] [int] NULL CONSTRAINT [DF_H_AktivneSobe_IDTag] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[H_Glava](
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     [Datum] [datetime] NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [BrojR1] [int] NULL DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_H_Glava_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_H_Glava_Kasa] DEFAULT ((0)),
+    [BrojR1] [int] NULL CONSTRAINT [DF_H_Glava_BrojR1] DEFAULT ((0)),
     [DatumRacuna] [datetime] NULL,
     [Sat] [datetime] NULL,
-    [Godina] [int] NULL DEFAULT ((0)),
-    [BrRacuna] [int] NULL DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_H_Glava_Godina] DEFAULT ((0)),
+    [BrRacuna] [int] NULL CONSTRAINT [DF_H_Glava_BrRacuna] DEFAULT ((0)),
     [DatumPlacanja] [datetime] NULL,
-    [Operater] [int] NULL DEFAULT ((0)),
+    [Operater] [int] NULL CONSTRAINT [DF_H_Glava_Operater] DEFAULT ((0)),
     [Kupac] [nvarchar](100) NULL,
-    [Popust] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Stol] [int] NULL DEFAULT ((0)),
+    [Popust] [decimal](18, 4) NULL CONSTRAINT [DF_H_Glava_Popust] DEFAULT ((0)),
+    [Stol] [int] NULL CONSTRAINT [DF_H_Glava_Stol] DEFAULT ((0)),
     [Vrstareprez] [nvarchar](100) NULL,
-    [VrstaCijene] [decimal](18, 4) NULL DEFAULT ((0)),
+    [VrstaCijene] [decimal](18, 4) NULL CONSTRAINT [DF_H_Glava_VrstaCijene] DEFAULT ((0)),
     [ZBO] [nvarchar](100) NULL,
-    [Sank] [int] NULL DEFAULT ((0)),
-    [Prebaceno] [int] NULL DEFAULT ((0)),
-    [BrRacunaRecepcije] [int] NULL DEFAULT ((0)),
-    [IDMPRGlave] [int] NULL DEFAULT ((0)),
-    [Loyalty] [int] NULL DEFAULT ((0)),
-    [Otvoreno] [int] NULL DEFAULT ((0)),
-    [Z] [int] NULL DEFAULT ((0)),
-    [Konobar] [int] NULL DEFAULT ((0)),
-    [IDRezervacije] [int] NULL DEFAULT ((0)),
-    [IDSobe] [int] NULL DEFAULT ((0)),
+    [Sank] [int] NULL CONSTRAINT [DF_H_Glava_Sank] DEFAULT ((0)),
+    [Prebaceno] [int] NULL CONSTRAINT [DF_H_Glava_Prebaceno] DEFAULT ((0)),
+    [BrRacunaRecepcije] [int] NULL CONSTRAINT [DF_H_Glava_BrRacunaRecepcije] DEFAULT ((0)),
+    [IDMPRGlave] [int] NULL CONSTRAINT [DF_H_Glava_IDMPRGlave] DEFAULT ((0)),
+    [Loyalty] [int] NULL CONSTRAINT [DF_H_Glava_Loyalty] DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_H_Glava_Z] DEFAULT ((0)),
+    [Konobar] [int] NULL CONSTRAINT [DF_H_Glava_Konobar] DEFAULT ((0)),
+    [IDRezervacije] [int] NULL CONSTRAINT [DF_H_Glava_IDRezervacije] DEFAULT ((0)),
+    [IDSobe] [int] NULL CONSTRAINT [DF_H_Glava_IDSobe] DEFAULT ((0)),
     [NazivSobe] [nvarchar](100) NULL,
-    [IDOrg] [bigint] NULL DEFAULT ((0)),
-    [BezPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
+    [IDOrg] [bigint] NULL CONSTRAINT [DF_H_Glava_IDOrg] DEFAULT ((0)),
+    [BezPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_H_Glava_BezPoreza] DEFAULT ((0)),
     CONSTRAINT [PK_H_Glava] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[H_Menu](
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [RBMenu] [int] NULL DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_H_Menu_Kolicina] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_H_Menu_ID] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_H_Menu_IDArtikla] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_H_Menu_BrStavke] DEFAULT ((0)),
+    [RBMenu] [int] NULL CONSTRAINT [DF_H_Menu_RBMenu] DEFAULT ((0)),
     [MenuGrupa] [nvarchar](100) NULL,
-    [IDMenu] [int] NULL DEFAULT ((0)),
-    [PDVID] [int] NULL DEFAULT ((0)),
-    [PPID] [int] NULL DEFAULT ((0))
+    [IDMenu] [int] NULL CONSTRAINT [DF_H_Menu_IDMenu] DEFAULT ((0)),
+    [PDVID] [int] NULL CONSTRAINT [DF_H_Menu_PDVID] DEFAULT ((0)),
+    [PPID] [int] NULL CONSTRAINT [DF_H_Menu_PPID] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[H_Norm](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [IDSastojka] [int] NULL DEFAULT ((0)),
-    [Normativ] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Prebaceno] [nvarchar](100) NULL,
-    [BrRacunaRecepcije] [int] NULL DEFAULT ((0))
+    [ID] [bigint] NULL CONSTRAINT [DF_H_Norm_ID] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_H_Norm_BrStavke] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_H_Norm_Kolicina] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_H_Norm_IDArtikla] DEFAULT ((0)),
+    [IDSastojka] [int] NULL CONSTRAINT [DF_H_Norm_IDSastojka] DEFAULT ((0)),
+    [Normativ] [decimal](18, 4) NULL CONSTRAINT [DF_H_Norm_Normativ] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_H_Norm_NC] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[H_Placanja](
-    [IDPlacanja] [int] NULL DEFAULT ((0)),
-    [Iznos] [decimal](18, 4) NULL DEFAULT ((0)),
+    [IDPlacanja] [int] NULL CONSTRAINT [DF_H_Placanja_IDPlacanja] DEFAULT ((0)),
+    [Iznos] [decimal](18, 4) NULL CONSTRAINT [DF_H_Placanja_Iznos] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_H_Placanja_ID] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [Sifra] [int] NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Prebaceno] [nvarchar](100) NULL,
-    [BrRacunaRecepcije] [int] NULL DEFAULT ((0))
+    [Sifra] [int] NULL CONSTRAINT [DF_H_Placanja_Sifra] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[H_Porezi](
-    [PorezID] [int] NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [VrstaPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Osnovica] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Stopa] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IznosPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Prebaceno] [nvarchar](100) NULL,
-    [BrRacunaRecepcije] [int] NULL DEFAULT ((0))
+    [PorezID] [int] NULL CONSTRAINT [DF_H_Porezi_PorezID] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_H_Porezi_ID] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_H_Porezi_BrStavke] DEFAULT ((0)),
+    [VrstaPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_H_Porezi_VrstaPoreza] DEFAULT ((0)),
+    [Osnovica] [decimal](18, 4) NULL CONSTRAINT [DF_H_Porezi_Osnovica] DEFAULT ((0)),
+    [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_H_Porezi_Stopa] DEFAULT ((0)),
+    [IznosPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_H_Porezi_IznosPoreza] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[H_Stavke](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Iznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IznosPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Osnovica] [decimal](18, 4) NULL DEFAULT ((0)),
-    [VrstaPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Stopa] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Vrsta] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Popust] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_H_Stavke_ID] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_H_Stavke_BrStavke] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_H_Stavke_IDArtikla] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_Kolicina] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_NC] DEFAULT ((0)),
+    [Iznos] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_Iznos] DEFAULT ((0)),
+    [IznosPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_IznosPoreza] DEFAULT ((0)),
+    [Osnovica] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_Osnovica] DEFAULT ((0)),
+    [VrstaPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_VrstaPoreza] DEFAULT ((0)),
+    [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_Stopa] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_MPC] DEFAULT ((0)),
+    [Vrsta] [int] NULL CONSTRAINT [DF_H_Stavke_Vrsta] DEFAULT ((0)),
+    [Popust] [numeric](18,8) NULL CONSTRAINT [DF_H_Stavke_Popust] DEFAULT ((0)),
     [NazivArtikla] [nvarchar](100) NULL,
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Prebaceno] [nvarchar](100) NULL,
-    [BrRacunaRecepcije] [int] NULL DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_Ambalaza] DEFAULT ((0)),
     [ImeGosta] [nvarchar](100) NULL,
-    [IDTag] [int] NULL DEFAULT ((0))
+    [IDTag] [int] NULL CONSTRAINT [DF_H_Stavke_IDTag] DEFAULT ((0))
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[HH](
+    [ID] [bigint] NULL CONSTRAINT [DF_HH_ID] DEFAULT ((0))
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[HHGlava](
+    [ID] [bigint] NULL CONSTRAINT [DF_HHGlava_ID] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[HHStavke](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0))
+    [ID] [bigint] NULL CONSTRAINT [DF_HHStavke_ID] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_HHStavke_IDArtikla] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Identifikatori](
-    [IdentID] [int] NULL DEFAULT ((0)),
-    [NazivIdent] [nvarchar](100) NULL,
-    [IDGrupe] [int] NULL DEFAULT ((0))
+    [IdentID] [int] NULL CONSTRAINT [DF_Identifikatori_IdentID] DEFAULT ((0)),
+    [NazivIdent] [nvarchar](255) NULL CONSTRAINT [DF_Identifikatori_NazivIdent] DEFAULT (''),
+    [IDGrupe] [int] NULL CONSTRAINT [DF_Identifikatori_IDGrupe] DEFAULT ((0))
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[IdentifikatoriGrupe](
+    [IDGrupe] [int] NULL CONSTRAINT [DF_IdentifikatoriGrupe_IDGrupe] DEFAULT ((0)),
+    [NazivGrupe] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[InventuraG](
     [DatumZaklj] [datetime] NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
-    [Storno] [int] NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrInventure] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
-    [VrstaInventure] [int] NULL DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_InventuraG_MT] DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_InventuraG_Zakljuceno] DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_InventuraG_Storno] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_InventuraG_ID] DEFAULT ((0)),
+    [BrInventure] [int] NULL CONSTRAINT [DF_InventuraG_BrInventure] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_InventuraG_Godina] DEFAULT ((0)),
+    [VrstaInventure] [int] NULL CONSTRAINT [DF_InventuraG_VrstaInventure] DEFAULT ((0)),
     [VrstaSkladista] [nvarchar](100) NULL,
     [Datum] [datetime] NULL,
     [DatumStorno] [datetime] NULL,
     [Napomena] [nvarchar](500) NULL,
-    [IznosPrije] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IznosPoslije] [decimal](18, 4) NULL DEFAULT ((0)),
+    [IznosPrije] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraG_IznosPrije] DEFAULT ((0)),
+    [IznosPoslije] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraG_IznosPoslije] DEFAULT ((0)),
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
-    [ExportZaklj] [int] NULL DEFAULT ((0)),
-    [ExportStorno] [int] NULL DEFAULT ((0)),
-    [Z] [int] NULL DEFAULT ((0)),
+    [ExportZaklj] [int] NULL CONSTRAINT [DF_InventuraG_ExportZaklj] DEFAULT ((0)),
+    [ExportStorno] [int] NULL CONSTRAINT [DF_InventuraG_ExportStorno] DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_InventuraG_Z] DEFAULT ((0)),
     [UserZaklj] [nvarchar](100) NULL,
     [RealDatumZaklj] [datetime] NULL,
     [UserLast] [nvarchar](100) NULL,
@@ -483,55 +472,54 @@ CREATE TABLE [dbo].[InventuraG](
     [UserOtklj] [nvarchar](100) NULL,
     [VrijediOd] [nvarchar](100) NULL,
     [RucnoKreiran] [nvarchar](100) NULL,
-    [BrojZapisnika] [int] NULL DEFAULT ((0)),
-    [Broj] [int] NULL DEFAULT ((0))
+    [BrojZapisnika] [int] NULL CONSTRAINT [DF_InventuraG_BrojZapisnika] DEFAULT ((0)),
+    [Broj] [int] NULL CONSTRAINT [DF_InventuraG_Broj] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[InventuraS](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [KolicinaPoslije] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [KolicinaPrije] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [Marza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MarzaIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVID] [int] NULL DEFAULT ((0)),
-    [PDVStopa] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NovaMPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDZapisnika] [int] NULL DEFAULT ((0))
+    [ID] [bigint] NULL CONSTRAINT [DF_InventuraS_ID] DEFAULT ((0)),
+    [KolicinaPoslije] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraS_KolicinaPoslije] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_InventuraS_IDArtikla] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraS_NC] DEFAULT ((0)),
+    [KolicinaPrije] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraS_KolicinaPrije] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraS_MPC] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_InventuraS_BrStavke] DEFAULT ((0)),
+    [Marza] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraS_Marza] DEFAULT ((0)),
+    [MarzaIznos] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraS_MarzaIznos] DEFAULT ((0)),
+    [PDVID] [int] NULL CONSTRAINT [DF_InventuraS_PDVID] DEFAULT ((0)),
+    [PDVStopa] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraS_PDVStopa] DEFAULT ((0)),
+    [PDVIznos] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraS_PDVIznos] DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraS_Ambalaza] DEFAULT ((0)),
+    [NovaMPC] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraS_NovaMPC] DEFAULT ((0)),
+    [IDZapisnika] [int] NULL CONSTRAINT [DF_InventuraS_IDZapisnika] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Jezici](
-    [ID] [bigint] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_Jezici_ID] DEFAULT ((0)),
     [Jezik] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[JMJ](
-    [IDJMJ] [int] NULL DEFAULT ((0)),
+    [IDJMJ] [int] NULL CONSTRAINT [DF_JMJ_IDJMJ] DEFAULT ((0)),
     [NazivJMJ] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[KalkulacijeG](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Dobavljac] [int] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_KalkulacijeG_ID] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_KalkulacijeG_MT] DEFAULT ((0)),
+    [Dobavljac] [int] NULL CONSTRAINT [DF_KalkulacijeG_Dobavljac] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [Broj] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
+    [Broj] [int] NULL CONSTRAINT [DF_KalkulacijeG_Broj] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_KalkulacijeG_Godina] DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_KalkulacijeG_Zakljuceno] DEFAULT ((0)),
     [UserZaklj] [nvarchar](100) NULL,
     [RealDatumZaklj] [datetime] NULL,
     [DatumZaklj] [datetime] NULL,
-    [Storno] [int] NULL DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_KalkulacijeG_Storno] DEFAULT ((0)),
     [DeviznaKalk] [nvarchar](100) NULL,
     [VrijediOd] [nvarchar](100) NULL,
     [VrijediDo] [nvarchar](100) NULL,
@@ -544,81 +532,77 @@ CREATE TABLE [dbo].[KalkulacijeG](
     [DatumStorno] [datetime] NULL,
     [ExportZaklj] [nvarchar](100) NULL,
     [ExportStorno] [nvarchar](100) NULL,
-    [Aktivna] [int] NULL DEFAULT ((0)),
+    [Aktivna] [int] NULL CONSTRAINT [DF_KalkulacijeG_Aktivna] DEFAULT ((0)),
     [UserAktiviranja] [nvarchar](100) NULL,
     [DatumAktiviranja] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL,
     [Valuta] [nvarchar](100) NULL,
-    [Tecaj] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IznosRn] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDPrimke] [int] NULL DEFAULT ((0)),
-    [VanjskiID] [int] NULL DEFAULT ((0)),
+    [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeG_Tecaj] DEFAULT ((0)),
+    [IznosRn] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeG_IznosRn] DEFAULT ((0)),
+    [IDPrimke] [int] NULL CONSTRAINT [DF_KalkulacijeG_IDPrimke] DEFAULT ((0)),
+    [VanjskiID] [int] NULL CONSTRAINT [DF_KalkulacijeG_VanjskiID] DEFAULT ((0)),
     [InfokomStatus] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[KalkulacijeProizvG](
-    [ID] [bigint] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_KalkulacijeProizvG_ID] DEFAULT ((0)),
     [DatumZaklj] [datetime] NULL,
     [RealDatumZaklj] [datetime] NULL,
-    [Broj] [int] NULL DEFAULT ((0)),
+    [Broj] [int] NULL CONSTRAINT [DF_KalkulacijeProizvG_Broj] DEFAULT ((0)),
     [Datum] [datetime] NULL,
     [VrstaSkladista] [nvarchar](100) NULL,
     [Napomena] [nvarchar](500) NULL,
-    [mt] [int] NULL DEFAULT ((0)),
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_KalkulacijeProizvG_Zakljuceno] DEFAULT ((0)),
     [UserZaklj] [nvarchar](100) NULL,
-    [Storno] [int] NULL DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_KalkulacijeProizvG_Storno] DEFAULT ((0)),
     [UserStorno] [nvarchar](100) NULL,
     [RealDatumStorno] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[KalkulacijeProizvS](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_KalkulacijeProizvS_ID] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_KalkulacijeProizvS_IDArtikla] DEFAULT ((0)),
     [EAN] [nvarchar](50) NULL,
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [VPCInterna] [decimal](18, 4) NULL DEFAULT ((0))
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeProizvS_NC] DEFAULT ((0)),
+    [VPCInterna] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeProizvS_VPCInterna] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[KalkulacijeS](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Marza_kn] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDV_ID] [int] NULL DEFAULT ((0)),
-    [PDV_P] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [RB] [int] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_KalkulacijeS_ID] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_KalkulacijeS_IDArtikla] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_NC] DEFAULT ((0)),
+    [Marza_kn] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_Marza_kn] DEFAULT ((0)),
+    [PDV_ID] [int] NULL CONSTRAINT [DF_KalkulacijeS_PDV_ID] DEFAULT ((0)),
+    [PDV_P] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_PDV_P] DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_Ambalaza] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_MPC] DEFAULT ((0)),
+    [RB] [int] NULL CONSTRAINT [DF_KalkulacijeS_RB] DEFAULT ((0)),
     [EAN] [nvarchar](50) NULL,
-    [PDV_kn] [decimal](18, 4) NULL DEFAULT ((0)),
-    [ZadnjaCijena] [decimal](18, 4) NULL DEFAULT ((0)),
-    [FakturnaCijena] [decimal](18, 4) NULL DEFAULT ((0)),
-    [RbtOsnovni_P] [int] NULL DEFAULT ((0)),
-    [RbtOsnovni_KN] [int] NULL DEFAULT ((0)),
-    [Marza_P] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Broj] [int] NULL DEFAULT ((0))
+    [PDV_kn] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_PDV_kn] DEFAULT ((0)),
+    [ZadnjaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_ZadnjaCijena] DEFAULT ((0)),
+    [FakturnaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_FakturnaCijena] DEFAULT ((0)),
+    [RbtOsnovni_P] [int] NULL CONSTRAINT [DF_KalkulacijeS_RbtOsnovni_P] DEFAULT ((0)),
+    [RbtOsnovni_KN] [int] NULL CONSTRAINT [DF_KalkulacijeS_RbtOsnovni_KN] DEFAULT ((0)),
+    [Marza_P] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_Marza_P] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[KalkulacijeT](
-    [ID] [bigint] NULL DEFAULT ((0))
+    [ID] [bigint] NULL CONSTRAINT [DF_KalkulacijeT_ID] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Kase](
-    [BrKase] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
+    [BrKase] [int] NULL CONSTRAINT [DF_Kase_BrKase] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_Kase_MT] DEFAULT ((0)),
     [Tra1] [nvarchar](100) NULL,
     [Tra2] [nvarchar](100) NULL,
     [Tra3] [nvarchar](100) NULL,
     [Tra4] [nvarchar](100) NULL,
-    [KategorijaCijene] [decimal](18, 4) NULL DEFAULT ((0)),
+    [KategorijaCijene] [decimal](18, 4) NULL CONSTRAINT [DF_Kase_KategorijaCijene] DEFAULT ((0)),
     [NazivKase] [nvarchar](100) NULL,
     [Tra5] [nvarchar](100) NULL,
     [Funk1] [nvarchar](100) NULL,
@@ -629,11 +613,11 @@ CREATE TABLE [dbo].[Kase](
     [funk6] [nvarchar](100) NULL,
     [funk7] [nvarchar](100) NULL,
     [Funk8] [nvarchar](100) NULL,
-    [VanjskiID] [int] NULL DEFAULT ((0)),
+    [VanjskiID] [int] NULL CONSTRAINT [DF_Kase_VanjskiID] DEFAULT ((0)),
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
-    [POSPrinterID] [int] NULL DEFAULT ((0)),
-    [Aktivno] [int] NULL DEFAULT ((0)),
+    [POSPrinterID] [int] NULL CONSTRAINT [DF_Kase_POSPrinterID] DEFAULT ((0)),
+    [Aktivno] [int] NULL CONSTRAINT [DF_Kase_Aktivno] DEFAULT ((0)),
     [Hea1] [nvarchar](100) NULL,
     [Hea2] [nvarchar](100) NULL,
     [Hea3] [nvarchar](100) NULL,
@@ -664,17 +648,17 @@ CREATE TABLE [dbo].[Kase](
 GO
 
 CREATE TABLE [dbo].[Knjigapopisa](
-    [Godina] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [RB] [int] NULL DEFAULT ((0)),
-    [Saldo] [decimal](18, 4) NULL DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_Knjigapopisa_Godina] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_Knjigapopisa_MT] DEFAULT ((0)),
+    [RB] [int] NULL CONSTRAINT [DF_Knjigapopisa_RB] DEFAULT ((0)),
+    [Saldo] [decimal](18, 4) NULL CONSTRAINT [DF_Knjigapopisa_Saldo] DEFAULT ((0)),
     [Datum] [datetime] NULL,
     [NazivDokumenta] [nvarchar](100) NULL,
-    [BrojDokumenta] [int] NULL DEFAULT ((0)),
-    [Zaduzenje] [int] NULL DEFAULT ((0)),
+    [BrojDokumenta] [int] NULL CONSTRAINT [DF_Knjigapopisa_BrojDokumenta] DEFAULT ((0)),
+    [Zaduzenje] [int] NULL CONSTRAINT [DF_Knjigapopisa_Zaduzenje] DEFAULT ((0)),
     [Razduzenje] [nvarchar](100) NULL,
     [VrstaDok] [nvarchar](100) NULL,
-    [IDDok] [int] NULL DEFAULT ((0))
+    [IDDok] [int] NULL CONSTRAINT [DF_Knjigapopisa_IDDok] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
@@ -682,22 +666,20 @@ CREATE TABLE [dbo].[limit_log](
     [kartica] [nvarchar](100) NULL,
     [datum] [datetime] NULL,
     [timestamp] [datetime] NULL,
-    [iznos] [decimal](18, 4) NULL DEFAULT ((0))
+    [iznos] [decimal](18, 4) NULL CONSTRAINT [DF_limit_log_iznos] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Lock](
     [LockDatum] [datetime] NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [RB] [int] NULL DEFAULT ((0)),
-    [zadnji_lock] [nvarchar](100) NULL,
-    [DatumLock] [datetime] NULL
+    [MT] [int] NULL CONSTRAINT [DF_Lock_MT] DEFAULT ((0)),
+    [RB] [int] NULL CONSTRAINT [DF_Lock_RB] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[LoyalityCard](
     [Kartica] [nvarchar](100) NULL,
-    [Aktivan] [int] NULL DEFAULT ((0)),
+    [Aktivan] [int] NULL CONSTRAINT [DF_LoyalityCard_Aktivan] DEFAULT ((0)),
     [NazivKorisnika] [nvarchar](100) NULL,
     [KorisnikOd] [nvarchar](100) NULL,
     [VrijediDo] [nvarchar](100) NULL,
@@ -708,22 +690,23 @@ CREATE TABLE [dbo].[LoyalityCard](
     [PTT] [nvarchar](100) NULL,
     [Grad] [nvarchar](100) NULL,
     [EmailKorisnika] [nvarchar](100) NULL,
-    [iznospopusta] [decimal](18, 4) NULL DEFAULT ((0))
+    [iznospopusta] [decimal](18, 4) NULL CONSTRAINT [DF_LoyalityCard_iznospopusta] DEFAULT ((0)),
+    [RazlogNeaktivnosti] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MedjusklG](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_MedjusklG_ID] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_MedjusklG_Godina] DEFAULT ((0)),
     [VrstaSkladista] [nvarchar](100) NULL,
     [DatumZaklj] [datetime] NULL,
     [Datum] [datetime] NULL,
-    [RbMedjuskl] [int] NULL DEFAULT ((0)),
+    [RbMedjuskl] [int] NULL CONSTRAINT [DF_MedjusklG_RbMedjuskl] DEFAULT ((0)),
     [Dopremno] [nvarchar](100) NULL,
     [Otpremno] [nvarchar](100) NULL,
     [Ulaz] [nvarchar](100) NULL,
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
-    [Storno] [int] NULL DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_MedjusklG_Zakljuceno] DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_MedjusklG_Storno] DEFAULT ((0)),
     [DatumStorno] [datetime] NULL,
     [DatumOrg] [datetime] NULL,
     [UserLast] [nvarchar](100) NULL,
@@ -734,69 +717,72 @@ CREATE TABLE [dbo].[MedjusklG](
     [UserZaklj] [nvarchar](100) NULL,
     [ExportZaklj] [nvarchar](100) NULL,
     [ExportStorno] [nvarchar](100) NULL,
-    [Z] [int] NULL DEFAULT ((0)),
-    [IDOrg] [bigint] NULL DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_MedjusklG_Z] DEFAULT ((0)),
+    [IDOrg] [bigint] NULL CONSTRAINT [DF_MedjusklG_IDOrg] DEFAULT ((0)),
     [RealDatumZaklj] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MedjusklS](
-    [IDGlave] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MarzaIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVID] [int] NULL DEFAULT ((0)),
-    [PDVStopa] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
+    [IDGlave] [int] NULL CONSTRAINT [DF_MedjusklS_IDGlave] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_MedjusklS_IDArtikla] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_Kolicina] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_NC] DEFAULT ((0)),
+    [MarzaIznos] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_MarzaIznos] DEFAULT ((0)),
+    [PDVID] [int] NULL CONSTRAINT [DF_MedjusklS_PDVID] DEFAULT ((0)),
+    [PDVStopa] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_PDVStopa] DEFAULT ((0)),
+    [PDVIznos] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_PDVIznos] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_MPC] DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_Ambalaza] DEFAULT ((0)),
     [EAN] [nvarchar](50) NULL,
-    [VrstaSkladista] [nvarchar](100) NULL,
-    [Ulaz] [nvarchar](100) NULL,
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [UnesenaKolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [UnesenaCijena] [decimal](18, 4) NULL DEFAULT ((0)),
-    [UdioJMJ] [decimal](18, 4) NULL DEFAULT ((0)),
-    [FakturnaCijena] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Rabat] [decimal](18, 4) NULL DEFAULT ((0)),
-    [RabatIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Marza] [decimal](18, 4) NULL DEFAULT ((0))
+    [BrStavke] [int] NULL CONSTRAINT [DF_MedjusklS_BrStavke] DEFAULT ((0)),
+    [UnesenaKolicina] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_UnesenaKolicina] DEFAULT ((0)),
+    [UnesenaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_UnesenaCijena] DEFAULT ((0)),
+    [UdioJMJ] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_UdioJMJ] DEFAULT ((0)),
+    [FakturnaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_FakturnaCijena] DEFAULT ((0)),
+    [Rabat] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_Rabat] DEFAULT ((0)),
+    [RabatIznos] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_RabatIznos] DEFAULT ((0)),
+    [Marza] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_Marza] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MenuDesigner](
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [IDMenu] [int] NULL DEFAULT ((0)),
-    [Grupa] [int] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_MenuDesigner_IDArtikla] DEFAULT ((0)),
+    [IDMenu] [int] NULL CONSTRAINT [DF_MenuDesigner_IDMenu] DEFAULT ((0)),
+    [Grupa] [int] NULL CONSTRAINT [DF_MenuDesigner_Grupa] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_MenuDesigner_Kolicina] DEFAULT ((0)),
     [NazivGrupe] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
+CREATE TABLE [dbo].[Mprfaktura_tekst](
+    [ID] [bigint] NULL CONSTRAINT [DF_Mprfaktura_tekst_ID] DEFAULT ((0))
+) ON [PRIMARY]
+GO
+
 CREATE TABLE [dbo].[MPRGlava](
-    [Popust] [decimal](18, 4) NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
-    [Z] [int] NULL DEFAULT ((0)),
-    [BrRacuna] [int] NULL DEFAULT ((0)),
+    [Popust] [numeric](18,8) NULL CONSTRAINT [DF_MPRGlava_Popust] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_MPRGlava_ID] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_MPRGlava_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_MPRGlava_Kasa] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_MPRGlava_Godina] DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_MPRGlava_Z] DEFAULT ((0)),
+    [BrRacuna] [int] NULL CONSTRAINT [DF_MPRGlava_BrRacuna] DEFAULT ((0)),
     [Datum] [datetime] NULL,
     [Sat] [datetime] NULL,
     [DatumRacuna] [datetime] NULL,
-    [Operater] [int] NULL DEFAULT ((0)),
-    [Konobar] [int] NULL DEFAULT ((0)),
-    [Kupac] [nvarchar](100) NULL,
-    [BrojR1] [int] NULL DEFAULT ((0)),
-    [Stol] [int] NULL DEFAULT ((0)),
+    [Operater] [int] NULL CONSTRAINT [DF_MPRGlava_Operater] DEFAULT ((0)),
+    [Konobar] [int] NULL CONSTRAINT [DF_MPRGlava_Konobar] DEFAULT ((0)),
+    [Kupac] [int] NULL CONSTRAINT [DF_MPRGlava_Kupac] DEFAULT ((0)),
+    [BrojR1] [int] NULL CONSTRAINT [DF_MPRGlava_BrojR1] DEFAULT ((0)),
+    [Stol] [int] NULL CONSTRAINT [DF_MPRGlava_Stol] DEFAULT ((0)),
     [Vrstareprez] [nvarchar](100) NULL,
     [Loyalty] [nvarchar](100) NULL,
-    [VrstaCijene] [decimal](18, 4) NULL DEFAULT ((0)),
+    [VrstaCijene] [decimal](18, 4) NULL CONSTRAINT [DF_MPRGlava_VrstaCijene] DEFAULT ((0)),
     [ZBO] [nvarchar](100) NULL,
-    [Fakturirano] [int] NULL DEFAULT ((0)),
-    [BrojFakture] [int] NULL DEFAULT ((0)),
+    [Fakturirano] [int] NULL CONSTRAINT [DF_MPRGlava_Fakturirano] DEFAULT ((0)),
+    [BrojFakture] [int] NULL CONSTRAINT [DF_MPRGlava_BrojFakture] DEFAULT ((0)),
     [DatumFakture] [datetime] NULL,
     [GodinaFakture] [nvarchar](100) NULL,
     [UserFakture] [nvarchar](100) NULL,
@@ -804,113 +790,94 @@ CREATE TABLE [dbo].[MPRGlava](
     [Tekst] [nvarchar](500) NULL,
     [Dostava] [nvarchar](100) NULL,
     [Dostavljac] [nvarchar](100) NULL,
-    [BezPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Tecaj] [decimal](18, 4) NULL DEFAULT ((0)),
+    [BezPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MPRGlava_BezPoreza] DEFAULT ((0)),
+    [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_MPRGlava_Tecaj] DEFAULT ((0)),
     [DrugaValuta] [nvarchar](100) NULL,
-    [Smjena] [int] NULL DEFAULT ((0)),
+    [Smjena] [int] NULL CONSTRAINT [DF_MPRGlava_Smjena] DEFAULT ((0)),
     [KonobarZakljucen] [nvarchar](100) NULL,
-    [Storno] [int] NULL DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_MPRGlava_Storno] DEFAULT ((0)),
     [TipGosta] [nvarchar](100) NULL,
-    [Sank] [int] NULL DEFAULT ((0)),
-    [StornoVezaID] [int] NULL DEFAULT ((0)),
-    [IDPlacanja] [int] NULL DEFAULT ((0)),
-    [Vrsta] [int] NULL DEFAULT ((0)),
+    [Sank] [int] NULL CONSTRAINT [DF_MPRGlava_Sank] DEFAULT ((0)),
+    [StornoVezaID] [int] NULL CONSTRAINT [DF_MPRGlava_StornoVezaID] DEFAULT ((0)),
     [ExportZaklj] [nvarchar](100) NULL,
     [Export] [nvarchar](100) NULL,
     [InfokomStatus] [nvarchar](100) NULL,
-    [BrojPrimke] [int] NULL DEFAULT ((0)),
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
-    [BrojPovrata] [decimal](18, 4) NULL DEFAULT ((0)),
-    [BrojOtpisa] [int] NULL DEFAULT ((0))
+    [BrojPrimke] [int] NULL CONSTRAINT [DF_MPRGlava_BrojPrimke] DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_MPRGlava_Zakljuceno] DEFAULT ((0)),
+    [BrojPovrata] [decimal](18, 4) NULL CONSTRAINT [DF_MPRGlava_BrojPovrata] DEFAULT ((0)),
+    [BrojOtpisa] [int] NULL CONSTRAINT [DF_MPRGlava_BrojOtpisa] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MPRMenu](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [RBMenu] [int] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_MPRMenu_ID] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_MPRMenu_BrStavke] DEFAULT ((0)),
+    [RBMenu] [int] NULL CONSTRAINT [DF_MPRMenu_RBMenu] DEFAULT ((0)),
     [MenuGrupa] [nvarchar](100) NULL,
-    [IDMenu] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVID] [int] NULL DEFAULT ((0)),
-    [PPID] [int] NULL DEFAULT ((0)),
-    [mt] [int] NULL DEFAULT ((0)),
-    [BrojR1] [int] NULL DEFAULT ((0)),
-    [smartcommstatus] [nvarchar](100) NULL
+    [IDMenu] [int] NULL CONSTRAINT [DF_MPRMenu_IDMenu] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_MPRMenu_IDArtikla] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_MPRMenu_Kolicina] DEFAULT ((0)),
+    [PDVID] [int] NULL CONSTRAINT [DF_MPRMenu_PDVID] DEFAULT ((0)),
+    [PPID] [int] NULL CONSTRAINT [DF_MPRMenu_PPID] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MprNorm](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [IDSastojka] [int] NULL DEFAULT ((0)),
-    [Normativ] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0))
+    [ID] [bigint] NULL CONSTRAINT [DF_MprNorm_ID] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_MprNorm_BrStavke] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_MprNorm_Kolicina] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_MprNorm_IDArtikla] DEFAULT ((0)),
+    [IDSastojka] [int] NULL CONSTRAINT [DF_MprNorm_IDSastojka] DEFAULT ((0)),
+    [Normativ] [decimal](18, 4) NULL CONSTRAINT [DF_MprNorm_Normativ] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_MprNorm_NC] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MPRPlacanja](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [IDPlacanja] [int] NULL DEFAULT ((0)),
-    [Iznos] [decimal](18, 4) NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_MPRPlacanja_ID] DEFAULT ((0)),
+    [IDPlacanja] [int] NULL CONSTRAINT [DF_MPRPlacanja_IDPlacanja] DEFAULT ((0)),
+    [Iznos] [decimal](18, 4) NULL CONSTRAINT [DF_MPRPlacanja_Iznos] DEFAULT ((0)),
     [Datum] [datetime] NULL,
     [Sifra] [nvarchar](50) NULL,
-    [BrojKartice] [int] NULL DEFAULT ((0)),
-    [BrojPotvrde] [int] NULL DEFAULT ((0)),
-    [BrojOdobrenja] [int] NULL DEFAULT ((0)),
-    [BrojRata] [int] NULL DEFAULT ((0)),
-    [Odgoda] [nvarchar](100) NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Z] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
-    [BrojR1] [int] NULL DEFAULT ((0)),
-    [smartcommstatus] [nvarchar](100) NULL,
-    [Operater] [int] NULL DEFAULT ((0)),
-    [Konobar] [int] NULL DEFAULT ((0)),
-    [Vrsta] [int] NULL DEFAULT ((0))
+    [BrojKartice] [int] NULL CONSTRAINT [DF_MPRPlacanja_BrojKartice] DEFAULT ((0)),
+    [BrojPotvrde] [int] NULL CONSTRAINT [DF_MPRPlacanja_BrojPotvrde] DEFAULT ((0)),
+    [BrojOdobrenja] [int] NULL CONSTRAINT [DF_MPRPlacanja_BrojOdobrenja] DEFAULT ((0)),
+    [BrojRata] [int] NULL CONSTRAINT [DF_MPRPlacanja_BrojRata] DEFAULT ((0)),
+    [Odgoda] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MPRPorezi](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [VrstaPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PorezID] [int] NULL DEFAULT ((0)),
-    [Stopa] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Osnovica] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IznosPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Z] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0))
+    [ID] [bigint] NULL CONSTRAINT [DF_MPRPorezi_ID] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_MPRPorezi_BrStavke] DEFAULT ((0)),
+    [VrstaPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MPRPorezi_VrstaPoreza] DEFAULT ((0)),
+    [PorezID] [int] NULL CONSTRAINT [DF_MPRPorezi_PorezID] DEFAULT ((0)),
+    [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_MPRPorezi_Stopa] DEFAULT ((0)),
+    [Osnovica] [decimal](18, 4) NULL CONSTRAINT [DF_MPRPorezi_Osnovica] DEFAULT ((0)),
+    [IznosPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MPRPorezi_IznosPoreza] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MprStavke](
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Iznos] [decimal](18, 4) NULL DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_Ambalaza] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_MprStavke_ID] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_MprStavke_BrStavke] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_MprStavke_IDArtikla] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_Kolicina] DEFAULT ((0)),
+    [Iznos] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_Iznos] DEFAULT ((0)),
     [NazivArtikla] [nvarchar](100) NULL,
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Popust] [decimal](18, 4) NULL DEFAULT ((0)),
-    [VrstaCijene] [decimal](18, 4) NULL DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_MPC] DEFAULT ((0)),
+    [Popust] [numeric](18,8) NULL CONSTRAINT [DF_MprStavke_Popust] DEFAULT ((0)),
+    [VrstaCijene] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_VrstaCijene] DEFAULT ((0)),
     [NazivAkcije] [nvarchar](100) NULL,
-    [Vrsta] [int] NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
+    [Vrsta] [int] NULL CONSTRAINT [DF_MprStavke_Vrsta] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_NC] DEFAULT ((0)),
     [Napomena] [nvarchar](500) NULL,
-    [ID_HH] [int] NULL DEFAULT ((0)),
-    [IznosPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Osnovica] [decimal](18, 4) NULL DEFAULT ((0)),
-    [VrstaPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Stopa] [decimal](18, 4) NULL DEFAULT ((0)),
+    [ID_HH] [int] NULL CONSTRAINT [DF_MprStavke_ID_HH] DEFAULT ((0)),
+    [IznosPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_IznosPoreza] DEFAULT ((0)),
+    [Osnovica] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_Osnovica] DEFAULT ((0)),
+    [VrstaPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_VrstaPoreza] DEFAULT ((0)),
+    [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_Stopa] DEFAULT ((0)),
     [OpcijaIDGrupe1] [nvarchar](100) NULL,
     [OpcijaID1] [nvarchar](100) NULL,
     [OpcijaIDGrupe2] [nvarchar](100) NULL,
@@ -922,27 +889,21 @@ CREATE TABLE [dbo].[MprStavke](
     [OpcijaIDGrupe5] [nvarchar](100) NULL,
     [OpcijaID5] [nvarchar](100) NULL,
     [datum] [datetime] NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Z] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
-    [Dostava] [nvarchar](100) NULL,
-    [BrojR1] [int] NULL DEFAULT ((0)),
-    [smartcommstatus] [nvarchar](100) NULL,
-    [IDGlave] [int] NULL DEFAULT ((0))
+    [mt] [int] NULL CONSTRAINT [DF_MprStavke_mt] DEFAULT ((0)),
+    [IDGlave] [int] NULL CONSTRAINT [DF_MprStavke_IDGlave] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MT](
     [NoCook] [nvarchar](100) NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [VanjskiID] [int] NULL DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_MT_MT] DEFAULT ((0)),
+    [VanjskiID] [int] NULL CONSTRAINT [DF_MT_VanjskiID] DEFAULT ((0)),
     [NazivMT] [nvarchar](100) NULL,
     [PTT] [nvarchar](100) NULL,
     [Grad] [nvarchar](100) NULL,
     [Centrala] [nvarchar](100) NULL,
     [KreiranjeDok] [nvarchar](100) NULL,
-    [IDMTVanjski] [int] NULL DEFAULT ((0)),
+    [IDMTVanjski] [int] NULL CONSTRAINT [DF_MT_IDMTVanjski] DEFAULT ((0)),
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     [Adresa] [nvarchar](500) NULL,
@@ -952,30 +913,30 @@ CREATE TABLE [dbo].[MT](
     [Fax] [nvarchar](100) NULL,
     [Vrsta] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
-    [Aktivan] [int] NULL DEFAULT ((0)),
+    [Aktivan] [int] NULL CONSTRAINT [DF_MT_Aktivan] DEFAULT ((0)),
     [UserLast] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MTOper](
-    [MT] [int] NULL DEFAULT ((0)),
-    [IDOper] [int] NULL DEFAULT ((0))
+    [MT] [int] NULL CONSTRAINT [DF_MTOper_MT] DEFAULT ((0)),
+    [IDOper] [int] NULL CONSTRAINT [DF_MTOper_IDOper] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MTPP](
-    [Stopa] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PPID] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0))
+    [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_MTPP_Stopa] DEFAULT ((0)),
+    [PPID] [int] NULL CONSTRAINT [DF_MTPP_PPID] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_MTPP_MT] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[NarucivanjeG](
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
-    [Broj] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
+    [Broj] [int] NULL CONSTRAINT [DF_NarucivanjeG_Broj] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_NarucivanjeG_MT] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_NarucivanjeG_Godina] DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_NarucivanjeG_Zakljuceno] DEFAULT ((0)),
     [Datum] [datetime] NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
@@ -984,57 +945,56 @@ CREATE TABLE [dbo].[NarucivanjeG](
 GO
 
 CREATE TABLE [dbo].[NarucivanjeS](
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [IDGlave] [int] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0))
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_NarucivanjeS_Kolicina] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_NarucivanjeS_IDArtikla] DEFAULT ((0)),
+    [IDGlave] [int] NULL CONSTRAINT [DF_NarucivanjeS_IDGlave] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_NarucivanjeS_BrStavke] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Narudzbe](
-    [IDVeza] [int] NULL DEFAULT ((0)),
+    [IDVeza] [int] NULL CONSTRAINT [DF_Narudzbe_IDVeza] DEFAULT ((0)),
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Stol] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_Narudzbe_Kolicina] DEFAULT ((0)),
+    [Stol] [int] NULL CONSTRAINT [DF_Narudzbe_Stol] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_Narudzbe_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_Narudzbe_Kasa] DEFAULT ((0)),
     [Tanjur] [nvarchar](100) NULL,
-    [BrojNarudzbe] [int] NULL DEFAULT ((0)),
+    [BrojNarudzbe] [int] NULL CONSTRAINT [DF_Narudzbe_BrojNarudzbe] DEFAULT ((0)),
     [Printer] [nvarchar](100) NULL,
     [Ispisano] [nvarchar](100) NULL,
     [Vrijeme] [datetime] NULL,
-    [Fax_J] [nvarchar](100) NULL,
-    [Vrsta] [int] NULL DEFAULT ((0)),
-    [Operater] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
+    [Status] [int] NULL CONSTRAINT [DF_Narudzbe_Status] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_Narudzbe_BrStavke] DEFAULT ((0)),
+    [Operater] [int] NULL CONSTRAINT [DF_Narudzbe_Operater] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_Narudzbe_IDArtikla] DEFAULT ((0)),
     [Naziv] [nvarchar](100) NULL,
-    [Cijena] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDV] [decimal](18, 4) NULL DEFAULT ((0)),
+    [Cijena] [decimal](18, 4) NULL CONSTRAINT [DF_Narudzbe_Cijena] DEFAULT ((0)),
+    [Vrsta] [int] NULL CONSTRAINT [DF_Narudzbe_Vrsta] DEFAULT ((0)),
+    [PDV] [decimal](18, 4) NULL CONSTRAINT [DF_Narudzbe_PDV] DEFAULT ((0)),
     [PP] [nvarchar](100) NULL,
-    [OpcijaIDGrupe1] [nvarchar](100) NULL,
+    [OmanFax] [nvarchar](max) NULL,
+    [Fax_J] [nvarchar](100) NULL,
+    [OpcijaIDGrupe1] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaIDGrupe1] DEFAULT ((0)),
     [OpcijaID1] [nvarchar](100) NULL,
-    [OpcijaIDGrupe2] [nvarchar](100) NULL,
-    [OpcijaID2] [nvarchar](100) NULL,
-    [OpcijaIDGrupe3] [nvarchar](100) NULL,
-    [OpcijaID3] [nvarchar](100) NULL,
-    [OpcijaIDGrupe4] [nvarchar](100) NULL,
-    [OpcijaID4] [nvarchar](100) NULL,
-    [OpcijaIDGrupe5] [nvarchar](100) NULL,
-    [OpcijaID5] [nvarchar](100) NULL,
-    [Stolica] [nvarchar](100) NULL,
-    [Status] [int] NULL DEFAULT ((0)),
+    [OpcijaIDGrupe2] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaIDGrupe2] DEFAULT ((0)),
+    [OpcijaID2] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaID2] DEFAULT ((0)),
+    [OpcijaIDGrupe3] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaIDGrupe3] DEFAULT ((0)),
+    [OpcijaID3] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaID3] DEFAULT ((0)),
+    [OpcijaIDGrupe4] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaIDGrupe4] DEFAULT ((0)),
+    [OpcijaID4] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaID4] DEFAULT ((0)),
+    [OpcijaIDGrupe5] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaIDGrupe5] DEFAULT ((0)),
+    [OpcijaID5] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaID5] DEFAULT ((0)),
+    [IDRacuna] [int] NULL CONSTRAINT [DF_Narudzbe_IDRacuna] DEFAULT ((0)),
+    [UpdateID] [int] NULL CONSTRAINT [DF_Narudzbe_UpdateID] DEFAULT ((0)),
+    [Stolica] [int] NULL CONSTRAINT [DF_Narudzbe_Stolica] DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_Narudzbe_Ambalaza] DEFAULT ((0)),
     [Fax] [nvarchar](100) NULL,
     [Dostava] [nvarchar](100) NULL,
-    [Popust] [decimal](18, 4) NULL DEFAULT ((0)),
-    [menuprilozi] [nvarchar](100) NULL,
-    [OmanFax] [nvarchar](100) NULL,
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [IDRacuna] [int] NULL DEFAULT ((0)),
-    [UpdateID] [int] NULL DEFAULT ((0)),
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [VrstaCijene] [decimal](18, 4) NULL DEFAULT ((0)),
+    [VrstaCijene] [decimal](18, 4) NULL CONSTRAINT [DF_Narudzbe_VrstaCijene] DEFAULT ((0)),
     [NazivAkcije] [nvarchar](100) NULL,
-    [ID_HH] [int] NULL DEFAULT ((0)),
+    [ID_HH] [int] NULL CONSTRAINT [DF_Narudzbe_ID_HH] DEFAULT ((0)),
+    [Popust] [numeric](18,8) NULL CONSTRAINT [DF_Narudzbe_Popust] DEFAULT ((0)),
     [VrijemeKucanja] [datetime] NULL,
     [Predracun] [nvarchar](100) NULL,
     [DubravicaCombo] [nvarchar](100) NULL,
@@ -1043,110 +1003,111 @@ CREATE TABLE [dbo].[Narudzbe](
 GO
 
 CREATE TABLE [dbo].[NarudzbeCook](
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Ispisano] [int] NULL DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_NarudzbeCook_Kolicina] DEFAULT ((0)),
+    [Ispisano] [int] NULL CONSTRAINT [DF_NarudzbeCook_Ispisano] DEFAULT ((0)),
     [Vrijeme] [datetime] NULL,
-    [Status] [int] NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [Stol] [int] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [Stolica] [int] NULL DEFAULT ((0)),
-    [BrojNarudzbe] [int] NULL DEFAULT ((0)),
-    [Operater] [int] NULL DEFAULT ((0)),
+    [Status] [int] NULL CONSTRAINT [DF_NarudzbeCook_Status] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_NarudzbeCook_ID] DEFAULT ((0)),
+    [Stol] [int] NULL CONSTRAINT [DF_NarudzbeCook_Stol] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_NarudzbeCook_BrStavke] DEFAULT ((0)),
+    [Stolica] [int] NULL CONSTRAINT [DF_NarudzbeCook_Stolica] DEFAULT ((0)),
+    [BrojNarudzbe] [int] NULL CONSTRAINT [DF_NarudzbeCook_BrojNarudzbe] DEFAULT ((0)),
+    [Operater] [int] NULL CONSTRAINT [DF_NarudzbeCook_Operater] DEFAULT ((0)),
     [Tanjur] [nvarchar](100) NULL,
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_NarudzbeCook_IDArtikla] DEFAULT ((0)),
     [Naziv] [nvarchar](100) NULL,
-    [Cijena] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Vrsta] [int] NULL DEFAULT ((0)),
+    [Cijena] [decimal](18, 4) NULL CONSTRAINT [DF_NarudzbeCook_Cijena] DEFAULT ((0)),
+    [Vrsta] [int] NULL CONSTRAINT [DF_NarudzbeCook_Vrsta] DEFAULT ((0)),
     [Printer] [nvarchar](100) NULL,
-    [PDV] [decimal](18, 4) NULL DEFAULT ((0)),
+    [PDV] [decimal](18, 4) NULL CONSTRAINT [DF_NarudzbeCook_PDV] DEFAULT ((0)),
     [PP] [nvarchar](100) NULL,
-    [OmanFax] [nvarchar](100) NULL,
+    [OmanFax] [nvarchar](max) NULL,
     [Fax_J] [nvarchar](100) NULL,
-    [OpcijaIDGrupe1] [int] NULL DEFAULT ((0)),
-    [OpcijaID1] [int] NULL DEFAULT ((0)),
-    [OpcijaIDGrupe2] [int] NULL DEFAULT ((0)),
-    [OpcijaID2] [int] NULL DEFAULT ((0)),
-    [OpcijaIDGrupe3] [int] NULL DEFAULT ((0)),
-    [OpcijaID3] [int] NULL DEFAULT ((0)),
-    [OpcijaIDGrupe4] [int] NULL DEFAULT ((0)),
-    [OpcijaID4] [int] NULL DEFAULT ((0)),
-    [OpcijaIDGrupe5] [int] NULL DEFAULT ((0)),
-    [OpcijaID5] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
+    [OpcijaIDGrupe1] [int] NULL CONSTRAINT [DF_NarudzbeCook_OpcijaIDGrupe1] DEFAULT ((0)),
+    [OpcijaID1] [int] NULL CONSTRAINT [DF_NarudzbeCook_OpcijaID1] DEFAULT ((0)),
+    [OpcijaIDGrupe2] [int] NULL CONSTRAINT [DF_NarudzbeCook_OpcijaIDGrupe2] DEFAULT ((0)),
+    [OpcijaID2] [int] NULL CONSTRAINT [DF_NarudzbeCook_OpcijaID2] DEFAULT ((0)),
+    [OpcijaIDGrupe3] [int] NULL CONSTRAINT [DF_NarudzbeCook_OpcijaIDGrupe3] DEFAULT ((0)),
+    [OpcijaID3] [int] NULL CONSTRAINT [DF_NarudzbeCook_OpcijaID3] DEFAULT ((0)),
+    [OpcijaIDGrupe4] [int] NULL CONSTRAINT [DF_NarudzbeCook_OpcijaIDGrupe4] DEFAULT ((0)),
+    [OpcijaID4] [int] NULL CONSTRAINT [DF_NarudzbeCook_OpcijaID4] DEFAULT ((0)),
+    [OpcijaIDGrupe5] [int] NULL CONSTRAINT [DF_NarudzbeCook_OpcijaIDGrupe5] DEFAULT ((0)),
+    [OpcijaID5] [int] NULL CONSTRAINT [DF_NarudzbeCook_OpcijaID5] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_NarudzbeCook_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_NarudzbeCook_Kasa] DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_NarudzbeCook_Ambalaza] DEFAULT ((0)),
     [Dostava] [nvarchar](100) NULL,
     [VrijemeKucanja] [datetime] NULL,
     [Fax] [nvarchar](100) NULL,
     [VrijemeBrisanja] [datetime] NULL,
-    [IDRacuna] [int] NULL DEFAULT ((0)),
-    [UpdateID] [int] NULL DEFAULT ((0)),
-    [IDVeza] [int] NULL DEFAULT ((0)),
+    [IDRacuna] [int] NULL CONSTRAINT [DF_NarudzbeCook_IDRacuna] DEFAULT ((0)),
+    [UpdateID] [int] NULL CONSTRAINT [DF_NarudzbeCook_UpdateID] DEFAULT ((0)),
+    [IDVeza] [int] NULL CONSTRAINT [DF_NarudzbeCook_IDVeza] DEFAULT ((0)),
     [VrijemePripreme] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[NarudzbeKolicinaCook](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [StaraKolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NovaKolicina] [decimal](18, 4) NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_NarudzbeKolicinaCook_ID] DEFAULT ((0)),
+    [StaraKolicina] [decimal](18, 4) NULL CONSTRAINT [DF_NarudzbeKolicinaCook_StaraKolicina] DEFAULT ((0)),
+    [NovaKolicina] [decimal](18, 4) NULL CONSTRAINT [DF_NarudzbeKolicinaCook_NovaKolicina] DEFAULT ((0)),
     [Vrijeme] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[NarudzbeMenu](
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [Grupa] [int] NULL DEFAULT ((0)),
-    [BrojNarudzbe] [int] NULL DEFAULT ((0)),
-    [BrStavkeNarudzbe] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Stol] [int] NULL DEFAULT ((0)),
-    [BrStavkeMenu] [int] NULL DEFAULT ((0)),
-    [IDMenu] [int] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVID] [int] NULL DEFAULT ((0)),
-    [PPID] [int] NULL DEFAULT ((0))
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_NarudzbeMenu_IDArtikla] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_NarudzbeMenu_ID] DEFAULT ((0)),
+    [Grupa] [int] NULL CONSTRAINT [DF_NarudzbeMenu_Grupa] DEFAULT ((0)),
+    [BrojNarudzbe] [int] NULL CONSTRAINT [DF_NarudzbeMenu_BrojNarudzbe] DEFAULT ((0)),
+    [BrStavkeNarudzbe] [int] NULL CONSTRAINT [DF_NarudzbeMenu_BrStavkeNarudzbe] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_NarudzbeMenu_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_NarudzbeMenu_Kasa] DEFAULT ((0)),
+    [Stol] [int] NULL CONSTRAINT [DF_NarudzbeMenu_Stol] DEFAULT ((0)),
+    [BrStavkeMenu] [int] NULL CONSTRAINT [DF_NarudzbeMenu_BrStavkeMenu] DEFAULT ((0)),
+    [IDMenu] [int] NULL CONSTRAINT [DF_NarudzbeMenu_IDMenu] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_NarudzbeMenu_Kolicina] DEFAULT ((0)),
+    [PDVID] [int] NULL CONSTRAINT [DF_NarudzbeMenu_PDVID] DEFAULT ((0)),
+    [PPID] [int] NULL CONSTRAINT [DF_NarudzbeMenu_PPID] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[NarudzbeMenuCook](
-    [BrojNarudzbe] [int] NULL DEFAULT ((0)),
-    [BrStavkeNarudzbe] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Stol] [int] NULL DEFAULT ((0)),
-    [BrStavkeMenu] [int] NULL DEFAULT ((0)),
-    [IDMenu] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Grupa] [int] NULL DEFAULT ((0)),
-    [PDVID] [int] NULL DEFAULT ((0)),
-    [PPID] [int] NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0))
+    [BrojNarudzbe] [int] NULL CONSTRAINT [DF_NarudzbeMenuCook_BrojNarudzbe] DEFAULT ((0)),
+    [BrStavkeNarudzbe] [int] NULL CONSTRAINT [DF_NarudzbeMenuCook_BrStavkeNarudzbe] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_NarudzbeMenuCook_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_NarudzbeMenuCook_Kasa] DEFAULT ((0)),
+    [Stol] [int] NULL CONSTRAINT [DF_NarudzbeMenuCook_Stol] DEFAULT ((0)),
+    [BrStavkeMenu] [int] NULL CONSTRAINT [DF_NarudzbeMenuCook_BrStavkeMenu] DEFAULT ((0)),
+    [IDMenu] [int] NULL CONSTRAINT [DF_NarudzbeMenuCook_IDMenu] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_NarudzbeMenuCook_IDArtikla] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_NarudzbeMenuCook_Kolicina] DEFAULT ((0)),
+    [Grupa] [int] NULL CONSTRAINT [DF_NarudzbeMenuCook_Grupa] DEFAULT ((0)),
+    [PDVID] [int] NULL CONSTRAINT [DF_NarudzbeMenuCook_PDVID] DEFAULT ((0)),
+    [PPID] [int] NULL CONSTRAINT [DF_NarudzbeMenuCook_PPID] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_NarudzbeMenuCook_ID] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Normativi](
-    [IDSastojka] [int] NULL DEFAULT ((0))
+    [IDSastojka] [int] NULL CONSTRAINT [DF_Normativi_IDSastojka] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_Normativi_IDArtikla] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[NormativiS](
-    [IDSastojka] [int] NULL DEFAULT ((0)),
-    [NormativNeto] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NormativBruto] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0))
+    [IDSastojka] [int] NULL CONSTRAINT [DF_NormativiS_IDSastojka] DEFAULT ((0)),
+    [NormativNeto] [decimal](18, 4) NULL CONSTRAINT [DF_NormativiS_NormativNeto] DEFAULT ((0)),
+    [NormativBruto] [decimal](18, 4) NULL CONSTRAINT [DF_NormativiS_NormativBruto] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_NormativiS_IDArtikla] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Odjeli](
-    [ID] [bigint] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_Odjeli_ID] DEFAULT ((0)),
     [Naziv] [nvarchar](100) NULL,
     [Sort] [nvarchar](100) NULL,
-    [VanjskiID] [int] NULL DEFAULT ((0)),
+    [VanjskiID] [int] NULL CONSTRAINT [DF_Odjeli_VanjskiID] DEFAULT ((0)),
     [StraniNaziv] [nvarchar](100) NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
@@ -1157,8 +1118,8 @@ GO
 
 CREATE TABLE [dbo].[OpcijeArtiklaGastro](
     [NazivOpcije] [nvarchar](100) NULL,
-    [IDGrupe] [int] NULL DEFAULT ((0)),
-    [IDOpcije] [int] NULL DEFAULT ((0)),
+    [IDGrupe] [int] NULL CONSTRAINT [DF_OpcijeArtiklaGastro_IDGrupe] DEFAULT ((0)),
+    [IDOpcije] [int] NULL CONSTRAINT [DF_OpcijeArtiklaGastro_IDOpcije] DEFAULT ((0)),
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     [UserLast] [nvarchar](100) NULL,
@@ -1167,27 +1128,27 @@ CREATE TABLE [dbo].[OpcijeArtiklaGastro](
 GO
 
 CREATE TABLE [dbo].[OpcijeSOSP](
-    [IDOpcije] [int] NULL DEFAULT ((0)),
+    [IDOpcije] [int] NULL CONSTRAINT [DF_OpcijeSOSP_IDOpcije] DEFAULT ((0)),
     [NazivOpcijeOper] [nvarchar](100) NULL,
-    [IDGrupeOpcija] [int] NULL DEFAULT ((0))
+    [IDGrupeOpcija] [int] NULL CONSTRAINT [DF_OpcijeSOSP_IDGrupeOpcija] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Operateri](
-    [Aktivno] [int] NULL DEFAULT ((0)),
+    [Aktivno] [int] NULL CONSTRAINT [DF_Operateri_Aktivno] DEFAULT ((0)),
     [KratkaSifra] [nvarchar](100) NULL,
     [Sifra] [nvarchar](100) NULL,
     [UserName] [nvarchar](100) NULL,
     [Pwd] [nvarchar](100) NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [BrKase] [int] NULL DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_Operateri_MT] DEFAULT ((0)),
+    [BrKase] [int] NULL CONSTRAINT [DF_Operateri_BrKase] DEFAULT ((0)),
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     [PrebaciMTKasa] [nvarchar](100) NULL,
     [ImeOperatera] [nvarchar](100) NULL,
-    [vanjskiID] [int] NULL DEFAULT ((0)),
+    [vanjskiID] [int] NULL CONSTRAINT [DF_Operateri_vanjskiID] DEFAULT ((0)),
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
-    [AD] [int] NULL DEFAULT ((0)),
+    [AD] [int] NULL CONSTRAINT [DF_Operateri_AD] DEFAULT ((0)),
     [UserLast] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
     CONSTRAINT [PK_Operateri] PRIMARY KEY CLUSTERED ([ID] ASC)
@@ -1195,13 +1156,13 @@ CREATE TABLE [dbo].[Operateri](
 GO
 
 CREATE TABLE [dbo].[OperateriOpcije](
-    [IDOper] [int] NULL DEFAULT ((0)),
-    [IDOpcijeOper] [int] NULL DEFAULT ((0))
+    [IDOper] [int] NULL CONSTRAINT [DF_OperateriOpcije_IDOper] DEFAULT ((0)),
+    [IDOpcijeOper] [int] NULL CONSTRAINT [DF_OperateriOpcije_IDOpcijeOper] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Orderman](
-    [PotrebanInit] [int] NULL DEFAULT ((0)),
+    [PotrebanInit] [int] NULL CONSTRAINT [DF_Orderman_PotrebanInit] DEFAULT ((0)),
     [printer1] [nvarchar](100) NULL,
     [printer2] [nvarchar](100) NULL,
     [printer3] [nvarchar](100) NULL,
@@ -1223,8 +1184,8 @@ CREATE TABLE [dbo].[Orderman](
     [prefixstolprn4] [nvarchar](100) NULL,
     [prefixstolprn5] [nvarchar](100) NULL,
     [POSprinter] [nvarchar](100) NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [BrKase] [int] NULL DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_Orderman_MT] DEFAULT ((0)),
+    [BrKase] [int] NULL CONSTRAINT [DF_Orderman_BrKase] DEFAULT ((0)),
     [RnPOS] [nvarchar](100) NULL,
     [NarRn] [nvarchar](100) NULL,
     [HardInit] [nvarchar](100) NULL,
@@ -1245,11 +1206,11 @@ CREATE TABLE [dbo].[Orderman](
     [PotvPrem3] [nvarchar](100) NULL,
     [PotvPrem4] [nvarchar](100) NULL,
     [PotvPrem5] [nvarchar](100) NULL,
-    [brkopija1] [int] NULL DEFAULT ((0)),
-    [brkopija2] [int] NULL DEFAULT ((0)),
-    [brkopija3] [int] NULL DEFAULT ((0)),
-    [brkopija4] [int] NULL DEFAULT ((0)),
-    [brkopija5] [int] NULL DEFAULT ((0)),
+    [brkopija1] [int] NULL CONSTRAINT [DF_Orderman_brkopija1] DEFAULT ((0)),
+    [brkopija2] [int] NULL CONSTRAINT [DF_Orderman_brkopija2] DEFAULT ((0)),
+    [brkopija3] [int] NULL CONSTRAINT [DF_Orderman_brkopija3] DEFAULT ((0)),
+    [brkopija4] [int] NULL CONSTRAINT [DF_Orderman_brkopija4] DEFAULT ((0)),
+    [brkopija5] [int] NULL CONSTRAINT [DF_Orderman_brkopija5] DEFAULT ((0)),
     [FontNar1] [nvarchar](100) NULL,
     [FontNar2] [nvarchar](100) NULL,
     [FontNar3] [nvarchar](100) NULL,
@@ -1270,19 +1231,24 @@ CREATE TABLE [dbo].[Orderman](
 ) ON [PRIMARY]
 GO
 
+CREATE TABLE [dbo].[Ordermanporuke](
+    [ID] [bigint] NULL CONSTRAINT [DF_Ordermanporuke_ID] DEFAULT ((0))
+) ON [PRIMARY]
+GO
+
 CREATE TABLE [dbo].[OtpisG](
-    [Godina] [int] NULL DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_OtpisG_Godina] DEFAULT ((0)),
     [VrstaSkladista] [nvarchar](100) NULL,
     [DatumZaklj] [datetime] NULL,
     [Datum] [datetime] NULL,
-    [BrojOtpisa] [int] NULL DEFAULT ((0)),
+    [BrojOtpisa] [int] NULL CONSTRAINT [DF_OtpisG_BrojOtpisa] DEFAULT ((0)),
     [Napomena] [nvarchar](500) NULL,
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_OtpisG_ID] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_OtpisG_MT] DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_OtpisG_Zakljuceno] DEFAULT ((0)),
     [DatumStorno] [datetime] NULL,
     [DatumOrg] [datetime] NULL,
-    [Storno] [int] NULL DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_OtpisG_Storno] DEFAULT ((0)),
     [UserLast] [nvarchar](100) NULL,
     [UserStorno] [nvarchar](100) NULL,
     [UserOrg] [nvarchar](100) NULL,
@@ -1290,86 +1256,91 @@ CREATE TABLE [dbo].[OtpisG](
     [UserZaklj] [nvarchar](100) NULL,
     [ExportZaklj] [nvarchar](100) NULL,
     [ExportStorno] [nvarchar](100) NULL,
-    [Z] [int] NULL DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_OtpisG_Z] DEFAULT ((0)),
     [RealDatumZaklj] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[OtpisS](
-    [IDGlave] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL,
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [IDProdArtikla] [int] NULL DEFAULT ((0)),
-    [MarzaIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVID] [int] NULL DEFAULT ((0)),
-    [PDVStopa] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
+    [IDGlave] [int] NULL CONSTRAINT [DF_OtpisS_IDGlave] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_OtpisS_IDArtikla] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_Kolicina] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_OtpisS_BrStavke] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_NC] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_MPC] DEFAULT ((0)),
+    [IDProdArtikla] [int] NULL CONSTRAINT [DF_OtpisS_IDProdArtikla] DEFAULT ((0)),
+    [MarzaIznos] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_MarzaIznos] DEFAULT ((0)),
+    [PDVID] [int] NULL CONSTRAINT [DF_OtpisS_PDVID] DEFAULT ((0)),
+    [PDVStopa] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_PDVStopa] DEFAULT ((0)),
+    [PDVIznos] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_PDVIznos] DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_Ambalaza] DEFAULT ((0)),
     [EAN] [nvarchar](50) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[OtpremnicaG](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_OtpremnicaG_ID] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_OtpremnicaG_MT] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_OtpremnicaG_Godina] DEFAULT ((0)),
     [VrstaSkladista] [nvarchar](100) NULL,
     [DatumZaklj] [datetime] NULL,
     [Datum] [datetime] NULL,
-    [Broj] [int] NULL DEFAULT ((0)),
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
+    [Broj] [int] NULL CONSTRAINT [DF_OtpremnicaG_Broj] DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_OtpremnicaG_Zakljuceno] DEFAULT ((0)),
     [DatumStorno] [datetime] NULL,
     [DatumOrg] [datetime] NULL,
-    [Storno] [int] NULL DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_OtpremnicaG_Storno] DEFAULT ((0)),
     [UserLast] [nvarchar](100) NULL,
     [UserStorno] [nvarchar](100) NULL,
-    [PartnerID] [int] NULL DEFAULT ((0)),
+    [PartnerID] [int] NULL CONSTRAINT [DF_OtpremnicaG_PartnerID] DEFAULT ((0)),
     [Napomena] [nvarchar](500) NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
     [UserZaklj] [nvarchar](100) NULL,
     [ExportZaklj] [nvarchar](100) NULL,
     [ExportStorno] [nvarchar](100) NULL,
-    [Z] [int] NULL DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_OtpremnicaG_Z] DEFAULT ((0)),
     [RealDatumZaklj] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL,
-    [VPRID] [int] NULL DEFAULT ((0)),
-    [BrojFakture] [int] NULL DEFAULT ((0)),
+    [VPRID] [int] NULL CONSTRAINT [DF_OtpremnicaG_VPRID] DEFAULT ((0)),
+    [BrojFakture] [int] NULL CONSTRAINT [DF_OtpremnicaG_BrojFakture] DEFAULT ((0)),
     [Auto] [nvarchar](100) NULL,
     [Napomena2] [nvarchar](500) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[OtpremnicaS](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL
+    [ID] [bigint] NULL CONSTRAINT [DF_OtpremnicaS_ID] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_OtpremnicaS_BrStavke] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_Kolicina] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_OtpremnicaS_IDArtikla] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_NC] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_MPC] DEFAULT ((0))
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[Placanja](
+    [MT] [int] NULL CONSTRAINT [DF_Placanja_MT] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_Placanja_Godina] DEFAULT ((0)),
+    [Ura] [int] NULL CONSTRAINT [DF_Placanja_Ura] DEFAULT ((0)),
+    [Broj] [int] NULL CONSTRAINT [DF_Placanja_Broj] DEFAULT ((0)),
+    [RB] [int] NULL CONSTRAINT [DF_Placanja_RB] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[PonudaG](
     [UserLast] [nvarchar](100) NULL,
     [UserStorno] [nvarchar](100) NULL,
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
-    [Broj] [int] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_PonudaG_ID] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_PonudaG_MT] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_PonudaG_Godina] DEFAULT ((0)),
+    [Broj] [int] NULL CONSTRAINT [DF_PonudaG_Broj] DEFAULT ((0)),
     [Datum] [datetime] NULL,
     [VrijediDo] [nvarchar](100) NULL,
-    [PartnerID] [int] NULL DEFAULT ((0)),
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
-    [Storno] [int] NULL DEFAULT ((0)),
+    [PartnerID] [int] NULL CONSTRAINT [DF_PonudaG_PartnerID] DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_PonudaG_Zakljuceno] DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_PonudaG_Storno] DEFAULT ((0)),
     [VrstaSkladista] [nvarchar](100) NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
@@ -1379,13 +1350,13 @@ CREATE TABLE [dbo].[PonudaG](
     [DatumStorno] [datetime] NULL,
     [ExportZaklj] [nvarchar](100) NULL,
     [ExportStorno] [nvarchar](100) NULL,
-    [Z] [int] NULL DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_PonudaG_Z] DEFAULT ((0)),
     [RealDatumZaklj] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL,
     [Napomena] [nvarchar](500) NULL,
     [Valuta] [nvarchar](100) NULL,
-    [Tecaj] [decimal](18, 4) NULL DEFAULT ((0)),
-    [BrojFakture] [int] NULL DEFAULT ((0)),
+    [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_PonudaG_Tecaj] DEFAULT ((0)),
+    [BrojFakture] [int] NULL CONSTRAINT [DF_PonudaG_BrojFakture] DEFAULT ((0)),
     [DatumFakture] [datetime] NULL,
     [GodinaFakture] [nvarchar](100) NULL,
     [UserFakture] [nvarchar](100) NULL,
@@ -1398,17 +1369,17 @@ CREATE TABLE [dbo].[PonudaG](
 GO
 
 CREATE TABLE [dbo].[PonudaS](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0))
+    [ID] [bigint] NULL CONSTRAINT [DF_PonudaS_ID] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_PonudaS_IDArtikla] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[PoreziPDV](
     [Kategorija] [nvarchar](100) NULL,
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
-    [Stopa] [decimal](18, 4) NULL DEFAULT ((0)),
+    [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_PoreziPDV_Stopa] DEFAULT ((0)),
     [Naziv] [nvarchar](100) NULL,
-    [prerstopa] [decimal](18, 4) NULL DEFAULT ((0)),
+    [prerstopa] [decimal](18, 4) NULL CONSTRAINT [DF_PoreziPDV_prerstopa] DEFAULT ((0)),
     CONSTRAINT [PK_PoreziPDV] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO
@@ -1422,7 +1393,7 @@ CREATE TABLE [dbo].[PoreziPP](
 GO
 
 CREATE TABLE [dbo].[POSPrinteri](
-    [IDPrintera] [int] NULL DEFAULT ((0)),
+    [IDPrintera] [int] NULL CONSTRAINT [DF_POSPrinteri_IDPrintera] DEFAULT ((0)),
     [NazivPrintera] [nvarchar](100) NULL,
     [ZnakovaUredu] [nvarchar](100) NULL,
     [ESCBold] [nvarchar](100) NULL,
@@ -1438,21 +1409,21 @@ CREATE TABLE [dbo].[POSPrinteri](
 GO
 
 CREATE TABLE [dbo].[PovratG](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
-    [BrojPovrata] [decimal](18, 4) NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_PovratG_ID] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_PovratG_MT] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_PovratG_Godina] DEFAULT ((0)),
+    [BrojPovrata] [decimal](18, 4) NULL CONSTRAINT [DF_PovratG_BrojPovrata] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [PartnerID] [int] NULL DEFAULT ((0)),
+    [PartnerID] [int] NULL CONSTRAINT [DF_PovratG_PartnerID] DEFAULT ((0)),
     [Napomena] [nvarchar](500) NULL,
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
-    [Storno] [int] NULL DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_PovratG_Zakljuceno] DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_PovratG_Storno] DEFAULT ((0)),
     [VrstaSkladista] [nvarchar](100) NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
-    [Z] [int] NULL DEFAULT ((0)),
-    [ExportZaklj] [int] NULL DEFAULT ((0)),
-    [ExportStorno] [int] NULL DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_PovratG_Z] DEFAULT ((0)),
+    [ExportZaklj] [int] NULL CONSTRAINT [DF_PovratG_ExportZaklj] DEFAULT ((0)),
+    [ExportStorno] [int] NULL CONSTRAINT [DF_PovratG_ExportStorno] DEFAULT ((0)),
     [DatumZaklj] [datetime] NULL,
     [DatumStorno] [datetime] NULL,
     [UserLast] [nvarchar](100) NULL,
@@ -1464,9 +1435,9 @@ CREATE TABLE [dbo].[PovratG](
     [InfokomStatus] [nvarchar](100) NULL,
     [DatumOtklj] [datetime] NULL,
     [UserOtklj] [nvarchar](100) NULL,
-    [VanjskiID] [int] NULL DEFAULT ((0)),
+    [VanjskiID] [int] NULL CONSTRAINT [DF_PovratG_VanjskiID] DEFAULT ((0)),
     [VrstaInventure] [nvarchar](100) NULL,
-    [BrInventure] [int] NULL DEFAULT ((0)),
+    [BrInventure] [int] NULL CONSTRAINT [DF_PovratG_BrInventure] DEFAULT ((0)),
     [RucnoKreiran] [nvarchar](100) NULL,
     [Dopremno] [nvarchar](100) NULL,
     [ulaz] [nvarchar](100) NULL,
@@ -1475,31 +1446,29 @@ CREATE TABLE [dbo].[PovratG](
 GO
 
 CREATE TABLE [dbo].[PovratS](
-    [IDGlave] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Marza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MarzaIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVID] [int] NULL DEFAULT ((0)),
-    [PDVStopa] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
+    [IDGlave] [int] NULL CONSTRAINT [DF_PovratS_IDGlave] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_PovratS_IDArtikla] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_PovratS_BrStavke] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_Kolicina] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_NC] DEFAULT ((0)),
+    [Marza] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_Marza] DEFAULT ((0)),
+    [MarzaIznos] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_MarzaIznos] DEFAULT ((0)),
+    [PDVID] [int] NULL CONSTRAINT [DF_PovratS_PDVID] DEFAULT ((0)),
+    [PDVStopa] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_PDVStopa] DEFAULT ((0)),
+    [PDVIznos] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_PDVIznos] DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_Ambalaza] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_MPC] DEFAULT ((0)),
     [EAN] [nvarchar](50) NULL,
-    [KolicinaNesukladno] [decimal](18, 4) NULL DEFAULT ((0)),
-    [FakturnaCijena] [decimal](18, 4) NULL DEFAULT ((0)),
-    [UnesenaKolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [UnesenaCijena] [decimal](18, 4) NULL DEFAULT ((0)),
-    [UdioJMJ] [decimal](18, 4) NULL DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [KolicinaPoslije] [decimal](18, 4) NULL DEFAULT ((0)),
+    [KolicinaNesukladno] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_KolicinaNesukladno] DEFAULT ((0)),
+    [FakturnaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_FakturnaCijena] DEFAULT ((0)),
+    [UnesenaKolicina] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_UnesenaKolicina] DEFAULT ((0)),
+    [UnesenaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_UnesenaCijena] DEFAULT ((0)),
+    [UdioJMJ] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_UdioJMJ] DEFAULT ((0)),
+    [KolicinaPoslije] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_KolicinaPoslije] DEFAULT ((0)),
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
-    [Zaliha] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NovaMPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDZapisnika] [int] NULL DEFAULT ((0)),
+    [Zaliha] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_Zaliha] DEFAULT ((0)),
+    [NovaMPC] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_NovaMPC] DEFAULT ((0)),
+    [IDZapisnika] [int] NULL CONSTRAINT [DF_PovratS_IDZapisnika] DEFAULT ((0)),
     CONSTRAINT [PK_PovratS] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO
@@ -1507,26 +1476,26 @@ GO
 CREATE TABLE [dbo].[PredefPoruke](
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     [Poruka] [nvarchar](500) NULL,
-    [Hrana] [int] NULL DEFAULT ((0)),
-    [Pice] [int] NULL DEFAULT ((0)),
-    [Ostalo] [int] NULL DEFAULT ((0)),
+    [Hrana] [int] NULL CONSTRAINT [DF_PredefPoruke_Hrana] DEFAULT ((0)),
+    [Pice] [int] NULL CONSTRAINT [DF_PredefPoruke_Pice] DEFAULT ((0)),
+    [Ostalo] [int] NULL CONSTRAINT [DF_PredefPoruke_Ostalo] DEFAULT ((0)),
     CONSTRAINT [PK_PredefPoruke] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[PrimkeG](
-    [Godina] [int] NULL DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_PrimkeG_Godina] DEFAULT ((0)),
     [VrstaSkladista] [nvarchar](100) NULL,
     [DatumZaklj] [datetime] NULL,
     [Datum] [datetime] NULL,
-    [BrojPrimke] [int] NULL DEFAULT ((0)),
+    [BrojPrimke] [int] NULL CONSTRAINT [DF_PrimkeG_BrojPrimke] DEFAULT ((0)),
     [Otpremnica] [nvarchar](100) NULL,
-    [PartnerID] [int] NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
+    [PartnerID] [int] NULL CONSTRAINT [DF_PrimkeG_PartnerID] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_PrimkeG_ID] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_PrimkeG_MT] DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_PrimkeG_Zakljuceno] DEFAULT ((0)),
     [DatumStorno] [datetime] NULL,
-    [Storno] [int] NULL DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_PrimkeG_Storno] DEFAULT ((0)),
     [Racun] [nvarchar](100) NULL,
     [UserZaklj] [nvarchar](100) NULL,
     [RealDatumZaklj] [datetime] NULL,
@@ -1538,122 +1507,115 @@ CREATE TABLE [dbo].[PrimkeG](
     [DatumLast] [datetime] NULL,
     [ExportZaklj] [nvarchar](100) NULL,
     [ExportStorno] [nvarchar](100) NULL,
-    [Z] [int] NULL DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_PrimkeG_Z] DEFAULT ((0)),
     [DatumOtklj] [datetime] NULL,
     [UserOtklj] [nvarchar](100) NULL,
-    [VanjskiID] [int] NULL DEFAULT ((0)),
+    [VanjskiID] [int] NULL CONSTRAINT [DF_PrimkeG_VanjskiID] DEFAULT ((0)),
     [InfokomStatus] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[PrimkeS](
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVStopa] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDGlave] [int] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL,
-    [MarzaIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVID] [int] NULL DEFAULT ((0)),
-    [PDVIznos] [decimal](18, 4) NULL DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_PrimkeS_IDArtikla] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_Kolicina] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_NC] DEFAULT ((0)),
+    [PDVStopa] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_PDVStopa] DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_Ambalaza] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_MPC] DEFAULT ((0)),
+    [IDGlave] [int] NULL CONSTRAINT [DF_PrimkeS_IDGlave] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_PrimkeS_BrStavke] DEFAULT ((0)),
+    [MarzaIznos] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_MarzaIznos] DEFAULT ((0)),
+    [PDVID] [int] NULL CONSTRAINT [DF_PrimkeS_PDVID] DEFAULT ((0)),
+    [PDVIznos] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_PDVIznos] DEFAULT ((0)),
     [EAN] [nvarchar](50) NULL,
-    [Marza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [UnesenaKolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [UnesenaCijena] [decimal](18, 4) NULL DEFAULT ((0)),
-    [UdioJMJ] [decimal](18, 4) NULL DEFAULT ((0)),
-    [FakturnaCijena] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Rabat] [decimal](18, 4) NULL DEFAULT ((0)),
-    [RabatIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDULRacuna] [int] NULL DEFAULT ((0))
+    [Marza] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_Marza] DEFAULT ((0)),
+    [UnesenaKolicina] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_UnesenaKolicina] DEFAULT ((0)),
+    [UnesenaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_UnesenaCijena] DEFAULT ((0)),
+    [UdioJMJ] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_UdioJMJ] DEFAULT ((0)),
+    [FakturnaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_FakturnaCijena] DEFAULT ((0)),
+    [Rabat] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_Rabat] DEFAULT ((0)),
+    [RabatIznos] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_RabatIznos] DEFAULT ((0)),
+    [IDULRacuna] [int] NULL CONSTRAINT [DF_PrimkeS_IDULRacuna] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[PrimkeT](
-    [id] [bigint] NULL DEFAULT ((0))
+    [id] [bigint] NULL CONSTRAINT [DF_PrimkeT_id] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[ProizvodnjaG](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_ProizvodnjaG_ID] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_ProizvodnjaG_MT] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_ProizvodnjaG_Godina] DEFAULT ((0)),
     [DatumZaklj] [datetime] NULL,
     [DatumStorno] [datetime] NULL,
     [DatumOrg] [datetime] NULL,
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
-    [Storno] [int] NULL DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_ProizvodnjaG_Zakljuceno] DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_ProizvodnjaG_Storno] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [BrojProizvodnje] [int] NULL DEFAULT ((0)),
+    [BrojProizvodnje] [int] NULL CONSTRAINT [DF_ProizvodnjaG_BrojProizvodnje] DEFAULT ((0)),
     [UserZaklj] [nvarchar](100) NULL,
     [RealDatumZaklj] [datetime] NULL,
     [UserStorno] [nvarchar](100) NULL,
-    [RealDatumStorno] [datetime] NULL,
-    [VrstaSkladista] [nvarchar](100) NULL
+    [RealDatumStorno] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[ProizvodnjaN](
-    [Id] [bigint] NULL DEFAULT ((0)),
-    [IDSastojka] [int] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NormativNetto] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL
+    [Id] [bigint] NULL CONSTRAINT [DF_ProizvodnjaN_Id] DEFAULT ((0)),
+    [IDSastojka] [int] NULL CONSTRAINT [DF_ProizvodnjaN_IDSastojka] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_ProizvodnjaN_Kolicina] DEFAULT ((0)),
+    [NormativNetto] [decimal](18, 4) NULL CONSTRAINT [DF_ProizvodnjaN_NormativNetto] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_ProizvodnjaN_NC] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_ProizvodnjaN_MPC] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_ProizvodnjaN_BrStavke] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[ProizvodnjaS](
-    [IDGlave] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL
+    [IDGlave] [int] NULL CONSTRAINT [DF_ProizvodnjaS_IDGlave] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_ProizvodnjaS_IDArtikla] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_ProizvodnjaS_Kolicina] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_ProizvodnjaS_NC] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_ProizvodnjaS_MPC] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_ProizvodnjaS_BrStavke] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[racuni_gantner](
-    [id_racuna] [int] NULL DEFAULT ((0)),
-    [id_artikla] [int] NULL DEFAULT ((0)),
-    [id_narudzbe] [int] NULL DEFAULT ((0)),
+    [id_racuna] [int] NULL CONSTRAINT [DF_racuni_gantner_id_racuna] DEFAULT ((0)),
+    [id_artikla] [int] NULL CONSTRAINT [DF_racuni_gantner_id_artikla] DEFAULT ((0)),
+    [id_narudzbe] [int] NULL CONSTRAINT [DF_racuni_gantner_id_narudzbe] DEFAULT ((0)),
     [gantner_medij] [nvarchar](100) NULL,
-    [postpaid] [int] NULL DEFAULT ((0))
+    [postpaid] [int] NULL CONSTRAINT [DF_racuni_gantner_postpaid] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[RacuniG](
-    [Popust] [decimal](18, 4) NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [IDOrg] [bigint] NULL DEFAULT ((0)),
-    [Storno] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Z] [int] NULL DEFAULT ((0)),
+    [Popust] [numeric](18,8) NULL CONSTRAINT [DF_RacuniG_Popust] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_RacuniG_ID] DEFAULT ((0)),
+    [IDOrg] [bigint] NULL CONSTRAINT [DF_RacuniG_IDOrg] DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_RacuniG_Storno] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_RacuniG_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_RacuniG_Kasa] DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_RacuniG_Z] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [Godina] [int] NULL DEFAULT ((0)),
-    [BrRacuna] [int] NULL DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_RacuniG_Godina] DEFAULT ((0)),
+    [BrRacuna] [int] NULL CONSTRAINT [DF_RacuniG_BrRacuna] DEFAULT ((0)),
     [Sat] [datetime] NULL,
     [DatumRacuna] [datetime] NULL,
-    [Operater] [int] NULL DEFAULT ((0)),
-    [Konobar] [int] NULL DEFAULT ((0)),
-    [Kupac] [int] NULL DEFAULT ((0)),
-    [BrojR1] [int] NULL DEFAULT ((0)),
-    [Stol] [int] NULL DEFAULT ((0)),
+    [Operater] [int] NULL CONSTRAINT [DF_RacuniG_Operater] DEFAULT ((0)),
+    [Konobar] [int] NULL CONSTRAINT [DF_RacuniG_Konobar] DEFAULT ((0)),
+    [Kupac] [int] NULL CONSTRAINT [DF_RacuniG_Kupac] DEFAULT ((0)),
+    [BrojR1] [int] NULL CONSTRAINT [DF_RacuniG_BrojR1] DEFAULT ((0)),
+    [Stol] [int] NULL CONSTRAINT [DF_RacuniG_Stol] DEFAULT ((0)),
     [Vrstareprez] [nvarchar](100) NULL,
     [Loyalty] [nvarchar](100) NULL,
-    [VrstaCijene] [decimal](18, 4) NULL DEFAULT ((0)),
+    [VrstaCijene] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniG_VrstaCijene] DEFAULT ((0)),
     [ZBO] [nvarchar](100) NULL,
-    [Fakturirano] [int] NULL DEFAULT ((0)),
-    [BrojFakture] [int] NULL DEFAULT ((0)),
+    [Fakturirano] [int] NULL CONSTRAINT [DF_RacuniG_Fakturirano] DEFAULT ((0)),
+    [BrojFakture] [int] NULL CONSTRAINT [DF_RacuniG_BrojFakture] DEFAULT ((0)),
     [DatumFakture] [datetime] NULL,
     [GodinaFakture] [nvarchar](100) NULL,
     [UserFakture] [nvarchar](100) NULL,
@@ -1661,100 +1623,82 @@ CREATE TABLE [dbo].[RacuniG](
     [Tekst] [nvarchar](500) NULL,
     [Dostava] [nvarchar](100) NULL,
     [Dostavljac] [nvarchar](100) NULL,
-    [BezPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Tecaj] [decimal](18, 4) NULL DEFAULT ((0)),
+    [BezPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniG_BezPoreza] DEFAULT ((0)),
+    [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniG_Tecaj] DEFAULT ((0)),
     [DrugaValuta] [nvarchar](100) NULL,
-    [Smjena] [int] NULL DEFAULT ((0)),
-    [KonobarZakljucen] [int] NULL DEFAULT ((0)),
+    [Smjena] [int] NULL CONSTRAINT [DF_RacuniG_Smjena] DEFAULT ((0)),
+    [KonobarZakljucen] [int] NULL CONSTRAINT [DF_RacuniG_KonobarZakljucen] DEFAULT ((0)),
     [TipGosta] [nvarchar](100) NULL,
     [Sank] [nvarchar](100) NULL,
-    [StornoVezaID] [int] NULL DEFAULT ((0)),
-    [storno_iznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [novi_idorg] [nvarchar](100) NULL,
-    [novi_id] [int] NULL DEFAULT ((0))
+    [StornoVezaID] [int] NULL CONSTRAINT [DF_RacuniG_StornoVezaID] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[RacuniMenu](
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [RBMenu] [int] NULL DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_RacuniMenu_BrStavke] DEFAULT ((0)),
+    [RBMenu] [int] NULL CONSTRAINT [DF_RacuniMenu_RBMenu] DEFAULT ((0)),
     [MenuGrupa] [nvarchar](100) NULL,
-    [IDMenu] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVID] [int] NULL DEFAULT ((0)),
-    [PPID] [int] NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0))
+    [IDMenu] [int] NULL CONSTRAINT [DF_RacuniMenu_IDMenu] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_RacuniMenu_IDArtikla] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniMenu_Kolicina] DEFAULT ((0)),
+    [PDVID] [int] NULL CONSTRAINT [DF_RacuniMenu_PDVID] DEFAULT ((0)),
+    [PPID] [int] NULL CONSTRAINT [DF_RacuniMenu_PPID] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_RacuniMenu_ID] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[RacuniN](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [IDSastojka] [int] NULL DEFAULT ((0)),
-    [Normativ] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [StornoVezaID] [int] NULL DEFAULT ((0)),
-    [storno] [int] NULL DEFAULT ((0)),
-    [IDOrg] [bigint] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0))
+    [ID] [bigint] NULL CONSTRAINT [DF_RacuniN_ID] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_RacuniN_BrStavke] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniN_Kolicina] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_RacuniN_IDArtikla] DEFAULT ((0)),
+    [IDSastojka] [int] NULL CONSTRAINT [DF_RacuniN_IDSastojka] DEFAULT ((0)),
+    [Normativ] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniN_Normativ] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniN_NC] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[RacuniP](
-    [IDPlacanja] [int] NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [Iznos] [decimal](18, 4) NULL DEFAULT ((0)),
+    [IDPlacanja] [int] NULL CONSTRAINT [DF_RacuniP_IDPlacanja] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_RacuniP_ID] DEFAULT ((0)),
+    [Iznos] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniP_Iznos] DEFAULT ((0)),
     [Datum] [datetime] NULL,
     [Sifra] [nvarchar](100) NULL,
     [BrojKartice] [nvarchar](100) NULL,
     [BrojPotvrde] [nvarchar](100) NULL,
     [BrojOdobrenja] [nvarchar](100) NULL,
-    [BrojRata] [int] NULL DEFAULT ((0)),
-    [Odgoda] [nvarchar](100) NULL,
-    [Konobar] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [KonobarZakljucen] [nvarchar](100) NULL,
-    [Operater] [int] NULL DEFAULT ((0)),
-    [Vrsta] [int] NULL DEFAULT ((0))
+    [BrojRata] [int] NULL CONSTRAINT [DF_RacuniP_BrojRata] DEFAULT ((0)),
+    [Odgoda] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[RacuniPorezi](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [VrstaPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PorezID] [int] NULL DEFAULT ((0)),
-    [Stopa] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Osnovica] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IznosPoreza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Konobar] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [KonobarZakljucen] [nvarchar](100) NULL
+    [ID] [bigint] NULL CONSTRAINT [DF_RacuniPorezi_ID] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_RacuniPorezi_BrStavke] DEFAULT ((0)),
+    [VrstaPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniPorezi_VrstaPoreza] DEFAULT ((0)),
+    [PorezID] [int] NULL CONSTRAINT [DF_RacuniPorezi_PorezID] DEFAULT ((0)),
+    [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniPorezi_Stopa] DEFAULT ((0)),
+    [Osnovica] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniPorezi_Osnovica] DEFAULT ((0)),
+    [IznosPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniPorezi_IznosPoreza] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[RacuniS](
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Iznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NazivArtikla] [int] NULL DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Popust] [decimal](18, 4) NULL DEFAULT ((0)),
-    [VrstaCijene] [decimal](18, 4) NULL DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniS_Ambalaza] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_RacuniS_ID] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_RacuniS_BrStavke] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_RacuniS_IDArtikla] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniS_Kolicina] DEFAULT ((0)),
+    [Iznos] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniS_Iznos] DEFAULT ((0)),
+    [NazivArtikla] [int] NULL CONSTRAINT [DF_RacuniS_NazivArtikla] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniS_MPC] DEFAULT ((0)),
+    [Popust] [numeric](18,8) NULL CONSTRAINT [DF_RacuniS_Popust] DEFAULT ((0)),
+    [VrstaCijene] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniS_VrstaCijene] DEFAULT ((0)),
     [NazivAkcije] [nvarchar](100) NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [Vrsta] [int] NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
+    [Vrsta] [int] NULL CONSTRAINT [DF_RacuniS_Vrsta] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniS_NC] DEFAULT ((0)),
     [Napomena] [nvarchar](500) NULL,
-    [ID_HH] [int] NULL DEFAULT ((0)),
+    [ID_HH] [int] NULL CONSTRAINT [DF_RacuniS_ID_HH] DEFAULT ((0)),
     [OpcijaIDGrupe1] [nvarchar](100) NULL,
     [OpcijaID1] [nvarchar](100) NULL,
     [OpcijaIDGrupe2] [nvarchar](100) NULL,
@@ -1764,11 +1708,7 @@ CREATE TABLE [dbo].[RacuniS](
     [OpcijaIDGrupe4] [nvarchar](100) NULL,
     [OpcijaID4] [nvarchar](100) NULL,
     [OpcijaIDGrupe5] [nvarchar](100) NULL,
-    [OpcijaID5] [nvarchar](100) NULL,
-    [Konobar] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [KonobarZakljucen] [nvarchar](100) NULL,
-    [Dostava] [nvarchar](100) NULL
+    [OpcijaID5] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
@@ -1787,19 +1727,19 @@ CREATE TABLE [dbo].[SmartUpd](
 GO
 
 CREATE TABLE [dbo].[Sortiranje](
-    [RB] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [BrKase] [int] NULL DEFAULT ((0)),
+    [RB] [int] NULL CONSTRAINT [DF_Sortiranje_RB] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_Sortiranje_MT] DEFAULT ((0)),
+    [BrKase] [int] NULL CONSTRAINT [DF_Sortiranje_BrKase] DEFAULT ((0)),
     [PodBrKase] [nvarchar](100) NULL,
-    [IDOdjela] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Vrsta] [int] NULL DEFAULT ((0))
+    [IDOdjela] [int] NULL CONSTRAINT [DF_Sortiranje_IDOdjela] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_Sortiranje_IDArtikla] DEFAULT ((0)),
+    [Vrsta] [int] NULL CONSTRAINT [DF_Sortiranje_Vrsta] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Tecaj](
     [NazivValute] [nvarchar](100) NULL,
-    [Tecaj] [decimal](18, 4) NULL DEFAULT ((0)),
+    [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_Tecaj_Tecaj] DEFAULT ((0)),
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL
 ) ON [PRIMARY]
@@ -1808,10 +1748,10 @@ GO
 CREATE TABLE [dbo].[TipGosta](
     [Sifra] [nvarchar](100) NULL,
     [Naziv] [nvarchar](100) NULL,
-    [Tip_cijene] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Pov_cijene] [decimal](18, 4) NULL DEFAULT ((0)),
+    [Tip_cijene] [decimal](18, 4) NULL CONSTRAINT [DF_TipGosta_Tip_cijene] DEFAULT ((0)),
+    [Pov_cijene] [decimal](18, 4) NULL CONSTRAINT [DF_TipGosta_Pov_cijene] DEFAULT ((0)),
     [Unos_ukup] [nvarchar](100) NULL,
-    [Def_iznos] [decimal](18, 4) NULL DEFAULT ((0)),
+    [Def_iznos] [decimal](18, 4) NULL CONSTRAINT [DF_TipGosta_Def_iznos] DEFAULT ((0)),
     [Potr_kart] [nvarchar](100) NULL,
     [Dop_tip_pl] [nvarchar](100) NULL,
     [Zab_tip_pl] [nvarchar](100) NULL
@@ -1819,63 +1759,64 @@ CREATE TABLE [dbo].[TipGosta](
 GO
 
 CREATE TABLE [dbo].[TipkePlacanja](
-    [BrTipke] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [IDPlacanja] [int] NULL DEFAULT ((0)),
+    [BrTipke] [int] NULL CONSTRAINT [DF_TipkePlacanja_BrTipke] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_TipkePlacanja_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_TipkePlacanja_Kasa] DEFAULT ((0)),
+    [IDPlacanja] [int] NULL CONSTRAINT [DF_TipkePlacanja_IDPlacanja] DEFAULT ((0)),
     [TekstTipke] [nvarchar](500) NULL,
-    [PrikazSlike] [int] NULL DEFAULT ((0))
+    [PrikazSlike] [int] NULL CONSTRAINT [DF_TipkePlacanja_PrikazSlike] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[TMP_InventuraSKase](
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [InfokomStatus] [int] NULL DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_TMP_InventuraSKase_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_TMP_InventuraSKase_Kasa] DEFAULT ((0)),
+    [InfokomStatus] [int] NULL CONSTRAINT [DF_TMP_InventuraSKase_InfokomStatus] DEFAULT ((0)),
     [Trg] [nvarchar](100) NULL,
-    [RB] [int] NULL DEFAULT ((0)),
-    [BrListe] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
+    [RB] [int] NULL CONSTRAINT [DF_TMP_InventuraSKase_RB] DEFAULT ((0)),
+    [BrListe] [int] NULL CONSTRAINT [DF_TMP_InventuraSKase_BrListe] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_TMP_InventuraSKase_IDArtikla] DEFAULT ((0)),
     [Naziv] [nvarchar](100) NULL,
-    [KolicinaZbirno] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [KalkulacijaOk] [int] NULL DEFAULT ((0)),
+    [KolicinaZbirno] [decimal](18, 4) NULL CONSTRAINT [DF_TMP_InventuraSKase_KolicinaZbirno] DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_TMP_InventuraSKase_Kolicina] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_TMP_InventuraSKase_MPC] DEFAULT ((0)),
+    [KalkulacijaOk] [int] NULL CONSTRAINT [DF_TMP_InventuraSKase_KalkulacijaOk] DEFAULT ((0)),
     [EAN] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[UpdateDB](
-    [MT] [int] NULL DEFAULT ((0)),
-    [PoslovniProstorPrijavljen] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
-    [BrRacuna] [int] NULL DEFAULT ((0))
+    [MT] [int] NULL CONSTRAINT [DF_UpdateDB_MT] DEFAULT ((0)),
+    [PoslovniProstorPrijavljen] [int] NULL CONSTRAINT [DF_UpdateDB_PoslovniProstorPrijavljen] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_UpdateDB_Kasa] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_UpdateDB_Godina] DEFAULT ((0)),
+    [BrRacuna] [int] NULL CONSTRAINT [DF_UpdateDB_BrRacuna] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[UreIre](
     [Ura] [nvarchar](100) NULL,
-    [mt] [int] NULL DEFAULT ((0)),
-    [godina] [int] NULL DEFAULT ((0)),
-    [Broj] [int] NULL DEFAULT ((0)),
-    [Poslano] [int] NULL DEFAULT ((0))
+    [mt] [int] NULL CONSTRAINT [DF_UreIre_mt] DEFAULT ((0)),
+    [godina] [int] NULL CONSTRAINT [DF_UreIre_godina] DEFAULT ((0)),
+    [Broj] [int] NULL CONSTRAINT [DF_UreIre_Broj] DEFAULT ((0)),
+    [Poslano] [int] NULL CONSTRAINT [DF_UreIre_Poslano] DEFAULT ((0)),
+    [VrstaDokumenta] [int] NULL CONSTRAINT [DF_UreIre_VrstaDokumenta] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[VPRGlava](
-    [MT] [int] NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_VPRGlava_MT] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_VPRGlava_ID] DEFAULT ((0)),
     [Datum] [datetime] NULL,
     [UserLast] [nvarchar](100) NULL,
     [UserStorno] [nvarchar](100) NULL,
-    [Godina] [int] NULL DEFAULT ((0)),
-    [Broj] [int] NULL DEFAULT ((0)),
-    [PartnerID] [int] NULL DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_VPRGlava_Godina] DEFAULT ((0)),
+    [Broj] [int] NULL CONSTRAINT [DF_VPRGlava_Broj] DEFAULT ((0)),
+    [PartnerID] [int] NULL CONSTRAINT [DF_VPRGlava_PartnerID] DEFAULT ((0)),
     [Otpremnica] [nvarchar](100) NULL,
     [Racun] [nvarchar](100) NULL,
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
-    [Storno] [int] NULL DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_VPRGlava_Zakljuceno] DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_VPRGlava_Storno] DEFAULT ((0)),
     [VrstaSkladista] [nvarchar](100) NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
@@ -1885,12 +1826,12 @@ CREATE TABLE [dbo].[VPRGlava](
     [DatumStorno] [datetime] NULL,
     [ExportZaklj] [nvarchar](100) NULL,
     [ExportStorno] [nvarchar](100) NULL,
-    [Z] [int] NULL DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_VPRGlava_Z] DEFAULT ((0)),
     [RealDatumZaklj] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL,
     [Napomena] [nvarchar](500) NULL,
     [Dospijece] [datetime] NULL,
-    [BrojFakture] [int] NULL DEFAULT ((0)),
+    [BrojFakture] [int] NULL CONSTRAINT [DF_VPRGlava_BrojFakture] DEFAULT ((0)),
     [DatumFakture] [datetime] NULL,
     [GodinaFakture] [nvarchar](100) NULL,
     [UserFakture] [nvarchar](100) NULL,
@@ -1899,46 +1840,46 @@ CREATE TABLE [dbo].[VPRGlava](
     [UserStornoFakture] [nvarchar](100) NULL,
     [DatumStornoFakture] [datetime] NULL,
     [Valuta] [nvarchar](100) NULL,
-    [Tecaj] [decimal](18, 4) NULL DEFAULT ((0)),
+    [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_VPRGlava_Tecaj] DEFAULT ((0)),
     [Napomena2] [nvarchar](500) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[VPRStavke](
-    [kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [VPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [ambalaza] [decimal](18, 4) NULL DEFAULT ((0))
+    [kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_kolicina] DEFAULT ((0)),
+    [VPC] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_VPC] DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_VPRStavke_ID] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_VPRStavke_IDArtikla] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_NC] DEFAULT ((0)),
+    [ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_ambalaza] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[VPRStavkeValuta](
-    [ID] [bigint] NULL DEFAULT ((0))
+    [ID] [bigint] NULL CONSTRAINT [DF_VPRStavkeValuta_ID] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[VrstePlacanja](
     [Naziv] [nvarchar](100) NULL,
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [Vrsta] [int] NULL DEFAULT ((0)),
-    [VanjskiID] [int] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_VrstePlacanja_ID] DEFAULT ((0)),
+    [Vrsta] [int] NULL CONSTRAINT [DF_VrstePlacanja_Vrsta] DEFAULT ((0)),
+    [VanjskiID] [int] NULL CONSTRAINT [DF_VrstePlacanja_VanjskiID] DEFAULT ((0)),
     [Slika] [nvarchar](500) NULL,
-    [IDPlacanjaVanjski] [int] NULL DEFAULT ((0)),
-    [Popust] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Aktivno] [int] NULL DEFAULT ((0)),
-    [ObaveznaIdentifikacija] [int] NULL DEFAULT ((0)),
+    [IDPlacanjaVanjski] [int] NULL CONSTRAINT [DF_VrstePlacanja_IDPlacanjaVanjski] DEFAULT ((0)),
+    [Popust] [decimal](18, 4) NULL CONSTRAINT [DF_VrstePlacanja_Popust] DEFAULT ((0)),
+    [Aktivno] [int] NULL CONSTRAINT [DF_VrstePlacanja_Aktivno] DEFAULT ((0)),
+    [ObaveznaIdentifikacija] [int] NULL CONSTRAINT [DF_VrstePlacanja_ObaveznaIdentifikacija] DEFAULT ((0)),
     [NazivEFT] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Z](
+    [Otvoreno] [int] NULL CONSTRAINT [DF_Z_Otvoreno] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_Z_MT] DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_Z_Z] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_Z_Godina] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [MT] [int] NULL DEFAULT ((0)),
-    [Otvoreno] [int] NULL DEFAULT ((0)),
-    [Z] [int] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
     [DatumOtvaranja] [datetime] NULL,
     [UserOtvaranja] [nvarchar](100) NULL,
     [UserZatvaranja] [nvarchar](100) NULL
@@ -1946,32 +1887,32 @@ CREATE TABLE [dbo].[Z](
 GO
 
 CREATE TABLE [dbo].[Z_log](
-    [Godina] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [Kasa] [int] NULL DEFAULT ((0)),
-    [Z] [int] NULL DEFAULT ((0)),
-    [IDOperatera] [int] NULL DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_Z_log_Godina] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_Z_log_MT] DEFAULT ((0)),
+    [Kasa] [int] NULL CONSTRAINT [DF_Z_log_Kasa] DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_Z_log_Z] DEFAULT ((0)),
+    [IDOperatera] [int] NULL CONSTRAINT [DF_Z_log_IDOperatera] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [Vrsta] [int] NULL DEFAULT ((0))
+    [Vrsta] [int] NULL CONSTRAINT [DF_Z_log_Vrsta] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[ZapisnikG](
-    [ID] [bigint] NULL DEFAULT ((0)),
-    [Godina] [int] NULL DEFAULT ((0)),
-    [MT] [int] NULL DEFAULT ((0)),
-    [BrojZapisnika] [int] NULL DEFAULT ((0)),
+    [ID] [bigint] NULL CONSTRAINT [DF_ZapisnikG_ID] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_ZapisnikG_Godina] DEFAULT ((0)),
+    [MT] [int] NULL CONSTRAINT [DF_ZapisnikG_MT] DEFAULT ((0)),
+    [BrojZapisnika] [int] NULL CONSTRAINT [DF_ZapisnikG_BrojZapisnika] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [DokumentUzrokVrsta] [int] NULL DEFAULT ((0)),
-    [DokumentUzrokID] [int] NULL DEFAULT ((0)),
-    [Zakljuceno] [int] NULL DEFAULT ((0)),
-    [Storno] [int] NULL DEFAULT ((0)),
+    [DokumentUzrokVrsta] [int] NULL CONSTRAINT [DF_ZapisnikG_DokumentUzrokVrsta] DEFAULT ((0)),
+    [DokumentUzrokID] [int] NULL CONSTRAINT [DF_ZapisnikG_DokumentUzrokID] DEFAULT ((0)),
+    [Zakljuceno] [int] NULL CONSTRAINT [DF_ZapisnikG_Zakljuceno] DEFAULT ((0)),
+    [Storno] [int] NULL CONSTRAINT [DF_ZapisnikG_Storno] DEFAULT ((0)),
     [VrstaSkladista] [nvarchar](100) NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
-    [ExportZaklj] [int] NULL DEFAULT ((0)),
-    [ExportStorno] [int] NULL DEFAULT ((0)),
-    [Z] [int] NULL DEFAULT ((0)),
+    [ExportZaklj] [int] NULL CONSTRAINT [DF_ZapisnikG_ExportZaklj] DEFAULT ((0)),
+    [ExportStorno] [int] NULL CONSTRAINT [DF_ZapisnikG_ExportStorno] DEFAULT ((0)),
+    [Z] [int] NULL CONSTRAINT [DF_ZapisnikG_Z] DEFAULT ((0)),
     [DatumZaklj] [datetime] NULL,
     [RealDatumZaklj] [datetime] NULL,
     [UserLast] [nvarchar](100) NULL,
@@ -1984,25 +1925,25 @@ CREATE TABLE [dbo].[ZapisnikG](
 GO
 
 CREATE TABLE [dbo].[ZapisnikS](
-    [IDZapisnika] [int] NULL DEFAULT ((0)),
-    [BrStavke] [int] NULL DEFAULT ((0)),
-    [IDArtikla] [bigint] NULL DEFAULT ((0)),
-    [Zaliha] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [FakturnaCijena] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Rabat] [decimal](18, 4) NULL DEFAULT ((0)),
-    [RabatIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVID] [int] NULL DEFAULT ((0)),
-    [PDVStopa] [decimal](18, 4) NULL DEFAULT ((0)),
-    [PDVIznos] [decimal](18, 4) NULL DEFAULT ((0)),
-    [Ambalaza] [decimal](18, 4) NULL DEFAULT ((0)),
-    [NovaMPC] [decimal](18, 4) NULL DEFAULT ((0)),
-    [StaraMPC] [decimal](18, 4) NULL DEFAULT ((0)),
+    [IDZapisnika] [int] NULL CONSTRAINT [DF_ZapisnikS_IDZapisnika] DEFAULT ((0)),
+    [BrStavke] [int] NULL CONSTRAINT [DF_ZapisnikS_BrStavke] DEFAULT ((0)),
+    [IDArtikla] [bigint] NULL CONSTRAINT [DF_ZapisnikS_IDArtikla] DEFAULT ((0)),
+    [Zaliha] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_Zaliha] DEFAULT ((0)),
+    [NC] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_NC] DEFAULT ((0)),
+    [FakturnaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_FakturnaCijena] DEFAULT ((0)),
+    [Rabat] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_Rabat] DEFAULT ((0)),
+    [RabatIznos] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_RabatIznos] DEFAULT ((0)),
+    [PDVID] [int] NULL CONSTRAINT [DF_ZapisnikS_PDVID] DEFAULT ((0)),
+    [PDVStopa] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_PDVStopa] DEFAULT ((0)),
+    [PDVIznos] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_PDVIznos] DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_Ambalaza] DEFAULT ((0)),
+    [NovaMPC] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_NovaMPC] DEFAULT ((0)),
+    [StaraMPC] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_StaraMPC] DEFAULT ((0)),
     [EAN] [nvarchar](50) NULL,
     [StaraNC] [nvarchar](100) NULL,
-    [Kolicina] [decimal](18, 4) NULL DEFAULT ((0)),
-    [mpc] [decimal](18, 4) NULL DEFAULT ((0)),
-    [IDGlave] [int] NULL DEFAULT ((0)),
+    [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_Kolicina] DEFAULT ((0)),
+    [mpc] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_mpc] DEFAULT ((0)),
+    [IDGlave] [int] NULL CONSTRAINT [DF_ZapisnikS_IDGlave] DEFAULT ((0)),
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     CONSTRAINT [PK_ZapisnikS] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]

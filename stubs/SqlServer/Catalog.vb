@@ -494,7 +494,9 @@ Namespace SqlServer
                 ElseIf w.IsWord("PRIMARY") Then
                     i += 2
                     SkipOptions(t, tr, i, b)
-                    def.Cons.Add(New ConDef With {.Name = If(conName, "PK__" & Left(def.Name, 8) & "__" & Guid.NewGuid().ToString("N").Substring(0, 16).ToUpperInvariant()), .Kind = "PK", .Cols = New List(Of String) From {c.Name}})
+                    Dim pkCols = New List(Of String) From {c.Name}
+                    If i < b AndAlso t(i).IsSym("(") Then pkCols = ColList(t, tr, i) : SkipOptions(t, tr, i, b)
+                    def.Cons.Add(New ConDef With {.Name = If(conName, "PK__" & Left(def.Name, 8) & "__" & Guid.NewGuid().ToString("N").Substring(0, 16).ToUpperInvariant()), .Kind = "PK", .Cols = pkCols})
                     c.Nullable = False
                     conName = Nothing
                 ElseIf w.IsWord("UNIQUE") Then
@@ -707,7 +709,12 @@ Namespace SqlServer
                         Dim nk = def.Cons(def.Cons.Count - 1)
                         If def.Cons.Take(def.Cons.Count - 1).Any(Function(c) c.Name.Equals(nk.Name, StringComparison.OrdinalIgnoreCase)) Then Throw New SqlError(2714, "There is already an object named '" & nk.Name & "' in the database.")
                         If nk.Kind = "PK" AndAlso def.Cons.Where(Function(c) c.Kind = "PK").Count() > 1 Then Throw New SqlError(1779, "Table '" & name & "' already has a primary key defined on it.")
-                        If nk.Kind = "PK" OrElse nk.Kind = "UQ" Then fast = False
+                        If nk.Kind = "PK" OrElse nk.Kind = "UQ" Then
+                            fast = False
+                            For Each kc In nk.Cols
+                                If def.Col(kc) Is Nothing Then Throw New SqlError(1911, "Column name '" & kc & "' does not exist in the target table or view.")
+                            Next
+                        End If
                         Continue For
                     End If
                     Dim tmp As New TableDef With {.Name = name}
@@ -965,7 +972,7 @@ Namespace SqlServer
                     i += 1
                 Else
                     pe = i
-                    While Not (t(pe).IsWord("AS") OrElse t(pe).IsWord("WITH") OrElse t(pe).IsWord("RETURNS") OrElse t(pe).Kind = TT.EOF)
+                    While Not ((t(pe).IsWord("AS") AndAlso t(pe - 1).Kind <> TT.Var) OrElse t(pe).IsWord("WITH") OrElse t(pe).IsWord("RETURNS") OrElse t(pe).Kind = TT.EOF)
                         pe += 1
                     End While
                 End If

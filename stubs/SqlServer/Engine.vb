@@ -22,6 +22,7 @@ Namespace SqlServer
         Sub Done(curCmd As Integer, count As Long, hasCount As Boolean)
         Sub Tran(kind As Integer)
         Sub Info(msg As String)
+        Sub Fail(e As SqlError)
     End Interface
 
     Public Class VarSlot
@@ -160,6 +161,9 @@ Namespace SqlServer
             End Sub
             Public Sub Info(msg As String) Implements IResultSink.Info
             End Sub
+            Public Sub Fail(e As SqlError) Implements IResultSink.Fail
+                Throw e
+            End Sub
         End Class
 
         Public Sub Close()
@@ -286,7 +290,6 @@ Namespace SqlServer
                                         If ct IsNot Nothing Then decl(c) = ct
                                     End If
                                 Catch ex As Exception
-                                    Console.Error.WriteLine("schema lookup: " & ex.Message)
                                 End Try
                             End If
                         Next
@@ -359,6 +362,7 @@ Namespace SqlServer
 
         Public Function MapError(ex As SqliteException, sql As String) As SqlError
             Dim m = ex.Message
+            If Environment.GetEnvironmentVariable("SQLSERVER_STANDIN_LOG") = "1" Then Console.Error.WriteLine("SQLITE: " & m.Replace(vbLf, " ") & " IN: " & sql)
             Dim nl = m.IndexOf(vbLf)
             If nl >= 0 Then m = m.Substring(nl + 1).Trim()
             Dim rx = System.Text.RegularExpressions.Regex.Match(m, "no such table: (?:\w+\.)?(.+)$")
@@ -451,9 +455,18 @@ Namespace SqlServer
             End Try
         End Sub
 
+        Private mInTry As Integer = 0
+        ' errors that end only their statement in SQL Server; the batch goes on
+        Private Shared ReadOnly StatementErrors As New HashSet(Of Integer)({2627, 2601, 515, 547, 3728, 4902, 1913, 5074, 4924, 2705, 1911, 1779, 1781, 3701, 8115, 50000, 2714, 4901, 1088, 3902, 3903, 8134, 1752})
+
         Private Sub ExecList(stmts As List(Of Stmt))
             For Each st In stmts
-                ExecStmt(st)
+                Try
+                    ExecStmt(st)
+                Catch ex As SqlError When mInTry = 0 AndAlso StatementErrors.Contains(ex.Number)
+                    ErrNum = CLng(ex.Number)
+                    Sink.Fail(ex)
+                End Try
             Next
         End Sub
 
@@ -551,7 +564,12 @@ Namespace SqlServer
                 Case "raiserror" : ExecRaiserror(st)
                 Case "try"
                     Try
-                        ExecStmt(st.A)
+                        mInTry += 1
+                        Try
+                            ExecStmt(st.A)
+                        Finally
+                            mInTry -= 1
+                        End Try
                     Catch ex As SqlError
                         ErrNum = CLng(ex.Number)
                         ErrMsg = ex.Message
@@ -718,6 +736,30 @@ Namespace SqlServer
                 Case Else
                     Throw New SqlError(40000, "The SQL Server stand-in cannot translate this statement: " & st.Src)
             End Select
+            If lead = "INSERT" Then
+                Dim execAt = -1, d0 = 0
+                For k = 1 To t.Count - 1
+                    If t(k).IsSym("(") Then d0 += 1
+                    If t(k).IsSym(")") Then d0 -= 1
+                    If d0 = 0 AndAlso (t(k).IsWord("EXEC") OrElse t(k).IsWord("EXECUTE")) Then execAt = k : Exit For
+                Next
+                If execAt > 0 Then
+                    InsertExec(t.GetRange(0, execAt), t.GetRange(execAt, t.Count - execAt), st)
+                    Return
+                End If
+            End If
+            If lead = "(" Then
+                ' a statement in parentheses, e.g. (SELECT @v = x FROM t)
+                Dim d = 0, closeAt = -1
+                For k = 0 To t.Count - 1
+                    If t(k).IsSym("(") Then d += 1
+                    If t(k).IsSym(")") Then d -= 1 : If d = 0 Then closeAt = k : Exit For
+                Next
+                If closeAt = t.Count - 1 OrElse (closeAt = t.Count - 2 AndAlso t(t.Count - 1).Kind = TT.EOF) Then
+                    ExecSql(New Stmt With {.Kind = "sql", .Toks = t.GetRange(1, closeAt - 1), .Src = st.Src})
+                    Return
+                End If
+            End If
             Dim tr = TrFor(t)
             Dim sql As String
             Try
@@ -766,6 +808,76 @@ Namespace SqlServer
                           End Sub)
             RowCount = n
             Sink.Done(If(lead = "INSERT", &HC3, If(lead = "UPDATE", &HC5, &HC4)), n, Not NoCount)
+        End Sub
+
+        Private Class CaptureSink : Implements IResultSink
+            Public Sets As New List(Of ResultSet)
+            Public Sub Result(rs As ResultSet) Implements IResultSink.Result
+                Sets.Add(rs)
+            End Sub
+            Public Sub Done(curCmd As Integer, count As Long, hasCount As Boolean) Implements IResultSink.Done
+            End Sub
+            Public Sub Tran(kind As Integer) Implements IResultSink.Tran
+            End Sub
+            Public Sub Info(msg As String) Implements IResultSink.Info
+            End Sub
+            Public Sub Fail(e As SqlError) Implements IResultSink.Fail
+                Throw e
+            End Sub
+        End Class
+
+        ' INSERT INTO t [(cols)] EXEC proc: the procedure's result rows go into t.
+        Private Sub InsertExec(head As List(Of Token), execToks As List(Of Token), st As Stmt)
+            Dim saved = Sink
+            Dim cap As New CaptureSink()
+            Sink = cap
+            Try
+                ExecExec(New Stmt With {.Kind = "exec", .Toks = execToks, .Src = st.Src})
+            Finally
+                Sink = saved
+            End Try
+            Dim h = New List(Of Token)(head)
+            h.Add(New Token(TT.EOF, "", 0))
+            Dim tr = New Translator(h, Me)
+            Dim i = 1
+            If h(i).IsWord("INTO") Then i += 1
+            Dim name = tr.ReadObjectName(i)
+            If name.StartsWith("@") Then name = TableVarName(name)
+            Dim cols As New List(Of String)
+            If h(i).IsSym("(") Then
+                Dim j = tr.Match(i)
+                For Each r In tr.SplitTop(i + 1, j)
+                    Dim k = r(0)
+                    cols.Add(Translator.Q(tr.ReadObjectName(k)))
+                Next
+            End If
+            Dim n As Long = 0
+            WithSavepoint(Sub()
+                              For Each rs In cap.Sets
+                                  Dim nc = rs.Columns.Count
+                                  If cols.Count > 0 AndAlso cols.Count <> nc Then Throw New SqlError(213, "Column name or number of supplied values does not match table definition.")
+                                  Dim ins = "INSERT INTO " & Translator.Q(name) & If(cols.Count > 0, " (" & String.Join(", ", cols) & ")", "") & " VALUES (" & String.Join(", ", Enumerable.Range(0, nc).Select(Function(k) "@p" & k)) & ")"
+                                  Using cmd As New SqliteCommand(ins, Conn)
+                                      Dim ps = Enumerable.Range(0, nc).Select(Function(k) New SqliteParameter("@p" & k)).ToList()
+                                      For Each p In ps
+                                          cmd.Parameters.Add(p)
+                                      Next
+                                      For Each row In rs.Rows
+                                          For k = 0 To nc - 1
+                                              ps(k).Value = If(row(k), DBNull.Value)
+                                          Next
+                                          Try
+                                              cmd.ExecuteNonQuery()
+                                          Catch ex As SqliteException
+                                              Throw MapError(ex, ins)
+                                          End Try
+                                          n += 1
+                                      Next
+                                  End Using
+                              Next
+                          End Sub)
+            RowCount = n
+            Sink.Done(&HC3, n, Not NoCount)
         End Sub
 
         Private Shared Function IsSelectMain(t As List(Of Token)) As Boolean
@@ -871,6 +983,7 @@ Namespace SqlServer
                 Dim tr = TrFor(t)
                 Dim j = tr.Match(i)
                 Dim sqlText = ToText(Eval(t.GetRange(i + 1, j - i - 1)))
+                If String.IsNullOrEmpty(sqlText) Then Return
                 RunNested(sqlText, Nothing)
                 Return
             End If
@@ -1023,7 +1136,18 @@ Namespace SqlServer
         End Function
 
         Public Function CallScalarFunction(name As String, args As Object()) As Object
-            Return Cat.RunFunction(name, args)
+            Return Quiet(Function() Cat.RunFunction(name, args))
+        End Function
+
+        ''' <summary>Runs function bodies without sending their statements' row counts to the client.</summary>
+        Public Function Quiet(f As Func(Of Object)) As Object
+            Dim saved = Sink
+            Sink = New CaptureSink()
+            Try
+                Return f()
+            Finally
+                Sink = saved
+            End Try
         End Function
     End Class
 

@@ -87,7 +87,7 @@ Namespace SqlServer
                         If nx.IsWord("TRAN") OrElse nx.IsWord("TRANSACTION") OrElse (nx.IsWord("DISTRIBUTED")) Then
                             P += 2
                             If nx.IsWord("DISTRIBUTED") Then P += 1
-                            If Peek().Kind = TT.Word AndAlso Not StartWords.Contains(Peek().Up) OrElse Peek().Kind = TT.Var Then P += 1
+                            If Peek().Kind = TT.Word AndAlso Not StartWords.Contains(Peek().Up) OrElse Peek().Kind = TT.Var OrElse Peek().Kind = TT.QName Then P += 1
                             st.Kind = "begintran"
                         ElseIf nx.IsWord("TRY") Then
                             P += 2
@@ -327,7 +327,7 @@ Namespace SqlServer
             Dim lead = T(i).Up
             Dim first = i
             If T(i).IsSym("(") Then lead = "SELECT"
-            Dim depth = 0, cases = 0
+            Dim depth = If(T(i).IsSym("("), 1, 0), cases = 0
             Dim seenSelect = False, seenSet = False, seenMain = False
             i += 1
             While T(i).Kind <> TT.EOF
@@ -361,8 +361,10 @@ Namespace SqlServer
                             Case "WITH"
                                 If nx.IsSym("(") OrElse nx.IsWord("CHECK") OrElse nx.IsWord("NOCHECK") OrElse nx.IsWord("TIES") OrElse nx.IsWord("ROLLUP") OrElse nx.IsWord("CUBE") OrElse nx.IsWord("NOLOCK") OrElse nx.IsWord("VALUES") Then cont = True
                                 If Not (T(i + 2).IsWord("AS") OrElse T(i + 2).IsSym("(")) Then cont = True
-                            Case "ALTER", "DROP"
-                                If lead = "ALTER" Then cont = True
+                            Case "ALTER"
+                                If lead = "ALTER" AndAlso nx.IsWord("COLUMN") Then cont = True
+                            Case "DROP"
+                                If lead = "ALTER" AndAlso Not (nx.IsWord("TABLE") OrElse nx.IsWord("VIEW") OrElse nx.IsWord("PROCEDURE") OrElse nx.IsWord("PROC") OrElse nx.IsWord("INDEX") OrElse nx.IsWord("FUNCTION") OrElse nx.IsWord("TRIGGER") OrElse nx.IsWord("STATISTICS")) Then cont = True
                             Case "IF"
                                 If prev.IsWord("TABLE") OrElse prev.IsWord("PROCEDURE") OrElse prev.IsWord("PROC") OrElse prev.IsWord("VIEW") OrElse prev.IsWord("FUNCTION") OrElse prev.IsWord("INDEX") OrElse prev.IsWord("TRIGGER") Then cont = True
                         End Select

@@ -167,9 +167,11 @@ Namespace SqlServer
             Dim sql = Encoding.Unicode.GetString(msg, r.Pos, msg.Length - r.Pos)
             If mLog Then Console.Error.WriteLine("BATCH: " & sql)
             mRpc = False
+            mFailed = False
             Dim failed = False
             Try
                 mEngine.ExecuteBatch(sql, Nothing)
+                failed = mFailed
             Catch ex As SqlError
                 SendError(ex)
                 failed = True
@@ -224,8 +226,10 @@ Namespace SqlServer
                 If mLog Then Console.Error.WriteLine("RPC " & If(procName, "#" & procId) & ": " & String.Join(" | ", ps.Select(Function(p) p.Name & "=" & ToText(p.Value))))
                 Dim retStatus As Object = Nothing
                 Dim outs As New List(Of Tuple(Of Integer, RpcParam))
+                mFailed = False
                 Try
                     RunRpc(procName, procId, ps, retStatus, outs)
+                    failed = mFailed
                 Catch ex As SqlError
                     SendError(ex)
                     failed = True
@@ -434,6 +438,14 @@ Namespace SqlServer
                 W.B(CByte(kind)) : W.B(0) : W.B(8) : W.I64(mTranId)
                 mTranId = 0
             End If
+        End Sub
+
+        Private mFailed As Boolean
+
+        Public Sub Fail(e As SqlError) Implements IResultSink.Fail
+            SendError(e)
+            Done(If(mRpc OrElse mEngine.InProc > 0, &HFF, &HFD), &H1 Or &H2, 0, 0)
+            mFailed = True
         End Sub
 
         Public Sub Info(msg As String) Implements IResultSink.Info

@@ -381,6 +381,19 @@ Namespace SqlServer
                     parts(parts.Count - 1) = {lastPart(0), ob}
                 End If
             End If
+            If parts.Count > 400 AndAlso ops.All(Function(o) o = "UNION ALL") AndAlso orderSql = "" Then
+                ' SQLite allows 500 terms in one compound SELECT: nest them in groups
+                Dim groups As New List(Of String)
+                For g = 0 To parts.Count - 1 Step 300
+                    Dim items As New List(Of String)
+                    For p = g To Math.Min(g + 300, parts.Count) - 1
+                        Dim l As String = Nothing
+                        items.Add(Core(parts(p)(0), parts(p)(1), top AndAlso p = 0, l, True))
+                    Next
+                    groups.Add("SELECT * FROM (" & String.Join(" UNION ALL ", items) & ")")
+                Next
+                Return String.Join(" UNION ALL ", groups)
+            End If
             Dim sb As New StringBuilder()
             Dim limit As String = Nothing
             For p = 0 To parts.Count - 1
@@ -726,7 +739,14 @@ Namespace SqlServer
                         Dim isUdf = parts.Count > 1 OrElse CtxIsFunc(fname)
                         Return Func(fname, j, k, isUdf, parts)
                     End If
-                    Return NameRef(parts)
+                    Dim nr = NameRef(parts)
+                    If (nr.StartsWith("""__sys_") OrElse nr.StartsWith("""__is_")) AndAlso i > 0 AndAlso (T(i - 1).IsWord("FROM") OrElse T(i - 1).IsWord("JOIN") OrElse T(i - 1).IsSym(",")) Then
+                        Dim nt = At(nx)
+                        If Not (nt.IsWord("AS") OrElse nt.Kind = TT.QName OrElse (nt.Kind = TT.Word AndAlso Not Keywords.Contains(nt.Up) AndAlso Not Parser.StartWords.Contains(nt.Up))) Then
+                            nr &= " AS " & Q(parts(parts.Count - 1).Text)
+                        End If
+                    End If
+                    Return nr
             End Select
             Return tk.Text
         End Function
@@ -832,7 +852,7 @@ Namespace SqlServer
             Dim all = Function() String.Join(", ", ar.Select(Function(r) A(r)))
             If CtxIsFunc(fname) AndAlso Ctx.Cat.FunctionKind(fname) <> "FN" Then
                 Dim vals = ar.Select(Function(r) Ctx.EvalRange(Me, r(0), r(1))).ToArray()
-                Return Q(Ctx.Cat.MaterializeTvf(parts(parts.Count - 1).Text, vals))
+                Return Q(CStr(Ctx.Quiet(Function() Ctx.Cat.MaterializeTvf(parts(parts.Count - 1).Text, vals))))
             End If
             If isUdf AndAlso CtxIsFunc(fname) Then
                 Return "tsql_udf(" & Lit(parts(parts.Count - 1).Text) & If(ar.Count > 0, ", " & all(), "") & ")"
@@ -877,7 +897,7 @@ Namespace SqlServer
                 Case "LOG" : Return If(ar.Count = 1, "ln(" & all() & ")", "log(" & A(ar(1)) & ", " & A(ar(0)) & ")")
                 Case "SQUARE" : Return "((" & all() & ") * (" & all() & "))"
                 Case "RAND" : Return "((random() / 18446744073709551616.0) + 0.5)"
-                Case "NEWID" : Return "tsql_newid()"
+                Case "NEWID", "NEWSEQUENTIALID" : Return "tsql_newid()"
                 Case "IIF" : Return "(CASE WHEN " & A(ar(0)) & " THEN " & A(ar(1)) & " ELSE " & A(ar(2)) & " END)"
                 Case "CHAR", "NCHAR" : Return "char(" & all() & ")"
                 Case "ASCII", "UNICODE" : Return "unicode(" & all() & ")"
@@ -895,8 +915,16 @@ Namespace SqlServer
                 Case "IDENT_CURRENT" : Return "(SELECT seq FROM sqlite_sequence WHERE name = tsql_objname(" & all() & ") COLLATE NOCASE)"
                 Case "OBJECT_ID"
                     Dim nm = A(ar(0))
+                    If T(ar(0)(0)).Kind = TT.Str AndAlso T(ar(0)(0)).Text.Contains("#") Then
+                        Return "(SELECT CASE WHEN EXISTS (SELECT 1 FROM sqlite_temp_master WHERE type = 'table' AND name = tsql_objname(" & nm & ")) THEN -1 END)"
+                    End If
                     If ar.Count > 1 Then Return "(SELECT object_id FROM ""__sys_objects"" WHERE name = tsql_objname(" & nm & ") COLLATE NOCASE AND type = rtrim(" & A(ar(1)) & ") LIMIT 1)"
                     Return "(SELECT object_id FROM ""__sys_objects"" WHERE name = tsql_objname(" & nm & ") COLLATE NOCASE LIMIT 1)"
+                Case "INDEXPROPERTY"
+                    Return "(SELECT index_id FROM ""__sys_indexes"" WHERE object_id = " & A(ar(0)) & " AND name = " & A(ar(1)) & " COLLATE NOCASE LIMIT 1)"
+                Case "COLUMNPROPERTY"
+                    Return "(SELECT CASE lower(" & A(ar(2)) & ") WHEN 'isidentity' THEN is_identity WHEN 'allowsnull' THEN is_nullable WHEN 'iscomputed' THEN is_computed END FROM ""__sys_columns"" WHERE object_id = " & A(ar(0)) & " AND name = " & A(ar(1)) & " COLLATE NOCASE)"
+                Case "COL_NAME" : Return "(SELECT name FROM ""__sys_columns"" WHERE object_id = " & A(ar(0)) & " AND column_id = " & A(ar(1)) & ")"
                 Case "OBJECT_NAME" : Return "(SELECT name FROM ""__sys_objects"" WHERE object_id = " & A(ar(0)) & ")"
                 Case "COL_LENGTH"
                     Return "(SELECT max_length FROM ""__sys_columns"" WHERE object_id = (SELECT object_id FROM ""__sys_objects"" WHERE name = tsql_objname(" & A(ar(0)) & ") COLLATE NOCASE) AND name = " & A(ar(1)) & " COLLATE NOCASE)"
@@ -1108,7 +1136,7 @@ Namespace SqlServer
                     If ty Is Nothing Then Return Nothing
                     If ty.Name = "decimal" OrElse ty.Name = "numeric" Then Return New SqlType With {.Name = "decimal", .Precision = 38, .Scale = Math.Max(6, ty.Scale)}
                     Return ty
-                Case "COUNT", "LEN", "CHARINDEX", "PATINDEX", "DATEDIFF", "DATEPART", "YEAR", "MONTH", "DAY", "ROW_NUMBER", "RANK", "DENSE_RANK", "NTILE", "ISNUMERIC", "ISDATE", "DATALENGTH", "OBJECT_ID", "ASCII", "UNICODE", "SIGN", "COL_LENGTH"
+                Case "COUNT", "COL_LENGTH_", "LEN", "CHARINDEX", "PATINDEX", "DATEDIFF", "DATEPART", "YEAR", "MONTH", "DAY", "ROW_NUMBER", "RANK", "DENSE_RANK", "NTILE", "ISNUMERIC", "ISDATE", "DATALENGTH", "OBJECT_ID", "ASCII", "UNICODE", "SIGN", "COL_LENGTH"
                     Return New SqlType With {.Name = "int"}
                 Case "COUNT_BIG" : Return New SqlType With {.Name = "bigint"}
                 Case "GETDATE", "DATEADD", "SYSDATETIME", "GETUTCDATE", "CURRENT_TIMESTAMP" : Return New SqlType With {.Name = "datetime"}
@@ -1116,7 +1144,7 @@ Namespace SqlServer
                 Case "SCOPE_IDENTITY", "IDENT_CURRENT" : Return New SqlType With {.Name = "numeric", .Precision = 38, .Scale = 0}
                 Case "NEWID" : Return New SqlType With {.Name = "uniqueidentifier"}
                 Case "FLOAT", "RAND", "SQRT", "POWER", "LOG", "EXP", "PI" : Return New SqlType With {.Name = "float"}
-                Case "SUBSTRING", "LEFT", "RIGHT", "UPPER", "LOWER", "REPLACE", "LTRIM", "RTRIM", "TRIM", "STR", "CHAR", "NCHAR", "SPACE", "REPLICATE", "REVERSE", "STUFF", "CONCAT", "FORMAT", "QUOTENAME", "DATENAME", "DB_NAME", "USER_NAME", "SUSER_SNAME", "HOST_NAME", "APP_NAME", "OBJECT_NAME", "ERROR_MESSAGE", "STRING_AGG"
+                Case "SUBSTRING", "LEFT", "RIGHT", "UPPER", "LOWER", "REPLACE", "LTRIM", "RTRIM", "TRIM", "STR", "CHAR", "NCHAR", "SPACE", "REPLICATE", "REVERSE", "STUFF", "CONCAT", "FORMAT", "QUOTENAME", "DATENAME", "DB_NAME", "USER_NAME", "SUSER_SNAME", "HOST_NAME", "APP_NAME", "OBJECT_NAME", "COL_NAME", "ERROR_MESSAGE", "STRING_AGG"
                     Return New SqlType With {.Name = "nvarchar", .Length = 4000}
                 Case "IIF"
                     Dim ty = argType(1)

@@ -69,8 +69,10 @@ Public Class MasterDataTests
         row.Selected = True
         Klik(f, "dgvJMJ_Click")
         f.txtNaziv.Text = "jmPAK"
+        Console.WriteLine("DBG id=" & id & " nud=" & f.nudID.Value & " en=" & f.btnSpremi.Enabled)
         Using d As New Dialogs(DialogResult.Yes)
             f.btnSpremi.PerformClick()
+            Console.WriteLine("DBG " & String.Join("|", d.Messages))
         End Using
         Assert.Equal("jmPAK", db.Exec("SELECT NazivJMJ FROM JMJ WHERE IDJMJ=@p0", id))
         f.Close()

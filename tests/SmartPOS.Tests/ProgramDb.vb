@@ -66,8 +66,13 @@ Public Class ProgramDb
                            "User ID=" & modRegistracija.Decrypt(Global.SmartPOS.My.MySettings.Default.sql_usr) & ";" &
                            "Password=" & modRegistracija.Decrypt(Global.SmartPOS.My.MySettings.Default.sql_pwd) & ";" &
                            "Connect Timeout=10"
-        modPCKasa.ConnectDB(cs)
-        modPCKasa.ProvjeriVerziju(False, True, False)
+        Using d As New Dialogs()
+            modPCKasa.ConnectDB(cs)
+            modPCKasa.ProvjeriVerziju(False, True, False)
+            For Each m In d.Messages
+                Console.WriteLine("[upgrade message] " & m)
+            Next
+        End Using
     End Sub
 
     ''' <summary>Runs a statement of the test's own on a separate connection.</summary>

@@ -31,6 +31,16 @@ Public Class TablesTests
         t.GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
     End Sub
 
+    ''' <summary>Every control of type T on a form, nested ones included.</summary>
+    Friend Shared Function Svi(Of T As Control)(c As Control) As List(Of T)
+        Dim l As New List(Of T)
+        For Each x As Control In c.Controls
+            If TypeOf x Is T Then l.Add(DirectCast(x, T))
+            l.AddRange(Svi(Of T)(x))
+        Next
+        Return l
+    End Function
+
     ''' <summary>An operator of the test's own (admin, so every permission passes) and a logged-in session for it.</summary>
     Private Function Prijava(sifra As String, ime As String, Optional admin As Integer = 1) As Integer
         If CInt(db.Exec("SELECT COUNT(*) FROM Operateri WHERE KratkaSifra=@p0", sifra)) = 0 Then
@@ -42,6 +52,7 @@ Public Class TablesTests
 
     ''' <summary>An article in department Odjel with a price list row for till 1 of MT 1, printed on order printer Printer.</summary>
     Private Function Artikl(naziv As String, cijena As Decimal, Optional printer As Integer = 1, Optional odjel As Integer = 73) As Long
+        If CInt(db.Exec("SELECT COUNT(*) FROM Odjeli WHERE ID=@p0", odjel)) = 0 Then db.Exec("INSERT INTO Odjeli (ID,Naziv,Sort) VALUES (@p0,@p1,'1')", odjel, "JT Odjel " & odjel)
         db.Exec("INSERT INTO Artikli (Naziv,NAzivKasa,Sifra,Vrsta,Porez,PP,Aktivan,Odjel,Printer,Opcija1,Opcija2,Opcija3,Opcija4,Opcija5,Ambalaza) VALUES (@p0,@p0,@p0,0,1,0,1,@p1,@p2,0,0,0,0,0,0)", naziv, odjel, printer)
         Dim id = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Naziv=@p0", naziv))
         db.Exec("INSERT INTO Cjenik (MT,Kasa,IDArtikla,MPC1,MPC2,MPC3,MPC4,MPC5,Aktivan,OtvorenaCijena) VALUES (1,1,@p0,@p1,@p1,@p1,@p1,@p1,1,0)", id, cijena)
@@ -66,7 +77,12 @@ Public Class TablesTests
 
             Klik(F.frmKasaUgo_1024.btnMenu)
             Application.DoEvents()
-            Dim gumb = F.frmMenu_1024.Controls.OfType(Of CButtonLib.CButton)().FirstOrDefault(Function(b) CStr(b.Tag) = CStr(pivo))
+            Console.WriteLine("DBG " & String.Join(",", Svi(Of CButtonLib.CButton)(F.frmMenu_1024).Select(Function(b) b.Name & "=" & CStr(b.Tag) & ":" & b.Text)))
+            Console.WriteLine("DBG msgs " & String.Join(" | ", d.Messages))
+            Klik(Svi(Of CButtonLib.CButton)(F.frmMenu_1024).First(Function(b) b.Name.StartsWith("cbtnOdjel") AndAlso CStr(b.Tag) = "73"))
+            Dim gumb = Svi(Of CButtonLib.CButton)(F.frmMenu_1024).FirstOrDefault(Function(b) CStr(b.Tag) = CStr(pivo))
+            Console.WriteLine("DBG " & String.Join(",", Svi(Of CButtonLib.CButton)(F.frmMenu_1024).Select(Function(b) b.Name & "=" & CStr(b.Tag) & ":" & b.Text)))
+            Console.WriteLine("DBG msgs " & String.Join(" | ", d.Messages))
             Assert.NotNull(gumb)
             Klik(gumb)
             Klik(gumb)

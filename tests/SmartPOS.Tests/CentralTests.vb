@@ -1,0 +1,425 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports SmartPOS
+Imports R = SmartPOS.My.Resources.Resources
+
+''' <summary>
+''' Central sync / cloud (jobs.md section 9) through the program's own forms and modules. The other
+''' location of the info messages is a second database ("JCPoslovnica") on the same SQL Server
+''' stand-in, used by the program switched to it (its MT setting and connection), as the program at
+''' that location would be. Services that can't be had here (central data service, statistics,
+''' updates, IN2, ThorFIN, the CENT crypt tools) are shown by their error paths. Own numbers:
+''' MT 9401-9409.
+''' </summary>
+<Collection("Program")>
+Public Class CentralTests
+    Private ReadOnly db As ProgramDb
+    Private Const Poslovnica As String = "JCPoslovnica"
+
+    Public Sub New(db As ProgramDb)
+        Me.db = db
+        SaveSetting(modPCKasa.myEXEname, "Param", "MT", "1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "BrKase", "1")
+    End Sub
+
+    Private Shared ReadOnly Property Forme As Global.SmartPOS.My.MyProject.MyForms
+        Get
+            Return Global.SmartPOS.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Calls a form's own event handler the way its control's event does.</summary>
+    Private Shared Sub Klik(f As Object, handler As String)
+        f.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, {f, EventArgs.Empty})
+    End Sub
+
+    Private Sub MTRed(mt As Integer, naziv As String)
+        If CInt(db.Exec("SELECT COUNT(*) FROM MT WHERE MT=@p0", mt)) = 0 Then db.Exec("INSERT INTO MT (MT, NazivMT, VanjskiID, Aktivan) VALUES (@p0, @p1, @p0, 1)", mt, naziv)
+    End Sub
+
+    ''' <summary>A direct link (UdaljeneKonekcije) from this database to location mt's database.</summary>
+    Private Sub Veza(mt As Integer, port As Integer, baza As String)
+        db.Exec("INSERT INTO UdaljeneKonekcije (Server, Baza, KorisnickoIme, Lozinka, Port, MT) VALUES ('127.0.0.1', @p0, 'sa', 'test', @p1, @p2)", baza, port, mt)
+    End Sub
+
+    ''' <summary>
+    ''' Runs akcija with the program at another location: its database and MT setting, connected
+    ''' and upgraded as the fixture connects; then back to this location (database SmartPOS, MT 1).
+    ''' </summary>
+    Private Sub NaLokaciji(baza As String, mt As Integer, akcija As Action)
+        Dim postavke = Global.SmartPOS.My.MySettings.Default
+        Dim ova = postavke.sql_db
+        Try
+            postavke.sql_db = modRegistracija.Encrypt(baza)
+            SaveSetting(modPCKasa.myEXEname, "Param", "MT", CStr(mt))
+            db.Connect()
+            akcija()
+        Finally
+            postavke.sql_db = ova
+            SaveSetting(modPCKasa.myEXEname, "Param", "MT", "1")
+            db.Connect()
+        End Try
+    End Sub
+
+    Private Shared Function SlobodanPort() As Integer
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim p = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub Info_message_is_written_sent_flagged_read_and_printed()
+        ' The other location's database, made by the program, with its MTs and its link back here.
+        NaLokaciji(Poslovnica, 9401, Sub()
+                                         MTRed(1, "JC Centar")
+                                         MTRed(9401, "JC Poslovnica")
+                                         Veza(1, db.Port, "SmartPOS")
+                                     End Sub)
+        MTRed(1, "JC Centar")
+        MTRed(9401, "JC Poslovnica")
+        Veza(9401, db.Port, Poslovnica)
+        Try
+            ' Written here (MT 1) to MT 9401 and sent through the direct link.
+            Using d As New Dialogs(DialogResult.Yes),
+                  n As New Cim(Of frmInfoPoruke_NovaPoruka)(Function(f) f.dgv.RowCount > 0,
+                    Sub(f)
+                        Dim red = f.dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("MT").Value) = 9401)
+                        f.dgv.ClearSelection()
+                        red.Selected = True
+                        Klik(f, "dgv_Click")
+                        f.txtNaslov.Text = "JC Inventura"
+                        f.txtPoruka.Text = "Inventura je u petak u 8 sati."
+                        f.btnSpremi.PerformClick()
+                    End Sub)
+                Forme.frmInfoPoruke.Show()
+                Forme.frmInfoPoruke.btnNoviUnos.PerformClick()
+                Assert.True(n.Odradjeno)
+                Forme.frmInfoPoruke.rbNeposlanePoruke.Checked = True
+                Forme.frmInfoPoruke.btnSend.PerformClick()
+                Forme.frmInfoPoruke.Close()
+            End Using
+            Dim id = CLng(db.Exec("SELECT ID FROM IPoruke WHERE MTSalje=1 AND MTPrima=9401 AND PredmetPoruke='JC Inventura'"))
+            Assert.Equal(Date.Now.Year Mod 100 & "0000109401000001", CStr(id))
+            Assert.Equal(2, CInt(db.Exec("SELECT SmartCommStatus FROM IPoruke WHERE ID=@p0", id)))
+
+            ' At MT 9401 the main menu flashes for the new message; it is read there and printed.
+            modPCKasa.myUserName = "JC Voditelj"
+            NaLokaciji(Poslovnica, 9401,
+                Sub()
+                    Assert.Equal("Inventura je u petak u 8 sati.", db.Exec("SELECT Poruka FROM IPoruke WHERE ID=@p0", id))
+                    Dim izbornik As New frmIzbornik
+                    izbornik.Show()
+                    Klik(izbornik, "Timer2_Tick")
+                    Assert.True(izbornik.btnPodaci1.Visible)
+                    Using d As New Dialogs(DialogResult.Yes),
+                          n As New Cim(Of frmInfoPoruke_NovaPoruka)(Function(f) f.btnProcitano.Enabled,
+                            Sub(f)
+                                f.btnIspis.PerformClick()
+                                f.btnProcitano.PerformClick()
+                            End Sub)
+                        Forme.frmInfoPoruke.Show()
+                        Forme.frmInfoPoruke.rbPrimljenePoruke.Checked = True
+                        Dim red = Forme.frmInfoPoruke.dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CLng(r.Cells("ID").Value) = id)
+                        Forme.frmInfoPoruke.dgv.ClearSelection()
+                        red.Selected = True
+                        Klik(Forme.frmInfoPoruke, "dgv_DoubleClick")
+                        Assert.True(n.Odradjeno)
+                        Forme.frmInfoPoruke.Close()
+                    End Using
+                    Assert.Equal(3, CInt(db.Exec("SELECT SmartCommStatus FROM IPoruke WHERE ID=@p0", id)))
+                    Klik(izbornik, "Timer2_Tick")
+                    Assert.False(izbornik.btnPodaci1.Visible)
+                    izbornik.Close()
+                End Sub)
+
+            ' The sender's copy is flagged read by the reader.
+            Assert.Equal(3, CInt(db.Exec("SELECT SmartCommStatus FROM IPoruke WHERE ID=@p0", id)))
+            Assert.Equal("JC Voditelj", db.Exec("SELECT Procitao FROM IPoruke WHERE ID=@p0", id))
+            Dim ispis = Directory.GetFiles(db.Spool, "*", SearchOption.AllDirectories).Select(Function(s) File.ReadAllText(s)).LastOrDefault(Function(s) s.Contains("Inventura je u petak"))
+            Assert.NotNull(ispis)
+            Assert.Contains("Broj: " & id, ispis)
+            Assert.Contains("JC Inventura", ispis)
+        Finally
+            modPCKasa.myUserName = Nothing
+            db.Exec("DELETE FROM UdaljeneKonekcije WHERE MT=9401")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Info_message_needs_a_recipient_and_stays_unsent_where_no_link_answers()
+        MTRed(1, "JC Centar")
+        MTRed(9402, "JC Bez veze")
+        MTRed(9403, "JC Zatvorena")
+        Veza(9403, SlobodanPort(), "JCZatvorena")
+        Try
+            Using d As New Dialogs(DialogResult.Yes)
+                ' No location ticked: nothing is written.
+                Using n As New Cim(Of frmInfoPoruke_NovaPoruka)(Function(f) f.dgv.RowCount > 0,
+                        Sub(f)
+                            f.txtNaslov.Text = "JC Bez primatelja"
+                            f.btnSpremi.PerformClick()
+                            f.Close()
+                        End Sub)
+                    Forme.frmInfoPoruke.Show()
+                    Forme.frmInfoPoruke.btnNoviUnos.PerformClick()
+                End Using
+                Assert.Contains(d.Messages, Function(m) m.Contains("Nema odredišta poruke"))
+                Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM IPoruke WHERE PredmetPoruke='JC Bez primatelja'")))
+
+                ' One to a location without a link, one to a location whose server does not answer.
+                For Each mt In {9402, 9403}
+                    Using n As New Cim(Of frmInfoPoruke_NovaPoruka)(Function(f) f.dgv.RowCount > 0,
+                            Sub(f)
+                                Dim red = f.dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("MT").Value) = mt)
+                                f.dgv.ClearSelection()
+                                red.Selected = True
+                                Klik(f, "dgv_Click")
+                                f.txtNaslov.Text = "JC Za " & mt
+                                f.btnSpremi.PerformClick()
+                            End Sub)
+                        Forme.frmInfoPoruke.btnNoviUnos.PerformClick()
+                    End Using
+                Next
+                d.Messages.Clear()
+                Forme.frmInfoPoruke.rbNeposlanePoruke.Checked = True
+                Forme.frmInfoPoruke.btnSend.PerformClick()
+                Forme.frmInfoPoruke.Close()
+                Assert.Contains(d.Messages, Function(m) m.Contains("JC Bez veze") AndAlso m.Contains("NEMA POSTAVLJENE PARAMETRE"))
+                Assert.Contains(d.Messages, Function(m) m.Contains("JC Zatvorena") AndAlso m.StartsWith(R.NE_MOGU_SE_SPOJITI_NA_MT))
+            End Using
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM IPoruke WHERE PredmetPoruke LIKE 'JC Za 940%' AND SmartCommStatus<>0")))
+            Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM IPoruke WHERE PredmetPoruke LIKE 'JC Za 940%'")))
+        Finally
+            db.Exec("DELETE FROM UdaljeneKonekcije WHERE MT=9403")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Master_data_update_reports_that_the_central_service_is_unreachable_and_keeps_local_data()
+        db.Exec("INSERT INTO UdaljeneKonekcije (Server, Baza, KorisnickoIme, Lozinka, Port, Centrala, IDDB) VALUES ('127.0.0.1', 'JCCentrala', 'sa', 'test', @p0, 1, 'JCCENTRALA')", db.Port)
+        Dim artikala = CInt(db.Exec("SELECT COUNT(*) FROM Artikli"))
+        Try
+            Using d As New Dialogs(DialogResult.Yes),
+                  z As New Cim(Of frmAzurirajMaticnePodatke)(Function(f) f.btnZatvori.Enabled, Sub(f) f.btnZatvori.PerformClick())
+                Klik(New frmOstaleFunkcije, "btnAzurirajMaticnePodatke_Click")
+                Assert.True(z.Odradjeno)
+                Assert.Contains(d.Messages, Function(m) m.StartsWith("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !"))
+            End Using
+            Assert.Equal("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !", Forme.frmAzurirajMaticnePodatke.lblStatus.Text)
+            Assert.Equal(artikala, CInt(db.Exec("SELECT COUNT(*) FROM Artikli")))
+        Finally
+            db.Exec("DELETE FROM UdaljeneKonekcije WHERE Baza='JCCentrala'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Master_data_update_needs_exactly_one_central_link_to_another_database()
+        Dim upit = Sub(odgovor As String)
+                       Using d As New Dialogs(DialogResult.Yes),
+                             z As New Cim(Of frmAzurirajMaticnePodatke)(Function(f) True, Sub(f) f.Close())
+                           Klik(New frmOstaleFunkcije, "btnAzurirajMaticnePodatke_Click")
+                           Assert.False(z.Odradjeno)
+                           Assert.Equal(odgovor, d.Messages.Single())
+                       End Using
+                   End Sub
+        Try
+            ' No central link.
+            upit(R.NE_POSTOJI_DEFINIRANA_KONEKCIJ)
+            ' The only central link is this database itself.
+            db.Exec("INSERT INTO UdaljeneKonekcije (Server, Baza, Port, Centrala, IDDB) SELECT '127.0.0.1', 'JCSama', 0, 1, IDDB FROM Config")
+            upit(R.NE_POSTOJI_DEFINIRANA_KONEKCIJ)
+            ' Two central links.
+            db.Exec("INSERT INTO UdaljeneKonekcije (Server, Baza, Port, Centrala, IDDB) VALUES ('127.0.0.1', 'JCDruga', 0, 1, 'JCDRUGA')")
+            upit(R.U_TABLICI_UdaljeneKonekcije_PO & vbCrLf & vbCrLf & R.ZOVITE_SERVIS0 & vbCrLf & vbCrLf & R.NE_MOGU_AŽURIRATI_KALKULACIJU_)
+        Finally
+            db.Exec("DELETE FROM UdaljeneKonekcije WHERE Baza IN ('JCSama', 'JCDruga')")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' MT 9404 with its CENT codes (MT and till VanjskiID) and a CENT exchange folder (PathCent)
+    ''' holding the files of one export; the folder is returned. Undone by CentKraj.
+    ''' </summary>
+    Private Function Cent() As String
+        Dim mapa = Path.Combine(db.DataDir, "cent")
+        For Each dbf In {"SVA_PM\OstDat\PRENPROB.DBF", "SVA_PM\OstDat\PRENPOKA.DBF", "SVA_PM\OstDat\PRENTIPG.DBF", "PM_9404\Obroci\PRENOBRO.DBF", "PM_9404\Obroci\PRENCJEN.DBF"}
+            Dim p = Path.Combine(mapa, dbf.Replace("\"c, Path.DirectorySeparatorChar))
+            Directory.CreateDirectory(Path.GetDirectoryName(p))
+            File.WriteAllText(p, "")
+        Next
+        MTRed(9404, "JC CENT")
+        If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=9404")) = 0 Then db.Exec("INSERT INTO Kase (MT, BrKase, NazivKase, VanjskiID) VALUES (9404, 1, 'JC CENT', 1)")
+        SaveSetting(modPCKasa.myEXEname, "Param", "MT", "9404")
+        SaveSetting(modPCKasa.myEXEname, "Param", "PathCent", mapa)
+        radnaMapa = Environment.CurrentDirectory
+        Environment.CurrentDirectory = db.DataDir
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("hr-HR")
+        Return mapa
+    End Function
+
+    Private radnaMapa As String
+    Private ReadOnly kultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
+    Private Sub CentKraj()
+        Environment.CurrentDirectory = radnaMapa
+        Threading.Thread.CurrentThread.CurrentCulture = kultura
+        SaveSetting(modPCKasa.myEXEname, "Param", "MT", "1")
+        DeleteSetting(modPCKasa.myEXEname, "Param", "PathCent")
+    End Sub
+
+    Private Shared Sub MisGore(c As Control)
+        GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+    End Sub
+
+    ''' <summary>
+    ''' The CENT import copies each exported file to C:\Smart\Cript and decrypts it there with the
+    ''' CENT tool UNSCR.EXE before the Jet dBase provider reads it; without the tool nothing is imported.
+    ''' </summary>
+    <Fact>
+    Public Sub Import_from_CENT_stops_without_the_CENT_decryption_tool()
+        Cent()
+        Dim odjela = CInt(db.Exec("SELECT COUNT(*) FROM Odjeli"))
+        Try
+            Using d As New Dialogs(DialogResult.Yes)
+                Dim f As New frmExportImportCent
+                f.Show()
+                MisGore(f.btnImportCent)
+                f.Close()
+                Assert.Equal(5, d.Messages.Where(Function(m) m = "NEDOSTAJE APLIKACIJA ZA DEKRIPTIRANJE !").Count())
+            End Using
+            Assert.Equal(odjela, CInt(db.Exec("SELECT COUNT(*) FROM Odjeli")))
+        Finally
+            CentKraj()
+        End Try
+    End Sub
+
+    ''' <summary>The CENT export writes dBase files through Jet and encrypts them with the CENT tool SCR.EXE.</summary>
+    <Fact>
+    Public Sub Export_to_CENT_stops_without_the_CENT_encryption_tool()
+        Dim mapa = Cent()
+        Try
+            Using d As New Dialogs(DialogResult.Yes)
+                Dim f As New frmExportPrometCent
+                f.Show()
+                f.txtOd.Text = "01.12." & Date.Today.Year
+                f.txtDo.Text = "31.12." & Date.Today.Year
+                MisGore(f.btnPotvrdi)
+                Assert.Equal({R.JESTE_LI_SIGURNI0, R.NEDOSTAJE_APLIKACIJA_ZA_KRIPTI, R.IZVOZ_PODATAKA_NIJE_USPJEŠNO_O}, d.Messages.ToArray())
+                Forme.frmOstaleFunkcije.Close()
+            End Using
+            Assert.False(Directory.Exists(Path.Combine(mapa, "PM_9404", "Promet")))
+        Finally
+            CentKraj()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Statistics_are_marked_sent_only_by_the_statistics_service_except_for_old_receipts()
+        MTRed(9406, "JC Statistika")
+        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060001, 9406, 1, 1, '2017-04-30', 0)")
+        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060002, 9406, 1, 2, @p0, 0)", Date.Today)
+        DeleteSetting(modPCKasa.myEXEname, "Param", "Statistika")
+        modRegistracija._statistika_aktivna = 1
+        Try
+            Spremi_Statistiku(False)
+        Finally
+            modRegistracija._statistika_aktivna = 0
+        End Try
+        Assert.Equal("0", GetSetting(modPCKasa.myEXEname, "Param", "Statistika", ""))
+        Assert.Equal(1, CInt(db.Exec("SELECT Statistika FROM MPRGlava WHERE ID=94060001")))
+        Assert.Equal(0, CInt(db.Exec("SELECT Statistika FROM MPRGlava WHERE ID=94060002")))
+    End Sub
+
+    <Fact>
+    Public Sub New_version_is_looked_for_at_most_every_30_minutes_and_nothing_comes_without_the_update_server()
+        Dim prije = Format(Now.AddMinutes(-10), "yyyy-MM-dd HH:mm:ss")
+        SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije)
+        download_nove_verzije()
+        Assert.Equal(prije, GetSetting(modPCKasa.myEXEname, "Param", "LastUPD", ""))
+
+        SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", Format(Now.AddHours(-2), "yyyy-MM-dd HH:mm:ss"))
+        download_nove_verzije()
+        Assert.InRange(CDate(GetSetting(modPCKasa.myEXEname, "Param", "LastUPD", "")), Now.AddMinutes(-1), Now)
+        Assert.Empty(Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.zip"))
+    End Sub
+
+    ''' <summary>IN2 (Drzava 1 with a fiscal till and option 230): each receipt goes to the local IN2 service.</summary>
+    <Fact>
+    Public Sub IN2_receipt_stays_unsent_while_the_IN2_service_does_not_answer()
+        SaveSetting(modPCKasa.myEXEname, "Param", "Drzava", "1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "FiskalnaBlagajna", "1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "MT", "9408")
+        modNarudzbe.myMT = 9408
+        modNarudzbe.myKasa = 1
+        Try
+            read_opt(1, 230)
+            db.Exec("UPDATE app_opcije SET Opcija='1' WHERE Aplikacija=1 AND MT=9408 AND BrOpcije=230")
+            db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, SmartSRVStatus) VALUES (94080001, 9408, 1, 1, @p0, 0)", Date.Today)
+            IN2_Racun(94080001)
+            Assert.Equal(0, CInt(db.Exec("SELECT SmartSRVStatus FROM MPRGlava WHERE ID=94080001")))
+        Finally
+            DeleteSetting(modPCKasa.myEXEname, "Param", "Drzava")
+            DeleteSetting(modPCKasa.myEXEname, "Param", "FiskalnaBlagajna")
+            SaveSetting(modPCKasa.myEXEname, "Param", "MT", "1")
+            modNarudzbe.myMT = 0
+            modNarudzbe.myKasa = 0
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Day_turnover_stays_unposted_while_ThorFIN_does_not_answer()
+        MTRed(9409, "JC Thor")
+        Dim dan = Date.Today
+        db.Exec("UPDATE MT SET MTFiskalnaOznaka='JC9409' WHERE MT=9409")
+        If CInt(db.Exec("SELECT COUNT(*) FROM VrstePlacanja WHERE ID=0")) = 0 Then
+            db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (0,'Gotovina',0,1,0,'',0)")
+        End If
+        db.Exec("INSERT INTO Z (Datum, MT, Otvoreno, Z, Godina, thorfin_blagajna_poslano) VALUES (@p0, 9409, 0, 1, @p1, 0)", dan, dan.Year)
+        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, ZBO) VALUES (94090001, 9409, 1, 1, @p0, 1)", dan)
+        db.Exec("INSERT INTO MPRPlacanja (ID, IDPlacanja, Iznos) VALUES (94090001, 0, 123.45)")
+        SaveSetting(modPCKasa.myEXEname, "Param", "ThorFIN_Server", "127.0.0.1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "ThorFIN_ServerPort", CStr(SlobodanPort()))
+        modNarudzbe.myMT = 9409
+        Try
+            Using d As New Dialogs()
+                UpisiTHORfinBlagajnu(9409)
+                Assert.Single(d.Messages)
+            End Using
+            Assert.Equal(0, CInt(db.Exec("SELECT thorfin_blagajna_poslano FROM Z WHERE MT=9409")))
+        Finally
+            DeleteSetting(modPCKasa.myEXEname, "Param", "ThorFIN_Server")
+            DeleteSetting(modPCKasa.myEXEname, "Param", "ThorFIN_ServerPort")
+            modNarudzbe.myMT = 0
+        End Try
+    End Sub
+End Class
+
+''' <summary>
+''' Runs akcija once on the first visible form of type T for which uvjet holds (a modal form the
+''' code opens), while the test waits in it.
+''' </summary>
+Public Class Cim(Of T As Form)
+    Implements IDisposable
+
+    Public Odradjeno As Boolean
+    Private ReadOnly tm As New Timer With {.Interval = 100}
+
+    Public Sub New(uvjet As Func(Of T, Boolean), akcija As Action(Of T))
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso uvjet(x))
+                                If f Is Nothing Then Return
+                                tm.Stop()
+                                Odradjeno = True
+                                akcija(f)
+                            End Sub
+        tm.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        tm.Stop()
+        tm.Dispose()
+    End Sub
+End Class
