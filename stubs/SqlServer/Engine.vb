@@ -124,7 +124,7 @@ Namespace SqlServer
         End Sub
 
         Private Sub Open(file As String)
-            Conn = New SqliteConnection("Data Source=" & file & ";Version=3;Default Timeout=30")
+            Conn = New SqliteConnection("Data Source=" & file & ";Version=3;Default Timeout=30;Journal Mode=WAL")
             Conn.Open()
             Exec("PRAGMA journal_mode=WAL")
             Exec("PRAGMA busy_timeout=30000")
@@ -137,7 +137,8 @@ Namespace SqlServer
             Dim batches = System.Text.RegularExpressions.Regex.Split(text, "^\s*GO\s*$", System.Text.RegularExpressions.RegexOptions.Multiline Or System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             Dim saved = Sink
             Sink = New NullSink()
-            Exec("BEGIN")
+            Exec("BEGIN IMMEDIATE")
+            mTxOpen = True
             Try
                 For Each b In batches
                     If b.Trim().Length = 0 Then Continue For
@@ -148,6 +149,7 @@ Namespace SqlServer
                 Exec("ROLLBACK")
                 Throw
             Finally
+                mTxOpen = False
                 Sink = saved
             End Try
         End Sub
@@ -167,23 +169,13 @@ Namespace SqlServer
         End Class
 
         Public Sub Close()
-            Try
-                If TranCount > 0 Then Exec("ROLLBACK")
-            Catch
-            End Try
+            RollbackTran()
             Conn.Close()
         End Sub
 
         ''' <summary>Resets the session for a pooled connection's reuse.</summary>
         Public Sub ResetSession(keepTran As Boolean)
-            If Not keepTran AndAlso TranCount > 0 Then
-                Try
-                    Exec("ROLLBACK TO tran")
-                    Exec("RELEASE tran")
-                Catch
-                End Try
-                TranCount = 0
-            End If
+            If Not keepTran Then RollbackTran()
             Cursors.Clear()
             For Each t In QueryList("SELECT name FROM sqlite_temp_master WHERE type='table'")
                 Try
@@ -532,26 +524,25 @@ Namespace SqlServer
                 Case "option" : ExecOption(st)
                 Case "sql" : ExecSql(st)
                 Case "exec" : ExecExec(st)
-                Case "module" : Cat.CreateModule(st)
+                Case "module" : WithSavepoint(Sub() Cat.CreateModule(st))
                 Case "begintran"
-                    If TranCount = 0 Then Exec("SAVEPOINT tran") : Sink.Tran(8)
-                    TranCount += 1
+                    If TranCount = 0 Then Sink.Tran(8)
+                    BeginTran()
                 Case "commit"
                     If TranCount = 0 Then Throw New SqlError(3902, "The COMMIT TRANSACTION request has no corresponding BEGIN TRANSACTION.")
                     TranCount -= 1
-                    If TranCount = 0 Then Exec("RELEASE tran") : Sink.Tran(9)
+                    If TranCount = 0 Then CommitTran() : Sink.Tran(9)
                 Case "rollback"
                     If st.Cond IsNot Nothing AndAlso TranCount > 0 AndAlso SavepointExists(st.Cond(0).Text) Then
                         Exec("ROLLBACK TO " & Translator.Q("sp_" & st.Cond(0).Text))
                         Return
                     End If
                     If TranCount = 0 Then Throw New SqlError(3903, "The ROLLBACK TRANSACTION request has no corresponding BEGIN TRANSACTION.")
-                    Exec("ROLLBACK TO tran")
-                    Exec("RELEASE tran")
-                    TranCount = 0
+                    RollbackTran()
                     Sink.Tran(10)
                 Case "save"
-                    If st.Cond IsNot Nothing Then
+                    If st.Cond IsNot Nothing AndAlso TranCount > 0 Then
+                        If Not mTxOpen Then Exec("BEGIN IMMEDIATE") : mTxOpen = True
                         Exec("SAVEPOINT " & Translator.Q("sp_" & st.Cond(0).Text))
                         mSavepoints.Add(st.Cond(0).Text.ToLowerInvariant())
                     End If
@@ -920,7 +911,32 @@ Namespace SqlServer
             Return nm
         End Function
 
+        ''' <summary>Runs a data-changing step as one unit: in the open SQLite transaction as a savepoint,
+        ''' else in its own write transaction (BEGIN IMMEDIATE waits for another session's writer instead of
+        ''' failing on a stale read snapshot).</summary>
         Public Sub WithSavepoint(a As Action)
+            If Not mTxOpen AndAlso TranCount > 0 Then
+                ' the client's transaction takes the write lock at its first change
+                Exec("BEGIN IMMEDIATE")
+                mTxOpen = True
+            End If
+            If Not mTxOpen Then
+                Exec("BEGIN IMMEDIATE")
+                mTxOpen = True
+                Try
+                    a()
+                    Exec("COMMIT")
+                Catch
+                    Try
+                        Exec("ROLLBACK")
+                    Catch
+                    End Try
+                    Throw
+                Finally
+                    mTxOpen = False
+                End Try
+                Return
+            End If
             Exec("SAVEPOINT st")
             Try
                 a()
@@ -933,6 +949,35 @@ Namespace SqlServer
                 Throw
             End Try
             Exec("RELEASE st")
+        End Sub
+
+        ' SQLite transaction state: the client's transaction (TranCount) opens one at its first change
+        Private mTxOpen As Boolean
+
+        Public Sub BeginTran()
+            TranCount += 1
+        End Sub
+
+        Public Sub CommitTran()
+            TranCount = 0
+            mSavepoints.Clear()
+            If mTxOpen Then
+                mTxOpen = False
+                Exec("COMMIT")
+            End If
+        End Sub
+
+        Public Sub RollbackTran()
+            TranCount = 0
+            mSavepoints.Clear()
+            If mTxOpen Then
+                mTxOpen = False
+                Try
+                    Exec("ROLLBACK")
+                Catch
+                End Try
+                Catalog.Changed()
+            End If
         End Sub
 
         Private Sub SelectInto(tr As Translator, sql As String)

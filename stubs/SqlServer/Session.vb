@@ -369,22 +369,13 @@ Namespace SqlServer
             Try
                 Select Case req
                     Case 5 ' begin
-                        If mEngine.TranCount = 0 Then mEngine.Exec("SAVEPOINT tran")
-                        mEngine.TranCount += 1
+                        mEngine.BeginTran()
                         Tran(8)
                     Case 7 ' commit
-                        If mEngine.TranCount > 0 Then
-                            mEngine.TranCount = 0
-                            mEngine.Exec("RELEASE tran")
-                        End If
+                        mEngine.CommitTran()
                         Tran(9)
                     Case 8 ' rollback
-                        If mEngine.TranCount > 0 Then
-                            mEngine.Exec("ROLLBACK TO tran")
-                            mEngine.Exec("RELEASE tran")
-                            mEngine.TranCount = 0
-                            Catalog.Changed()
-                        End If
+                        mEngine.RollbackTran()
                         Tran(10)
                     Case 9 ' save
                     Case Else

@@ -14,7 +14,7 @@ Public Class MasterDataTests
         ' An operator of this class's own with the rights its jobs check (DozvolaOK reads MTOper/OperateriOpcije).
         If CInt(db.Exec("SELECT COUNT(*) FROM MTOper WHERE IDOper=6100")) = 0 Then
             db.Exec("INSERT INTO MTOper (MT, IDOper) VALUES (1, 6100)")
-            For Each o In {2, 3}
+            For Each o In {2, 3, 17, 18, 20, 21, 322}
                 db.Exec("INSERT INTO OperateriOpcije (IDOper, IDOpcijeOper) VALUES (6100, @p0)", o)
             Next
         End If
@@ -69,10 +69,8 @@ Public Class MasterDataTests
         row.Selected = True
         Klik(f, "dgvJMJ_Click")
         f.txtNaziv.Text = "jmPAK"
-        Console.WriteLine("DBG id=" & id & " nud=" & f.nudID.Value & " en=" & f.btnSpremi.Enabled)
         Using d As New Dialogs(DialogResult.Yes)
             f.btnSpremi.PerformClick()
-            Console.WriteLine("DBG " & String.Join("|", d.Messages))
         End Using
         Assert.Equal("jmPAK", db.Exec("SELECT NazivJMJ FROM JMJ WHERE IDJMJ=@p0", id))
         f.Close()
@@ -80,6 +78,7 @@ Public Class MasterDataTests
 
     <Fact>
     Public Sub Vat_exemptions_are_entered_and_changed()
+        Dim d As New Dialogs(DialogResult.Yes)
         Dim f As New frmPDVOslobodjenja
         f.Show()
         f.txtNaziv.Text = "JM Čl. 39"
@@ -96,6 +95,7 @@ Public Class MasterDataTests
         f.btnSpremi.PerformClick()
         Assert.Equal("JM izvoz", db.Exec("SELECT Opis FROM PDVOslobodjenja WHERE ID=@p0", id))
         f.Close()
+        d.Dispose()
     End Sub
 
     <Fact>
@@ -149,5 +149,135 @@ Public Class MasterDataTests
         End Using
         Assert.Equal("6104", db.Exec("SELECT KratkaSifra FROM Operateri WHERE ID=@p0", id))
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Vat_rates_are_entered_and_changed()
+        Using d As New Dialogs(DialogResult.Yes)
+            Dim f As New frmPoreziPDV
+            f.Show()
+            f.btnNoviUnos.PerformClick()
+            f.txtNaziv.Text = "JM PDV 13"
+            f.nudStopa.Value = 13
+            f.txtNazivRacun.Text = "PDV 13%"
+            f.btnSpremi.PerformClick()
+            Dim id = CInt(db.Exec("SELECT ID FROM PoreziPDV WHERE Naziv='JM PDV 13'"))
+            Assert.Equal(13D, CDec(db.Exec("SELECT Stopa FROM PoreziPDV WHERE ID=@p0", id)))
+
+            Dim row = f.dgvPorezi.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("ID").Value) = id)
+            row.Selected = True
+            Klik(f, "dgvPorezi_Click")
+            f.nudStopa.Value = 5
+            f.chkAktivno.Checked = False
+            f.btnSpremi.PerformClick()
+            Assert.Equal(5D, CDec(db.Exec("SELECT Stopa FROM PoreziPDV WHERE ID=@p0", id)))
+            Assert.False(CBool(db.Exec("SELECT Aktivno FROM PoreziPDV WHERE ID=@p0", id)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Consumption_taxes_are_entered_with_the_rate_of_this_location()
+        Using d As New Dialogs(DialogResult.Yes)
+            Dim f As New frmPoreziPP
+            f.Show()
+            f.btnNoviUnos.PerformClick()
+            f.txtNaziv.Text = "JM PP 3"
+            f.nudStopa.Value = 3
+            f.btnSpremi.PerformClick()
+            Dim id = CInt(db.Exec("SELECT ID FROM PoreziPP WHERE Naziv='JM PP 3'"))
+            Assert.Equal(3D, CDec(db.Exec("SELECT Stopa FROM MTPP WHERE MT=1 AND PPID=@p0", id)))
+
+            Dim row = f.dgvPorezi.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("ID").Value) = id)
+            row.Selected = True
+            Klik(f, "dgvPorezi_Click")
+            Assert.Equal(3D, f.nudStopa.Value)
+            f.nudStopa.Value = 2
+            f.btnSpremi.PerformClick()
+            Assert.Equal(2D, CDec(db.Exec("SELECT Stopa FROM MTPP WHERE MT=1 AND PPID=@p0", id)))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM MTPP WHERE PPID=@p0", id)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Partners_are_entered_and_changed_in_the_address_book()
+        Using d As New Dialogs(DialogResult.Yes)
+            Dim f As New frmAdresar
+            f.Show()
+            f.btnNoviUnos.PerformClick()
+            f.txtPB.Text = "61000000001"
+            f.txtNaziv.Text = "JM Dobavljač d.o.o."
+            f.txtAdresa.Text = "Ilica 1"
+            f.txtPTT.Text = "10000"
+            f.txtGrad.Text = "Zagreb"
+            f.btnSpremi.PerformClick()
+            Dim id = CInt(db.Exec("SELECT ID FROM Adresar WHERE PB='61000000001'"))
+            Assert.Equal(1, CInt(db.Exec("SELECT Dobavljac FROM Adresar WHERE ID=@p0", id)))
+
+            Dim row = f.dgAdresar.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("ID").Value) = id)
+            f.dgAdresar.CurrentCell = row.Cells(1)
+            Klik(f, "dgAdresar_Click")
+            Assert.Equal("Ilica 1", f.txtAdresa.Text)
+            f.txtAdresa.Text = "Ilica 2"
+            f.chkKupac.Checked = True
+            f.btnSpremi.PerformClick()
+            Assert.Equal("Ilica 2", db.Exec("SELECT Adresa FROM Adresar WHERE ID=@p0", id))
+            Assert.Equal(1, CInt(db.Exec("SELECT Kupac FROM Adresar WHERE ID=@p0", id)))
+            f.Close()
+        End Using
+    End Sub
+
+    ''' <summary>Unit, department and VAT rate of this class's own for the article jobs.</summary>
+    Private Function Osnova() As Integer
+        If CInt(db.Exec("SELECT COUNT(*) FROM JMJ WHERE IDJMJ=6110")) = 0 Then
+            db.Exec("INSERT INTO JMJ (IDJMJ, NazivJMJ) VALUES (6110, 'jmL')")
+            db.Exec("INSERT INTO Odjeli (ID, Naziv, StraniNaziv, Sort) VALUES (6110, 'JM Mliječni', '', 0)")
+            db.Exec("INSERT INTO PoreziPDV (Naziv, Stopa, Kategorija, NazivRacun, Aktivno) VALUES ('JM PDV 25', 25, '', 'PDV 25%', 1)")
+        End If
+        Return CInt(db.Exec("SELECT ID FROM PoreziPDV WHERE Naziv='JM PDV 25'"))
+    End Function
+
+    <Fact>
+    Public Sub Retail_articles_are_entered_repriced_and_deleted()
+        Dim pdv = Osnova()
+        Using d As New Dialogs(DialogResult.Yes)
+            Dim f As New frmArtikliTrg
+            f.Show()
+            f.btnNoviUnos.PerformClick()
+            f.txtSifraBarcode.Text = "3850000061101"
+            f.txtNazivArtikla.Text = "JM Mlijeko 1L"
+            f.txtNazivKasa.Text = "JM Mlijeko"
+            f.txtSifra.Text = "JM611"
+            f.cboJMJ.SelectedValue = 6110
+            f.cboOdjel.SelectedValue = 6110
+            f.cboPorez.SelectedValue = pdv
+            f.rbRoba.Checked = True
+            f.nudMPC.Value = 7.5D
+            f.btnSpremi.PerformClick()
+            Dim id = CLng(db.Exec("SELECT ID FROM Artikli WHERE Sifra='JM611'"))
+            Assert.Equal(9, CInt(db.Exec("SELECT Vrsta FROM Artikli WHERE ID=@p0", id)))
+            Assert.Equal(1, CInt(db.Exec("SELECT GlavniEAN FROM EAN WHERE IDArtikla=@p0 AND EAN='3850000061101'", id)))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Artikli_Dodatno WHERE IDArtikla=@p0", id)))
+            Assert.Equal(7.5D, CDec(db.Exec("SELECT MPC FROM KalkulacijeS WHERE IDArtikla=@p0", id)))
+
+            ' Picked in the list, the article is shown and saved again with a new price.
+            Dim row = f.dgArtikli.Rows.Cast(Of DataGridViewRow).First(Function(r) CLng(r.Cells("ID").Value) = id)
+            f.dgArtikli.CurrentCell = row.Cells(1)
+            Klik(f, "dgArtikli_Click")
+            Assert.Equal("JM Mlijeko 1L", f.txtNazivArtikla.Text)
+            f.nudMPC.Value = 8D
+            f.btnSpremi.PerformClick()
+            Assert.Equal(8D, CDec(db.Exec("SELECT MPC FROM KalkulacijeS WHERE IDArtikla=@p0", id)))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM KalkulacijeS WHERE IDArtikla=@p0", id)))
+
+            row = f.dgArtikli.Rows.Cast(Of DataGridViewRow).First(Function(r) CLng(r.Cells("ID").Value) = id)
+            f.dgArtikli.CurrentCell = row.Cells(1)
+            Klik(f, "dgArtikli_Click")
+            f.btnBrisi.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Artikli WHERE ID=@p0", id)))
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM EAN WHERE IDArtikla=@p0", id)))
+            f.Close()
+        End Using
     End Sub
 End Class

@@ -88,6 +88,7 @@ Public Class TablesTests
             Klik(gumb)
             Klik(F.frmMenu_1024.cbtnOK)
             Application.DoEvents()
+            Console.WriteLine("DBG msgs2 " & String.Join(" | ", d.Messages) & " poruka=" & F.frmPoruka.lblPoruka.Text)
             Assert.Equal(2D, CDec(db.Exec("SELECT SUM(Kolicina) FROM Narudzbe WHERE Stol=731 AND IDArtikla=@p0", pivo)))
 
             Klik(F.frmKasaUgo_1024.btnKraj)
