@@ -162,6 +162,7 @@ Partial Public Class frmArtikli
 
             mTransaction.Commit()
             mTransaction = Nothing
+            NapuniGrid(cboSortVrstaArtikla.SelectedIndex - 1, txtInput.Text)
             poruka_radim(True)
             Poruka(My.Resources.PODACI_SPREMLJENI)
             My.Application.DoEvents()

@@ -542,6 +542,7 @@ Partial Class frmArtikli
         'cboPrinter
         '
         Me.cboPrinter.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboPrinter.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5"})
         Me.cboPrinter.Location = New System.Drawing.Point(132, 234)
         Me.cboPrinter.Name = "cboPrinter"
         Me.cboPrinter.Size = New System.Drawing.Size(200, 21)

@@ -17,6 +17,7 @@ Partial Public Class frmKasaUgo_1024
         ' The label text must be numeric and fit in Int32, otherwise this throws before anything
         ' else loads.
         PrikažiStol(CInt(Convert.ToInt64(lblStol.Text)), "", "", True, False, -1)
+        PostaviFunkcijskeTipke()
         lblNazivStola.Text = modPCKasa.StoloviNazivNaziv(lblStol.Text)
         If read_opt(1, 208, False) = "1" Then
             btnMenu.Visible = False

@@ -243,7 +243,7 @@ Namespace SqlServer
                 End If
                 If c.Type.IsString Then sb.Append(" COLLATE NOCASE")
                 If Not c.Nullable Then sb.Append(" NOT NULL")
-                If c.DefaultText IsNot Nothing Then sb.Append(" DEFAULT (" & TranslateDefault(c.DefaultText) & ")")
+                If c.DefaultText IsNot Nothing Then sb.Append(" DEFAULT (" & DefaultSql(c) & ")")
                 parts.Add(sb.ToString())
             Next
             For Each k In def.Cons
@@ -254,6 +254,13 @@ Namespace SqlServer
                 End If
             Next
             Return "CREATE TABLE " & sqlName & " (" & String.Join(", ", parts) & ")"
+        End Function
+
+        ''' <summary>A column's default as SQLite SQL; a number given to a date/time column is days after 1900-01-01.</summary>
+        Private Function DefaultSql(c As ColDef) As String
+            Dim n As Double
+            If c.Type.Kind = "d" AndAlso TryNumber(StripParens(c.DefaultText), n) Then Return Translator.Lit(FormatDate(New DateTime(1900, 1, 1).AddDays(n)))
+            Return TranslateDefault(c.DefaultText)
         End Function
 
         Private Function TranslateDefault(text As String) As String
@@ -291,6 +298,8 @@ Namespace SqlServer
                 Dim fix = "BEGIN UPDATE " & t & " SET " & q & " = tsql_dtnorm(NEW." & q & ") WHERE rowid = NEW.rowid; END"
                 E.Exec("CREATE TRIGGER " & Translator.Q("__dt_" & def.Name & "_" & c.Name & "_i") & " AFTER INSERT ON " & t & " WHEN NEW." & q & " IS NOT tsql_dtnorm(NEW." & q & ") " & fix)
                 E.Exec("CREATE TRIGGER " & Translator.Q("__dt_" & def.Name & "_" & c.Name & "_u") & " AFTER UPDATE OF " & q & " ON " & t & " WHEN NEW." & q & " IS NOT tsql_dtnorm(NEW." & q & ") " & fix)
+                ' rows that got the column's default (e.g. 0) when it was added hold the date it stands for
+                E.Exec("UPDATE " & t & " SET " & q & " = tsql_dtnorm(" & q & ") WHERE " & q & " IS NOT tsql_dtnorm(" & q & ")")
             Next
         End Sub
 
@@ -748,7 +757,7 @@ Namespace SqlServer
                         Dim sb As New StringBuilder("ALTER TABLE " & Translator.Q(name) & " ADD COLUMN " & Translator.Q(c.Name) & " " & Translator.Q(c.Type.SqliteDecl()))
                         If c.Type.IsString Then sb.Append(" COLLATE NOCASE")
                         If Not c.Nullable Then sb.Append(" NOT NULL")
-                        If c.DefaultText IsNot Nothing Then sb.Append(" DEFAULT (" & TranslateDefault(c.DefaultText) & ")")
+                        If c.DefaultText IsNot Nothing Then sb.Append(" DEFAULT (" & DefaultSql(c) & ")")
                         E.Exec(sb.ToString())
                     Next
                     SaveDef(def, False)

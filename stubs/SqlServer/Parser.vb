@@ -339,6 +339,8 @@ Namespace SqlServer
                     depth -= 1
                 ElseIf depth = 0 AndAlso cases = 0 Then
                     If tk.IsSym(";") Then Exit While
+                    ' INSERT … VALUES (…) ends there: a SELECT after it is the next statement
+                    If lead = "INSERT" AndAlso tk.IsWord("VALUES") Then seenSelect = True
                     If tk.Kind = TT.Word AndAlso StartWords.Contains(tk.Up) Then
                         Dim prev = T(i - 1)
                         Dim nx = T(i + 1)

@@ -630,10 +630,21 @@ Namespace SqlServer
             Dim d As DateTime
             If TypeOf v Is String Then
                 If TryParseDate(CStr(v), d) Then Return FormatDate(d)
+                ' an empty or blank string converts to 1900-01-01
+                If CStr(v).Trim().Length = 0 Then Return FormatDate(New DateTime(1900, 1, 1))
                 Return v
             End If
             If TypeOf v Is Long OrElse TypeOf v Is Double Then Return FormatDate(New DateTime(1900, 1, 1).AddDays(Convert.ToDouble(v)))
             Return v
+        End Function
+    End Class
+
+    ''' <summary>A character value added to a date/time: converted to datetime, as days after 1900-01-01.</summary>
+    <SqliteFunction(Name:="tsql_dtdays", Arguments:=1, FuncType:=FunctionType.Scalar)>
+    Public Class FDtDays : Inherits SqliteFunction
+        Public Overrides Function Invoke(a As Object()) As Object
+            If TFuncs.IsNull(a(0)) Then Return DBNull.Value
+            Return Engine.Guard(Function() (ToDate(a(0)) - New DateTime(1900, 1, 1)).TotalDays)
         End Function
     End Class
 

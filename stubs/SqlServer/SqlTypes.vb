@@ -156,6 +156,7 @@ Namespace SqlServer
             If TypeOf v Is String Then
                 Dim d As DateTime
                 If TryParseDate(CStr(v), d) Then Return d
+                If CStr(v).Trim().Length = 0 Then Return New DateTime(1900, 1, 1)
                 Throw New SqlError(241, "Conversion failed when converting date and/or time from character string.")
             End If
             If TypeOf v Is Double OrElse TypeOf v Is Long OrElse TypeOf v Is Integer OrElse TypeOf v Is Decimal Then

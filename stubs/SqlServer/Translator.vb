@@ -503,7 +503,42 @@ Namespace SqlServer
                     Dim ops As New List(Of String)
                     Dim e = ParseAdditive(i, b, terms, ops)
                     If e > i Then
-                        Append(sb, Additive(terms, ops))
+                        Dim left = Additive(terms, ops)
+                        If e + 1 < b AndAlso IsCompare(T(e)) AndAlso StartsOperand(e + 1) Then
+                            ' a character value compared with a number or a date is converted to it (type precedence)
+                            Dim terms2 As New List(Of Integer())
+                            Dim ops2 As New List(Of String)
+                            Dim e2 = ParseAdditive(e + 1, b, terms2, ops2)
+                            If e2 > e + 1 Then
+                                Dim right = Additive(terms2, ops2)
+                                Dim lk = CmpKind(i, e), rk = CmpKind(e + 1, e2)
+                                Append(sb, Promote(left, lk, rk))
+                                Append(sb, If(T(e).Text = "!=", "<>", T(e).Text))
+                                Append(sb, Promote(right, rk, lk))
+                                i = e2
+                                Continue While
+                            End If
+                        End If
+                        Dim bw = If(T(e).IsWord("BETWEEN"), e, If(T(e).IsWord("NOT") AndAlso At(e + 1).IsWord("BETWEEN"), e + 1, -1))
+                        If bw > 0 AndAlso StartsOperand(bw + 1) Then
+                            Dim e1 = ParseAdditive(bw + 1, b, New List(Of Integer()), New List(Of String))
+                            If e1 > bw + 1 AndAlso At(e1).IsWord("AND") AndAlso StartsOperand(e1 + 1) Then
+                                Dim terms2 As New List(Of Integer())
+                                Dim ops2 As New List(Of String)
+                                Dim e2 = ParseAdditive(e1 + 1, b, terms2, ops2)
+                                If e2 > e1 + 1 Then
+                                    Dim lk = CmpKind(i, e), k1 = CmpKind(bw + 1, e1), k2 = CmpKind(e1 + 1, e2)
+                                    Append(sb, Promote(left, lk, If(k1 <> "s", k1, k2)))
+                                    Append(sb, If(bw > e, "NOT BETWEEN", "BETWEEN"))
+                                    Append(sb, Promote(Expr(bw + 1, e1), k1, lk))
+                                    Append(sb, "AND")
+                                    Append(sb, Promote(Additive(terms2, ops2), k2, lk))
+                                    i = e2
+                                    Continue While
+                                End If
+                            End If
+                        End If
+                        Append(sb, left)
                         i = e
                         Continue While
                     End If
@@ -618,6 +653,15 @@ Namespace SqlServer
                 Dim ty = InferType(tr(0), tr(1))
                 kinds.Add(If(ty Is Nothing, "", ty.Kind))
             Next
+            If kinds.Contains("d") AndAlso Not ops.Any(Function(o) o <> "+" AndAlso o <> "-") Then
+                ' date/time arithmetic: a character operand converts to datetime
+                Dim dt = Function(k As Integer) If(kinds(k) = "s", "tsql_dtdays(" & Term(terms(k)(0), terms(k)(1)) & ")", Term(terms(k)(0), terms(k)(1)))
+                Dim accD = dt(0)
+                For k = 0 To ops.Count - 1
+                    accD = If(ops(k) = "+", "tsql_add(", "tsql_sub(") & accD & ", " & dt(k + 1) & ")"
+                Next
+                Return accD
+            End If
             Dim anyString = kinds.Contains("s")
             Dim allNum = kinds.All(Function(k) k = "i" OrElse k = "n" OrElse k = "f")
             Dim sb As New StringBuilder()
@@ -649,11 +693,49 @@ Namespace SqlServer
             Return acc
         End Function
 
+        Private Shared Function IsCompare(tk As Token) As Boolean
+            Return tk.Kind = TT.Sym AndAlso (tk.Text = "=" OrElse tk.Text = "<" OrElse tk.Text = ">" OrElse tk.Text = "<=" OrElse tk.Text = ">=" OrElse tk.Text = "<>" OrElse tk.Text = "!=")
+        End Function
+
+        Private Shared Function KindOf(t As SqlType) As String
+            Return If(t Is Nothing, "", t.Kind)
+        End Function
+
+        Private Function CmpKind(a As Integer, b As Integer) As String
+            Dim t = InferType(a, b)
+            If t Is Nothing OrElse t.Name = "bit" Then Return ""
+            Return t.Kind
+        End Function
+
+        ''' <summary>A character operand compared with a number or a date/time converts to that type.</summary>
+        Private Shared Function Promote(sql As String, kind As String, other As String) As String
+            If kind <> "s" Then Return sql
+            If IsNumKind(other) Then Return "CAST(" & sql & " AS NUMERIC)"
+            If other = "d" Then Return "tsql_dtnorm(" & sql & ")"
+            Return sql
+        End Function
+
+        Private Shared Function IsNumKind(k As String) As Boolean
+            Return k = "i" OrElse k = "n" OrElse k = "f"
+        End Function
+
         Private Function Term(a As Integer, b As Integer) As String
             ' a multiplicative chain of primaries: translate token by token
             Dim sb As New StringBuilder()
             Dim i = a
             While i < b
+                If i > a AndAlso T(i).IsSym("/") Then
+                    ' decimal, money and float operands divide as real numbers, whatever SQLite stored
+                    Dim p = Primary(i + 1, b)
+                    If p > i + 1 Then
+                        Dim lk = KindOf(InferType(a, i)), rk = KindOf(InferType(i + 1, p))
+                        If lk = "n" OrElse lk = "f" OrElse rk = "n" OrElse rk = "f" Then
+                            Append(sb, "/ CAST(" & Expr(i + 1, p) & " AS REAL)")
+                            i = p
+                            Continue While
+                        End If
+                    End If
+                End If
                 Dim nx = i
                 Append(sb, One(i, b, nx))
                 i = nx

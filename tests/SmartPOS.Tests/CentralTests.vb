@@ -34,6 +34,15 @@ Public Class CentralTests
         f.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, {f, EventArgs.Empty})
     End Sub
 
+    ''' <summary>
+    ''' The message form loads on its Activated event, which a window manager raises; Xvfb has none
+    ''' here, so the event is raised as it would be. Always True (a Cim condition).
+    ''' </summary>
+    Private Shared Function Aktiviran(f As frmInfoPoruke_NovaPoruka) As Boolean
+        Klik(f, "frmInfoPoruke_NovaPoruka_Activated")
+        Return True
+    End Function
+
     Private Sub MTRed(mt As Integer, naziv As String)
         If CInt(db.Exec("SELECT COUNT(*) FROM MT WHERE MT=@p0", mt)) = 0 Then db.Exec("INSERT INTO MT (MT, NazivMT, VanjskiID, Aktivan) VALUES (@p0, @p1, @p0, 1)", mt, naziv)
     End Sub
@@ -84,7 +93,7 @@ Public Class CentralTests
         Try
             ' Written here (MT 1) to MT 9401 and sent through the direct link.
             Using d As New Dialogs(DialogResult.Yes),
-                  n As New Cim(Of frmInfoPoruke_NovaPoruka)(Function(f) f.dgv.RowCount > 0,
+                  n As New Cim(Of frmInfoPoruke_NovaPoruka)(AddressOf Aktiviran,
                     Sub(f)
                         Dim red = f.dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("MT").Value) = 9401)
                         f.dgv.ClearSelection()
@@ -115,7 +124,7 @@ Public Class CentralTests
                     Klik(izbornik, "Timer2_Tick")
                     Assert.True(izbornik.btnPodaci1.Visible)
                     Using d As New Dialogs(DialogResult.Yes),
-                          n As New Cim(Of frmInfoPoruke_NovaPoruka)(Function(f) f.btnProcitano.Enabled,
+                          n As New Cim(Of frmInfoPoruke_NovaPoruka)(AddressOf Aktiviran,
                             Sub(f)
                                 f.btnIspis.PerformClick()
                                 f.btnProcitano.PerformClick()
@@ -157,7 +166,7 @@ Public Class CentralTests
         Try
             Using d As New Dialogs(DialogResult.Yes)
                 ' No location ticked: nothing is written.
-                Using n As New Cim(Of frmInfoPoruke_NovaPoruka)(Function(f) f.dgv.RowCount > 0,
+                Using n As New Cim(Of frmInfoPoruke_NovaPoruka)(AddressOf Aktiviran,
                         Sub(f)
                             f.txtNaslov.Text = "JC Bez primatelja"
                             f.btnSpremi.PerformClick()
@@ -171,7 +180,7 @@ Public Class CentralTests
 
                 ' One to a location without a link, one to a location whose server does not answer.
                 For Each mt In {9402, 9403}
-                    Using n As New Cim(Of frmInfoPoruke_NovaPoruka)(Function(f) f.dgv.RowCount > 0,
+                    Using n As New Cim(Of frmInfoPoruke_NovaPoruka)(AddressOf Aktiviran,
                             Sub(f)
                                 Dim red = f.dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("MT").Value) = mt)
                                 f.dgv.ClearSelection()

@@ -57,14 +57,17 @@ Public Class FiskalService
 
     ''' <summary>
     ''' A self-signed demo certificate for the OIB with its private key, as the tax authority's
-    ''' demo certificate is issued, written as a PKCS#12 file that Mono reads (SHA1/3DES).
+    ''' demo certificate is issued, written as PKCS#12 files that Mono reads (SHA1/3DES), one
+    ''' under each name (openssl writes a name as it is, whatever MONO_IOMAP maps).
     ''' </summary>
-    Public Shared Sub MakeCertificate(oib As String, password As String, pfx As String)
+    Public Shared Sub MakeCertificate(oib As String, password As String, ParamArray pfx() As String)
         Dim dir = Path.Combine(Path.GetTempPath(), "smartpos-cert-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         Dim key = Path.Combine(dir, "k.pem"), crt = Path.Combine(dir, "c.pem")
         Run("req -x509 -newkey rsa:2048 -nodes -days 30 -subj ""/CN=FISKAL 1/O=TEST HR" & oib & "/C=HR"" -keyout """ & key & """ -out """ & crt & """")
-        Run("pkcs12 -export -inkey """ & key & """ -in """ & crt & """ -out """ & pfx & """ -passout pass:" & password & " -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1")
+        For Each f In pfx
+            Run("pkcs12 -export -inkey """ & key & """ -in """ & crt & """ -out """ & f & """ -passout pass:" & password & " -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1")
+        Next
         Directory.Delete(dir, True)
     End Sub
 

@@ -39,6 +39,7 @@ Public Class FiskalTests
         k.Narudzba(771, "JC Kava", 2, 1.8D)
         Using d As New Dialogs()
             mod_naplata.naplati_sve(Blagajna.Gotovina, 771)
+            Console.WriteLine(String.Join(" | ", d.Messages))
             Assert.Empty(d.Messages)
         End Using
         Dim r = modPCKasa.SelectResult("SELECT ID, ZKI, JIR FROM RacuniG WHERE MT=77 AND Stol=771", False, Nothing).Rows(0)
@@ -55,6 +56,7 @@ Public Class FiskalTests
         k.Servis.Stop()
         Using d As New Dialogs()
             mod_naplata.naplati_sve(Blagajna.Gotovina, 772)
+            Console.WriteLine(String.Join(" | ", d.Messages))
         End Using
         Dim id = CLng(db.Exec("SELECT ID FROM RacuniG WHERE MT=77 AND Stol=772"))
         Dim zki = CStr(db.Exec("SELECT ZKI FROM RacuniG WHERE ID=@p0", id))

@@ -14,7 +14,7 @@ Public Class MasterDataTests
         ' An operator of this class's own with the rights its jobs check (DozvolaOK reads MTOper/OperateriOpcije).
         If CInt(db.Exec("SELECT COUNT(*) FROM MTOper WHERE IDOper=6100")) = 0 Then
             db.Exec("INSERT INTO MTOper (MT, IDOper) VALUES (1, 6100)")
-            For Each o In {2, 3, 17, 18, 20, 21, 322}
+            For Each o In {2, 3, 17, 18, 20, 21, 322, 332}
                 db.Exec("INSERT INTO OperateriOpcije (IDOper, IDOpcijeOper) VALUES (6100, @p0)", o)
             Next
         End If
@@ -29,8 +29,13 @@ Public Class MasterDataTests
 
     <Fact>
     Public Sub Departments_are_entered_and_renamed()
-        Dim f As New frmOdjeli
-        f.Show()
+        Dim p1 As New Postavka("UnosMaticnihPodataka", "1"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0")
+        Dim menu = Forme.frmOstaleFunkcije
+        menu.Show()
+        menu.cboMaticniPodaci.SelectedIndex = 0
+        Klik(menu, "btnMaticniPodaci_Click")
+        Dim f = Forme.frmOdjeli
+        Assert.True(f.Visible)
         f.btnNoviUnos.PerformClick()
         f.nudOdjelID.Value = 6101
         f.txtOdjelNaziv.Text = "JM Pića"
@@ -52,6 +57,9 @@ Public Class MasterDataTests
         Assert.Equal("JM Sokovi", db.Exec("SELECT Naziv FROM Odjeli WHERE ID=6101"))
         Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Odjeli WHERE ID=6101")))
         f.Close()
+        p3.Dispose()
+        p2.Dispose()
+        p1.Dispose()
     End Sub
 
     <Fact>
@@ -126,6 +134,7 @@ Public Class MasterDataTests
 
     <Fact>
     Public Sub Operators_are_entered_and_changed()
+        Using New Postavka("NacinRada", "1")
         Dim f As New frmOperatori
         f.Show()
         f.btnNoviUnos.PerformClick()
@@ -149,6 +158,7 @@ Public Class MasterDataTests
         End Using
         Assert.Equal("6104", db.Exec("SELECT KratkaSifra FROM Operateri WHERE ID=@p0", id))
         f.Close()
+        End Using
     End Sub
 
     <Fact>
@@ -178,6 +188,7 @@ Public Class MasterDataTests
 
     <Fact>
     Public Sub Consumption_taxes_are_entered_with_the_rate_of_this_location()
+        Osnova()
         Using d As New Dialogs(DialogResult.Yes)
             Dim f As New frmPoreziPP
             f.Show()
@@ -250,8 +261,8 @@ Public Class MasterDataTests
             f.txtNazivKasa.Text = "JM Mlijeko"
             f.txtSifra.Text = "JM611"
             f.cboJMJ.SelectedValue = 6110
-            f.cboOdjel.SelectedValue = 6110
-            f.cboPorez.SelectedValue = pdv
+            f.cboOdjel.SelectedValue = 6110L
+            f.cboPorez.SelectedValue = CLng(pdv)
             f.rbRoba.Checked = True
             f.nudMPC.Value = 7.5D
             f.btnSpremi.PerformClick()
@@ -279,5 +290,127 @@ Public Class MasterDataTests
             Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM EAN WHERE IDArtikla=@p0", id)))
             f.Close()
         End Using
+    End Sub
+
+    Private Shared ReadOnly Property Forme As Global.SmartPOS.My.MyProject.MyForms
+        Get
+            Return Global.SmartPOS.My.MyProject.Forms
+        End Get
+    End Property
+
+    <Fact>
+    Public Sub Hospitality_articles_are_entered_with_their_price_repriced_and_deleted()
+        Dim pdv = Osnova()
+        If CInt(db.Exec("SELECT COUNT(*) FROM PoreziPP WHERE Naziv='JM PP 0'")) = 0 Then db.Exec("INSERT INTO PoreziPP (Naziv, Kategorija, NazivRacun) VALUES ('JM PP 0', '', 'PP')")
+        Using p1 As New Postavka("UnosMaticnihPodataka", "1"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            menu.cboMaticniPodaci.SelectedIndex = 1
+            Klik(menu, "btnMaticniPodaci_Click")
+            Dim f = Forme.frmArtikli
+            Assert.True(f.Visible)
+            f.btnNoviUnos.PerformClick()
+            f.txtNaziv.Text = "JM Kava s mlijekom"
+            f.txtNazivKasa.Text = "JM Kava"
+            f.txtEAN.Text = "3850000061201"
+            f.cboOdjel.SelectedValue = 6110L
+            f.cboPDV.SelectedValue = CLng(pdv)
+            f.rbProdajni.Checked = True
+            f.nudCijena.Value = 1.2D
+            f.btnSpremi.PerformClick()
+            Dim id = CLng(db.Exec("SELECT ID FROM Artikli WHERE Naziv='JM Kava s mlijekom'"))
+            Assert.Equal(0, CInt(db.Exec("SELECT Vrsta FROM Artikli WHERE ID=@p0", id)))
+            Assert.Equal(6110L, CLng(db.Exec("SELECT Odjel FROM Artikli WHERE ID=@p0", id)))
+            Assert.Equal(1.2D, CDec(db.Exec("SELECT MPC1 FROM Cjenik WHERE MT=1 AND Kasa=1 AND IDArtikla=@p0", id)))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM EAN WHERE IDArtikla=@p0 AND EAN='3850000061201'", id)))
+
+            ' Picked in the list, the article is shown and saved with a new price.
+            Dim row = f.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) CLng(r.Cells("IDArtikla").Value) = id)
+            f.DataGridView1.CurrentCell = row.Cells("Naziv")
+            Assert.Equal(CDec(id), f.nudIDartikla.Value)
+            Assert.True(f.rbProdajni.Checked)
+            f.nudCijena.Value = 1.4D
+            f.btnSpremi.PerformClick()
+            Assert.Equal(1.4D, CDec(db.Exec("SELECT MPC1 FROM Cjenik WHERE MT=1 AND Kasa=1 AND IDArtikla=@p0", id)))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Cjenik WHERE IDArtikla=@p0", id)))
+
+            f.btnBrisanje.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Artikli WHERE ID=@p0", id)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Recipe_lines_are_entered_replaced_and_deleted_with_their_header()
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan) VALUES ('JM Koktel', 'JM Koktel', 'JM612', 0, 6110, 1, 1)")
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan) VALUES ('JM Rum', 'JM Rum', 'JM613', 2, 6110, 1, 1)")
+        Dim koktel = CLng(db.Exec("SELECT ID FROM Artikli WHERE Sifra='JM612'"))
+        Dim rum = CLng(db.Exec("SELECT ID FROM Artikli WHERE Sifra='JM613'"))
+        Using d As New Dialogs(DialogResult.Yes)
+            Dim robno As New frmRobno
+            robno.Show()
+            robno.Button3.PerformClick()
+            Dim f = Forme.frmNormativi
+            f.nudArtikl.Value = koktel
+            f.nudSastojak.Value = rum
+            f.nudKolicina.Value = 0.03D
+            f.btnSpremiStavku.PerformClick()
+            Dim norm = CLng(db.Exec("SELECT IDNorm FROM NormG WHERE IDArtikla=@p0 AND MT=-1", koktel))
+            Assert.Equal(0.03D, CDec(db.Exec("SELECT NormativNeto FROM NormS WHERE IDNorm=@p0 AND IDSastojka=@p1", norm, rum)))
+
+            ' The same ingredient again replaces its quantity.
+            f.nudKolicina.Value = 0.05D
+            f.btnSpremiStavku.PerformClick()
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM NormS WHERE IDNorm=@p0", norm)))
+            Assert.Equal(0.05D, CDec(db.Exec("SELECT NormativBruto FROM NormS WHERE IDNorm=@p0", norm)))
+            Assert.Equal(1, f.DataGridView1.RowCount)
+
+            f.DataGridView1.CurrentCell = f.DataGridView1.Rows(0).Cells("IDSastojka")
+            Klik(f, "DataGridView1_CellContentClick", New DataGridViewCellEventArgs(0, 0))
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM NormS WHERE IDNorm=@p0", norm)))
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM NormG WHERE IDNorm=@p0", norm)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Happy_hour_by_hand_keeps_the_chosen_price_level()
+        Using p1 As New Postavka("HappyHour", "0"), p2 As New Postavka("HappyHourAuto", "1"), p3 As New Postavka("HappyHourCijena", "3"), p4 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            Klik(menu, "btnHH_Click")
+            Dim f = Forme.frmHappyHour
+            f.chkHH.Checked = True
+            f.rbRucno.Checked = True
+            Assert.True(f.gbRucno.Enabled)
+            f.rbMPC4.Checked = True
+            f.btnOK.PerformClick()
+            Assert.Equal("1", GetSetting(modPCKasa.myEXEname, "Param", "HappyHour"))
+            Assert.Equal("0", GetSetting(modPCKasa.myEXEname, "Param", "HappyHourAuto"))
+            Assert.Equal("4", GetSetting(modPCKasa.myEXEname, "Param", "HappyHourCijena"))
+
+            Dim f2 As New frmHappyHour
+            f2.Show()
+            Assert.True(f2.rbRucno.Checked)
+            Assert.True(f2.rbMPC4.Checked)
+            f2.Close()
+            Forme.frmOstaleFunkcije.Close()
+        End Using
+    End Sub
+End Class
+
+Friend Class Postavka
+    Implements IDisposable
+    Private ReadOnly key As String
+    Private ReadOnly old As String
+
+    Public Sub New(key As String, value As String)
+        Me.key = key
+        old = GetSetting(modPCKasa.myEXEname, "Param", key, Nothing)
+        SaveSetting(modPCKasa.myEXEname, "Param", key, value)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If old Is Nothing Then DeleteSetting(modPCKasa.myEXEname, "Param", key) Else SaveSetting(modPCKasa.myEXEname, "Param", key, old)
     End Sub
 End Class

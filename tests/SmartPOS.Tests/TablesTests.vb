@@ -14,6 +14,14 @@ Public Class TablesTests
 
     Public Sub New(db As ProgramDb)
         Me.db = db
+        ' What the start (frmSplashScreen) takes from the settings, and the till's own settings row.
+        SaveSetting(modPCKasa.myEXEname, "Param", "DefStol", "999")
+        SaveSetting(modPCKasa.myEXEname, "Param", "PodBrKase", "1")
+        modNarudzbe.myMT = 1 : modNarudzbe.myKasa = 1 : modNarudzbe.myPodBrKase = 1
+        If CInt(db.Exec("SELECT COUNT(*) FROM MT WHERE MT=1")) = 0 Then db.Exec("INSERT INTO MT (MT,NazivMT,NoCook,Aktivan) VALUES (1,'MT 1','0',1)")
+        If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=1 AND BrKase=1")) = 0 Then
+            db.Exec("INSERT INTO Kase (MT,BrKase,Funk1,Funk2,Funk3,Funk4,Funk5,Funk6,Funk7,Funk8,Funk9,Funk10,Funk11,Funk12,Funk13,Funk14) VALUES (1,1,0,0,0,0,0,0,0,0,0,0,0,0,0,0)")
+        End If
     End Sub
 
     ''' <summary>The program's default form instances (My.Forms).</summary>
@@ -29,6 +37,15 @@ Public Class TablesTests
         Dim t = GetType(Control)
         t.GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
         t.GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    ''' <summary>Kitchen printer N is named "JT Printer N" (an installed printer for the VB6 Printer stand-in), linked at start by InitPrintera.</summary>
+    Private Sub Printeri()
+        Dim imena = If(Environment.GetEnvironmentVariable("SMARTPOS_PRINTERS"), "")
+        If Not imena.Contains("JT Printer 1") Then Environment.SetEnvironmentVariable("SMARTPOS_PRINTERS", imena & ";JT Printer 1;JT Printer 2")
+        SaveSetting(modPCKasa.myEXEname, "Param", "KuhinjskiPrinter1", "JT Printer 1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "KuhinjskiPrinter2", "JT Printer 2")
+        modPCKasa.InitPrintera()
     End Sub
 
     ''' <summary>Every control of type T on a form, nested ones included.</summary>
@@ -53,7 +70,7 @@ Public Class TablesTests
     ''' <summary>An article in department Odjel with a price list row for till 1 of MT 1, printed on order printer Printer.</summary>
     Private Function Artikl(naziv As String, cijena As Decimal, Optional printer As Integer = 1, Optional odjel As Integer = 73) As Long
         If CInt(db.Exec("SELECT COUNT(*) FROM Odjeli WHERE ID=@p0", odjel)) = 0 Then db.Exec("INSERT INTO Odjeli (ID,Naziv,Sort) VALUES (@p0,@p1,'1')", odjel, "JT Odjel " & odjel)
-        db.Exec("INSERT INTO Artikli (Naziv,NAzivKasa,Sifra,Vrsta,Porez,PP,Aktivan,Odjel,Printer,Opcija1,Opcija2,Opcija3,Opcija4,Opcija5,Ambalaza) VALUES (@p0,@p0,@p0,0,1,0,1,@p1,@p2,0,0,0,0,0,0)", naziv, odjel, printer)
+        db.Exec("INSERT INTO Artikli (Naziv,NAzivKasa,Sifra,Vrsta,Porez,PP,Aktivan,Odjel,Printer,Opcija1,Opcija2,Opcija3,Opcija4,Opcija5,ObvezneOpcije,Ambalaza) VALUES (@p0,@p0,@p0,0,1,0,1,@p1,@p2,0,0,0,0,0,0,0)", naziv, odjel, printer)
         Dim id = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Naziv=@p0", naziv))
         db.Exec("INSERT INTO Cjenik (MT,Kasa,IDArtikla,MPC1,MPC2,MPC3,MPC4,MPC5,Aktivan,OtvorenaCijena) VALUES (1,1,@p0,@p1,@p1,@p1,@p1,@p1,1,0)", id, cijena)
         Return id
@@ -68,6 +85,7 @@ Public Class TablesTests
         Prijava("7301", "JT Konobar")
         Dim pivo = Artikl("JT Pivo 731", 12.5D)
         SaveSetting(modPCKasa.myEXEname, "Param", "IspisNarudzbi", "1")
+        Printeri()
         Using d As New Dialogs()
             F.frmStol.Show()
             F.frmStol.txtStol.Text = "731"

@@ -1,0 +1,253 @@
+Imports System.Windows.Forms
+Imports SmartPOS
+
+''' <summary>
+''' Stock documents (jobs.md section 7): receipts, write-offs, counts and stock lists entered
+''' through the forms as frmRobno and frmIzbornik open them. Own numbers 6200-6299.
+''' </summary>
+<Collection("Program")>
+Public Class StockDocumentsTests
+    Private ReadOnly db As ProgramDb
+
+    Private Shared ReadOnly Property Forme As Global.SmartPOS.My.MyProject.MyForms
+        Get
+            Return Global.SmartPOS.My.MyProject.Forms
+        End Get
+    End Property
+
+    Public Sub New(db As ProgramDb)
+        Me.db = db
+        If CInt(db.Exec("SELECT COUNT(*) FROM MTOper WHERE IDOper=6200")) = 0 Then
+            db.Exec("INSERT INTO MTOper (MT, IDOper) VALUES (1, 6200)")
+            For Each o In {218}
+                db.Exec("INSERT INTO OperateriOpcije (IDOper, IDOpcijeOper) VALUES (6200, @p0)", o)
+            Next
+            db.Exec("INSERT INTO Odjeli (ID, Naziv, StraniNaziv, Sort) VALUES (6200, 'JM Skladište', '', 0)")
+            db.Exec("INSERT INTO PoreziPDV (Naziv, Stopa, Kategorija, NazivRacun, Aktivno) VALUES ('JM PDV 25 S', 25, '', 'PDV 25%', 1)")
+        End If
+        modPCKasa.myID = 6200
+        modPCKasa.myUserAdmin = False
+        modPCKasa.myUserName = "jm"
+    End Sub
+
+    ''' <summary>An article of the test's own (Vrsta 3: bar goods, 9: shop goods) with a barcode.</summary>
+    Private Function Artikl(naziv As String, vrsta As Integer, ean As String) As Long
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan, Ambalaza, JMJ) VALUES (@p0, @p0, @p0, @p1, 6200, 1, 1, 0, 1)", naziv, vrsta)
+        Dim id = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Naziv=@p0", naziv))
+        db.Exec("INSERT INTO EAN (IDArtikla, EAN, GlavniEAN) VALUES (@p0, @p1, 1)", id, ean)
+        Return id
+    End Function
+
+    <Fact>
+    Public Sub Goods_receipt_lines_are_saved_under_one_header_and_deleted()
+        Dim art = Artikl("JM Pivo 0,5", 3, "3850000062001")
+        Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes)
+            Dim robno As New frmRobno
+            robno.Show()
+            robno.btnPrimka.PerformClick()
+            Dim f = Forme.frmPrimka
+            Assert.True(f.Visible)
+            f.nudDobavljac.Value = 6201
+            f.txtDokument.Text = "OTP 6201"
+            f.nudIDArtikla.Value = art
+            f.nudKolicina.Value = 24
+            f.btnSpremiStavku.PerformClick()
+            f.nudIDArtikla.Value = art
+            f.nudKolicina.Value = 6
+            f.btnSpremiStavku.PerformClick()
+
+            Dim id = CLng(f.nudIDPrimke.Value)
+            Assert.Equal(f.nudBroj.Value, CDec(db.Exec("SELECT BrojPrimke FROM PrimkeG WHERE ID=@p0", id)))
+            Assert.Equal(6201L, CLng(db.Exec("SELECT PartnerID FROM PrimkeG WHERE ID=@p0", id)))
+            Assert.Equal("OTP 6201", db.Exec("SELECT Otpremnica FROM PrimkeG WHERE ID=@p0", id))
+            Assert.Equal("U", db.Exec("SELECT VrstaSkladista FROM PrimkeG WHERE ID=@p0", id))
+            Assert.Equal(30D, CDec(db.Exec("SELECT SUM(Kolicina) FROM PrimkeS WHERE IDGlave=@p0", id)))
+            Assert.Equal(2, f.DataGridView1.RowCount)
+            Assert.Equal(3D, f.nudRB.Value)
+
+            ' The first line is deleted and the second moves up to number 1.
+            f.DataGridView1.CurrentCell = f.DataGridView1.Rows(0).Cells("RB")
+            MasterDataTests.Klik(f, "DataGridView1_CellContentClick", New DataGridViewCellEventArgs(0, 0))
+            Assert.Equal(6D, CDec(db.Exec("SELECT Kolicina FROM PrimkeS WHERE IDGlave=@p0 AND BrStavke=1", id)))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM PrimkeS WHERE IDGlave=@p0", id)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Write_off_needs_no_supplier_and_its_last_line_takes_the_header_along()
+        Dim art = Artikl("JM Limun", 3, "3850000062002")
+        Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes)
+            Dim robno As New frmRobno
+            robno.Show()
+            robno.btnOtpis.PerformClick()
+            Dim f = Forme.frmPrimka
+            Assert.False(f.nudDobavljac.Visible)
+            f.txtDokument.Text = "JM lom"
+            f.nudIDArtikla.Value = art
+            f.nudKolicina.Value = 2
+            f.btnSpremiStavku.PerformClick()
+            Dim id = CLng(f.nudIDPrimke.Value)
+            Assert.Equal("JM lom", db.Exec("SELECT Napomena FROM OtpisG WHERE ID=@p0", id))
+            Assert.Equal(2D, CDec(db.Exec("SELECT Kolicina FROM OtpisS WHERE IDGlave=@p0", id)))
+
+            f.DataGridView1.CurrentCell = f.DataGridView1.Rows(0).Cells("RB")
+            MasterDataTests.Klik(f, "DataGridView1_CellContentClick", New DataGridViewCellEventArgs(0, 0))
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM OtpisG WHERE ID=@p0", id)))
+            Assert.Equal(0D, f.nudIDPrimke.Value)
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Receipt_without_a_supplier_is_refused()
+        Dim art = Artikl("JM Sok", 3, "3850000062003")
+        Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes)
+            Dim robno As New frmRobno
+            robno.Show()
+            robno.btnPovrat.PerformClick()
+            Dim f = Forme.frmPrimka
+            f.nudIDArtikla.Value = art
+            f.nudKolicina.Value = 1
+            f.btnSpremiStavku.PerformClick()
+            Assert.Equal(0D, f.nudIDPrimke.Value)
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM PovratS WHERE IDArtikla=@p0", art)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Counted_barcodes_go_on_the_count_list_with_the_typed_quantity()
+        Dim art = Artikl("JM Čokolada", 9, "3850000062004")
+        Using d As New Dialogs(DialogResult.Yes)
+            Dim f As New frmInventura
+            f.Show()
+            Dim lista = f.nudBrListe.Value
+            f.txtEAN.Text = "4"
+            MasterDataTests.Klik(f, "txtEAN_KeyDown", New KeyEventArgs(Keys.Multiply))
+            f.txtEAN.Text = "3850000062004"
+            MasterDataTests.Klik(f, "txtEAN_KeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.Equal(4D, CDec(db.Exec("SELECT Kolicina FROM TMP_InventuraSKase WHERE IDArtikla=@p0 AND BrListe=@p1", art, lista)))
+            Assert.Equal("JM Čokolada", db.Exec("SELECT Naziv FROM TMP_InventuraSKase WHERE IDArtikla=@p0", art))
+
+            ' An unknown barcode writes nothing.
+            f.txtEAN.Text = "3850000069999"
+            MasterDataTests.Klik(f, "txtEAN_KeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM TMP_InventuraSKase WHERE BrListe=@p0 AND MT=1 AND Kasa=1", lista)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Stock_list_shows_what_a_receipt_brought_in()
+        Dim art = Artikl("JM Vino 0,75", 3, "3850000062005")
+        Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes)
+            Dim robno As New frmRobno
+            robno.Show()
+            robno.btnPrimka.PerformClick()
+            Dim f = Forme.frmPrimka
+            f.nudDobavljac.Value = 6201
+            f.nudIDArtikla.Value = art
+            f.nudKolicina.Value = 18
+            f.btnSpremiStavku.PerformClick()
+            f.btnOdustani.PerformClick()
+
+            Forme.frmRobno.btnStanjeZaliha.PerformClick()
+            Dim z = Forme.frmStanjeZaliha
+            Assert.True(z.rbUgo.Checked)
+            z.btnPrikaz.PerformClick()
+            Dim red = z.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("NazivArtikla").Value) = "JM Vino 0,75")
+            Assert.Equal(18D, CDec(red.Cells("Zaliha").Value))
+            Assert.Equal("JM Skladište", red.Cells("NazivOdjela").Value)
+            z.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Recipes_are_applied_again_to_goods_already_sold()
+        Dim koktel = Artikl("JM Mojito", 0, "3850000062006")
+        Dim rum = Artikl("JM Bijeli rum", 2, "3850000062007")
+        db.Exec("INSERT INTO RacuniG (ID, MT, Kasa, Datum, BrRacuna) VALUES (6200001, 1, 1, @p0, 6201)", Date.Today.AddHours(10))
+        db.Exec("INSERT INTO RacuniS (ID, BrStavke, IDArtikla, Kolicina, MPC) VALUES (6200001, 1, @p0, 3, 6)", koktel)
+        Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes)
+            ' The recipe is entered after the sale, so the sold line has no ingredients yet.
+            Dim robno As New frmRobno
+            robno.Show()
+            robno.Button3.PerformClick()
+            Dim n = Forme.frmNormativi
+            n.nudArtikl.Value = koktel
+            n.nudSastojak.Value = rum
+            n.nudKolicina.Value = 0.04D
+            n.btnSpremiStavku.PerformClick()
+            n.btnOdustani.PerformClick()
+
+            Assert.True(Forme.frmRobno.Visible)
+            Forme.frmRobno.btnAzuriranjeNormativaZaProdanuRobu.PerformClick()
+            Dim f = Forme.frmAzuriranjeNormativa
+            f.txtEAN.Text = "3850000062006"
+            MasterDataTests.Klik(f, "txtEAN_KeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.Equal(CDec(koktel), f.nudIDArtikla.Value)
+            f.btnPrikazi.PerformClick()
+            Assert.Equal(1, f.DataGridView1.RowCount)
+            f.btnOdaberiSve.PerformClick()
+            f.btnPokreni.PerformClick()
+            Assert.Equal(rum, CLng(db.Exec("SELECT IDSastojka FROM RacuniN WHERE ID=6200001 AND BrStavke=1")))
+            Assert.Equal(0.04D, CDec(db.Exec("SELECT Normativ FROM RacuniN WHERE ID=6200001 AND BrStavke=1")))
+            Assert.Equal(3D, CDec(db.Exec("SELECT Kolicina FROM RacuniN WHERE ID=6200001 AND BrStavke=1")))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Opening_stock_of_a_year_takes_the_closing_balance_of_the_year_before()
+        Dim art = Artikl("JM Tonic", 3, "3850000062008")
+        Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes), k As New Keypad("2061")
+            Dim robno As New frmRobno
+            robno.Show()
+            robno.btnPrimka.PerformClick()
+            Dim f = Forme.frmPrimka
+            f.nudDobavljac.Value = 6201
+            f.nudIDArtikla.Value = art
+            f.nudKolicina.Value = 40
+            f.btnSpremiStavku.PerformClick()
+            f.btnOdustani.PerformClick()
+
+            MasterDataTests.Klik(Forme.frmRobno, "btnKreirajPocetnoStanje_Click")
+            Dim ps = CLng(db.Exec("SELECT ID FROM InventuraG WHERE MT=1 AND Godina=2061 AND BrInventure=0 AND VrstaSkladista='U'"))
+            Assert.Equal(1, CInt(db.Exec("SELECT Zakljuceno FROM InventuraG WHERE ID=@p0", ps)))
+            Assert.Equal(40D, CDec(db.Exec("SELECT KolicinaPoslije FROM InventuraS WHERE ID=@p0 AND IDArtikla=@p1", ps, art)))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM InventuraG WHERE MT=1 AND Godina=2061 AND BrInventure=0 AND VrstaSkladista='T'")))
+            Forme.frmRobno.Close()
+        End Using
+    End Sub
+End Class
+
+''' <summary>
+''' Answers the program's number pad (frmKolicina.Num, NumDatum) with the given entries in turn,
+''' as the user types them and presses OK.
+''' </summary>
+Friend Class Keypad
+    Implements IDisposable
+    Private ReadOnly entries As Queue(Of String)
+    Private ReadOnly timer As New Timer With {.Interval = 50}
+
+    Public Sub New(ParamArray entries() As String)
+        Me.entries = New Queue(Of String)(entries)
+        AddHandler timer.Tick, AddressOf Tick
+        timer.Start()
+    End Sub
+
+    Private Sub Tick(sender As Object, e As EventArgs)
+        For Each f In Application.OpenForms.OfType(Of frmKolicina)().ToList()
+            If f.Visible AndAlso f.Modal AndAlso entries.Count > 0 Then
+                f.txtNum.Text = entries.Dequeue()
+                f.ok()
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Stop()
+        timer.Dispose()
+    End Sub
+End Class
