@@ -9,7 +9,9 @@ classes=${TEST_CLASSES:-$(grep -l "<Fact\|<Theory" tests/SmartPOS.Tests/*.vb | x
 passed=0; failed=0; rc=0
 for c in $classes; do
   out=$(mktemp)
-  timeout 900 xvfb-run -a mono "$runner" "$bin" -noshadow -parallel none -class "SmartPOS.Tests.$c" 2>&1 | tee "$out"
+  # each class starts on a machine of its own: a new user registry (the program's settings) and user config
+  home=$(mktemp -d)
+  HOME=$home timeout 900 xvfb-run -a mono "$runner" "$bin" -noshadow -parallel none -class "SmartPOS.Tests.$c" 2>&1 | tee "$out"
   total=$(grep -oE 'Total: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+')
   if [ -z "$total" ]; then
     n=$(grep -h -c "<Fact\|<Theory" "tests/SmartPOS.Tests/$c.vb" 2>/dev/null || echo 1)
@@ -19,7 +21,7 @@ for c in $classes; do
   f=$(grep -oE 'Failed: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+'); s=$(grep -oE 'Skipped: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+')
   passed=$((passed + total - ${f:-0} - ${s:-0})); failed=$((failed + ${f:-0}))
   [ "${f:-0}" = 0 ] || rc=1
-  rm -f "$out"
+  rm -rf "$out" "$home"
 done
 echo "$passed passed, $failed failed"
 exit $rc
