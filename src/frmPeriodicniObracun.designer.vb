@@ -133,7 +133,7 @@ Partial Class frmPeriodicniObracun
         Me.nudGodina.Cursor = System.Windows.Forms.Cursors.Hand
         resources.ApplyResources(Me.nudGodina, "nudGodina")
         Me.nudGodina.ForeColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.nudGodina.Maximum = New Decimal(New Integer() {2020, 0, 0, 0})
+        Me.nudGodina.Maximum = New Decimal(New Integer() {9998, 0, 0, 0})
         Me.nudGodina.Minimum = New Decimal(New Integer() {2007, 0, 0, 0})
         Me.nudGodina.Name = "nudGodina"
         Me.nudGodina.Value = New Decimal(New Integer() {2007, 0, 0, 0})
