@@ -187,7 +187,7 @@ Partial Class frmKasa
         Me.dtpDatum.CalendarMonthBackground = System.Drawing.SystemColors.Control
         resources.ApplyResources(Me.dtpDatum, "dtpDatum")
         Me.dtpDatum.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.dtpDatum.MaxDate = New Date(2020, 12, 31, 0, 0, 0, 0)
+        Me.dtpDatum.MaxDate = New Date(9998, 12, 31, 0, 0, 0, 0)
         Me.dtpDatum.MinDate = New Date(2000, 1, 1, 0, 0, 0, 0)
         Me.dtpDatum.Name = "dtpDatum"
         Me.dtpDatum.Value = New Date(2008, 12, 8, 0, 0, 0, 0)

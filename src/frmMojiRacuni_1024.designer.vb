@@ -127,14 +127,14 @@ Partial Class frmMojiRacuni_1024
         '
         Me.broj.DataPropertyName = "broj"
         resources.ApplyResources(Me.broj, "broj")
-        Me.broj.Name = "broj"
+        Me.broj.Name = "Broj"
         Me.broj.ReadOnly = True
         '
         'sat
         '
         Me.sat.DataPropertyName = "sat"
         resources.ApplyResources(Me.sat, "sat")
-        Me.sat.Name = "sat"
+        Me.sat.Name = "Sat"
         Me.sat.ReadOnly = True
         '
         'stol
@@ -143,7 +143,7 @@ Partial Class frmMojiRacuni_1024
         DataGridViewCellStyle6.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         Me.stol.DefaultCellStyle = DataGridViewCellStyle6
         resources.ApplyResources(Me.stol, "stol")
-        Me.stol.Name = "stol"
+        Me.stol.Name = "Stol"
         Me.stol.ReadOnly = True
         '
         'naziv_stola
@@ -161,14 +161,14 @@ Partial Class frmMojiRacuni_1024
         DataGridViewCellStyle9.NullValue = Nothing
         Me.iznos.DefaultCellStyle = DataGridViewCellStyle9
         resources.ApplyResources(Me.iznos, "iznos")
-        Me.iznos.Name = "iznos"
+        Me.iznos.Name = "Iznos"
         Me.iznos.ReadOnly = True
         '
         'operater
         '
         Me.operater.DataPropertyName = "operater"
         resources.ApplyResources(Me.operater, "operater")
-        Me.operater.Name = "operater"
+        Me.operater.Name = "Operater"
         Me.operater.ReadOnly = True
         '
         'idpoziva
@@ -191,7 +191,7 @@ Partial Class frmMojiRacuni_1024
         '
         resources.ApplyResources(Me.play, "play")
         Me.play.Image = My.Resources.Resources.play_24x24
-        Me.play.Name = "play"
+        Me.play.Name = "Play"
         Me.play.ReadOnly = True
         Me.play.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
         Me.play.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic

@@ -60,6 +60,18 @@ Partial Public Class frmStol
     Friend WithEvents mIDPoziva As DataGridViewTextBoxColumn
     Friend WithEvents Play As DataGridViewImageColumn
 
+    'Form overrides dispose to clean up the component list (its timers stop with the form).
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Returns the operator who owns the open order on this table at this site and register. A
     ''' table with no order falls back to the current waiter (myID). If the lookup fails, the result

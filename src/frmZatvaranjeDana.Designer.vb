@@ -95,7 +95,7 @@ Partial Class frmZatvaranjeDana
         Me.dtpVrijemeOtvaranja.Cursor = System.Windows.Forms.Cursors.Hand
         resources.ApplyResources(Me.dtpVrijemeOtvaranja, "dtpVrijemeOtvaranja")
         Me.dtpVrijemeOtvaranja.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.dtpVrijemeOtvaranja.MaxDate = New Date(2020, 12, 31, 0, 0, 0, 0)
+        Me.dtpVrijemeOtvaranja.MaxDate = System.Windows.Forms.DateTimePicker.MaximumDateTime
         Me.dtpVrijemeOtvaranja.MinDate = New Date(2000, 1, 1, 0, 0, 0, 0)
         Me.dtpVrijemeOtvaranja.Name = "dtpVrijemeOtvaranja"
         Me.dtpVrijemeOtvaranja.TabStop = False

@@ -110,8 +110,8 @@ Public Class frmZatvaranjeDana
                 Dim rstData As DataTable = SelectResult("Select * from Z where MT=" & System.Convert.ToInt32(GetSetting(MyEXEname, "Param", "MT", "0")) & " and Otvoreno=1", False, Nothing)
                 nudBrojacZ.Value = rstData.Rows(0).Item("Z")
                 dtpDatumZ.Value = rstData.Rows(0).Item("Datum")
-                ' dtpVrijemeOtvaranja takes only dates within its designer MinDate and MaxDate;
-                ' anything outside throws into the catch.
+                ' dtpVrijemeOtvaranja takes only dates from its designer MinDate (2000) on;
+                ' earlier ones throw into the catch.
                 dtpVrijemeOtvaranja.Value = rstData.Rows(0).Item("DatumOtvaranja")
                 lblUserOtvaranja.Text = rstData.Rows(0).Item("UserOtvaranja")
                 btnZatvori.Enabled = True

@@ -105,7 +105,7 @@ CREATE TABLE [dbo].[Artikli](
     [JMJ] [int] NULL CONSTRAINT [DF_Artikli_JMJ] DEFAULT ((0)),
     [IDOdjelVanjski] [int] NULL CONSTRAINT [DF_Artikli_IDOdjelVanjski] DEFAULT ((0)),
     [Skladistenje] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Skladistenje] DEFAULT (''),
-    [ObvezneOpcije] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_ObvezneOpcije] DEFAULT (''),
+    [ObvezneOpcije] [bit] NOT NULL CONSTRAINT [DF_Artikli_ObvezneOpcije] DEFAULT ((0)),
     [JMJDodatno] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_JMJDodatno] DEFAULT (''),
     [KoefJMJDodatno] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_KoefJMJDodatno] DEFAULT ((0)),
     [PredefPoruka] [nvarchar](500) NULL CONSTRAINT [DF_Artikli_PredefPoruka] DEFAULT (''),
@@ -115,7 +115,8 @@ CREATE TABLE [dbo].[Artikli](
     [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Ambalaza] DEFAULT ((0)),
     [NazivTvrtke] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_NazivTvrtke] DEFAULT (''),
     [PB] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_PB] DEFAULT (''),
-    CONSTRAINT [PK_Artikli] PRIMARY KEY CLUSTERED ([ID] ASC)
+    CONSTRAINT [PK_Artikli] PRIMARY KEY CLUSTERED ([ID] ASC),
+    [DubravicaCombo] [bit] NOT NULL CONSTRAINT [DF_Artikli_DubravicaCombo] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
@@ -210,7 +211,8 @@ GO
 CREATE TABLE [dbo].[Config](
     [MB] [nvarchar](50) NULL CONSTRAINT [DF_Config_MB] DEFAULT (''),
     [pb] [nvarchar](100) NULL CONSTRAINT [DF_Config_pb] DEFAULT (''),
-    [NazivKorisnika] [nvarchar](100) NULL CONSTRAINT [DF_Config_NazivKorisnika] DEFAULT ('')
+    [NazivKorisnika] [nvarchar](100) NULL CONSTRAINT [DF_Config_NazivKorisnika] DEFAULT (''),
+    [IDDB] [nvarchar](100) NOT NULL CONSTRAINT [DF_Config_IDDB] DEFAULT ('')
 ) ON [PRIMARY]
 GO
 
@@ -652,16 +654,16 @@ CREATE TABLE [dbo].[Kase](
     [Hea3] [nvarchar](100) NULL CONSTRAINT [DF_Kase_Hea3] DEFAULT (''),
     [Hea4] [nvarchar](100) NULL CONSTRAINT [DF_Kase_Hea4] DEFAULT (''),
     [Hea5] [nvarchar](100) NULL CONSTRAINT [DF_Kase_Hea5] DEFAULT (''),
-    [BoldHea1] [nvarchar](100) NULL CONSTRAINT [DF_Kase_BoldHea1] DEFAULT (''),
-    [BoldHea2] [nvarchar](100) NULL CONSTRAINT [DF_Kase_BoldHea2] DEFAULT (''),
-    [BoldHea3] [nvarchar](100) NULL CONSTRAINT [DF_Kase_BoldHea3] DEFAULT (''),
-    [BoldHea4] [nvarchar](100) NULL CONSTRAINT [DF_Kase_BoldHea4] DEFAULT (''),
-    [BoldHea5] [nvarchar](100) NULL CONSTRAINT [DF_Kase_BoldHea5] DEFAULT (''),
-    [BoldTra1] [nvarchar](100) NULL CONSTRAINT [DF_Kase_BoldTra1] DEFAULT (''),
-    [BoldTra2] [nvarchar](100) NULL CONSTRAINT [DF_Kase_BoldTra2] DEFAULT (''),
-    [BoldTra3] [nvarchar](100) NULL CONSTRAINT [DF_Kase_BoldTra3] DEFAULT (''),
-    [BoldTra4] [nvarchar](100) NULL CONSTRAINT [DF_Kase_BoldTra4] DEFAULT (''),
-    [BoldTra5] [nvarchar](100) NULL CONSTRAINT [DF_Kase_BoldTra5] DEFAULT (''),
+    [BoldHea1] [bit] NOT NULL CONSTRAINT [DF_Kase_BoldHea1] DEFAULT ((0)),
+    [BoldHea2] [bit] NOT NULL CONSTRAINT [DF_Kase_BoldHea2] DEFAULT ((0)),
+    [BoldHea3] [bit] NOT NULL CONSTRAINT [DF_Kase_BoldHea3] DEFAULT ((0)),
+    [BoldHea4] [bit] NOT NULL CONSTRAINT [DF_Kase_BoldHea4] DEFAULT ((0)),
+    [BoldHea5] [bit] NOT NULL CONSTRAINT [DF_Kase_BoldHea5] DEFAULT ((0)),
+    [BoldTra1] [bit] NOT NULL CONSTRAINT [DF_Kase_BoldTra1] DEFAULT ((0)),
+    [BoldTra2] [bit] NOT NULL CONSTRAINT [DF_Kase_BoldTra2] DEFAULT ((0)),
+    [BoldTra3] [bit] NOT NULL CONSTRAINT [DF_Kase_BoldTra3] DEFAULT ((0)),
+    [BoldTra4] [bit] NOT NULL CONSTRAINT [DF_Kase_BoldTra4] DEFAULT ((0)),
+    [BoldTra5] [bit] NOT NULL CONSTRAINT [DF_Kase_BoldTra5] DEFAULT ((0)),
     [Userlast] [nvarchar](100) NULL CONSTRAINT [DF_Kase_Userlast] DEFAULT (''),
     [DatumLast] [datetime] NULL,
     [hotel] [nvarchar](100) NULL CONSTRAINT [DF_Kase_hotel] DEFAULT (''),
@@ -731,9 +733,9 @@ CREATE TABLE [dbo].[MedjusklG](
     [DatumZaklj] [datetime] NULL,
     [Datum] [datetime] NULL,
     [RbMedjuskl] [int] NULL CONSTRAINT [DF_MedjusklG_RbMedjuskl] DEFAULT ((0)),
-    [Dopremno] [nvarchar](100) NULL CONSTRAINT [DF_MedjusklG_Dopremno] DEFAULT (''),
-    [Otpremno] [nvarchar](100) NULL CONSTRAINT [DF_MedjusklG_Otpremno] DEFAULT (''),
-    [Ulaz] [nvarchar](100) NULL CONSTRAINT [DF_MedjusklG_Ulaz] DEFAULT (''),
+    [Dopremno] [int] NULL CONSTRAINT [DF_MedjusklG_Dopremno] DEFAULT ((0)),
+    [Otpremno] [int] NULL CONSTRAINT [DF_MedjusklG_Otpremno] DEFAULT ((0)),
+    [Ulaz] [int] NULL CONSTRAINT [DF_MedjusklG_Ulaz] DEFAULT ((0)),
     [Zakljuceno] [int] NULL CONSTRAINT [DF_MedjusklG_Zakljuceno] DEFAULT ((0)),
     [Storno] [int] NULL CONSTRAINT [DF_MedjusklG_Storno] DEFAULT ((0)),
     [DatumStorno] [datetime] NULL,
@@ -868,10 +870,10 @@ CREATE TABLE [dbo].[MPRPlacanja](
     [Iznos] [decimal](18, 4) NULL CONSTRAINT [DF_MPRPlacanja_Iznos] DEFAULT ((0)),
     [Datum] [datetime] NULL,
     [Sifra] [nvarchar](50) NULL CONSTRAINT [DF_MPRPlacanja_Sifra] DEFAULT (''),
-    [BrojKartice] [int] NULL CONSTRAINT [DF_MPRPlacanja_BrojKartice] DEFAULT ((0)),
-    [BrojPotvrde] [int] NULL CONSTRAINT [DF_MPRPlacanja_BrojPotvrde] DEFAULT ((0)),
-    [BrojOdobrenja] [int] NULL CONSTRAINT [DF_MPRPlacanja_BrojOdobrenja] DEFAULT ((0)),
-    [BrojRata] [int] NULL CONSTRAINT [DF_MPRPlacanja_BrojRata] DEFAULT ((0)),
+    [BrojKartice] [nvarchar](100) NULL CONSTRAINT [DF_MPRPlacanja_BrojKartice] DEFAULT (''),
+    [BrojPotvrde] [nvarchar](100) NULL CONSTRAINT [DF_MPRPlacanja_BrojPotvrde] DEFAULT (''),
+    [BrojOdobrenja] [nvarchar](100) NULL CONSTRAINT [DF_MPRPlacanja_BrojOdobrenja] DEFAULT (''),
+    [BrojRata] [nvarchar](50) NULL CONSTRAINT [DF_MPRPlacanja_BrojRata] DEFAULT (''),
     [Odgoda] [nvarchar](100) NULL CONSTRAINT [DF_MPRPlacanja_Odgoda] DEFAULT ('')
 ) ON [PRIMARY]
 GO
@@ -917,8 +919,6 @@ CREATE TABLE [dbo].[MprStavke](
     [OpcijaID4] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaID4] DEFAULT (''),
     [OpcijaIDGrupe5] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaIDGrupe5] DEFAULT (''),
     [OpcijaID5] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaID5] DEFAULT (''),
-    [datum] [datetime] NULL,
-    [mt] [int] NULL CONSTRAINT [DF_MprStavke_mt] DEFAULT ((0)),
     [IDGlave] [bigint] NULL CONSTRAINT [DF_MprStavke_IDGlave] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
@@ -1175,7 +1175,7 @@ CREATE TABLE [dbo].[Operateri](
     [MT] [int] NULL CONSTRAINT [DF_Operateri_MT] DEFAULT ((0)),
     [BrKase] [int] NULL CONSTRAINT [DF_Operateri_BrKase] DEFAULT ((0)),
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
-    [PrebaciMTKasa] [nvarchar](100) NULL CONSTRAINT [DF_Operateri_PrebaciMTKasa] DEFAULT (''),
+    [PrebaciMTKasa] [bit] NOT NULL CONSTRAINT [DF_Operateri_PrebaciMTKasa] DEFAULT ((0)),
     [ImeOperatera] [nvarchar](100) NULL CONSTRAINT [DF_Operateri_ImeOperatera] DEFAULT (''),
     [vanjskiID] [int] NULL CONSTRAINT [DF_Operateri_vanjskiID] DEFAULT ((0)),
     [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_Operateri_UserOrg] DEFAULT (''),
@@ -1429,16 +1429,21 @@ GO
 CREATE TABLE [dbo].[POSPrinteri](
     [IDPrintera] [int] IDENTITY(1,1) NOT NULL,
     [NazivPrintera] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_NazivPrintera] DEFAULT (''),
-    [ZnakovaUredu] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_ZnakovaUredu] DEFAULT (''),
+    [ZnakovaUredu] [int] NOT NULL CONSTRAINT [DF_POSPrinteri_ZnakovaUredu] DEFAULT ((0)),
     [ESCBold] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_ESCBold] DEFAULT (''),
     [ESCUnBold] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_ESCUnBold] DEFAULT (''),
     [EscNoz] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_EscNoz] DEFAULT (''),
     [EscLadica] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_EscLadica] DEFAULT (''),
-    [Feed] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_Feed] DEFAULT (''),
+    [Feed] [int] NOT NULL CONSTRAINT [DF_POSPrinteri_Feed] DEFAULT ((0)),
     [Init] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_Init] DEFAULT (''),
     [ESCSlika] [nvarchar](500) NULL CONSTRAINT [DF_POSPrinteri_ESCSlika] DEFAULT (''),
-    [PrintajHeader] [nvarchar](500) NULL CONSTRAINT [DF_POSPrinteri_PrintajHeader] DEFAULT (''),
-    [PrintajFooter] [nvarchar](500) NULL CONSTRAINT [DF_POSPrinteri_PrintajFooter] DEFAULT ('')
+    [PrintajHeader] [bit] NOT NULL CONSTRAINT [DF_POSPrinteri_PrintajHeader] DEFAULT ((1)),
+    [PrintajFooter] [bit] NOT NULL CONSTRAINT [DF_POSPrinteri_PrintajFooter] DEFAULT ((1)),
+    [ESCslip] [nvarchar](500) NULL CONSTRAINT [DF_POSPrinteri_ESCslip] DEFAULT (''),
+    [ESCkontrolna] [nvarchar](500) NULL CONSTRAINT [DF_POSPrinteri_ESCkontrolna] DEFAULT (''),
+    [FeedSlipHeader] [int] NOT NULL CONSTRAINT [DF_POSPrinteri_FeedSlipHeader] DEFAULT ((0)),
+    [ESCSlipKrajPapira] [nvarchar](500) NULL CONSTRAINT [DF_POSPrinteri_ESCSlipKrajPapira] DEFAULT (''),
+    [SlipBrojRedova] [int] NOT NULL CONSTRAINT [DF_POSPrinteri_SlipBrojRedova] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
@@ -1592,7 +1597,8 @@ CREATE TABLE [dbo].[ProizvodnjaG](
     [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_ProizvodnjaG_UserZaklj] DEFAULT (''),
     [RealDatumZaklj] [datetime] NULL,
     [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_ProizvodnjaG_UserStorno] DEFAULT (''),
-    [RealDatumStorno] [datetime] NULL
+    [RealDatumStorno] [datetime] NULL,
+    [VrstaSkladista] [nvarchar](10) NULL CONSTRAINT [DF_ProizvodnjaG_VrstaSkladista] DEFAULT ('')
 ) ON [PRIMARY]
 GO
 
@@ -1701,7 +1707,7 @@ CREATE TABLE [dbo].[RacuniP](
     [BrojKartice] [nvarchar](100) NULL CONSTRAINT [DF_RacuniP_BrojKartice] DEFAULT (''),
     [BrojPotvrde] [nvarchar](100) NULL CONSTRAINT [DF_RacuniP_BrojPotvrde] DEFAULT (''),
     [BrojOdobrenja] [nvarchar](100) NULL CONSTRAINT [DF_RacuniP_BrojOdobrenja] DEFAULT (''),
-    [BrojRata] [int] NULL CONSTRAINT [DF_RacuniP_BrojRata] DEFAULT ((0)),
+    [BrojRata] [nvarchar](50) NULL CONSTRAINT [DF_RacuniP_BrojRata] DEFAULT (''),
     [Odgoda] [nvarchar](100) NULL CONSTRAINT [DF_RacuniP_Odgoda] DEFAULT ('')
 ) ON [PRIMARY]
 GO
@@ -1916,7 +1922,8 @@ CREATE TABLE [dbo].[Z](
     [Datum] [datetime] NULL,
     [DatumOtvaranja] [datetime] NULL,
     [UserOtvaranja] [nvarchar](100) NULL CONSTRAINT [DF_Z_UserOtvaranja] DEFAULT (''),
-    [UserZatvaranja] [nvarchar](100) NULL CONSTRAINT [DF_Z_UserZatvaranja] DEFAULT ('')
+    [UserZatvaranja] [nvarchar](100) NULL CONSTRAINT [DF_Z_UserZatvaranja] DEFAULT (''),
+    [DatumZatvaranja] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
@@ -1985,6 +1992,38 @@ GO
 
 -- The version row ProvjeriVerziju and UpdateBaze read before anything else: version 0 makes
 -- the program's first start run its full upgrade.
+CREATE TABLE [dbo].[StolLock](
+    [MT] [bigint] NOT NULL,
+    [Kasa] [bigint] NOT NULL,
+    [Stol] [bigint] NOT NULL,
+    [DatumLock] [datetime] NULL,
+    CONSTRAINT [PK_StolLock] PRIMARY KEY CLUSTERED ([MT] ASC, [Kasa] ASC, [Stol] ASC)
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[UdaljeneKonekcije](
+    [ID] [bigint] IDENTITY(1,1) NOT NULL,
+    [Server] [nvarchar](100) NOT NULL CONSTRAINT [DF_Table_1_Server1] DEFAULT (''),
+    [Baza] [nvarchar](100) NOT NULL CONSTRAINT [DF_UdaljeneKonekcije_Baza] DEFAULT (''),
+    [KorisnickoIme] [nvarchar](100) NOT NULL CONSTRAINT [DF_UdaljeneKonekcije_KorisnickoIme] DEFAULT (''),
+    [Lozinka] [nvarchar](100) NOT NULL CONSTRAINT [DF_UdaljeneKonekcije_Lozinka] DEFAULT (''),
+    [Port] [int] NOT NULL CONSTRAINT [DF_UdaljeneKonekcije_Port] DEFAULT ((0)),
+    [AzurirajMaticnePodatke] [bit] NOT NULL CONSTRAINT [DF_UdaljeneKonekcije_AzurirajMaticnePodatke] DEFAULT ((0)),
+    [CitajZalihu] [bit] NOT NULL CONSTRAINT [DF_UdaljeneKonekcije_CitajZalihu] DEFAULT ((0)),
+    [IDDB] [nvarchar](100) NOT NULL DEFAULT (''),
+    [MTGlavnaDB] [bit] NOT NULL DEFAULT ((0)),
+    [MT] [bigint] NOT NULL DEFAULT ((0)),
+    [BrKase] [bigint] NOT NULL DEFAULT ((0)),
+    [Centrala] [bit] NOT NULL CONSTRAINT [DF_UdaljeneKonekcije_Centrala] DEFAULT ((0)),
+    CONSTRAINT [PK_UdaljeneKonekcije] PRIMARY KEY CLUSTERED ([ID] ASC)
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[DBGLAVNA](
+    [IDDB_GLAVNA] [nvarchar](100) NOT NULL DEFAULT ('')
+) ON [PRIMARY]
+GO
+
 INSERT INTO [dbo].[SmartVerzije] ([SO], [SP], [SC], [SR]) VALUES ('0.0.0.0', '0.0.0.0', '', '')
 GO
 

@@ -115,12 +115,14 @@ Namespace SqlServer
                         End If
                     Catch ex As Exception
                         Conn.Close()
-                        System.IO.File.Delete(file)
+                        For Each f In {file, file & "-wal", file & "-shm"}
+                            System.IO.File.Delete(f)
+                        Next
                         Throw
                     End Try
                 End If
+                Cat.EnsureViews()
             End SyncLock
-            Cat.EnsureViews()
         End Sub
 
         Private Sub Open(file As String)

@@ -19,7 +19,7 @@ Public Class FiskalTests
 
     Public Sub New(db As ProgramDb)
         Me.db = db
-        k = New Blagajna(db)
+        k = New Blagajna(db, 77)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -42,7 +42,7 @@ Public Class FiskalTests
             Console.WriteLine(String.Join(" | ", d.Messages))
             Assert.Empty(d.Messages)
         End Using
-        Dim r = modPCKasa.SelectResult("SELECT ID, ZKI, JIR FROM RacuniG WHERE MT=77 AND Stol=771", False, Nothing).Rows(0)
+        Dim r = modPCKasa.SelectResult("SELECT ID, ZKI, JIR FROM RacuniG WHERE MT=" & k.MT & " AND Stol=771", False, Nothing).Rows(0)
         Assert.Matches("^[0-9a-f]{32}$", CStr(r("ZKI")))
         Assert.Matches("^[0-9a-f-]{36}$", CStr(r("JIR")))
         Dim ispis = k.Ispis(CStr(r("JIR")))
@@ -58,11 +58,14 @@ Public Class FiskalTests
             mod_naplata.naplati_sve(Blagajna.Gotovina, 772)
             Console.WriteLine(String.Join(" | ", d.Messages))
         End Using
-        Dim id = CLng(db.Exec("SELECT ID FROM RacuniG WHERE MT=77 AND Stol=772"))
+        Dim id = CLng(db.Exec("SELECT ID FROM RacuniG WHERE MT=@p0 AND Stol=772", k.MT))
         Dim zki = CStr(db.Exec("SELECT ZKI FROM RacuniG WHERE ID=@p0", id))
         Assert.Matches("^[0-9a-f]{32}$", zki)
         Assert.Equal("", CStr(db.Exec("SELECT JIR FROM RacuniG WHERE ID=@p0", id)))
         Assert.Contains(zki, k.Ispis(zki))
+
+        ' The background check (cls_timer) finds it as the oldest unsent receipt.
+        Assert.Equal(Date.Today, modPCKasa.ImaNeposlanihRacunaUPU().Date)
 
         k.Servis.Start()
         Using d As New Dialogs()
@@ -77,6 +80,97 @@ Public Class FiskalTests
         Assert.Matches("^[0-9a-f-]{36}$", CStr(db.Exec("SELECT JIR FROM RacuniG WHERE ID=@p0", id)))
         Assert.Equal(zki, CStr(db.Exec("SELECT ZKI FROM RacuniG WHERE ID=@p0", id)))
         Assert.Contains("<tns:NakDost>true</tns:NakDost>", File.ReadAllText(Directory.GetFiles(k.Servis.Log, "*-zahtjev.xml").OrderBy(Function(f) f).Last()))
+        Assert.Equal(DateSerial(2000, 1, 1), modPCKasa.ImaNeposlanihRacunaUPU())
     End Sub
+
+    <Fact>
+    Public Sub Receipt_issued_before_the_register_was_fiscalised_gets_its_ZKI_and_is_sent_from_the_resend_screen()
+        modPCKasa.myFiskalizirano = False
+        Dim id = Plati(775, "JC Sendvič", 1, 4D)
+        Assert.Equal("", CStr(db.Exec("SELECT ZKI FROM RacuniG WHERE ID=@p0", id)))
+        modFiskal.ProvjeriSveZaFiskalizaciju()
+        Using d As New Dialogs()
+            Dim f As New frmNeposlaniFiskalniRacuni()
+            f.Show()
+            Application.DoEvents()
+            Klik(f.btnOK)
+            f.Close()
+            Console.WriteLine(String.Join(" | ", d.Messages))
+        End Using
+        Assert.Matches("^[0-9a-f]{32}$", CStr(db.Exec("SELECT ZKI FROM RacuniG WHERE ID=@p0", id)))
+        Assert.Matches("^[0-9a-f-]{36}$", CStr(db.Exec("SELECT JIR FROM RacuniG WHERE ID=@p0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub Copy_of_a_receipt_of_the_day_is_printed_from_my_receipts()
+        Dim id = Plati(773, "JC Čaj", 1, 2D)
+        Dim jir = CStr(db.Exec("SELECT JIR FROM RacuniG WHERE ID=@p0", id))
+        Using d As New Dialogs()
+            MojiRacuni(id).btnKopija.PerformClick()
+            F.frmMojiRacuni_1024.Close()
+            Console.WriteLine(String.Join(" | ", d.Messages))
+        End Using
+        Dim ispisi = k.Ispisi(jir)
+        Assert.Equal(2, ispisi.Length)
+        Assert.Contains("2,00", ispisi(1))
+    End Sub
+
+    <Fact>
+    Public Sub Receipt_of_the_day_is_cancelled_with_a_fiscalised_storno_receipt()
+        Dim id = Plati(774, "JC Voda", 2, 1.5D)
+        Using d As New Dialogs(DialogResult.Yes)
+            MojiRacuni(id).btnStorno.PerformClick()
+            F.frmMojiRacuni_1024.Close()
+            Console.WriteLine(String.Join(" | ", d.Messages))
+        End Using
+        Dim storno = modPCKasa.SelectResult("SELECT ID, ZKI, JIR FROM RacuniG WHERE MT=" & k.MT & " AND Stol=774 AND ID<>" & id, False, Nothing).Rows(0)
+        Assert.Equal(-3D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", storno("ID"))))
+        Assert.Matches("^[0-9a-f-]{36}$", CStr(storno("JIR")))
+        Assert.Contains("-3,00", k.Ispis("S T O R N O"))
+        Assert.Contains("<tns:IznosUkupno>-3.00</tns:IznosUkupno>", File.ReadAllText(Directory.GetFiles(k.Servis.Log, "*-zahtjev.xml").OrderBy(Function(f) f).Last()))
+    End Sub
+
+    <Fact>
+    Public Sub Fiscalisation_screen_tests_the_connection_to_the_tax_service()
+        Using d As New Dialogs()
+            F.frmFiskalizacija.Show()
+            F.frmFiskalizacija.rbTestDEMO.Checked = True
+            F.frmFiskalizacija.btnTestiraj.PerformClick()
+            Assert.True(F.frmFiskalizacija.picOK_Echo.Visible)
+            k.Servis.Stop()
+            F.frmFiskalizacija.btnTestiraj.PerformClick()
+            Assert.True(F.frmFiskalizacija.picNOK_Echo.Visible)
+            Assert.False(F.frmFiskalizacija.picOK_Echo.Visible)
+            F.frmFiskalizacija.Close()
+        End Using
+    End Sub
+
+    Private Shared ReadOnly Property F As Global.SmartPOS.My.MyProject.MyForms
+        Get
+            Return Global.SmartPOS.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Pays an order on table stol in cash (naplati_sve) and returns the receipt's ID.</summary>
+    Private Function Plati(stol As Integer, naziv As String, kolicina As Decimal, cijena As Decimal) As Long
+        k.Narudzba(stol, naziv, kolicina, cijena)
+        Using d As New Dialogs(DialogResult.Yes)
+            mod_naplata.naplati_sve(Blagajna.Gotovina, stol)
+            Console.WriteLine(String.Join(" | ", d.Messages))
+        End Using
+        Return CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=@p0 AND Stol=@p1", k.MT, stol))
+    End Function
+
+    ''' <summary>My receipts (frmMojiRacuni_1024) opened from the back-office menu, receipt id selected.</summary>
+    Private Function MojiRacuni(id As Long) As frmMojiRacuni_1024
+        F.frmOstaleFunkcije.Show()
+        F.frmOstaleFunkcije.btnMojiRacuni.PerformClick()
+        Application.DoEvents()
+        Dim g = F.frmMojiRacuni_1024.dgvGlave
+        Dim red = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("ID").Value) = id)
+        g.CurrentCell = red.Cells("Broj")
+        red.Selected = True
+        Return F.frmMojiRacuni_1024
+    End Function
 
 End Class

@@ -1,5 +1,4 @@
 Imports System.Windows.Forms
-Imports Microsoft.Win32
 Imports SmartPOS
 
 ''' <summary>
@@ -34,7 +33,6 @@ Public Class FormsTests
         Dim greske As New List(Of String)
         Dim neuhvacene As New List(Of Exception)
         Dim handler As Threading.ThreadExceptionEventHandler = Sub(s, e) neuhvacene.Add(e.Exception)
-        Dim snimljene = Postavke.Snimi()
         AddHandler Application.ThreadException, handler
         Try
             For Each tip In tipovi
@@ -57,7 +55,7 @@ Public Class FormsTests
                         neuhvacene.Add(If(TypeOf ex Is Reflection.TargetInvocationException AndAlso ex.InnerException IsNot Nothing, ex.InnerException, ex))
                     End Try
                     Dim sat = Stopwatch.StartNew()
-                    While f IsNot Nothing AndAlso sat.ElapsedMilliseconds < 1000
+                    While f IsNot Nothing AndAlso sat.ElapsedMilliseconds < 500
                         Application.DoEvents()
                         Threading.Thread.Sleep(10)
                     End While
@@ -80,49 +78,7 @@ Public Class FormsTests
             Next
         Finally
             RemoveHandler Application.ThreadException, handler
-            snimljene.Vrati()
         End Try
         Assert.True(greske.Count = 0, String.Join(vbLf, greske))
     End Sub
-
-    ''' <summary>The program's saved settings (all sections), put back after the forms' handlers have saved theirs.</summary>
-    Private Class Postavke
-        Private Const Kljuc As String = "Software\VB and VBA Program Settings\"
-        Private ReadOnly vrijednosti As New Dictionary(Of String, Dictionary(Of String, Object))
-
-        Public Shared Function Snimi() As Postavke
-            Dim p As New Postavke
-            Using k = Registry.CurrentUser.OpenSubKey(Kljuc & modPCKasa.myEXEname)
-                If k IsNot Nothing Then
-                    For Each s In k.GetSubKeyNames()
-                        Using sk = k.OpenSubKey(s)
-                            p.vrijednosti(s) = sk.GetValueNames().ToDictionary(Function(n) n, Function(n) sk.GetValue(n))
-                        End Using
-                    Next
-                End If
-            End Using
-            Return p
-        End Function
-
-        Public Sub Vrati()
-            Using k = Registry.CurrentUser.CreateSubKey(Kljuc & modPCKasa.myEXEname)
-                For Each s In k.GetSubKeyNames()
-                    If Not vrijednosti.ContainsKey(s) Then k.DeleteSubKeyTree(s)
-                Next
-                For Each s In vrijednosti
-                    Using sk = k.CreateSubKey(s.Key)
-                        For Each n In sk.GetValueNames()
-                            If Not s.Value.ContainsKey(n) Then sk.DeleteValue(n)
-                        Next
-                        For Each n In sk.GetValueNames()
-                            If Not s.Value.ContainsKey(n) OrElse Not Equals(s.Value(n), sk.GetValue(n)) Then Console.WriteLine("TEMPDIFF " & s.Key & "/" & n & " = " & CStr(sk.GetValue(n)) & " was " & If(s.Value.ContainsKey(n), CStr(s.Value(n)), "(none)"))
-                        Next
-                        For Each v In s.Value
-                            sk.SetValue(v.Key, v.Value)
-                        Next
-                    End Using
-                Next
-            End Using
-        End Sub
-    End Class
 End Class

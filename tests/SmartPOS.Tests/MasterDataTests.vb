@@ -20,11 +20,19 @@ Public Class MasterDataTests
         End If
         modPCKasa.myID = 6100
         modPCKasa.myUserAdmin = False
+        Console.WriteLine("DBGC dz=" & modPCKasa.DozvolaOK(332, 6100, False) & " tr=" & (modPCKasa.mTransaction Is Nothing) & " mt=" & GetSetting(modPCKasa.myEXEname, "Param", "MT", "0") & " n=" & db.Exec("SELECT COUNT(*) FROM OperateriOpcije WHERE IDOper=6100") & " st=" & modPCKasa.myConnection.State.ToString())
     End Sub
 
     ''' <summary>Calls a form's own event handler the way its control's event does.</summary>
     Friend Shared Sub Klik(f As Object, handler As String, Optional e As EventArgs = Nothing)
         f.GetType().GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(f, {f, If(e, EventArgs.Empty)})
+    End Sub
+
+    ''' <summary>Picks the item of a bound combo whose value is the given number, as a click in its list does.</summary>
+    Friend Shared Sub Odaberi(cbo As ComboBox, vrijednost As Long)
+        For i = 0 To cbo.Items.Count - 1
+            If CLng(CType(cbo.Items(i), DataRowView)(cbo.ValueMember)) = vrijednost Then cbo.SelectedIndex = i
+        Next
     End Sub
 
     <Fact>
@@ -260,9 +268,9 @@ Public Class MasterDataTests
             f.txtNazivArtikla.Text = "JM Mlijeko 1L"
             f.txtNazivKasa.Text = "JM Mlijeko"
             f.txtSifra.Text = "JM611"
-            f.cboJMJ.SelectedValue = 6110
-            f.cboOdjel.SelectedValue = 6110L
-            f.cboPorez.SelectedValue = CLng(pdv)
+            Odaberi(f.cboJMJ, 6110)
+            Odaberi(f.cboOdjel, 6110)
+            Odaberi(f.cboPorez, pdv)
             f.rbRoba.Checked = True
             f.nudMPC.Value = 7.5D
             f.btnSpremi.PerformClick()
@@ -313,8 +321,8 @@ Public Class MasterDataTests
             f.txtNaziv.Text = "JM Kava s mlijekom"
             f.txtNazivKasa.Text = "JM Kava"
             f.txtEAN.Text = "3850000061201"
-            f.cboOdjel.SelectedValue = 6110L
-            f.cboPDV.SelectedValue = CLng(pdv)
+            Odaberi(f.cboOdjel, 6110)
+            Odaberi(f.cboPDV, pdv)
             f.rbProdajni.Checked = True
             f.nudCijena.Value = 1.2D
             f.btnSpremi.PerformClick()
@@ -397,8 +405,93 @@ Public Class MasterDataTests
             Forme.frmOstaleFunkcije.Close()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Master_data_is_not_saved_without_what_each_form_requires()
+        Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes)
+            ' A new department whose number the user cleared.
+            Dim o As New frmOdjeli
+            o.Show()
+            o.btnNoviUnos.PerformClick()
+            o.nudOdjelID.Value = 0
+            o.txtOdjelNaziv.Text = "JM Bez broja"
+            o.btnSpremi.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Odjeli WHERE Naziv='JM Bez broja'")))
+            o.Close()
+
+            ' An operator's OIB has 11 digits.
+            Dim op As New frmOperatori
+            op.Show()
+            op.btnNoviUnos.PerformClick()
+            op.txtIme.Text = "JM Bez OIB-a"
+            op.txtKratkaSifra.Text = "6105"
+            op.txtOIB.Text = "1234567890"
+            op.btnSpremi.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Operateri WHERE ImeOperatera='JM Bez OIB-a'")))
+            op.Close()
+
+            ' A VAT exemption needs its description.
+            Dim x As New frmPDVOslobodjenja
+            x.Show()
+            x.txtNaziv.Text = "JM Bez opisa"
+            x.btnSpremi.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM PDVOslobodjenja WHERE Naziv='JM Bez opisa'")))
+            x.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Payment_type_with_an_external_number_of_another_type_is_refused()
+        db.Exec("INSERT INTO VrstePlacanja (ID, Naziv, Popust, Aktivno, IDPlacanjaVanjski, Vrsta) VALUES (6103, 'JM Kartica', 0, 1, 6103, 1)")
+        Using d As New Dialogs(DialogResult.Yes)
+            Dim f As New frmVrstePlacanja
+            f.Show()
+            f.btnNoviUnos.PerformClick()
+            f.nudID.Value = 6104
+            f.txtNaziv.Text = "JM Kartica 2"
+            f.nudIDPlacanjaVanjski.Value = 6103
+            f.cboVrsta.SelectedIndex = 1
+            f.btnSpremi.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM VrstePlacanja WHERE ID=6104")))
+            Assert.Equal(2, d.Messages.Count)
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Saving_and_deleting_need_the_operator_s_rights_and_an_article_with_turnover_stays()
+        Dim pdv = Osnova()
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan) VALUES ('JM Promet', 'JM Promet', 'JM614', 0, 6110, @p0, 1)", pdv)
+        Dim id = CLng(db.Exec("SELECT ID FROM Artikli WHERE Sifra='JM614'"))
+        db.Exec("INSERT INTO Artikli_Dodatno (IDArtikla) VALUES (@p0)", id)
+        db.Exec("INSERT INTO RacuniS (ID, BrStavke, IDArtikla, Kolicina, MPC) VALUES (6100001, 1, @p0, 1, 2)", id)
+        Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes)
+            ' An operator without the right to enter units.
+            modPCKasa.myID = 6199
+            Dim j As New frmJMJ
+            j.Show()
+            j.btnNoviUnos.PerformClick()
+            j.txtNaziv.Text = "jmBEZ"
+            j.btnSpremi.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM JMJ WHERE NazivJMJ='jmBEZ'")))
+            Assert.Empty(d.Messages)
+            j.Close()
+
+            ' The article sold on a receipt is shown but not deleted.
+            modPCKasa.myID = 6100
+            Dim f As New frmArtikli
+            f.Show()
+            Dim row = f.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) CLng(r.Cells("IDArtikla").Value) = id)
+            f.DataGridView1.CurrentCell = row.Cells("Naziv")
+            f.btnBrisanje.PerformClick()
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Artikli WHERE ID=@p0", id)))
+            Assert.Equal(2, d.Messages.Count)
+            f.Close()
+        End Using
+    End Sub
 End Class
 
+''' <summary>Sets one of the program's settings (GetSetting(myEXEname, "Param", key)) for a test and puts the old value back.</summary>
 Friend Class Postavka
     Implements IDisposable
     Private ReadOnly key As String

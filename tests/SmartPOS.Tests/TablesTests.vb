@@ -6,7 +6,7 @@ Imports SmartPOS
 ''' <summary>
 ''' Hospitality tables: opening a table, ordering on it, sending the order to the kitchen printers,
 ''' moving and handing tables over, through the program's own forms. Own numbers: operators with
-''' KratkaSifra 73xx, tables 730-799, articles named "JT ...".
+''' KratkaSifra 73xx, tables 730-799, articles named "JT ...", department 73.
 ''' </summary>
 <Collection("Program")>
 Public Class TablesTests
@@ -14,14 +14,19 @@ Public Class TablesTests
 
     Public Sub New(db As ProgramDb)
         Me.db = db
-        ' What the start (frmSplashScreen) takes from the settings, and the till's own settings row.
-        SaveSetting(modPCKasa.myEXEname, "Param", "DefStol", "999")
-        SaveSetting(modPCKasa.myEXEname, "Param", "PodBrKase", "1")
+        Zatvori()
+        ' What the start (frmSplashScreen) takes from the settings, and the till's own rows.
+        For Each s In {"DefStol=999", "PodBrKase=1", "BezStolova=0", "NacinRada=1", "GrafickiPrikazStolova=0", "IspisNarudzbi=1", "NarudzbeRAWIspis=0",
+                       "KasaSamoBon=0", "BrojPrimjerakaNarudzbe=1", "TimeOutAktivan=0", "NarudzbeCook=0", "PrijavaNakonSvakeNarudzbe=0", "Dostava=0"}
+            SaveSetting(modPCKasa.myEXEname, "Param", s.Split("="c)(0), s.Split("="c)(1))
+        Next
         modNarudzbe.myMT = 1 : modNarudzbe.myKasa = 1 : modNarudzbe.myPodBrKase = 1
         If CInt(db.Exec("SELECT COUNT(*) FROM MT WHERE MT=1")) = 0 Then db.Exec("INSERT INTO MT (MT,NazivMT,NoCook,Aktivan) VALUES (1,'MT 1','0',1)")
-        If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=1 AND BrKase=1")) = 0 Then
-            db.Exec("INSERT INTO Kase (MT,BrKase,Funk1,Funk2,Funk3,Funk4,Funk5,Funk6,Funk7,Funk8,Funk9,Funk10,Funk11,Funk12,Funk13,Funk14) VALUES (1,1,0,0,0,0,0,0,0,0,0,0,0,0,0,0)")
-        End If
+        If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=1 AND BrKase=1")) = 0 Then db.Exec("INSERT INTO Kase (MT,BrKase) VALUES (1,1)")
+        ' The till's function keys: move, copy, hand over, guests, ticket by course, messages.
+        db.Exec("UPDATE Kase SET Funk1=2,Funk2=3,Funk3=4,Funk4=40,Funk5=31,Funk6=13,Funk7=0,Funk8=0,Funk9=0,Funk10=0,Funk11=0,Funk12=0,Funk13=0,Funk14=0 WHERE MT=1 AND BrKase=1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "Premjestaj1", "1")
+        Printeri()
     End Sub
 
     ''' <summary>The program's default form instances (My.Forms).</summary>
@@ -31,21 +36,21 @@ Public Class TablesTests
         End Get
     End Property
 
-    ''' <summary>A press on a touch button: mouse down and up in its middle, as a finger does.</summary>
+    ''' <summary>A press on a touch button: the mouse comes over it, goes down and up in its middle (the window messages a finger sends).</summary>
     Friend Shared Sub Klik(c As Control)
-        Dim e As New MouseEventArgs(MouseButtons.Left, 1, Math.Max(1, c.Width \ 2), Math.Max(1, c.Height \ 2), 0)
         Dim t = GetType(Control)
-        t.GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
-        t.GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+        Dim wndProc = t.GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim mjesto As New IntPtr((Math.Max(1, c.Height \ 2) << 16) Or Math.Max(1, c.Width \ 2))
+        t.GetMethod("OnMouseEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+        wndProc.Invoke(c, {Message.Create(c.Handle, &H201, New IntPtr(1), mjesto)})
+        wndProc.Invoke(c, {Message.Create(c.Handle, &H202, IntPtr.Zero, mjesto)})
+        Application.DoEvents()
     End Sub
 
-    ''' <summary>Kitchen printer N is named "JT Printer N" (an installed printer for the VB6 Printer stand-in), linked at start by InitPrintera.</summary>
-    Private Sub Printeri()
-        Dim imena = If(Environment.GetEnvironmentVariable("SMARTPOS_PRINTERS"), "")
-        If Not imena.Contains("JT Printer 1") Then Environment.SetEnvironmentVariable("SMARTPOS_PRINTERS", imena & ";JT Printer 1;JT Printer 2")
-        SaveSetting(modPCKasa.myEXEname, "Param", "KuhinjskiPrinter1", "JT Printer 1")
-        SaveSetting(modPCKasa.myEXEname, "Param", "KuhinjskiPrinter2", "JT Printer 2")
-        modPCKasa.InitPrintera()
+    ''' <summary>A key pressed in a control.</summary>
+    Friend Shared Sub Tipka(c As Control, k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyEventArgs(k)})
+        Application.DoEvents()
     End Sub
 
     ''' <summary>Every control of type T on a form, nested ones included.</summary>
@@ -58,62 +63,277 @@ Public Class TablesTests
         Return l
     End Function
 
-    ''' <summary>An operator of the test's own (admin, so every permission passes) and a logged-in session for it.</summary>
+    ''' <summary>The till's function key with code Kod (built by PostaviFunkcijskeTipke from Kase.FunkN).</summary>
+    Private Shared Function FunkTipka(kod As Integer) As Control
+        Return Svi(Of CButtonLib.CButton)(F.frmKasaUgo_1024).First(Function(b) b.Name.StartsWith("Funk") AndAlso CStr(b.Tag) = CStr(kod))
+    End Function
+
+    ''' <summary>Closes the forms a test left open, as leaving the screens would.</summary>
+    Private Shared Sub Zatvori()
+        For Each forma In Application.OpenForms.Cast(Of Form)().ToList()
+            If forma.GetType().Assembly Is GetType(frmStol).Assembly Then forma.Close()
+        Next
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Kitchen printers 1 and 2 are "JT Printer 1/2" (installed printers for the VB6 Printer stand-in), linked as at start by InitPrintera.</summary>
+    Private Shared Sub Printeri()
+        Dim imena = If(Environment.GetEnvironmentVariable("SMARTPOS_PRINTERS"), "")
+        If Not imena.Contains("JT Printer 1") Then Environment.SetEnvironmentVariable("SMARTPOS_PRINTERS", imena & ";JT Printer 1;JT Printer 2")
+        SaveSetting(modPCKasa.myEXEname, "Param", "KuhinjskiPrinter1", "JT Printer 1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "KuhinjskiPrinter2", "JT Printer 2")
+        modPCKasa.InitPrintera()
+    End Sub
+
+    ''' <summary>An operator of the test's own (admin: every permission passes) signed in as the login screen does.</summary>
     Private Function Prijava(sifra As String, ime As String, Optional admin As Integer = 1) As Integer
         If CInt(db.Exec("SELECT COUNT(*) FROM Operateri WHERE KratkaSifra=@p0", sifra)) = 0 Then
-            db.Exec("INSERT INTO Operateri (Aktivno,KratkaSifra,Sifra,UserName,ImeOperatera,AD) VALUES (1,@p0,@p0,@p1,@p1,@p2)", sifra, ime, admin)
+            db.Exec("INSERT INTO Operateri (Aktivno,KratkaSifra,Sifra,UserName,ImeOperatera,AD,PrebaciMTKasa) VALUES (1,@p0,@p0,@p1,@p1,@p2,0)", sifra, ime, admin)
             db.Exec("INSERT INTO MTOper (MT,IDOper) SELECT 1, ID FROM Operateri WHERE KratkaSifra=@p0", sifra)
         End If
         Return modPCKasa.LoginOK(True, sifra, "")
     End Function
 
-    ''' <summary>An article in department Odjel with a price list row for till 1 of MT 1, printed on order printer Printer.</summary>
-    Private Function Artikl(naziv As String, cijena As Decimal, Optional printer As Integer = 1, Optional odjel As Integer = 73) As Long
-        If CInt(db.Exec("SELECT COUNT(*) FROM Odjeli WHERE ID=@p0", odjel)) = 0 Then db.Exec("INSERT INTO Odjeli (ID,Naziv,Sort) VALUES (@p0,@p1,'1')", odjel, "JT Odjel " & odjel)
-        db.Exec("INSERT INTO Artikli (Naziv,NAzivKasa,Sifra,Vrsta,Porez,PP,Aktivan,Odjel,Printer,Opcija1,Opcija2,Opcija3,Opcija4,Opcija5,ObvezneOpcije,Ambalaza) VALUES (@p0,@p0,@p0,0,1,0,1,@p1,@p2,0,0,0,0,0,0,0)", naziv, odjel, printer)
+    ''' <summary>An article of department 73 with a price for till 1 of MT 1, printed on order printer Printer, with barcode EAN.</summary>
+    Private Function Artikl(naziv As String, cijena As Decimal, Optional printer As Integer = 1) As Long
+        If CInt(db.Exec("SELECT COUNT(*) FROM Odjeli WHERE ID=73")) = 0 Then db.Exec("INSERT INTO Odjeli (ID,Naziv,Sort) VALUES (73,'JT Odjel','1')")
+        db.Exec("INSERT INTO Artikli (Naziv,NAzivKasa,Sifra,Vrsta,Porez,PP,Aktivan,Odjel,Printer,Opcija1,Opcija2,Opcija3,Opcija4,Opcija5,ObvezneOpcije,Ambalaza) VALUES (@p0,@p0,@p0,0,1,0,1,73,@p1,0,0,0,0,0,0,0)", naziv, printer)
         Dim id = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Naziv=@p0", naziv))
         db.Exec("INSERT INTO Cjenik (MT,Kasa,IDArtikla,MPC1,MPC2,MPC3,MPC4,MPC5,Aktivan,OtvorenaCijena) VALUES (1,1,@p0,@p1,@p1,@p1,@p1,@p1,1,0)", id, cijena)
+        db.Exec("INSERT INTO EAN (EAN,IDArtikla) VALUES (@p0,@p1)", "JT" & id, id)
         Return id
     End Function
 
+    ''' <summary>Opens table Stol on the table screen (frmStol), as typing its number and confirming does.</summary>
+    Private Function OtvoriStol(stol As Integer) As Boolean
+        F.frmStol.Show()
+        F.frmStol.txtStol.Text = stol.ToString
+        Dim ok = F.frmStol.Potvrda()
+        Application.DoEvents()
+        Return ok
+    End Function
+
+    ''' <summary>Orders an article by its barcode on the till screen, optionally with a quantity typed before it (quantity, *).</summary>
+    Private Shared Sub Kucaj(idArtikla As Long, Optional kolicina As Integer = 1)
+        If kolicina <> 1 Then
+            F.frmKasaUgo_1024.txtEAN.Text = kolicina.ToString
+            Tipka(F.frmKasaUgo_1024.txtEAN, Keys.Multiply)
+        End If
+        F.frmKasaUgo_1024.txtEAN.Text = "JT" & idArtikla
+        Tipka(F.frmKasaUgo_1024.txtEAN, Keys.Enter)
+    End Sub
+
     Private Function Spool(tekst As String) As String()
         Return Directory.GetFiles(db.Spool, "*", SearchOption.AllDirectories).Where(Function(f) File.ReadAllText(f).Contains(tekst)).ToArray()
+    End Function
+
+    Private Function Kolicina(stol As Integer, Optional idArtikla As Long = 0) As Decimal
+        Dim o = db.Exec("SELECT SUM(Kolicina) FROM Narudzbe WHERE MT=1 AND Kasa=1 AND Stol=@p0 AND (@p1=0 OR IDArtikla=@p1)", stol, idArtikla)
+        Return If(IsDBNull(o), 0D, CDec(o))
     End Function
 
     <Fact>
     Public Sub Table_opened_by_number_takes_an_order_from_the_menu_and_sends_it_to_the_kitchen()
         Prijava("7301", "JT Konobar")
         Dim pivo = Artikl("JT Pivo 731", 12.5D)
-        SaveSetting(modPCKasa.myEXEname, "Param", "IspisNarudzbi", "1")
-        Printeri()
         Using d As New Dialogs()
-            F.frmStol.Show()
-            F.frmStol.txtStol.Text = "731"
-            Assert.True(F.frmStol.Potvrda())
-            Application.DoEvents()
+            Assert.True(OtvoriStol(731))
             Assert.Equal("731", F.frmKasaUgo_1024.lblStol.Text)
 
             Klik(F.frmKasaUgo_1024.btnMenu)
-            Application.DoEvents()
-            Console.WriteLine("DBG " & String.Join(",", Svi(Of CButtonLib.CButton)(F.frmMenu_1024).Select(Function(b) b.Name & "=" & CStr(b.Tag) & ":" & b.Text)))
-            Console.WriteLine("DBG msgs " & String.Join(" | ", d.Messages))
             Klik(Svi(Of CButtonLib.CButton)(F.frmMenu_1024).First(Function(b) b.Name.StartsWith("cbtnOdjel") AndAlso CStr(b.Tag) = "73"))
-            Dim gumb = Svi(Of CButtonLib.CButton)(F.frmMenu_1024).FirstOrDefault(Function(b) CStr(b.Tag) = CStr(pivo))
-            Console.WriteLine("DBG " & String.Join(",", Svi(Of CButtonLib.CButton)(F.frmMenu_1024).Select(Function(b) b.Name & "=" & CStr(b.Tag) & ":" & b.Text)))
-            Console.WriteLine("DBG msgs " & String.Join(" | ", d.Messages))
-            Assert.NotNull(gumb)
+            Dim gumb = Svi(Of CButtonLib.CButton)(F.frmMenu_1024).First(Function(b) CStr(b.Tag) = CStr(pivo))
             Klik(gumb)
             Klik(gumb)
             Klik(F.frmMenu_1024.cbtnOK)
-            Application.DoEvents()
-            Console.WriteLine("DBG msgs2 " & String.Join(" | ", d.Messages) & " poruka=" & F.frmPoruka.lblPoruka.Text)
-            Assert.Equal(2D, CDec(db.Exec("SELECT SUM(Kolicina) FROM Narudzbe WHERE Stol=731 AND IDArtikla=@p0", pivo)))
+            Assert.Equal(2D, Kolicina(731, pivo))
+            Assert.Equal("25.00", F.frmKasaUgo_1024.lblIznos.Text.Replace(",", "."))
 
             Klik(F.frmKasaUgo_1024.btnKraj)
-            Application.DoEvents()
-            Console.WriteLine(String.Join(" | ", d.Messages))
+            Assert.Empty(d.Messages)
         End Using
         Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE Stol=731 AND Ispisano=0")))
-        Assert.NotEmpty(Spool("JT Pivo 731"))
+        Dim ispis = File.ReadAllText(Spool("JT Pivo 731").Single())
+        Assert.Contains("JT Printer 1", ispis)
+        Assert.Contains("Stol731", ispis.Replace(" ", ""))
+        Assert.Equal(2, ispis.Split({"JT Pivo 731"}, StringSplitOptions.None).Length - 1)
+        ' Back on the table screen, the table is no longer held.
+        Assert.True(F.frmStol.Visible)
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM StolLock WHERE Stol=731")))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Table_picked_on_the_floor_plan_opens_on_the_till()
+        Prijava("7301", "JT Konobar")
+        db.Exec("INSERT INTO PlanStolovaG (Naziv,MT,BrKase,PodBrKase) VALUES ('JT Terasa',1,1,1)")
+        Dim plan = CInt(db.Exec("SELECT MAX(ID) FROM PlanStolovaG WHERE Naziv='JT Terasa'"))
+        db.Exec("INSERT INTO PlanStolovaS (IDGlave,PosX,PosY,Height,Width,idSlike,BrojStola) VALUES (@p0,10,10,60,60,0,752)", plan)
+        SaveSetting(modPCKasa.myEXEname, "Param", "GrafickiPrikazID", plan.ToString)
+        SaveSetting(modPCKasa.myEXEname, "Param", "Rajon", plan.ToString)
+        Using d As New Dialogs()
+            F.frmPlanStolova.Show()
+            Application.DoEvents()
+            Dim stol = Svi(Of Button)(F.frmPlanStolova).Single(Function(b) CStr(b.Tag) = "752")
+            Klik(stol)
+            Assert.Empty(d.Messages)
+            Assert.False(F.frmPoruka.Visible, F.frmPoruka.lblPoruka.Text)
+        End Using
+        Assert.Equal("752", F.frmKasaUgo_1024.lblStol.Text)
+        Assert.True(F.frmKasaUgo_1024.Visible)
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM StolLock WHERE Stol=752")))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Article_scanned_on_the_till_takes_the_quantity_typed_before_it_and_a_line_deleted_renumbers_the_rest()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Sok 733", 3D), b = Artikl("JT Kava 733", 1.5D), c = Artikl("JT Voda 733", 2D)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(733))
+            Kucaj(a, 2)
+            Kucaj(b)
+            Kucaj(c)
+            Assert.Equal(3, F.frmKasaUgo_1024.dgvKasaUgo.RowCount)
+            Assert.Equal(2D, Kolicina(733, a))
+            Assert.Equal("9.50", F.frmKasaUgo_1024.lblIznos.Text.Replace(",", "."))
+
+            F.frmKasaUgo_1024.dgvKasaUgo.ClearSelection()
+            F.frmKasaUgo_1024.dgvKasaUgo.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = b).Selected = True
+            Klik(F.frmKasaUgo_1024.btnBrisi)
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal(0D, Kolicina(733, b))
+        Assert.Equal(2, CInt(db.Exec("SELECT BrStavke FROM Narudzbe WHERE Stol=733 AND IDArtikla=@p0", c)))
+        Assert.Equal("8.00", F.frmKasaUgo_1024.lblIznos.Text.Replace(",", "."))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Copy_key_prints_the_table_again_marked_as_a_copy()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Juha 734", 4D, 2)
+        Using d As New Dialogs(DialogResult.Yes)
+            Assert.True(OtvoriStol(734))
+            Kucaj(a)
+            Klik(F.frmKasaUgo_1024.btnKraj)
+            Assert.Single(Spool("JT Juha 734"))
+            Assert.True(OtvoriStol(734))
+            F.frmKasaUgo_1024.dgvKasaUgo.ClearSelection()
+            Klik(FunkTipka(3))
+            Assert.Single(d.Messages)
+        End Using
+        Dim ispisi = Spool("JT Juha 734")
+        Assert.Equal(2, ispisi.Length)
+        Assert.All(ispisi, Sub(x) Assert.Contains("JT Printer 2", File.ReadAllText(x)))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Table_moved_to_another_number_carries_its_lines_and_the_kitchen_is_told()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Riba 735", 20D)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(735))
+            Kucaj(a, 2)
+            Klik(F.frmKasaUgo_1024.btnKraj)
+            Assert.True(OtvoriStol(735))
+            Klik(FunkTipka(2))
+            Assert.Empty(d.Messages)
+            Assert.True(F.frmPremjestajOdabir.Visible)
+            Klik(F.frmPremjestajOdabir.btn7)
+            Klik(F.frmPremjestajOdabir.btn3)
+            Klik(F.frmPremjestajOdabir.btn6)
+            Klik(F.frmPremjestajOdabir.btnPotvrdaStola)
+            Assert.True(F.frmPremjestaj_1024.Visible)
+            Klik(F.frmPremjestaj_1024.btnSveDodaj)
+            Klik(F.frmPremjestaj_1024.btnOK)
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal(0D, Kolicina(735))
+        Assert.Equal(2D, Kolicina(736, a))
+        Assert.True(F.frmStol.Visible)
+        Dim obavijest = File.ReadAllText(Spool(Global.SmartPOS.My.Resources.Resources.PREMJEŠTAJ_NARUDŽBE).Single())
+        Assert.Contains(Global.SmartPOS.My.Resources.Resources.POTPUNO, obavijest)
+        Assert.Contains(Global.SmartPOS.My.Resources.Resources.NA_STOL & "736", obavijest)
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Number_of_guests_entered_on_the_key_is_kept_for_the_table()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Menu 738", 9D)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(738))
+            Kucaj(a)
+            Dim t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim k = Application.OpenForms.OfType(Of frmKolicina)().FirstOrDefault()
+                                   If k IsNot Nothing AndAlso k.Visible Then
+                                       t.Stop()
+                                       k.txtNum.Text = "4"
+                                       Klik(k.btnOK)
+                                   End If
+                               End Sub
+            t.Start()
+            Klik(FunkTipka(40))
+            t.Dispose()
+            Assert.Empty(d.Messages)
+            Assert.Equal("4", FunkTipka(40).Text)
+        End Using
+        Assert.Equal(4, CInt(db.Exec("SELECT broj_osoba FROM broj_osoba WHERE stol=738 AND zavrseno=0")))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Idle_menu_goes_back_to_the_table_when_its_countdown_runs_out()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Torta 739", 6D)
+        SaveSetting(modPCKasa.myEXEname, "Param", "TimeOutAktivan", "1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "TimeOut", "2")
+        Try
+            Using d As New Dialogs()
+                Assert.True(OtvoriStol(739))
+                Kucaj(a)
+                Klik(F.frmKasaUgo_1024.btnMenu)
+                Assert.True(F.frmMenu_1024.Visible)
+                Assert.Equal("2", F.frmMenu_1024.cbtnOK.Text)
+                Dim kraj = Date.Now.AddSeconds(8)
+                While Application.OpenForms.OfType(Of frmMenu_1024)().Any() AndAlso Date.Now < kraj
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(50)
+                End While
+                Assert.Empty(d.Messages)
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "TimeOutAktivan", "0")
+        End Try
+        Assert.False(Application.OpenForms.OfType(Of frmMenu_1024)().Any())
+        Assert.True(F.frmKasaUgo_1024.Visible)
+        Assert.Equal("739", F.frmKasaUgo_1024.lblStol.Text)
+        Assert.Equal(1D, Kolicina(739, a))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Table_held_by_another_till_or_owned_by_another_waiter_is_refused()
+        Dim vlasnik = Prijava("7304", "JT Vlasnik")
+        Dim a = Artikl("JT Pita 740", 5D)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(740))
+            Kucaj(a)
+            Zatvori()
+            ' Still held: the lock was not released by leaving the screen through Close.
+            Prijava("7305", "JT Gost", 0)
+            Assert.False(OtvoriStol(740))
+            Assert.Equal(F.frmPoruka.lblPoruka.Text, Global.SmartPOS.My.Resources.Resources.NIJE_VAŠ_STOL)
+            db.Exec("DELETE FROM StolLock WHERE Stol=740")
+            Prijava("7304", "JT Vlasnik")
+            db.Exec("INSERT INTO StolLock (MT,Kasa,Stol,DatumLock) VALUES (1,1,740,@p0)", Date.Now)
+            Assert.False(OtvoriStol(740))
+            Assert.Equal(F.frmPoruka.lblPoruka.Text, Global.SmartPOS.My.Resources.Resources.STOL_KORISTI_DRUGI_KONOBAR)
+        End Using
+        db.Exec("DELETE FROM StolLock WHERE Stol=740")
+        Zatvori()
     End Sub
 End Class
