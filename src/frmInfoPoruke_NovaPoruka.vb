@@ -30,8 +30,9 @@ Public Class frmInfoPoruke_NovaPoruka
             cboSalje.DataSource = SelectResult("SELECT MT, NazivMT from MT order by NazivMT", False, Nothing)
             cboSalje.DisplayMember = "NazivMT"
             cboSalje.ValueMember = "MT"
-            ' The sender defaults to this location's MT, or to "0" if the setting is missing.
-            cboSalje.SelectedValue = GetSetting(myEXEname, "Param", "MT", "0")
+            ' The sender defaults to this location's MT, or to "0" if the setting is missing. The value
+            ' is given as the MT column's type (int), since the combo matches it by type and value.
+            cboSalje.SelectedValue = CInt(GetSetting(myEXEname, "Param", "MT", "0"))
             dgv.Enabled = True
             btnProcitano.Enabled = False
         Else
@@ -103,7 +104,7 @@ Public Class frmInfoPoruke_NovaPoruka
             cboSalje.DataSource = SelectResult("SELECT MT, NazivMT from MT order by NazivMT", False, Nothing)
             cboSalje.DisplayMember = "NazivMT"
             cboSalje.ValueMember = "MT"
-            cboSalje.SelectedValue = MTSalje
+            cboSalje.SelectedValue = CInt(MTSalje)
 
         End If
 

@@ -205,6 +205,8 @@ Partial Public Class frmKasaUgo_1024
     End Sub
 
     Public Sub FunkRezervacija()
+        ' An empty Tag opens the bookings of every table (frmRezervacije_Load reads it).
+        frmRezervacije.Tag = ""
         frmRezervacije.ShowDialog()
     End Sub
 

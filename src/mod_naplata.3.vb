@@ -679,10 +679,10 @@ Partial Module mod_naplata
                     End If
                 End If
 
-                ' The payment-type discount set in rabat above is replaced here. RacuniG.Popust
-                ' and the tax calculation therefore use popust_glave, which may now hold the
-                ' customer's rabat.
-                rabat = popust_glave
+                ' RacuniG.Popust and the tax calculation use the header discount (popust_glave, which
+                ' may now hold the customer's rabat) or else the payment-type discount taken off
+                ' ukIznos above, so that the receipt's lines and taxes add up to what was paid.
+                If popust_glave <> 0 Then rabat = popust_glave
 
 
                 Dim broj_osoba_dt As DataTable

@@ -14,59 +14,59 @@ CREATE TABLE [dbo].[SmartVerzije](
 GO
 
 CREATE TABLE [dbo].[Adresar](
-    [PB] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_PB] DEFAULT (''),
-    [Adresa] [nvarchar](500) NULL CONSTRAINT [DF_Adresar_Adresa] DEFAULT (''),
+    [PB] [nvarchar](100) NULL,
+    [Adresa] [nvarchar](500) NULL,
     [PTT] [nvarchar](50) NULL CONSTRAINT [DF_Adresar_PTT] DEFAULT (''),
-    [Grad] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_Grad] DEFAULT (''),
-    [Drzava] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_Drzava] DEFAULT (''),
+    [Grad] [nvarchar](100) NULL,
+    [Drzava] [nvarchar](100) NULL,
     [VanjskiID] [int] NULL CONSTRAINT [DF_Adresar_VanjskiID] DEFAULT ((0)),
-    [MB] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_MB] DEFAULT (''),
-    [NazivTvrtke] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_NazivTvrtke] DEFAULT (''),
-    [Tel1] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_Tel1] DEFAULT (''),
-    [Fax] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_Fax] DEFAULT (''),
+    [MB] [nvarchar](100) NULL,
+    [NazivTvrtke] [nvarchar](100) NULL,
+    [Tel1] [nvarchar](100) NULL,
+    [Fax] [nvarchar](100) NULL,
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     [BrojUgovora] [int] NULL CONSTRAINT [DF_Adresar_BrojUgovora] DEFAULT ((0)),
     [Rabat] [decimal](18, 4) NULL CONSTRAINT [DF_Adresar_Rabat] DEFAULT ((0)),
     [Kupac] [int] NULL CONSTRAINT [DF_Adresar_Kupac] DEFAULT ((0)),
     [Aktivan] [int] NULL CONSTRAINT [DF_Adresar_Aktivan] DEFAULT ((0)),
     [Dobavljac] [int] NULL CONSTRAINT [DF_Adresar_Dobavljac] DEFAULT ((0)),
-    [VrstaObveznika] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_VrstaObveznika] DEFAULT (''),
-    [Odgoda] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_Odgoda] DEFAULT (''),
+    [VrstaObveznika] [nvarchar](100) NULL,
+    [Odgoda] [nvarchar](100) NULL,
     [gg_uid] [int] NULL CONSTRAINT [DF_Adresar_gg_uid] DEFAULT ((0)),
-    [KontaktOsoba] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_KontaktOsoba] DEFAULT (''),
-    [Tel2] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_Tel2] DEFAULT (''),
-    [Tel3] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_Tel3] DEFAULT (''),
-    [Email] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_Email] DEFAULT (''),
-    [URL] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_URL] DEFAULT (''),
-    [Ziro1] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_Ziro1] DEFAULT (''),
-    [Ziro2] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_Ziro2] DEFAULT (''),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_UserOrg] DEFAULT (''),
+    [KontaktOsoba] [nvarchar](100) NULL,
+    [Tel2] [nvarchar](100) NULL,
+    [Tel3] [nvarchar](100) NULL,
+    [Email] [nvarchar](100) NULL,
+    [URL] [nvarchar](100) NULL,
+    [Ziro1] [nvarchar](100) NULL,
+    [Ziro2] [nvarchar](100) NULL,
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     [IDPartneraVanjski] [int] NULL CONSTRAINT [DF_Adresar_IDPartneraVanjski] DEFAULT ((0)),
-    [RazlogNeaktivnosti] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_RazlogNeaktivnosti] DEFAULT (''),
+    [RazlogNeaktivnosti] [nvarchar](100) NULL,
     [IDPartneraVanjski2] [int] NULL CONSTRAINT [DF_Adresar_IDPartneraVanjski2] DEFAULT ((0)),
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_Adresar_UserLast] DEFAULT (''),
+    [UserLast] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[AdresarEvidencijski](
-    [Naziv] [nvarchar](100) NULL CONSTRAINT [DF_AdresarEvidencijski_Naziv] DEFAULT (''),
-    [PB] [nvarchar](100) NULL CONSTRAINT [DF_AdresarEvidencijski_PB] DEFAULT (''),
-    [Adresa] [nvarchar](500) NULL CONSTRAINT [DF_AdresarEvidencijski_Adresa] DEFAULT (''),
-    [Grad] [nvarchar](100) NULL CONSTRAINT [DF_AdresarEvidencijski_Grad] DEFAULT (''),
+    [Naziv] [nvarchar](100) NULL,
+    [PB] [nvarchar](100) NULL,
+    [Adresa] [nvarchar](500) NULL,
+    [Grad] [nvarchar](100) NULL,
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     [PTT] [nvarchar](50) NULL CONSTRAINT [DF_AdresarEvidencijski_PTT] DEFAULT (''),
     [MT] [int] NULL CONSTRAINT [DF_AdresarEvidencijski_MT] DEFAULT ((0)),
-    [MB] [nvarchar](100) NULL CONSTRAINT [DF_AdresarEvidencijski_MB] DEFAULT (''),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_AdresarEvidencijski_UserOrg] DEFAULT (''),
+    [MB] [nvarchar](100) NULL,
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     [DatumLast] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Artikli](
-    [Hrana] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Hrana] DEFAULT (''),
+    [Hrana] [nvarchar](100) NULL,
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     [PP] [int] NULL CONSTRAINT [DF_Artikli_PP] DEFAULT ((0)),
     [StraniNaziv] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_StraniNaziv] DEFAULT (''),
@@ -80,11 +80,11 @@ CREATE TABLE [dbo].[Artikli](
     [Slika] [int] NULL CONSTRAINT [DF_Artikli_Slika] DEFAULT ((0)),
     [Odjel] [int] NULL CONSTRAINT [DF_Artikli_Odjel] DEFAULT ((0)),
     [Picture] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Picture] DEFAULT (''),
-    [Opcija1] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Opcija1] DEFAULT (''),
-    [Opcija2] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Opcija2] DEFAULT (''),
-    [Opcija3] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Opcija3] DEFAULT (''),
-    [Opcija4] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Opcija4] DEFAULT (''),
-    [Opcija5] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Opcija5] DEFAULT (''),
+    [Opcija1] [nvarchar](100) NULL,
+    [Opcija2] [nvarchar](100) NULL,
+    [Opcija3] [nvarchar](100) NULL,
+    [Opcija4] [nvarchar](100) NULL,
+    [Opcija5] [nvarchar](100) NULL,
     [VanjskiID] [int] NULL CONSTRAINT [DF_Artikli_VanjskiID] DEFAULT ((0)),
     [Promjena] [int] NULL CONSTRAINT [DF_Artikli_Promjena] DEFAULT ((0)),
     [Opis] [nvarchar](500) NULL CONSTRAINT [DF_Artikli_Opis] DEFAULT (''),
@@ -94,21 +94,21 @@ CREATE TABLE [dbo].[Artikli](
     [Iden3] [int] NULL CONSTRAINT [DF_Artikli_Iden3] DEFAULT ((0)),
     [Iden4] [int] NULL CONSTRAINT [DF_Artikli_Iden4] DEFAULT ((0)),
     [Iden5] [int] NULL CONSTRAINT [DF_Artikli_Iden5] DEFAULT ((0)),
-    [Orderman] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Orderman] DEFAULT (''),
+    [Orderman] [nvarchar](100) NULL,
     [Oman_ID] [int] NULL CONSTRAINT [DF_Artikli_Oman_ID] DEFAULT ((0)),
     [Kalo] [int] NULL CONSTRAINT [DF_Artikli_Kalo] DEFAULT ((0)),
     [OpisJela] [nvarchar](500) NULL CONSTRAINT [DF_Artikli_OpisJela] DEFAULT (''),
     [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_UserOrg] DEFAULT (''),
     [DatumOrg] [datetime] NULL,
-    [Uskladjenje] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Uskladjenje] DEFAULT (''),
-    [RokUpotrebe] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_RokUpotrebe] DEFAULT (''),
+    [Uskladjenje] [nvarchar](100) NULL,
+    [RokUpotrebe] [nvarchar](100) NULL,
     [JMJ] [int] NULL CONSTRAINT [DF_Artikli_JMJ] DEFAULT ((0)),
     [IDOdjelVanjski] [int] NULL CONSTRAINT [DF_Artikli_IDOdjelVanjski] DEFAULT ((0)),
-    [Skladistenje] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Skladistenje] DEFAULT (''),
+    [Skladistenje] [nvarchar](100) NULL,
     [ObvezneOpcije] [bit] NOT NULL CONSTRAINT [DF_Artikli_ObvezneOpcije] DEFAULT ((0)),
-    [JMJDodatno] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_JMJDodatno] DEFAULT (''),
+    [JMJDodatno] [nvarchar](100) NULL,
     [KoefJMJDodatno] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_KoefJMJDodatno] DEFAULT ((0)),
-    [PredefPoruka] [nvarchar](500) NULL CONSTRAINT [DF_Artikli_PredefPoruka] DEFAULT (''),
+    [PredefPoruka] [nvarchar](500) NULL,
     [IDArtiklaVanjski] [int] NULL CONSTRAINT [DF_Artikli_IDArtiklaVanjski] DEFAULT ((0)),
     [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_UserLast] DEFAULT (''),
     [DatumLast] [datetime] NULL,
@@ -122,7 +122,7 @@ GO
 
 CREATE TABLE [dbo].[Artikli_Akcija](
     [MPC1] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Akcija_MPC1] DEFAULT ((0)),
-    [Naziv] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Akcija_Naziv] DEFAULT (''),
+    [Naziv] [nvarchar](100) NULL,
     [PopustP] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Akcija_PopustP] DEFAULT ((0)),
     [MT] [int] NULL CONSTRAINT [DF_Artikli_Akcija_MT] DEFAULT ((0)),
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_Artikli_Akcija_IDArtikla] DEFAULT ((0)),
@@ -148,13 +148,13 @@ CREATE TABLE [dbo].[Artikli_Dodatno](
     [PodgrupaKeub] [int] NULL CONSTRAINT [DF_Artikli_Dodatno_PodgrupaKeub] DEFAULT ((0)),
     [DozvoljenPopustHAK] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Dodatno_DozvoljenPopustHAK] DEFAULT ((0)),
     [DozvoljenPopust] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Dodatno_DozvoljenPopust] DEFAULT ((0)),
-    [MTCent] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Dodatno_MTCent] DEFAULT (''),
-    [Proizvodjac] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Dodatno_Proizvodjac] DEFAULT (''),
-    [ZemljaPorijekla] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Dodatno_ZemljaPorijekla] DEFAULT (''),
-    [Uvoznik] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Dodatno_Uvoznik] DEFAULT (''),
-    [SifraNaVagi] [nvarchar](50) NULL CONSTRAINT [DF_Artikli_Dodatno_SifraNaVagi] DEFAULT (''),
+    [MTCent] [nvarchar](100) NULL,
+    [Proizvodjac] [nvarchar](100) NULL,
+    [ZemljaPorijekla] [nvarchar](100) NULL,
+    [Uvoznik] [nvarchar](100) NULL,
+    [SifraNaVagi] [nvarchar](50) NULL,
     [IdeNaVagu] [int] NULL CONSTRAINT [DF_Artikli_Dodatno_IdeNaVagu] DEFAULT ((0)),
-    [DirTipkaVaga] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_Dodatno_DirTipkaVaga] DEFAULT (''),
+    [DirTipkaVaga] [nvarchar](100) NULL,
     [DozvoljenUnosCijeneUsluga] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_Dodatno_DozvoljenUnosCijeneUsluga] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
@@ -171,9 +171,9 @@ CREATE TABLE [dbo].[Cjenik](
     [MPC5] [decimal](18, 4) NULL CONSTRAINT [DF_Cjenik_MPC5] DEFAULT ((0)),
     [NC] [decimal](18, 4) NULL CONSTRAINT [DF_Cjenik_NC] DEFAULT ((0)),
     [Rabat] [decimal](18, 4) NULL CONSTRAINT [DF_Cjenik_Rabat] DEFAULT ((0)),
-    [UserKreiranja] [nvarchar](100) NULL CONSTRAINT [DF_Cjenik_UserKreiranja] DEFAULT (''),
+    [UserKreiranja] [nvarchar](100) NULL,
     [DatumKreiranja] [datetime] NULL,
-    [UserAktiviranja] [nvarchar](100) NULL CONSTRAINT [DF_Cjenik_UserAktiviranja] DEFAULT (''),
+    [UserAktiviranja] [nvarchar](100) NULL,
     [DatumAktiviranja] [datetime] NULL
 ) ON [PRIMARY]
 GO
@@ -184,7 +184,7 @@ CREATE TABLE [dbo].[Cjenikarhiva](
 GO
 
 CREATE TABLE [dbo].[CjenikLoyality](
-    [LoyalityKartica] [nvarchar](100) NULL CONSTRAINT [DF_CjenikLoyality_LoyalityKartica] DEFAULT (''),
+    [LoyalityKartica] [nvarchar](100) NULL,
     [MT] [int] NULL CONSTRAINT [DF_CjenikLoyality_MT] DEFAULT ((0)),
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_CjenikLoyality_IDArtikla] DEFAULT ((0)),
     [Odjel] [int] NULL CONSTRAINT [DF_CjenikLoyality_Odjel] DEFAULT ((0))
@@ -202,16 +202,16 @@ CREATE TABLE [dbo].[CjenikPriprema](
     [MPC5] [decimal](18, 4) NULL CONSTRAINT [DF_CjenikPriprema_MPC5] DEFAULT ((0)),
     [NC] [decimal](18, 4) NULL CONSTRAINT [DF_CjenikPriprema_NC] DEFAULT ((0)),
     [Rabat] [decimal](18, 4) NULL CONSTRAINT [DF_CjenikPriprema_Rabat] DEFAULT ((0)),
-    [UserKreiranja] [nvarchar](100) NULL CONSTRAINT [DF_CjenikPriprema_UserKreiranja] DEFAULT (''),
+    [UserKreiranja] [nvarchar](100) NULL,
     [DatumKreiranja] [datetime] NULL,
     [Poslano] [int] NULL CONSTRAINT [DF_CjenikPriprema_Poslano] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Config](
-    [MB] [nvarchar](50) NULL CONSTRAINT [DF_Config_MB] DEFAULT (''),
-    [pb] [nvarchar](100) NULL CONSTRAINT [DF_Config_pb] DEFAULT (''),
-    [NazivKorisnika] [nvarchar](100) NULL CONSTRAINT [DF_Config_NazivKorisnika] DEFAULT (''),
+    [MB] [nvarchar](50) NULL,
+    [pb] [nvarchar](100) NULL,
+    [NazivKorisnika] [nvarchar](100) NULL,
     [IDDB] [nvarchar](100) NOT NULL CONSTRAINT [DF_Config_IDDB] DEFAULT ('')
 ) ON [PRIMARY]
 GO
@@ -224,7 +224,7 @@ CREATE TABLE [dbo].[DnevnaPonuda](
 GO
 
 CREATE TABLE [dbo].[Dostavljaci](
-    [Ime] [nvarchar](100) NULL CONSTRAINT [DF_Dostavljaci_Ime] DEFAULT (''),
+    [Ime] [nvarchar](100) NULL,
     [ID] [bigint] NULL CONSTRAINT [DF_Dostavljaci_ID] DEFAULT ((0)),
     [aktivan] [int] NULL CONSTRAINT [DF_Dostavljaci_aktivan] DEFAULT ((0))
 ) ON [PRIMARY]
@@ -232,20 +232,20 @@ GO
 
 CREATE TABLE [dbo].[Drzave](
     [ID] [bigint] NULL CONSTRAINT [DF_Drzave_ID] DEFAULT ((0)),
-    [Drzava] [nvarchar](100) NULL CONSTRAINT [DF_Drzave_Drzava] DEFAULT (''),
-    [Moneta] [nvarchar](100) NULL CONSTRAINT [DF_Drzave_Moneta] DEFAULT ('')
+    [Drzava] [nvarchar](100) NULL,
+    [Moneta] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[EAN](
-    [EAN] [nvarchar](100) NULL CONSTRAINT [DF_EAN_EAN] DEFAULT (''),
+    [EAN] [nvarchar](100) NULL,
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_EAN_IDArtikla] DEFAULT ((0)),
     [GlavniEAN] [int] NULL CONSTRAINT [DF_EAN_GlavniEAN] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[EANZbirni](
-    [ZbirniEAN] [nvarchar](100) NULL CONSTRAINT [DF_EANZbirni_ZbirniEAN] DEFAULT ('')
+    [ZbirniEAN] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
@@ -257,26 +257,26 @@ CREATE TABLE [dbo].[Favoriti](
     [Slika] [varbinary](max) NULL,
     [Pozicija] [int] NULL CONSTRAINT [DF_Favoriti_Pozicija] DEFAULT ((0)),
     [Layer] [int] NULL CONSTRAINT [DF_Favoriti_Layer] DEFAULT ((0)),
-    [Tekst] [nvarchar](500) NULL CONSTRAINT [DF_Favoriti_Tekst] DEFAULT (''),
+    [Tekst] [nvarchar](500) NULL,
     [Boja] [int] NULL CONSTRAINT [DF_Favoriti_Boja] DEFAULT ((0)),
     [SlikaDA] [bit] NOT NULL CONSTRAINT [DF_Favoriti_SlikaDA] DEFAULT ((0)),
-    [Font] [nvarchar](50) NULL CONSTRAINT [DF_Favoriti_Font] DEFAULT ('')
+    [Font] [nvarchar](50) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[Gosti](
-    [ImeGosta] [nvarchar](100) NULL CONSTRAINT [DF_Gosti_ImeGosta] DEFAULT (''),
+    [ImeGosta] [nvarchar](100) NULL,
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
-    [MB] [nvarchar](100) NULL CONSTRAINT [DF_Gosti_MB] DEFAULT (''),
-    [PB] [nvarchar](100) NULL CONSTRAINT [DF_Gosti_PB] DEFAULT (''),
-    [Adresa] [nvarchar](500) NULL CONSTRAINT [DF_Gosti_Adresa] DEFAULT (''),
-    [PTT] [nvarchar](100) NULL CONSTRAINT [DF_Gosti_PTT] DEFAULT (''),
-    [Grad] [nvarchar](100) NULL CONSTRAINT [DF_Gosti_Grad] DEFAULT (''),
-    [Drzava] [nvarchar](100) NULL CONSTRAINT [DF_Gosti_Drzava] DEFAULT (''),
-    [Tel1] [nvarchar](100) NULL CONSTRAINT [DF_Gosti_Tel1] DEFAULT (''),
-    [Tel2] [nvarchar](100) NULL CONSTRAINT [DF_Gosti_Tel2] DEFAULT (''),
-    [Tel3] [nvarchar](100) NULL CONSTRAINT [DF_Gosti_Tel3] DEFAULT (''),
-    [Email] [nvarchar](100) NULL CONSTRAINT [DF_Gosti_Email] DEFAULT (''),
+    [MB] [nvarchar](100) NULL,
+    [PB] [nvarchar](100) NULL,
+    [Adresa] [nvarchar](500) NULL,
+    [PTT] [nvarchar](100) NULL,
+    [Grad] [nvarchar](100) NULL,
+    [Drzava] [nvarchar](100) NULL,
+    [Tel1] [nvarchar](100) NULL,
+    [Tel2] [nvarchar](100) NULL,
+    [Tel3] [nvarchar](100) NULL,
+    [Email] [nvarchar](100) NULL,
     CONSTRAINT [PK_Gosti] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO
@@ -291,28 +291,28 @@ CREATE TABLE [dbo].[GostiPartneri](
 GO
 
 CREATE TABLE [dbo].[GrupeGastroArtikala](
-    [NazivGrupe] [nvarchar](100) NULL CONSTRAINT [DF_GrupeGastroArtikala_NazivGrupe] DEFAULT (''),
+    [NazivGrupe] [nvarchar](100) NULL,
     [IDGrupe] [int] NULL CONSTRAINT [DF_GrupeGastroArtikala_IDGrupe] DEFAULT ((0)),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_GrupeGastroArtikala_UserOrg] DEFAULT (''),
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
-    [VrstaArtikala] [nvarchar](100) NULL CONSTRAINT [DF_GrupeGastroArtikala_VrstaArtikala] DEFAULT (''),
-    [VrstaOpcije] [nvarchar](100) NULL CONSTRAINT [DF_GrupeGastroArtikala_VrstaOpcije] DEFAULT (''),
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_GrupeGastroArtikala_UserLast] DEFAULT (''),
+    [VrstaArtikala] [nvarchar](100) NULL,
+    [VrstaOpcije] [nvarchar](100) NULL,
+    [UserLast] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[GrupeOpcija](
     [IDGrupe] [int] IDENTITY(1,1) NOT NULL,
-    [NazivGrupe] [nvarchar](100) NULL CONSTRAINT [DF_GrupeOpcija_NazivGrupe] DEFAULT ('')
+    [NazivGrupe] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[H_AktivneSobe](
     [IDSobe] [int] NULL CONSTRAINT [DF_H_AktivneSobe_IDSobe] DEFAULT ((0)),
     [IDRezervacije] [int] NULL CONSTRAINT [DF_H_AktivneSobe_IDRezervacije] DEFAULT ((0)),
-    [NazivSobe] [nvarchar](100) NULL CONSTRAINT [DF_H_AktivneSobe_NazivSobe] DEFAULT (''),
-    [ImeGosta] [nvarchar](100) NULL CONSTRAINT [DF_H_AktivneSobe_ImeGosta] DEFAULT (''),
+    [NazivSobe] [nvarchar](100) NULL,
+    [ImeGosta] [nvarchar](100) NULL,
     [IDTag] [int] NULL CONSTRAINT [DF_H_AktivneSobe_IDTag] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
@@ -324,15 +324,15 @@ CREATE TABLE [dbo].[H_Glava](
     [Kasa] [int] NULL CONSTRAINT [DF_H_Glava_Kasa] DEFAULT ((0)),
     [BrojR1] [int] NULL CONSTRAINT [DF_H_Glava_BrojR1] DEFAULT ((0)),
     [DatumRacuna] [datetime] NULL,
-    [Sat] [nvarchar](8) NULL CONSTRAINT [DF_H_Glava_Sat] DEFAULT (''),
+    [Sat] [nvarchar](8) NULL,
     [Godina] [int] NULL CONSTRAINT [DF_H_Glava_Godina] DEFAULT ((0)),
     [BrRacuna] [int] NULL CONSTRAINT [DF_H_Glava_BrRacuna] DEFAULT ((0)),
     [DatumPlacanja] [datetime] NULL,
     [Operater] [int] NULL CONSTRAINT [DF_H_Glava_Operater] DEFAULT ((0)),
-    [Kupac] [nvarchar](100) NULL CONSTRAINT [DF_H_Glava_Kupac] DEFAULT (''),
+    [Kupac] [nvarchar](100) NULL,
     [Popust] [decimal](18, 4) NULL CONSTRAINT [DF_H_Glava_Popust] DEFAULT ((0)),
     [Stol] [int] NULL CONSTRAINT [DF_H_Glava_Stol] DEFAULT ((0)),
-    [Vrstareprez] [nvarchar](100) NULL CONSTRAINT [DF_H_Glava_Vrstareprez] DEFAULT (''),
+    [Vrstareprez] [nvarchar](100) NULL,
     [VrstaCijene] [int] NULL CONSTRAINT [DF_H_Glava_VrstaCijene] DEFAULT ((0)),
     [ZBO] [nvarchar](100) NULL CONSTRAINT [DF_H_Glava_ZBO] DEFAULT (''),
     [Sank] [int] NULL CONSTRAINT [DF_H_Glava_Sank] DEFAULT ((0)),
@@ -357,7 +357,7 @@ CREATE TABLE [dbo].[H_Menu](
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_H_Menu_IDArtikla] DEFAULT ((0)),
     [BrStavke] [int] NULL CONSTRAINT [DF_H_Menu_BrStavke] DEFAULT ((0)),
     [RBMenu] [int] NULL CONSTRAINT [DF_H_Menu_RBMenu] DEFAULT ((0)),
-    [MenuGrupa] [nvarchar](100) NULL CONSTRAINT [DF_H_Menu_MenuGrupa] DEFAULT (''),
+    [MenuGrupa] [nvarchar](100) NULL,
     [IDMenu] [int] NULL CONSTRAINT [DF_H_Menu_IDMenu] DEFAULT ((0)),
     [PDVID] [int] NULL CONSTRAINT [DF_H_Menu_PDVID] DEFAULT ((0)),
     [PPID] [int] NULL CONSTRAINT [DF_H_Menu_PPID] DEFAULT ((0))
@@ -446,7 +446,7 @@ GO
 
 CREATE TABLE [dbo].[HHGlava](
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
-    [Naziv] [nvarchar](100) NULL CONSTRAINT [DF_HHGlava_Naziv] DEFAULT (''),
+    [Naziv] [nvarchar](100) NULL,
     [Vrsta] [int] NULL CONSTRAINT [DF_HHGlava_Vrsta] DEFAULT ((0)),
     [Postotak] [decimal](18, 2) NULL CONSTRAINT [DF_HHGlava_Postotak] DEFAULT ((0)),
     [VrstaCijene] [int] NULL CONSTRAINT [DF_HHGlava_VrstaCijene] DEFAULT ((0))
@@ -468,7 +468,7 @@ GO
 
 CREATE TABLE [dbo].[IdentifikatoriGrupe](
     [IDGrupe] [int] NULL CONSTRAINT [DF_IdentifikatoriGrupe_IDGrupe] DEFAULT ((0)),
-    [NazivGrupe] [nvarchar](100) NULL CONSTRAINT [DF_IdentifikatoriGrupe_NazivGrupe] DEFAULT ('')
+    [NazivGrupe] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
@@ -481,28 +481,28 @@ CREATE TABLE [dbo].[InventuraG](
     [BrInventure] [int] NULL CONSTRAINT [DF_InventuraG_BrInventure] DEFAULT ((0)),
     [Godina] [int] NULL CONSTRAINT [DF_InventuraG_Godina] DEFAULT ((0)),
     [VrstaInventure] [int] NULL CONSTRAINT [DF_InventuraG_VrstaInventure] DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL CONSTRAINT [DF_InventuraG_VrstaSkladista] DEFAULT (''),
+    [VrstaSkladista] [nvarchar](100) NULL,
     [Datum] [datetime] NULL,
     [DatumStorno] [datetime] NULL,
-    [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_InventuraG_Napomena] DEFAULT (''),
+    [Napomena] [nvarchar](500) NULL,
     [IznosPrije] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraG_IznosPrije] DEFAULT ((0)),
     [IznosPoslije] [decimal](18, 4) NULL CONSTRAINT [DF_InventuraG_IznosPoslije] DEFAULT ((0)),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_InventuraG_UserOrg] DEFAULT (''),
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     [ExportZaklj] [int] NULL CONSTRAINT [DF_InventuraG_ExportZaklj] DEFAULT ((0)),
     [ExportStorno] [int] NULL CONSTRAINT [DF_InventuraG_ExportStorno] DEFAULT ((0)),
     [Z] [int] NULL CONSTRAINT [DF_InventuraG_Z] DEFAULT ((0)),
-    [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_InventuraG_UserZaklj] DEFAULT (''),
+    [UserZaklj] [nvarchar](100) NULL,
     [RealDatumZaklj] [datetime] NULL,
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_InventuraG_UserLast] DEFAULT (''),
-    [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_InventuraG_UserStorno] DEFAULT (''),
+    [UserLast] [nvarchar](100) NULL,
+    [UserStorno] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL,
-    [InfokomStatus] [nvarchar](100) NULL CONSTRAINT [DF_InventuraG_InfokomStatus] DEFAULT (''),
+    [InfokomStatus] [nvarchar](100) NULL,
     [DatumOtklj] [datetime] NULL,
-    [UserOtklj] [nvarchar](100) NULL CONSTRAINT [DF_InventuraG_UserOtklj] DEFAULT (''),
-    [VrijediOd] [nvarchar](100) NULL CONSTRAINT [DF_InventuraG_VrijediOd] DEFAULT (''),
-    [RucnoKreiran] [nvarchar](100) NULL CONSTRAINT [DF_InventuraG_RucnoKreiran] DEFAULT (''),
+    [UserOtklj] [nvarchar](100) NULL,
+    [VrijediOd] [nvarchar](100) NULL,
+    [RucnoKreiran] [nvarchar](100) NULL,
     [BrojZapisnika] [int] NULL CONSTRAINT [DF_InventuraG_BrojZapisnika] DEFAULT ((0)),
     [Broj] [int] NULL CONSTRAINT [DF_InventuraG_Broj] DEFAULT ((0))
 ) ON [PRIMARY]
@@ -529,13 +529,13 @@ GO
 
 CREATE TABLE [dbo].[Jezici](
     [ID] [bigint] NULL CONSTRAINT [DF_Jezici_ID] DEFAULT ((0)),
-    [Jezik] [nvarchar](100) NULL CONSTRAINT [DF_Jezici_Jezik] DEFAULT ('')
+    [Jezik] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[JMJ](
     [IDJMJ] [int] IDENTITY(1,1) NOT NULL,
-    [NazivJMJ] [nvarchar](100) NULL CONSTRAINT [DF_JMJ_NazivJMJ] DEFAULT ('')
+    [NazivJMJ] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
@@ -547,32 +547,32 @@ CREATE TABLE [dbo].[KalkulacijeG](
     [Broj] [int] NULL CONSTRAINT [DF_KalkulacijeG_Broj] DEFAULT ((0)),
     [Godina] [int] NULL CONSTRAINT [DF_KalkulacijeG_Godina] DEFAULT ((0)),
     [Zakljuceno] [int] NULL CONSTRAINT [DF_KalkulacijeG_Zakljuceno] DEFAULT ((0)),
-    [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeG_UserZaklj] DEFAULT (''),
+    [UserZaklj] [nvarchar](100) NULL,
     [RealDatumZaklj] [datetime] NULL,
     [DatumZaklj] [datetime] NULL,
     [Storno] [int] NULL CONSTRAINT [DF_KalkulacijeG_Storno] DEFAULT ((0)),
-    [DeviznaKalk] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeG_DeviznaKalk] DEFAULT (''),
-    [VrijediOd] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeG_VrijediOd] DEFAULT (''),
-    [VrijediDo] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeG_VrijediDo] DEFAULT (''),
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeG_UserLast] DEFAULT (''),
-    [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeG_UserStorno] DEFAULT (''),
-    [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_KalkulacijeG_Napomena] DEFAULT (''),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeG_UserOrg] DEFAULT (''),
+    [DeviznaKalk] [nvarchar](100) NULL,
+    [VrijediOd] [nvarchar](100) NULL,
+    [VrijediDo] [nvarchar](100) NULL,
+    [UserLast] [nvarchar](100) NULL,
+    [UserStorno] [nvarchar](100) NULL,
+    [Napomena] [nvarchar](500) NULL,
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     [DatumLast] [datetime] NULL,
     [DatumStorno] [datetime] NULL,
-    [ExportZaklj] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeG_ExportZaklj] DEFAULT (''),
-    [ExportStorno] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeG_ExportStorno] DEFAULT (''),
+    [ExportZaklj] [nvarchar](100) NULL,
+    [ExportStorno] [nvarchar](100) NULL,
     [Aktivna] [int] NULL CONSTRAINT [DF_KalkulacijeG_Aktivna] DEFAULT ((0)),
-    [UserAktiviranja] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeG_UserAktiviranja] DEFAULT (''),
+    [UserAktiviranja] [nvarchar](100) NULL,
     [DatumAktiviranja] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL,
-    [Valuta] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeG_Valuta] DEFAULT (''),
+    [Valuta] [nvarchar](100) NULL,
     [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeG_Tecaj] DEFAULT ((0)),
     [IznosRn] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeG_IznosRn] DEFAULT ((0)),
     [IDPrimke] [int] NULL CONSTRAINT [DF_KalkulacijeG_IDPrimke] DEFAULT ((0)),
     [VanjskiID] [int] NULL CONSTRAINT [DF_KalkulacijeG_VanjskiID] DEFAULT ((0)),
-    [InfokomStatus] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeG_InfokomStatus] DEFAULT ('')
+    [InfokomStatus] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
@@ -582,20 +582,22 @@ CREATE TABLE [dbo].[KalkulacijeProizvG](
     [RealDatumZaklj] [datetime] NULL,
     [Broj] [int] NULL CONSTRAINT [DF_KalkulacijeProizvG_Broj] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [VrstaSkladista] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeProizvG_VrstaSkladista] DEFAULT (''),
-    [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_KalkulacijeProizvG_Napomena] DEFAULT (''),
+    [VrstaSkladista] [nvarchar](100) NULL,
+    [Napomena] [nvarchar](500) NULL,
     [Zakljuceno] [int] NULL CONSTRAINT [DF_KalkulacijeProizvG_Zakljuceno] DEFAULT ((0)),
-    [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeProizvG_UserZaklj] DEFAULT (''),
+    [UserZaklj] [nvarchar](100) NULL,
     [Storno] [int] NULL CONSTRAINT [DF_KalkulacijeProizvG_Storno] DEFAULT ((0)),
-    [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_KalkulacijeProizvG_UserStorno] DEFAULT (''),
-    [RealDatumStorno] [datetime] NULL
+    [UserStorno] [nvarchar](100) NULL,
+    [RealDatumStorno] [datetime] NULL,
+    [MT] [int] NULL CONSTRAINT [DF_KalkulacijeProizvG_MT] DEFAULT ((0)),
+    [Godina] [int] NULL CONSTRAINT [DF_KalkulacijeProizvG_Godina] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[KalkulacijeProizvS](
     [ID] [bigint] NULL CONSTRAINT [DF_KalkulacijeProizvS_ID] DEFAULT ((0)),
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_KalkulacijeProizvS_IDArtikla] DEFAULT ((0)),
-    [EAN] [nvarchar](50) NULL CONSTRAINT [DF_KalkulacijeProizvS_EAN] DEFAULT (''),
+    [EAN] [nvarchar](50) NULL,
     [NC] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeProizvS_NC] DEFAULT ((0)),
     [VPCInterna] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeProizvS_VPCInterna] DEFAULT ((0))
 ) ON [PRIMARY]
@@ -611,7 +613,7 @@ CREATE TABLE [dbo].[KalkulacijeS](
     [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_Ambalaza] DEFAULT ((0)),
     [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_MPC] DEFAULT ((0)),
     [RB] [int] NULL CONSTRAINT [DF_KalkulacijeS_RB] DEFAULT ((0)),
-    [EAN] [nvarchar](50) NULL CONSTRAINT [DF_KalkulacijeS_EAN] DEFAULT (''),
+    [EAN] [nvarchar](50) NULL,
     [PDV_kn] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_PDV_kn] DEFAULT ((0)),
     [ZadnjaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_ZadnjaCijena] DEFAULT ((0)),
     [FakturnaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_FakturnaCijena] DEFAULT ((0)),
@@ -636,14 +638,14 @@ CREATE TABLE [dbo].[Kase](
     [KategorijaCijene] [decimal](18, 4) NULL CONSTRAINT [DF_Kase_KategorijaCijene] DEFAULT ((0)),
     [NazivKase] [nvarchar](100) NULL CONSTRAINT [DF_Kase_NazivKase] DEFAULT (''),
     [Tra5] [nvarchar](100) NULL CONSTRAINT [DF_Kase_Tra5] DEFAULT (''),
-    [Funk1] [nvarchar](100) NULL CONSTRAINT [DF_Kase_Funk1] DEFAULT (''),
-    [funk2] [nvarchar](100) NULL CONSTRAINT [DF_Kase_funk2] DEFAULT (''),
-    [funk3] [nvarchar](100) NULL CONSTRAINT [DF_Kase_funk3] DEFAULT (''),
-    [funk4] [nvarchar](100) NULL CONSTRAINT [DF_Kase_funk4] DEFAULT (''),
-    [funk5] [nvarchar](100) NULL CONSTRAINT [DF_Kase_funk5] DEFAULT (''),
-    [funk6] [nvarchar](100) NULL CONSTRAINT [DF_Kase_funk6] DEFAULT (''),
-    [funk7] [nvarchar](100) NULL CONSTRAINT [DF_Kase_funk7] DEFAULT (''),
-    [Funk8] [nvarchar](100) NULL CONSTRAINT [DF_Kase_Funk8] DEFAULT (''),
+    [Funk1] [int] NULL CONSTRAINT [DF_Kase_Funk1] DEFAULT ((0)),
+    [funk2] [int] NULL CONSTRAINT [DF_Kase_funk2] DEFAULT ((0)),
+    [funk3] [int] NULL CONSTRAINT [DF_Kase_funk3] DEFAULT ((0)),
+    [funk4] [int] NULL CONSTRAINT [DF_Kase_funk4] DEFAULT ((0)),
+    [funk5] [int] NULL CONSTRAINT [DF_Kase_funk5] DEFAULT ((0)),
+    [funk6] [int] NULL CONSTRAINT [DF_Kase_funk6] DEFAULT ((0)),
+    [funk7] [int] NULL CONSTRAINT [DF_Kase_funk7] DEFAULT ((0)),
+    [Funk8] [int] NULL CONSTRAINT [DF_Kase_Funk8] DEFAULT ((0)),
     [VanjskiID] [int] NULL CONSTRAINT [DF_Kase_VanjskiID] DEFAULT ((0)),
     [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_Kase_UserOrg] DEFAULT (''),
     [DatumOrg] [datetime] NULL,
@@ -666,15 +668,15 @@ CREATE TABLE [dbo].[Kase](
     [BoldTra5] [bit] NOT NULL CONSTRAINT [DF_Kase_BoldTra5] DEFAULT ((0)),
     [Userlast] [nvarchar](100) NULL CONSTRAINT [DF_Kase_Userlast] DEFAULT (''),
     [DatumLast] [datetime] NULL,
-    [hotel] [nvarchar](100) NULL CONSTRAINT [DF_Kase_hotel] DEFAULT (''),
-    [funk9] [nvarchar](100) NULL CONSTRAINT [DF_Kase_funk9] DEFAULT (''),
-    [funk10] [nvarchar](100) NULL CONSTRAINT [DF_Kase_funk10] DEFAULT (''),
-    [funk11] [nvarchar](100) NULL CONSTRAINT [DF_Kase_funk11] DEFAULT (''),
-    [funk12] [nvarchar](100) NULL CONSTRAINT [DF_Kase_funk12] DEFAULT (''),
-    [funk13] [nvarchar](100) NULL CONSTRAINT [DF_Kase_funk13] DEFAULT (''),
-    [funk14] [nvarchar](100) NULL CONSTRAINT [DF_Kase_funk14] DEFAULT (''),
-    [infokomstatus] [nvarchar](100) NULL CONSTRAINT [DF_Kase_infokomstatus] DEFAULT (''),
-    [POSPrinterID2] [nvarchar](100) NULL CONSTRAINT [DF_Kase_POSPrinterID2] DEFAULT ('')
+    [hotel] [nvarchar](100) NULL,
+    [funk9] [int] NULL CONSTRAINT [DF_Kase_funk9] DEFAULT ((0)),
+    [funk10] [int] NULL CONSTRAINT [DF_Kase_funk10] DEFAULT ((0)),
+    [funk11] [int] NULL CONSTRAINT [DF_Kase_funk11] DEFAULT ((0)),
+    [funk12] [int] NULL CONSTRAINT [DF_Kase_funk12] DEFAULT ((0)),
+    [funk13] [int] NULL CONSTRAINT [DF_Kase_funk13] DEFAULT ((0)),
+    [funk14] [int] NULL CONSTRAINT [DF_Kase_funk14] DEFAULT ((0)),
+    [infokomstatus] [nvarchar](100) NULL,
+    [POSPrinterID2] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
@@ -684,17 +686,17 @@ CREATE TABLE [dbo].[Knjigapopisa](
     [RB] [int] NULL CONSTRAINT [DF_Knjigapopisa_RB] DEFAULT ((0)),
     [Saldo] [decimal](18, 4) NULL CONSTRAINT [DF_Knjigapopisa_Saldo] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [NazivDokumenta] [nvarchar](100) NULL CONSTRAINT [DF_Knjigapopisa_NazivDokumenta] DEFAULT (''),
+    [NazivDokumenta] [nvarchar](100) NULL,
     [BrojDokumenta] [int] NULL CONSTRAINT [DF_Knjigapopisa_BrojDokumenta] DEFAULT ((0)),
     [Zaduzenje] [int] NULL CONSTRAINT [DF_Knjigapopisa_Zaduzenje] DEFAULT ((0)),
-    [Razduzenje] [nvarchar](100) NULL CONSTRAINT [DF_Knjigapopisa_Razduzenje] DEFAULT (''),
-    [VrstaDok] [nvarchar](100) NULL CONSTRAINT [DF_Knjigapopisa_VrstaDok] DEFAULT (''),
+    [Razduzenje] [nvarchar](100) NULL,
+    [VrstaDok] [nvarchar](100) NULL,
     [IDDok] [int] NULL CONSTRAINT [DF_Knjigapopisa_IDDok] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[limit_log](
-    [kartica] [nvarchar](100) NULL CONSTRAINT [DF_limit_log_kartica] DEFAULT (''),
+    [kartica] [nvarchar](100) NULL,
     [datum] [datetime] NULL,
     [timestamp] [datetime] NULL,
     [iznos] [decimal](18, 4) NULL CONSTRAINT [DF_limit_log_iznos] DEFAULT ((0))
@@ -709,27 +711,27 @@ CREATE TABLE [dbo].[Lock](
 GO
 
 CREATE TABLE [dbo].[LoyalityCard](
-    [Kartica] [nvarchar](100) NULL CONSTRAINT [DF_LoyalityCard_Kartica] DEFAULT (''),
+    [Kartica] [nvarchar](100) NULL,
     [Aktivan] [int] NULL CONSTRAINT [DF_LoyalityCard_Aktivan] DEFAULT ((0)),
-    [NazivKorisnika] [nvarchar](100) NULL CONSTRAINT [DF_LoyalityCard_NazivKorisnika] DEFAULT (''),
-    [KorisnikOd] [nvarchar](100) NULL CONSTRAINT [DF_LoyalityCard_KorisnikOd] DEFAULT (''),
-    [VrijediDo] [nvarchar](100) NULL CONSTRAINT [DF_LoyalityCard_VrijediDo] DEFAULT (''),
-    [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_LoyalityCard_Napomena] DEFAULT (''),
-    [SviArtikli] [nvarchar](100) NULL CONSTRAINT [DF_LoyalityCard_SviArtikli] DEFAULT (''),
-    [OIBKorisnika] [nvarchar](50) NULL CONSTRAINT [DF_LoyalityCard_OIBKorisnika] DEFAULT (''),
-    [AdresaKorisnika] [nvarchar](500) NULL CONSTRAINT [DF_LoyalityCard_AdresaKorisnika] DEFAULT (''),
-    [PTT] [nvarchar](100) NULL CONSTRAINT [DF_LoyalityCard_PTT] DEFAULT (''),
-    [Grad] [nvarchar](100) NULL CONSTRAINT [DF_LoyalityCard_Grad] DEFAULT (''),
-    [EmailKorisnika] [nvarchar](100) NULL CONSTRAINT [DF_LoyalityCard_EmailKorisnika] DEFAULT (''),
+    [NazivKorisnika] [nvarchar](100) NULL,
+    [KorisnikOd] [nvarchar](100) NULL,
+    [VrijediDo] [nvarchar](100) NULL,
+    [Napomena] [nvarchar](500) NULL,
+    [SviArtikli] [nvarchar](100) NULL,
+    [OIBKorisnika] [nvarchar](50) NULL,
+    [AdresaKorisnika] [nvarchar](500) NULL,
+    [PTT] [nvarchar](100) NULL,
+    [Grad] [nvarchar](100) NULL,
+    [EmailKorisnika] [nvarchar](100) NULL,
     [iznospopusta] [decimal](18, 4) NULL CONSTRAINT [DF_LoyalityCard_iznospopusta] DEFAULT ((0)),
-    [RazlogNeaktivnosti] [nvarchar](100) NULL CONSTRAINT [DF_LoyalityCard_RazlogNeaktivnosti] DEFAULT ('')
+    [RazlogNeaktivnosti] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MedjusklG](
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     [Godina] [int] NULL CONSTRAINT [DF_MedjusklG_Godina] DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL CONSTRAINT [DF_MedjusklG_VrstaSkladista] DEFAULT (''),
+    [VrstaSkladista] [nvarchar](100) NULL,
     [DatumZaklj] [datetime] NULL,
     [Datum] [datetime] NULL,
     [RbMedjuskl] [int] NULL CONSTRAINT [DF_MedjusklG_RbMedjuskl] DEFAULT ((0)),
@@ -740,14 +742,14 @@ CREATE TABLE [dbo].[MedjusklG](
     [Storno] [int] NULL CONSTRAINT [DF_MedjusklG_Storno] DEFAULT ((0)),
     [DatumStorno] [datetime] NULL,
     [DatumOrg] [datetime] NULL,
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_MedjusklG_UserLast] DEFAULT (''),
-    [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_MedjusklG_UserStorno] DEFAULT (''),
-    [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_MedjusklG_Napomena] DEFAULT (''),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_MedjusklG_UserOrg] DEFAULT (''),
+    [UserLast] [nvarchar](100) NULL,
+    [UserStorno] [nvarchar](100) NULL,
+    [Napomena] [nvarchar](500) NULL,
+    [UserOrg] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
-    [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_MedjusklG_UserZaklj] DEFAULT (''),
-    [ExportZaklj] [nvarchar](100) NULL CONSTRAINT [DF_MedjusklG_ExportZaklj] DEFAULT (''),
-    [ExportStorno] [nvarchar](100) NULL CONSTRAINT [DF_MedjusklG_ExportStorno] DEFAULT (''),
+    [UserZaklj] [nvarchar](100) NULL,
+    [ExportZaklj] [nvarchar](100) NULL,
+    [ExportStorno] [nvarchar](100) NULL,
     [Z] [int] NULL CONSTRAINT [DF_MedjusklG_Z] DEFAULT ((0)),
     [IDOrg] [bigint] NULL CONSTRAINT [DF_MedjusklG_IDOrg] DEFAULT ((0)),
     [RealDatumZaklj] [datetime] NULL,
@@ -766,7 +768,7 @@ CREATE TABLE [dbo].[MedjusklS](
     [PDVIznos] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_PDVIznos] DEFAULT ((0)),
     [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_MPC] DEFAULT ((0)),
     [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_Ambalaza] DEFAULT ((0)),
-    [EAN] [nvarchar](50) NULL CONSTRAINT [DF_MedjusklS_EAN] DEFAULT (''),
+    [EAN] [nvarchar](50) NULL,
     [BrStavke] [int] NULL CONSTRAINT [DF_MedjusklS_BrStavke] DEFAULT ((0)),
     [UnesenaKolicina] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_UnesenaKolicina] DEFAULT ((0)),
     [UnesenaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_MedjusklS_UnesenaCijena] DEFAULT ((0)),
@@ -783,7 +785,7 @@ CREATE TABLE [dbo].[MenuDesigner](
     [IDMenu] [int] NULL CONSTRAINT [DF_MenuDesigner_IDMenu] DEFAULT ((0)),
     [Grupa] [int] NULL CONSTRAINT [DF_MenuDesigner_Grupa] DEFAULT ((0)),
     [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_MenuDesigner_Kolicina] DEFAULT ((0)),
-    [NazivGrupe] [nvarchar](100) NULL CONSTRAINT [DF_MenuDesigner_NazivGrupe] DEFAULT ('')
+    [NazivGrupe] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
@@ -801,38 +803,38 @@ CREATE TABLE [dbo].[MPRGlava](
     [Z] [int] NULL CONSTRAINT [DF_MPRGlava_Z] DEFAULT ((0)),
     [BrRacuna] [int] NULL CONSTRAINT [DF_MPRGlava_BrRacuna] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [Sat] [nvarchar](8) NULL CONSTRAINT [DF_MPRGlava_Sat] DEFAULT (''),
+    [Sat] [nvarchar](8) NULL,
     [DatumRacuna] [datetime] NULL,
     [Operater] [int] NULL CONSTRAINT [DF_MPRGlava_Operater] DEFAULT ((0)),
     [Konobar] [int] NULL CONSTRAINT [DF_MPRGlava_Konobar] DEFAULT ((0)),
     [Kupac] [int] NULL CONSTRAINT [DF_MPRGlava_Kupac] DEFAULT ((0)),
     [BrojR1] [int] NULL CONSTRAINT [DF_MPRGlava_BrojR1] DEFAULT ((0)),
     [Stol] [int] NULL CONSTRAINT [DF_MPRGlava_Stol] DEFAULT ((0)),
-    [Vrstareprez] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_Vrstareprez] DEFAULT (''),
+    [Vrstareprez] [nvarchar](100) NULL,
     [Loyalty] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_Loyalty] DEFAULT (''),
     [VrstaCijene] [int] NULL CONSTRAINT [DF_MPRGlava_VrstaCijene] DEFAULT ((0)),
     [ZBO] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_ZBO] DEFAULT (''),
     [Fakturirano] [int] NULL CONSTRAINT [DF_MPRGlava_Fakturirano] DEFAULT ((0)),
     [BrojFakture] [int] NULL CONSTRAINT [DF_MPRGlava_BrojFakture] DEFAULT ((0)),
     [DatumFakture] [datetime] NULL,
-    [GodinaFakture] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_GodinaFakture] DEFAULT (''),
+    [GodinaFakture] [nvarchar](100) NULL,
     [UserFakture] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_UserFakture] DEFAULT (''),
     [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_MPRGlava_Napomena] DEFAULT (''),
     [Tekst] [nvarchar](500) NULL CONSTRAINT [DF_MPRGlava_Tekst] DEFAULT (''),
-    [Dostava] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_Dostava] DEFAULT (''),
-    [Dostavljac] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_Dostavljac] DEFAULT (''),
+    [Dostava] [nvarchar](100) NULL,
+    [Dostavljac] [nvarchar](100) NULL,
     [BezPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MPRGlava_BezPoreza] DEFAULT ((0)),
     [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_MPRGlava_Tecaj] DEFAULT ((0)),
-    [DrugaValuta] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_DrugaValuta] DEFAULT (''),
+    [DrugaValuta] [nvarchar](100) NULL,
     [Smjena] [int] NULL CONSTRAINT [DF_MPRGlava_Smjena] DEFAULT ((0)),
-    [KonobarZakljucen] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_KonobarZakljucen] DEFAULT (''),
+    [KonobarZakljucen] [nvarchar](100) NULL,
     [Storno] [int] NULL CONSTRAINT [DF_MPRGlava_Storno] DEFAULT ((0)),
-    [TipGosta] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_TipGosta] DEFAULT (''),
+    [TipGosta] [nvarchar](100) NULL,
     [Sank] [int] NULL CONSTRAINT [DF_MPRGlava_Sank] DEFAULT ((0)),
-    [StornoVezaID] [int] NULL CONSTRAINT [DF_MPRGlava_StornoVezaID] DEFAULT ((0)),
-    [ExportZaklj] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_ExportZaklj] DEFAULT (''),
-    [Export] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_Export] DEFAULT (''),
-    [InfokomStatus] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_InfokomStatus] DEFAULT (''),
+    [StornoVezaID] [bigint] NULL CONSTRAINT [DF_MPRGlava_StornoVezaID] DEFAULT ((0)),
+    [ExportZaklj] [nvarchar](100) NULL,
+    [Export] [nvarchar](100) NULL,
+    [InfokomStatus] [nvarchar](100) NULL,
     [BrojPrimke] [int] NULL CONSTRAINT [DF_MPRGlava_BrojPrimke] DEFAULT ((0)),
     [Zakljuceno] [int] NULL CONSTRAINT [DF_MPRGlava_Zakljuceno] DEFAULT ((0)),
     [BrojPovrata] [decimal](18, 4) NULL CONSTRAINT [DF_MPRGlava_BrojPovrata] DEFAULT ((0)),
@@ -844,7 +846,7 @@ CREATE TABLE [dbo].[MPRMenu](
     [ID] [bigint] NULL CONSTRAINT [DF_MPRMenu_ID] DEFAULT ((0)),
     [BrStavke] [int] NULL CONSTRAINT [DF_MPRMenu_BrStavke] DEFAULT ((0)),
     [RBMenu] [int] NULL CONSTRAINT [DF_MPRMenu_RBMenu] DEFAULT ((0)),
-    [MenuGrupa] [nvarchar](100) NULL CONSTRAINT [DF_MPRMenu_MenuGrupa] DEFAULT (''),
+    [MenuGrupa] [nvarchar](100) NULL,
     [IDMenu] [int] NULL CONSTRAINT [DF_MPRMenu_IDMenu] DEFAULT ((0)),
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_MPRMenu_IDArtikla] DEFAULT ((0)),
     [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_MPRMenu_Kolicina] DEFAULT ((0)),
@@ -909,41 +911,41 @@ CREATE TABLE [dbo].[MprStavke](
     [Osnovica] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_Osnovica] DEFAULT ((0)),
     [VrstaPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_VrstaPoreza] DEFAULT ((0)),
     [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_Stopa] DEFAULT ((0)),
-    [OpcijaIDGrupe1] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaIDGrupe1] DEFAULT (''),
-    [OpcijaID1] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaID1] DEFAULT (''),
-    [OpcijaIDGrupe2] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaIDGrupe2] DEFAULT (''),
-    [OpcijaID2] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaID2] DEFAULT (''),
-    [OpcijaIDGrupe3] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaIDGrupe3] DEFAULT (''),
-    [OpcijaID3] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaID3] DEFAULT (''),
-    [OpcijaIDGrupe4] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaIDGrupe4] DEFAULT (''),
-    [OpcijaID4] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaID4] DEFAULT (''),
-    [OpcijaIDGrupe5] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaIDGrupe5] DEFAULT (''),
-    [OpcijaID5] [nvarchar](100) NULL CONSTRAINT [DF_MprStavke_OpcijaID5] DEFAULT (''),
+    [OpcijaIDGrupe1] [nvarchar](100) NULL,
+    [OpcijaID1] [nvarchar](100) NULL,
+    [OpcijaIDGrupe2] [nvarchar](100) NULL,
+    [OpcijaID2] [nvarchar](100) NULL,
+    [OpcijaIDGrupe3] [nvarchar](100) NULL,
+    [OpcijaID3] [nvarchar](100) NULL,
+    [OpcijaIDGrupe4] [nvarchar](100) NULL,
+    [OpcijaID4] [nvarchar](100) NULL,
+    [OpcijaIDGrupe5] [nvarchar](100) NULL,
+    [OpcijaID5] [nvarchar](100) NULL,
     [IDGlave] [bigint] NULL CONSTRAINT [DF_MprStavke_IDGlave] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[MT](
-    [NoCook] [nvarchar](100) NULL CONSTRAINT [DF_MT_NoCook] DEFAULT (''),
+    [NoCook] [int] NULL CONSTRAINT [DF_MT_NoCook] DEFAULT ((0)),
     [MT] [int] NULL CONSTRAINT [DF_MT_MT] DEFAULT ((0)),
     [VanjskiID] [int] NULL CONSTRAINT [DF_MT_VanjskiID] DEFAULT ((0)),
-    [NazivMT] [nvarchar](100) NULL CONSTRAINT [DF_MT_NazivMT] DEFAULT (''),
-    [PTT] [nvarchar](100) NULL CONSTRAINT [DF_MT_PTT] DEFAULT (''),
-    [Grad] [nvarchar](100) NULL CONSTRAINT [DF_MT_Grad] DEFAULT (''),
-    [Centrala] [nvarchar](100) NULL CONSTRAINT [DF_MT_Centrala] DEFAULT (''),
-    [KreiranjeDok] [nvarchar](100) NULL CONSTRAINT [DF_MT_KreiranjeDok] DEFAULT (''),
+    [NazivMT] [nvarchar](100) NULL,
+    [PTT] [nvarchar](100) NULL,
+    [Grad] [nvarchar](100) NULL,
+    [Centrala] [nvarchar](100) NULL,
+    [KreiranjeDok] [nvarchar](100) NULL,
     [IDMTVanjski] [int] NULL CONSTRAINT [DF_MT_IDMTVanjski] DEFAULT ((0)),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_MT_UserOrg] DEFAULT (''),
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
-    [Adresa] [nvarchar](500) NULL CONSTRAINT [DF_MT_Adresa] DEFAULT (''),
-    [Drzava] [nvarchar](100) NULL CONSTRAINT [DF_MT_Drzava] DEFAULT (''),
-    [Tel1] [nvarchar](100) NULL CONSTRAINT [DF_MT_Tel1] DEFAULT (''),
-    [Tel2] [nvarchar](100) NULL CONSTRAINT [DF_MT_Tel2] DEFAULT (''),
-    [Fax] [nvarchar](100) NULL CONSTRAINT [DF_MT_Fax] DEFAULT (''),
-    [Vrsta] [nvarchar](100) NULL CONSTRAINT [DF_MT_Vrsta] DEFAULT (''),
+    [Adresa] [nvarchar](500) NULL,
+    [Drzava] [nvarchar](100) NULL,
+    [Tel1] [nvarchar](100) NULL,
+    [Tel2] [nvarchar](100) NULL,
+    [Fax] [nvarchar](100) NULL,
+    [Vrsta] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
     [Aktivan] [int] NULL CONSTRAINT [DF_MT_Aktivan] DEFAULT ((0)),
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_MT_UserLast] DEFAULT ('')
+    [UserLast] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
@@ -967,7 +969,7 @@ CREATE TABLE [dbo].[NarucivanjeG](
     [Godina] [int] NULL CONSTRAINT [DF_NarucivanjeG_Godina] DEFAULT ((0)),
     [Zakljuceno] [int] NULL CONSTRAINT [DF_NarucivanjeG_Zakljuceno] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_NarucivanjeG_UserOrg] DEFAULT (''),
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     CONSTRAINT [PK_NarucivanjeG] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
@@ -988,10 +990,10 @@ CREATE TABLE [dbo].[Narudzbe](
     [Stol] [int] NULL CONSTRAINT [DF_Narudzbe_Stol] DEFAULT ((0)),
     [MT] [int] NULL CONSTRAINT [DF_Narudzbe_MT] DEFAULT ((0)),
     [Kasa] [int] NULL CONSTRAINT [DF_Narudzbe_Kasa] DEFAULT ((0)),
-    [Tanjur] [nvarchar](100) NULL CONSTRAINT [DF_Narudzbe_Tanjur] DEFAULT (''),
+    [Tanjur] [nvarchar](100) NULL,
     [BrojNarudzbe] [int] NULL CONSTRAINT [DF_Narudzbe_BrojNarudzbe] DEFAULT ((0)),
-    [Printer] [nvarchar](100) NULL CONSTRAINT [DF_Narudzbe_Printer] DEFAULT (''),
-    [Ispisano] [nvarchar](100) NULL CONSTRAINT [DF_Narudzbe_Ispisano] DEFAULT (''),
+    [Printer] [int] NULL CONSTRAINT [DF_Narudzbe_Printer] DEFAULT ((0)),
+    [Ispisano] [int] NOT NULL CONSTRAINT [DF_Narudzbe_Ispisano] DEFAULT ((0)),
     [Vrijeme] [datetime] NULL,
     [Status] [int] NULL CONSTRAINT [DF_Narudzbe_Status] DEFAULT ((0)),
     [BrStavke] [int] NULL CONSTRAINT [DF_Narudzbe_BrStavke] DEFAULT ((0)),
@@ -1001,11 +1003,11 @@ CREATE TABLE [dbo].[Narudzbe](
     [Cijena] [decimal](18, 4) NULL CONSTRAINT [DF_Narudzbe_Cijena] DEFAULT ((0)),
     [Vrsta] [int] NULL CONSTRAINT [DF_Narudzbe_Vrsta] DEFAULT ((0)),
     [PDV] [decimal](18, 4) NULL CONSTRAINT [DF_Narudzbe_PDV] DEFAULT ((0)),
-    [PP] [nvarchar](100) NULL CONSTRAINT [DF_Narudzbe_PP] DEFAULT (''),
+    [PP] [nvarchar](100) NULL,
     [OmanFax] [nvarchar](max) NULL,
     [Fax_J] [nvarchar](100) NULL CONSTRAINT [DF_Narudzbe_Fax_J] DEFAULT (''),
     [OpcijaIDGrupe1] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaIDGrupe1] DEFAULT ((0)),
-    [OpcijaID1] [nvarchar](100) NULL CONSTRAINT [DF_Narudzbe_OpcijaID1] DEFAULT (''),
+    [OpcijaID1] [nvarchar](100) NULL,
     [OpcijaIDGrupe2] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaIDGrupe2] DEFAULT ((0)),
     [OpcijaID2] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaID2] DEFAULT ((0)),
     [OpcijaIDGrupe3] [int] NULL CONSTRAINT [DF_Narudzbe_OpcijaIDGrupe3] DEFAULT ((0)),
@@ -1019,14 +1021,14 @@ CREATE TABLE [dbo].[Narudzbe](
     [Stolica] [int] NULL CONSTRAINT [DF_Narudzbe_Stolica] DEFAULT ((0)),
     [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_Narudzbe_Ambalaza] DEFAULT ((0)),
     [Fax] [nvarchar](100) NULL CONSTRAINT [DF_Narudzbe_Fax] DEFAULT (''),
-    [Dostava] [nvarchar](100) NULL CONSTRAINT [DF_Narudzbe_Dostava] DEFAULT (''),
+    [Dostava] [nvarchar](100) NULL,
     [VrstaCijene] [int] NULL CONSTRAINT [DF_Narudzbe_VrstaCijene] DEFAULT ((0)),
     [NazivAkcije] [nvarchar](100) NULL CONSTRAINT [DF_Narudzbe_NazivAkcije] DEFAULT (''),
     [ID_HH] [int] NULL CONSTRAINT [DF_Narudzbe_ID_HH] DEFAULT ((0)),
     [Popust] [numeric](18,8) NULL CONSTRAINT [DF_Narudzbe_Popust] DEFAULT ((0)),
     [VrijemeKucanja] [datetime] NULL,
-    [Predracun] [nvarchar](100) NULL CONSTRAINT [DF_Narudzbe_Predracun] DEFAULT (''),
-    [DubravicaCombo] [nvarchar](100) NULL CONSTRAINT [DF_Narudzbe_DubravicaCombo] DEFAULT (''),
+    [Predracun] [int] NOT NULL CONSTRAINT [DF_Narudzbe_Predracun] DEFAULT ((0)),
+    [DubravicaCombo] [nvarchar](100) NULL,
     CONSTRAINT [PK_Narudzbe] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO
@@ -1042,14 +1044,14 @@ CREATE TABLE [dbo].[NarudzbeCook](
     [Stolica] [int] NULL CONSTRAINT [DF_NarudzbeCook_Stolica] DEFAULT ((0)),
     [BrojNarudzbe] [int] NULL CONSTRAINT [DF_NarudzbeCook_BrojNarudzbe] DEFAULT ((0)),
     [Operater] [int] NULL CONSTRAINT [DF_NarudzbeCook_Operater] DEFAULT ((0)),
-    [Tanjur] [nvarchar](100) NULL CONSTRAINT [DF_NarudzbeCook_Tanjur] DEFAULT (''),
+    [Tanjur] [nvarchar](100) NULL,
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_NarudzbeCook_IDArtikla] DEFAULT ((0)),
-    [Naziv] [nvarchar](100) NULL CONSTRAINT [DF_NarudzbeCook_Naziv] DEFAULT (''),
+    [Naziv] [nvarchar](100) NULL,
     [Cijena] [decimal](18, 4) NULL CONSTRAINT [DF_NarudzbeCook_Cijena] DEFAULT ((0)),
     [Vrsta] [int] NULL CONSTRAINT [DF_NarudzbeCook_Vrsta] DEFAULT ((0)),
-    [Printer] [nvarchar](100) NULL CONSTRAINT [DF_NarudzbeCook_Printer] DEFAULT (''),
+    [Printer] [nvarchar](100) NULL,
     [PDV] [decimal](18, 4) NULL CONSTRAINT [DF_NarudzbeCook_PDV] DEFAULT ((0)),
-    [PP] [nvarchar](100) NULL CONSTRAINT [DF_NarudzbeCook_PP] DEFAULT (''),
+    [PP] [nvarchar](100) NULL,
     [OmanFax] [nvarchar](max) NULL,
     [Fax_J] [nvarchar](100) NULL CONSTRAINT [DF_NarudzbeCook_Fax_J] DEFAULT (''),
     [OpcijaIDGrupe1] [int] NULL CONSTRAINT [DF_NarudzbeCook_OpcijaIDGrupe1] DEFAULT ((0)),
@@ -1065,9 +1067,9 @@ CREATE TABLE [dbo].[NarudzbeCook](
     [MT] [int] NULL CONSTRAINT [DF_NarudzbeCook_MT] DEFAULT ((0)),
     [Kasa] [int] NULL CONSTRAINT [DF_NarudzbeCook_Kasa] DEFAULT ((0)),
     [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_NarudzbeCook_Ambalaza] DEFAULT ((0)),
-    [Dostava] [nvarchar](100) NULL CONSTRAINT [DF_NarudzbeCook_Dostava] DEFAULT (''),
+    [Dostava] [nvarchar](100) NULL,
     [VrijemeKucanja] [datetime] NULL,
-    [Fax] [nvarchar](100) NULL CONSTRAINT [DF_NarudzbeCook_Fax] DEFAULT (''),
+    [Fax] [nvarchar](100) NULL,
     [VrijemeBrisanja] [datetime] NULL,
     [IDRacuna] [int] NULL CONSTRAINT [DF_NarudzbeCook_IDRacuna] DEFAULT ((0)),
     [UpdateID] [int] NULL CONSTRAINT [DF_NarudzbeCook_UpdateID] DEFAULT ((0)),
@@ -1136,32 +1138,32 @@ GO
 
 CREATE TABLE [dbo].[Odjeli](
     [ID] [int] NULL CONSTRAINT [DF_Odjeli_ID] DEFAULT ((0)),
-    [Naziv] [nvarchar](100) NULL CONSTRAINT [DF_Odjeli_Naziv] DEFAULT (''),
-    [Sort] [nvarchar](100) NULL CONSTRAINT [DF_Odjeli_Sort] DEFAULT (''),
+    [Naziv] [nvarchar](100) NULL,
+    [Sort] [nvarchar](100) NULL,
     [VanjskiID] [int] NULL CONSTRAINT [DF_Odjeli_VanjskiID] DEFAULT ((0)),
-    [StraniNaziv] [nvarchar](100) NULL CONSTRAINT [DF_Odjeli_StraniNaziv] DEFAULT (''),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_Odjeli_UserOrg] DEFAULT (''),
+    [StraniNaziv] [nvarchar](100) NULL,
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_Odjeli_UserLast] DEFAULT (''),
+    [UserLast] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
     [Aktivan] [int] NOT NULL CONSTRAINT [DF_Odjeli_Aktivan] DEFAULT ((1))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[OpcijeArtiklaGastro](
-    [NazivOpcije] [nvarchar](100) NULL CONSTRAINT [DF_OpcijeArtiklaGastro_NazivOpcije] DEFAULT (''),
+    [NazivOpcije] [nvarchar](100) NULL,
     [IDGrupe] [int] NULL CONSTRAINT [DF_OpcijeArtiklaGastro_IDGrupe] DEFAULT ((0)),
     [IDOpcije] [int] NULL CONSTRAINT [DF_OpcijeArtiklaGastro_IDOpcije] DEFAULT ((0)),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_OpcijeArtiklaGastro_UserOrg] DEFAULT (''),
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_OpcijeArtiklaGastro_UserLast] DEFAULT (''),
+    [UserLast] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[OpcijeSOSP](
     [IDOpcije] [int] NULL CONSTRAINT [DF_OpcijeSOSP_IDOpcije] DEFAULT ((0)),
-    [NazivOpcijeOper] [nvarchar](100) NULL CONSTRAINT [DF_OpcijeSOSP_NazivOpcijeOper] DEFAULT (''),
+    [NazivOpcijeOper] [nvarchar](100) NULL,
     [IDGrupeOpcija] [int] NULL CONSTRAINT [DF_OpcijeSOSP_IDGrupeOpcija] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
@@ -1171,7 +1173,7 @@ CREATE TABLE [dbo].[Operateri](
     [KratkaSifra] [nvarchar](100) NULL CONSTRAINT [DF_Operateri_KratkaSifra] DEFAULT (''),
     [Sifra] [nvarchar](100) NULL CONSTRAINT [DF_Operateri_Sifra] DEFAULT (''),
     [UserName] [nvarchar](100) NULL CONSTRAINT [DF_Operateri_UserName] DEFAULT (''),
-    [Pwd] [nvarchar](100) NULL CONSTRAINT [DF_Operateri_Pwd] DEFAULT (''),
+    [Pwd] [nvarchar](100) NULL,
     [MT] [int] NULL CONSTRAINT [DF_Operateri_MT] DEFAULT ((0)),
     [BrKase] [int] NULL CONSTRAINT [DF_Operateri_BrKase] DEFAULT ((0)),
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
@@ -1195,71 +1197,71 @@ GO
 
 CREATE TABLE [dbo].[Orderman](
     [PotrebanInit] [int] NULL CONSTRAINT [DF_Orderman_PotrebanInit] DEFAULT ((0)),
-    [printer1] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_printer1] DEFAULT (''),
-    [printer2] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_printer2] DEFAULT (''),
-    [printer3] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_printer3] DEFAULT (''),
-    [printer4] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_printer4] DEFAULT (''),
-    [printer5] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_printer5] DEFAULT (''),
-    [samopor1] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_samopor1] DEFAULT (''),
-    [samopor2] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_samopor2] DEFAULT (''),
-    [samopor3] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_samopor3] DEFAULT (''),
-    [samopor4] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_samopor4] DEFAULT (''),
-    [samopor5] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_samopor5] DEFAULT (''),
-    [slijediprn1] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_slijediprn1] DEFAULT (''),
-    [slijediprn2] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_slijediprn2] DEFAULT (''),
-    [slijediprn3] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_slijediprn3] DEFAULT (''),
-    [slijediprn4] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_slijediprn4] DEFAULT (''),
-    [slijediprn5] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_slijediprn5] DEFAULT (''),
-    [prefixstolprn1] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_prefixstolprn1] DEFAULT (''),
-    [prefixstolprn2] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_prefixstolprn2] DEFAULT (''),
-    [prefixstolprn3] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_prefixstolprn3] DEFAULT (''),
-    [prefixstolprn4] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_prefixstolprn4] DEFAULT (''),
-    [prefixstolprn5] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_prefixstolprn5] DEFAULT (''),
-    [POSprinter] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_POSprinter] DEFAULT (''),
+    [printer1] [nvarchar](100) NULL,
+    [printer2] [nvarchar](100) NULL,
+    [printer3] [nvarchar](100) NULL,
+    [printer4] [nvarchar](100) NULL,
+    [printer5] [nvarchar](100) NULL,
+    [samopor1] [bit] NULL,
+    [samopor2] [bit] NULL,
+    [samopor3] [bit] NULL,
+    [samopor4] [bit] NULL,
+    [samopor5] [bit] NULL,
+    [slijediprn1] [nvarchar](100) NULL,
+    [slijediprn2] [nvarchar](100) NULL,
+    [slijediprn3] [nvarchar](100) NULL,
+    [slijediprn4] [nvarchar](100) NULL,
+    [slijediprn5] [nvarchar](100) NULL,
+    [prefixstolprn1] [nvarchar](100) NULL,
+    [prefixstolprn2] [nvarchar](100) NULL,
+    [prefixstolprn3] [nvarchar](100) NULL,
+    [prefixstolprn4] [nvarchar](100) NULL,
+    [prefixstolprn5] [nvarchar](100) NULL,
+    [POSprinter] [nvarchar](100) NULL,
     [MT] [int] NULL CONSTRAINT [DF_Orderman_MT] DEFAULT ((0)),
     [BrKase] [int] NULL CONSTRAINT [DF_Orderman_BrKase] DEFAULT ((0)),
-    [RnPOS] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_RnPOS] DEFAULT (''),
-    [NarRn] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_NarRn] DEFAULT (''),
-    [HardInit] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_HardInit] DEFAULT (''),
-    [BeltPrinter] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_BeltPrinter] DEFAULT (''),
-    [PONPrinter] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_PONPrinter] DEFAULT (''),
-    [kopijaPOS1] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_kopijaPOS1] DEFAULT (''),
-    [kopijaPOS2] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_kopijaPOS2] DEFAULT (''),
-    [kopijaPOS3] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_kopijaPOS3] DEFAULT (''),
-    [kopijaPOS4] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_kopijaPOS4] DEFAULT (''),
-    [kopijaPOS5] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_kopijaPOS5] DEFAULT (''),
-    [PratiALL1] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_PratiALL1] DEFAULT (''),
-    [PratiALL2] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_PratiALL2] DEFAULT (''),
-    [PratiALL3] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_PratiALL3] DEFAULT (''),
-    [PratiALL4] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_PratiALL4] DEFAULT (''),
-    [PratiALL5] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_PratiALL5] DEFAULT (''),
-    [PotvPrem1] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_PotvPrem1] DEFAULT (''),
-    [PotvPrem2] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_PotvPrem2] DEFAULT (''),
-    [PotvPrem3] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_PotvPrem3] DEFAULT (''),
-    [PotvPrem4] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_PotvPrem4] DEFAULT (''),
-    [PotvPrem5] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_PotvPrem5] DEFAULT (''),
+    [RnPOS] [bit] NULL,
+    [NarRn] [bit] NULL,
+    [HardInit] [bit] NULL,
+    [BeltPrinter] [bit] NULL,
+    [PONPrinter] [nvarchar](100) NULL,
+    [kopijaPOS1] [bit] NULL,
+    [kopijaPOS2] [bit] NULL,
+    [kopijaPOS3] [bit] NULL,
+    [kopijaPOS4] [bit] NULL,
+    [kopijaPOS5] [bit] NULL,
+    [PratiALL1] [bit] NULL,
+    [PratiALL2] [bit] NULL,
+    [PratiALL3] [bit] NULL,
+    [PratiALL4] [bit] NULL,
+    [PratiALL5] [bit] NULL,
+    [PotvPrem1] [bit] NULL,
+    [PotvPrem2] [bit] NULL,
+    [PotvPrem3] [bit] NULL,
+    [PotvPrem4] [bit] NULL,
+    [PotvPrem5] [bit] NULL,
     [brkopija1] [int] NULL CONSTRAINT [DF_Orderman_brkopija1] DEFAULT ((0)),
     [brkopija2] [int] NULL CONSTRAINT [DF_Orderman_brkopija2] DEFAULT ((0)),
     [brkopija3] [int] NULL CONSTRAINT [DF_Orderman_brkopija3] DEFAULT ((0)),
     [brkopija4] [int] NULL CONSTRAINT [DF_Orderman_brkopija4] DEFAULT ((0)),
     [brkopija5] [int] NULL CONSTRAINT [DF_Orderman_brkopija5] DEFAULT ((0)),
-    [FontNar1] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_FontNar1] DEFAULT (''),
-    [FontNar2] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_FontNar2] DEFAULT (''),
-    [FontNar3] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_FontNar3] DEFAULT (''),
-    [FontNar4] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_FontNar4] DEFAULT (''),
-    [FontNar5] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_FontNar5] DEFAULT (''),
-    [tipnar1] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_tipnar1] DEFAULT (''),
-    [tipnar2] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_tipnar2] DEFAULT (''),
-    [tipnar3] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_tipnar3] DEFAULT (''),
-    [tipnar4] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_tipnar4] DEFAULT (''),
-    [tipnar5] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_tipnar5] DEFAULT (''),
-    [PodBrKase] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_PodBrKase] DEFAULT (''),
-    [SankKase] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_SankKase] DEFAULT (''),
-    [reader_timeout] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_reader_timeout] DEFAULT (''),
+    [FontNar1] [nvarchar](100) NULL,
+    [FontNar2] [nvarchar](100) NULL,
+    [FontNar3] [nvarchar](100) NULL,
+    [FontNar4] [nvarchar](100) NULL,
+    [FontNar5] [nvarchar](100) NULL,
+    [tipnar1] [nvarchar](100) NULL,
+    [tipnar2] [nvarchar](100) NULL,
+    [tipnar3] [nvarchar](100) NULL,
+    [tipnar4] [nvarchar](100) NULL,
+    [tipnar5] [nvarchar](100) NULL,
+    [PodBrKase] [int] NULL CONSTRAINT [DF_Orderman_PodBrKase] DEFAULT ((0)),
+    [SankKase] [int] NULL CONSTRAINT [DF_Orderman_SankKase] DEFAULT ((0)),
+    [reader_timeout] [int] NULL CONSTRAINT [DF_Orderman_reader_timeout] DEFAULT ((0)),
     [tekst_ponude] [nvarchar](500) NULL CONSTRAINT [DF_Orderman_tekst_ponude] DEFAULT (''),
     [tip_ponude] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_tip_ponude] DEFAULT (''),
     [def_stol_ponude] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_def_stol_ponude] DEFAULT (''),
-    [SerijskiBroj] [nvarchar](100) NULL CONSTRAINT [DF_Orderman_SerijskiBroj] DEFAULT ('')
+    [SerijskiBroj] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
@@ -1270,24 +1272,24 @@ GO
 
 CREATE TABLE [dbo].[OtpisG](
     [Godina] [int] NULL CONSTRAINT [DF_OtpisG_Godina] DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL CONSTRAINT [DF_OtpisG_VrstaSkladista] DEFAULT (''),
+    [VrstaSkladista] [nvarchar](100) NULL,
     [DatumZaklj] [datetime] NULL,
     [Datum] [datetime] NULL,
     [BrojOtpisa] [int] NULL CONSTRAINT [DF_OtpisG_BrojOtpisa] DEFAULT ((0)),
-    [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_OtpisG_Napomena] DEFAULT (''),
+    [Napomena] [nvarchar](500) NULL,
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     [MT] [int] NULL CONSTRAINT [DF_OtpisG_MT] DEFAULT ((0)),
     [Zakljuceno] [int] NULL CONSTRAINT [DF_OtpisG_Zakljuceno] DEFAULT ((0)),
     [DatumStorno] [datetime] NULL,
     [DatumOrg] [datetime] NULL,
     [Storno] [int] NULL CONSTRAINT [DF_OtpisG_Storno] DEFAULT ((0)),
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_OtpisG_UserLast] DEFAULT (''),
-    [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_OtpisG_UserStorno] DEFAULT (''),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_OtpisG_UserOrg] DEFAULT (''),
+    [UserLast] [nvarchar](100) NULL,
+    [UserStorno] [nvarchar](100) NULL,
+    [UserOrg] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
-    [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_OtpisG_UserZaklj] DEFAULT (''),
-    [ExportZaklj] [nvarchar](100) NULL CONSTRAINT [DF_OtpisG_ExportZaklj] DEFAULT (''),
-    [ExportStorno] [nvarchar](100) NULL CONSTRAINT [DF_OtpisG_ExportStorno] DEFAULT (''),
+    [UserZaklj] [nvarchar](100) NULL,
+    [ExportZaklj] [nvarchar](100) NULL,
+    [ExportStorno] [nvarchar](100) NULL,
     [Z] [int] NULL CONSTRAINT [DF_OtpisG_Z] DEFAULT ((0)),
     [RealDatumZaklj] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL
@@ -1307,7 +1309,7 @@ CREATE TABLE [dbo].[OtpisS](
     [PDVStopa] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_PDVStopa] DEFAULT ((0)),
     [PDVIznos] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_PDVIznos] DEFAULT ((0)),
     [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_Ambalaza] DEFAULT ((0)),
-    [EAN] [nvarchar](50) NULL CONSTRAINT [DF_OtpisS_EAN] DEFAULT (''),
+    [EAN] [nvarchar](50) NULL,
     [UnesenaKolicina] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_UnesenaKolicina] DEFAULT ((0)),
     [UdioJMJ] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_UdioJMJ] DEFAULT ((0))
 ) ON [PRIMARY]
@@ -1317,7 +1319,7 @@ CREATE TABLE [dbo].[OtpremnicaG](
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     [MT] [int] NULL CONSTRAINT [DF_OtpremnicaG_MT] DEFAULT ((0)),
     [Godina] [int] NULL CONSTRAINT [DF_OtpremnicaG_Godina] DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL CONSTRAINT [DF_OtpremnicaG_VrstaSkladista] DEFAULT (''),
+    [VrstaSkladista] [nvarchar](100) NULL,
     [DatumZaklj] [datetime] NULL,
     [Datum] [datetime] NULL,
     [Broj] [int] NULL CONSTRAINT [DF_OtpremnicaG_Broj] DEFAULT ((0)),
@@ -1325,22 +1327,22 @@ CREATE TABLE [dbo].[OtpremnicaG](
     [DatumStorno] [datetime] NULL,
     [DatumOrg] [datetime] NULL,
     [Storno] [int] NULL CONSTRAINT [DF_OtpremnicaG_Storno] DEFAULT ((0)),
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_OtpremnicaG_UserLast] DEFAULT (''),
-    [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_OtpremnicaG_UserStorno] DEFAULT (''),
+    [UserLast] [nvarchar](100) NULL,
+    [UserStorno] [nvarchar](100) NULL,
     [PartnerID] [int] NULL CONSTRAINT [DF_OtpremnicaG_PartnerID] DEFAULT ((0)),
-    [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_OtpremnicaG_Napomena] DEFAULT (''),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_OtpremnicaG_UserOrg] DEFAULT (''),
+    [Napomena] [nvarchar](500) NULL,
+    [UserOrg] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
-    [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_OtpremnicaG_UserZaklj] DEFAULT (''),
-    [ExportZaklj] [nvarchar](100) NULL CONSTRAINT [DF_OtpremnicaG_ExportZaklj] DEFAULT (''),
-    [ExportStorno] [nvarchar](100) NULL CONSTRAINT [DF_OtpremnicaG_ExportStorno] DEFAULT (''),
+    [UserZaklj] [nvarchar](100) NULL,
+    [ExportZaklj] [nvarchar](100) NULL,
+    [ExportStorno] [nvarchar](100) NULL,
     [Z] [int] NULL CONSTRAINT [DF_OtpremnicaG_Z] DEFAULT ((0)),
     [RealDatumZaklj] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL,
     [VPRID] [int] NULL CONSTRAINT [DF_OtpremnicaG_VPRID] DEFAULT ((0)),
     [BrojFakture] [int] NULL CONSTRAINT [DF_OtpremnicaG_BrojFakture] DEFAULT ((0)),
-    [Auto] [nvarchar](100) NULL CONSTRAINT [DF_OtpremnicaG_Auto] DEFAULT (''),
-    [Napomena2] [nvarchar](500) NULL CONSTRAINT [DF_OtpremnicaG_Napomena2] DEFAULT ('')
+    [Auto] [nvarchar](100) NULL,
+    [Napomena2] [nvarchar](500) NULL
 ) ON [PRIMARY]
 GO
 
@@ -1364,41 +1366,41 @@ CREATE TABLE [dbo].[Placanja](
 GO
 
 CREATE TABLE [dbo].[PonudaG](
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_UserLast] DEFAULT (''),
-    [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_UserStorno] DEFAULT (''),
+    [UserLast] [nvarchar](100) NULL,
+    [UserStorno] [nvarchar](100) NULL,
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     [MT] [int] NULL CONSTRAINT [DF_PonudaG_MT] DEFAULT ((0)),
     [Godina] [int] NULL CONSTRAINT [DF_PonudaG_Godina] DEFAULT ((0)),
     [Broj] [int] NULL CONSTRAINT [DF_PonudaG_Broj] DEFAULT ((0)),
     [Datum] [datetime] NULL,
-    [VrijediDo] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_VrijediDo] DEFAULT (''),
+    [VrijediDo] [nvarchar](100) NULL,
     [PartnerID] [int] NULL CONSTRAINT [DF_PonudaG_PartnerID] DEFAULT ((0)),
     [Zakljuceno] [int] NULL CONSTRAINT [DF_PonudaG_Zakljuceno] DEFAULT ((0)),
     [Storno] [int] NULL CONSTRAINT [DF_PonudaG_Storno] DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_VrstaSkladista] DEFAULT (''),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_UserOrg] DEFAULT (''),
+    [VrstaSkladista] [nvarchar](100) NULL,
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     [DatumLast] [datetime] NULL,
-    [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_UserZaklj] DEFAULT (''),
+    [UserZaklj] [nvarchar](100) NULL,
     [DatumZaklj] [datetime] NULL,
     [DatumStorno] [datetime] NULL,
-    [ExportZaklj] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_ExportZaklj] DEFAULT (''),
-    [ExportStorno] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_ExportStorno] DEFAULT (''),
+    [ExportZaklj] [nvarchar](100) NULL,
+    [ExportStorno] [nvarchar](100) NULL,
     [Z] [int] NULL CONSTRAINT [DF_PonudaG_Z] DEFAULT ((0)),
     [RealDatumZaklj] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL,
-    [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_PonudaG_Napomena] DEFAULT (''),
-    [Valuta] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_Valuta] DEFAULT (''),
+    [Napomena] [nvarchar](500) NULL,
+    [Valuta] [nvarchar](100) NULL,
     [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_PonudaG_Tecaj] DEFAULT ((0)),
     [BrojFakture] [int] NULL CONSTRAINT [DF_PonudaG_BrojFakture] DEFAULT ((0)),
     [DatumFakture] [datetime] NULL,
-    [GodinaFakture] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_GodinaFakture] DEFAULT (''),
-    [UserFakture] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_UserFakture] DEFAULT (''),
-    [UserZakljFakture] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_UserZakljFakture] DEFAULT (''),
+    [GodinaFakture] [nvarchar](100) NULL,
+    [UserFakture] [nvarchar](100) NULL,
+    [UserZakljFakture] [nvarchar](100) NULL,
     [DatumZakljFakture] [datetime] NULL,
-    [UserStornoFakture] [nvarchar](100) NULL CONSTRAINT [DF_PonudaG_UserStornoFakture] DEFAULT (''),
+    [UserStornoFakture] [nvarchar](100) NULL,
     [DatumStornoFakture] [datetime] NULL,
-    [Napomena2] [nvarchar](500) NULL CONSTRAINT [DF_PonudaG_Napomena2] DEFAULT ('')
+    [Napomena2] [nvarchar](500) NULL
 ) ON [PRIMARY]
 GO
 
@@ -1409,40 +1411,40 @@ CREATE TABLE [dbo].[PonudaS](
 GO
 
 CREATE TABLE [dbo].[PoreziPDV](
-    [Kategorija] [nvarchar](100) NULL CONSTRAINT [DF_PoreziPDV_Kategorija] DEFAULT (''),
+    [Kategorija] [nvarchar](100) NULL,
     [ID] [int] IDENTITY(1,1) NOT NULL,
     [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_PoreziPDV_Stopa] DEFAULT ((0)),
-    [Naziv] [nvarchar](100) NULL CONSTRAINT [DF_PoreziPDV_Naziv] DEFAULT (''),
+    [Naziv] [nvarchar](100) NULL,
     [prerstopa] [decimal](18, 4) NULL CONSTRAINT [DF_PoreziPDV_prerstopa] DEFAULT ((0)),
     CONSTRAINT [PK_PoreziPDV] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[PoreziPP](
-    [Kategorija] [nvarchar](100) NULL CONSTRAINT [DF_PoreziPP_Kategorija] DEFAULT (''),
+    [Kategorija] [nvarchar](100) NULL,
     [ID] [int] IDENTITY(1,1) NOT NULL,
-    [Naziv] [nvarchar](100) NULL CONSTRAINT [DF_PoreziPP_Naziv] DEFAULT (''),
+    [Naziv] [nvarchar](100) NULL,
     CONSTRAINT [PK_PoreziPP] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[POSPrinteri](
     [IDPrintera] [int] IDENTITY(1,1) NOT NULL,
-    [NazivPrintera] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_NazivPrintera] DEFAULT (''),
+    [NazivPrintera] [nvarchar](100) NULL,
     [ZnakovaUredu] [int] NOT NULL CONSTRAINT [DF_POSPrinteri_ZnakovaUredu] DEFAULT ((0)),
-    [ESCBold] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_ESCBold] DEFAULT (''),
-    [ESCUnBold] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_ESCUnBold] DEFAULT (''),
-    [EscNoz] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_EscNoz] DEFAULT (''),
-    [EscLadica] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_EscLadica] DEFAULT (''),
+    [ESCBold] [nvarchar](100) NULL,
+    [ESCUnBold] [nvarchar](100) NULL,
+    [EscNoz] [nvarchar](100) NULL,
+    [EscLadica] [nvarchar](100) NULL,
     [Feed] [int] NOT NULL CONSTRAINT [DF_POSPrinteri_Feed] DEFAULT ((0)),
-    [Init] [nvarchar](100) NULL CONSTRAINT [DF_POSPrinteri_Init] DEFAULT (''),
-    [ESCSlika] [nvarchar](500) NULL CONSTRAINT [DF_POSPrinteri_ESCSlika] DEFAULT (''),
+    [Init] [nvarchar](100) NULL,
+    [ESCSlika] [nvarchar](500) NULL,
     [PrintajHeader] [bit] NOT NULL CONSTRAINT [DF_POSPrinteri_PrintajHeader] DEFAULT ((1)),
     [PrintajFooter] [bit] NOT NULL CONSTRAINT [DF_POSPrinteri_PrintajFooter] DEFAULT ((1)),
-    [ESCslip] [nvarchar](500) NULL CONSTRAINT [DF_POSPrinteri_ESCslip] DEFAULT (''),
-    [ESCkontrolna] [nvarchar](500) NULL CONSTRAINT [DF_POSPrinteri_ESCkontrolna] DEFAULT (''),
+    [ESCslip] [nvarchar](500) NULL,
+    [ESCkontrolna] [nvarchar](500) NULL,
     [FeedSlipHeader] [int] NOT NULL CONSTRAINT [DF_POSPrinteri_FeedSlipHeader] DEFAULT ((0)),
-    [ESCSlipKrajPapira] [nvarchar](500) NULL CONSTRAINT [DF_POSPrinteri_ESCSlipKrajPapira] DEFAULT (''),
+    [ESCSlipKrajPapira] [nvarchar](500) NULL,
     [SlipBrojRedova] [int] NOT NULL CONSTRAINT [DF_POSPrinteri_SlipBrojRedova] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
@@ -1454,33 +1456,27 @@ CREATE TABLE [dbo].[PovratG](
     [BrojPovrata] [decimal](18, 4) NULL CONSTRAINT [DF_PovratG_BrojPovrata] DEFAULT ((0)),
     [Datum] [datetime] NULL,
     [PartnerID] [int] NULL CONSTRAINT [DF_PovratG_PartnerID] DEFAULT ((0)),
-    [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_PovratG_Napomena] DEFAULT (''),
+    [Napomena] [nvarchar](500) NULL,
     [Zakljuceno] [int] NULL CONSTRAINT [DF_PovratG_Zakljuceno] DEFAULT ((0)),
     [Storno] [int] NULL CONSTRAINT [DF_PovratG_Storno] DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL CONSTRAINT [DF_PovratG_VrstaSkladista] DEFAULT (''),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_PovratG_UserOrg] DEFAULT (''),
+    [VrstaSkladista] [nvarchar](100) NULL,
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     [Z] [int] NULL CONSTRAINT [DF_PovratG_Z] DEFAULT ((0)),
     [ExportZaklj] [int] NULL CONSTRAINT [DF_PovratG_ExportZaklj] DEFAULT ((0)),
     [ExportStorno] [int] NULL CONSTRAINT [DF_PovratG_ExportStorno] DEFAULT ((0)),
     [DatumZaklj] [datetime] NULL,
     [DatumStorno] [datetime] NULL,
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_PovratG_UserLast] DEFAULT (''),
-    [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_PovratG_UserStorno] DEFAULT (''),
+    [UserLast] [nvarchar](100) NULL,
+    [UserStorno] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
-    [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_PovratG_UserZaklj] DEFAULT (''),
+    [UserZaklj] [nvarchar](100) NULL,
     [RealDatumZaklj] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL,
-    [InfokomStatus] [nvarchar](100) NULL CONSTRAINT [DF_PovratG_InfokomStatus] DEFAULT (''),
+    [InfokomStatus] [nvarchar](100) NULL,
     [DatumOtklj] [datetime] NULL,
-    [UserOtklj] [nvarchar](100) NULL CONSTRAINT [DF_PovratG_UserOtklj] DEFAULT (''),
-    [VanjskiID] [int] NULL CONSTRAINT [DF_PovratG_VanjskiID] DEFAULT ((0)),
-    [VrstaInventure] [nvarchar](100) NULL CONSTRAINT [DF_PovratG_VrstaInventure] DEFAULT (''),
-    [BrInventure] [int] NULL CONSTRAINT [DF_PovratG_BrInventure] DEFAULT ((0)),
-    [RucnoKreiran] [nvarchar](100) NULL CONSTRAINT [DF_PovratG_RucnoKreiran] DEFAULT (''),
-    [Dopremno] [nvarchar](100) NULL CONSTRAINT [DF_PovratG_Dopremno] DEFAULT (''),
-    [ulaz] [nvarchar](100) NULL CONSTRAINT [DF_PovratG_ulaz] DEFAULT (''),
-    [Otpremno] [nvarchar](100) NULL CONSTRAINT [DF_PovratG_Otpremno] DEFAULT ('')
+    [UserOtklj] [nvarchar](100) NULL,
+    [VanjskiID] [int] NULL CONSTRAINT [DF_PovratG_VanjskiID] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
@@ -1497,7 +1493,7 @@ CREATE TABLE [dbo].[PovratS](
     [PDVIznos] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_PDVIznos] DEFAULT ((0)),
     [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_Ambalaza] DEFAULT ((0)),
     [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_MPC] DEFAULT ((0)),
-    [EAN] [nvarchar](50) NULL CONSTRAINT [DF_PovratS_EAN] DEFAULT (''),
+    [EAN] [nvarchar](50) NULL,
     [KolicinaNesukladno] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_KolicinaNesukladno] DEFAULT ((0)),
     [FakturnaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_FakturnaCijena] DEFAULT ((0)),
     [UnesenaKolicina] [decimal](18, 4) NULL CONSTRAINT [DF_PovratS_UnesenaKolicina] DEFAULT ((0)),
@@ -1514,7 +1510,7 @@ GO
 
 CREATE TABLE [dbo].[PredefPoruke](
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
-    [Poruka] [nvarchar](500) NULL CONSTRAINT [DF_PredefPoruke_Poruka] DEFAULT (''),
+    [Poruka] [nvarchar](500) NULL,
     [Hrana] [int] NULL CONSTRAINT [DF_PredefPoruke_Hrana] DEFAULT ((0)),
     [Pice] [int] NULL CONSTRAINT [DF_PredefPoruke_Pice] DEFAULT ((0)),
     [Ostalo] [int] NULL CONSTRAINT [DF_PredefPoruke_Ostalo] DEFAULT ((0)),
@@ -1524,33 +1520,33 @@ GO
 
 CREATE TABLE [dbo].[PrimkeG](
     [Godina] [int] NULL CONSTRAINT [DF_PrimkeG_Godina] DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL CONSTRAINT [DF_PrimkeG_VrstaSkladista] DEFAULT (''),
+    [VrstaSkladista] [nvarchar](100) NULL,
     [DatumZaklj] [datetime] NULL,
     [Datum] [datetime] NULL,
     [BrojPrimke] [int] NULL CONSTRAINT [DF_PrimkeG_BrojPrimke] DEFAULT ((0)),
-    [Otpremnica] [nvarchar](100) NULL CONSTRAINT [DF_PrimkeG_Otpremnica] DEFAULT (''),
+    [Otpremnica] [nvarchar](100) NULL,
     [PartnerID] [int] NULL CONSTRAINT [DF_PrimkeG_PartnerID] DEFAULT ((0)),
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     [MT] [int] NULL CONSTRAINT [DF_PrimkeG_MT] DEFAULT ((0)),
     [Zakljuceno] [int] NULL CONSTRAINT [DF_PrimkeG_Zakljuceno] DEFAULT ((0)),
     [DatumStorno] [datetime] NULL,
     [Storno] [int] NULL CONSTRAINT [DF_PrimkeG_Storno] DEFAULT ((0)),
-    [Racun] [nvarchar](100) NULL CONSTRAINT [DF_PrimkeG_Racun] DEFAULT (''),
-    [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_PrimkeG_UserZaklj] DEFAULT (''),
+    [Racun] [nvarchar](100) NULL,
+    [UserZaklj] [nvarchar](100) NULL,
     [RealDatumZaklj] [datetime] NULL,
     [DatumOrg] [datetime] NULL,
-    [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_PrimkeG_UserStorno] DEFAULT (''),
+    [UserStorno] [nvarchar](100) NULL,
     [RealDatumStorno] [datetime] NULL,
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_PrimkeG_UserLast] DEFAULT (''),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_PrimkeG_UserOrg] DEFAULT (''),
+    [UserLast] [nvarchar](100) NULL,
+    [UserOrg] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
-    [ExportZaklj] [nvarchar](100) NULL CONSTRAINT [DF_PrimkeG_ExportZaklj] DEFAULT (''),
-    [ExportStorno] [nvarchar](100) NULL CONSTRAINT [DF_PrimkeG_ExportStorno] DEFAULT (''),
+    [ExportZaklj] [nvarchar](100) NULL,
+    [ExportStorno] [nvarchar](100) NULL,
     [Z] [int] NULL CONSTRAINT [DF_PrimkeG_Z] DEFAULT ((0)),
     [DatumOtklj] [datetime] NULL,
-    [UserOtklj] [nvarchar](100) NULL CONSTRAINT [DF_PrimkeG_UserOtklj] DEFAULT (''),
+    [UserOtklj] [nvarchar](100) NULL,
     [VanjskiID] [int] NULL CONSTRAINT [DF_PrimkeG_VanjskiID] DEFAULT ((0)),
-    [InfokomStatus] [nvarchar](100) NULL CONSTRAINT [DF_PrimkeG_InfokomStatus] DEFAULT ('')
+    [InfokomStatus] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
@@ -1566,7 +1562,7 @@ CREATE TABLE [dbo].[PrimkeS](
     [MarzaIznos] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_MarzaIznos] DEFAULT ((0)),
     [PDVID] [int] NULL CONSTRAINT [DF_PrimkeS_PDVID] DEFAULT ((0)),
     [PDVIznos] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_PDVIznos] DEFAULT ((0)),
-    [EAN] [nvarchar](50) NULL CONSTRAINT [DF_PrimkeS_EAN] DEFAULT (''),
+    [EAN] [nvarchar](50) NULL,
     [Marza] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_Marza] DEFAULT ((0)),
     [UnesenaKolicina] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_UnesenaKolicina] DEFAULT ((0)),
     [UnesenaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeS_UnesenaCijena] DEFAULT ((0)),
@@ -1594,11 +1590,11 @@ CREATE TABLE [dbo].[ProizvodnjaG](
     [Storno] [int] NULL CONSTRAINT [DF_ProizvodnjaG_Storno] DEFAULT ((0)),
     [Datum] [datetime] NULL,
     [BrojProizvodnje] [int] NULL CONSTRAINT [DF_ProizvodnjaG_BrojProizvodnje] DEFAULT ((0)),
-    [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_ProizvodnjaG_UserZaklj] DEFAULT (''),
+    [UserZaklj] [nvarchar](100) NULL,
     [RealDatumZaklj] [datetime] NULL,
-    [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_ProizvodnjaG_UserStorno] DEFAULT (''),
+    [UserStorno] [nvarchar](100) NULL,
     [RealDatumStorno] [datetime] NULL,
-    [VrstaSkladista] [nvarchar](10) NULL CONSTRAINT [DF_ProizvodnjaG_VrstaSkladista] DEFAULT ('')
+    [VrstaSkladista] [nvarchar](10) NULL
 ) ON [PRIMARY]
 GO
 
@@ -1643,41 +1639,41 @@ CREATE TABLE [dbo].[RacuniG](
     [Datum] [datetime] NULL,
     [Godina] [int] NULL CONSTRAINT [DF_RacuniG_Godina] DEFAULT ((0)),
     [BrRacuna] [int] NULL CONSTRAINT [DF_RacuniG_BrRacuna] DEFAULT ((0)),
-    [Sat] [nvarchar](8) NULL CONSTRAINT [DF_RacuniG_Sat] DEFAULT (''),
+    [Sat] [nvarchar](8) NULL,
     [DatumRacuna] [datetime] NULL,
     [Operater] [int] NULL CONSTRAINT [DF_RacuniG_Operater] DEFAULT ((0)),
     [Konobar] [int] NULL CONSTRAINT [DF_RacuniG_Konobar] DEFAULT ((0)),
     [Kupac] [int] NULL CONSTRAINT [DF_RacuniG_Kupac] DEFAULT ((0)),
     [BrojR1] [int] NULL CONSTRAINT [DF_RacuniG_BrojR1] DEFAULT ((0)),
     [Stol] [int] NULL CONSTRAINT [DF_RacuniG_Stol] DEFAULT ((0)),
-    [Vrstareprez] [nvarchar](100) NULL CONSTRAINT [DF_RacuniG_Vrstareprez] DEFAULT (''),
+    [Vrstareprez] [nvarchar](100) NULL,
     [Loyalty] [nvarchar](100) NULL CONSTRAINT [DF_RacuniG_Loyalty] DEFAULT (''),
     [VrstaCijene] [int] NULL CONSTRAINT [DF_RacuniG_VrstaCijene] DEFAULT ((0)),
     [ZBO] [nvarchar](100) NULL CONSTRAINT [DF_RacuniG_ZBO] DEFAULT (''),
     [Fakturirano] [int] NULL CONSTRAINT [DF_RacuniG_Fakturirano] DEFAULT ((0)),
     [BrojFakture] [int] NULL CONSTRAINT [DF_RacuniG_BrojFakture] DEFAULT ((0)),
     [DatumFakture] [datetime] NULL,
-    [GodinaFakture] [nvarchar](100) NULL CONSTRAINT [DF_RacuniG_GodinaFakture] DEFAULT (''),
+    [GodinaFakture] [nvarchar](100) NULL,
     [UserFakture] [nvarchar](100) NULL CONSTRAINT [DF_RacuniG_UserFakture] DEFAULT (''),
     [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_RacuniG_Napomena] DEFAULT (''),
     [Tekst] [nvarchar](500) NULL CONSTRAINT [DF_RacuniG_Tekst] DEFAULT (''),
-    [Dostava] [nvarchar](100) NULL CONSTRAINT [DF_RacuniG_Dostava] DEFAULT (''),
-    [Dostavljac] [nvarchar](100) NULL CONSTRAINT [DF_RacuniG_Dostavljac] DEFAULT (''),
+    [Dostava] [nvarchar](100) NULL,
+    [Dostavljac] [nvarchar](100) NULL,
     [BezPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniG_BezPoreza] DEFAULT ((0)),
     [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniG_Tecaj] DEFAULT ((0)),
-    [DrugaValuta] [nvarchar](100) NULL CONSTRAINT [DF_RacuniG_DrugaValuta] DEFAULT (''),
+    [DrugaValuta] [nvarchar](100) NULL,
     [Smjena] [int] NULL CONSTRAINT [DF_RacuniG_Smjena] DEFAULT ((0)),
     [KonobarZakljucen] [int] NULL CONSTRAINT [DF_RacuniG_KonobarZakljucen] DEFAULT ((0)),
-    [TipGosta] [nvarchar](100) NULL CONSTRAINT [DF_RacuniG_TipGosta] DEFAULT (''),
-    [Sank] [nvarchar](100) NULL CONSTRAINT [DF_RacuniG_Sank] DEFAULT (''),
-    [StornoVezaID] [int] NULL CONSTRAINT [DF_RacuniG_StornoVezaID] DEFAULT ((0))
+    [TipGosta] [nvarchar](100) NULL,
+    [Sank] [nvarchar](100) NULL,
+    [StornoVezaID] [bigint] NULL CONSTRAINT [DF_RacuniG_StornoVezaID] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[RacuniMenu](
     [BrStavke] [int] NULL CONSTRAINT [DF_RacuniMenu_BrStavke] DEFAULT ((0)),
     [RBMenu] [int] NULL CONSTRAINT [DF_RacuniMenu_RBMenu] DEFAULT ((0)),
-    [MenuGrupa] [nvarchar](100) NULL CONSTRAINT [DF_RacuniMenu_MenuGrupa] DEFAULT (''),
+    [MenuGrupa] [nvarchar](100) NULL,
     [IDMenu] [int] NULL CONSTRAINT [DF_RacuniMenu_IDMenu] DEFAULT ((0)),
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_RacuniMenu_IDArtikla] DEFAULT ((0)),
     [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniMenu_Kolicina] DEFAULT ((0)),
@@ -1739,29 +1735,29 @@ CREATE TABLE [dbo].[RacuniS](
     [NC] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniS_NC] DEFAULT ((0)),
     [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_RacuniS_Napomena] DEFAULT (''),
     [ID_HH] [int] NULL CONSTRAINT [DF_RacuniS_ID_HH] DEFAULT ((0)),
-    [OpcijaIDGrupe1] [nvarchar](100) NULL CONSTRAINT [DF_RacuniS_OpcijaIDGrupe1] DEFAULT (''),
-    [OpcijaID1] [nvarchar](100) NULL CONSTRAINT [DF_RacuniS_OpcijaID1] DEFAULT (''),
-    [OpcijaIDGrupe2] [nvarchar](100) NULL CONSTRAINT [DF_RacuniS_OpcijaIDGrupe2] DEFAULT (''),
-    [OpcijaID2] [nvarchar](100) NULL CONSTRAINT [DF_RacuniS_OpcijaID2] DEFAULT (''),
-    [OpcijaIDGrupe3] [nvarchar](100) NULL CONSTRAINT [DF_RacuniS_OpcijaIDGrupe3] DEFAULT (''),
-    [OpcijaID3] [nvarchar](100) NULL CONSTRAINT [DF_RacuniS_OpcijaID3] DEFAULT (''),
-    [OpcijaIDGrupe4] [nvarchar](100) NULL CONSTRAINT [DF_RacuniS_OpcijaIDGrupe4] DEFAULT (''),
-    [OpcijaID4] [nvarchar](100) NULL CONSTRAINT [DF_RacuniS_OpcijaID4] DEFAULT (''),
-    [OpcijaIDGrupe5] [nvarchar](100) NULL CONSTRAINT [DF_RacuniS_OpcijaIDGrupe5] DEFAULT (''),
-    [OpcijaID5] [nvarchar](100) NULL CONSTRAINT [DF_RacuniS_OpcijaID5] DEFAULT ('')
+    [OpcijaIDGrupe1] [nvarchar](100) NULL,
+    [OpcijaID1] [nvarchar](100) NULL,
+    [OpcijaIDGrupe2] [nvarchar](100) NULL,
+    [OpcijaID2] [nvarchar](100) NULL,
+    [OpcijaIDGrupe3] [nvarchar](100) NULL,
+    [OpcijaID3] [nvarchar](100) NULL,
+    [OpcijaIDGrupe4] [nvarchar](100) NULL,
+    [OpcijaID4] [nvarchar](100) NULL,
+    [OpcijaIDGrupe5] [nvarchar](100) NULL,
+    [OpcijaID5] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[RepkaKartice](
-    [Ime] [nvarchar](100) NULL CONSTRAINT [DF_RepkaKartice_Ime] DEFAULT (''),
-    [VrijediDo] [nvarchar](100) NULL CONSTRAINT [DF_RepkaKartice_VrijediDo] DEFAULT (''),
-    [Sifra] [nvarchar](50) NULL CONSTRAINT [DF_RepkaKartice_Sifra] DEFAULT ('')
+    [Ime] [nvarchar](100) NULL,
+    [VrijediDo] [nvarchar](100) NULL,
+    [Sifra] [nvarchar](50) NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[SmartUpd](
-    [Aplikacija] [nvarchar](100) NULL CONSTRAINT [DF_SmartUpd_Aplikacija] DEFAULT (''),
-    [Verzija] [nvarchar](100) NULL CONSTRAINT [DF_SmartUpd_Verzija] DEFAULT (''),
+    [Aplikacija] [nvarchar](100) NULL,
+    [Verzija] [nvarchar](100) NULL,
     [Datum] [datetime] NULL
 ) ON [PRIMARY]
 GO
@@ -1770,7 +1766,7 @@ CREATE TABLE [dbo].[Sortiranje](
     [RB] [int] NULL CONSTRAINT [DF_Sortiranje_RB] DEFAULT ((0)),
     [MT] [int] NULL CONSTRAINT [DF_Sortiranje_MT] DEFAULT ((0)),
     [BrKase] [int] NULL CONSTRAINT [DF_Sortiranje_BrKase] DEFAULT ((0)),
-    [PodBrKase] [nvarchar](100) NULL CONSTRAINT [DF_Sortiranje_PodBrKase] DEFAULT (''),
+    [PodBrKase] [nvarchar](100) NULL,
     [IDOdjela] [int] NULL CONSTRAINT [DF_Sortiranje_IDOdjela] DEFAULT ((0)),
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_Sortiranje_IDArtikla] DEFAULT ((0)),
     [Vrsta] [int] NULL CONSTRAINT [DF_Sortiranje_Vrsta] DEFAULT ((0))
@@ -1778,16 +1774,16 @@ CREATE TABLE [dbo].[Sortiranje](
 GO
 
 CREATE TABLE [dbo].[Tecaj](
-    [NazivValute] [nvarchar](100) NULL CONSTRAINT [DF_Tecaj_NazivValute] DEFAULT (''),
+    [NazivValute] [nvarchar](100) NULL,
     [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_Tecaj_Tecaj] DEFAULT ((0)),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_Tecaj_UserOrg] DEFAULT (''),
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL
 ) ON [PRIMARY]
 GO
 
 CREATE TABLE [dbo].[TipGosta](
-    [Sifra] [nvarchar](100) NULL CONSTRAINT [DF_TipGosta_Sifra] DEFAULT (''),
-    [Naziv] [nvarchar](100) NULL CONSTRAINT [DF_TipGosta_Naziv] DEFAULT (''),
+    [Sifra] [nvarchar](100) NULL,
+    [Naziv] [nvarchar](100) NULL,
     [Tip_cijene] [decimal](18, 4) NULL CONSTRAINT [DF_TipGosta_Tip_cijene] DEFAULT ((0)),
     [Pov_cijene] [decimal](18, 4) NULL CONSTRAINT [DF_TipGosta_Pov_cijene] DEFAULT ((0)),
     [Unos_ukup] [nvarchar](100) NULL CONSTRAINT [DF_TipGosta_Unos_ukup] DEFAULT (''),
@@ -1803,7 +1799,7 @@ CREATE TABLE [dbo].[TipkePlacanja](
     [MT] [int] NULL CONSTRAINT [DF_TipkePlacanja_MT] DEFAULT ((0)),
     [Kasa] [int] NULL CONSTRAINT [DF_TipkePlacanja_Kasa] DEFAULT ((0)),
     [IDPlacanja] [int] NULL CONSTRAINT [DF_TipkePlacanja_IDPlacanja] DEFAULT ((0)),
-    [TekstTipke] [nvarchar](500) NULL CONSTRAINT [DF_TipkePlacanja_TekstTipke] DEFAULT (''),
+    [TekstTipke] [nvarchar](500) NULL,
     [PrikazSlike] [int] NULL CONSTRAINT [DF_TipkePlacanja_PrikazSlike] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
@@ -1812,16 +1808,16 @@ CREATE TABLE [dbo].[TMP_InventuraSKase](
     [MT] [int] NULL CONSTRAINT [DF_TMP_InventuraSKase_MT] DEFAULT ((0)),
     [Kasa] [int] NULL CONSTRAINT [DF_TMP_InventuraSKase_Kasa] DEFAULT ((0)),
     [InfokomStatus] [int] NULL CONSTRAINT [DF_TMP_InventuraSKase_InfokomStatus] DEFAULT ((0)),
-    [Trg] [nvarchar](100) NULL CONSTRAINT [DF_TMP_InventuraSKase_Trg] DEFAULT (''),
+    [Trg] [nvarchar](100) NULL,
     [RB] [int] NULL CONSTRAINT [DF_TMP_InventuraSKase_RB] DEFAULT ((0)),
     [BrListe] [int] NULL CONSTRAINT [DF_TMP_InventuraSKase_BrListe] DEFAULT ((0)),
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_TMP_InventuraSKase_IDArtikla] DEFAULT ((0)),
-    [Naziv] [nvarchar](100) NULL CONSTRAINT [DF_TMP_InventuraSKase_Naziv] DEFAULT (''),
+    [Naziv] [nvarchar](100) NULL,
     [KolicinaZbirno] [decimal](18, 4) NULL CONSTRAINT [DF_TMP_InventuraSKase_KolicinaZbirno] DEFAULT ((0)),
     [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_TMP_InventuraSKase_Kolicina] DEFAULT ((0)),
     [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_TMP_InventuraSKase_MPC] DEFAULT ((0)),
     [KalkulacijaOk] [int] NULL CONSTRAINT [DF_TMP_InventuraSKase_KalkulacijaOk] DEFAULT ((0)),
-    [EAN] [nvarchar](100) NULL CONSTRAINT [DF_TMP_InventuraSKase_EAN] DEFAULT ('')
+    [EAN] [nvarchar](100) NULL
 ) ON [PRIMARY]
 GO
 
@@ -1835,7 +1831,7 @@ CREATE TABLE [dbo].[UpdateDB](
 GO
 
 CREATE TABLE [dbo].[UreIre](
-    [Ura] [nvarchar](100) NULL CONSTRAINT [DF_UreIre_Ura] DEFAULT (''),
+    [Ura] [nvarchar](100) NULL,
     [mt] [int] NULL CONSTRAINT [DF_UreIre_mt] DEFAULT ((0)),
     [godina] [int] NULL CONSTRAINT [DF_UreIre_godina] DEFAULT ((0)),
     [Broj] [int] NULL CONSTRAINT [DF_UreIre_Broj] DEFAULT ((0)),
@@ -1848,40 +1844,40 @@ CREATE TABLE [dbo].[VPRGlava](
     [MT] [int] NULL CONSTRAINT [DF_VPRGlava_MT] DEFAULT ((0)),
     [ID] [bigint] IDENTITY(1,1) NOT NULL,
     [Datum] [datetime] NULL,
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_UserLast] DEFAULT (''),
-    [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_UserStorno] DEFAULT (''),
+    [UserLast] [nvarchar](100) NULL,
+    [UserStorno] [nvarchar](100) NULL,
     [Godina] [int] NULL CONSTRAINT [DF_VPRGlava_Godina] DEFAULT ((0)),
     [Broj] [int] NULL CONSTRAINT [DF_VPRGlava_Broj] DEFAULT ((0)),
     [PartnerID] [int] NULL CONSTRAINT [DF_VPRGlava_PartnerID] DEFAULT ((0)),
-    [Otpremnica] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_Otpremnica] DEFAULT (''),
-    [Racun] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_Racun] DEFAULT (''),
+    [Otpremnica] [nvarchar](100) NULL,
+    [Racun] [nvarchar](100) NULL,
     [Zakljuceno] [int] NULL CONSTRAINT [DF_VPRGlava_Zakljuceno] DEFAULT ((0)),
     [Storno] [int] NULL CONSTRAINT [DF_VPRGlava_Storno] DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_VrstaSkladista] DEFAULT (''),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_UserOrg] DEFAULT (''),
+    [VrstaSkladista] [nvarchar](100) NULL,
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     [DatumLast] [datetime] NULL,
-    [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_UserZaklj] DEFAULT (''),
+    [UserZaklj] [nvarchar](100) NULL,
     [DatumZaklj] [datetime] NULL,
     [DatumStorno] [datetime] NULL,
-    [ExportZaklj] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_ExportZaklj] DEFAULT (''),
-    [ExportStorno] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_ExportStorno] DEFAULT (''),
+    [ExportZaklj] [nvarchar](100) NULL,
+    [ExportStorno] [nvarchar](100) NULL,
     [Z] [int] NULL CONSTRAINT [DF_VPRGlava_Z] DEFAULT ((0)),
     [RealDatumZaklj] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL,
-    [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_VPRGlava_Napomena] DEFAULT (''),
+    [Napomena] [nvarchar](500) NULL,
     [Dospijece] [datetime] NULL,
     [BrojFakture] [int] NULL CONSTRAINT [DF_VPRGlava_BrojFakture] DEFAULT ((0)),
     [DatumFakture] [datetime] NULL,
-    [GodinaFakture] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_GodinaFakture] DEFAULT (''),
-    [UserFakture] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_UserFakture] DEFAULT (''),
-    [UserZakljFakture] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_UserZakljFakture] DEFAULT (''),
+    [GodinaFakture] [nvarchar](100) NULL,
+    [UserFakture] [nvarchar](100) NULL,
+    [UserZakljFakture] [nvarchar](100) NULL,
     [DatumZakljFakture] [datetime] NULL,
-    [UserStornoFakture] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_UserStornoFakture] DEFAULT (''),
+    [UserStornoFakture] [nvarchar](100) NULL,
     [DatumStornoFakture] [datetime] NULL,
-    [Valuta] [nvarchar](100) NULL CONSTRAINT [DF_VPRGlava_Valuta] DEFAULT (''),
+    [Valuta] [nvarchar](100) NULL,
     [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_VPRGlava_Tecaj] DEFAULT ((0)),
-    [Napomena2] [nvarchar](500) NULL CONSTRAINT [DF_VPRGlava_Napomena2] DEFAULT ('')
+    [Napomena2] [nvarchar](500) NULL
 ) ON [PRIMARY]
 GO
 
@@ -1905,7 +1901,7 @@ CREATE TABLE [dbo].[VrstePlacanja](
     [ID] [bigint] NULL CONSTRAINT [DF_VrstePlacanja_ID] DEFAULT ((0)),
     [Vrsta] [int] NULL CONSTRAINT [DF_VrstePlacanja_Vrsta] DEFAULT ((0)),
     [VanjskiID] [int] NULL CONSTRAINT [DF_VrstePlacanja_VanjskiID] DEFAULT ((0)),
-    [Slika] [nvarchar](500) NULL CONSTRAINT [DF_VrstePlacanja_Slika] DEFAULT (''),
+    [Slika] [nvarchar](500) NULL,
     [IDPlacanjaVanjski] [int] NULL CONSTRAINT [DF_VrstePlacanja_IDPlacanjaVanjski] DEFAULT ((0)),
     [Popust] [decimal](18, 4) NULL CONSTRAINT [DF_VrstePlacanja_Popust] DEFAULT ((0)),
     [Aktivno] [int] NULL CONSTRAINT [DF_VrstePlacanja_Aktivno] DEFAULT ((0)),
@@ -1921,8 +1917,8 @@ CREATE TABLE [dbo].[Z](
     [Godina] [int] NULL CONSTRAINT [DF_Z_Godina] DEFAULT ((0)),
     [Datum] [datetime] NULL,
     [DatumOtvaranja] [datetime] NULL,
-    [UserOtvaranja] [nvarchar](100) NULL CONSTRAINT [DF_Z_UserOtvaranja] DEFAULT (''),
-    [UserZatvaranja] [nvarchar](100) NULL CONSTRAINT [DF_Z_UserZatvaranja] DEFAULT (''),
+    [UserOtvaranja] [nvarchar](100) NULL,
+    [UserZatvaranja] [nvarchar](100) NULL,
     [DatumZatvaranja] [datetime] NULL
 ) ON [PRIMARY]
 GO
@@ -1948,18 +1944,18 @@ CREATE TABLE [dbo].[ZapisnikG](
     [DokumentUzrokID] [int] NULL CONSTRAINT [DF_ZapisnikG_DokumentUzrokID] DEFAULT ((0)),
     [Zakljuceno] [int] NULL CONSTRAINT [DF_ZapisnikG_Zakljuceno] DEFAULT ((0)),
     [Storno] [int] NULL CONSTRAINT [DF_ZapisnikG_Storno] DEFAULT ((0)),
-    [VrstaSkladista] [nvarchar](100) NULL CONSTRAINT [DF_ZapisnikG_VrstaSkladista] DEFAULT (''),
-    [UserOrg] [nvarchar](100) NULL CONSTRAINT [DF_ZapisnikG_UserOrg] DEFAULT (''),
+    [VrstaSkladista] [nvarchar](100) NULL,
+    [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
     [ExportZaklj] [int] NULL CONSTRAINT [DF_ZapisnikG_ExportZaklj] DEFAULT ((0)),
     [ExportStorno] [int] NULL CONSTRAINT [DF_ZapisnikG_ExportStorno] DEFAULT ((0)),
     [Z] [int] NULL CONSTRAINT [DF_ZapisnikG_Z] DEFAULT ((0)),
     [DatumZaklj] [datetime] NULL,
     [RealDatumZaklj] [datetime] NULL,
-    [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_ZapisnikG_UserLast] DEFAULT (''),
-    [UserStorno] [nvarchar](100) NULL CONSTRAINT [DF_ZapisnikG_UserStorno] DEFAULT (''),
+    [UserLast] [nvarchar](100) NULL,
+    [UserStorno] [nvarchar](100) NULL,
     [DatumLast] [datetime] NULL,
-    [UserZaklj] [nvarchar](100) NULL CONSTRAINT [DF_ZapisnikG_UserZaklj] DEFAULT (''),
+    [UserZaklj] [nvarchar](100) NULL,
     [DatumStorno] [datetime] NULL,
     [RealDatumStorno] [datetime] NULL
 ) ON [PRIMARY]
@@ -1980,8 +1976,8 @@ CREATE TABLE [dbo].[ZapisnikS](
     [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_Ambalaza] DEFAULT ((0)),
     [NovaMPC] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_NovaMPC] DEFAULT ((0)),
     [StaraMPC] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_StaraMPC] DEFAULT ((0)),
-    [EAN] [nvarchar](50) NULL CONSTRAINT [DF_ZapisnikS_EAN] DEFAULT (''),
-    [StaraNC] [nvarchar](100) NULL CONSTRAINT [DF_ZapisnikS_StaraNC] DEFAULT (''),
+    [EAN] [nvarchar](50) NULL,
+    [StaraNC] [nvarchar](100) NULL,
     [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_Kolicina] DEFAULT ((0)),
     [mpc] [decimal](18, 4) NULL CONSTRAINT [DF_ZapisnikS_mpc] DEFAULT ((0)),
     [IDGlave] [bigint] NULL CONSTRAINT [DF_ZapisnikS_IDGlave] DEFAULT ((0)),
@@ -2021,6 +2017,57 @@ GO
 
 CREATE TABLE [dbo].[DBGLAVNA](
     [IDDB_GLAVNA] [nvarchar](100) NOT NULL DEFAULT ('')
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[Dozvole_dok_MT](
+    [MT] [int] NOT NULL,
+    [UlDok] [bit] NOT NULL DEFAULT (0),
+    [IzlDok] [bit] NOT NULL DEFAULT (0),
+    [KalkTrg] [bit] NOT NULL DEFAULT (0),
+    [KalkPro] [bit] NOT NULL DEFAULT (0),
+    [PrimkaKalkulacija] [bit] NOT NULL DEFAULT (0),
+    [SyncIzvor_IzlDok] [bit] NOT NULL DEFAULT (0),
+    [SyncUlDok] [bit] NOT NULL DEFAULT (0),
+    CONSTRAINT [PK_Dozvole_dok_MT] PRIMARY KEY CLUSTERED ([MT] ASC)
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[Rezervacije](
+    [ID] [int] IDENTITY(1,1) NOT NULL,
+    [Datum] [datetime] NOT NULL DEFAULT (0),
+    [Naziv] [nvarchar](50) NOT NULL DEFAULT (''),
+    [Napomena] [nvarchar](255) NOT NULL DEFAULT (''),
+    [Stranka] [int] NOT NULL DEFAULT (0),
+    [Zavrseno] [bit] NOT NULL DEFAULT (0),
+    [Stol] [int] NOT NULL DEFAULT ((-1)),
+    [Datum_do] [datetime] NULL,
+    CONSTRAINT [PK_Rezervacije] PRIMARY KEY CLUSTERED ([ID] ASC)
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[Artikli_Pretvorba](
+    [IDArtikla] [bigint] NOT NULL DEFAULT ((0))
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[OrdermanScanCode](
+    [IDStavke] [bigint] NOT NULL DEFAULT ((0))
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[VagaTipke](
+    [IDArtikla] [bigint] NOT NULL DEFAULT ((0))
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[ZalihaArhiva](
+    [IDArtikla] [bigint] NOT NULL DEFAULT ((0))
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[ZalihaPopis](
+    [IDArtikla] [bigint] NOT NULL DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 

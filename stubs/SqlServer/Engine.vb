@@ -65,6 +65,7 @@ Namespace SqlServer
         Public ErrNum As Object = DBNull.Value
         Public ErrMsg As Object = DBNull.Value
         Public NoCount As Boolean = False
+        Public FmtOnly As Boolean = False
         Public UpdatedColumns As List(Of String)
         Private mTempSeq As Integer = 0
         Public Cat As Catalog
@@ -683,7 +684,8 @@ Namespace SqlServer
             If t.Count < 2 Then Return
             Select Case t(1).Up
                 Case "NOCOUNT" : NoCount = t.Count > 2 AndAlso t(2).IsWord("ON")
-                Case "IDENTITY_INSERT", "ANSI_NULLS", "QUOTED_IDENTIFIER", "ANSI_PADDING", "ANSI_WARNINGS", "ARITHABORT", "CONCAT_NULL_YIELDS_NULL", "NUMERIC_ROUNDABORT", "XACT_ABORT", "TRANSACTION", "DATEFORMAT", "LANGUAGE", "DATEFIRST", "LOCK_TIMEOUT", "DEADLOCK_PRIORITY", "TEXTSIZE", "IMPLICIT_TRANSACTIONS", "CURSOR_CLOSE_ON_COMMIT", "ANSI_NULL_DFLT_ON", "ANSI_DEFAULTS", "FMTONLY", "NO_BROWSETABLE", "STATISTICS", "ROWCOUNT", "QUERY_GOVERNOR_COST_LIMIT", "CONTEXT_INFO", "ARITHIGNORE", "SHOWPLAN_ALL", "SHOWPLAN_TEXT", "SHOWPLAN_XML", "NOEXEC", "PARSEONLY", "FORCEPLAN"
+                Case "FMTONLY" : FmtOnly = t.Count > 2 AndAlso t(2).IsWord("ON")
+                Case "IDENTITY_INSERT", "ANSI_NULLS", "QUOTED_IDENTIFIER", "ANSI_PADDING", "ANSI_WARNINGS", "ARITHABORT", "CONCAT_NULL_YIELDS_NULL", "NUMERIC_ROUNDABORT", "XACT_ABORT", "TRANSACTION", "DATEFORMAT", "LANGUAGE", "DATEFIRST", "LOCK_TIMEOUT", "DEADLOCK_PRIORITY", "TEXTSIZE", "IMPLICIT_TRANSACTIONS", "CURSOR_CLOSE_ON_COMMIT", "ANSI_NULL_DFLT_ON", "ANSI_DEFAULTS", "NO_BROWSETABLE", "STATISTICS", "ROWCOUNT", "QUERY_GOVERNOR_COST_LIMIT", "CONTEXT_INFO", "ARITHIGNORE", "SHOWPLAN_ALL", "SHOWPLAN_TEXT", "SHOWPLAN_XML", "NOEXEC", "PARSEONLY", "FORCEPLAN"
                     ' accepted; SQLite has no equivalent setting to change
                 Case Else
                     Throw New SqlError(40000, "The SQL Server stand-in cannot translate this SET option: " & st.Src)
@@ -785,6 +787,8 @@ Namespace SqlServer
                     End If
                     Return
                 End If
+                ' SET FMTONLY ON: the result's columns without its rows
+                If FmtOnly Then rs.Rows.Clear()
                 Sink.Result(rs)
                 Sink.Done(&HC1, rs.Rows.Count, Not NoCount)
                 Return
@@ -1040,6 +1044,10 @@ Namespace SqlServer
                 i += 2
             End If
             Dim procName As String
+            ' db..proc with the database left out
+            While t(i).IsSym(".")
+                i += 1
+            End While
             If t(i).Kind = TT.Var Then
                 procName = ToText(FindVar(t(i).Text)?.Value)
                 i += 1
@@ -1101,6 +1109,25 @@ Namespace SqlServer
                             a.Value = s.Value
                         End If
                     Next
+                    Return 0L
+                Case "sp_tablecollations_100", "sp_tablecollations_90", "sp_tablecollations"
+                    ' SqlBulkCopy asks for the target's columns and their collations
+                    Dim nt = Lexer.Tokenize(ToText(args(0).Value).TrimStart("."c))
+                    Dim k0 = 0
+                    Dim def = Cat.LoadDef(New Translator(nt, Nothing).ReadObjectName(k0))
+                    Dim rs As New ResultSet()
+                    rs.Columns.Add(New ColInfo With {.Name = "colid", .Type = New SqlType With {.Name = "int"}})
+                    rs.Columns.Add(New ColInfo With {.Name = "name", .Type = New SqlType With {.Name = "nvarchar", .Length = 128}})
+                    rs.Columns.Add(New ColInfo With {.Name = "tds_collation_100", .Type = New SqlType With {.Name = "varbinary", .Length = 5}})
+                    rs.Columns.Add(New ColInfo With {.Name = "collation_name", .Type = New SqlType With {.Name = "nvarchar", .Length = 128}})
+                    If def IsNot Nothing Then
+                        For k = 0 To def.Columns.Count - 1
+                            Dim c = def.Columns(k)
+                            rs.Rows.Add(New Object() {CLng(k + 1), c.Name, If(c.Type.IsString, CObj(Collation), DBNull.Value), DBNull.Value})
+                        Next
+                    End If
+                    Sink.Result(rs)
+                    Sink.Done(&HC1, rs.Rows.Count, Not NoCount)
                     Return 0L
                 Case "sp_rename"
                     Cat.Rename(ToText(args(0).Value), ToText(args(1).Value), If(args.Count > 2, ToText(args(2).Value), Nothing))

@@ -17,6 +17,8 @@ Namespace SqlServer
         Private ReadOnly mPrepared As New Dictionary(Of Integer, String())
         Private mNextHandle As Integer = 1
         Private ReadOnly mLog As Boolean = Environment.GetEnvironmentVariable("SQLSERVER_STANDIN_LOG") = "1"
+        Private Shared mLastSpid As Integer = 50
+        Private ReadOnly mSpid As Integer = Threading.Interlocked.Increment(mLastSpid)
 
         Public Sub New(c As TcpClient)
             mClient = c
@@ -35,6 +37,7 @@ Namespace SqlServer
                         Case &H1 : Batch(msg, status)
                         Case &H3 : Rpc(msg, status)
                         Case &HE : TransMgr(msg, status)
+                        Case &H7 : BulkLoad(msg)
                         Case &H6
                             Done(&HFD, &H20, 0, 0)
                             W.Flush()
@@ -147,7 +150,7 @@ Namespace SqlServer
             W.BVarchar(server)
             W.BVarchar("")
             W.I32(1)
-            If mLog Then Console.Error.WriteLine("ERROR " & e.Number & ": " & msgText)
+            If mLog Then Console.Error.WriteLine(mSpid & " " & "ERROR " & e.Number & ": " & msgText)
         End Sub
 
         Private Sub CheckReset(status As Byte)
@@ -165,7 +168,12 @@ Namespace SqlServer
             Dim r As New TdsReader(msg)
             r.SkipAllHeaders()
             Dim sql = Encoding.Unicode.GetString(msg, r.Pos, msg.Length - r.Pos)
-            If mLog Then Console.Error.WriteLine("BATCH: " & sql)
+            If mLog Then Console.Error.WriteLine(mSpid & " " & "BATCH: " & sql)
+            If BulkTarget(sql) Then
+                Done(&HFD, 0, 0, 0)
+                W.Flush()
+                Return
+            End If
             mRpc = False
             mFailed = False
             Dim failed = False
@@ -223,7 +231,7 @@ Namespace SqlServer
                     Return
                 End Try
                 mRpc = True
-                If mLog Then Console.Error.WriteLine("RPC " & If(procName, "#" & procId) & ": " & String.Join(" | ", ps.Select(Function(p) p.Name & "=" & ToText(p.Value))))
+                If mLog Then Console.Error.WriteLine(mSpid & " " & "RPC " & If(procName, "#" & procId) & ": " & String.Join(" | ", ps.Select(Function(p) p.Name & "=" & ToText(p.Value))))
                 Dim retStatus As Object = Nothing
                 Dim outs As New List(Of Tuple(Of Integer, RpcParam))
                 mFailed = False
@@ -309,7 +317,7 @@ Namespace SqlServer
                         outs.Add(Tuple.Create(0, handleParam))
                         If procId = 11 Then Return
                     End If
-                    If mLog Then Console.Error.WriteLine("  SQL: " & stmt)
+                    If mLog Then Console.Error.WriteLine(mSpid & " " & "  SQL: " & stmt)
                     Dim slots = mEngine.ParamDecls(decl)
                     Dim frame As New Dictionary(Of String, VarSlot)
                     For Each kv In slots
@@ -366,6 +374,7 @@ Namespace SqlServer
             Dim r As New TdsReader(msg)
             r.SkipAllHeaders()
             Dim req = r.U16()
+            If mLog Then Console.Error.WriteLine(mSpid & " TRAN request " & req)
             Try
                 Select Case req
                     Case 5 ' begin
@@ -389,6 +398,95 @@ Namespace SqlServer
                 SendError(New SqlError(50000, "SQL Server stand-in internal error: " & ex.Message))
                 Done(&HFD, 2, 0, 0)
             End Try
+            W.Flush()
+        End Sub
+
+        ' ---------------- bulk load (SqlBulkCopy) ----------------
+
+        Private mBulkTable As String
+        Private mBulkCols As List(Of String)
+
+        ''' <summary>INSERT BULK table (column type, …) [WITH (…)]: names the target of the next bulk load message.</summary>
+        Private Function BulkTarget(sql As String) As Boolean
+            Dim head = sql.TrimStart()
+            If Not head.StartsWith("insert bulk", StringComparison.OrdinalIgnoreCase) Then Return False
+            Dim toks = Lexer.Tokenize(head)
+            Dim tr = New Translator(toks, Nothing)
+            Dim i = 2
+            mBulkTable = tr.ReadObjectName(i)
+            mBulkCols = New List(Of String)
+            If toks(i).IsSym("(") Then
+                Dim j = tr.Match(i)
+                For Each r In tr.SplitTop(i + 1, j)
+                    If r(1) > r(0) Then mBulkCols.Add(toks(r(0)).Text)
+                Next
+            End If
+            Return True
+        End Function
+
+        ''' <summary>A bulk load message: column metadata, rows and DONE; the rows go into the INSERT BULK target.</summary>
+        Private Sub BulkLoad(msg As Byte())
+            Dim n As Long = 0
+            Dim failed = False
+            Try
+                If mBulkTable Is Nothing OrElse mEngine Is Nothing Then Throw New SqlError(4807, "The bulk load data came without an INSERT BULK statement.")
+                Dim r As New TdsReader(msg)
+                If r.U8() <> &H81 Then Throw New SqlError(4804, "The bulk load data has no column metadata.")
+                Dim nc = r.U16()
+                Dim infos As New List(Of Byte())
+                For k = 0 To nc - 1
+                    r.U32()
+                    r.U16()
+                    Dim ti = r.Take(TypeInfoLength(msg, r.Pos))
+                    infos.Add(ti)
+                    r.BVarchar()
+                Next
+                Dim def = mEngine.Cat.LoadDef(mBulkTable)
+                If def Is Nothing Then Throw New SqlError(4701, "Cannot find the object """ & mBulkTable & """ because it does not exist or you do not have permissions.")
+                Dim cols = If(mBulkCols.Count = nc, mBulkCols, def.Columns.Take(nc).Select(Function(c) c.Name).ToList())
+                Dim rows As New List(Of Object())
+                While Not r.AtEnd AndAlso msg(r.Pos) = &HD1
+                    r.U8()
+                    Dim row(nc - 1) As Object
+                    For k = 0 To nc - 1
+                        Dim vlen = ValueLength(infos(k), msg, r.Pos)
+                        Dim one(infos(k).Length + vlen - 1) As Byte
+                        Buffer.BlockCopy(infos(k), 0, one, 0, infos(k).Length)
+                        Buffer.BlockCopy(msg, r.Pos, one, infos(k).Length, vlen)
+                        r.Pos += vlen
+                        Dim t As SqlType = Nothing
+                        Dim c = def.Col(cols(k))
+                        If c Is Nothing Then Throw New SqlError(207, "Invalid column name '" & cols(k) & "'.")
+                        row(k) = Engine.Coerce(ToStored(ReadParam(New TdsReader(one), t)), c.Type)
+                    Next
+                    rows.Add(row)
+                End While
+                Dim ins = "INSERT INTO " & Translator.Q(def.Name) & " (" & String.Join(", ", cols.Select(Function(c) Translator.Q(c))) & ") VALUES (" & String.Join(", ", Enumerable.Range(0, nc).Select(Function(k) "@p" & k)) & ")"
+                If mLog Then Console.Error.WriteLine(mSpid & " BULK LOAD " & rows.Count & " rows: " & ins)
+                mEngine.WithSavepoint(Sub()
+                                          For Each row In rows
+                                              Using cmd As New Mono.Data.Sqlite.SqliteCommand(ins, mEngine.Conn)
+                                                  For k = 0 To nc - 1
+                                                      cmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter("@p" & k, If(row(k), DBNull.Value)))
+                                                  Next
+                                                  Try
+                                                      cmd.ExecuteNonQuery()
+                                                  Catch ex As Mono.Data.Sqlite.SqliteException
+                                                      Throw mEngine.MapError(ex, ins)
+                                                  End Try
+                                              End Using
+                                              n += 1
+                                          Next
+                                      End Sub)
+            Catch ex As SqlError
+                SendError(ex)
+                failed = True
+            Catch ex As Exception
+                SendError(New SqlError(50000, "SQL Server stand-in internal error: " & ex.Message))
+                failed = True
+            End Try
+            mBulkTable = Nothing
+            Done(&HFD, If(failed, 2, &H10), 0, n)
             W.Flush()
         End Sub
 

@@ -639,6 +639,19 @@ Namespace SqlServer
         End Function
     End Class
 
+    ''' <summary>DB_ID(name): the databases are the files in the data folder; NULL for any other name.</summary>
+    <SqliteFunction(Name:="tsql_dbid", Arguments:=1, FuncType:=FunctionType.Scalar)>
+    Public Class FDbId : Inherits SqliteFunction
+        Public Overrides Function Invoke(a As Object()) As Object
+            If TFuncs.IsNull(a(0)) Then Return DBNull.Value
+            Dim n = CStr(a(0)).Trim()
+            If n.Equals("master", StringComparison.OrdinalIgnoreCase) Then Return 1L
+            If n.Length = 0 OrElse n.IndexOfAny(IO.Path.GetInvalidFileNameChars()) >= 0 Then Return DBNull.Value
+            If n.Equals(Engine.Current?.DbName, StringComparison.OrdinalIgnoreCase) OrElse IO.File.Exists(IO.Path.Combine(Engine.DataDir, n & ".sqlite")) Then Return 5L
+            Return DBNull.Value
+        End Function
+    End Class
+
     ''' <summary>A character value added to a date/time: converted to datetime, as days after 1900-01-01.</summary>
     <SqliteFunction(Name:="tsql_dtdays", Arguments:=1, FuncType:=FunctionType.Scalar)>
     Public Class FDtDays : Inherits SqliteFunction

@@ -555,6 +555,45 @@ Namespace SqlServer
             End Select
         End Function
 
+        ''' <summary>Length of the TYPE_INFO that starts at pos (a bulk load's column metadata).</summary>
+        Public Function TypeInfoLength(d As Byte(), pos As Integer) As Integer
+            Select Case d(pos)
+                Case &H30, &H32, &H34, &H38, &H3A, &H3B, &H3C, &H3D, &H3E, &H7A, &H7F, &H28 : Return 1
+                Case &H26, &H68, &H6D, &H6E, &H6F, &H24, &H29, &H2A, &H2B : Return 2
+                Case &H6A, &H6C, &H37, &H3F : Return 4
+                Case &HE7, &HA7, &HEF, &HAF : Return 8
+                Case &HA5, &HAD : Return 3
+                Case Else
+                    Throw New SqlError(4816, "Invalid column type from bcp client: type 0x" & d(pos).ToString("X2") & " is not supported by the SQL Server stand-in.")
+            End Select
+        End Function
+
+        ''' <summary>Length of one value of the given TYPE_INFO that starts at pos (a bulk load row).</summary>
+        Public Function ValueLength(ti As Byte(), d As Byte(), pos As Integer) As Integer
+            Select Case ti(0)
+                Case &H30, &H32 : Return 1
+                Case &H34 : Return 2
+                Case &H38, &H3A, &H3B, &H7A : Return 4
+                Case &H3C, &H3D, &H3E, &H7F : Return 8
+                Case &H28, &H26, &H68, &H6D, &H6E, &H6F, &H24, &H29, &H2A, &H2B, &H6A, &H6C, &H37, &H3F : Return 1 + d(pos)
+                Case &HE7, &HA7, &HEF, &HAF, &HA5, &HAD
+                    If (ti(1) Or (CInt(ti(2)) << 8)) <> &HFFFF Then
+                        Dim len = d(pos) Or (CInt(d(pos + 1)) << 8)
+                        Return If(len = &HFFFF, 2, 2 + len)
+                    End If
+                    ' PLP: total length, then chunks of (length, bytes) up to a zero length
+                    If BitConverter.ToUInt64(d, pos) = &HFFFFFFFFFFFFFFFFUL Then Return 8
+                    Dim p = pos + 8
+                    Do
+                        Dim chunk = BitConverter.ToInt32(d, p)
+                        p += 4 + chunk
+                        If chunk = 0 Then Exit Do
+                    Loop
+                    Return p - pos
+            End Select
+            Throw New SqlError(4816, "Invalid column type from bcp client.")
+        End Function
+
         Private Function ReadMoney(r As TdsReader, len As Integer) As Decimal
             If len = 4 Then Return r.I32() / 10000D
             Dim hi = CLng(r.I32())

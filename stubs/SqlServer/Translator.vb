@@ -457,6 +457,10 @@ Namespace SqlServer
                     items.Add(ex & " AS " & Q(""))
                 ElseIf e - x >= 1 AndAlso Not (T(e - 1).IsName AndAlso (e - x = 1 OrElse T(e - 2).IsSym("."))) AndAlso Not T(e - 1).IsSym("*") Then
                     items.Add(ex & " AS " & Q(""))
+                ElseIf e - x >= 3 AndAlso T(e - 2).IsSym(".") AndAlso T(e - 1).IsName Then
+                    ' a qualified column keeps its name as the item's name, so ORDER BY name finds it
+                    ' in the select list first, as SQL Server does
+                    items.Add(ex & " AS " & Q(T(e - 1).Text))
                 Else
                     items.Add(ex)
                 End If
@@ -1011,7 +1015,7 @@ Namespace SqlServer
                 Case "COL_LENGTH"
                     Return "(SELECT max_length FROM ""__sys_columns"" WHERE object_id = (SELECT object_id FROM ""__sys_objects"" WHERE name = tsql_objname(" & A(ar(0)) & ") COLLATE NOCASE) AND name = " & A(ar(1)) & " COLLATE NOCASE)"
                 Case "DB_NAME" : Return Lit(Ctx.DbName)
-                Case "DB_ID" : Return "1"
+                Case "DB_ID" : Return If(ar.Count = 0, "5", "tsql_dbid(" & all() & ")")
                 Case "USER_NAME", "SUSER_SNAME", "SUSER_NAME", "CURRENT_USER", "SYSTEM_USER" : Return Lit(Ctx.UserName)
                 Case "HOST_NAME" : Return Lit(Environment.MachineName)
                 Case "APP_NAME" : Return Lit(Ctx.AppName)

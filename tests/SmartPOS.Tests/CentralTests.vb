@@ -29,7 +29,10 @@ Public Class CentralTests
         End Get
     End Property
 
-    ''' <summary>Calls a form's own event handler the way its control's event does.</summary>
+    ''' <summary>
+    ''' Calls a form's own event handler the way its control's event does (a button's Click: Mono
+    ''' refuses PerformClick for a while after a modal form on top has closed).
+    ''' </summary>
     Private Shared Sub Klik(f As Object, handler As String)
         f.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, {f, EventArgs.Empty})
     End Sub
@@ -101,13 +104,13 @@ Public Class CentralTests
                         Klik(f, "dgv_Click")
                         f.txtNaslov.Text = "JC Inventura"
                         f.txtPoruka.Text = "Inventura je u petak u 8 sati."
-                        f.btnSpremi.PerformClick()
+                        Klik(f, "btnSpremi_Click")
                     End Sub)
                 Forme.frmInfoPoruke.Show()
-                Forme.frmInfoPoruke.btnNoviUnos.PerformClick()
+                Klik(Forme.frmInfoPoruke, "btnNoviUnos_Click")
                 Assert.True(n.Odradjeno)
                 Forme.frmInfoPoruke.rbNeposlanePoruke.Checked = True
-                Forme.frmInfoPoruke.btnSend.PerformClick()
+                Klik(Forme.frmInfoPoruke, "btnSend_Click")
                 Forme.frmInfoPoruke.Close()
             End Using
             Dim id = CLng(db.Exec("SELECT ID FROM IPoruke WHERE MTSalje=1 AND MTPrima=9401 AND PredmetPoruke='JC Inventura'"))
@@ -126,8 +129,8 @@ Public Class CentralTests
                     Using d As New Dialogs(DialogResult.Yes),
                           n As New Cim(Of frmInfoPoruke_NovaPoruka)(AddressOf Aktiviran,
                             Sub(f)
-                                f.btnIspis.PerformClick()
-                                f.btnProcitano.PerformClick()
+                                Klik(f, "btnIspis_Click")
+                                Klik(f, "btnProcitano_Click")
                             End Sub)
                         Forme.frmInfoPoruke.Show()
                         Forme.frmInfoPoruke.rbPrimljenePoruke.Checked = True
@@ -152,6 +155,7 @@ Public Class CentralTests
             Assert.Contains("Broj: " & id, ispis)
             Assert.Contains("JC Inventura", ispis)
         Finally
+            If Forme.frmInfoPoruke.Visible Then Forme.frmInfoPoruke.Close()
             modPCKasa.myUserName = Nothing
             db.Exec("DELETE FROM UdaljeneKonekcije WHERE MT=9401")
         End Try
@@ -169,11 +173,11 @@ Public Class CentralTests
                 Using n As New Cim(Of frmInfoPoruke_NovaPoruka)(AddressOf Aktiviran,
                         Sub(f)
                             f.txtNaslov.Text = "JC Bez primatelja"
-                            f.btnSpremi.PerformClick()
+                            Klik(f, "btnSpremi_Click")
                             f.Close()
                         End Sub)
                     Forme.frmInfoPoruke.Show()
-                    Forme.frmInfoPoruke.btnNoviUnos.PerformClick()
+                    Klik(Forme.frmInfoPoruke, "btnNoviUnos_Click")
                 End Using
                 Assert.Contains(d.Messages, Function(m) m.Contains("Nema odredišta poruke"))
                 Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM IPoruke WHERE PredmetPoruke='JC Bez primatelja'")))
@@ -187,14 +191,14 @@ Public Class CentralTests
                                 red.Selected = True
                                 Klik(f, "dgv_Click")
                                 f.txtNaslov.Text = "JC Za " & mt
-                                f.btnSpremi.PerformClick()
+                                Klik(f, "btnSpremi_Click")
                             End Sub)
-                        Forme.frmInfoPoruke.btnNoviUnos.PerformClick()
+                        Klik(Forme.frmInfoPoruke, "btnNoviUnos_Click")
                     End Using
                 Next
                 d.Messages.Clear()
                 Forme.frmInfoPoruke.rbNeposlanePoruke.Checked = True
-                Forme.frmInfoPoruke.btnSend.PerformClick()
+                Klik(Forme.frmInfoPoruke, "btnSend_Click")
                 Forme.frmInfoPoruke.Close()
                 Assert.Contains(d.Messages, Function(m) m.Contains("JC Bez veze") AndAlso m.Contains("NEMA POSTAVLJENE PARAMETRE"))
                 Assert.Contains(d.Messages, Function(m) m.Contains("JC Zatvorena") AndAlso m.StartsWith(R.NE_MOGU_SE_SPOJITI_NA_MT))
@@ -202,6 +206,7 @@ Public Class CentralTests
             Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM IPoruke WHERE PredmetPoruke LIKE 'JC Za 940%' AND SmartCommStatus<>0")))
             Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM IPoruke WHERE PredmetPoruke LIKE 'JC Za 940%'")))
         Finally
+            If Forme.frmInfoPoruke.Visible Then Forme.frmInfoPoruke.Close()
             db.Exec("DELETE FROM UdaljeneKonekcije WHERE MT=9403")
         End Try
     End Sub
@@ -212,7 +217,7 @@ Public Class CentralTests
         Dim artikala = CInt(db.Exec("SELECT COUNT(*) FROM Artikli"))
         Try
             Using d As New Dialogs(DialogResult.Yes),
-                  z As New Cim(Of frmAzurirajMaticnePodatke)(Function(f) f.btnZatvori.Enabled, Sub(f) f.btnZatvori.PerformClick())
+                  z As New Cim(Of frmAzurirajMaticnePodatke)(Function(f) f.btnZatvori.Enabled, Sub(f) Klik(f, "btnZatvori_Click"))
                 Klik(New frmOstaleFunkcije, "btnAzurirajMaticnePodatke_Click")
                 Assert.True(z.Odradjeno)
                 Assert.Contains(d.Messages, Function(m) m.StartsWith("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !"))
@@ -330,7 +335,7 @@ Public Class CentralTests
         MTRed(9406, "JC Statistika")
         db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060001, 9406, 1, 1, '2017-04-30', 0)")
         db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060002, 9406, 1, 2, @p0, 0)", Date.Today)
-        DeleteSetting(modPCKasa.myEXEname, "Param", "Statistika")
+        SaveSetting(modPCKasa.myEXEname, "Param", "Statistika", "True")
         modRegistracija._statistika_aktivna = 1
         Try
             Spremi_Statistiku(False)

@@ -34,6 +34,13 @@ Public Class FiskalService
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = True
         server = Process.Start(psi)
+        ' A run the program ends itself (End) leaves no stand-in behind.
+        Dim p = server
+        Dim ende As EventHandler = Sub()
+                                       If Not p.HasExited Then p.Kill()
+                                   End Sub
+        AddHandler AppDomain.CurrentDomain.ProcessExit, ende
+        AddHandler AppDomain.CurrentDomain.DomainUnload, ende
         AddHandler server.OutputDataReceived, Sub(s, e) Console.WriteLine("[fiskal] " & e.Data)
         server.BeginOutputReadLine()
         For i = 1 To 200

@@ -1,14 +1,14 @@
 Imports System.IO
 Imports System.Reflection
-Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
 Imports SmartPOS
 
 ''' <summary>
 ''' Printing and fiscalisation: a receipt paid at the till is fiscalised with the tax service
-''' stand-in and printed with its ZKI and JIR; a receipt paid while the service is down is sent
-''' later by the resend job. Own numbers: MT 77, till 7, operator 7701, payment types 771-779,
-''' tables 771-799, articles named "JC ...".
+''' stand-in (FiskalService) and printed with its ZKI and JIR; a receipt paid while the service is
+''' down, or before the register was fiscalised, is sent later by the resend job; copies and storno
+''' from my receipts; the fiscalisation screen's connection test. Own numbers: MT 77, till 7,
+''' operator 7701, payment type 771, tables 771-779, articles named "JC ...".
 ''' </summary>
 <Collection("Program")>
 Public Class FiskalTests
@@ -81,6 +81,18 @@ Public Class FiskalTests
         Assert.Equal(zki, CStr(db.Exec("SELECT ZKI FROM RacuniG WHERE ID=@p0", id)))
         Assert.Contains("<tns:NakDost>true</tns:NakDost>", File.ReadAllText(Directory.GetFiles(k.Servis.Log, "*-zahtjev.xml").OrderBy(Function(f) f).Last()))
         Assert.Equal(DateSerial(2000, 1, 1), modPCKasa.ImaNeposlanihRacunaUPU())
+    End Sub
+
+    <Fact>
+    Public Sub Without_a_usable_certificate_the_receipt_is_refused_and_the_order_stays_on_the_table()
+        modPCKasa.myCertPwd = "kriva-lozinka"
+        k.Narudzba(776, "JC Kava", 1, 1.8D)
+        Using d As New Dialogs(DialogResult.Yes)
+            mod_naplata.naplati_sve(Blagajna.Gotovina, 776)
+            Assert.Contains(d.Messages, Function(m) m.StartsWith("ZKI nije generiran"))
+        End Using
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=@p0 AND Stol=776", k.MT)))
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=@p0 AND Stol=776", k.MT)))
     End Sub
 
     <Fact>

@@ -14,13 +14,14 @@ Public Class MasterDataTests
         ' An operator of this class's own with the rights its jobs check (DozvolaOK reads MTOper/OperateriOpcije).
         If CInt(db.Exec("SELECT COUNT(*) FROM MTOper WHERE IDOper=6100")) = 0 Then
             db.Exec("INSERT INTO MTOper (MT, IDOper) VALUES (1, 6100)")
-            For Each o In {2, 3, 17, 18, 20, 21, 322, 332}
+            For Each o In {2, 3, 17, 18, 20, 21, 273, 322, 332}
                 db.Exec("INSERT INTO OperateriOpcije (IDOper, IDOpcijeOper) VALUES (6100, @p0)", o)
             Next
         End If
+        ' The fixture's location; a job that changes it puts it back.
+        SaveSetting(modPCKasa.myEXEname, "Param", "MT", "1")
         modPCKasa.myID = 6100
         modPCKasa.myUserAdmin = False
-        Console.WriteLine("DBGC dz=" & modPCKasa.DozvolaOK(332, 6100, False) & " tr=" & (modPCKasa.mTransaction Is Nothing) & " mt=" & GetSetting(modPCKasa.myEXEname, "Param", "MT", "0") & " n=" & db.Exec("SELECT COUNT(*) FROM OperateriOpcije WHERE IDOper=6100") & " st=" & modPCKasa.myConnection.State.ToString())
     End Sub
 
     ''' <summary>Calls a form's own event handler the way its control's event does.</summary>
@@ -37,37 +38,35 @@ Public Class MasterDataTests
 
     <Fact>
     Public Sub Departments_are_entered_and_renamed()
-        Dim p1 As New Postavka("UnosMaticnihPodataka", "1"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0")
-        Dim menu = Forme.frmOstaleFunkcije
-        menu.Show()
-        menu.cboMaticniPodaci.SelectedIndex = 0
-        Klik(menu, "btnMaticniPodaci_Click")
-        Dim f = Forme.frmOdjeli
-        Assert.True(f.Visible)
-        f.btnNoviUnos.PerformClick()
-        f.nudOdjelID.Value = 6101
-        f.txtOdjelNaziv.Text = "JM Pića"
-        f.txtOdjelStraniNaziv.Text = "JM Drinks"
-        f.nudSort.Value = 3
-        Using d As New Dialogs(DialogResult.Yes)
-            f.btnSpremi.PerformClick()
-        End Using
-        Assert.Equal("JM Drinks", db.Exec("SELECT StraniNaziv FROM Odjeli WHERE ID=6101"))
+        Using p1 As New Postavka("UnosMaticnihPodataka", "1"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0")
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            menu.cboMaticniPodaci.SelectedIndex = 0
+            Klik(menu, "btnMaticniPodaci_Click")
+            Dim f = Forme.frmOdjeli
+            Assert.True(f.Visible)
+            f.btnNoviUnos.PerformClick()
+            f.nudOdjelID.Value = 6101
+            f.txtOdjelNaziv.Text = "JM Pića"
+            f.txtOdjelStraniNaziv.Text = "JM Drinks"
+            f.nudSort.Value = 3
+            Using d As New Dialogs(DialogResult.Yes)
+                f.btnSpremi.PerformClick()
+            End Using
+            Assert.Equal("JM Drinks", db.Exec("SELECT StraniNaziv FROM Odjeli WHERE ID=6101"))
 
-        ' A row picked in the grid is saved as a change of that department.
-        Dim row = f.dgvOdjeli.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("ID").Value) = 6101)
-        f.dgvOdjeli.CurrentCell = row.Cells("Naziv")
-        Assert.False(f.nudOdjelID.Enabled)
-        f.txtOdjelNaziv.Text = "JM Sokovi"
-        Using d As New Dialogs(DialogResult.Yes)
-            f.btnSpremi.PerformClick()
+            ' A row picked in the grid is saved as a change of that department.
+            Dim row = f.dgvOdjeli.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("ID").Value) = 6101)
+            f.dgvOdjeli.CurrentCell = row.Cells("Naziv")
+            Assert.False(f.nudOdjelID.Enabled)
+            f.txtOdjelNaziv.Text = "JM Sokovi"
+            Using d As New Dialogs(DialogResult.Yes)
+                f.btnSpremi.PerformClick()
+            End Using
+            Assert.Equal("JM Sokovi", db.Exec("SELECT Naziv FROM Odjeli WHERE ID=6101"))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Odjeli WHERE ID=6101")))
+            f.Close()
         End Using
-        Assert.Equal("JM Sokovi", db.Exec("SELECT Naziv FROM Odjeli WHERE ID=6101"))
-        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Odjeli WHERE ID=6101")))
-        f.Close()
-        p3.Dispose()
-        p2.Dispose()
-        p1.Dispose()
     End Sub
 
     <Fact>
@@ -94,24 +93,24 @@ Public Class MasterDataTests
 
     <Fact>
     Public Sub Vat_exemptions_are_entered_and_changed()
-        Dim d As New Dialogs(DialogResult.Yes)
-        Dim f As New frmPDVOslobodjenja
-        f.Show()
-        f.txtNaziv.Text = "JM Čl. 39"
-        f.txtOpis.Text = "JM oslobođeno"
-        f.btnSpremi.PerformClick()
-        Dim id = CInt(db.Exec("SELECT ID FROM PDVOslobodjenja WHERE Naziv='JM Čl. 39'"))
-        Assert.Equal(0D, f.nudID.Value)
+        Using d As New Dialogs(DialogResult.Yes)
+            Dim f As New frmPDVOslobodjenja
+            f.Show()
+            f.txtNaziv.Text = "JM Čl. 39"
+            f.txtOpis.Text = "JM oslobođeno"
+            f.btnSpremi.PerformClick()
+            Dim id = CInt(db.Exec("SELECT ID FROM PDVOslobodjenja WHERE Naziv='JM Čl. 39'"))
+            Assert.Equal(0D, f.nudID.Value)
 
-        Dim row = f.dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("ID").Value) = id)
-        row.Selected = True
-        Klik(f, "dgv_Click")
-        Assert.Equal("JM oslobođeno", f.txtOpis.Text)
-        f.txtOpis.Text = "JM izvoz"
-        f.btnSpremi.PerformClick()
-        Assert.Equal("JM izvoz", db.Exec("SELECT Opis FROM PDVOslobodjenja WHERE ID=@p0", id))
-        f.Close()
-        d.Dispose()
+            Dim row = f.dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("ID").Value) = id)
+            row.Selected = True
+            Klik(f, "dgv_Click")
+            Assert.Equal("JM oslobođeno", f.txtOpis.Text)
+            f.txtOpis.Text = "JM izvoz"
+            f.btnSpremi.PerformClick()
+            Assert.Equal("JM izvoz", db.Exec("SELECT Opis FROM PDVOslobodjenja WHERE ID=@p0", id))
+            f.Close()
+        End Using
     End Sub
 
     <Fact>
@@ -143,29 +142,29 @@ Public Class MasterDataTests
     <Fact>
     Public Sub Operators_are_entered_and_changed()
         Using New Postavka("NacinRada", "1")
-        Dim f As New frmOperatori
-        f.Show()
-        f.btnNoviUnos.PerformClick()
-        f.txtIme.Text = "JM Ana"
-        f.txtImeOper.Text = "Ana"
-        f.txtPrezimeOper.Text = "Jurić"
-        f.txtOIB.Text = "12345678903"
-        f.txtKratkaSifra.Text = "6103"
-        Using d As New Dialogs(DialogResult.Yes)
-            f.btnSpremi.PerformClick()
-        End Using
-        Dim id = CInt(db.Exec("SELECT ID FROM Operateri WHERE ImeOperatera='JM Ana'"))
-        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM MTOper WHERE IDOper=@p0 AND MT=1", id)))
+            Dim f As New frmOperatori
+            f.Show()
+            f.btnNoviUnos.PerformClick()
+            f.txtIme.Text = "JM Ana"
+            f.txtImeOper.Text = "Ana"
+            f.txtPrezimeOper.Text = "Jurić"
+            f.txtOIB.Text = "12345678903"
+            f.txtKratkaSifra.Text = "6103"
+            Using d As New Dialogs(DialogResult.Yes)
+                f.btnSpremi.PerformClick()
+            End Using
+            Dim id = CInt(db.Exec("SELECT ID FROM Operateri WHERE ImeOperatera='JM Ana'"))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM MTOper WHERE IDOper=@p0 AND MT=1", id)))
 
-        Dim row = f.dgvOperateri.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("ID").Value) = id)
-        row.Selected = True
-        Klik(f, "dgvOperateri_Click")
-        f.txtKratkaSifra.Text = "6104"
-        Using d As New Dialogs(DialogResult.Yes)
-            f.btnSpremi.PerformClick()
-        End Using
-        Assert.Equal("6104", db.Exec("SELECT KratkaSifra FROM Operateri WHERE ID=@p0", id))
-        f.Close()
+            Dim row = f.dgvOperateri.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("ID").Value) = id)
+            row.Selected = True
+            Klik(f, "dgvOperateri_Click")
+            f.txtKratkaSifra.Text = "6104"
+            Using d As New Dialogs(DialogResult.Yes)
+                f.btnSpremi.PerformClick()
+            End Using
+            Assert.Equal("6104", db.Exec("SELECT KratkaSifra FROM Operateri WHERE ID=@p0", id))
+            f.Close()
         End Using
     End Sub
 
@@ -487,6 +486,51 @@ Public Class MasterDataTests
             Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Artikli WHERE ID=@p0", id)))
             Assert.Equal(2, d.Messages.Count)
             f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Kitchen_messages_are_entered_changed_and_deleted()
+        Using d As New Dialogs(DialogResult.Yes)
+            Dim f As New frmPredefiniranePoruke
+            f.Show()
+            f.btnNoviUnos.PerformClick()
+            f.txtPoruka.Text = "JM bez leda"
+            f.chkPice.Checked = True
+            f.btnSpremi.PerformClick()
+            Dim id = CLng(db.Exec("SELECT ID FROM PredefPoruke WHERE Poruka='JM bez leda'"))
+            Assert.True(CBool(db.Exec("SELECT Pice FROM PredefPoruke WHERE ID=@p0", id)))
+
+            Dim row = f.dgv1.Rows.Cast(Of DataGridViewRow).First(Function(r) CLng(r.Cells("ID").Value) = id)
+            row.Selected = True
+            Klik(f, "dgv1_Click")
+            f.txtPoruka.Text = "JM s puno leda"
+            f.btnSpremi.PerformClick()
+            Assert.Equal("JM s puno leda", db.Exec("SELECT Poruka FROM PredefPoruke WHERE ID=@p0", id))
+
+            row = f.dgv1.Rows.Cast(Of DataGridViewRow).First(Function(r) CLng(r.Cells("ID").Value) = id)
+            row.Selected = True
+            Klik(f, "dgv1_Click")
+            f.btnBrisi.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM PredefPoruke WHERE ID=@p0", id)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub A_new_customer_entered_from_the_customer_search_is_returned_to_the_caller()
+        Using d As New Dialogs(DialogResult.Yes),
+              k1 As New Kad(Of frmFindKupac)(Sub(f) f.btnNoviKupac.PerformClick()),
+              k2 As New Kad(Of frmNoviKupac)(Sub(f)
+                                                 f.txtOIB.Text = "61000000002"
+                                                 f.txtNaziv.Text = "JM Kupac d.o.o."
+                                                 f.txtGrad.Text = "Split"
+                                                 f.btnOdaberi.PerformClick()
+                                             End Sub)
+            Dim id = Forme.frmFindKupac.FindKupac(True)
+            Assert.Equal("JM Kupac d.o.o.", db.Exec("SELECT NazivTvrtke FROM Adresar WHERE ID=@p0", id))
+            Assert.Equal(1, CInt(db.Exec("SELECT Kupac FROM Adresar WHERE ID=@p0", id)))
+            Assert.Equal("61000000002", db.Exec("SELECT PB FROM Adresar WHERE ID=@p0", id))
         End Using
     End Sub
 End Class

@@ -25,6 +25,7 @@ Public Class StockDocumentsTests
             db.Exec("INSERT INTO Odjeli (ID, Naziv, StraniNaziv, Sort) VALUES (6200, 'JM Skladište', '', 0)")
             db.Exec("INSERT INTO PoreziPDV (Naziv, Stopa, Kategorija, NazivRacun, Aktivno) VALUES ('JM PDV 25 S', 25, '', 'PDV 25%', 1)")
         End If
+        SaveSetting(modPCKasa.myEXEname, "Param", "MT", "1")
         modPCKasa.myID = 6200
         modPCKasa.myUserAdmin = False
         modPCKasa.myUserName = "jm"

@@ -10,6 +10,7 @@ Imports SmartPOS
 ''' </summary>
 <Collection("Program")>
 Public Class TablesTests
+    Implements IDisposable
     Private ReadOnly db As ProgramDb
 
     Public Sub New(db As ProgramDb)
@@ -21,16 +22,24 @@ Public Class TablesTests
             SaveSetting(modPCKasa.myEXEname, "Param", s.Split("="c)(0), s.Split("="c)(1))
         Next
         modNarudzbe.myMT = 1 : modNarudzbe.myKasa = 1 : modNarudzbe.myPodBrKase = 1
+        modPCKasa.mDostava = False
         If CInt(db.Exec("SELECT COUNT(*) FROM MT WHERE MT=1")) = 0 Then db.Exec("INSERT INTO MT (MT,NazivMT,NoCook,Aktivan) VALUES (1,'MT 1','0',1)")
         If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=1 AND BrKase=1")) = 0 Then db.Exec("INSERT INTO Kase (MT,BrKase) VALUES (1,1)")
-        ' The till's function keys: move, copy, hand over, guests, ticket by course, messages.
-        db.Exec("UPDATE Kase SET Funk1=2,Funk2=3,Funk3=4,Funk4=40,Funk5=31,Funk6=13,Funk7=0,Funk8=0,Funk9=0,Funk10=0,Funk11=0,Funk12=0,Funk13=0,Funk14=0 WHERE MT=1 AND BrKase=1")
+        ' The till's function keys: move, copy, hand over, guests, ticket by course, messages, VIP table, reservations, items summed.
+        db.Exec("UPDATE Kase SET Funk1=2,Funk2=3,Funk3=4,Funk4=40,Funk5=31,Funk6=13,Funk7=30,Funk8=22,Funk9=0,Funk10=0,Funk11=0,Funk12=29,Funk13=0,Funk14=0 WHERE MT=1 AND BrKase=1")
         SaveSetting(modPCKasa.myEXEname, "Param", "Premjestaj1", "1")
         Printeri()
     End Sub
 
+    ''' <summary>Leaves the screens and puts back the defaults of the settings other jobs share.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Zatvori()
+        SaveSetting(modPCKasa.myEXEname, "Param", "IspisNarudzbi", "0")
+        SaveSetting(modPCKasa.myEXEname, "Param", "Premjestaj1", "0")
+    End Sub
+
     ''' <summary>The program's default form instances (My.Forms).</summary>
-    Private Shared ReadOnly Property F As Global.SmartPOS.My.MyProject.MyForms
+    Friend Shared ReadOnly Property F As Global.SmartPOS.My.MyProject.MyForms
         Get
             Return Global.SmartPOS.My.MyProject.Forms
         End Get
@@ -53,6 +62,34 @@ Public Class TablesTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>
+    ''' Answers the next dialog of type T the program shows: Akcija acts on it once it is up (a
+    ''' timer on the test's thread, ticking inside the dialog's modal loop, as Dialogs does).
+    ''' </summary>
+    Friend Class Odgovor(Of T As Form)
+        Implements IDisposable
+        Private ReadOnly timer As New Timer With {.Interval = 50}
+        Public Sub New(akcija As Action(Of T))
+            AddHandler timer.Tick, Sub()
+                                       Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                       If f IsNot Nothing Then
+                                           timer.Stop()
+                                           akcija(f)
+                                       End If
+                                   End Sub
+            timer.Start()
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            timer.Dispose()
+        End Sub
+    End Class
+
+    ''' <summary>An option of this till (app_opcije), as the options screen stores it.</summary>
+    Private Sub Opcija(broj As Integer, vrijednost As String)
+        mod_app_options.read_opt(1, broj, False)
+        db.Exec("UPDATE app_opcije SET Opcija=@p0 WHERE Aplikacija=1 AND MT=1 AND Kasa=1 AND Podbr=1 AND BrOpcije=@p1", vrijednost, broj)
+    End Sub
+
     ''' <summary>Every control of type T on a form, nested ones included.</summary>
     Friend Shared Function Svi(Of T As Control)(c As Control) As List(Of T)
         Dim l As New List(Of T)
@@ -64,12 +101,12 @@ Public Class TablesTests
     End Function
 
     ''' <summary>The till's function key with code Kod (built by PostaviFunkcijskeTipke from Kase.FunkN).</summary>
-    Private Shared Function FunkTipka(kod As Integer) As Control
+    Friend Shared Function FunkTipka(kod As Integer) As Control
         Return Svi(Of CButtonLib.CButton)(F.frmKasaUgo_1024).First(Function(b) b.Name.StartsWith("Funk") AndAlso CStr(b.Tag) = CStr(kod))
     End Function
 
     ''' <summary>Closes the forms a test left open, as leaving the screens would.</summary>
-    Private Shared Sub Zatvori()
+    Friend Shared Sub Zatvori()
         For Each forma In Application.OpenForms.Cast(Of Form)().ToList()
             If forma.GetType().Assembly Is GetType(frmStol).Assembly Then forma.Close()
         Next
@@ -86,7 +123,7 @@ Public Class TablesTests
     End Sub
 
     ''' <summary>An operator of the test's own (admin: every permission passes) signed in as the login screen does.</summary>
-    Private Function Prijava(sifra As String, ime As String, Optional admin As Integer = 1) As Integer
+    Friend Function Prijava(sifra As String, ime As String, Optional admin As Integer = 1) As Integer
         If CInt(db.Exec("SELECT COUNT(*) FROM Operateri WHERE KratkaSifra=@p0", sifra)) = 0 Then
             db.Exec("INSERT INTO Operateri (Aktivno,KratkaSifra,Sifra,UserName,ImeOperatera,AD,PrebaciMTKasa) VALUES (1,@p0,@p0,@p1,@p1,@p2,0)", sifra, ime, admin)
             db.Exec("INSERT INTO MTOper (MT,IDOper) SELECT 1, ID FROM Operateri WHERE KratkaSifra=@p0", sifra)
@@ -95,7 +132,7 @@ Public Class TablesTests
     End Function
 
     ''' <summary>An article of department 73 with a price for till 1 of MT 1, printed on order printer Printer, with barcode EAN.</summary>
-    Private Function Artikl(naziv As String, cijena As Decimal, Optional printer As Integer = 1) As Long
+    Friend Function Artikl(naziv As String, cijena As Decimal, Optional printer As Integer = 1) As Long
         If CInt(db.Exec("SELECT COUNT(*) FROM Odjeli WHERE ID=73")) = 0 Then db.Exec("INSERT INTO Odjeli (ID,Naziv,Sort) VALUES (73,'JT Odjel','1')")
         db.Exec("INSERT INTO Artikli (Naziv,NAzivKasa,Sifra,Vrsta,Porez,PP,Aktivan,Odjel,Printer,Opcija1,Opcija2,Opcija3,Opcija4,Opcija5,ObvezneOpcije,Ambalaza) VALUES (@p0,@p0,@p0,0,1,0,1,73,@p1,0,0,0,0,0,0,0)", naziv, printer)
         Dim id = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Naziv=@p0", naziv))
@@ -105,7 +142,7 @@ Public Class TablesTests
     End Function
 
     ''' <summary>Opens table Stol on the table screen (frmStol), as typing its number and confirming does.</summary>
-    Private Function OtvoriStol(stol As Integer) As Boolean
+    Friend Function OtvoriStol(stol As Integer) As Boolean
         F.frmStol.Show()
         F.frmStol.txtStol.Text = stol.ToString
         Dim ok = F.frmStol.Potvrda()
@@ -114,7 +151,7 @@ Public Class TablesTests
     End Function
 
     ''' <summary>Orders an article by its barcode on the till screen, optionally with a quantity typed before it (quantity, *).</summary>
-    Private Shared Sub Kucaj(idArtikla As Long, Optional kolicina As Integer = 1)
+    Friend Shared Sub Kucaj(idArtikla As Long, Optional kolicina As Integer = 1)
         If kolicina <> 1 Then
             F.frmKasaUgo_1024.txtEAN.Text = kolicina.ToString
             Tipka(F.frmKasaUgo_1024.txtEAN, Keys.Multiply)
@@ -334,6 +371,267 @@ Public Class TablesTests
             Assert.Equal(F.frmPoruka.lblPoruka.Text, Global.SmartPOS.My.Resources.Resources.STOL_KORISTI_DRUGI_KONOBAR)
         End Using
         db.Exec("DELETE FROM StolLock WHERE Stol=740")
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Message_typed_on_the_table_screen_is_printed_on_the_chosen_kitchen_printer()
+        Prijava("7301", "JT Konobar")
+        Using d As New Dialogs()
+            Using p As New Odgovor(Of frmOdabirPrintera)(Sub(f)
+                                                             f.DataGridView1.ClearSelection()
+                                                             f.DataGridView1.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("Broj").Value) = 2).Selected = True
+                                                             GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.DataGridView1, {EventArgs.Empty})
+                                                             f.rbTipkovnica.Checked = True
+                                                             f.btnOdaberi.PerformClick()
+                                                         End Sub),
+                  k As New Odgovor(Of frmTipkovnicaFunk)(Sub(f)
+                                                             f.TextBox1.Text = "JT bez luka"
+                                                             Tipka(f.TextBox1, Keys.Enter)
+                                                         End Sub)
+                F.frmStol.Show()
+                F.frmStol.txtStol.Text = "742"
+                Klik(F.frmStol.btnPoruka)
+            End Using
+            Assert.Empty(d.Messages)
+        End Using
+        Dim poruka = File.ReadAllText(Spool("JT bez luka").Single())
+        Assert.Contains("JT Printer 2", poruka)
+        Assert.Contains(Global.SmartPOS.My.Resources.Resources.PORUKA1, poruka)
+        Assert.Contains("742", poruka)
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub VIP_key_moves_the_table_to_the_waiters_VIP_table()
+        Dim konobar = Prijava("7306", "JT VIP")
+        db.Exec("UPDATE Operateri SET VIPStol=1750 WHERE ID=@p0", konobar)
+        Dim a = Artikl("JT Sampanjac 745", 80D), b = Artikl("JT Kavijar 745", 120D)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(745))
+            Kucaj(a)
+            Kucaj(b)
+            Klik(FunkTipka(30))
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal(0D, Kolicina(745))
+        Assert.Equal(1D, Kolicina(1750, a))
+        Assert.Equal(1D, Kolicina(1750, b))
+        Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE Stol=1750 AND stol_old=745 AND Operater=@p0", konobar)))
+        Assert.True(F.frmStol.Visible)
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Reservation_made_on_the_floor_plan_is_listed_for_its_table_and_on_the_till_key()
+        Prijava("7301", "JT Konobar")
+        db.Exec("INSERT INTO PlanStolovaG (Naziv,MT,BrKase,PodBrKase) VALUES ('JT Sala',1,1,1)")
+        Dim plan = CInt(db.Exec("SELECT MAX(ID) FROM PlanStolovaG WHERE Naziv='JT Sala'"))
+        db.Exec("INSERT INTO PlanStolovaS (IDGlave,PosX,PosY,Height,Width,idSlike,BrojStola) VALUES (@p0,10,10,60,60,0,753)", plan)
+        SaveSetting(modPCKasa.myEXEname, "Param", "GrafickiPrikazID", plan.ToString)
+        SaveSetting(modPCKasa.myEXEname, "Param", "Rajon", plan.ToString)
+        Using d As New Dialogs(DialogResult.Yes)
+            F.frmPlanStolova.Show()
+            Klik(F.frmPlanStolova.CButton1)
+            Dim rezervacije = Application.OpenForms.OfType(Of frm_rezervacije_stolova)().Single()
+            Klik(Svi(Of Button)(rezervacije).Single(Function(b) CStr(b.Tag) = "753"))
+            Assert.Equal("753", CStr(F.frmRezervacije.Tag))
+            F.frmRezervacije.txtNaziv.Text = "JT Horvat"
+            F.frmRezervacije.txtNapomena.Text = "JT prozor"
+            F.frmRezervacije.btnSpremi.PerformClick()
+            Assert.Single(d.Messages)
+            F.frmRezervacije.Close()
+            Zatvori()
+            Assert.Equal(753, CInt(db.Exec("SELECT Stol FROM Rezervacije WHERE Naziv='JT Horvat' AND Zavrseno=0")))
+
+            ' The till's reservation key lists every table's bookings of the day.
+            Dim vidljivo As New List(Of String)
+            Assert.True(OtvoriStol(754))
+            Using r As New Odgovor(Of frmRezervacije)(Sub(f)
+                                                          vidljivo.AddRange(f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(x) CStr(x.Cells("Naziv").Value)))
+                                                          f.btnZatvori.PerformClick()
+                                                      End Sub)
+                Klik(FunkTipka(22))
+            End Using
+            Assert.Contains(vidljivo, Function(x) x.Contains("JT Horvat"))
+        End Using
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Open_tables_list_shows_each_table_with_its_waiter_and_amount()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Grah 746", 7.5D)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(746))
+            Kucaj(a, 2)
+            Klik(F.frmKasaUgo_1024.btnKraj)
+            F.frmOstaleFunkcije.Show()
+            F.frmOstaleFunkcije.btnOtvoreniStolovi.PerformClick()
+            Application.DoEvents()
+            Dim lista = F.frmOtvoreniStolovi_1024
+            Assert.True(lista.Visible)
+            Dim red = lista.dgvStolovi.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("Stol").Value) = 746)
+            Assert.Equal("JT Konobar", CStr(red.Cells("Konobar").Value))
+            Assert.Equal(15D, CDec(red.Cells("Iznos").Value))
+            Assert.Empty(d.Messages)
+        End Using
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Kitchen_screen_copy_follows_the_order_and_marks_a_deleted_line()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Odrezak 747", 14D), b = Artikl("JT Salata 747", 4D)
+        SaveSetting(modPCKasa.myEXEname, "Param", "NarudzbeCook", "1")
+        Try
+            Using d As New Dialogs()
+                Assert.True(OtvoriStol(747))
+                Kucaj(a)
+                Kucaj(b)
+                Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM NarudzbeCook WHERE Stol=747 AND Ispisano=0")))
+                F.frmKasaUgo_1024.dgvKasaUgo.ClearSelection()
+                F.frmKasaUgo_1024.dgvKasaUgo.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = b).Selected = True
+                Klik(F.frmKasaUgo_1024.btnBrisi)
+                Klik(F.frmKasaUgo_1024.btnKraj)
+                Assert.Empty(d.Messages)
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "NarudzbeCook", "0")
+        End Try
+        Assert.Equal(99, CInt(db.Exec("SELECT Status FROM NarudzbeCook WHERE Stol=747 AND IDArtikla=@p0", b)))
+        Assert.Equal(1, CInt(db.Exec("SELECT Ispisano FROM NarudzbeCook WHERE Stol=747 AND IDArtikla=@p0", a)))
+        Assert.Equal(CLng(db.Exec("SELECT ID FROM Narudzbe WHERE Stol=747")), CLng(db.Exec("SELECT ID FROM NarudzbeCook WHERE Stol=747 AND IDArtikla=@p0", a)))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Sub_tables_keep_their_own_lines_and_the_table_total_covers_all()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Pizza 748", 10D), b = Artikl("JT Pasta 748", 9D)
+        Opcija(214, "1")
+        Try
+            Using d As New Dialogs()
+                Assert.True(OtvoriStol(748))
+                Klik(F.frmKasaUgo_1024.btn_podstol1)
+                Kucaj(a)
+                Klik(F.frmKasaUgo_1024.btn_podstol_plus)
+                Assert.True(F.frmKasaUgo_1024.btn_podstol2.Visible)
+                Kucaj(b)
+                Assert.Equal(1, F.frmKasaUgo_1024.dgvKasaUgo.RowCount)
+                Klik(F.frmKasaUgo_1024.btn_podstol1)
+                Assert.Equal(a, CLng(F.frmKasaUgo_1024.dgvKasaUgo.Rows(0).Cells("IDArtikla").Value))
+                Klik(F.frmKasaUgo_1024.btn_podstol_all)
+                Assert.Equal(2, F.frmKasaUgo_1024.dgvKasaUgo.RowCount)
+                Assert.Equal("19.00", F.frmKasaUgo_1024.lblIznos.Text.Replace(",", "."))
+                Assert.Empty(d.Messages)
+            End Using
+        Finally
+            Opcija(214, "0")
+        End Try
+        Assert.Equal(2, CInt(db.Exec("SELECT podstol FROM Narudzbe WHERE Stol=748 AND IDArtikla=@p0", b)))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Order_goes_to_the_kitchen_as_a_raw_ticket_when_set_so()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Gulas 749", 11D), b = Artikl("JT Pivo 749", 3.5D, 2)
+        ' The till's receipt printer definition, loaded as the login does (InitKase): 40 characters a line.
+        db.Exec("INSERT INTO POSPrinteri (NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init,ESCSlika,ESCslip,ESCkontrolna,ESCSlipKrajPapira) VALUES ('JT POS',40,'27,69,1','27,69,0','29,86,0','27,112,0',3,'','','','','')")
+        db.Exec("UPDATE Kase SET POSPrinterID=(SELECT MAX(IDPrintera) FROM POSPrinteri WHERE NazivPrintera='JT POS') WHERE MT=1 AND BrKase=1")
+        modPCKasa.InitKase(1)
+        SaveSetting(modPCKasa.myEXEname, "Param", "NarudzbeRAWIspis", "1")
+        Try
+            Using d As New Dialogs()
+                Assert.True(OtvoriStol(749))
+                Kucaj(a, 2)
+                Kucaj(b)
+                Klik(F.frmKasaUgo_1024.btnKraj)
+                Assert.Empty(d.Messages)
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "NarudzbeRAWIspis", "0")
+        End Try
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE Stol=749 AND Ispisano=0")))
+        Dim kuhinja = Spool("JT Gulas 749"), sank = Spool("JT Pivo 749")
+        Assert.Single(kuhinja)
+        Assert.Single(sank)
+        Assert.DoesNotContain("JT Pivo 749", File.ReadAllText(kuhinja(0)))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Ticket_by_course_sends_only_the_chosen_course_to_the_kitchen()
+        Prijava("7301", "JT Konobar")
+        Dim predjelo = Artikl("JT Prsut 755", 12D), glavno = Artikl("JT Janjetina 755", 25D)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(755))
+            Kucaj(predjelo)
+            Klik(F.frmKasaUgo_1024.btnSlijedPlus)
+            Kucaj(glavno)
+            Using s As New Odgovor(Of frmFindSlijed)(Sub(f)
+                                                         Dim red = f.dgvSlijed.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("colTanjur").Value) = 1)
+                                                         DirectCast(red.DataBoundItem, DataRowView)("Odabir") = True
+                                                         Klik(f.btnOdaberi)
+                                                     End Sub)
+                Klik(FunkTipka(31))
+            End Using
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal(1, CInt(db.Exec("SELECT Ispisano FROM Narudzbe WHERE Stol=755 AND IDArtikla=@p0", predjelo)))
+        Assert.Equal(0, CInt(db.Exec("SELECT Ispisano FROM Narudzbe WHERE Stol=755 AND IDArtikla=@p0", glavno)))
+        Assert.Single(Spool("JT Prsut 755"))
+        Assert.Empty(Spool("JT Janjetina 755"))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Items_summed_show_one_line_per_article_and_price()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Cevapi 756", 8D), b = Artikl("JT Lepinja 756", 1D)
+        Dim redovi As New List(Of Tuple(Of String, Decimal))
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(756))
+            Kucaj(a, 2)
+            Kucaj(b)
+            Kucaj(a)
+            Using z As New Odgovor(Of frmPrikazStavkiZbirno)(Sub(f)
+                                                                 redovi.AddRange(f.dgvKasaUgo.Rows.Cast(Of DataGridViewRow)().Select(Function(r) Tuple.Create(CStr(r.Cells("Naziv").Value), CDec(r.Cells("Kolicina").Value))))
+                                                                 Klik(f.btnOK)
+                                                             End Sub)
+                Klik(FunkTipka(29))
+            End Using
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal({Tuple.Create("JT Cevapi 756", 3D), Tuple.Create("JT Lepinja 756", 1D)}, redovi)
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Delivery_order_takes_the_next_delivery_number_and_is_marked_for_delivery()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Pizza dostava", 10D)
+        SaveSetting(modPCKasa.myEXEname, "Param", "Dostava", "1")
+        Try
+            Using d As New Dialogs()
+                F.frmStol.Show()
+                Assert.True(F.frmStol.btnDostava.Visible)
+                Klik(F.frmStol.btnDostava)
+                Dim stol = CInt(F.frmKasaUgo_1024.lblStol.Text)
+                Assert.True(stol > 100000)
+                Kucaj(a, 2)
+                Klik(F.frmKasaUgo_1024.btnKraj)
+                Assert.Empty(d.Messages)
+                Assert.Equal(2D, CDec(db.Exec("SELECT SUM(Kolicina) FROM Narudzbe WHERE Stol=@p0 AND Dostava=1 AND Ispisano=1", stol)))
+                ' The table screen lists it among the deliveries, by its delivery number.
+                Assert.Contains(F.frmStol.dgvDostava.Rows.Cast(Of DataGridViewRow)(), Function(r) CInt(r.Cells("Stol1").Value) = stol AndAlso CInt(r.Cells("Dostava1").Value) = stol - 100000)
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "Dostava", "0")
+            modPCKasa.mDostava = False
+        End Try
+        Assert.NotEmpty(Spool("JT Pizza dostava"))
         Zatvori()
     End Sub
 End Class
