@@ -272,7 +272,7 @@ Namespace SqlServer
                 Case "bigint" : w.B(&H26) : w.B(8)
                 Case "bit" : w.B(&H68) : w.B(1)
                 Case "decimal", "numeric"
-                    w.B(If(t.Name = "decimal", CByte(&H6A), CByte(&H6C))) : w.B(CByte(DecimalBytesLen(t.Precision))) : w.B(CByte(t.Precision)) : w.B(CByte(t.Scale))
+                    w.B(If(t.Name = "decimal", CByte(&H6A), CByte(&H6C))) : w.B(17) : w.B(CByte(t.Precision)) : w.B(CByte(t.Scale))
                 Case "money" : w.B(&H6E) : w.B(8)
                 Case "smallmoney" : w.B(&H6E) : w.B(4)
                 Case "float" : w.B(&H6D) : w.B(8)

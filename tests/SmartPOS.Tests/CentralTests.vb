@@ -400,7 +400,7 @@ Public Class CentralTests
         Try
             Using d As New Dialogs()
                 UpisiTHORfinBlagajnu(9409)
-                Assert.Single(d.Messages)
+                Assert.Contains("refused", d.Messages.Single())
             End Using
             Assert.Equal(0, CInt(db.Exec("SELECT thorfin_blagajna_poslano FROM Z WHERE MT=9409")))
         Finally

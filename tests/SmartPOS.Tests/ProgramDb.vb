@@ -43,6 +43,8 @@ Public Class ProgramDb
         server = Process.Start(psi)
         AddHandler server.OutputDataReceived, Sub(s, e) Console.WriteLine("[sql] " & e.Data)
         AddHandler server.ErrorDataReceived, Sub(s, e) Console.WriteLine("[sql] " & e.Data)
+        ' A path of the program that ends the process with End must not leave the stand-in behind.
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e) Dispose()
         server.BeginOutputReadLine()
         server.BeginErrorReadLine()
         WaitForPort(Port)

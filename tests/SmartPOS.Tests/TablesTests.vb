@@ -634,4 +634,36 @@ Public Class TablesTests
         Assert.NotEmpty(Spool("JT Pizza dostava"))
         Zatvori()
     End Sub
+
+    <Fact>
+    Public Sub Table_moved_on_the_floor_plan_goes_to_the_table_picked_there()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Brudet 757", 18D)
+        db.Exec("INSERT INTO PlanStolovaG (Naziv,MT,BrKase,PodBrKase) VALUES ('JT Vrt',1,1,1)")
+        Dim plan = CInt(db.Exec("SELECT MAX(ID) FROM PlanStolovaG WHERE Naziv='JT Vrt'"))
+        db.Exec("INSERT INTO PlanStolovaS (IDGlave,PosX,PosY,Height,Width,idSlike,BrojStola) VALUES (@p0,10,10,60,60,0,757)", plan)
+        db.Exec("INSERT INTO PlanStolovaS (IDGlave,PosX,PosY,Height,Width,idSlike,BrojStola) VALUES (@p0,100,10,60,60,0,758)", plan)
+        SaveSetting(modPCKasa.myEXEname, "Param", "GrafickiPrikazID", plan.ToString)
+        SaveSetting(modPCKasa.myEXEname, "Param", "Rajon", plan.ToString)
+        SaveSetting(modPCKasa.myEXEname, "Param", "GrafickiPrikazStolova", "1")
+        Try
+            Using d As New Dialogs()
+                F.frmPlanStolova.Show()
+                Klik(Svi(Of Button)(F.frmPlanStolova).Single(Function(b) CStr(b.Tag) = "757"))
+                Kucaj(a)
+                Klik(FunkTipka(2))
+                Assert.Equal("1", F.frmPlanStolova.lblPremjestaj.Text)
+                Klik(Svi(Of Button)(F.frmPlanStolova).Single(Function(b) CStr(b.Tag) = "758"))
+                Klik(F.frmPremjestaj_1024.btnSveDodaj)
+                Klik(F.frmPremjestaj_1024.btnOK)
+                Assert.Empty(d.Messages)
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "GrafickiPrikazStolova", "0")
+        End Try
+        Assert.Equal(0D, Kolicina(757))
+        Assert.Equal(1D, Kolicina(758, a))
+        Assert.True(F.frmPlanStolova.Visible)
+        Zatvori()
+    End Sub
 End Class
