@@ -290,9 +290,9 @@ Public Class TablesTests
         Assert.Equal(0D, Kolicina(735))
         Assert.Equal(2D, Kolicina(736, a))
         Assert.True(F.frmStol.Visible)
-        Dim obavijest = File.ReadAllText(Spool(Global.SmartPOS.My.Resources.Resources.PREMJEŠTAJ_NARUDŽBE).Single())
+        Dim obavijest = File.ReadAllText(Spool(Global.SmartPOS.My.Resources.Resources.NA_STOL & "736").Single())
+        Assert.Contains(Global.SmartPOS.My.Resources.Resources.PREMJEŠTAJ_NARUDŽBE, obavijest)
         Assert.Contains(Global.SmartPOS.My.Resources.Resources.POTPUNO, obavijest)
-        Assert.Contains(Global.SmartPOS.My.Resources.Resources.NA_STOL & "736", obavijest)
         Zatvori()
     End Sub
 
@@ -663,6 +663,7 @@ Public Class TablesTests
         End Try
         Assert.Equal(0D, Kolicina(757))
         Assert.Equal(1D, Kolicina(758, a))
+        Assert.Single(Spool(Global.SmartPOS.My.Resources.Resources.NA_STOL & "758"))
         Assert.True(F.frmPlanStolova.Visible)
         Zatvori()
     End Sub
