@@ -2011,7 +2011,13 @@ CREATE TABLE [dbo].[UdaljeneKonekcije](
     [MT] [bigint] NOT NULL DEFAULT ((0)),
     [BrKase] [bigint] NOT NULL DEFAULT ((0)),
     [Centrala] [bit] NOT NULL CONSTRAINT [DF_UdaljeneKonekcije_Centrala] DEFAULT ((0)),
-    CONSTRAINT [PK_UdaljeneKonekcije] PRIMARY KEY CLUSTERED ([ID] ASC)
+    CONSTRAINT [PK_UdaljeneKonekcije] PRIMARY KEY CLUSTERED ([ID] ASC),
+    [SlanjeDirektnaKomunikacija] [bit] NOT NULL DEFAULT ((0)),
+    [SmartComm] [bit] NOT NULL DEFAULT ((0)),
+    [GoogleDiskPath] [nvarchar](200) NOT NULL DEFAULT (''),
+    [Server2] [nvarchar](100) NOT NULL DEFAULT (''),
+    [Port2] [int] NOT NULL DEFAULT ((0)),
+    [Naziv] [nvarchar](50) NOT NULL DEFAULT ('')
 ) ON [PRIMARY]
 GO
 

@@ -722,7 +722,9 @@ Namespace SqlServer
             Dim lead = t(0).Up
             Select Case lead
                 Case "CREATE", "ALTER", "DROP", "TRUNCATE"
-                    WithSavepoint(Sub() Cat.ExecDdl(st))
+                    Dim k = 2
+                    If t.Count > 3 AndAlso t(2).IsWord("IF") AndAlso t(3).IsWord("EXISTS") Then k = 4
+                    WithSavepoint(Sub() Cat.ExecDdl(st), t.Count > k AndAlso (t(1).IsWord("TABLE") OrElse t(1).IsWord("INDEX")) AndAlso t(k).Text.StartsWith("#"))
                     Return
                 Case "SELECT", "WITH", "(", "INSERT", "UPDATE", "DELETE"
                 Case "BACKUP"
@@ -765,7 +767,7 @@ Namespace SqlServer
             End Try
             If lead = "SELECT" OrElse lead = "(" OrElse (lead = "WITH" AndAlso tr.IntoTable Is Nothing AndAlso IsSelectMain(t)) Then
                 If tr.IntoTable IsNot Nothing Then
-                    WithSavepoint(Sub() SelectInto(tr, sql))
+                    WithSavepoint(Sub() SelectInto(tr, sql), tr.IntoTable.StartsWith("#"))
                     Return
                 End If
                 Dim rs = RunQuery(sql, tr.Used, tr.ItemTypes)
@@ -802,7 +804,7 @@ Namespace SqlServer
                                   If n > 0 AndAlso target IsNot Nothing AndAlso Cat.HasIdentity(target) Then Identity = CDec(CLng(Scalar("SELECT last_insert_rowid()")))
                               End If
                               If target IsNot Nothing Then Cat.FireTriggers(target, If(lead = "WITH", "UPDATE", lead), n, tr.SetColumns)
-                          End Sub)
+                          End Sub, target IsNot Nothing AndAlso target.StartsWith("#"))
             RowCount = n
             Sink.Done(If(lead = "INSERT", &HC3, If(lead = "UPDATE", &HC5, &HC4)), n, Not NoCount)
         End Sub
@@ -872,7 +874,7 @@ Namespace SqlServer
                                       Next
                                   End Using
                               Next
-                          End Sub)
+                          End Sub, name.StartsWith("#"))
             RowCount = n
             Sink.Done(&HC3, n, Not NoCount)
         End Sub
@@ -920,14 +922,30 @@ Namespace SqlServer
         ''' <summary>Runs a data-changing step as one unit: in the open SQLite transaction as a savepoint,
         ''' else in its own write transaction (BEGIN IMMEDIATE waits for another session's writer instead of
         ''' failing on a stale read snapshot).</summary>
-        Public Sub WithSavepoint(a As Action)
+        Public Sub WithSavepoint(a As Action, Optional tempOnly As Boolean = False)
+            If tempOnly AndAlso Not mTxOpen Then
+                ' a change to #temp tables only (tempdb): no write lock on the database
+                Exec("SAVEPOINT st")
+                Try
+                    a()
+                Catch
+                    Try
+                        Exec("ROLLBACK TO st")
+                        Exec("RELEASE st")
+                    Catch
+                    End Try
+                    Throw
+                End Try
+                Exec("RELEASE st")
+                Return
+            End If
             If Not mTxOpen AndAlso TranCount > 0 Then
                 ' the client's transaction takes the write lock at its first change
-                Exec("BEGIN IMMEDIATE")
+                BeginImmediate()
                 mTxOpen = True
             End If
             If Not mTxOpen Then
-                Exec("BEGIN IMMEDIATE")
+                BeginImmediate()
                 mTxOpen = True
                 Try
                     a()
@@ -955,6 +973,15 @@ Namespace SqlServer
                 Throw
             End Try
             Exec("RELEASE st")
+        End Sub
+
+        ''' <summary>Takes the database's write lock, waiting (busy timeout) while another session holds it.</summary>
+        Private Sub BeginImmediate()
+            Try
+                Exec("BEGIN IMMEDIATE")
+            Catch ex As SqliteException When ex.ErrorCode = SQLiteErrorCode.Busy OrElse ex.ErrorCode = SQLiteErrorCode.Locked
+                Throw New SqlError(1222, "Lock request time out period exceeded: another session's open transaction holds the changes of this database.")
+            End Try
         End Sub
 
         ' SQLite transaction state: the client's transaction (TranCount) opens one at its first change

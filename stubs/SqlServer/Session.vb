@@ -93,6 +93,7 @@ Namespace SqlServer
             Dim user = getStr(40)
             Dim app = getStr(48)
             Dim db = getStr(68)
+            If mLog Then Console.Error.WriteLine(mSpid & " LOGIN " & db & " app=" & app)
             Try
                 mEngine = New Engine(db)
                 mEngine.UserName = If(user = "", "sa", user)

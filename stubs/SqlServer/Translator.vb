@@ -296,7 +296,13 @@ Namespace SqlServer
             Dim ref = Q(target)
             Dim hasRef = False
             For j = fromAt + 1 To fromEnd - 1
-                If T(j).IsName AndAlso String.Equals(T(j).Text, target, StringComparison.OrdinalIgnoreCase) AndAlso Not At(j - 1).IsSym(".") Then hasRef = True
+                If T(j).IsName AndAlso String.Equals(T(j).Text, target, StringComparison.OrdinalIgnoreCase) AndAlso Not At(j - 1).IsSym(".") AndAlso Not At(j + 1).IsSym(".") Then
+                    hasRef = True
+                    ' the target named once in FROM with an alias is that instance
+                    Dim k = j + 1
+                    If At(k).IsWord("AS") Then k += 1
+                    If k < fromEnd AndAlso (At(k).Kind = TT.QName OrElse At(k).Kind = TT.Word AndAlso Not Keywords.Contains(At(k).Up)) Then ref = Q(At(k).Text)
+                End If
             Next
             If Not hasRef Then fromSql = Q(realTable) & ", " & fromSql
             Dim sb2 As New StringBuilder("UPDATE " & Q(realTable) & " AS ""__u"" SET ")

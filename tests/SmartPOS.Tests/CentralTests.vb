@@ -46,6 +46,12 @@ Public Class CentralTests
         Return True
     End Function
 
+    ''' <summary>The message screens as the program first opens them (new default instances).</summary>
+    Private Shared Sub NoviEkrani()
+        Forme.frmInfoPoruke = Nothing
+        Forme.frmInfoPoruke_NovaPoruka = Nothing
+    End Sub
+
     Private Sub MTRed(mt As Integer, naziv As String)
         If CInt(db.Exec("SELECT COUNT(*) FROM MT WHERE MT=@p0", mt)) = 0 Then db.Exec("INSERT INTO MT (MT, NazivMT, VanjskiID, Aktivan) VALUES (@p0, @p1, @p0, 1)", mt, naziv)
     End Sub
@@ -84,6 +90,7 @@ Public Class CentralTests
 
     <Fact>
     Public Sub Info_message_is_written_sent_flagged_read_and_printed()
+        NoviEkrani()
         ' The other location's database, made by the program, with its MTs and its link back here.
         NaLokaciji(Poslovnica, 9401, Sub()
                                          MTRed(1, "JC Centar")
@@ -163,6 +170,7 @@ Public Class CentralTests
 
     <Fact>
     Public Sub Info_message_needs_a_recipient_and_stays_unsent_where_no_link_answers()
+        NoviEkrani()
         MTRed(1, "JC Centar")
         MTRed(9402, "JC Bez veze")
         MTRed(9403, "JC Zatvorena")
@@ -315,14 +323,15 @@ Public Class CentralTests
     Public Sub Export_to_CENT_stops_without_the_CENT_encryption_tool()
         Dim mapa = Cent()
         Try
-            Using d As New Dialogs(DialogResult.Yes)
+            ' The other-functions menu the export returns to reads the fiscal printer setting.
+            Using d As New Dialogs(DialogResult.Yes), p As New Postavka("FiskalniPrinter", "0")
                 Dim f As New frmExportPrometCent
                 f.Show()
                 f.txtOd.Text = "01.12." & Date.Today.Year
                 f.txtDo.Text = "31.12." & Date.Today.Year
                 MisGore(f.btnPotvrdi)
                 Assert.Equal({R.JESTE_LI_SIGURNI0, R.NEDOSTAJE_APLIKACIJA_ZA_KRIPTI, R.IZVOZ_PODATAKA_NIJE_USPJEŠNO_O}, d.Messages.ToArray())
-                Forme.frmOstaleFunkcije.Close()
+                Forme.frmOstaleFunkcije = Nothing
             End Using
             Assert.False(Directory.Exists(Path.Combine(mapa, "PM_9404", "Promet")))
         Finally
@@ -383,7 +392,7 @@ Public Class CentralTests
         End Try
     End Sub
 
-    <Fact(Skip:="The SQL Server stand-in answers 'database is locked' during the day close this test runs first.")>
+    <Fact(Skip:="The SQL Server stand-in rejects the day-turnover query's ORDER BY mt (a select-list column also in a joined table) as ambiguous, and answers 'database is locked' after the class's earlier tests.")>
     Public Sub Day_turnover_stays_unposted_while_ThorFIN_does_not_answer()
         MTRed(9409, "JC Thor")
         Dim dan = Date.Today
