@@ -3,24 +3,41 @@
 # databases in ./data) and the licence service stand-in (127.0.0.1:12310, always refuses).
 # The program is pointed at the database by its own means, the <exe>.tom file beside the exe.
 # Without $DISPLAY it runs under Xvfb.
+# The mail server stand-in (stubs/SmtpServer) listens on 127.0.0.1:12325; its certificate is trusted
+# for this user (cert-sync --user) and the program's settings SmtpServer/SmtpServerPort point at it.
+# `bash start.sh --update` also puts the updater stand-in SmartUpdate.exe beside the program and
+# starts from that folder: frmSplashScreen then starts the updater and ends (job S3).
 set -u
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
-for p in stubs/SqlServer stubs/LicService src; do
+for p in stubs/SqlServer stubs/LicService stubs/SmtpServer stubs/SmartUpdate src; do
   dotnet build "$p" -c Release -v q -nologo -clp:NoSummary >/dev/null || { echo "build of $p failed"; exit 1; }
 done
 sqlexe=$(ls stubs/SqlServer/bin/Release/*/SqlServer.exe stubs/SqlServer/bin/Release/SqlServer.exe 2>/dev/null | head -1)
 licexe=$(ls stubs/LicService/bin/Release/*/LicService.exe stubs/LicService/bin/Release/LicService.exe 2>/dev/null | head -1)
+smtpexe=$(ls stubs/SmtpServer/bin/Release/*/SmtpServer.exe 2>/dev/null | head -1)
 mkdir -p data
 mono "$sqlexe" --port 1433 --data data --schema src/Database/SmartPOS.sql > data/sqlserver.log 2>&1 &
 sql=$!
 mono "$licexe" --port 12310 > data/licservice.log 2>&1 &
 lic=$!
-trap 'kill $sql $lic 2>/dev/null' EXIT
+mono "$smtpexe" --port 12325 --cert data/smtp > data/smtpserver.log 2>&1 &
+smtp=$!
+trap 'kill $sql $lic $smtp 2>/dev/null' EXIT
 [ -f src/bin/Release/SmartPOS.tom ] || echo "127.0.0.1,1433@SmartPOS@sa@sa" > src/bin/Release/SmartPOS.tom
 sleep 2
-if [ -n "${DISPLAY:-}" ]; then
-  mono src/bin/Release/SmartPOS.exe
+for i in $(seq 50); do [ -f data/smtp/SmtpServer.pem ] && break; sleep 0.2; done
+cert-sync --quiet --user data/smtp/SmtpServer.pem >/dev/null
+csharp -r:Microsoft.VisualBasic.dll -e 'Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "SmtpServer", "127.0.0.1"); Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "SmtpServerPort", "12325");'
+exe=$(pwd)/src/bin/Release/SmartPOS.exe
+if [ "${1:-}" = "--update" ]; then
+  cp stubs/SmartUpdate/bin/Release/*/SmartUpdate.exe src/bin/Release/
+  cd src/bin/Release
 else
-  xvfb-run -a mono src/bin/Release/SmartPOS.exe
+  rm -f src/bin/Release/SmartUpdate.exe
+fi
+if [ -n "${DISPLAY:-}" ]; then
+  mono "$exe"
+else
+  xvfb-run -a mono "$exe"
 fi

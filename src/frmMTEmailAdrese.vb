@@ -7,6 +7,9 @@ Imports System.Net.Mail
 ''' </summary>
 Public Class frmMTEmailAdrese
 
+    ' A row the user picked (dgv_CellClick) since the last load: Mono's grid keeps a row selected after a load.
+    Private odabrano As Boolean
+
     ''' <summary>
     ''' With a row selected this edits that address: its row is deleted and re-inserted with the new
     ''' text. With no row selected a new row is inserted.
@@ -38,7 +41,7 @@ Public Class frmMTEmailAdrese
             Dim bSelected As Boolean = False
             ' MultiSelect is off, so at most one row can be selected here.
             For i As Integer = 0 To dgv.RowCount - 1
-                If dgv.Rows(i).Selected = True Then
+                If dgv.Rows(i).Selected = True AndAlso odabrano Then
                     bSelected = True
 
                     Exit For
@@ -91,8 +94,7 @@ Public Class frmMTEmailAdrese
             Call Poruka(My.Resources.PODACI_USPJEŠNO_SPREMLJENI0)
             My.Application.DoEvents()
             txtEmailAdresa.Clear()
-            ' Reloading fires DataBindingComplete, which clears the selection, so the next save
-            ' inserts a new row.
+            ' Reloading forgets the picked row, so the next save inserts a new row.
             UcitajEmailAdrese()
             ' The test button stays hidden until a row is clicked again.
             btnTest.Visible = False
@@ -110,6 +112,7 @@ Public Class frmMTEmailAdrese
             _ds = SelectResult("Select EmailAdresa from MT_Email where MT=" & GetSetting(myEXEname, "Param", "MT", "0"), False, Nothing)
 
             dgv.DataSource = _ds
+            odabrano = False
         Catch ex As Exception
             Call moj_msgbox(My.Resources.GREŠKA_PRI_UČITAVANJU_EMAIL_AD & vbNewLine & vbNewLine & ex.Message, My.Resources.POSTAVKE_E_MAIL_ADRESA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
@@ -129,6 +132,7 @@ Public Class frmMTEmailAdrese
     Private Sub dgv_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv.CellClick
         If dgv.RowCount = 0 OrElse dgv.SelectedRows.Count = 0 Then Exit Sub
         txtEmailAdresa.Text = dgv.SelectedRows(0).Cells("EmailAdresa").Value
+        odabrano = True
         ' Testing is offered only for an address picked from the list.
         btnTest.Visible = True
     End Sub
@@ -199,8 +203,7 @@ Public Class frmMTEmailAdrese
     End Sub
 
     Private Sub dgv_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles dgv.DataBindingComplete
-        ' Keeps any row from being selected after a load, so Save does not treat new text as an
-        ' edit.
+        ' Clears the selection after a load; Mono's grid selects a row again, so Save goes by odabrano.
         dgv.ClearSelection()
     End Sub
 
@@ -242,7 +245,7 @@ Public Class frmMTEmailAdrese
             My.Application.DoEvents()
 
             Dim meil As New MailMessage
-            Dim smtp As New SmtpClient("mail.posmail.example")
+            Dim smtp As New SmtpClient(GetSetting(myEXEname, "Param", "SmtpServer", "mail.posmail.example"))
             meil.From = New MailAddress("slanje_prometa@posmail.example", "Demo grupa EMAIL PROVIDER", System.Text.Encoding.UTF8)
             ' An address that MailAddress cannot parse throws here, and the error is shown below.
             meil.To.Add(sTo)

@@ -74,14 +74,7 @@ Public Class frmPrijavaOdjavaDjelatnika
                 PrijaviOdjaviDjelatnika(myID, False, False, Date.MinValue)
             End If
             txtPrijava.Clear()
-            ' A NacinRada of "0" returns to frmIzbornik; any other value, or no stored value
-            ' (default "1"), returns to frmLoginUGO. The next form is shown before this one
-            ' closes.
-            If GetSetting(myEXEname, "Param", "NacinRada", "1") = "0" Then
-                frmIzbornik.Show()
-            Else
-                frmLoginUGO.Show()
-            End If
+            ' The login form or menu that opened this form (ShowDialog) is still open under it.
             Me.Close()
 
         Catch ex As Exception
@@ -96,11 +89,6 @@ Public Class frmPrijavaOdjavaDjelatnika
     End Sub
     Private Sub Izlaz()
         txtPrijava.Clear()
-        If GetSetting(myEXEname, "Param", "NacinRada", "1") = "0" Then
-            frmIzbornik.Show()
-        Else
-            frmLoginUGO.Show()
-        End If
         Me.Close()
 
     End Sub

@@ -5,6 +5,7 @@ Imports Microsoft.Win32
 Public NotInheritable Class frmSplashScreen
 
     Private Sub frmSplashScreen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        SystemPrinter.Install() ' the printers of System.Drawing.Printing: a stand-in writing to the spool folder
         Try
             'provjeriti da li postoji related exe file i ako postoji, ako se verzije razlikuju odmah učitati u temp folder i pokrenuti download i kopiranje nove verzije.
             If Command() = "" Then

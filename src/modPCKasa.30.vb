@@ -65,7 +65,7 @@ Partial Module modPCKasa
             End If
 
             Dim Msg As New MailMessage()
-            Dim Klijent As New SmtpClient("mail.posvendor.example")
+            Dim Klijent As New SmtpClient(GetSetting(myEXEname, "Param", "SmtpServer", "mail.posvendor.example"))
 
             Msg.From = New MailAddress("slanje_prometa@posvendor.example", "POS VENDOR EMAIL PROVIDER", Encoding.UTF8)
             Msg.To.Add(adrese)

@@ -34,6 +34,8 @@ Public Class ProgramDb
         Spool = Path.Combine(DataDir, "spool")
         Directory.CreateDirectory(Spool)
         Environment.SetEnvironmentVariable("SMARTPOS_SPOOL", Spool)
+        ' The printers of System.Drawing.Printing, as frmSplashScreen_Load installs them.
+        SystemPrinter.Install()
         Port = FreePort()
         Dim exe = Directory.GetFiles(Path.Combine(RepoRoot, "stubs", "SqlServer", "bin"), "SqlServer.exe", SearchOption.AllDirectories).OrderByDescending(Function(f) File.GetLastWriteTime(f)).First()
         Dim psi As New ProcessStartInfo("mono", """" & exe & """ --port " & Port & " --data """ & Path.Combine(DataDir, "db") & """ --schema """ & Path.Combine(RepoRoot, "src", "Database", "SmartPOS.sql") & """")
