@@ -377,10 +377,11 @@ Namespace SqlServer
                 i += 1
             End While
             parts.Add({s, b})
-            ' the ORDER BY of a compound query belongs to the whole
+            ' the ORDER BY of a compound query belongs to the whole, unless its last part has a TOP:
+            ' then it orders that part's rows for its TOP, as in any other part
             Dim orderSql = ""
             Dim lastPart = parts(parts.Count - 1)
-            If parts.Count > 1 Then
+            If parts.Count > 1 AndAlso Not HasTop(lastPart(0)) Then
                 Dim ob = FindTop(lastPart(0), lastPart(1), "ORDER")
                 If ob >= 0 Then
                     orderSql = " ORDER BY " & OrderList(ob + 2, lastPart(1))
@@ -401,16 +402,23 @@ Namespace SqlServer
                 Return String.Join(" UNION ALL ", groups)
             End If
             Dim sb As New StringBuilder()
-            Dim limit As String = Nothing
             For p = 0 To parts.Count - 1
                 If p > 0 Then sb.Append(" " & ops(p - 1) & " ")
                 Dim lim As String = Nothing
-                sb.Append(Core(parts(p)(0), parts(p)(1), top AndAlso p = 0, lim, parts.Count > 1))
-                If lim IsNot Nothing Then limit = lim
+                ' a part with its own TOP or ORDER BY (TOP … ORDER BY) keeps them: it runs as a subquery
+                Dim own = parts.Count > 1 AndAlso (HasTop(parts(p)(0)) OrElse FindTop(parts(p)(0), parts(p)(1), "ORDER") >= 0)
+                Dim c = Core(parts(p)(0), parts(p)(1), top AndAlso p = 0, lim, parts.Count > 1 AndAlso Not own)
+                sb.Append(If(own, "SELECT * FROM (" & c & ")", c))
             Next
             sb.Append(orderSql)
-            If limit IsNot Nothing AndAlso parts.Count > 1 Then sb.Append(" LIMIT " & limit)
             Return sb.ToString()
+        End Function
+
+        Private Function HasTop(a As Integer) As Boolean
+            If Not T(a).IsWord("SELECT") Then Return False
+            Dim i = a + 1
+            If T(i).IsWord("DISTINCT") OrElse T(i).IsWord("ALL") Then i += 1
+            Return T(i).IsWord("TOP")
         End Function
 
         Private Function OrderList(a As Integer, b As Integer) As String
