@@ -714,8 +714,8 @@ CREATE TABLE [dbo].[LoyalityCard](
     [Kartica] [nvarchar](100) NULL,
     [Aktivan] [int] NULL CONSTRAINT [DF_LoyalityCard_Aktivan] DEFAULT ((0)),
     [NazivKorisnika] [nvarchar](100) NULL,
-    [KorisnikOd] [nvarchar](100) NULL,
-    [VrijediDo] [nvarchar](100) NULL,
+    [KorisnikOd] [datetime] NULL,
+    [VrijediDo] [datetime] NULL,
     [Napomena] [nvarchar](500) NULL,
     [SviArtikli] [nvarchar](100) NULL,
     [OIBKorisnika] [nvarchar](50) NULL,
@@ -1837,6 +1837,12 @@ CREATE TABLE [dbo].[UreIre](
     [Broj] [int] NULL CONSTRAINT [DF_UreIre_Broj] DEFAULT ((0)),
     [Poslano] [int] NULL CONSTRAINT [DF_UreIre_Poslano] DEFAULT ((0)),
     [VrstaDokumenta] [int] NULL CONSTRAINT [DF_UreIre_VrstaDokumenta] DEFAULT ((0))
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[Vaga](
+    [Flag] [nvarchar](10) NULL,
+    [ZnamSifre] [int] NULL
 ) ON [PRIMARY]
 GO
 

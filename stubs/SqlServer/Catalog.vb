@@ -146,7 +146,7 @@ Namespace SqlServer
         End Function
 
         Private Function IsTempName(t As String) As Boolean
-            Return CLng(E.Scalar("SELECT count(*) FROM sqlite_temp_master WHERE name = @p0", t)) > 0
+            Return CLng(E.Scalar("SELECT count(*) FROM sqlite_temp_master WHERE name = @p0 COLLATE NOCASE", t)) > 0
         End Function
 
         ' ---------------- catalog tables and views ----------------
@@ -275,7 +275,7 @@ Namespace SqlServer
 
         ''' <summary>Creates the SQLite table for a definition and records it in the catalog.</summary>
         Public Sub CreateFromDef(def As TableDef)
-            If E.QueryList("SELECT 1 FROM sqlite_master WHERE name = @p0 UNION ALL SELECT 1 FROM sqlite_temp_master WHERE name = @p0", def.Name).Count > 0 AndAlso Not def.IsTemp OrElse def.IsTemp AndAlso E.QueryList("SELECT 1 FROM sqlite_temp_master WHERE name = @p0", def.Name).Count > 0 Then
+            If E.QueryList("SELECT 1 FROM sqlite_master WHERE name = @p0 COLLATE NOCASE UNION ALL SELECT 1 FROM sqlite_temp_master WHERE name = @p0 COLLATE NOCASE", def.Name).Count > 0 AndAlso Not def.IsTemp OrElse def.IsTemp AndAlso E.QueryList("SELECT 1 FROM sqlite_temp_master WHERE name = @p0 COLLATE NOCASE", def.Name).Count > 0 Then
                 Throw New SqlError(2714, "There is already an object named '" & def.Name & "' in the database.")
             End If
             Dim sqlName = If(def.IsTemp, "temp.", "") & Translator.Q(def.Name)
@@ -340,8 +340,8 @@ Namespace SqlServer
         Private Sub Rebuild(old As TableDef, def As TableDef)
             Dim t = SchemaPrefix(def) & Translator.Q(def.Name)
             Dim master = If(def.IsTemp, "sqlite_temp_master", "sqlite_master")
-            Dim idx = E.QueryList("SELECT sql FROM " & master & " WHERE type='index' AND tbl_name = @p0 AND sql IS NOT NULL", def.Name).Select(Function(x) CStr(x)).ToList()
-            Dim seq = E.Scalar("SELECT seq FROM " & If(def.IsTemp, "temp.", "") & "sqlite_sequence WHERE name = @p0", def.Name)
+            Dim idx = E.QueryList("SELECT sql FROM " & master & " WHERE type='index' AND tbl_name = @p0 COLLATE NOCASE AND sql IS NOT NULL", def.Name).Select(Function(x) CStr(x)).ToList()
+            Dim seq = E.Scalar("SELECT seq FROM " & If(def.IsTemp, "temp.", "") & "sqlite_sequence WHERE name = @p0 COLLATE NOCASE", def.Name)
             Dim tmpName = "__new_" & def.Name
             E.Exec("PRAGMA legacy_alter_table=ON")
             Try
@@ -355,7 +355,7 @@ Namespace SqlServer
                 End If
                 E.Exec("DROP TABLE " & t)
                 E.Exec("ALTER TABLE " & SchemaPrefix(def) & Translator.Q(tmpName) & " RENAME TO " & Translator.Q(def.Name))
-                If seq IsNot DBNull.Value Then E.QueryList("UPDATE " & If(def.IsTemp, "temp.", "") & "sqlite_sequence SET seq = max(seq, @p0) WHERE name = @p1 RETURNING 1", seq, def.Name)
+                If seq IsNot DBNull.Value Then E.QueryList("UPDATE " & If(def.IsTemp, "temp.", "") & "sqlite_sequence SET seq = max(seq, @p0) WHERE name = @p1 COLLATE NOCASE RETURNING 1", seq, def.Name)
             Finally
                 E.Exec("PRAGMA legacy_alter_table=OFF")
             End Try
@@ -579,10 +579,10 @@ Namespace SqlServer
                         Dim j = tr.Match(i)
                         Dim cols = tr.SplitTop(i + 1, j).Select(Function(r) Translator.Q(t(r(0)).Text) & If(r(1) - r(0) > 1 AndAlso t(r(1) - 1).IsWord("DESC"), " DESC", "")).ToList()
                         If Not IsTable(tbl) Then Throw New SqlError(1088, "Cannot find the object """ & tbl & """ because it does not exist or you do not have permissions.")
-                        Dim exists = E.QueryList("SELECT 1 FROM sqlite_master WHERE type='index' AND name = @p0 AND tbl_name = @p1", idxName, tbl).Count > 0
+                        Dim exists = E.QueryList("SELECT 1 FROM sqlite_master WHERE type='index' AND name = @p0 COLLATE NOCASE AND tbl_name = @p1 COLLATE NOCASE", idxName, tbl).Count > 0
                         If exists Then Throw New SqlError(1913, "The operation failed because an index or statistics with name '" & idxName & "' already exists on table 'dbo." & tbl & "'.")
                         Dim sqlName = idxName
-                        If E.QueryList("SELECT 1 FROM sqlite_master WHERE name = @p0", idxName).Count > 0 Then sqlName = idxName & "$" & tbl
+                        If E.QueryList("SELECT 1 FROM sqlite_master WHERE name = @p0 COLLATE NOCASE", idxName).Count > 0 Then sqlName = idxName & "$" & tbl
                         Dim whereAt = -1
                         For k = j + 1 To t.Count - 1
                             If t(k).IsWord("WHERE") Then whereAt = k : Exit For
@@ -614,7 +614,7 @@ Namespace SqlServer
                                     i += 1
                                     tbl = tr.ReadObjectName(i)
                                 End If
-                                Dim n = E.QueryList("SELECT name FROM sqlite_master WHERE type='index' AND (name = @p0 OR name = @p1)", name, name & "$" & If(tbl, ""))
+                                Dim n = E.QueryList("SELECT name FROM sqlite_master WHERE type='index' AND (name = @p0 COLLATE NOCASE OR name = @p1 COLLATE NOCASE)", name, name & "$" & If(tbl, ""))
                                 If n.Count = 0 Then
                                     If Not ifExists Then Throw New SqlError(3701, "Cannot drop the index '" & If(tbl, "") & "." & name & "', because it does not exist or you do not have permission.")
                                 Else
@@ -646,7 +646,7 @@ Namespace SqlServer
         Private Sub DropTable(name As String, ifExists As Boolean)
             Dim isTemp = name.StartsWith("#")
             Dim master = If(isTemp, "sqlite_temp_master", "sqlite_master")
-            If E.QueryList("SELECT 1 FROM " & master & " WHERE type='table' AND name = @p0", name).Count = 0 Then
+            If E.QueryList("SELECT 1 FROM " & master & " WHERE type='table' AND name = @p0 COLLATE NOCASE", name).Count = 0 Then
                 If ifExists Then Return
                 Throw New SqlError(3701, "Cannot drop the table '" & name & "', because it does not exist or you do not have permission.")
             End If

@@ -55,6 +55,8 @@ Namespace SqlServer
         Public AppName As String = ""
         Public Sink As IResultSink
         Public InProc As Integer = 0
+        ' SQLSERVER_STANDIN_LOG=2: the statements run inside procedures are logged too
+        Private Shared ReadOnly LogProc As Boolean = Environment.GetEnvironmentVariable("SQLSERVER_STANDIN_LOG") = "2"
 
         Private ReadOnly Frames As New List(Of Dictionary(Of String, VarSlot))
         Private ReadOnly Cursors As New Dictionary(Of String, CursorState)(StringComparer.OrdinalIgnoreCase)
@@ -357,7 +359,7 @@ Namespace SqlServer
 
         Public Function MapError(ex As SqliteException, sql As String) As SqlError
             Dim m = ex.Message
-            If Environment.GetEnvironmentVariable("SQLSERVER_STANDIN_LOG") = "1" Then Console.Error.WriteLine("SQLITE: " & m.Replace(vbLf, " ") & " IN: " & sql)
+            If Environment.GetEnvironmentVariable("SQLSERVER_STANDIN_LOG") >= "1" Then Console.Error.WriteLine("SQLITE: " & m.Replace(vbLf, " ") & " IN: " & sql)
             Dim nl = m.IndexOf(vbLf)
             If nl >= 0 Then m = m.Substring(nl + 1).Trim()
             Dim rx = System.Text.RegularExpressions.Regex.Match(m, "no such table: (?:\w+\.)?(.+)$")
@@ -765,6 +767,7 @@ Namespace SqlServer
                 If ex.Number = 40000 OrElse ex.Number = 102 Then Throw New SqlError(ex.Number, ex.Message & If(ex.Message.Contains(st.Src), "", " Statement: " & st.Src))
                 Throw
             End Try
+            If LogProc AndAlso InProc > 0 Then Console.Error.WriteLine("  proc SQL: " & sql)
             If lead = "SELECT" OrElse lead = "(" OrElse (lead = "WITH" AndAlso tr.IntoTable Is Nothing AndAlso IsSelectMain(t)) Then
                 If tr.IntoTable IsNot Nothing Then
                     WithSavepoint(Sub() SelectInto(tr, sql), tr.IntoTable.StartsWith("#"))

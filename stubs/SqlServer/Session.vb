@@ -16,7 +16,7 @@ Namespace SqlServer
         Private Shared mNextTran As Long = 1
         Private ReadOnly mPrepared As New Dictionary(Of Integer, String())
         Private mNextHandle As Integer = 1
-        Private ReadOnly mLog As Boolean = Environment.GetEnvironmentVariable("SQLSERVER_STANDIN_LOG") = "1"
+        Private ReadOnly mLog As Boolean = Environment.GetEnvironmentVariable("SQLSERVER_STANDIN_LOG") >= "1"
         Private Shared mLastSpid As Integer = 50
         Private ReadOnly mSpid As Integer = Threading.Interlocked.Increment(mLastSpid)
 
