@@ -245,7 +245,9 @@ CREATE TABLE [dbo].[EAN](
 GO
 
 CREATE TABLE [dbo].[EANZbirni](
-    [ZbirniEAN] [nvarchar](100) NULL
+    [ZbirniEAN] [nvarchar](100) NULL,
+    [EAN] [nvarchar](100) NULL,
+    [Kolicina] [decimal](18, 3) NULL
 ) ON [PRIMARY]
 GO
 
@@ -907,10 +909,6 @@ CREATE TABLE [dbo].[MprStavke](
     [NC] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_NC] DEFAULT ((0)),
     [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_MprStavke_Napomena] DEFAULT (''),
     [ID_HH] [int] NULL CONSTRAINT [DF_MprStavke_ID_HH] DEFAULT ((0)),
-    [IznosPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_IznosPoreza] DEFAULT ((0)),
-    [Osnovica] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_Osnovica] DEFAULT ((0)),
-    [VrstaPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_VrstaPoreza] DEFAULT ((0)),
-    [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_Stopa] DEFAULT ((0)),
     [OpcijaIDGrupe1] [nvarchar](100) NULL,
     [OpcijaID1] [nvarchar](100) NULL,
     [OpcijaIDGrupe2] [nvarchar](100) NULL,

@@ -632,7 +632,8 @@ Namespace SqlServer
                 If TryParseDate(CStr(v), d) Then Return FormatDate(d)
                 ' an empty or blank string converts to 1900-01-01
                 If CStr(v).Trim().Length = 0 Then Return FormatDate(New DateTime(1900, 1, 1))
-                Return v
+                ' any other text is no date: SQL Server refuses the statement (nothing is stored)
+                Return Engine.Guard(Function() ToDate(v))
             End If
             If TypeOf v Is Long OrElse TypeOf v Is Double Then Return FormatDate(New DateTime(1900, 1, 1).AddDays(Convert.ToDouble(v)))
             Return v

@@ -256,7 +256,7 @@ Public Class MasterDataTests
         Return CInt(db.Exec("SELECT ID FROM PoreziPDV WHERE Naziv='JM PDV 25'"))
     End Function
 
-    <Fact(Skip:="Deleting an article fails: Artikli_Pretvorba, OrdermanScanCode, VagaTipke, ZalihaArhiva, ZalihaPopis are missing from the base schema.")>
+    <Fact>
     Public Sub Retail_articles_are_entered_repriced_and_deleted()
         Dim pdv = Osnova()
         Using d As New Dialogs(DialogResult.Yes)
@@ -305,7 +305,7 @@ Public Class MasterDataTests
         End Get
     End Property
 
-    <Fact(Skip:="Deleting an article fails: Artikli_Pretvorba, OrdermanScanCode, VagaTipke, ZalihaArhiva, ZalihaPopis are missing from the base schema.")>
+    <Fact>
     Public Sub Hospitality_articles_are_entered_with_their_price_repriced_and_deleted()
         Dim pdv = Osnova()
         If CInt(db.Exec("SELECT COUNT(*) FROM PoreziPP WHERE Naziv='JM PP 0'")) = 0 Then db.Exec("INSERT INTO PoreziPP (Naziv, Kategorija, NazivRacun) VALUES ('JM PP 0', '', 'PP')")
