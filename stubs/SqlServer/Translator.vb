@@ -295,7 +295,12 @@ Namespace SqlServer
             Dim whereSql = If(whereAt >= 0, Expr(whereAt + 1, whereEnd), "1")
             Dim ref = Q(target)
             Dim hasRef = False
-            For j = fromAt + 1 To fromEnd - 1
+            ' (the FROM clause's own level only: a subquery's instance of the table is another one)
+            Dim j = fromAt
+            While j < fromEnd - 1
+                j += 1
+                If T(j).IsSym("(") Then j = Match(j) : Continue While
+                If hasRef Then Exit While
                 If T(j).IsName AndAlso String.Equals(T(j).Text, target, StringComparison.OrdinalIgnoreCase) AndAlso Not At(j - 1).IsSym(".") AndAlso Not At(j + 1).IsSym(".") Then
                     hasRef = True
                     ' the target named once in FROM with an alias is that instance
@@ -303,7 +308,7 @@ Namespace SqlServer
                     If At(k).IsWord("AS") Then k += 1
                     If k < fromEnd AndAlso (At(k).Kind = TT.QName OrElse At(k).Kind = TT.Word AndAlso Not Keywords.Contains(At(k).Up)) Then ref = Q(At(k).Text)
                 End If
-            Next
+            End While
             If Not hasRef Then fromSql = Q(realTable) & ", " & fromSql
             Dim sb2 As New StringBuilder("UPDATE " & Q(realTable) & " AS ""__u"" SET ")
             sb2.Append(String.Join(", ", sets.Select(Function(s) Q(s.Key) & " = (SELECT " & SetValue(s.Key, s.Value, ref) & " FROM " & fromSql & " WHERE " & ref & ".rowid = ""__u"".rowid AND (" & whereSql & ") LIMIT 1)")))

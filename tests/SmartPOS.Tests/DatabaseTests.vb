@@ -114,4 +114,82 @@ Public Class DatabaseTests
         p(3).Value = New DateTime(2024, 5, 2, 10, 30, 0)
         Assert.Equal(0, modPCKasa.SelectFromSP("zbirna_narudzba", p, Nothing, False).Rows.Count)
     End Sub
+
+    ''' <summary>Till 13's own article and documents (the till and back office use MT 1).</summary>
+    Private Function Artikl13(sifra As String) As Long
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan, Ambalaza, JMJ) VALUES (@p0, @p0, @p0, 3, 0, 1, 1, 0, 1)", sifra)
+        Return CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Sifra=@p0", sifra))
+    End Function
+
+    <Fact>
+    Public Sub Price_lookup_takes_the_latest_closed_document_up_to_the_day()
+        ' ZadnjeKalkulacijeTRGJedanArtiklNew, the scan's price lookup: its union parts are
+        ' TOP 100 PERCENT … ORDER BY (each part keeps its own order, the union has none)
+        Dim art = Artikl13("DB Kalk")
+        Dim kalk = Sub(broj As Integer, datum As String, mpc As Decimal, zaklj As Integer)
+                       db.Exec("INSERT INTO KalkulacijeG (MT, Godina, Broj, Zakljuceno, Storno, SmartCommStatus, RealDatumZaklj, VrijediOd) VALUES (13, 2030, @p0, @p1, 0, 2, @p2, @p2)", broj, zaklj, datum)
+                       db.Exec("INSERT INTO KalkulacijeS (ID, IDArtikla, NC, MPC) SELECT MAX(ID), @p0, 1, @p1 FROM KalkulacijeG WHERE MT=13", art, mpc)
+                   End Sub
+        kalk(1, "2030-01-10 08:00", 10D, 1)
+        kalk(2, "2030-02-10 08:00", 12D, 1)
+        kalk(3, "2030-02-20 08:00", 99D, 0)   ' not closed
+        kalk(4, "2030-04-01 08:00", 15D, 1)   ' after the day asked for
+        Dim p = {New SqlParameter("@MT", 13), New SqlParameter("@dateEnd", New DateTime(2030, 3, 1, 23, 59, 59)), New SqlParameter("@IDArtikla", art)}
+        Dim t = modPCKasa.SelectFromSP("ZadnjeKalkulacijeTRGJedanArtiklNew", p, Nothing, False)
+        Assert.Equal(1, t.Rows.Count)
+        Assert.Equal(12D, CDec(t.Rows(0)("MPC")))
+        Assert.Equal(2, CInt(t.Rows(0)("Broj")))
+        ' an article without a closed document has no price
+        p(2).Value = Artikl13("DB Bez kalk")
+        Assert.Equal(0, modPCKasa.SelectFromSP("ZadnjeKalkulacijeTRGJedanArtiklNew", p, Nothing, False).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Stock_procedures_add_the_receipts_to_the_opening_count()
+        Dim art = Artikl13("DB Vino")
+        db.Exec("INSERT INTO InventuraG (ID, Godina, MT, BrInventure, VrstaInventure, Datum, Zakljuceno, Storno, VrstaSkladista) VALUES (13030000000000, 2030, 13, 0, 1, '2030-01-01', 1, 0, 'U')")
+        db.Exec("INSERT INTO InventuraS (ID, BrStavke, IDArtikla, KolicinaPrije, KolicinaPoslije, NC) VALUES (13030000000000, 1, @p0, 5, 5, 2)", art)
+        db.Exec("INSERT INTO PrimkeG (ID, MT, Godina, BrojPrimke, Datum, Zakljuceno, Storno, VrstaSkladista, DatumZaklj, RealDatumZaklj) VALUES (13030000000001, 13, 2030, 1, '2030-02-01', 1, 0, 'U', '2030-02-01', '2030-02-01 10:00')")
+        db.Exec("INSERT INTO PrimkeS (IDGlave, BrStavke, IDArtikla, Kolicina, NC) VALUES (13030000000001, 1, @p0, 18, 3)", art)
+        ' a receipt after the day asked for is not counted
+        db.Exec("INSERT INTO PrimkeG (ID, MT, Godina, BrojPrimke, Datum, Zakljuceno, Storno, VrstaSkladista, DatumZaklj, RealDatumZaklj) VALUES (13030000000002, 13, 2030, 2, '2030-03-02', 1, 0, 'U', '2030-03-02', '2030-03-02 10:00')")
+        db.Exec("INSERT INTO PrimkeS (IDGlave, BrStavke, IDArtikla, Kolicina, NC) VALUES (13030000000002, 1, @p0, 100, 3)", art)
+
+        ' StanjeiNCnaDanNew as the opening stock (KreirajPocetnoStanje) calls it: the count's
+        ' quantities come in by UPDATE #tempstanje … FROM #tempstanje ts INNER JOIN InventuraS
+        Dim p = {New SqlParameter("@MT", 13), New SqlParameter("@dateEnd", "2030-03-01 23:59:59"), New SqlParameter("@VrstaSkladista", "U"),
+                 New SqlParameter("@IDArtikla", art), New SqlParameter("@odjel", 0L), New SqlParameter("@tip", 2), New SqlParameter("@tip_nc", 0)}
+        Dim t = modPCKasa.SelectFromSP("StanjeiNCnaDanNew", p, Nothing, False)
+        Assert.Equal(23D, CDec(t.Rows(0)("Saldo")))
+        Assert.Equal(13030000000000L, CLng(t.Rows(0)("id_inv_u")))
+
+        ' StanjeBezNC as the stock list (frmStanjeZaliha) runs it, with the login's Config.StanjeArtikala
+        modPCKasa.mStanjeArtikala = CInt(db.Exec("SELECT StanjeArtikala FROM Config"))
+        modPCKasa.ZalihaNCSviArtikli(13, New DateTime(2030, 3, 1, 23, 59, 59))
+        Dim s = modPCKasa.SelectResult("SELECT Saldo FROM #TempStanjeSVIArtikli WHERE IDArtikla=" & art, False, Nothing)
+        modPCKasa.SelectResult("DROP TABLE #tempstanjesviartikli", False, Nothing)
+        Assert.Equal(23D, CDec(s.Rows(0)("Saldo")))
+    End Sub
+
+    <Fact>
+    Public Sub Temp_table_names_compare_without_case_and_a_date_column_refuses_other_text()
+        ' the pre-bill's temp table: created as #tempPon, filled and dropped as #TempPon
+        Dim c As New SqlCommand("CREATE TABLE #tempPon (Kolicina DECIMAL (18,5), Naziv nvarchar (50))", modPCKasa.myConnection)
+        c.ExecuteNonQuery()
+        c.CommandText = "INSERT INTO #TempPon (Kolicina, Naziv) VALUES (2, 'Kava')"
+        c.ExecuteNonQuery()
+        Assert.Equal("Kava", modPCKasa.SelectResult("SELECT NAZIV FROM #TEMPPON", False, Nothing).Rows(0)("Naziv"))
+        c.CommandText = "DROP TABLE #TempPon "
+        c.ExecuteNonQuery()
+        Assert.Null(modPCKasa.SelectResult("SELECT * FROM #tempPon", False, Nothing))
+
+        ' Spremi_Z_Log puts the operator's name into Z_log.Datum: SQL Server refuses it, so no
+        ' row is stored and Z_log reads back
+        modPCKasa.myUserName = "Ana"
+        modPCKasa.Spremi_Z_Log(2031, 13, 1, 7, 1)
+        Assert.Equal(0, Count("SELECT COUNT(*) FROM Z_log WHERE Godina=2031"))
+        db.Exec("INSERT INTO Z_log (Godina, MT, Kasa, Z, Datum, Vrsta) VALUES (2031, 13, 1, 8, '2031-01-02 21:00', 1)")
+        Dim z = modPCKasa.SelectResult("SELECT * FROM Z_Log WHERE Godina=2031", False, Nothing)
+        Assert.Equal(New DateTime(2031, 1, 2, 21, 0, 0), CDate(z.Rows(0)("Datum")))
+    End Sub
 End Class

@@ -117,7 +117,7 @@ Public Class StockDocumentsTests
         End Using
     End Sub
 
-    <Fact(Skip:="Procedure ZadnjeKalkulacijeTRGJedanArtiklNew fails on the stand-in: ORDER BY inside a UNION ALL branch.")>
+    <Fact>
     Public Sub Counted_barcodes_go_on_the_count_list_with_the_typed_quantity()
         Dim art = Artikl("JM Čokolada", 9, "3850000062004")
         Using d As New Dialogs(DialogResult.Yes)
@@ -139,7 +139,7 @@ Public Class StockDocumentsTests
         End Using
     End Sub
 
-    <Fact(Skip:="Procedure StanjeBezNC fails on the stand-in: ProizvodnjaG has no VrstaSkladista column in the base schema.")>
+    <Fact(Skip:="Not the stand-in (StanjeBezNC answers the receipt's 18, see DatabaseTests): the test starts behind the login, so mStanjeArtikala, which frmLoginUGO reads from Config.StanjeArtikala (1), stays 0 and ZalihaNCSviArtikli asks StanjeBezNC for @tip 0, which lists nothing.")>
     Public Sub Stock_list_shows_what_a_receipt_brought_in()
         Dim art = Artikl("JM Vino 0,75", 3, "3850000062005")
         Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes)
@@ -199,7 +199,7 @@ Public Class StockDocumentsTests
         End Using
     End Sub
 
-    <Fact(Skip:="Procedure StanjeiNCnaDanNew fails on the stand-in: ambiguous column Ulaz.")>
+    <Fact(Skip:="Not the stand-in (StanjeiNCnaDanNew runs, see DatabaseTests): the test has no trade article (Vrsta 9/93/96) when it runs, so the T stock is empty and KreirajPocetnoStanje rightly creates no T opening stock (the test's last assert).")>
     Public Sub Opening_stock_of_a_year_takes_the_closing_balance_of_the_year_before()
         Dim art = Artikl("JM Tonic", 3, "3850000062008")
         Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes), k As New Keypad("2061")
