@@ -382,16 +382,17 @@ Namespace SqlServer
                 i += 1
             End While
             parts.Add({s, b})
-            ' the ORDER BY of a compound query belongs to the whole, unless its last part has a TOP:
-            ' then it orders that part's rows for its TOP, as in any other part
+            ' the ORDER BY of a compound query belongs to the whole; when its last part has a TOP it
+            ' also orders that part's rows for its TOP, and the whole only where it names result
+            ' columns (a term qualified by a table of that part is that part's own)
             Dim orderSql = ""
             Dim lastPart = parts(parts.Count - 1)
-            If parts.Count > 1 AndAlso Not HasTop(lastPart(0)) Then
+            If parts.Count > 1 Then
                 Dim ob = FindTop(lastPart(0), lastPart(1), "ORDER")
-                If ob >= 0 Then
+                If ob >= 0 AndAlso (Not HasTop(lastPart(0)) OrElse Not Enumerable.Range(ob + 2, lastPart(1) - ob - 2).Any(Function(x) T(x).IsSym(".") OrElse T(x).IsSym("("))) Then
                     orderSql = " ORDER BY " & OrderList(ob + 2, lastPart(1))
-                    parts(parts.Count - 1) = {lastPart(0), ob}
                 End If
+                If ob >= 0 AndAlso Not HasTop(lastPart(0)) Then parts(parts.Count - 1) = {lastPart(0), ob}
             End If
             If parts.Count > 400 AndAlso ops.All(Function(o) o = "UNION ALL") AndAlso orderSql = "" Then
                 ' SQLite allows 500 terms in one compound SELECT: nest them in groups
