@@ -28,7 +28,7 @@ Public Class frmFunkcijskeTipkeGrupe
             Dim btn As New CButtonLib.CButton
             btn.Size = New Size(146, 70)
             btn.Tag = CInt(s)
-            btn.Text = IIf(CInt(s) >= 1 And CInt(s) <= frmFindFunkTipke.cboFunk.Items.Count, frmFindFunkTipke.cboFunk.Items(CInt(s) - 1), s)
+            btn.Text = If(CInt(s) >= 1 And CInt(s) <= frmFindFunkTipke.cboFunk.Items.Count, frmFindFunkTipke.cboFunk.Items(CInt(s) - 1), s)
             btn.Font = btnOdustani.Font
             btn.ForeColor = btnOdustani.ForeColor
             btn.FillType = btnOdustani.FillType
