@@ -156,13 +156,14 @@ Partial Public Class frmStol
                                          "order by Narudzbe.BrojNarudzbe, Narudzbe.BrStavke", False, Nothing)
                 If mySelect1.Rows.Count > 0 Then
                     Dim Primjeraka As Integer = CInt(GetSetting(myEXEname, "Param", "BrojPrimjerakaNarudzbe", "1"))
+                    myStol = CInt(txtStol.Text) ' PrintNarudzbe reads the table from myStol, as every other caller sets it
                     For i = 1 To Primjeraka
                         myKopija = If(i > 1, True, False)
                         If GetSetting(myEXEname, "Param", "NarudzbeRAWIspis", "0") = "1" Then
                             If i = Primjeraka Then PrintNarudzbeRAW(CInt(txtStol.Text), myNova, True, False, False) Else PrintNarudzbeRAW(CInt(txtStol.Text), myNova, False, False, False)
                         Else
                             'myNova ima broj narudžbe za koji vade podaci
-                            If i = Primjeraka Then PrintNarudzbe(CInt(txtStol.Text), myNova, -1, 0, True, False, "", False) Else PrintNarudzbe(CInt(txtStol.Text), myNova, 0, 0, True, False, "", False)
+                            If i = Primjeraka Then PrintNarudzbe(myMT, myKasa, CInt(txtStol.Text), myNova, True, False, "", False) Else PrintNarudzbe(myMT, myKasa, CInt(txtStol.Text), myNova, False, False, "", False)
                         End If
                     Next
                     Dim PrimjeraciKonzumacije As Integer = CInt(GetSetting(myEXEname, "Param", "PrimjerakaKonzumacije", "1"))
