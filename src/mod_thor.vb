@@ -31,7 +31,7 @@ Module mod_thor
                             "on MPRPlacanja.IDPlacanja = VrstePlacanja.ID " & _
                             "inner join z on mprglava.mt=z.mt and " & _
                             "cast(CONVERT(varchar,mprglava.Datum,101)as Date)=z.datum and mprglava.zbo=z.Z " & _
-                            "where mprglava.mt = " & myMT & " And vrsteplacanja.vrsta = 0 And z.thorfin_blagajna_poslano = 0 " & _
+                            "where mprglava.mt = " & mt & " And vrsteplacanja.vrsta = 0 And z.thorfin_blagajna_poslano = 0 " & _
                             "group by mprglava.mt, z.z,  mprplacanja.IDPlacanja,cast(CONVERT(varchar,mprglava.Datum,101)as Date) order by mt,z.z,datum", False, Nothing)
 
             iznos = 0 'iznos pazare

@@ -392,30 +392,81 @@ Public Class CentralTests
         End Try
     End Sub
 
-    <Fact(Skip:="The SQL Server stand-in rejects the day-turnover query's ORDER BY mt (a select-list column also in a joined table) as ambiguous, and answers 'database is locked' after the class's earlier tests.")>
-    Public Sub Day_turnover_stays_unposted_while_ThorFIN_does_not_answer()
+    ''' <summary>
+    ''' Closing the day (ThorFIN on) posts the day's cash turnover of the MT to ThorFIN; the stand-in
+    ''' keeps the posting and answers OK, and the day is marked posted.
+    ''' </summary>
+    <Fact>
+    Public Sub Day_close_posts_the_days_cash_turnover_to_ThorFIN()
         MTRed(9409, "JC Thor")
-        Dim dan = Date.Today
-        db.Exec("UPDATE MT SET MTFiskalnaOznaka='JC9409' WHERE MT=9409")
-        If CInt(db.Exec("SELECT COUNT(*) FROM VrstePlacanja WHERE ID=0")) = 0 Then
-            db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (0,'Gotovina',0,1,0,'',0)")
-        End If
-        db.Exec("INSERT INTO Z (Datum, MT, Otvoreno, Z, Godina, thorfin_blagajna_poslano) VALUES (@p0, 9409, 0, 1, @p1, 0)", dan, dan.Year)
-        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, ZBO) VALUES (94090001, 9409, 1, 1, @p0, 1)", dan)
-        db.Exec("INSERT INTO MPRPlacanja (ID, IDPlacanja, Iznos) VALUES (94090001, 0, 123.45)")
-        SaveSetting(modPCKasa.myEXEname, "Param", "ThorFIN_Server", "127.0.0.1")
-        SaveSetting(modPCKasa.myEXEname, "Param", "ThorFIN_ServerPort", CStr(SlobodanPort()))
-        modNarudzbe.myMT = 9409
-        Try
-            Using d As New Dialogs()
-                UpisiTHORfinBlagajnu(9409)
-                Assert.Contains("refused", d.Messages.Single())
+        db.Exec("UPDATE MT SET MTFiskalnaOznaka='JCTHOR', VanjskiID='94' WHERE MT=9409")
+        Using k As New Blagajna(db, 9409), thor As New Usluga("ThorFIN")
+            k.Postavi("ThorFIN", "1")
+            k.Postavi("ThorFIN_Server", "127.0.0.1")
+            k.Postavi("ThorFIN_ServerPort", CStr(thor.Port))
+            For Each s In {Tuple.Create(9491, "JC Kava", 2D, 1.5D), Tuple.Create(9492, "JC Sok", 1D, 3.2D)}
+                k.Narudzba(s.Item1, s.Item2, s.Item3, s.Item4)
+                Using d As New Dialogs(DialogResult.Yes)
+                    mod_naplata.naplati_sve(Blagajna.Gotovina, s.Item1)
+                End Using
+            Next
+            Using d As New Dialogs(DialogResult.Yes),
+                  zd As New Cim(Of frmZatvaranjeDana)(Function(f) True, Sub(f)
+                                                                          f.btnZatvori.PerformClick()
+                                                                          If Not f.IsDisposed Then f.Close()
+                                                                      End Sub)
+                Forme.frmOstaleFunkcije.Show()
+                Forme.frmOstaleFunkcije.btnObracunBlagajne.PerformClick()
+                Application.DoEvents()
+                Console.WriteLine(String.Join(" | ", d.Messages))
+                Assert.Contains("Fiskalni dan uredno zatvoren", d.Messages)
             End Using
-            Assert.Equal(0, CInt(db.Exec("SELECT thorfin_blagajna_poslano FROM Z WHERE MT=9409")))
-        Finally
-            DeleteSetting(modPCKasa.myEXEname, "Param", "ThorFIN_Server")
-            DeleteSetting(modPCKasa.myEXEname, "Param", "ThorFIN_ServerPort")
-            modNarudzbe.myMT = 0
+            Dim poslano = File.ReadAllLines(Path.Combine(db.Spool, "ThorFIN.txt"))
+            Assert.Equal("B_01JCTHOR    -1        " & Format(Date.Today, "dd-MM-yyyy") & "94 000000000006,20 -> OK 1 6.20", poslano.Single())
+            Assert.Equal(1, CInt(db.Exec("SELECT thorfin_blagajna_poslano FROM Z WHERE MT=9409 AND Z=(SELECT MAX(Z) FROM Z WHERE MT=9409)")))
+        End Using
+    End Sub
+End Class
+
+''' <summary>
+''' Starts a service stand-in (stubs/ime) on a free loopback port, as ProgramDb starts the SQL
+''' Server stand-in, with the given extra arguments; ends it on Dispose.
+''' </summary>
+Public Class Usluga
+    Implements IDisposable
+
+    Public ReadOnly Port As Integer
+    Private ReadOnly server As Process
+
+    Public Sub New(ime As String, ParamArray args() As String)
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Dim exe = Directory.GetFiles(Path.Combine(ProgramDb.RepoRoot, "stubs", ime, "bin"), ime & ".exe", SearchOption.AllDirectories).OrderByDescending(Function(f) File.GetLastWriteTime(f)).First()
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """ --port " & Port & String.Concat(args.Select(Function(a) " """ & a & """")))
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        server = Process.Start(psi)
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Dispose()
+        AddHandler server.OutputDataReceived, Sub(s, e) Console.WriteLine("[" & ime & "] " & e.Data)
+        server.BeginOutputReadLine()
+        For i = 1 To 200
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", Port)
+                    Return
+                End Using
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Throw New TimeoutException(ime & " stand-in did not start on port " & Port)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            If Not server.HasExited Then server.Kill()
+        Catch
         End Try
     End Sub
 End Class
