@@ -4,7 +4,7 @@ Imports System.ServiceModel
 Imports SmartPOS.RacunService
 
 Partial Module mod_naplata
-    Private Sub primjeni_popust_loyalty(mLoyalityPopust As Decimal, ByVal mPrepaidPopust As Decimal, ByVal mSpecialPopust As Decimal, mt As Integer, kasa As Integer, stol As Integer, mUkupniIznos As Decimal)
+    Private Sub primjeni_popust_loyalty(mLoyalityPopust As Decimal, ByVal mPrepaidPopust As Decimal, ByVal mSpecialPopust As Decimal, mt As Integer, kasa As Integer, stol As Integer, ByRef mUkupniIznos As Decimal)
         Try
             Dim sSQL As String = ""
             Dim sqlCom As New SqlClient.SqlCommand("", myConnection, mTransaction)
@@ -48,8 +48,9 @@ Partial Module mod_naplata
             Dim rs As DataTable = Nothing
 
             ' This total covers every line of the table, not only the discounted ones, and gives 0
-            ' when the table is empty.
+            ' when the table is empty. The caller's total becomes this discounted total.
             rs = SelectResult("Select isnull(sum((Kolicina*cijena)- (Kolicina*cijena* popust/100)),0) as Izn from Narudzbe where MT=" & mt & " and Kasa=" & kasa & " and Stol=" & stol, False, Nothing)
+            mUkupniIznos = CDec(rs.Rows(0)("Izn"))
 
 
         Catch ex As Exception

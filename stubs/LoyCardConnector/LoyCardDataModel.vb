@@ -14,10 +14,23 @@ Namespace Global.LoyCardDataModel.LoyCardDataModel
         End Function
 
         Public Sub SaveToFile(path As String)
-            Using sw As New StreamWriter(path, False, System.Text.Encoding.UTF8)
-                Dim xs As New XmlSerializer(Me.GetType())
-                xs.Serialize(sw, Me)
-            End Using
+            ' The program names its log folder the Windows way (C:\smart\ita_log\) and makes it with
+            ' Directory.CreateDirectory, which under Mono makes a folder of that very name in the
+            ' current folder; Mono's path mapping (MONO_IOMAP) then reads the backslashes of the
+            ' file's path as folders. The file goes into the folder the program made, by its own path.
+            Dim mapa As String = path.Substring(0, path.LastIndexOf("\"c) + 1)
+            Try
+                Using sw As New StreamWriter(path, False, System.Text.Encoding.UTF8)
+                    Dim xs As New XmlSerializer(Me.GetType())
+                    xs.Serialize(sw, Me)
+                End Using
+            Catch ex As DirectoryNotFoundException When mapa <> "" AndAlso Directory.Exists(mapa)
+                Dim puni As String = IO.Path.Combine(IO.Path.GetFullPath(mapa), path.Substring(mapa.Length))
+                Using s = New Mono.Unix.UnixFileInfo(puni).Open(FileMode.Create, FileAccess.Write, Mono.Unix.Native.FilePermissions.DEFFILEMODE), sw As New StreamWriter(s, System.Text.Encoding.UTF8)
+                    Dim xs As New XmlSerializer(Me.GetType())
+                    xs.Serialize(sw, Me)
+                End Using
+            End Try
         End Sub
     End Class
 
