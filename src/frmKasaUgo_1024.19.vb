@@ -83,7 +83,7 @@ Partial Public Class frmKasaUgo_1024
         If dtVP.Rows(0).Item("ObaveznaIdentifikacija") = False Then
             ' Charging happens only when update_kolicina_za_naplatu returns True.
             If update_kolicina_za_naplatu() Then
-                naplati_sve(0, lblStol.Text, "", False, False, Nothing, "", btn_podstol_all.Tag, myMT, myKasa, myID, lbl_loyalty_card.Text, "1", -1, 0, False, 0D, False, False)
+                naplati_sve(0, lblStol.Text, "", False, False, Nothing, "", btn_podstol_all.Tag, myMT, myKasa, myID, lbl_loyalty_card.Text, mPorez2, -1, 0, False, 0D, False, False)
             End If
         Else
             ' An empty identification ends the sale here, after the order copies have already been
@@ -91,7 +91,7 @@ Partial Public Class frmKasaUgo_1024
             strIdentification = frmLoyalityInput.Loyality(My.Resources.UNESITE_KORISNIKA, True, False, False)
             If strIdentification = "" Then Exit Sub
             If update_kolicina_za_naplatu() Then
-                naplati_sve(0, lblStol.Text, strIdentification, False, False, Nothing, "", btn_podstol_all.Tag, myMT, myKasa, myID, lbl_loyalty_card.Text, "1", -1, 0, False, 0D, False, False)
+                naplati_sve(0, lblStol.Text, strIdentification, False, False, Nothing, "", btn_podstol_all.Tag, myMT, myKasa, myID, lbl_loyalty_card.Text, mPorez2, -1, 0, False, 0D, False, False)
             End If
         End If
 

@@ -26,6 +26,9 @@ Partial Public Class frmRacunSplit_1024
 
     Public Sub Odradi_placanje(ByVal sender As Object)
         Dim k As CButtonLib.CButton = CType(sender, CButtonLib.CButton)
+        ' The bill is charged as the screen shows it: the delivery tax set and the tax exemption.
+        Dim porez2 As String = IIf(btnDostavaDrugiPorez.Tag = "1", "2", "1")
+        Dim bezPoreza As Boolean = (btnOslobođenoPoreza.Tag = "1")
 
         If (dgvZaNaplatu.Rows.Count = 0) Then
             Exit Sub
@@ -76,7 +79,7 @@ Partial Public Class frmRacunSplit_1024
                 ' hraniteljska
                 CentNaplata()
                 If update_kolicina_za_naplatu_split() Then
-                    naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), False, Nothing, , , myMT, myKasa, myID, btnLoyality.Tag)
+                    naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), False, Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                 End If
                 Dim LoyalityIznos As String = lblIznos.Text
                 PosDisp("", LoyalityIznos, "", "", k.Text.PadRight(20, " "))
@@ -137,7 +140,7 @@ Partial Public Class frmRacunSplit_1024
                     If dgvZaNaplatu.RowCount = 0 Then Exit Sub
                 End If
                 If update_kolicina_za_naplatu_split() Then
-                    naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag)
+                    naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                 End If
                 Dim LoyalityIznos As String = lblIznos.Text
                 PosDisp("", LoyalityIznos, "", "", k.Text.PadRight(20, " "))
@@ -252,7 +255,7 @@ Partial Public Class frmRacunSplit_1024
             If GetSetting(myEXEname, "Param", "LoyalityGameWorld", "0") = "0" Then
                 If rd.Rows(0)("ObaveznaIdentifikacija") = False Then
                     If update_kolicina_za_naplatu_split() Then
-                        naplati_sve(k.Tag, lblStol.Text, , IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag)
+                        naplati_sve(k.Tag, lblStol.Text, , IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                     End If
                 ElseIf rd.Rows(0)("ObaveznaIdentifikacija") = True And rd.Rows(0)("Vrsta") = 2 Then
 
@@ -265,7 +268,7 @@ Partial Public Class frmRacunSplit_1024
                         LoyalityGameWorld = btnLoyality.Tag
                     End If
                     If update_kolicina_za_naplatu_split() Then
-                        naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag)
+                        naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                     End If
                 ElseIf rd.Rows(0)("ObaveznaIdentifikacija") = True And rd.Rows(0)("Vrsta") <> 2 Then
 
@@ -277,12 +280,12 @@ Partial Public Class frmRacunSplit_1024
                     End If
 
                     If update_kolicina_za_naplatu_split() Then
-                        naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, , btnLoyality.Tag)
+                        naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                     End If
                 End If
             Else
                 If update_kolicina_za_naplatu_split() Then
-                    naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag)
+                    naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                 End If
             End If
         End If
@@ -336,6 +339,13 @@ Partial Public Class frmRacunSplit_1024
                 ' a dot, so 1,5 becomes 1.5.
                 etsacmd.CommandText = "update Narudzbe set za_naplatu=" & Replace(dgvZaNaplatu.Rows(x).Cells("kolicina1").Value, ",", ".") & " where ID=" & dgvZaNaplatu.Rows(x).Cells("ID1").Value
                 etsacmd.ExecuteNonQuery()
+                ' An exempt bill is charged at the line amounts SkiniPorez put on screen.
+                If btnOslobođenoPoreza.Tag = "1" Then
+                    Dim c As New SqlCommand("update Narudzbe set Cijena=@Iznos/(za_naplatu*(1-Popust/100.0)) where ID=@ID", myConnection)
+                    c.Parameters.AddWithValue("@Iznos", CDec(dgvZaNaplatu.Rows(x).Cells("Cijena1").Value))
+                    c.Parameters.AddWithValue("@ID", dgvZaNaplatu.Rows(x).Cells("ID1").Value)
+                    c.ExecuteNonQuery()
+                End If
             Next
             Return True
         Catch ex As Exception

@@ -38,7 +38,10 @@ Module modLunch
                     ' An order with no rows in Narudzbe is skipped and stays unbilled, so the next
                     ' pass tries it again.
                     If tablica_narudzbi.Rows.Count > 0 Then
-
+                        ' The order's lines are marked to bill (za_naplatu), as the till does before naplati_sve.
+                        Dim oznaci As New SqlClient.SqlCommand("Update Narudzbe set za_naplatu=kolicina where BrojNarudzbe=@BrojNarudzbe", myConnection)
+                        oznaci.Parameters.AddWithValue("@BrojNarudzbe", eWell_idPonude)
+                        oznaci.ExecuteNonQuery()
                         mod_naplata.naplati_sve(Convert.ToInt32(tablica_za_naplatu(i)("IDPlacanja")), Convert.ToInt32(tablica_narudzbi(0)("Stol")), "", False, False, Nothing, "", -1, Convert.ToInt32(tablica_narudzbi(0)("MT")), Convert.ToInt32(tablica_narudzbi(0)("Kasa")), Convert.ToInt32(tablica_narudzbi(0)("Operater")), "", "1", Convert.ToInt32(tablica_narudzbi(0)("BrojNarudzbe")), Convert.ToInt32(tablica_za_naplatu(i)("Kupac_ID")), Use_New_Connection, Convert.ToDecimal(tablica_za_naplatu(i)("Popust")), False, False)
 
 
