@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+﻿Imports System.Data.SqlClient
 ''' <summary>
 ''' Dialog for entering or editing one MT record; PrijavaMT shows it and writes the record, and the
 ''' form Load fills it from the record numbered myMT.
@@ -323,7 +323,8 @@ Public Class frmMTPrijava
         Dim dtbSQL As New DataTable
         Dim strSQL As String = ""
         ' Load reads the record for myMT, while PrijavaMT later checks and writes the record for
-        ' nudID, which the operator can change.
+        ' nudID, which the operator can change. With no record yet, nudID keeps myMT.
+        nudID.Value = myMT
         strSQL = "Select * from MT where MT=" & myMT
         cmdSQL.CommandText = strSQL
         cmdSQL.CommandTimeout = 30

@@ -157,6 +157,52 @@ Public Class FiskalTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Premises_are_registered_with_the_tax_service_and_the_register_fiscalised()
+        ' The production step done: the register's own certificate and its password.
+        Dim pfx = Path.Combine(db.DataDir, "C:", "Smart", "Cert", Blagajna.OIB & ".pfx")
+        FiskalService.MakeCertificate(Blagajna.OIB, "jc-produkcija", pfx, Path.Combine(db.DataDir, "C:\Smart\Cert\" & Blagajna.OIB & ".pfx"))
+        db.Exec("UPDATE Fiskalizacija SET CertPwd=@p0 WHERE MT=@p1 AND BrKase=@p2", modRegistracija.Encrypt("jc-produkcija"), k.MT, Blagajna.Kasa)
+        ' The connection file beside the program, which the premises form looks for.
+        Dim tom = Path.Combine(Application.StartupPath, "SmartPOS.tom")
+        Dim novi = Not File.Exists(tom)
+        If novi Then File.WriteAllText(tom, "127.0.0.1@SmartPOS@sa@test")
+        File.WriteAllText(Path.Combine(db.DataDir, "SmartPOS.tom"), "127.0.0.1@SmartPOS@sa@test")
+        Dim mt As Decimal = -1
+        Try
+            Using d As New Dialogs(DialogResult.Yes),
+                  p As New Kad(Of frmMTPrijava)(Sub(f)
+                                                    mt = f.nudID.Value
+                                                    f.txtNaziv.Text = "JC Caffe Bar"
+                                                    f.txtAdresa.Text = "Ilica"
+                                                    f.txtKucniBroj.Text = "77"
+                                                    f.nudPTT.Value = 10000
+                                                    f.txtGrad.Text = "Zagreb"
+                                                    f.txtOpcina.Text = "Zagreb"
+                                                    f.txtDrzava.Text = "Hrvatska"
+                                                    f.btnPrijaviMT.PerformClick()
+                                                End Sub),
+                  s As New Kad(Of frmFiskalizacija)(Sub(f)
+                                                        f.btnFiskaliziraj.PerformClick()
+                                                        f.Close()
+                                                    End Sub)
+                F.frmOstaleFunkcije.Show()
+                F.frmOstaleFunkcije.btnFiskalizacija.PerformClick()
+                Console.WriteLine(String.Join(" | ", d.Messages))
+                Assert.True(p.Odradjeno)
+            End Using
+        Finally
+            If novi Then File.Delete(tom)
+        End Try
+        Assert.Equal(CDec(k.MT), mt)
+        Assert.Equal(CStr(k.MT), GetSetting(modPCKasa.myEXEname, "Param", "MT", ""))
+        Assert.Equal("Ilica", CStr(db.Exec("SELECT Adresa FROM MT WHERE MT=@p0", k.MT)))
+        Dim zahtjev = File.ReadAllText(Directory.GetFiles(k.Servis.Log, "*-zahtjev.xml").OrderBy(Function(x) x).Last())
+        Assert.Contains("PoslovniProstorZahtjev", zahtjev)
+        Assert.Contains("<tns:Ulica>Ilica</tns:Ulica>", zahtjev)
+        Assert.True(CBool(db.Exec("SELECT Fiskalizirano FROM Fiskalizacija WHERE MT=@p0 AND BrKase=@p1", k.MT, Blagajna.Kasa)))
+    End Sub
+
     Private Shared ReadOnly Property F As Global.SmartPOS.My.MyProject.MyForms
         Get
             Return Global.SmartPOS.My.MyProject.Forms
