@@ -67,11 +67,11 @@ Partial Public Class frmMojiRacuni_1024
         lIDPlacanja = CLng(myResult.Rows(0).Item("IDPlacanja"))
         myResult = SelectResult("Select ID, Vrsta from VrstePlacanja where Vrsta=3", False, Nothing)
 
-        lIDVrstePlacanja = CLng(myResult.Rows(0).Item("ID"))
         If myResult.Rows.Count = 0 Then
             moj_msgbox(My.Resources.Nepostojeće_plaćanje, My.Resources.Greška_plaćanja0, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If
+        lIDVrstePlacanja = CLng(myResult.Rows(0).Item("ID"))
 
         ' Storno runs before BeginTransaction, so the Rollback in the Catch below does not cover
         ' the void of the original receipt.
@@ -110,11 +110,11 @@ Partial Public Class frmMojiRacuni_1024
 
             myResult = SelectResult("Select ID, Vrsta from VrstePlacanja where Vrsta=3", False, Nothing)
 
-            lIDVrstePlacanja = CLng(myResult.Rows(0).Item("ID"))
             If myResult.Rows.Count = 0 Then
                 moj_msgbox(My.Resources.Nepostojeće_plaćanje, My.Resources.Greška_plaćanja0, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End If
+            lIDVrstePlacanja = CLng(myResult.Rows(0).Item("ID"))
             MyVrsta = myResult.Rows(0).Item("Vrsta")
             If myResult.Rows(0).Item("Vrsta") = 3 Then
                 ' BrojR1 runs per MT and year of ZBO_Datum, not per register. A null or 0 maximum
@@ -207,7 +207,7 @@ Partial Public Class frmMojiRacuni_1024
 
             myResult = SelectResult("Select * from RacuniPorezi where ID=" & CStr(ID1), False, Nothing)
             For b = 0 To myResult.Rows.Count - 1
-                UpitString = "INSERT INTO RacuniPorezi (ID,BrStavke,VrstaPoreza,PorezID,Osnovica,Stopa,IznosPoreza,Neoporezivo,NeoporNapomena) VALUES (" & IDStareRealizacije & "," & myResult.Rows(b).Item("BrStavke") & "," & myResult.Rows(b).Item("VrstaPoreza") & "," & myResult.Rows(b).Item("PorezID") & "," & Replace(CStr(myResult.Rows(b).Item("Osnovica")), ",", ".") & "," & Replace(CStr(myResult.Rows(b).Item("Stopa")), ",", ".") & "," & Replace(CStr(0 + myResult.Rows(b).Item("IznosPoreza")), ",", ".") & "," & IIf(CBool(myResult.Rows(b).Item("Neoporezivo")), "1", "0") & ",'" & Replace(myResult.Rows(b).Item("NeoporNapomena") & "", "'", "''") & "')"
+                UpitString = "INSERT INTO RacuniPorezi (ID,BrStavke,VrstaPoreza,PorezID,Osnovica,Stopa,IznosPoreza,Neoporezivo,NeoporNapomena) VALUES (" & IDStareRealizacije & "," & myResult.Rows(b).Item("BrStavke") & "," & Replace(CStr(myResult.Rows(b).Item("VrstaPoreza")), ",", ".") & "," & myResult.Rows(b).Item("PorezID") & "," & Replace(CStr(myResult.Rows(b).Item("Osnovica")), ",", ".") & "," & Replace(CStr(myResult.Rows(b).Item("Stopa")), ",", ".") & "," & Replace(CStr(0 + myResult.Rows(b).Item("IznosPoreza")), ",", ".") & "," & IIf(CBool(myResult.Rows(b).Item("Neoporezivo")), "1", "0") & ",'" & Replace(myResult.Rows(b).Item("NeoporNapomena") & "", "'", "''") & "')"
                 myUpit.CommandText = UpitString
                 myUpit.ExecuteNonQuery()
             Next

@@ -203,6 +203,44 @@ Public Class FiskalTests
         Assert.True(CBool(db.Exec("SELECT Fiskalizirano FROM Fiskalizacija WHERE MT=@p0 AND BrKase=@p1", k.MT, Blagajna.Kasa)))
     End Sub
 
+    <Fact>
+    Public Sub Cash_receipt_of_the_day_is_changed_to_a_fiscalised_bank_transfer_invoice()
+        k.Narudzba(777, "JC Pizza", 1, 8D)
+        k.Narudzba(777, "JC Pivo 777", 2, 2.5D)
+        Dim id = Plati(777, "JC Salata", 1, 4D)
+        db.Exec("INSERT INTO Adresar (NazivTvrtke,PB,Adresa,Grad,Kupac,Aktivan) VALUES ('JC Firma d.o.o.','77000000025','Vukovarska 7','Zagreb',1,1)")
+        Dim kupac = CLng(db.Exec("SELECT MAX(ID) FROM Adresar WHERE NazivTvrtke='JC Firma d.o.o.'"))
+        Dim odaberi = Sub(f As frmFindKupac)
+                          f.dgvKupci.ClearSelection()
+                          f.dgvKupci.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = kupac).Selected = True
+                          f.btnOdaberi_Click(f.btnOdaberi, EventArgs.Empty)
+                      End Sub
+        ' No transfer payment type yet: the change stops with its message and the receipt stands.
+        Using d As New Dialogs(DialogResult.Yes), p As New Kad(Of frmFindKupac)(odaberi)
+            MojiRacuni(id).btnVirman.PerformClick()
+            F.frmMojiRacuni_1024.Close()
+            Assert.Contains(Global.SmartPOS.My.Resources.Nepostojeće_plaćanje, d.Messages)
+        End Using
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=@p0 AND Stol=777", k.MT)))
+
+        db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,SlanjeUPU,DatumLast,UserLast) VALUES (772,'JC Virman',3,1,0,1,@p0,'jc')", Now)
+        Using d As New Dialogs(DialogResult.Yes), p As New Kad(Of frmFindKupac)(odaberi)
+            MojiRacuni(id).btnVirman.PerformClick()
+            F.frmMojiRacuni_1024.Close()
+            Console.WriteLine(String.Join(" | ", d.Messages))
+            Assert.True(p.Odradjeno)
+        End Using
+        Dim r = modPCKasa.SelectResult("SELECT ID, JIR, BrojR1 FROM RacuniG WHERE MT=" & k.MT & " AND Kupac=" & kupac, False, Nothing).Rows(0)
+        Assert.Equal(17D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0 AND IDPlacanja=772", r("ID"))))
+        Assert.Equal(3, CInt(db.Exec("SELECT COUNT(*) FROM RacuniS WHERE ID=@p0", r("ID"))))
+        Assert.Equal(CInt(db.Exec("SELECT COUNT(*) FROM RacuniPorezi WHERE ID=@p0", id)), CInt(db.Exec("SELECT COUNT(*) FROM RacuniPorezi WHERE ID=@p0", r("ID"))))
+        Assert.Matches("^[0-9a-f-]{36}$", CStr(r("JIR")))
+        Assert.Equal(-17D, CDec(db.Exec("SELECT SUM(RacuniP.Iznos) FROM RacuniP INNER JOIN RacuniG ON RacuniG.ID=RacuniP.ID WHERE RacuniG.MT=@p0 AND RacuniG.Stol=777 AND RacuniP.Iznos<0", k.MT)))
+        Dim ispis = k.Ispis("JC Firma d.o.o.")
+        Assert.Contains("17,00", ispis)
+        Assert.Contains("JC Pizza", ispis)
+    End Sub
+
     Private Shared ReadOnly Property F As Global.SmartPOS.My.MyProject.MyForms
         Get
             Return Global.SmartPOS.My.MyProject.Forms
