@@ -1,35 +1,80 @@
+Imports System.IO
 Imports System.Windows.Forms
 Imports SmartPOS
 
 ''' <summary>
-''' Loyalty and prepaid cards on the table's till keys (FK 42 loyalty card, FK 36 prepaid top-up,
-''' FK 38 prepaid balance). The card service is not reachable here: its client (LoyCardConnector
-''' stand-in) reports the failure, which the till must show. Own numbers: tables 770-779.
+''' Loyalty and prepaid cards at the restaurant till (Kasa88: MT 88, till 8) against the card
+''' service's stand-in (stubs/CardService, started on a free port with its own data folder, the
+''' cards written into its kartice.txt): FK 42 loyalty card, FK 36 top-up, FK 37 pay by prepaid
+''' card, FK 38 balance, storno in Moji računi, and the bill screen's loyalty keys. Own numbers:
+''' operators 88 5x, tables 850-869, internal till 81, cards "JTLOY...".
 ''' </summary>
 <Collection("Program")>
 Public Class LoyaltyTests
     Implements IDisposable
+
+    Private Const Interna As Integer = 81
+    Private Const PrepaidPlacanje As Integer = 886
     Private ReadOnly db As ProgramDb
-    ''' <summary>The table screens' own setup and helpers (operator, article, opening a table).</summary>
-    Private ReadOnly stolovi As TablesTests
+    Private ReadOnly k As Kasa88
+    Private ReadOnly servis As Process
+    Private ReadOnly podaci As String
 
     Public Sub New(db As ProgramDb)
         Me.db = db
-        stolovi = New TablesTests(db)
-        db.Exec("UPDATE Kase SET Funk9=42,Funk10=36,Funk11=38 WHERE MT=1 AND BrKase=1")
-        If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=1 AND BrKase=71")) = 0 Then db.Exec("INSERT INTO Kase (MT,BrKase,InternaBlagajna) VALUES (1,71,1)")
-        ' Internal till 71 books the card payments; the card service answers at a local address where nothing listens.
-        For Each s In {"Drzava=0", "Prepaid=1", "BrKaseInt=71", "PrepaidURL=http://127.0.0.1:" & SlobodanPort() & "/ServiceLoyCard.svc", "PrepaidTerminalID=JT1", "PrepaidURLuser=jt", "PrepaidURLpass=jt"}
+        k = New Kasa88(db)
+        db.Exec("UPDATE Kase SET Funk7='42',Funk8='36',Funk9='37',Funk10='38',Funk11='25' WHERE MT=@p0 AND BrKase=@p1", Kasa88.MT, Kasa88.Kasa)
+        If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=@p0 AND BrKase=@p1", Kasa88.MT, Interna)) = 0 Then db.Exec("INSERT INTO Kase (MT,BrKase,InternaBlagajna,Aktivno) VALUES (@p0,@p1,1,1)", Kasa88.MT, Interna)
+        If CInt(db.Exec("SELECT COUNT(*) FROM VrstePlacanja WHERE ID=@p0", PrepaidPlacanje)) = 0 Then
+            db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (@p0,'JTLOY Prepaid',6,1,0,'',0)", PrepaidPlacanje)
+        End If
+
+        ' The card service's stand-in, as the other stand-ins: a free port, a data folder of its own.
+        podaci = Path.Combine(db.DataDir, "kartice-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(podaci)
+        Dim port = SlobodanPort()
+        Dim exe = Directory.GetFiles(Path.Combine(ProgramDb.RepoRoot, "stubs", "CardService", "bin"), "CardService.exe", SearchOption.AllDirectories).OrderByDescending(Function(f) File.GetLastWriteTime(f)).First()
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """ --port " & port & " --data """ & podaci & """ --user jtloy --pass tajna")
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        servis = Process.Start(psi)
+        AddHandler servis.OutputDataReceived, Sub(s, e) Console.WriteLine("[card] " & e.Data)
+        servis.BeginOutputReadLine()
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e) Zaustavi()
+        For i = 1 To 100
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                End Using
+                Exit For
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        For Each s In {"Drzava=0", "Prepaid=1", "BrKaseInt=" & Interna, "PrepaidURL=http://127.0.0.1:" & port & "/ServiceLoyCard.svc", "PrepaidTerminalID=JTLOY1", "PrepaidURLuser=jtloy", "PrepaidURLpass=tajna"}
             SaveSetting(modPCKasa.myEXEname, "Param", s.Split("="c)(0), s.Substring(s.IndexOf("="c) + 1))
         Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        k.Dispose()
         For Each s In {"Prepaid=0", "BrKaseInt=0", "PrepaidURL="}
             SaveSetting(modPCKasa.myEXEname, "Param", s.Split("="c)(0), s.Split("="c)(1))
         Next
-        stolovi.Dispose()
+        Zaustavi()
     End Sub
+
+    Private Sub Zaustavi()
+        Try
+            If Not servis.HasExited Then servis.Kill()
+        Catch
+        End Try
+    End Sub
+
+    Private Shared ReadOnly Property F As Global.SmartPOS.My.MyProject.MyForms
+        Get
+            Return Global.SmartPOS.My.MyProject.Forms
+        End Get
+    End Property
 
     Private Shared Function SlobodanPort() As Integer
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
@@ -39,77 +84,223 @@ Public Class LoyaltyTests
         Return p
     End Function
 
-    ''' <summary>Answers the card entry dialog (frmLoyalityInput) with a card number typed and Enter.</summary>
-    Private Shared Function Kartica(broj As String) As IDisposable
-        Return New TablesTests.Odgovor(Of frmLoyalityInput)(Sub(f)
-                                                                f.txtInput.Text = broj
-                                                                TablesTests.Tipka(f.txtInput, Keys.Enter)
-                                                            End Sub)
+    ''' <summary>A card entered into the card service (a line of its kartice.txt).</summary>
+    Private Sub Kartica(uid As String, ParamArray polja() As String)
+        File.AppendAllText(Path.Combine(podaci, "kartice.txt"), "CardUID=" & uid & ";CardStatus=1;" & String.Join(";", polja) & vbLf)
+    End Sub
+
+    ''' <summary>A field of what the card service keeps: a card (kartice.txt) or its transactions (transakcije.txt).</summary>
+    Private Function Zapisi(datoteka As String) As List(Of Dictionary(Of String, String))
+        Dim p = Path.Combine(podaci, datoteka)
+        If Not File.Exists(p) Then Return New List(Of Dictionary(Of String, String))
+        Return File.ReadAllLines(p).Where(Function(l) l.Trim() <> "").Select(Function(l) l.Split(";"c).Where(Function(x) x.Contains("=")).ToDictionary(Function(x) x.Substring(0, x.IndexOf("="c)), Function(x) x.Substring(x.IndexOf("="c) + 1))).ToList()
     End Function
 
-    Private Sub OtvoriStolSArtiklom(stol As Integer)
-        stolovi.Prijava("7301", "JT Konobar")
-        Dim a = stolovi.Artikl("JT Kolac " & stol, 3D)
-        Assert.True(stolovi.OtvoriStol(stol))
-        TablesTests.Kucaj(a)
+    Private Function Stanje(uid As String) As Decimal
+        Return Decimal.Parse(Zapisi("kartice.txt").Single(Function(x) x("CardUID") = uid)("CardAmount"), Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    Private Function Transakcije(uid As String) As List(Of Dictionary(Of String, String))
+        Return Zapisi("transakcije.txt").Where(Function(x) x("CardUID") = uid).ToList()
+    End Function
+
+    ''' <summary>Answers the card entry dialog (frmLoyalityInput) with the card number typed on its keypad and Enter.</summary>
+    Private Shared Function Ocitaj(broj As String) As Kad(Of frmLoyalityInput)
+        Return New Kad(Of frmLoyalityInput)(Sub(f)
+                                                 f.txtInput.Text = broj
+                                                 Kasa88.Tipka(f.txtInput, Keys.Enter)
+                                             End Sub)
+    End Function
+
+    Private Sub StolSDvaArtikla(stol As Integer)
+        Dim kava = k.ArtiklUgo("JTLOY Kava " & stol, 3D), kolac = k.ArtiklUgo("JTLOY Kolac " & stol, 5D)
+        k.Narudzba(stol, kava, "JTLOY Kava " & stol, 2, 3D)
+        k.Narudzba(stol, kolac, "JTLOY Kolac " & stol, 1, 5D)
+    End Sub
+
+    Private Shared Sub Tipka(kod As Integer)
+        Kasa88.Klik(Kasa88.FunkTipka(F.frmKasaUgo_1024, kod))
+        Application.DoEvents()
+    End Sub
+
+    Private Function Racun(stol As Integer) As Long
+        Return CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=@p0 AND Stol=@p1", Kasa88.MT, stol))
+    End Function
+
+    ''' <summary>The card calls' log files, in the folder the program makes for them (C:\smart\ita_log\ in the current folder under Mono).</summary>
+    Private Shared Function Logovi(dio As String) As String()
+        If Not Directory.Exists("C:\smart\ita_log\") Then Return {}
+        Return Directory.GetFiles("C:\smart\ita_log\").Where(Function(x) x.Contains(dio)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub L1_loyalty_card_read_on_its_key_takes_its_discount_off_the_cash_payment()
+        k.Prijava("8851", 226)
+        Kartica("JTLOY1001", "CardUserFullName=Ana Horvat", "CardLoyaltyDiscount=5", "CardLoyaltyEnabled=1")
+        StolSDvaArtikla(851)
+        Using d As New Dialogs(DialogResult.Yes)
+            Kasa88.Stol(851)
+            Using c = Ocitaj("JTLOY1001")
+                Tipka(42)
+            End Using
+            Assert.Equal("JTLOY1001", F.frmKasaUgo_1024.lbl_loyalty_card.Text)
+            Tipka(7)
+        End Using
+        Dim id = Racun(851)
+        Assert.Equal(10.45D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0 AND IDPlacanja=0", id)))
+        Assert.Equal(5D, CDec(db.Exec("SELECT MAX(Popust) FROM RacuniS WHERE ID=@p0", id)))
+        Assert.Equal("JTLOY1001", CStr(db.Exec("SELECT Loyalty FROM RacuniG WHERE ID=@p0", id)))
+        ' The card service authorised the bill of 11,00 and was given the receipt's number and its discounted amount.
+        Dim t = Transakcije("JTLOY1001").Single()
+        Assert.Equal("OUT", t("TransType"))
+        Assert.Equal("11.00", t("OrigBillAmount"))
+        Assert.Equal("P", t("Status"))
+        Assert.Equal("10.45", t("PotvrdaOrigBillAmount"))
+        Assert.Equal(CStr(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", id)), t("OrigBillNumber"))
+        Assert.NotEmpty(Logovi("_kupnja_req_JTLOY1001"))
+        Assert.NotEmpty(Logovi("_potvrda_ans_JTLOY1001"))
     End Sub
 
     <Fact>
-    Public Sub Loyalty_card_read_on_its_key_is_kept_for_the_bill()
-        Using d As New Dialogs()
-            OtvoriStolSArtiklom(770)
-            Using k = Kartica("JT4711")
-                TablesTests.Klik(TablesTests.FunkTipka(42))
+    Public Sub L2_prepaid_top_up_books_a_pay_in_and_the_card_service_credits_the_card()
+        k.Prijava("8852", 226)
+        Kartica("JTLOY1002", "CardUserFullName=Marko Marić", "CardAmount=5.00")
+        StolSDvaArtikla(852)
+        Opcija(246, "1")
+        Dim poruke As New List(Of String)
+        Using d As New Dialogs(DialogResult.Yes),
+              u As New Kad(Of frmPrepaidUplata)(Sub(f)
+                                                    ' OK with no amount is refused; then 50 on the keypad.
+                                                    TablesTests.Klik(f.btnOK)
+                                                    poruke.Add(Global.SmartPOS.My.MyProject.Forms.frmPoruka.lblPoruka.Text)
+                                                    TablesTests.Klik(f.btn5)
+                                                    TablesTests.Klik(f.btn0)
+                                                    TablesTests.Klik(f.btnOK)
+                                                End Sub)
+            Kasa88.Stol(852)
+            Using c = Ocitaj("JTLOY1002")
+                Tipka(36)
             End Using
+            Assert.True(u.Odradjeno)
+            Assert.Single(d.Messages)
+        End Using
+        Assert.Equal({Global.SmartPOS.My.Resources.Resources.ODABERITE_VRIJEDNOST_UPLATE}, poruke)
+        Dim uplata = CLng(db.Exec("SELECT MAX(ID) FROM UplateIsplate WHERE IDKartice='JTLOY1002'"))
+        Assert.Equal(50D, CDec(db.Exec("SELECT IznosUplata FROM UplateIsplate WHERE ID=@p0", uplata)))
+        Assert.Equal("BLAG" & Interna, CStr(db.Exec("SELECT Kasa FROM UplateIsplate WHERE ID=@p0", uplata)))
+        Assert.Equal(55D, Stanje("JTLOY1002"))
+        Dim t = Transakcije("JTLOY1002").Single()
+        Assert.Equal("IN", t("TransType"))
+        Assert.Equal("P", t("Status"))
+        Assert.Equal(uplata.ToString, t("OrigBillNumber"))
+    End Sub
+
+    <Fact>
+    Public Sub L3_bill_paid_by_prepaid_card_gets_the_cards_discount_and_is_taken_off_its_balance()
+        k.Prijava("8853", 226)
+        Kartica("JTLOY1003", "CardUserFullName=Iva Kovač", "CardAmount=20.00", "CardPrepaidDiscount=10")
+        StolSDvaArtikla(853)
+        Using d As New Dialogs(DialogResult.Yes)
+            Kasa88.Stol(853)
+            Using c = Ocitaj("JTLOY1003")
+                Tipka(37)
+            End Using
+        End Using
+        Dim id = Racun(853)
+        Assert.Equal(9.9D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0 AND IDPlacanja=@p1", id, PrepaidPlacanje)))
+        Assert.Equal("JTLOY1003", CStr(db.Exec("SELECT PrepaidKartica FROM RacuniG WHERE ID=@p0", id)))
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=853")))
+        Assert.Equal(10.1D, Stanje("JTLOY1003"))
+        Dim t = Transakcije("JTLOY1003").Single()
+        Assert.Equal("9.90", t("cardPaymentAmount"))
+        Assert.Equal("P", t("Status"))
+        Assert.Equal(CStr(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", id)), t("OrigBillNumber"))
+        Assert.NotNull(k.Ispis("JTLOY Kolac 853"))
+    End Sub
+
+    <Fact>
+    Public Sub L4_balance_key_shows_the_cards_state_holder_balance_and_discount()
+        k.Prijava("8854", 226)
+        Kartica("JTLOY1004", "CardUserFullName=Petra Babić", "CardAmount=37.50", "CardPrepaidDiscount=10")
+        StolSDvaArtikla(854)
+        Dim vidljivo As New List(Of String)
+        Using d As New Dialogs(),
+              s As New Kad(Of frmPrepaidStanje)(Sub(f)
+                                                    vidljivo.AddRange({f.lblPoruka.Text, f.lblIme.Text, f.lblSaldo.Text, f.lblPrepaidPopust.Text})
+                                                    Kasa88.Klik(f.btnOK)
+                                                End Sub)
+            Kasa88.Stol(854)
+            Using c = Ocitaj("JTLOY1004")
+                Tipka(38)
+            End Using
+            Assert.True(s.Odradjeno)
             Assert.Empty(d.Messages)
         End Using
-        Assert.Equal("JT4711", TablesTests.F.frmKasaUgo_1024.lbl_loyalty_card.Text)
-        TablesTests.Zatvori()
+        Assert.Equal({Global.SmartPOS.My.Resources.Resources.KARTICA_JE_AKTIVNA, "Petra Babić", "37,50 kn", "10,0000 %"}, vidljivo)
+        Assert.NotEmpty(Logovi("_stanje_req_JTLOY1004"))
     End Sub
 
-    <Fact>
-    Public Sub Prepaid_top_up_tells_when_the_card_service_does_not_answer()
-        Using d As New Dialogs()
-            OtvoriStolSArtiklom(771)
-            Using k = Kartica("JT4712")
-                TablesTests.Klik(TablesTests.FunkTipka(36))
-            End Using
-            Assert.Equal({Global.SmartPOS.My.Resources.Resources.GREŠKA_PRI_PROVJERI_PREPAID_KA}, d.Messages)
-        End Using
-        Assert.False(Application.OpenForms.OfType(Of frmPrepaidUplata)().Any())
-        TablesTests.Zatvori()
+    ''' <summary>An option of this till (app_opcije), as the options screen stores it.</summary>
+    Private Sub Opcija(broj As Integer, vrijednost As String)
+        mod_app_options.read_opt(1, broj, False)
+        db.Exec("UPDATE app_opcije SET Opcija=@p0 WHERE Aplikacija=1 AND MT=@p1 AND Kasa=@p2 AND BrOpcije=@p3", vrijednost, Kasa88.MT, Kasa88.Kasa, broj)
     End Sub
 
+    ' ---- the rules and error paths the card jobs rest on ----
+
     <Fact>
-    Public Sub Prepaid_balance_tells_when_the_card_service_does_not_answer()
-        Using d As New Dialogs()
-            OtvoriStolSArtiklom(772)
-            Using k = Kartica("JT4713")
-                TablesTests.Klik(TablesTests.FunkTipka(38))
+    Public Sub Card_errors_too_little_money_cancelled_unknown_card_and_no_answer_book_nothing()
+        k.Prijava("8859", 226)
+        Kartica("JTLOY1009", "CardUserFullName=Ivo Ivić", "CardAmount=5.00", "CardPrepaidDiscount=10")
+        StolSDvaArtikla(859)
+        Dim saldo As String = Nothing
+        Using d As New Dialogs(DialogResult.Yes)
+            Kasa88.Stol(859)
+            ' Too little money: the "no funds" form; its cancel takes the discount back and books nothing.
+            Using c = Ocitaj("JTLOY1009"), n As New Kad(Of frm_prepaid_nema_sredstava)(Sub(f)
+                                                                                          saldo = f.lblSaldo.Text
+                                                                                          Kasa88.Klik(f.btnKraj)
+                                                                                      End Sub)
+                Tipka(37)
             End Using
-            Assert.Equal({Global.SmartPOS.My.Resources.Resources.GREŠKA_PRI_PROVJERI_PREPAID_KA}, d.Messages)
+            Assert.Equal("(Saldo kartice: 5,00)", saldo)
+            Assert.Equal(0D, CDec(db.Exec("SELECT MAX(Popust) FROM Narudzbe WHERE MT=88 AND Stol=859")))
+            Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=859")))
+            ' A card the service does not know.
+            Using c = Ocitaj("JTLOY9999")
+                Tipka(36)
+            End Using
+            ' The service does not answer.
+            SaveSetting(modPCKasa.myEXEname, "Param", "PrepaidURL", "http://127.0.0.1:" & SlobodanPort() & "/ServiceLoyCard.svc")
+            Using c = Ocitaj("JTLOY1009")
+                Tipka(36)
+            End Using
+            Assert.Equal({Global.SmartPOS.My.Resources.Resources.KARTICA_NE_POSTOJI_U_SUSTAVU_D, Global.SmartPOS.My.Resources.Resources.GREŠKA_PRI_PROVJERI_PREPAID_KA}, d.Messages)
         End Using
-        Assert.False(Application.OpenForms.OfType(Of frmPrepaidStanje)().Any())
-        TablesTests.Zatvori()
+        Assert.Equal(5D, Stanje("JTLOY1009"))
+        Assert.Empty(Transakcije("JTLOY1009"))
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=88 AND Stol=859")))
     End Sub
 
     <Fact>
     Public Sub Card_keys_read_no_card_without_a_proper_internal_till()
+        k.Prijava("8858", 226)
+        StolSDvaArtikla(858)
         Using d As New Dialogs()
-            OtvoriStolSArtiklom(773)
+            Kasa88.Stol(858)
             ' The internal till number names an ordinary till.
-            SaveSetting(modPCKasa.myEXEname, "Param", "BrKaseInt", "1")
-            TablesTests.Klik(TablesTests.FunkTipka(36))
-            TablesTests.Klik(TablesTests.FunkTipka(42))
+            SaveSetting(modPCKasa.myEXEname, "Param", "BrKaseInt", CStr(Kasa88.Kasa))
+            Tipka(36)
+            Tipka(42)
             ' No internal till number at all (prepaid off: only this check remains).
             SaveSetting(modPCKasa.myEXEname, "Param", "Prepaid", "0")
             SaveSetting(modPCKasa.myEXEname, "Param", "BrKaseInt", "0")
-            TablesTests.Klik(TablesTests.FunkTipka(42))
-            Dim r = Global.SmartPOS.My.Resources.Resources.BROJ_INTERNE_KASE_NE_SMIJE_BIT & vbNewLine & Global.SmartPOS.My.Resources.Resources.TRENUTNI_BROJ_INTERNE_KASE & "1"
+            Tipka(42)
+            Dim r = Global.SmartPOS.My.Resources.Resources.BROJ_INTERNE_KASE_NE_SMIJE_BIT & vbNewLine & Global.SmartPOS.My.Resources.Resources.TRENUTNI_BROJ_INTERNE_KASE & Kasa88.Kasa
             Assert.Equal({r, r, Global.SmartPOS.My.Resources.Resources.POSTAVITE_BROJ_INTERNE_KASE}, d.Messages)
         End Using
         Assert.False(Application.OpenForms.OfType(Of frmLoyalityInput)().Any())
-        Assert.Equal("", TablesTests.F.frmKasaUgo_1024.lbl_loyalty_card.Text)
-        TablesTests.Zatvori()
+        Assert.Equal("", F.frmKasaUgo_1024.lbl_loyalty_card.Text)
     End Sub
 End Class
+
