@@ -73,7 +73,7 @@ Module mod_gg_statistika
 
 
         Dim bind As New System.ServiceModel.BasicHttpBinding
-        Dim ep As New System.ServiceModel.EndpointAddress("http://server00.example:12316/IggStatistikaService.svc")
+        Dim ep As New System.ServiceModel.EndpointAddress("http://" & GetSetting(myEXEname, "Param", "StatistikaServer", "server00.example:12316") & "/IggStatistikaService.svc")
         bind.MaxBufferPoolSize = Int64.MaxValue
         bind.MaxBufferSize = Int32.MaxValue
         bind.MaxReceivedMessageSize = 2147483647

@@ -1158,7 +1158,10 @@ Namespace SqlServer
                 mRunningTriggers.Add(tname)
                 Try
                     E.Exec("DROP TABLE IF EXISTS temp.inserted")
-                    E.Exec("CREATE TEMP TABLE inserted AS SELECT * FROM " & Translator.Q(table) & " WHERE rowid IN (" & String.Join(",", rids) & ")")
+                    ' inserted has the table's declared column types (CREATE TABLE AS would declare a bigint as INT).
+                    Dim cols = E.QueryRows("SELECT name, type FROM pragma_table_info(@p0)", table)
+                    E.Exec("CREATE TEMP TABLE inserted (" & String.Join(", ", cols.Select(Function(c) Translator.Q(CStr(c(0))) & " " & CStr(c(1)))) & ")")
+                    E.Exec("INSERT INTO inserted SELECT * FROM " & Translator.Q(table) & " WHERE rowid IN (" & String.Join(",", rids) & ")")
                     Changed()
                     E.UpdatedColumns = setCols
                     E.RunBody(m.Body, New Dictionary(Of String, VarSlot))

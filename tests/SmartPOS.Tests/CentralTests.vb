@@ -339,21 +339,51 @@ Public Class CentralTests
         End Try
     End Sub
 
+    ''' <summary>The background timer's tick, as cls_timer raises it every 10 seconds.</summary>
+    Private Shared Sub TimerTick()
+        GetType(cls_timer).GetMethod("OnTimedEvent", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, {Nothing, Nothing})
+    End Sub
+
+    ''' <summary>
+    ''' With statistics on (the licence's answer) the background timer sends the items of unsent
+    ''' receipts to the statistics service and marks the receipts sent on its answer; receipts from
+    ''' before May 2017 are only marked, once.
+    ''' </summary>
     <Fact>
-    Public Sub Statistics_are_marked_sent_only_by_the_statistics_service_except_for_old_receipts()
+    Public Sub Timer_sends_the_receipts_items_to_the_statistics_service_and_marks_them_sent()
         MTRed(9406, "JC Statistika")
-        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060001, 9406, 1, 1, '2017-04-30', 0)")
-        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060002, 9406, 1, 2, @p0, 0)", Date.Today)
-        SaveSetting(modPCKasa.myEXEname, "Param", "Statistika", "True")
-        modRegistracija._statistika_aktivna = 1
-        Try
-            Spremi_Statistiku(False)
-        Finally
-            modRegistracija._statistika_aktivna = 0
-        End Try
-        Assert.Equal("0", GetSetting(modPCKasa.myEXEname, "Param", "Statistika", ""))
-        Assert.Equal(1, CInt(db.Exec("SELECT Statistika FROM MPRGlava WHERE ID=94060001")))
-        Assert.Equal(0, CInt(db.Exec("SELECT Statistika FROM MPRGlava WHERE ID=94060002")))
+        db.Exec("UPDATE MT SET MTFiskalnaOznaka='JCSTAT' WHERE MT=9406")
+        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060001, 9406, 7, 1, '2017-04-30', 0)")
+        db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('kom')")
+        db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('kg')")
+        Using k As New Blagajna(db, 9406), stat As New Usluga("StatistikaService")
+            k.Postavi("StatistikaServer", "127.0.0.1:" & stat.Port)
+            For Each s In {Tuple.Create(9461, "JC Kruh", 2D, 1.2D, "kom"), Tuple.Create(9462, "JC Sir", 0.5D, 8D, "kg")}
+                k.Narudzba(s.Item1, s.Item2, s.Item3, s.Item4)
+                db.Exec("UPDATE Artikli SET JMJ=(SELECT MAX(IDJMJ) FROM JMJ WHERE NazivJMJ=@p1) WHERE Naziv=@p0", s.Item2, s.Item5)
+                Using d As New Dialogs(DialogResult.Yes)
+                    mod_naplata.naplati_sve(Blagajna.Gotovina, s.Item1)
+                End Using
+            Next
+            ' The till's Z report settles the day's receipts (RacuniG into MPRGlava).
+            Using d As New Dialogs(DialogResult.Yes)
+                modPCKasa.Z_Obračun(True)
+            End Using
+            Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM MPRGlava WHERE MT=9406 AND Statistika=0 AND Datum>'2020-01-01'")))
+            modPCKasa.timeout_provjere_nefiskaliziranih_racuna = 3600
+            modRegistracija._statistika_aktivna = 1
+            Try
+                TimerTick()
+            Finally
+                modRegistracija._statistika_aktivna = 0
+                modPCKasa.timeout_provjere_nefiskaliziranih_racuna = 0
+            End Try
+        End Using
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM MPRGlava WHERE MT=9406 AND Statistika=0")))
+        Dim stavke = File.ReadAllLines(Path.Combine(db.Spool, "Statistika.txt")).Where(Function(l) l.Contains(";JCSTAT;")).ToArray()
+        Assert.Equal(2, stavke.Length)
+        Assert.Contains(stavke, Function(l) l.EndsWith(";JC Kruh;kom;2;1.2;2.4;0"))
+        Assert.Contains(stavke, Function(l) l.EndsWith(";JC Sir;kg;0.5;8;4;0.5"))
     End Sub
 
     <Fact>
