@@ -4,10 +4,10 @@ Public Class frmOtkljucavanjeKonobara_1024
         Dim mySqlQuery As String
         ' Grouping gives one row per waiter however many locked receipts they have; the left join
         ' keeps waiters without an Operateri match.
-        mySqlQuery = " select RacuniG.Operater as IDKonobara, Operateri.ImeOperatera as NazivKonobara from RacuniG " & _
-                     " left join Operateri on RacuniG.Operater=Operateri.ID " & _
+        mySqlQuery = " select RacuniG.Konobar as IDKonobara, Operateri.ImeOperatera as NazivKonobara from RacuniG " & _
+                     " left join Operateri on RacuniG.Konobar=Operateri.ID " & _
                      " where KonobarZakljucen = 1 " & _
-                     " group by RacuniG.Operater, Operateri.ImeOperatera"
+                     " group by RacuniG.Konobar, Operateri.ImeOperatera"
         dgvKonobari.DataSource = SelectResult(mySqlQuery, False, Nothing)
     End Sub
 

@@ -26,7 +26,7 @@ Public Class TablesTests
         If CInt(db.Exec("SELECT COUNT(*) FROM MT WHERE MT=1")) = 0 Then db.Exec("INSERT INTO MT (MT,NazivMT,NoCook,Aktivan) VALUES (1,'MT 1','0',1)")
         If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=1 AND BrKase=1")) = 0 Then db.Exec("INSERT INTO Kase (MT,BrKase) VALUES (1,1)")
         ' The till's function keys: move, copy, hand over, guests, ticket by course, messages, VIP table, reservations, items summed.
-        db.Exec("UPDATE Kase SET Funk1=2,Funk2=3,Funk3=4,Funk4=40,Funk5=31,Funk6=13,Funk7=30,Funk8=22,Funk9=0,Funk10=0,Funk11=0,Funk12=29,Funk13=0,Funk14=0 WHERE MT=1 AND BrKase=1")
+        db.Exec("UPDATE Kase SET Funk1=2,Funk2=3,Funk3=4,Funk4=40,Funk5=31,Funk6=13,Funk7=30,Funk8=22,Funk9=15,Funk10=28,Funk11=1001,Funk12=29,Funk13=46,Funk14=33 WHERE MT=1 AND BrKase=1")
         SaveSetting(modPCKasa.myEXEname, "Param", "Premjestaj1", "1")
         Printeri()
     End Sub
@@ -665,6 +665,181 @@ Public Class TablesTests
         Assert.Equal(1D, Kolicina(758, a))
         Assert.Single(Spool(Global.SmartPOS.My.Resources.Resources.NA_STOL & "758"))
         Assert.True(F.frmPlanStolova.Visible)
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Bill_paid_in_cash_goes_back_to_a_table_picked_on_the_floor_plan()
+        Using k As New Kasa88(db)
+            k.Prijava("7320", 226, 379)
+            Dim a = k.ArtiklUgo("JT Vino 760", 20D), b = k.ArtiklUgo("JT Sir 760", 8D)
+            db.Exec("INSERT INTO EAN (EAN,IDArtikla) VALUES (@p0,@p1)", "JT" & a, a)
+            db.Exec("INSERT INTO EAN (EAN,IDArtikla) VALUES (@p0,@p1)", "JT" & b, b)
+            db.Exec("INSERT INTO PlanStolovaG (Naziv,MT,BrKase,PodBrKase) VALUES ('JT Povrat',88,8,1)")
+            Dim plan = CInt(db.Exec("SELECT MAX(ID) FROM PlanStolovaG WHERE Naziv='JT Povrat'"))
+            db.Exec("INSERT INTO PlanStolovaS (IDGlave,PosX,PosY,Height,Width,idSlike,BrojStola) VALUES (@p0,10,10,60,60,0,761)", plan)
+            SaveSetting(modPCKasa.myEXEname, "Param", "GrafickiPrikazID", plan.ToString)
+            SaveSetting(modPCKasa.myEXEname, "Param", "Rajon", plan.ToString)
+            SaveSetting(modPCKasa.myEXEname, "Param", "GrafickiPrikazStolova", "1")
+            SaveSetting(modPCKasa.myEXEname, "Param", "VratiNaStolKodStorna", "1")
+            SaveSetting(modPCKasa.myEXEname, "Param", "IspisNarudzbi", "0")
+            Try
+                Using d As New Dialogs(DialogResult.Yes)
+                    Kasa88.Stol(760)
+                    Kucaj(a, 2)
+                    Kucaj(b)
+                    Kasa88.Klik(Kasa88.FunkTipka(F.frmKasaUgo_1024, 7))
+                    Application.DoEvents()
+                    Dim id = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=88 AND Stol=760"))
+                    F.frmMojiRacuni_1024.Show()
+                    Application.DoEvents()
+                    Dim g = F.frmMojiRacuni_1024.dgvGlave
+                    g.ClearSelection()
+                    g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("ID").Value) = id).Selected = True
+                    F.frmMojiRacuni_1024.btnVratiNaStol.PerformClick()
+                    Application.DoEvents()
+                    Klik(Svi(Of Button)(F.frmPlanStolova).Single(Function(x) CStr(x.Tag) = "761"))
+                    ' The till's question on an unfiscalised till, and the return's own question.
+                    Assert.Equal(2, d.Messages.Count)
+                    Assert.Equal(Global.SmartPOS.My.Resources.Resources.ŽELITE_LI_ODABRANI_RAČUN_VRATI, d.Messages(1))
+                    Assert.True(F.frmMojiRacuni_1024.Visible)
+                    ' The bill is cancelled by a new receipt of the negative amount.
+                    Assert.Equal(-48D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=(SELECT MAX(ID) FROM RacuniG WHERE MT=88 AND Stol=760)")))
+                    Assert.NotEqual(id, CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=88 AND Stol=760")))
+                End Using
+            Finally
+                SaveSetting(modPCKasa.myEXEname, "Param", "GrafickiPrikazStolova", "0")
+                SaveSetting(modPCKasa.myEXEname, "Param", "VratiNaStolKodStorna", "0")
+            End Try
+            Assert.Equal(2D, CDec(db.Exec("SELECT SUM(Kolicina) FROM Narudzbe WHERE MT=88 AND Stol=761 AND IDArtikla=@p0", a)))
+            Assert.Equal(1D, CDec(db.Exec("SELECT SUM(Kolicina) FROM Narudzbe WHERE MT=88 AND Stol=761 AND IDArtikla=@p0", b)))
+            Assert.Equal(20D, CDec(db.Exec("SELECT Cijena FROM Narudzbe WHERE MT=88 AND Stol=761 AND IDArtikla=@p0", a)))
+        End Using
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Order_parked_from_the_default_table_goes_to_the_table_typed_and_the_consumption_slip_is_printed()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Kola 763", 3D), b = Artikl("JT Tost 763", 4.5D)
+        PosPrinter()
+        SaveSetting(modPCKasa.myEXEname, "Param", "BezStolova", "1")
+        Try
+            Using d As New Dialogs()
+                Assert.True(OtvoriStol(999))
+                Kucaj(a, 2)
+                Kucaj(b)
+                Klik(FunkTipka(15))
+                Assert.True(F.frmStol.Visible)
+                F.frmStol.txtStol.Text = "763"
+                Klik(F.frmStol.btnPotvrdaStola)
+                Assert.Empty(d.Messages)
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "BezStolova", "0")
+        End Try
+        ' The lines left the default table for the parking table, went to the kitchen, and the guest's slip was printed.
+        Assert.Equal(0D, Kolicina(999))
+        Assert.Equal(2D, Kolicina(763, a))
+        Assert.Equal(2, CInt(db.Exec("SELECT SUM(Ispisano) FROM Narudzbe WHERE Stol=763")))
+        Assert.Contains("JT Printer 1", File.ReadAllText(Spool("JT Tost 763").Single(Function(x) Not x.Contains("POS"))))
+        Dim slip = File.ReadAllText(Spool(Global.SmartPOS.My.Resources.Resources._POTVRDA_KONZUMACIJE.Trim()).Single())
+        Assert.Contains("JT Kola 763", slip)
+        Assert.Contains("10.50", slip.Replace(",", "."))
+        Zatvori()
+    End Sub
+
+    ''' <summary>The till's receipt printer "JT POS" (40 characters a line), loaded as the login does (InitKase).</summary>
+    Private Sub PosPrinter()
+        If CInt(db.Exec("SELECT COUNT(*) FROM POSPrinteri WHERE NazivPrintera='JT POS'")) = 0 Then
+            db.Exec("INSERT INTO POSPrinteri (NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init,ESCSlika,ESCslip,ESCkontrolna,ESCSlipKrajPapira) VALUES ('JT POS',40,'27,69,1','27,69,0','29,86,0','27,112,0',3,'','','','','')")
+        End If
+        db.Exec("UPDATE Kase SET POSPrinterID=(SELECT MAX(IDPrintera) FROM POSPrinteri WHERE NazivPrintera='JT POS') WHERE MT=1 AND BrKase=1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "POSPrinter", "JT POS")
+        modPCKasa.InitKase(1)
+    End Sub
+
+    <Fact>
+    Public Sub Table_opened_with_a_template_takes_its_articles_and_prints_the_opening_slip()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Aperitiv 764", 5D), b = Artikl("JT Kruh 764", 1D)
+        db.Exec("INSERT INTO PredefPoruke (Poruka,Hrana,Pice,Ostalo) VALUES ('JT dobrodoslica 764',1,0,0)")
+        Dim poruka = CLng(db.Exec("SELECT MAX(ID) FROM PredefPoruke WHERE Poruka='JT dobrodoslica 764'"))
+        db.Exec("INSERT INTO OtvaranjeStolaG (MT,Naziv) VALUES (1,'JT Svadba 764')")
+        Dim predlozak = CInt(db.Exec("SELECT MAX(ID) FROM OtvaranjeStolaG WHERE Naziv='JT Svadba 764'"))
+        ' Each line names the slips (1-5, here kitchen printers 1 and 2) it goes on, five places.
+        db.Exec("INSERT INTO OtvaranjeStolaS (ID,BrStavke,IDArtikla,Vrsta,Printer) VALUES (@p0,1,@p1,2,'1,0,0,0,0')", predlozak, a)
+        db.Exec("INSERT INTO OtvaranjeStolaS (ID,BrStavke,IDArtikla,Vrsta,Printer) VALUES (@p0,2,@p1,2,'1,2,0,0,0')", predlozak, b)
+        db.Exec("INSERT INTO OtvaranjeStolaS (ID,BrStavke,IDArtikla,Vrsta,Printer) VALUES (@p0,3,@p1,1,'2,0,0,0,0')", predlozak, poruka)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(764))
+            Using o As New Odgovor(Of frmFindOtvaranjeStola)(Sub(f)
+                                                                 Dim red = f.dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("ID").Value) = predlozak)
+                                                                 f.dgv.ClearSelection()
+                                                                 red.Selected = True
+                                                                 ' A minus on an empty quantity is refused (stays 0), then three pluses.
+                                                                 GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.dgv, {New DataGridViewCellEventArgs(2, red.Index)})
+                                                                 For i = 1 To 3
+                                                                     GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.dgv, {New DataGridViewCellEventArgs(0, red.Index)})
+                                                                 Next
+                                                                 Klik(f.btnOK)
+                                                             End Sub)
+                Klik(FunkTipka(28))
+            End Using
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal(3D, Kolicina(764, a))
+        Assert.Equal(3D, Kolicina(764, b))
+        ' Each template line goes on the slips its five places name: printer 1 gets both articles, printer 2 the bread and the message.
+        Dim p1 = File.ReadAllText(Spool(Global.SmartPOS.My.Resources.Resources.OTVARANJE_STOLA).Single(Function(x) File.ReadAllText(x).Contains("JT Printer 1")))
+        Dim p2 = File.ReadAllText(Spool(Global.SmartPOS.My.Resources.Resources.OTVARANJE_STOLA).Single(Function(x) File.ReadAllText(x).Contains("JT Printer 2")))
+        Assert.Contains("JT Aperitiv 764", p1)
+        Assert.Contains("JT Kruh 764", p1)
+        Assert.DoesNotContain("JT dobrodoslica 764", p1)
+        Assert.Contains("JT Kruh 764", p2)
+        Assert.Contains("JT dobrodoslica 764", p2)
+        Assert.Contains("WRITE 3", p1)
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Waiter_whose_bill_a_cashier_took_is_unlocked_after_his_settlement()
+        Using k As New Kasa88(db)
+            SaveSetting(modPCKasa.myEXEname, "Param", "IspisNarudzbi", "0")
+            k.Prijava("7332", 226)
+            Dim blagajnik = modPCKasa.myID
+            k.Prijava("7331", 226, 238, 246)
+            Dim konobar = modPCKasa.myID
+            Dim a = k.ArtiklUgo("JT Vino 771", 20D), b = k.ArtiklUgo("JT Sir 771", 8D)
+            db.Exec("INSERT INTO EAN (EAN,IDArtikla) VALUES (@p0,@p1)", "JT" & a, a)
+            db.Exec("INSERT INTO EAN (EAN,IDArtikla) VALUES (@p0,@p1)", "JT" & b, b)
+            Using d As New Dialogs(DialogResult.Yes)
+                Kasa88.Stol(771)
+                Kucaj(a)
+                Kucaj(b)
+                Kasa88.Klik(Kasa88.FunkTipka(F.frmKasaUgo_1024, 7))
+                Dim id = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=88 AND Stol=771"))
+                ' The bill was taken by a cashier for the waiter (the test's own SQL).
+                db.Exec("UPDATE RacuniG SET Operater=@p0 WHERE ID=@p1", blagajnik, id)
+                F.frmOstaleFunkcije.Show()
+                F.frmOstaleFunkcije.btnObracunKonobara.PerformClick()
+                Assert.Equal(1, CInt(db.Exec("SELECT KonobarZakljucen FROM RacuniG WHERE ID=@p0", id)))
+                F.frmOstaleFunkcije.Show()
+                F.frmOstaleFunkcije.btnOtkljucajKonobara.PerformClick()
+                Dim lista = F.frmOtkljucavanjeKonobara_1024
+                ' The list names the waiter whose settlement locked the bill, not the cashier.
+                Dim red = lista.dgvKonobari.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CLng(r.Cells("IDKonobara").Value) = konobar)
+                Assert.Equal("JTILL 7331", CStr(red.Cells("NazivKonobara").Value))
+                Assert.DoesNotContain(lista.dgvKonobari.Rows.Cast(Of DataGridViewRow)(), Function(r) CLng(r.Cells("IDKonobara").Value) = blagajnik)
+                lista.dgvKonobari.ClearSelection()
+                red.Selected = True
+                GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista.dgvKonobari, {New DataGridViewCellEventArgs(0, red.Index)})
+                lista.btnOtkljucaj.PerformClick()
+                Assert.Equal(Global.SmartPOS.My.Resources.Resources.ODABRANI_BLAGAJNIK_OTKLJUČAN, F.frmPoruka.lblPoruka.Text)
+                Assert.Equal(0, CInt(db.Exec("SELECT KonobarZakljucen FROM RacuniG WHERE ID=@p0", id)))
+                Assert.Equal(2, d.Messages.Count)
+            End Using
+        End Using
         Zatvori()
     End Sub
 End Class
