@@ -842,4 +842,33 @@ Public Class TablesTests
         End Using
         Zatvori()
     End Sub
+
+    <Fact>
+    Public Sub Group_key_pops_up_its_functions_and_runs_the_one_picked()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Palacinke 765", 4D), b = Artikl("JT Sladoled 765", 2D)
+        ' Group 1 holds "items summed" and a number that names no function (shown as it stands).
+        db.Exec("DELETE FROM FunkTipkeGrupe WHERE MT=1 AND Kasa=1 AND FunkGrupaID=1")
+        db.Exec("INSERT INTO FunkTipkeGrupe (MT,Kasa,FunkGrupaID,Funk) VALUES (1,1,1,'29,99')")
+        Dim natpisi As New List(Of String), stavke As New List(Of String)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(765))
+            Kucaj(a, 2)
+            Kucaj(b)
+            Using g As New Odgovor(Of frmFunkcijskeTipkeGrupe)(Sub(f)
+                                                                   natpisi.AddRange(f.pnlFunkcije.Controls.Cast(Of Control)().Select(Function(x) x.Text))
+                                                                   Klik(f.pnlFunkcije.Controls.Cast(Of Control)().Single(Function(x) CInt(x.Tag) = 29))
+                                                               End Sub),
+                  z As New Odgovor(Of frmPrikazStavkiZbirno)(Sub(f)
+                                                                 stavke.AddRange(f.dgvKasaUgo.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Naziv").Value)))
+                                                                 Klik(f.btnOK)
+                                                             End Sub)
+                Klik(FunkTipka(1001))
+            End Using
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal({F.frmFindFunkTipke.cboFunk.Items(28).ToString(), "99"}, natpisi)
+        Assert.Equal({"JT Palacinke 765", "JT Sladoled 765"}, stavke)
+        Zatvori()
+    End Sub
 End Class
