@@ -339,21 +339,51 @@ Public Class CentralTests
         End Try
     End Sub
 
+    ''' <summary>The background timer's tick, as cls_timer raises it every 10 seconds.</summary>
+    Private Shared Sub TimerTick()
+        GetType(cls_timer).GetMethod("OnTimedEvent", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, {Nothing, Nothing})
+    End Sub
+
+    ''' <summary>
+    ''' With statistics on (the licence's answer) the background timer sends the items of unsent
+    ''' receipts to the statistics service and marks the receipts sent on its answer; receipts from
+    ''' before May 2017 are only marked, once.
+    ''' </summary>
     <Fact>
-    Public Sub Statistics_are_marked_sent_only_by_the_statistics_service_except_for_old_receipts()
+    Public Sub Timer_sends_the_receipts_items_to_the_statistics_service_and_marks_them_sent()
         MTRed(9406, "JC Statistika")
-        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060001, 9406, 1, 1, '2017-04-30', 0)")
-        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060002, 9406, 1, 2, @p0, 0)", Date.Today)
-        SaveSetting(modPCKasa.myEXEname, "Param", "Statistika", "True")
-        modRegistracija._statistika_aktivna = 1
-        Try
-            Spremi_Statistiku(False)
-        Finally
-            modRegistracija._statistika_aktivna = 0
-        End Try
-        Assert.Equal("0", GetSetting(modPCKasa.myEXEname, "Param", "Statistika", ""))
-        Assert.Equal(1, CInt(db.Exec("SELECT Statistika FROM MPRGlava WHERE ID=94060001")))
-        Assert.Equal(0, CInt(db.Exec("SELECT Statistika FROM MPRGlava WHERE ID=94060002")))
+        db.Exec("UPDATE MT SET MTFiskalnaOznaka='JCSTAT' WHERE MT=9406")
+        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060001, 9406, 7, 1, '2017-04-30', 0)")
+        db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('kom')")
+        db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('kg')")
+        Using k As New Blagajna(db, 9406), stat As New Usluga("StatistikaService")
+            k.Postavi("StatistikaServer", "127.0.0.1:" & stat.Port)
+            For Each s In {Tuple.Create(9461, "JC Kruh", 2D, 1.2D, "kom"), Tuple.Create(9462, "JC Sir", 0.5D, 8D, "kg")}
+                k.Narudzba(s.Item1, s.Item2, s.Item3, s.Item4)
+                db.Exec("UPDATE Artikli SET JMJ=(SELECT MAX(IDJMJ) FROM JMJ WHERE NazivJMJ=@p1) WHERE Naziv=@p0", s.Item2, s.Item5)
+                Using d As New Dialogs(DialogResult.Yes)
+                    mod_naplata.naplati_sve(Blagajna.Gotovina, s.Item1)
+                End Using
+            Next
+            ' The till's Z report settles the day's receipts (RacuniG into MPRGlava).
+            Using d As New Dialogs(DialogResult.Yes)
+                modPCKasa.Z_Obračun(True)
+            End Using
+            Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM MPRGlava WHERE MT=9406 AND Statistika=0 AND Datum>'2020-01-01'")))
+            modPCKasa.timeout_provjere_nefiskaliziranih_racuna = 3600
+            modRegistracija._statistika_aktivna = 1
+            Try
+                TimerTick()
+            Finally
+                modRegistracija._statistika_aktivna = 0
+                modPCKasa.timeout_provjere_nefiskaliziranih_racuna = 0
+            End Try
+        End Using
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM MPRGlava WHERE MT=9406 AND Statistika=0")))
+        Dim stavke = File.ReadAllLines(Path.Combine(db.Spool, "Statistika.txt")).Where(Function(l) l.Contains(";JCSTAT;")).ToArray()
+        Assert.Equal(2, stavke.Length)
+        Assert.Contains(stavke, Function(l) l.EndsWith(";JC Kruh;kom;2;1.2;2.4;0"))
+        Assert.Contains(stavke, Function(l) l.EndsWith(";JC Sir;kg;0.5;8;4;0.5"))
     End Sub
 
     <Fact>
@@ -392,30 +422,81 @@ Public Class CentralTests
         End Try
     End Sub
 
-    <Fact(Skip:="The SQL Server stand-in rejects the day-turnover query's ORDER BY mt (a select-list column also in a joined table) as ambiguous, and answers 'database is locked' after the class's earlier tests.")>
-    Public Sub Day_turnover_stays_unposted_while_ThorFIN_does_not_answer()
+    ''' <summary>
+    ''' Closing the day (ThorFIN on) posts the day's cash turnover of the MT to ThorFIN; the stand-in
+    ''' keeps the posting and answers OK, and the day is marked posted.
+    ''' </summary>
+    <Fact>
+    Public Sub Day_close_posts_the_days_cash_turnover_to_ThorFIN()
         MTRed(9409, "JC Thor")
-        Dim dan = Date.Today
-        db.Exec("UPDATE MT SET MTFiskalnaOznaka='JC9409' WHERE MT=9409")
-        If CInt(db.Exec("SELECT COUNT(*) FROM VrstePlacanja WHERE ID=0")) = 0 Then
-            db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (0,'Gotovina',0,1,0,'',0)")
-        End If
-        db.Exec("INSERT INTO Z (Datum, MT, Otvoreno, Z, Godina, thorfin_blagajna_poslano) VALUES (@p0, 9409, 0, 1, @p1, 0)", dan, dan.Year)
-        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, ZBO) VALUES (94090001, 9409, 1, 1, @p0, 1)", dan)
-        db.Exec("INSERT INTO MPRPlacanja (ID, IDPlacanja, Iznos) VALUES (94090001, 0, 123.45)")
-        SaveSetting(modPCKasa.myEXEname, "Param", "ThorFIN_Server", "127.0.0.1")
-        SaveSetting(modPCKasa.myEXEname, "Param", "ThorFIN_ServerPort", CStr(SlobodanPort()))
-        modNarudzbe.myMT = 9409
-        Try
-            Using d As New Dialogs()
-                UpisiTHORfinBlagajnu(9409)
-                Assert.Contains("refused", d.Messages.Single())
+        db.Exec("UPDATE MT SET MTFiskalnaOznaka='JCTHOR', VanjskiID='94' WHERE MT=9409")
+        Using k As New Blagajna(db, 9409), thor As New Usluga("ThorFIN")
+            k.Postavi("ThorFIN", "1")
+            k.Postavi("ThorFIN_Server", "127.0.0.1")
+            k.Postavi("ThorFIN_ServerPort", CStr(thor.Port))
+            For Each s In {Tuple.Create(9491, "JC Kava", 2D, 1.5D), Tuple.Create(9492, "JC Sok", 1D, 3.2D)}
+                k.Narudzba(s.Item1, s.Item2, s.Item3, s.Item4)
+                Using d As New Dialogs(DialogResult.Yes)
+                    mod_naplata.naplati_sve(Blagajna.Gotovina, s.Item1)
+                End Using
+            Next
+            Using d As New Dialogs(DialogResult.Yes),
+                  zd As New Cim(Of frmZatvaranjeDana)(Function(f) True, Sub(f)
+                                                                          f.btnZatvori.PerformClick()
+                                                                          If Not f.IsDisposed Then f.Close()
+                                                                      End Sub)
+                Forme.frmOstaleFunkcije.Show()
+                Forme.frmOstaleFunkcije.btnObracunBlagajne.PerformClick()
+                Application.DoEvents()
+                Console.WriteLine(String.Join(" | ", d.Messages))
+                Assert.Contains("Fiskalni dan uredno zatvoren", d.Messages)
             End Using
-            Assert.Equal(0, CInt(db.Exec("SELECT thorfin_blagajna_poslano FROM Z WHERE MT=9409")))
-        Finally
-            DeleteSetting(modPCKasa.myEXEname, "Param", "ThorFIN_Server")
-            DeleteSetting(modPCKasa.myEXEname, "Param", "ThorFIN_ServerPort")
-            modNarudzbe.myMT = 0
+            Dim poslano = File.ReadAllLines(Path.Combine(db.Spool, "ThorFIN.txt"))
+            Assert.Equal("B_01JCTHOR    -1        " & Format(Date.Today, "dd-MM-yyyy") & "94 000000000006,20 -> OK 1 6.20", poslano.Single())
+            Assert.Equal(1, CInt(db.Exec("SELECT thorfin_blagajna_poslano FROM Z WHERE MT=9409 AND Z=(SELECT MAX(Z) FROM Z WHERE MT=9409)")))
+        End Using
+    End Sub
+End Class
+
+''' <summary>
+''' Starts a service stand-in (stubs/ime) on a free loopback port, as ProgramDb starts the SQL
+''' Server stand-in, with the given extra arguments; ends it on Dispose.
+''' </summary>
+Public Class Usluga
+    Implements IDisposable
+
+    Public ReadOnly Port As Integer
+    Private ReadOnly server As Process
+
+    Public Sub New(ime As String, ParamArray args() As String)
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Dim exe = Directory.GetFiles(Path.Combine(ProgramDb.RepoRoot, "stubs", ime, "bin"), ime & ".exe", SearchOption.AllDirectories).OrderByDescending(Function(f) File.GetLastWriteTime(f)).First()
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """ --port " & Port & String.Concat(args.Select(Function(a) " """ & a & """")))
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        server = Process.Start(psi)
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Dispose()
+        AddHandler server.OutputDataReceived, Sub(s, e) Console.WriteLine("[" & ime & "] " & e.Data)
+        server.BeginOutputReadLine()
+        For i = 1 To 200
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", Port)
+                    Return
+                End Using
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Throw New TimeoutException(ime & " stand-in did not start on port " & Port)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            If Not server.HasExited Then server.Kill()
+        Catch
         End Try
     End Sub
 End Class
