@@ -275,7 +275,7 @@ Partial Public Class frmRacunSplit_1024
         ' not start.
         If Not update_kolicina_za_naplatu_split() Then Exit Sub
         ' The second value from the file must parse as an integer, or CInt throws.
-        naplati_sve(UpListuProdajnihMjesta(0), lblStol.Text, "", "", False, Nothing, "", -1, myMT, myKasa, myID, "", "1", -1, 0, False, 0, CInt(UpListuProdajnihMjesta(1)), False)
+        naplati_sve(UpListuProdajnihMjesta(0), lblStol.Text, "", False, False, Nothing, "", -1, myMT, myKasa, myID, "", "1", -1, 0, False, 0, CInt(UpListuProdajnihMjesta(1)), False)
 
     End Sub
 
