@@ -103,4 +103,64 @@ Partial Public Class frmArtikliTrg
         End If
     End Sub
 
+    ''' <summary>
+    ''' Change and click events of the input fields and the barcode grid. As on frmArtikli, a
+    ''' change only takes effect when the article is saved, so these do nothing.
+    ''' </summary>
+    Private Sub cboPorez_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPorez.SelectedIndexChanged
+
+    End Sub
+
+    Private Sub chkDozvoljenUnosCijeneUsluga_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDozvoljenUnosCijeneUsluga.CheckedChanged
+
+    End Sub
+
+    Private Sub chkOtvoreniOpis_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOtvoreniOpis.CheckedChanged
+
+    End Sub
+
+    Private Sub dgEAN_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgEAN.CellContentClick
+
+    End Sub
+
+    Private Sub dgEAN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgEAN.Click
+
+    End Sub
+
+    Private Sub nudAmbalaza_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudAmbalaza.ValueChanged
+
+    End Sub
+
+    Private Sub nudDirTipka_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudDirTipka.ValueChanged
+
+    End Sub
+
+    Private Sub nudIDArtiklaVanjski_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudIDArtiklaVanjski.ValueChanged
+
+    End Sub
+
+    Private Sub nudIDOdjelaVanjski_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudIDOdjelaVanjski.ValueChanged
+
+    End Sub
+
+    Private Sub nudMPC_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudMPC.ValueChanged
+
+    End Sub
+
+    Private Sub txtEAN_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEAN.TextChanged
+
+    End Sub
+
+    Private Sub txtNazivArtikla_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNazivArtikla.TextChanged
+
+    End Sub
+
+    Private Sub txtSifra_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSifra.TextChanged
+
+    End Sub
+
+    Private Sub txtSifraBarcode_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSifraBarcode.TextChanged
+
+    End Sub
+
 End Class

@@ -80,9 +80,10 @@ Partial Public Class frmMT
             ' Answering No leaves the form open with nothing written to the database.
             If moj_msgbox(My.Resources.Jeste_li_sigurni, My.Resources.Mjesto_troška0, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = MsgBoxResult.No Then Exit Sub
 
-            If Not My.Computer.FileSystem.FileExists(myEXEname & ".tom") Then
+            If Not My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & "SmartPOS.tom") Then
                 moj_msgbox(My.Resources.NEDOSTAJE_SmartPOS_tom, "MT", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 Application.Exit()
+                Exit Sub
             End If
 
             Dim sSQL_konekcija As String = ""

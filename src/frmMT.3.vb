@@ -129,7 +129,7 @@ Partial Public Class frmMT
 
         ' Exit Sub is needed because Application.Exit does not stop this handler. Without it, the
         ' rest of Load would run and try to connect.
-        If My.Computer.FileSystem.FileExists(myEXEname & ".tom") = False Then
+        If My.Computer.FileSystem.FileExists(Application.StartupPath & "\SmartPOS.tom") = False Then
             moj_msgbox(My.Resources.NEDOSTAJE_SmartPOS_tom, "MT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
             System.Windows.Forms.Application.Exit()
             Exit Sub

@@ -103,7 +103,7 @@ Partial Public Class frmMT
             If kuriraj Then Exit Sub
 
             ' End terminates the whole application, not just this handler.
-            If Not My.Computer.FileSystem.FileExists(myEXEname & ".tom") Then
+            If Not My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & "SmartPOS.tom") Then
                 moj_msgbox(My.Resources.NEDOSTAJE_SmartPOS_tom, "MT", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 End
             End If

@@ -120,9 +120,9 @@ Partial Module modPCKasa
 
                     ' Empty optional sequences become Nothing, so callers can test for Nothing and
                     ' do not get an empty array.
-                    If lang.Rows(0)("ESCslika") <> "" Then myPrinter.ESCLogo = Split(lang.Rows(0)("ESCslika"), ",") Else myPrinter.ESCLogo = Nothing
-                    If lang.Rows(0)("ESCslip") <> "" Then myPrinter.ESCslip = Split(lang.Rows(0)("ESCslip"), ",") Else myPrinter.ESCslip = Nothing
-                    If lang.Rows(0)("ESCkontrolna") <> "" Then myPrinter.ESCkontrolna = Split(lang.Rows(0)("ESCkontrolna"), ",") Else myPrinter.ESCkontrolna = Nothing
+                    If Not IsDBNull(lang.Rows(0)("ESCslika")) AndAlso lang.Rows(0)("ESCslika") <> "" Then myPrinter.ESCLogo = Split(lang.Rows(0)("ESCslika"), ",") Else myPrinter.ESCLogo = Nothing
+                    If Not IsDBNull(lang.Rows(0)("ESCslip")) AndAlso lang.Rows(0)("ESCslip") <> "" Then myPrinter.ESCslip = Split(lang.Rows(0)("ESCslip"), ",") Else myPrinter.ESCslip = Nothing
+                    If Not IsDBNull(lang.Rows(0)("ESCkontrolna")) AndAlso lang.Rows(0)("ESCkontrolna") <> "" Then myPrinter.ESCkontrolna = Split(lang.Rows(0)("ESCkontrolna"), ",") Else myPrinter.ESCkontrolna = Nothing
                     If lang.Rows(0)("Init") <> "" Then myPrinter.ESC_init = Split(lang.Rows(0)("Init"), ",") Else myPrinter.ESC_init = Nothing
                     myPrinter.ZnakovaUReduSlip = lang.Rows(0)("ZnakovaUReduSlip")
 
@@ -132,7 +132,7 @@ Partial Module modPCKasa
                     myPrinter.FeedSlipHeader = lang.Rows(0)("FeedSlipHeader")
                     myPrinter.FeedSlipHeader_AddExtraRowsOn_n_Page = lang.Rows(0)("FeedSlipHeader_AddExtraRowsOn_n_Page")
 
-                    If lang.Rows(0)("ESCSlipKrajPapira") <> "" Then myPrinter.ESCSlipKrajPapira = Split(lang.Rows(0)("ESCSlipKrajPapira"), ",") Else myPrinter.ESCSlipKrajPapira = Nothing
+                    If Not IsDBNull(lang.Rows(0)("ESCSlipKrajPapira")) AndAlso lang.Rows(0)("ESCSlipKrajPapira") <> "" Then myPrinter.ESCSlipKrajPapira = Split(lang.Rows(0)("ESCSlipKrajPapira"), ",") Else myPrinter.ESCSlipKrajPapira = Nothing
                     myPrinter.SlipBrojRedova = lang.Rows(0)("SlipBrojRedova")
 
                 End If

@@ -517,6 +517,87 @@ Public Class MasterDataTests
         End Using
     End Sub
 
+    ''' <summary>The program's SmartPOS.tom beside the exe (here: beside the test runner), as the installer leaves it; removed again if the test made it.</summary>
+    Private Shared Function Tom() As IDisposable
+        Dim put = IO.Path.Combine(Application.StartupPath, "SmartPOS.tom")
+        If IO.File.Exists(put) Then Return New IO.StringReader("")
+        IO.File.WriteAllText(put, "127.0.0.1@SmartPOS@sa@test")
+        Return New Pospremi(Sub() IO.File.Delete(put))
+    End Function
+
+    <Fact>
+    Public Sub Location_is_entered_from_the_back_office_with_the_program_started_from_another_folder()
+        Dim mapa = Environment.CurrentDirectory
+        Environment.CurrentDirectory = IO.Path.GetTempPath()
+        Using t = Tom(), p1 As New Postavka("MT", "1"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            modNarudzbe.myMT = 6161
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            menu.cboMaticniPodaci.SelectedIndex = 2
+            Klik(menu, "btnMaticniPodaci_Click")
+            Dim f = Forme.frmMT
+            Assert.True(f.Visible)
+            Assert.Equal(6161D, f.nudID.Value)
+            f.txtNaziv.Text = "JM Trgovina Centar"
+            f.txtFiskalnaOznaka.Text = "JMC1"
+            ' Without the address nothing is saved.
+            f.OK.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM MT WHERE MT=6161")))
+            f.txtAdresa.Text = "Ilica 61"
+            f.txtGrad.Text = "Zagreb"
+            f.OK.PerformClick()
+            Assert.Equal("JM Trgovina Centar", db.Exec("SELECT NazivMT FROM MT WHERE MT=6161"))
+            Assert.Equal("Ilica 61", db.Exec("SELECT Adresa FROM MT WHERE MT=6161"))
+            Assert.Equal("JMC1", db.Exec("SELECT MTFiskalnaOznaka FROM MT WHERE MT=6161"))
+            Assert.Equal("6161", GetSetting(modPCKasa.myEXEname, "Param", "MT"))
+            Assert.True(Forme.frmOstaleFunkcije.Visible)
+            Assert.DoesNotContain(d.Messages, Function(m) m.Contains(Global.SmartPOS.My.Resources.NEDOSTAJE_SmartPOS_tom))
+            Forme.frmOstaleFunkcije.Close()
+        End Using
+        modNarudzbe.myMT = 0
+        Environment.CurrentDirectory = mapa
+    End Sub
+
+    <Fact>
+    Public Sub Till_of_the_location_is_saved_with_its_printer_and_its_header_read_back()
+        db.Exec("INSERT INTO POSPrinteri (NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init) VALUES ('JM POS 61',40,'27,69,1','27,69,0','29,86,66,0','27,112,0,25,250',3,'27,64')")
+        Dim printer = CLng(db.Exec("SELECT MAX(IDPrintera) FROM POSPrinteri WHERE NazivPrintera='JM POS 61'"))
+        Dim oib = modPCKasa.mOIBKorisnika
+        modPCKasa.mOIBKorisnika = "61000000061"
+        Using p1 As New Postavka("BrKase", "61"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            menu.cboMaticniPodaci.SelectedIndex = 6
+            Klik(menu, "btnMaticniPodaci_Click")
+            Dim f = Forme.frmMT_Kasa
+            Assert.True(f.Visible)
+            f.nudBrKase.Value = 61
+            f.txtNazivKase.Text = "JM Kasa 61"
+            f.txtHEA1.Text = "JM Trgovina d.o.o."
+            f.txtTRA1.Text = "Hvala"
+            f.cboPrinter.SelectedValue = CInt(printer)
+            ' The header must carry the user's OIB.
+            f.btnSpremi.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=1 AND BrKase=61")))
+            f.txtHEA2.Text = "OIB: 61000000061"
+            f.nudZnakovaURedu.Value = 32
+            f.nudFeed.Value = 5
+            f.btnSpremi.PerformClick()
+            Assert.Equal("JM Kasa 61", db.Exec("SELECT NazivKase FROM Kase WHERE MT=1 AND BrKase=61"))
+            Assert.Equal(printer, CLng(db.Exec("SELECT POSPrinterID FROM Kase WHERE MT=1 AND BrKase=61")))
+            Assert.Equal(5, CInt(db.Exec("SELECT Feed FROM POSPrinteri WHERE IDPrintera=@p0", printer)))
+            Assert.Equal(32, CInt(db.Exec("SELECT ZnakovaUredu FROM POSPrinteri WHERE IDPrintera=@p0", printer)))
+            ' The till is taken up at once: its header and printer as InitKase reads them.
+            Assert.Equal("OIB: 61000000061", modPOSIspisi.Hea2)
+            Assert.Equal(5, modPCKasa.myPrinter.Feed)
+            Assert.Equal(32, modPCKasa.myPrinter.ZnakovaUredu)
+            Assert.Empty(d.Messages.Where(Function(m) m.Contains("DBNull")))
+            Assert.True(Forme.frmOstaleFunkcije.Visible)
+            Forme.frmOstaleFunkcije.Close()
+        End Using
+        modPCKasa.mOIBKorisnika = oib
+    End Sub
+
     <Fact>
     Public Sub A_new_customer_entered_from_the_customer_search_is_returned_to_the_caller()
         Using d As New Dialogs(DialogResult.Yes),
@@ -549,5 +630,19 @@ Friend Class Postavka
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If old Is Nothing Then DeleteSetting(modPCKasa.myEXEname, "Param", key) Else SaveSetting(modPCKasa.myEXEname, "Param", key, old)
+    End Sub
+End Class
+
+''' <summary>Runs an action of the test's own when disposed.</summary>
+Friend Class Pospremi
+    Implements IDisposable
+    Private ReadOnly akcija As Action
+
+    Public Sub New(akcija As Action)
+        Me.akcija = akcija
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        akcija()
     End Sub
 End Class
