@@ -240,6 +240,50 @@ Public Class LoyaltyTests
         Assert.NotEmpty(Logovi("_stanje_req_JTLOY1004"))
     End Sub
 
+    <Fact>
+    Public Sub L5_prepaid_receipt_is_cancelled_with_its_own_card_only_and_the_card_is_credited()
+        k.Prijava("8855", 226, 233, 234)
+        Kartica("JTLOY1005", "CardUserFullName=Luka Perić", "CardAmount=20.00", "CardPrepaidDiscount=10")
+        StolSDvaArtikla(855)
+        Dim id As Long
+        Using d As New Dialogs(DialogResult.Yes)
+            Kasa88.Stol(855)
+            Using c = Ocitaj("JTLOY1005")
+                Tipka(37)
+            End Using
+            id = Racun(855)
+            Assert.Equal(10.1D, Stanje("JTLOY1005"))
+            d.Messages.Clear()
+            ' Moji računi from the till's key: the receipt chosen and cancelled, first with another card.
+            Kasa88.Stol(855)
+            Tipka(25)
+            Dim m = F.frmMojiRacuni_1024
+            Assert.True(m.Visible)
+            Dim red = m.dgvGlave.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CLng(r.Cells("ID").Value) = id)
+            m.dgvGlave.ClearSelection()
+            red.Selected = True
+            Using c = Ocitaj("JTLOY1006")
+                Kasa88.Klik(m.btnStorno)
+            End Using
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=88 AND Stol=855")))
+            m.dgvGlave.ClearSelection()
+            m.dgvGlave.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CLng(r.Cells("ID").Value) = id).Selected = True
+            Using c = Ocitaj("JTLOY1005")
+                Kasa88.Klik(m.btnStorno)
+            End Using
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.GREŠKA3 & vbCrLf & vbCrLf & Global.SmartPOS.My.Resources.Resources.S_TOM_KARTICOM_NIJE_IZDAN_RAČU, d.Messages(0))
+        End Using
+        Dim storno = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=88 AND Stol=855"))
+        Assert.NotEqual(id, storno)
+        Assert.Equal(-9.9D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", storno)))
+        Assert.Equal(20D, Stanje("JTLOY1005"))
+        Dim t = Transakcije("JTLOY1005").Last()
+        Assert.Equal("OUT", t("TransType"))
+        Assert.Equal("-9.90", t("cardPaymentAmount"))
+        Assert.Equal("P", t("Status"))
+        Assert.Equal(CStr(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", storno)), t("OrigBillNumber"))
+    End Sub
+
     ''' <summary>An option of this till (app_opcije), as the options screen stores it.</summary>
     Private Sub Opcija(broj As Integer, vrijednost As String)
         mod_app_options.read_opt(1, broj, False)
