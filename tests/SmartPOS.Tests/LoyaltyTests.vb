@@ -284,6 +284,128 @@ Public Class LoyaltyTests
         Assert.Equal(CStr(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", storno)), t("OrigBillNumber"))
     End Sub
 
+    <Fact>
+    Public Sub L6_loyalty_points_are_redeemed_on_the_bill_screen_and_taken_off_the_paid_receipt()
+        k.Prijava("8856", 226, 228)
+        SaveSetting(modPCKasa.myEXEname, "Param", "Prepaid", "0")
+        db.Exec("INSERT INTO LoyalityCard (Kartica,Aktivan,NazivKorisnika,VrijediDo,Napomena,AdresaKorisnika,PTT,Grad,EmailKorisnika,SkupljaBodove) VALUES ('JTLOY2006',1,'JTLOY Mia Jurić','2030-12-31','','Ilica 1','10000','Zagreb','mia@example.com',1)")
+        db.Exec("INSERT INTO LoyalityPostavkeBodovi (Kartica,VrijediOd,VrijediDo,BodUlaz,MinPotrosnja,BodIzlaz) VALUES ('JTLOY2006',@p0,@p1,1,10,10)", Date.Today.AddDays(-1), Date.Today.AddDays(30))
+        db.Exec("INSERT INTO LoyalityBodovi (Kartica,MT,UkupnoBodova) VALUES ('JTLOY2006',@p0,200)", Kasa88.MT)
+        If CInt(db.Exec("SELECT COUNT(*) FROM VrstePlacanja WHERE ID=887")) = 0 Then db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (887,'JTLOY Vise placanja',1,1,0,'JTLOY EFT',0)")
+        db.Exec("DELETE FROM TipkePlacanja WHERE MT=@p0 AND Kasa=@p1 AND BrTipke=3", Kasa88.MT, Kasa88.Kasa)
+        db.Exec("INSERT INTO TipkePlacanja (BrTipke,MT,Kasa,IDPlacanja,TekstTipke,PrikazSlike) VALUES (3,@p0,@p1,887,'VISE',0)", Kasa88.MT, Kasa88.Kasa)
+        StolSDvaArtikla(856)
+        Dim ponudjeno As Integer
+        Using d As New Dialogs(DialogResult.Yes),
+              b As New Kad(Of frmLoyalityBodovi)(Sub(f)
+                                                     ponudjeno = CInt(f.txtNum.Text)
+                                                     ' 55 of the card's 200 points, typed on the keypad.
+                                                     f.txtNum.Text = ""
+                                                     Kasa88.Klik(f.btn5)
+                                                     Kasa88.Klik(f.btn5)
+                                                     Kasa88.Klik(f.btnOK)
+                                                 End Sub),
+              p As New Kad(Of frmVisestrukoPlacanje)(Sub(f)
+                                                         f.dgv1.ClearSelection()
+                                                         f.dgv1.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = 0).Selected = True
+                                                         Kasa88.Klik(f.dgv1)
+                                                         Kasa88.Klik(f.btnPotvrda)
+                                                     End Sub)
+            Kasa88.Stol(856)
+            Kasa88.Klik(F.frmKasaUgo_1024.btnRacun)
+            Application.DoEvents()
+            Dim r = F.frmRacunSplit_1024
+            Kasa88.Klik(r.btnSveDodaj)
+            Using c = Ocitaj("JTLOY2006")
+                Kasa88.Klik(r.btnLoyality)
+            End Using
+            Assert.True(b.Odradjeno)
+            Assert.Equal("JTLOY Mia Jurić", r.lblLoyalityKorisnik.Text)
+            Assert.Equal("55", r.lblBodovi.Text)
+            Assert.Equal("5,50", r.lblIznos.Text)
+            Kasa88.Klik(r.btnPlacanje3)
+            Application.DoEvents()
+            Assert.True(p.Odradjeno)
+        End Using
+        ' The points form offered what pays the whole bill (11,00 at 10 points a kuna); 55 points are half of it.
+        Assert.Equal(110, ponudjeno)
+        Dim id = Racun(856)
+        Assert.Equal(50D, CDec(db.Exec("SELECT Popust FROM RacuniG WHERE ID=@p0", id)))
+        Assert.Equal(5.5D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", id)))
+        Assert.Equal(55, CInt(db.Exec("SELECT SUM(IskoristenoBodova) FROM LoyalityIskoristeniBodovi WHERE Kartica='JTLOY2006'")))
+        Assert.True(CInt(db.Exec("SELECT UkupnoBodova FROM LoyalityBodovi WHERE Kartica='JTLOY2006' AND MT=@p0", Kasa88.MT)) < 200)
+    End Sub
+
+    <Fact>
+    Public Sub L7_receipt_carries_the_loyalty_bonus_2D_barcode()
+        k.Prijava("8857", 226)
+        StolSDvaArtikla(857)
+        Dim oib = modPCKasa.mOIBKorisnika
+        ' The company's OIB, as the login reads it, goes into the barcode.
+        modPCKasa.mOIBKorisnika = "88000000034"
+        SaveSetting(modPCKasa.myEXEname, "Param", "LoyaltyBonus", "1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "RacuniRAWIspis", "0")
+        ' The receipt printer JTILL is an installed (Windows) printer, taken up as at start.
+        Dim printeri = If(Environment.GetEnvironmentVariable("SMARTPOS_PRINTERS"), "")
+        If Not printeri.Contains("JTILL") Then Environment.SetEnvironmentVariable("SMARTPOS_PRINTERS", printeri & ";JTILL")
+        modPCKasa.InitPrintera()
+        Try
+            Using d As New Dialogs(DialogResult.Yes)
+                Kasa88.Stol(857)
+                Tipka(7)
+            End Using
+        Finally
+            modPCKasa.mOIBKorisnika = oib
+            SaveSetting(modPCKasa.myEXEname, "Param", "LoyaltyBonus", "0")
+            DeleteSetting(modPCKasa.myEXEname, "Param", "RacuniRAWIspis")
+        End Try
+        Dim ispis = k.Ispis("JTLOY Kolac 857")
+        Assert.NotNull(ispis)
+        Assert.Contains("Loyalty bonus", ispis)
+        Assert.Contains("PICTURE ", ispis)
+        Assert.Contains("11,00", ispis)
+    End Sub
+
+    <Fact>
+    Public Sub L8_guest_type_chosen_on_the_bill_screen_prices_the_bill_from_its_price_list()
+        k.Prijava("8862", 226)
+        SaveSetting(modPCKasa.myEXEname, "Param", "Cent", "1")
+        db.Exec("DELETE FROM TipGosta WHERE Sifra IN ('5','6')")
+        db.Exec("INSERT INTO TipGosta (Sifra,Naziv,Tip_cijene,Pov_cijene,Unos_ukup,Def_iznos,Potr_kart,Dop_tip_pl,Zab_tip_pl) VALUES ('5','JTLOY Gost hotela',3,0,'N',0,'0','',''), ('6','JTLOY Zaposlenik',4,0,'N',0,'0','0','')")
+        StolSDvaArtikla(862)
+        db.Exec("UPDATE Cjenik SET MPC3=2.5 WHERE MT=@p0 AND IDArtikla=(SELECT MAX(ID) FROM Artikli WHERE Naziv='JTLOY Kava 862')", Kasa88.MT)
+        db.Exec("UPDATE Cjenik SET MPC3=4 WHERE MT=@p0 AND IDArtikla=(SELECT MAX(ID) FROM Artikli WHERE Naziv='JTLOY Kolac 862')", Kasa88.MT)
+        Dim tipovi As New List(Of String)
+        Try
+            Using d As New Dialogs(DialogResult.Yes),
+                  t As New Kad(Of frmCentTipGosta)(Sub(f)
+                                                       tipovi.AddRange(f.dgv.Rows.Cast(Of DataGridViewRow)().Select(Function(x) CStr(x.Cells("Naziv").Value)))
+                                                       f.dgv.ClearSelection()
+                                                       f.dgv.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells("Sifra").Value) = "5").Selected = True
+                                                       Kasa88.Klik(f.btnOdaberi)
+                                                   End Sub)
+                Kasa88.Stol(862)
+                Kasa88.Klik(F.frmKasaUgo_1024.btnRacun)
+                Application.DoEvents()
+                Dim r = F.frmRacunSplit_1024
+                Kasa88.Klik(r.btnSveDodaj)
+                Kasa88.Klik(r.btnCentTipGosta)
+                Assert.True(t.Odradjeno)
+                Assert.Equal("JTLOY Gost hotela", r.btnCentTipGosta.Text)
+                Assert.Equal("9,00", r.lblIznos.Text)
+                Kasa88.Klik(r.btnPlacanje1)
+                Application.DoEvents()
+                Assert.Empty(d.Messages.Where(Function(x) x.Contains("TIP") Or x.Contains("Greška")))
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "Cent", "0")
+        End Try
+        Assert.Equal({"JTLOY Gost hotela", "JTLOY Zaposlenik"}, tipovi.Where(Function(x) x.StartsWith("JTLOY")).ToArray())
+        Dim id = Racun(862)
+        Assert.Equal(9D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", id)))
+        Assert.Equal(2.5D, CDec(db.Exec("SELECT MPC FROM RacuniS WHERE ID=@p0 AND NazivArtikla='JTLOY Kava 862'", id)))
+    End Sub
+
     ''' <summary>An option of this till (app_opcije), as the options screen stores it.</summary>
     Private Sub Opcija(broj As Integer, vrijednost As String)
         mod_app_options.read_opt(1, broj, False)
