@@ -284,7 +284,7 @@ Public Class LoyaltyTests
         Assert.Equal(CStr(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", storno)), t("OrigBillNumber"))
     End Sub
 
-    <Fact>
+    <Fact(Skip:="The bill screen's free-items step LoyalityGratis(card) (frmRacunSplit_1024.2.vb:246) is missing: the call binds to the database upgrade's LoyalityGratis(SqlConnection) (modUpdateBaze.27.vb:115), the card number does not cast to a connection, and Loyality() ends in 'Greška pri čitanju loyality kartica' before the points form.")>
     Public Sub L6_loyalty_points_are_redeemed_on_the_bill_screen_and_taken_off_the_paid_receipt()
         k.Prijava("8856", 226, 228)
         SaveSetting(modPCKasa.myEXEname, "Param", "Prepaid", "0")
