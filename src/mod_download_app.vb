@@ -19,8 +19,10 @@ Module mod_download_app
             Dim verzija() As String
 
             vm = New WebClient
-            sr = New StreamReader(vm.OpenRead("http://updates.example/" & My.Application.Info.AssemblyName.ToUpper & My.Application.Info.Version.Major.ToString & "_ver.txt"))
+            sr = New StreamReader(vm.OpenRead("http://" & GetSetting(myEXEname, "Param", "UpdateServer", "updates.example") & "/" & My.Application.Info.AssemblyName.ToUpper & My.Application.Info.Version.Major.ToString & "_ver.txt"))
             tmp = sr.ReadToEnd
+            ' Closed, so that the connection is free for the downloads (Mono keeps it until then).
+            sr.Close()
             verzija = Split(tmp, ".")
             vm = Nothing
             If verzija.Length < 4 Then
@@ -50,13 +52,13 @@ Module mod_download_app
             AddHandler WCD.DownloadFileCompleted, AddressOf OnDownloadComplete
 
             If Not IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & "Ionic.Zip.dll") Then _
-            WCD.DownloadFileAsync(New Uri("http://updates.example/Ionic.Zip.dll"), (AppDomain.CurrentDomain.BaseDirectory & "Ionic.Zip.dll"))
+            WCD.DownloadFileAsync(New Uri("http://" & GetSetting(myEXEname, "Param", "UpdateServer", "updates.example") & "/Ionic.Zip.dll"), (AppDomain.CurrentDomain.BaseDirectory & "Ionic.Zip.dll"))
 
             If IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & My.Application.Info.AssemblyName & ".zip") Then
                 IO.File.Delete(AppDomain.CurrentDomain.BaseDirectory & My.Application.Info.AssemblyName & ".zip")
             End If
 
-            WC.DownloadFileAsync(New Uri("http://updates.example/" & My.Application.Info.AssemblyName & My.Application.Info.Version.Major.ToString & ".zip"), (AppDomain.CurrentDomain.BaseDirectory & My.Application.Info.AssemblyName & ".zip"))
+            WC.DownloadFileAsync(New Uri("http://" & GetSetting(myEXEname, "Param", "UpdateServer", "updates.example") & "/" & My.Application.Info.AssemblyName & My.Application.Info.Version.Major.ToString & ".zip"), (AppDomain.CurrentDomain.BaseDirectory & My.Application.Info.AssemblyName & ".zip"))
 
         Catch ex As Exception
 

@@ -386,17 +386,61 @@ Public Class CentralTests
         Assert.Contains(stavke, Function(l) l.EndsWith(";JC Sir;kg;0.5;8;4;0.5"))
     End Sub
 
+    ''' <summary>
+    ''' With updates allowed (the licence's answer) the background timer asks the update server for
+    ''' the version file at most every 30 minutes, and downloads Ionic.Zip.dll and the program's zip
+    ''' into the program's folder only when the version there is newer.
+    ''' </summary>
     <Fact>
-    Public Sub New_version_is_looked_for_at_most_every_30_minutes_and_nothing_comes_without_the_update_server()
-        Dim prije = Format(Now.AddMinutes(-10), "yyyy-MM-dd HH:mm:ss")
-        SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije)
-        download_nove_verzije()
-        Assert.Equal(prije, GetSetting(modPCKasa.myEXEname, "Param", "LastUPD", ""))
-
-        SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", Format(Now.AddHours(-2), "yyyy-MM-dd HH:mm:ss"))
-        download_nove_verzije()
-        Assert.InRange(CDate(GetSetting(modPCKasa.myEXEname, "Param", "LastUPD", "")), Now.AddMinutes(-1), Now)
-        Assert.Empty(Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.zip"))
+    Public Sub Timer_downloads_a_newer_program_version_from_the_update_server()
+        Dim info = Global.SmartPOS.My.MyProject.Application.Info
+        Dim mapa = Path.Combine(db.DataDir, "updates")
+        Directory.CreateDirectory(mapa)
+        Dim verzija = Path.Combine(mapa, info.AssemblyName.ToUpper & info.Version.Major & "_ver.txt")
+        File.WriteAllText(verzija, info.Version.ToString())
+        File.WriteAllText(Path.Combine(mapa, "Ionic.Zip.dll"), "JC Ionic")
+        File.WriteAllText(Path.Combine(mapa, info.AssemblyName & info.Version.Major & ".zip"), "JC nova verzija")
+        ' Named as the program names them (the test runner's base folder has no closing slash).
+        Dim zip = AppDomain.CurrentDomain.BaseDirectory & info.AssemblyName & ".zip"
+        Dim ionic = AppDomain.CurrentDomain.BaseDirectory & "Ionic.Zip.dll"
+        Dim imaIonic = File.Exists(ionic)
+        Dim log = Path.Combine(db.Spool, "UpdateServer.txt")
+        Dim prije = Function(min As Integer) Format(Now.AddMinutes(-min), "yyyy-MM-dd HH:mm:ss")
+        Using upd As New Usluga("UpdateServer", "--dir", mapa), p As New Postavka("UpdateServer", "127.0.0.1:" & upd.Port)
+            modRegistracija._ima_pravo_na_upgrade = True
+            Try
+                ' Looked for 10 minutes ago: not asked again.
+                SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije(10))
+                TimerTick()
+                Assert.False(File.Exists(log))
+                ' The same version: nothing downloaded.
+                SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije(120))
+                TimerTick()
+                Assert.InRange(CDate(GetSetting(modPCKasa.myEXEname, "Param", "LastUPD", "")), Now.AddMinutes(-1), Now)
+                Assert.False(File.Exists(zip))
+                ' A newer revision: both files come.
+                Dim v = info.Version
+                File.WriteAllText(verzija, New Version(v.Major, v.Minor, v.Build, v.Revision + 1).ToString())
+                SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije(120))
+                TimerTick()
+                ' The downloads run while the program's window thread goes on.
+                For i = 1 To 100
+                    If File.Exists(zip) AndAlso File.ReadAllLines(log).Length >= 4 Then Exit For
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(100)
+                Next
+                Threading.Thread.Sleep(300)
+                Assert.Equal("JC nova verzija", File.ReadAllText(zip))
+                If Not imaIonic Then Assert.Equal("JC Ionic", File.ReadAllText(ionic))
+                Dim trazeno = File.ReadAllLines(log)
+                Assert.Equal(2, trazeno.Where(Function(l) l.StartsWith("GET " & Path.GetFileName(verzija) & " 200")).Count())
+                Assert.Contains("GET " & info.AssemblyName & info.Version.Major & ".zip 200 15", trazeno)
+            Finally
+                modRegistracija._ima_pravo_na_upgrade = False
+                File.Delete(zip)
+                If Not imaIonic Then File.Delete(ionic)
+            End Try
+        End Using
     End Sub
 
     ''' <summary>IN2 (Drzava 1 with a fiscal till and option 230): each receipt goes to the local IN2 service.</summary>
