@@ -1,7 +1,7 @@
 Imports System.IO
 Module mod_import_from_cloud
 
-    Private endpointAddress As New System.ServiceModel.EndpointAddress(New Uri("http://server00.example:12309/SmartServisWeb.svc/SmartServisWeb"), _
+    Private endpointAddress As New System.ServiceModel.EndpointAddress(New Uri("http://" & GetSetting(myEXEname, "Param", "SmartServisWeb", "server00.example:12309") & "/SmartServisWeb.svc/SmartServisWeb"), _
                                                  System.ServiceModel.EndpointIdentity.CreateDnsIdentity("BDC"), _
                                                  New System.ServiceModel.Channels.AddressHeader() {})
 

@@ -219,25 +219,43 @@ Public Class CentralTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The master-data update asks the head office's service (SmartServisWeb, stand-in on the central
+    ''' database JCCentrala of the SQL stand-in) for each table. The program's binding is
+    ''' wsHttpBinding with message security and user name credentials; Mono's WCF client can't build
+    ''' its channel (a secure-conversation session channel), so nothing reaches the service and the
+    ''' update ends at its error, local data unchanged.
+    ''' </summary>
     <Fact>
-    Public Sub Master_data_update_reports_that_the_central_service_is_unreachable_and_keeps_local_data()
+    Public Sub Master_data_update_stops_where_Monos_WCF_client_cannot_build_the_message_security_channel()
+        Using c As New SqlClient.SqlConnection("Data Source=127.0.0.1," & db.Port & ";Initial Catalog=JCCentrala;User ID=sa;Password=test")
+            c.Open()
+            For Each jmj In {"JC kom", "JC kg"}
+                Using cmd As New SqlClient.SqlCommand("INSERT INTO JMJ (NazivJMJ) VALUES (@n)", c)
+                    cmd.Parameters.AddWithValue("@n", jmj)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
         db.Exec("INSERT INTO UdaljeneKonekcije (Server, Baza, KorisnickoIme, Lozinka, Port, Centrala, IDDB) VALUES ('127.0.0.1', 'JCCentrala', 'sa', 'test', @p0, 1, 'JCCENTRALA')", db.Port)
-        Dim artikala = CInt(db.Exec("SELECT COUNT(*) FROM Artikli"))
         Try
-            Using d As New Dialogs(DialogResult.Yes),
+            Using servis As New Usluga("SmartServisWeb", "--sql", "127.0.0.1," & db.Port, "--password", "test"),
+                  p As New Postavka("SmartServisWeb", "127.0.0.1:" & servis.Port),
+                  d As New Dialogs(DialogResult.Yes),
                   z As New Cim(Of frmAzurirajMaticnePodatke)(Function(f) f.btnZatvori.Enabled, Sub(f) Klik(f, "btnZatvori_Click"))
                 Klik(New frmOstaleFunkcije, "btnAzurirajMaticnePodatke_Click")
                 Assert.True(z.Odradjeno)
-                Assert.Contains(d.Messages, Function(m) m.StartsWith("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !"))
+                Assert.Contains(d.Messages, Function(m) m.StartsWith("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !") AndAlso m.EndsWith("channel type IRequestSessionChannel is not supported."))
             End Using
             Assert.Equal("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !", Forme.frmAzurirajMaticnePodatke.lblStatus.Text)
-            Assert.Equal(artikala, CInt(db.Exec("SELECT COUNT(*) FROM Artikli")))
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM JMJ WHERE NazivJMJ LIKE 'JC k%'")))
+            Assert.False(File.Exists(Path.Combine(db.Spool, "SmartServisWeb.txt")))
         Finally
             db.Exec("DELETE FROM UdaljeneKonekcije WHERE Baza='JCCentrala'")
         End Try
     End Sub
 
-    <Fact(Skip:="The SQL Server stand-in answers 'database is locked' when the central link opens a second database.")>
+    <Fact>
     Public Sub Master_data_update_needs_exactly_one_central_link_to_another_database()
         Dim upit = Sub(odgovor As String)
                        Using d As New Dialogs(DialogResult.Yes),
