@@ -244,6 +244,10 @@ Public Class CentralTests
                   d As New Dialogs(DialogResult.Yes),
                   z As New Cim(Of frmAzurirajMaticnePodatke)(Function(f) f.btnZatvori.Enabled, Sub(f) Klik(f, "btnZatvori_Click"))
                 Klik(New frmOstaleFunkcije, "btnAzurirajMaticnePodatke_Click")
+                ' Mono's channel constructor leaves an ambient transaction behind when it throws; every
+                ' connection opened on this thread afterwards would join it and hold its locks.
+                Assert.NotNull(Transactions.Transaction.Current)
+                Transactions.Transaction.Current = Nothing
                 Assert.True(z.Odradjeno)
                 Assert.Contains(d.Messages, Function(m) m.StartsWith("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !") AndAlso m.EndsWith("channel type IRequestSessionChannel is not supported."))
             End Using
