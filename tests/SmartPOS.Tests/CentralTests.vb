@@ -219,25 +219,47 @@ Public Class CentralTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The master-data update asks the head office's service (SmartServisWeb, stand-in on the central
+    ''' database JCCentrala of the SQL stand-in) for each table. The program's binding is
+    ''' wsHttpBinding with message security and user name credentials; Mono's WCF client can't build
+    ''' its channel (a secure-conversation session channel), so nothing reaches the service and the
+    ''' update ends at its error, local data unchanged.
+    ''' </summary>
     <Fact>
-    Public Sub Master_data_update_reports_that_the_central_service_is_unreachable_and_keeps_local_data()
+    Public Sub Master_data_update_stops_where_Monos_WCF_client_cannot_build_the_message_security_channel()
+        Using c As New SqlClient.SqlConnection("Data Source=127.0.0.1," & db.Port & ";Initial Catalog=JCCentrala;User ID=sa;Password=test")
+            c.Open()
+            For Each jmj In {"JC kom", "JC kg"}
+                Using cmd As New SqlClient.SqlCommand("INSERT INTO JMJ (NazivJMJ) VALUES (@n)", c)
+                    cmd.Parameters.AddWithValue("@n", jmj)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
         db.Exec("INSERT INTO UdaljeneKonekcije (Server, Baza, KorisnickoIme, Lozinka, Port, Centrala, IDDB) VALUES ('127.0.0.1', 'JCCentrala', 'sa', 'test', @p0, 1, 'JCCENTRALA')", db.Port)
-        Dim artikala = CInt(db.Exec("SELECT COUNT(*) FROM Artikli"))
         Try
-            Using d As New Dialogs(DialogResult.Yes),
+            Using servis As New Usluga("SmartServisWeb", "--sql", "127.0.0.1," & db.Port, "--password", "test"),
+                  p As New Postavka("SmartServisWeb", "127.0.0.1:" & servis.Port),
+                  d As New Dialogs(DialogResult.Yes),
                   z As New Cim(Of frmAzurirajMaticnePodatke)(Function(f) f.btnZatvori.Enabled, Sub(f) Klik(f, "btnZatvori_Click"))
                 Klik(New frmOstaleFunkcije, "btnAzurirajMaticnePodatke_Click")
+                ' Mono's channel constructor leaves an ambient transaction behind when it throws; every
+                ' connection opened on this thread afterwards would join it and hold its locks.
+                Assert.NotNull(Transactions.Transaction.Current)
+                Transactions.Transaction.Current = Nothing
                 Assert.True(z.Odradjeno)
-                Assert.Contains(d.Messages, Function(m) m.StartsWith("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !"))
+                Assert.Contains(d.Messages, Function(m) m.StartsWith("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !") AndAlso m.EndsWith("channel type IRequestSessionChannel is not supported."))
             End Using
             Assert.Equal("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !", Forme.frmAzurirajMaticnePodatke.lblStatus.Text)
-            Assert.Equal(artikala, CInt(db.Exec("SELECT COUNT(*) FROM Artikli")))
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM JMJ WHERE NazivJMJ LIKE 'JC k%'")))
+            Assert.False(File.Exists(Path.Combine(db.Spool, "SmartServisWeb.txt")))
         Finally
             db.Exec("DELETE FROM UdaljeneKonekcije WHERE Baza='JCCentrala'")
         End Try
     End Sub
 
-    <Fact(Skip:="The SQL Server stand-in answers 'database is locked' when the central link opens a second database.")>
+    <Fact>
     Public Sub Master_data_update_needs_exactly_one_central_link_to_another_database()
         Dim upit = Sub(odgovor As String)
                        Using d As New Dialogs(DialogResult.Yes),
@@ -386,17 +408,61 @@ Public Class CentralTests
         Assert.Contains(stavke, Function(l) l.EndsWith(";JC Sir;kg;0.5;8;4;0.5"))
     End Sub
 
+    ''' <summary>
+    ''' With updates allowed (the licence's answer) the background timer asks the update server for
+    ''' the version file at most every 30 minutes, and downloads Ionic.Zip.dll and the program's zip
+    ''' into the program's folder only when the version there is newer.
+    ''' </summary>
     <Fact>
-    Public Sub New_version_is_looked_for_at_most_every_30_minutes_and_nothing_comes_without_the_update_server()
-        Dim prije = Format(Now.AddMinutes(-10), "yyyy-MM-dd HH:mm:ss")
-        SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije)
-        download_nove_verzije()
-        Assert.Equal(prije, GetSetting(modPCKasa.myEXEname, "Param", "LastUPD", ""))
-
-        SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", Format(Now.AddHours(-2), "yyyy-MM-dd HH:mm:ss"))
-        download_nove_verzije()
-        Assert.InRange(CDate(GetSetting(modPCKasa.myEXEname, "Param", "LastUPD", "")), Now.AddMinutes(-1), Now)
-        Assert.Empty(Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.zip"))
+    Public Sub Timer_downloads_a_newer_program_version_from_the_update_server()
+        Dim info = Global.SmartPOS.My.MyProject.Application.Info
+        Dim mapa = Path.Combine(db.DataDir, "updates")
+        Directory.CreateDirectory(mapa)
+        Dim verzija = Path.Combine(mapa, info.AssemblyName.ToUpper & info.Version.Major & "_ver.txt")
+        File.WriteAllText(verzija, info.Version.ToString())
+        File.WriteAllText(Path.Combine(mapa, "Ionic.Zip.dll"), "JC Ionic")
+        File.WriteAllText(Path.Combine(mapa, info.AssemblyName & info.Version.Major & ".zip"), "JC nova verzija")
+        ' Named as the program names them (the test runner's base folder has no closing slash).
+        Dim zip = AppDomain.CurrentDomain.BaseDirectory & info.AssemblyName & ".zip"
+        Dim ionic = AppDomain.CurrentDomain.BaseDirectory & "Ionic.Zip.dll"
+        Dim imaIonic = File.Exists(ionic)
+        Dim log = Path.Combine(db.Spool, "UpdateServer.txt")
+        Dim prije = Function(min As Integer) Format(Now.AddMinutes(-min), "yyyy-MM-dd HH:mm:ss")
+        Using upd As New Usluga("UpdateServer", "--dir", mapa), p As New Postavka("UpdateServer", "127.0.0.1:" & upd.Port)
+            modRegistracija._ima_pravo_na_upgrade = True
+            Try
+                ' Looked for 10 minutes ago: not asked again.
+                SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije(10))
+                TimerTick()
+                Assert.False(File.Exists(log))
+                ' The same version: nothing downloaded.
+                SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije(120))
+                TimerTick()
+                Assert.InRange(CDate(GetSetting(modPCKasa.myEXEname, "Param", "LastUPD", "")), Now.AddMinutes(-1), Now)
+                Assert.False(File.Exists(zip))
+                ' A newer revision: both files come.
+                Dim v = info.Version
+                File.WriteAllText(verzija, New Version(v.Major, v.Minor, v.Build, v.Revision + 1).ToString())
+                SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije(120))
+                TimerTick()
+                ' The downloads run while the program's window thread goes on.
+                For i = 1 To 100
+                    If File.Exists(zip) AndAlso File.ReadAllLines(log).Length >= 4 Then Exit For
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(100)
+                Next
+                Threading.Thread.Sleep(300)
+                Assert.Equal("JC nova verzija", File.ReadAllText(zip))
+                If Not imaIonic Then Assert.Equal("JC Ionic", File.ReadAllText(ionic))
+                Dim trazeno = File.ReadAllLines(log)
+                Assert.Equal(2, trazeno.Where(Function(l) l.StartsWith("GET " & Path.GetFileName(verzija) & " 200")).Count())
+                Assert.Contains("GET " & info.AssemblyName & info.Version.Major & ".zip 200 15", trazeno)
+            Finally
+                modRegistracija._ima_pravo_na_upgrade = False
+                File.Delete(zip)
+                If Not imaIonic Then File.Delete(ionic)
+            End Try
+        End Using
     End Sub
 
     ''' <summary>IN2 (Drzava 1 with a fiscal till and option 230): each receipt goes to the local IN2 service.</summary>
