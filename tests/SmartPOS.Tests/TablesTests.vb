@@ -212,6 +212,11 @@ Public Class TablesTests
             F.frmPlanStolova.Show()
             Application.DoEvents()
             Dim stol = Svi(Of Button)(F.frmPlanStolova).Single(Function(b) CStr(b.Tag) = "752")
+            ' The plan fills the screen and its table shows where the plan designer put it, above the side panel.
+            Dim srediste As New Drawing.Point(stol.Left + stol.Width \ 2, stol.Top + stol.Height \ 2)
+            Assert.Equal(New Drawing.Point(10, 10), stol.Location)
+            Assert.True(F.frmPlanStolova.ClientRectangle.Contains(srediste))
+            Assert.Same(stol, F.frmPlanStolova.GetChildAtPoint(srediste))
             Klik(stol)
             Assert.Empty(d.Messages)
             Assert.False(F.frmPoruka.Visible, F.frmPoruka.lblPoruka.Text)
