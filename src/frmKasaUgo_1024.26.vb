@@ -121,9 +121,9 @@ Partial Public Class frmKasaUgo_1024
     End Function
 
     ''' <summary>
-    ''' Creates the quick-pick buttons of gbFavoriti, one per slot of mButtonFavorit, 15 to a row.
-    ''' Postavi and PrikaziOdjel fill them with favourites or a department's articles; a click
-    ''' orders the article held in the button's Tag.
+    ''' Creates the quick-pick buttons of gbFavoriti, one per slot of mButtonFavorit, 15 to a row,
+    ''' and fills layer 1 and the department keys (Postavi); PrikaziOdjel fills them with a
+    ''' department's articles; a click orders the article held in the button's Tag.
     ''' </summary>
     Private Sub PostaviFavorite()
         For i As Integer = 0 To mButtonFavorit.Length - 1
@@ -138,6 +138,7 @@ Partial Public Class frmKasaUgo_1024
                 AddHandler mButtonFavorit(i).ClickButtonArea, AddressOf Favorit_Klik
             End If
         Next
+        Postavi(1)
     End Sub
 
     Private Sub Favorit_Klik(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)

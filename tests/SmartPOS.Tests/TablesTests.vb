@@ -876,4 +876,88 @@ Public Class TablesTests
         Assert.Equal({"JT Palacinke 765", "JT Sladoled 765"}, stavke)
         Zatvori()
     End Sub
+
+    <Fact>
+    Public Sub Quick_department_key_lists_its_articles_and_a_line_double_clicked_is_ordered_again()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Juha 766", 3.5D), b = Artikl("JT Gulas 766", 9D)
+        db.Exec("INSERT INTO Artikli_Dodatno (IDArtikla,DnevnaPonuda) VALUES (@p0,0)", a)
+        db.Exec("INSERT INTO Artikli_Dodatno (IDArtikla,DnevnaPonuda) VALUES (@p0,0)", b)
+        ' Head-office data for this till's quick keys: key 1 is department 73, key 2 an inactive department (not shown).
+        If CInt(db.Exec("SELECT COUNT(*) FROM Odjeli WHERE ID=76")) = 0 Then db.Exec("INSERT INTO Odjeli (ID,Naziv,Sort,Aktivan) VALUES (76,'JT Zatvoreno','1',0)")
+        db.Exec("DELETE FROM OdjeliBrzeTipke WHERE MT=1 AND Kasa=1")
+        db.Exec("INSERT INTO OdjeliBrzeTipke (ID,MT,Kasa,Tipka,TipkaTekst,TipkaBoja) VALUES (73,1,1,1,'JT Kuhinja',0)")
+        db.Exec("INSERT INTO OdjeliBrzeTipke (ID,MT,Kasa,Tipka,TipkaTekst,TipkaBoja) VALUES (76,1,1,2,'JT Zatvoreno',0)")
+        ' The quick keys show with the till's favourites (layer 1).
+        db.Exec("DELETE FROM Favoriti WHERE MT=1 AND Kasa=1")
+        db.Exec("INSERT INTO Favoriti (IDArtikla,Mali,MT,Kasa,Pozicija,Layer,Tekst,Boja,boja_teksta,SlikaDA) VALUES (@p0,1,1,1,0,1,'JT Juha',0,0,0)", a)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(766))
+            Dim kasa = F.frmKasaUgo_1024
+            ' The layer key lays out the quick keys on the shown screen.
+            Klik(kasa.rbLayer1)
+            Assert.True(kasa.pnlOdjel1.Visible)
+            Assert.Equal("JT Kuhinja", kasa.btnOdjel1.Text)
+            Assert.NotEqual("JT Zatvoreno", kasa.btnOdjel2.Text)
+            Klik(kasa.btnOdjel1)
+            Dim gumbi = kasa.gbFavoriti.Controls.Cast(Of Control)().Where(Function(x) x.Visible).ToList()
+            Klik(gumbi.Single(Function(x) CStr(x.Tag) = CStr(b)))
+            Klik(gumbi.Single(Function(x) CStr(x.Tag) = CStr(a)))
+            kasa.dgvKasaUgo.ClearSelection()
+            kasa.dgvKasaUgo.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = b).Selected = True
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(kasa.dgvKasaUgo, {EventArgs.Empty})
+            Assert.Empty(d.Messages)
+            Assert.Equal("21.50", kasa.lblIznos.Text.Replace(",", "."))
+        End Using
+        Assert.Equal(1D, Kolicina(766, a))
+        Assert.Equal(2D, Kolicina(766, b))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Small_portion_key_lowers_the_lines_price_and_the_options_key_stores_the_chosen_option()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Odrezak 767", 15D), b = Artikl("JT Riza 767", 10D)
+        ' Head-office article data: the small portion costs 60 % of the price; the steak has the option group "JT pecenje".
+        db.Exec("UPDATE Artikli SET MalaPorcija_MPC_Udio=60 WHERE ID=@p0", b)
+        db.Exec("INSERT INTO GrupeGastroArtikala (NazivGrupe,IDGrupe) VALUES ('JT pecenje',767)")
+        db.Exec("INSERT INTO OpcijeArtiklaGastro (NazivOpcije,IDGrupe,IDOpcije,Aktivno) VALUES ('JT krvavo',767,1,1)")
+        db.Exec("INSERT INTO OpcijeArtiklaGastro (NazivOpcije,IDGrupe,IDOpcije,Aktivno) VALUES ('JT dobro pecen',767,2,1)")
+        db.Exec("UPDATE Artikli SET Opcija1=767 WHERE ID=@p0", a)
+        Dim kasa = F.frmKasaUgo_1024
+        Using d As New Dialogs(DialogResult.No)
+            Assert.True(OtvoriStol(767))
+            Kucaj(a)
+            Kucaj(b)
+            ' No line picked: the key takes the last line.
+            kasa.dgvKasaUgo.ClearSelection()
+            Klik(FunkTipka(33))
+            Assert.Equal(6D, CDec(db.Exec("SELECT Cijena FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", b)))
+            Assert.Empty(d.Messages)
+            ' Pressed again on the small portion: asked whether to lower it further; No leaves it.
+            kasa.dgvKasaUgo.ClearSelection()
+            Klik(FunkTipka(33))
+            Assert.Single(d.Messages)
+            Assert.Equal(6D, CDec(db.Exec("SELECT Cijena FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", b)))
+
+            Dim opcije As New List(Of String)
+            kasa.dgvKasaUgo.ClearSelection()
+            kasa.dgvKasaUgo.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = a).Selected = True
+            Using o As New Odgovor(Of frmProsireneOpcije_sve)(Sub(f)
+                                                                  opcije.AddRange(f.dgvOpcije.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(DirectCast(r.DataBoundItem, DataRowView)("NazivOpcije"))))
+                                                                  Dim red = f.dgvOpcije.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(DirectCast(r.DataBoundItem, DataRowView)("IDOpcije")) = 2)
+                                                                  GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.dgvOpcije, {New DataGridViewCellEventArgs(0, red.Index)})
+                                                                  Klik(f.btnOdaberi)
+                                                              End Sub)
+                Klik(FunkTipka(46))
+            End Using
+            Assert.Equal({"JT krvavo", "JT dobro pecen"}, opcije)
+            Assert.Single(d.Messages)
+            Assert.Equal("21.00", kasa.lblIznos.Text.Replace(",", "."))
+        End Using
+        Assert.Equal(767, CInt(db.Exec("SELECT OpcijaIDGrupe1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", a)))
+        Assert.Equal(2, CInt(db.Exec("SELECT OpcijaID1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", a)))
+        Assert.Equal(0, CInt(db.Exec("SELECT OpcijaID1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", b)))
+        Zatvori()
+    End Sub
 End Class
