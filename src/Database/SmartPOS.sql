@@ -245,7 +245,9 @@ CREATE TABLE [dbo].[EAN](
 GO
 
 CREATE TABLE [dbo].[EANZbirni](
-    [ZbirniEAN] [nvarchar](100) NULL
+    [ZbirniEAN] [nvarchar](100) NULL,
+    [EAN] [nvarchar](100) NULL,
+    [Kolicina] [decimal](18, 3) NULL
 ) ON [PRIMARY]
 GO
 
@@ -552,8 +554,8 @@ CREATE TABLE [dbo].[KalkulacijeG](
     [DatumZaklj] [datetime] NULL,
     [Storno] [int] NULL CONSTRAINT [DF_KalkulacijeG_Storno] DEFAULT ((0)),
     [DeviznaKalk] [nvarchar](100) NULL,
-    [VrijediOd] [nvarchar](100) NULL,
-    [VrijediDo] [nvarchar](100) NULL,
+    [VrijediOd] [datetime] NULL,
+    [VrijediDo] [datetime] NULL,
     [UserLast] [nvarchar](100) NULL,
     [UserStorno] [nvarchar](100) NULL,
     [Napomena] [nvarchar](500) NULL,
@@ -714,8 +716,8 @@ CREATE TABLE [dbo].[LoyalityCard](
     [Kartica] [nvarchar](100) NULL,
     [Aktivan] [int] NULL CONSTRAINT [DF_LoyalityCard_Aktivan] DEFAULT ((0)),
     [NazivKorisnika] [nvarchar](100) NULL,
-    [KorisnikOd] [nvarchar](100) NULL,
-    [VrijediDo] [nvarchar](100) NULL,
+    [KorisnikOd] [datetime] NULL,
+    [VrijediDo] [datetime] NULL,
     [Napomena] [nvarchar](500) NULL,
     [SviArtikli] [nvarchar](100) NULL,
     [OIBKorisnika] [nvarchar](50) NULL,
@@ -821,8 +823,8 @@ CREATE TABLE [dbo].[MPRGlava](
     [UserFakture] [nvarchar](100) NULL CONSTRAINT [DF_MPRGlava_UserFakture] DEFAULT (''),
     [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_MPRGlava_Napomena] DEFAULT (''),
     [Tekst] [nvarchar](500) NULL CONSTRAINT [DF_MPRGlava_Tekst] DEFAULT (''),
-    [Dostava] [nvarchar](100) NULL,
-    [Dostavljac] [nvarchar](100) NULL,
+    [Dostava] [bit] NULL CONSTRAINT [DF_MPRGlava_Dostava] DEFAULT ((0)),
+    [Dostavljac] [int] NULL CONSTRAINT [DF_MPRGlava_Dostavljac] DEFAULT ((0)),
     [BezPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MPRGlava_BezPoreza] DEFAULT ((0)),
     [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_MPRGlava_Tecaj] DEFAULT ((0)),
     [DrugaValuta] [nvarchar](100) NULL,
@@ -907,10 +909,6 @@ CREATE TABLE [dbo].[MprStavke](
     [NC] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_NC] DEFAULT ((0)),
     [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_MprStavke_Napomena] DEFAULT (''),
     [ID_HH] [int] NULL CONSTRAINT [DF_MprStavke_ID_HH] DEFAULT ((0)),
-    [IznosPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_IznosPoreza] DEFAULT ((0)),
-    [Osnovica] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_Osnovica] DEFAULT ((0)),
-    [VrstaPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_VrstaPoreza] DEFAULT ((0)),
-    [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_MprStavke_Stopa] DEFAULT ((0)),
     [OpcijaIDGrupe1] [nvarchar](100) NULL,
     [OpcijaID1] [nvarchar](100) NULL,
     [OpcijaIDGrupe2] [nvarchar](100) NULL,
@@ -1657,8 +1655,8 @@ CREATE TABLE [dbo].[RacuniG](
     [UserFakture] [nvarchar](100) NULL CONSTRAINT [DF_RacuniG_UserFakture] DEFAULT (''),
     [Napomena] [nvarchar](500) NULL CONSTRAINT [DF_RacuniG_Napomena] DEFAULT (''),
     [Tekst] [nvarchar](500) NULL CONSTRAINT [DF_RacuniG_Tekst] DEFAULT (''),
-    [Dostava] [nvarchar](100) NULL,
-    [Dostavljac] [nvarchar](100) NULL,
+    [Dostava] [bit] NULL CONSTRAINT [DF_RacuniG_Dostava] DEFAULT ((0)),
+    [Dostavljac] [int] NULL CONSTRAINT [DF_RacuniG_Dostavljac] DEFAULT ((0)),
     [BezPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniG_BezPoreza] DEFAULT ((0)),
     [Tecaj] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniG_Tecaj] DEFAULT ((0)),
     [DrugaValuta] [nvarchar](100) NULL,
@@ -1837,6 +1835,12 @@ CREATE TABLE [dbo].[UreIre](
     [Broj] [int] NULL CONSTRAINT [DF_UreIre_Broj] DEFAULT ((0)),
     [Poslano] [int] NULL CONSTRAINT [DF_UreIre_Poslano] DEFAULT ((0)),
     [VrstaDokumenta] [int] NULL CONSTRAINT [DF_UreIre_VrstaDokumenta] DEFAULT ((0))
+) ON [PRIMARY]
+GO
+
+CREATE TABLE [dbo].[Vaga](
+    [Flag] [nvarchar](10) NULL,
+    [ZnamSifre] [int] NULL
 ) ON [PRIMARY]
 GO
 
