@@ -592,9 +592,10 @@ Public Class frmIzbornik
                         file.Write("00020700000001" + dt.Rows(i)("ean").ToString().Trim().PadLeft(8, "0") + dt.Rows(i)("ean").ToString().Trim().PadLeft(13, "0") + dt.Rows(i)("Naziv").ToString().Trim().PadRight(100, " ") + Replace(dtDataMpc.Rows(0)("mpc"), ",", "").ToString().PadLeft(8, "0") + "0000000011000000000000000000000000000000000000000000000004000000000000000" + vbCrLf)
 
                     End If
-                    Process.Start(My.Computer.FileSystem.CurrentDirectory & "\2.bat")
                 Next
             End Using
+            ' The scale's transfer tool sends the whole file, once it is written and closed.
+            Process.Start(My.Computer.FileSystem.CurrentDirectory & "\2.bat")
         Catch ex As Exception
             moj_msgbox("Greška !" & vbCrLf & ex.Message, "Greška - vaga", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try

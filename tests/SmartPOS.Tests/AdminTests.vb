@@ -147,6 +147,140 @@ Public Class AdminTests
         Assert.Contains((9D).ToString("0.00"), ispis)
     End Sub
 
+    <Fact>
+    Public Sub First_run_set_up_goes_from_the_settings_through_operator_location_and_till_to_the_cloud_step()
+        ' Here (this class's database) no till operator exists yet: the set-up's save goes on to the first-run steps.
+        Postavi("MT", "56")
+        Postavi("NacinRada", "1")
+        Postavi("FiskalniPrinter", "0")
+        modNarudzbe.myMT = 56
+        Dim oib = modPCKasa.mOIBKorisnika
+        modPCKasa.mOIBKorisnika = "56000000056"
+        Dim tom = Path.Combine(Application.StartupPath, "SmartPOS.tom")
+        Dim bioTom = File.Exists(tom)
+        If Not bioTom Then File.WriteAllText(tom, "127.0.0.1@SmartPOS@sa@test")
+        db.Exec("INSERT INTO POSPrinteri (NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init) VALUES ('JA POS 56',40,'27,69,1','27,69,0','29,86,66,0','27,112,0,25,250',3,'27,64')")
+        Dim printer = CLng(db.Exec("SELECT MAX(IDPrintera) FROM POSPrinteri WHERE NazivPrintera='JA POS 56'"))
+        Dim forme = Global.SmartPOS.My.MyProject.Forms
+        Try
+            Using d As New Dialogs(DialogResult.Yes)
+                Dim setup As New frmSetup
+                setup.Show()
+                setup.btnSpremi.PerformClick()
+                Assert.True(forme.frmOperatori.Visible)
+                Assert.True(forme.frmOperatori.btnDalje.Visible)
+
+                Dim op = forme.frmOperatori
+                op.btnNoviUnos.PerformClick()
+                op.txtIme.Text = "JA Vlasnik"
+                op.txtImeOper.Text = "Ivan"
+                op.txtPrezimeOper.Text = "Horvat"
+                op.txtOIB.Text = "56000000056"
+                op.txtKratkaSifra.Text = "5601"
+                op.btnSpremi.PerformClick()
+                op.btnNoviUnos.PerformClick()
+                op.txtIme.Text = "JA Konobar"
+                op.txtImeOper.Text = "Marko"
+                op.txtPrezimeOper.Text = "Babić"
+                op.txtOIB.Text = "56000000057"
+                op.txtKratkaSifra.Text = "5602"
+                op.btnSpremi.PerformClick()
+                Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM Operateri WHERE ImeOperatera LIKE 'JA %'")))
+                op.btnDalje.PerformClick()
+
+                Dim mt = forme.frmMT
+                Assert.True(mt.Visible)
+                mt.txtNaziv.Text = "JA Caffe"
+                mt.txtFiskalnaOznaka.Text = "JAC1"
+                ' Without the address nothing is saved.
+                mt.OK.PerformClick()
+                Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM MT WHERE MT=56")))
+                mt.txtAdresa.Text = "Ilica 56"
+                mt.txtGrad.Text = "Zagreb"
+                mt.OK.PerformClick()
+                Assert.Equal("JA Caffe", db.Exec("SELECT NazivMT FROM MT WHERE MT=56"))
+
+                Dim kasa = forme.frmMT_Kasa
+                Assert.True(kasa.Visible)
+                kasa.nudBrKase.Value = 6
+                kasa.txtNazivKase.Text = "JA Kasa 6"
+                kasa.txtHEA1.Text = "JA Caffe d.o.o."
+                kasa.txtHEA2.Text = "OIB: 56000000056"
+                kasa.cboPrinter.SelectedValue = CInt(printer)
+                kasa.btnSpremi.PerformClick()
+                Assert.Equal("JA Kasa 6", db.Exec("SELECT NazivKase FROM Kase WHERE MT=56 AND BrKase=6"))
+                Assert.DoesNotContain(d.Messages, Function(m) m.Contains(Global.SmartPOS.My.Resources.NEDOSTAJE_SmartPOS_tom))
+            End Using
+            ' The last step; its OK runs the database update and ends the program for a restart.
+            Assert.True(forme.frm_setup_cloud.Visible)
+        Finally
+            If Not bioTom Then File.Delete(tom)
+            modPCKasa.mOIBKorisnika = oib
+            modNarudzbe.myMT = 0
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Articles_for_the_label_scale_are_written_to_its_file()
+        Using k As New Kasa88(db)
+            Dim sir = k.ArtiklTrg("JA Sir", "4201", 12.5D)
+            Dim salama = k.ArtiklTrg("JA Salama", "4202", 8D)
+            k.ArtiklTrg("JA Kruh", "3850000884201", 2D)
+            For Each id In {sir, salama}
+                db.Exec("INSERT INTO Artikli_Dodatno (IDArtikla, IdeNaVagu) VALUES (@p0, 1)", id)
+            Next
+            Dim f As New frmIzbornik
+            Using d As New Dialogs(DialogResult.Yes)
+                f.Show()
+                Dim m = GetType(frmIzbornik).GetMethod("Button4_Click", BindingFlags.NonPublic Or BindingFlags.Instance)
+                m.Invoke(f, {f.Button4, EventArgs.Empty})
+                ' The scale's own transfer tool (2.bat beside the program) is the device's: not here.
+                Assert.Contains(d.Messages, Function(x) x.StartsWith("Greška !"))
+            End Using
+            ' One fixed-width record per article: EAN, name, price 12,5000 without its comma.
+            Dim dat = File.ReadAllLines(Path.Combine(db.DataDir, "mpvaga.dat"))
+            Assert.Equal(2, dat.Length)
+            Assert.Contains("0002070000000100004201" & "0000000004201" & "JA Sir".PadRight(100) & "00125000", dat(0) & dat(1))
+            Assert.Contains("0002070000000100004202" & "0000000004202" & "JA Salama".PadRight(100), dat(0) & dat(1))
+            Assert.DoesNotContain("JA Kruh", String.Join("", dat))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Internet_status_on_the_login_shows_on_and_off_line_and_can_be_forced_offline()
+        Postavi("ProvjeravajDostupnostInterneta", "1")
+        Postavi("InternetPingHost", "127.0.0.1")
+        Dim login As New frmLoginUGO
+        Dim tik = GetType(frmLoginUGO).GetMethod("Timer1_Tick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        tik.Invoke(login, {login.Timer1, EventArgs.Empty})
+        Assert.Equal(Global.SmartPOS.My.Resources.Resources.Internet_ON_LINE, login.lblInternetStatus.Text)
+        Assert.Equal("1", CStr(login.lblInternetStatus.Tag))
+        ' A host that can't be reached: off line.
+        Postavi("InternetPingHost", "nema.invalid")
+        tik.Invoke(login, {login.Timer1, EventArgs.Empty})
+        Assert.Equal(Global.SmartPOS.My.Resources.Resources.Internet_OFF_LINE, login.lblInternetStatus.Text)
+        ' A double-click forces the offline display and stops the clock.
+        GetType(frmLoginUGO).GetMethod("lblInternetStatus_DoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(login, {login.lblInternetStatus, EventArgs.Empty})
+        Assert.Equal("NO NETWORK", login.lblInternetStatus.Text)
+        Assert.False(login.Timer1.Enabled)
+        login.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Notice_and_busy_pop_ups_show_their_text_and_close()
+        modPCKasa.Poruka("JA Poruka jedan")
+        Assert.Equal("JA Poruka jedan", Otvorena(Of frmPoruka)().lblPoruka.Text)
+        modPCKasa.Poruka("JA Poruka dva")
+        Assert.Equal("JA Poruka dva", Otvorena(Of frmPoruka)().lblPoruka.Text)
+        Assert.Single(Application.OpenForms.OfType(Of frmPoruka)())
+        modPCKasa.poruka_radim(False, "JA RADIM", "Opis posla")
+        Application.DoEvents()
+        Assert.NotEmpty(Application.OpenForms.OfType(Of pnl_radim)())
+        modPCKasa.poruka_radim(True, "", "")
+        Application.DoEvents()
+        Assert.Empty(Application.OpenForms.OfType(Of pnl_radim)().Where(Function(x) x.Visible))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f In Application.OpenForms.Cast(Of Form)().Except(formePrije).ToList()
             f.Close()
