@@ -74,7 +74,7 @@ Public Class AdminTests
         Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM MT_Email WHERE MT=55 AND EmailAdresa='voditelj@admin.example'")))
     End Sub
 
-    <Fact(Skip:="Backup2mail stops at its first table the SQL Server stand-in can't read back: Z_Log after a Z (issue 13 item 9), then the THOR_v_* views (columns the base schema lacks, CAST(datetime AS float)).")>
+    <Fact>
     Public Sub Z_report_mails_the_database_backup_and_the_days_turnover()
         Dim temp = Environment.GetEnvironmentVariable("Temp")
         Using k As New Blagajna(db, 57), p As New Posta(db)
