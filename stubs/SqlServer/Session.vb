@@ -156,6 +156,7 @@ Namespace SqlServer
 
         Private Sub CheckReset(status As Byte)
             If (status And &H18) <> 0 AndAlso mEngine IsNot Nothing Then
+                If mLog Then Console.Error.WriteLine(mSpid & " RESET" & If((status And &H10) <> 0, " (transaction kept)", "") & If(mEngine.TranCount > 0, ", open transaction " & mEngine.TranCount, ""))
                 mEngine.ResetSession((status And &H10) <> 0)
                 If (status And &H10) = 0 Then mTranId = 0
                 W.B(&HE3) : W.U16(3) : W.B(18) : W.B(0) : W.B(0)

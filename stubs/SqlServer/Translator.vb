@@ -985,10 +985,10 @@ Namespace SqlServer
                         If T(x).IsWord("AS") Then asAt = x : Exit For
                     Next
                     If asAt < 0 Then Throw New SqlError(102, "Incorrect syntax near 'CAST'.")
-                    Return "tsql_convert(" & Lit(TypeText(asAt + 1, k)) & ", " & Expr(j + 1, asAt) & ", NULL, " & If(fname = "TRY_CAST", "1", "0") & ")"
+                    Return "tsql_convert(" & Lit(TypeText(asAt + 1, k)) & ", " & DateAsNumber(TypeText(asAt + 1, k), j + 1, asAt) & ", NULL, " & If(fname = "TRY_CAST", "1", "0") & ")"
                 Case "CONVERT", "TRY_CONVERT"
                     Dim ty = TypeText(ar(0)(0), ar(0)(1))
-                    Return "tsql_convert(" & Lit(ty) & ", " & A(ar(1)) & ", " & If(ar.Count > 2, A(ar(2)), "NULL") & ", " & If(fname = "TRY_CONVERT", "1", "0") & ")"
+                    Return "tsql_convert(" & Lit(ty) & ", " & DateAsNumber(ty, ar(1)(0), ar(1)(1)) & ", " & If(ar.Count > 2, A(ar(2)), "NULL") & ", " & If(fname = "TRY_CONVERT", "1", "0") & ")"
                 Case "DATEADD" : Return "tsql_dateadd(" & PartName(ar(0)) & ", " & A(ar(1)) & ", " & A(ar(2)) & ")"
                 Case "DATEDIFF" : Return "tsql_datediff(" & PartName(ar(0)) & ", " & A(ar(1)) & ", " & A(ar(2)) & ")"
                 Case "DATEPART" : Return "tsql_datepart(" & PartName(ar(0)) & ", " & A(ar(1)) & ")"
@@ -1058,6 +1058,14 @@ Namespace SqlServer
             End Select
             If CtxIsFunc(fname) Then Return "tsql_udf(" & Lit(parts(parts.Count - 1).Text) & If(ar.Count > 0, ", " & all(), "") & ")"
             Throw New SqlError(195, "'" & parts(parts.Count - 1).Text & "' is not a recognized built-in function name.")
+        End Function
+
+        ''' <summary>A datetime converted to a number is its days after 1900-01-01 (to int: rounded).</summary>
+        Private Function DateAsNumber(typeText As String, a As Integer, b As Integer) As String
+            Dim k = KindOf(SqlType.Parse(typeText))
+            If Not IsNumKind(k) OrElse KindOf(InferType(a, b)) <> "d" Then Return Expr(a, b)
+            If k = "i" Then Return "round(tsql_dtdays(" & Expr(a, b) & "))"
+            Return "tsql_dtdays(" & Expr(a, b) & ")"
         End Function
 
         Private Function OverClause(k As Integer) As String

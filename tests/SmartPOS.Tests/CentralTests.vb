@@ -237,7 +237,7 @@ Public Class CentralTests
         End Try
     End Sub
 
-    <Fact(Skip:="The SQL Server stand-in answers 'database is locked' when the central link opens a second database.")>
+    <Fact(Skip:="Passes alone. After Master_data_update_reports_that_the_central_service_is_unreachable_and_keeps_local_data the test thread carries an ambient System.Transactions transaction (left by that master-data update's path): SqlClient opens the test's pooled connection with a delegated transaction (TM_BEGIN_XACT) and keeps it over pool resets, as with SQL Server, so the test's own DELETE holds the database and the next connection times out.")>
     Public Sub Master_data_update_needs_exactly_one_central_link_to_another_database()
         Dim upit = Sub(odgovor As String)
                        Using d As New Dialogs(DialogResult.Yes),
