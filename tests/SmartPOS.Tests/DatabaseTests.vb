@@ -192,4 +192,36 @@ Public Class DatabaseTests
         Dim z = modPCKasa.SelectResult("SELECT * FROM Z_Log WHERE Godina=2031", False, Nothing)
         Assert.Equal(New DateTime(2031, 1, 2, 21, 0, 0), CDate(z.Rows(0)("Datum")))
     End Sub
+
+    <Fact>
+    Public Sub Turnover_books_sum_the_receipts_taxes_and_the_periods_stock()
+        Dim art = Artikl13("DB Pivo")
+        db.Exec("UPDATE Artikli SET Odjel=0 WHERE ID=@p0", art)
+        db.Exec("INSERT INTO InventuraG (ID, Godina, MT, BrInventure, VrstaInventure, Datum, Zakljuceno, Storno, VrstaSkladista) VALUES (14030000000000, 2030, 14, 0, 1, '2030-01-01', 1, 0, 'U')")
+        db.Exec("INSERT INTO InventuraS (ID, BrStavke, IDArtikla, KolicinaPrije, KolicinaPoslije, NC) VALUES (14030000000000, 1, @p0, 5, 5, 2)", art)
+        db.Exec("INSERT INTO PrimkeG (ID, MT, Godina, BrojPrimke, Datum, Zakljuceno, Storno, VrstaSkladista, DatumZaklj, RealDatumZaklj) VALUES (14030000000001, 14, 2030, 1, '2030-02-01', 1, 0, 'U', '2030-02-01', '2030-02-01 10:00')")
+        db.Exec("INSERT INTO PrimkeS (IDGlave, BrStavke, IDArtikla, Kolicina, NC) VALUES (14030000000001, 1, @p0, 18, 3)", art)
+        ' a sold receipt: 2 x 10 with 25 % VAT (MPRPorezi holds the tax kind and rate of its line)
+        db.Exec("INSERT INTO MPRGlava (MT, Kasa, Godina, Datum, BrRacuna) VALUES (14, 1, 2030, '2030-02-10 12:00', 1)")
+        Dim rac = CLng(db.Exec("SELECT MAX(ID) FROM MPRGlava WHERE MT=14"))
+        db.Exec("INSERT INTO MPRStavke (ID, BrStavke, IDArtikla, Kolicina, MPC, Iznos, Ambalaza) VALUES (@p0, 1, @p1, 2, 10, 20, 0)", rac, art)
+        db.Exec("INSERT INTO MPRPorezi (ID, BrStavke, VrstaPoreza, PorezID, Osnovica, Stopa, IznosPoreza) VALUES (@p0, 1, 0, 1, 16, 25, 4)", rac)
+
+        ' knjiga_prometa as frm_knjiga_prometa calls it: the tax lines group by the receipts' tax kind
+        Dim p = {New SqlParameter("@MT", 14L), New SqlParameter("@period_od", "2030-02-01 00:00:00"), New SqlParameter("@period_do", "2030-02-28 23:59:59"), New SqlParameter("@bez_virmana", 0)}
+        Dim ds = modPCKasa.SelectDSFromSP("knjiga_prometa", p, {"tblA", "tblB"}, Nothing, False)
+        Dim porez = ds.Tables(1).Rows(0)
+        Assert.Equal(20D, CDec(porez("brutto")))
+        Assert.Equal(16D, Math.Round(CDec(porez("osnovica")), 2))
+        Assert.Equal(4D, Math.Round(CDec(porez("PDV")), 2))
+
+        ' the turnover book with closing balance (frmKnjigaPrometa_ZakljucnoStanje); its @tip is the
+        ' StanjeArtikala that the login reads from Config
+        modPCKasa.mStanjeArtikala = CInt(db.Exec("SELECT StanjeArtikala FROM Config"))
+        Dim t = modPCKasa.KnjigaPrometaIZakljStanje(14, New Date(2030, 1, 1), New Date(2030, 2, 9, 23, 59, 59), "0", 3, modPCKasa.mStanjeArtikala, 2)
+        Dim red = t.Rows.Cast(Of DataRow).Single(Function(r) CLng(r("IDArtikla")) = art)
+        Assert.Equal(5D, CDec(red("Jucer")))
+        Assert.Equal(18D, CDec(red("Primljeno")))
+        Assert.Equal(23D, CDec(red("Ostatak")))
+    End Sub
 End Class
