@@ -301,7 +301,7 @@ Namespace SqlServer
                 j += 1
                 If T(j).IsSym("(") Then j = Match(j) : Continue While
                 If hasRef Then Exit While
-                If T(j).IsName AndAlso String.Equals(T(j).Text, target, StringComparison.OrdinalIgnoreCase) AndAlso Not At(j - 1).IsSym(".") AndAlso Not At(j + 1).IsSym(".") Then
+                If T(j).IsName AndAlso String.Equals(T(j).Text, target, StringComparison.OrdinalIgnoreCase) AndAlso (Not At(j - 1).IsSym(".") OrElse IsSchema(At(j - 2).Text)) AndAlso Not At(j + 1).IsSym(".") Then
                     hasRef = True
                     ' the target named once in FROM with an alias is that instance
                     Dim k = j + 1
