@@ -1,6 +1,8 @@
 #!/usr/bin/env bash
 # Starts SmartPOS with the stand-ins it needs at start: the SQL Server stand-in (127.0.0.1:1433,
 # databases in ./data) and the licence service stand-in (127.0.0.1:12310, always refuses).
+# The card service stand-in (127.0.0.1:12320, cards in data/cardservice/kartice.txt) is the
+# program's PrepaidURL when that setting is empty (user/password smartpos/smartpos).
 # The program is pointed at the database by its own means, the <exe>.tom file beside the exe.
 # Without $DISPLAY it runs under Xvfb.
 # The mail server stand-in (stubs/SmtpServer) listens on 127.0.0.1:12325; its certificate is trusted
@@ -10,12 +12,13 @@
 set -u
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
-for p in stubs/SqlServer stubs/LicService stubs/SmtpServer stubs/SmartUpdate src; do
+for p in stubs/SqlServer stubs/LicService stubs/SmtpServer stubs/SmartUpdate stubs/CardService src; do
   dotnet build "$p" -c Release -v q -nologo -clp:NoSummary >/dev/null || { echo "build of $p failed"; exit 1; }
 done
 sqlexe=$(ls stubs/SqlServer/bin/Release/*/SqlServer.exe stubs/SqlServer/bin/Release/SqlServer.exe 2>/dev/null | head -1)
 licexe=$(ls stubs/LicService/bin/Release/*/LicService.exe stubs/LicService/bin/Release/LicService.exe 2>/dev/null | head -1)
 smtpexe=$(ls stubs/SmtpServer/bin/Release/*/SmtpServer.exe 2>/dev/null | head -1)
+cardexe=$(ls stubs/CardService/bin/Release/*/CardService.exe 2>/dev/null | head -1)
 mkdir -p data
 mono "$sqlexe" --port 1433 --data data --schema src/Database/SmartPOS.sql > data/sqlserver.log 2>&1 &
 sql=$!
@@ -23,7 +26,9 @@ mono "$licexe" --port 12310 > data/licservice.log 2>&1 &
 lic=$!
 mono "$smtpexe" --port 12325 --cert data/smtp > data/smtpserver.log 2>&1 &
 smtp=$!
-trap 'kill $sql $lic $smtp 2>/dev/null' EXIT
+mono "$cardexe" --port 12320 --data data/cardservice --user smartpos --pass smartpos --program SmartPOS > data/cardservice.log 2>&1 &
+card=$!
+trap 'kill $sql $lic $smtp $card 2>/dev/null' EXIT
 [ -f src/bin/Release/SmartPOS.tom ] || echo "127.0.0.1,1433@SmartPOS@sa@sa" > src/bin/Release/SmartPOS.tom
 sleep 2
 for i in $(seq 50); do [ -f data/smtp/SmtpServer.pem ] && break; sleep 0.2; done
