@@ -420,8 +420,8 @@ Partial Public Class frmKontrolaRacuna
                 End If
                 KreirajNoviRacun = True
             Catch ex As Exception
-                ' Rolls back everything written by this call and returns False.
-                mTransaction.Rollback()
+                ' Rolls back what this call wrote before its commit (none after it) and returns False.
+                If mTransaction IsNot Nothing Then mTransaction.Rollback()
                 mTransaction = Nothing
                 moj_msgbox(ex.Message, "Greška", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 KreirajNoviRacun = False
@@ -744,7 +744,7 @@ Partial Public Class frmKontrolaRacuna
                 End If
                 KreirajNoviRacun = True
             Catch ex As Exception
-                mTransaction.Rollback()
+                If mTransaction IsNot Nothing Then mTransaction.Rollback()
                 mTransaction = Nothing
                 moj_msgbox(ex.Message, "Greška", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 KreirajNoviRacun = False
@@ -907,7 +907,7 @@ Partial Public Class frmKontrolaRacuna
                 End If
                 KreirajNoviRacun = True
             Catch ex As Exception
-                mTransaction.Rollback()
+                If mTransaction IsNot Nothing Then mTransaction.Rollback()
                 mTransaction = Nothing
                 moj_msgbox(ex.Message, "Greška", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 KreirajNoviRacun = False
@@ -1068,7 +1068,7 @@ Partial Public Class frmKontrolaRacuna
 
                 KreirajNoviRacun = True
             Catch ex As Exception
-                mTransaction.Rollback()
+                If mTransaction IsNot Nothing Then mTransaction.Rollback()
                 mTransaction = Nothing
                 moj_msgbox(ex.Message, "Greška", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 KreirajNoviRacun = False

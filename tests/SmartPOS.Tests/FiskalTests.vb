@@ -241,11 +241,61 @@ Public Class FiskalTests
         Assert.Contains("JC Pizza", ispis)
     End Sub
 
+    <Fact>
+    Public Sub Receipt_control_cancels_a_wrong_receipt_and_issues_a_fiscalised_new_one()
+        k.Narudzba(778, "JC Juha", 2, 3D)
+        Dim id = Plati(778, "JC Kruh", 1, 1.2D)
+        ' A receipt whose payment does not match its lines (7.20): the control finds it.
+        db.Exec("UPDATE RacuniP SET Iznos=7 WHERE ID=@p0", id)
+        db.Exec("UPDATE Operateri SET OIB='77000000033' WHERE KratkaSifra=7701")
+        Dim nadjeno As Integer = -1
+        ' The form lists the receipts in its Load, behind a wait panel: the test acts once the list is there.
+        Using d As New Dialogs(DialogResult.Yes),
+              p = Kada(Of frmKontrolaRacuna)(Function(f) f.dgv.DataSource IsNot Nothing,
+                                              Sub(f)
+                                                  nadjeno = f.dgv.RowCount
+                                                  Dim red = f.dgv.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(x) CLng(x.Cells("ID").Value) = id)
+                                                  If red IsNot Nothing Then
+                                                      red.Selected = True
+                                                      GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.dgv, {EventArgs.Empty})
+                                                      Klik(f.btnOK)
+                                                  End If
+                                                  f.Close()
+                                              End Sub)
+            F.frmOstaleFunkcije.Show()
+            F.frmOstaleFunkcije.btnKontrolaRacuna.PerformClick()
+            Console.WriteLine(String.Join(" | ", d.Messages))
+            Assert.DoesNotContain(d.Messages, Function(m) m.StartsWith("GREŠKA"))
+        End Using
+        Assert.Equal(1, nadjeno)
+        ' The wrong receipt cancelled by its storno (-7.00), then issued anew with its lines' 7.20.
+        Assert.Equal(-7D, CDec(db.Exec("SELECT SUM(RacuniP.Iznos) FROM RacuniP INNER JOIN RacuniG ON RacuniG.ID=RacuniP.ID WHERE RacuniG.MT=@p0 AND RacuniG.Stol=778 AND RacuniP.Iznos<0", k.MT)))
+        Dim novi = modPCKasa.SelectResult("SELECT ID, JIR FROM RacuniG WHERE MT=" & k.MT & " AND Stol=778 ORDER BY ID DESC", False, Nothing).Rows(0)
+        Assert.Equal(7.2D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", novi("ID"))))
+        Assert.Matches("^[0-9a-f-]{36}$", CStr(novi("JIR")))
+        Dim ispis = k.Ispis(CStr(novi("JIR")))
+        Assert.Contains("7,20", ispis)
+        Assert.Contains("JC Juha", ispis)
+    End Sub
+
     Private Shared ReadOnly Property F As Global.SmartPOS.My.MyProject.MyForms
         Get
             Return Global.SmartPOS.My.MyProject.Forms
         End Get
     End Property
+
+    ''' <summary>Runs akcija once on the first visible form of type T (a modal form the code opens) when uvjet holds for it.</summary>
+    Friend Shared Function Kada(Of T As Form)(uvjet As Func(Of T, Boolean), akcija As Action(Of T)) As Timer
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso uvjet(x))
+                                If f Is Nothing Then Return
+                                tm.Stop()
+                                akcija(f)
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
 
     ''' <summary>Pays an order on table stol in cash (naplati_sve) and returns the receipt's ID.</summary>
     Private Function Plati(stol As Integer, naziv As String, kolicina As Decimal, cijena As Decimal) As Long
