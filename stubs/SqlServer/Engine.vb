@@ -291,7 +291,13 @@ Namespace SqlServer
                         While r.Read()
                             Dim row(r.FieldCount - 1) As Object
                             For c = 0 To r.FieldCount - 1
-                                row(c) = r.GetValue(c)
+                                Try
+                                    row(c) = r.GetValue(c)
+                                Catch ex As OverflowException
+                                    ' a column declared INT (a CREATE TABLE AS copy, e.g. a trigger's
+                                    ' inserted/deleted) holding a bigint value: read as SQLite keeps it
+                                    row(c) = r.GetInt64(c)
+                                End Try
                             Next
                             rs.Rows.Add(row)
                         End While

@@ -1184,6 +1184,18 @@ Namespace SqlServer
 
         Public Function ColumnType(qual As String, col As String) As SqlType
             If Ctx Is Nothing Then Return Nothing
+            ' A column of a derived table, (SELECT ...) [AS] qual, has the type of that select's item.
+            If qual IsNot Nothing AndAlso Not Aliases.ContainsKey(qual) AndAlso Not Ctx.IsTable(qual) AndAlso dubina < 16 Then
+                Dim p = DerivedTable(qual)
+                If p >= 0 Then
+                    dubina += 1
+                    Try
+                        Return DerivedColumnType(p, col)
+                    Finally
+                        dubina -= 1
+                    End Try
+                End If
+            End If
             If qual IsNot Nothing Then
                 Dim tbl = If(Aliases.ContainsKey(qual), Aliases(qual), qual)
                 Dim ty = Ctx.ColumnType(tbl, col)
@@ -1192,6 +1204,42 @@ Namespace SqlServer
             For Each tb In Tables
                 Dim ty = Ctx.ColumnType(tb, col)
                 If ty IsNot Nothing Then Return ty
+            Next
+            Return Nothing
+        End Function
+
+        Private dubina As Integer
+
+        ''' <summary>The position of the "(" of the derived table (SELECT ...) [AS] name in this statement, or -1.</summary>
+        Private Function DerivedTable(name As String) As Integer
+            For p = 0 To T.Count - 2
+                If Not (T(p).IsSym("(") AndAlso T(p + 1).IsWord("SELECT")) Then Continue For
+                Dim m = Match(p)
+                Dim k = m + 1
+                If At(k).IsWord("AS") Then k += 1
+                If At(k).IsName AndAlso String.Equals(At(k).Text, name, StringComparison.OrdinalIgnoreCase) Then Return p
+            Next
+            Return -1
+        End Function
+
+        ''' <summary>The type of the item named col in the select list of the derived table opening at p (Nothing when unknown).</summary>
+        Private Function DerivedColumnType(p As Integer, col As String) As SqlType
+            Dim m = Match(p)
+            Dim le = FindTop(p + 2, m, "FROM", "INTO", "WHERE", "GROUP", "HAVING", "ORDER", "FOR", "OPTION", "UNION")
+            If le < 0 Then le = m
+            Dim i = p + 2
+            If T(i).IsWord("DISTINCT") Then i += 1
+            If T(i).IsWord("TOP") Then Return Nothing
+            For Each r In SplitTop(i, le)
+                Dim x = r(0), y = r(1)
+                If y <= x OrElse Not T(y - 1).IsName OrElse Not String.Equals(T(y - 1).Text, col, StringComparison.OrdinalIgnoreCase) Then Continue For
+                Dim e = y
+                If y - x >= 3 AndAlso T(y - 2).IsWord("AS") Then
+                    e = y - 2
+                ElseIf y - x >= 2 AndAlso Not T(y - 2).IsSym(".") AndAlso EndsOperand(y - 2) Then
+                    e = y - 1
+                End If
+                Return InferType(x, e)
             Next
             Return Nothing
         End Function
