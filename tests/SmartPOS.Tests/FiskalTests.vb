@@ -79,7 +79,7 @@ Public Class FiskalTests
         End Using
         Assert.Matches("^[0-9a-f-]{36}$", CStr(db.Exec("SELECT JIR FROM RacuniG WHERE ID=@p0", id)))
         Assert.Equal(zki, CStr(db.Exec("SELECT ZKI FROM RacuniG WHERE ID=@p0", id)))
-        Assert.Contains("<tns:NakDost>true</tns:NakDost>", File.ReadAllText(Directory.GetFiles(k.Servis.Log, "*-zahtjev.xml").OrderBy(Function(f) f).Last()))
+        Assert.Contains("<tns:NakDost>true</tns:NakDost>", ZadnjiZahtjev())
         Assert.Equal(DateSerial(2000, 1, 1), modPCKasa.ImaNeposlanihRacunaUPU())
     End Sub
 
@@ -139,7 +139,7 @@ Public Class FiskalTests
         Assert.Equal(-3D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", storno("ID"))))
         Assert.Matches("^[0-9a-f-]{36}$", CStr(storno("JIR")))
         Assert.Contains("-3,00", k.Ispis("S T O R N O"))
-        Assert.Contains("<tns:IznosUkupno>-3.00</tns:IznosUkupno>", File.ReadAllText(Directory.GetFiles(k.Servis.Log, "*-zahtjev.xml").OrderBy(Function(f) f).Last()))
+        Assert.Contains("<tns:IznosUkupno>-3.00</tns:IznosUkupno>", ZadnjiZahtjev())
     End Sub
 
     <Fact>
@@ -197,7 +197,7 @@ Public Class FiskalTests
         Assert.Equal(CDec(k.MT), mt)
         Assert.Equal(CStr(k.MT), GetSetting(modPCKasa.myEXEname, "Param", "MT", ""))
         Assert.Equal("Ilica", CStr(db.Exec("SELECT Adresa FROM MT WHERE MT=@p0", k.MT)))
-        Dim zahtjev = File.ReadAllText(Directory.GetFiles(k.Servis.Log, "*-zahtjev.xml").OrderBy(Function(x) x).Last())
+        Dim zahtjev = ZadnjiZahtjev()
         Assert.Contains("PoslovniProstorZahtjev", zahtjev)
         Assert.Contains("<tns:Ulica>Ilica</tns:Ulica>", zahtjev)
         Assert.True(CBool(db.Exec("SELECT Fiskalizirano FROM Fiskalizacija WHERE MT=@p0 AND BrKase=@p1", k.MT, Blagajna.Kasa)))
@@ -295,6 +295,11 @@ Public Class FiskalTests
                             End Sub
         tm.Start()
         Return tm
+    End Function
+
+    ''' <summary>The last request the tax service got (each test's service numbers its files from 1 again).</summary>
+    Private Function ZadnjiZahtjev() As String
+        Return File.ReadAllText(Directory.GetFiles(k.Servis.Log, "*-zahtjev.xml").OrderBy(Function(x) File.GetLastWriteTimeUtc(x)).Last())
     End Function
 
     ''' <summary>Pays an order on table stol in cash (naplati_sve) and returns the receipt's ID.</summary>
