@@ -688,8 +688,8 @@ CREATE TABLE [dbo].[Knjigapopisa](
     [Datum] [datetime] NULL,
     [NazivDokumenta] [nvarchar](100) NULL,
     [BrojDokumenta] [int] NULL CONSTRAINT [DF_Knjigapopisa_BrojDokumenta] DEFAULT ((0)),
-    [Zaduzenje] [int] NULL CONSTRAINT [DF_Knjigapopisa_Zaduzenje] DEFAULT ((0)),
-    [Razduzenje] [nvarchar](100) NULL,
+    [Zaduzenje] [decimal](18, 4) NULL CONSTRAINT [DF_Knjigapopisa_Zaduzenje] DEFAULT ((0)),
+    [Razduzenje] [decimal](18, 4) NULL CONSTRAINT [DF_Knjigapopisa_Razduzenje] DEFAULT ((0)),
     [VrstaDok] [nvarchar](100) NULL,
     [IDDok] [int] NULL CONSTRAINT [DF_Knjigapopisa_IDDok] DEFAULT ((0))
 ) ON [PRIMARY]
