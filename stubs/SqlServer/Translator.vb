@@ -295,7 +295,12 @@ Namespace SqlServer
             Dim whereSql = If(whereAt >= 0, Expr(whereAt + 1, whereEnd), "1")
             Dim ref = Q(target)
             Dim hasRef = False
-            For j = fromAt + 1 To fromEnd - 1
+            ' (the FROM clause's own level only: a subquery's instance of the table is another one)
+            Dim j = fromAt
+            While j < fromEnd - 1
+                j += 1
+                If T(j).IsSym("(") Then j = Match(j) : Continue While
+                If hasRef Then Exit While
                 If T(j).IsName AndAlso String.Equals(T(j).Text, target, StringComparison.OrdinalIgnoreCase) AndAlso Not At(j - 1).IsSym(".") AndAlso Not At(j + 1).IsSym(".") Then
                     hasRef = True
                     ' the target named once in FROM with an alias is that instance
@@ -303,7 +308,7 @@ Namespace SqlServer
                     If At(k).IsWord("AS") Then k += 1
                     If k < fromEnd AndAlso (At(k).Kind = TT.QName OrElse At(k).Kind = TT.Word AndAlso Not Keywords.Contains(At(k).Up)) Then ref = Q(At(k).Text)
                 End If
-            Next
+            End While
             If Not hasRef Then fromSql = Q(realTable) & ", " & fromSql
             Dim sb2 As New StringBuilder("UPDATE " & Q(realTable) & " AS ""__u"" SET ")
             sb2.Append(String.Join(", ", sets.Select(Function(s) Q(s.Key) & " = (SELECT " & SetValue(s.Key, s.Value, ref) & " FROM " & fromSql & " WHERE " & ref & ".rowid = ""__u"".rowid AND (" & whereSql & ") LIMIT 1)")))
@@ -377,15 +382,17 @@ Namespace SqlServer
                 i += 1
             End While
             parts.Add({s, b})
-            ' the ORDER BY of a compound query belongs to the whole
+            ' the ORDER BY of a compound query belongs to the whole; when its last part has a TOP it
+            ' also orders that part's rows for its TOP, and the whole only where it names result
+            ' columns (a term qualified by a table of that part is that part's own)
             Dim orderSql = ""
             Dim lastPart = parts(parts.Count - 1)
             If parts.Count > 1 Then
                 Dim ob = FindTop(lastPart(0), lastPart(1), "ORDER")
-                If ob >= 0 Then
+                If ob >= 0 AndAlso (Not HasTop(lastPart(0)) OrElse Not Enumerable.Range(ob + 2, lastPart(1) - ob - 2).Any(Function(x) T(x).IsSym(".") OrElse T(x).IsSym("("))) Then
                     orderSql = " ORDER BY " & OrderList(ob + 2, lastPart(1))
-                    parts(parts.Count - 1) = {lastPart(0), ob}
                 End If
+                If ob >= 0 AndAlso Not HasTop(lastPart(0)) Then parts(parts.Count - 1) = {lastPart(0), ob}
             End If
             If parts.Count > 400 AndAlso ops.All(Function(o) o = "UNION ALL") AndAlso orderSql = "" Then
                 ' SQLite allows 500 terms in one compound SELECT: nest them in groups
@@ -401,16 +408,23 @@ Namespace SqlServer
                 Return String.Join(" UNION ALL ", groups)
             End If
             Dim sb As New StringBuilder()
-            Dim limit As String = Nothing
             For p = 0 To parts.Count - 1
                 If p > 0 Then sb.Append(" " & ops(p - 1) & " ")
                 Dim lim As String = Nothing
-                sb.Append(Core(parts(p)(0), parts(p)(1), top AndAlso p = 0, lim, parts.Count > 1))
-                If lim IsNot Nothing Then limit = lim
+                ' a part with its own TOP or ORDER BY (TOP … ORDER BY) keeps them: it runs as a subquery
+                Dim own = parts.Count > 1 AndAlso (HasTop(parts(p)(0)) OrElse FindTop(parts(p)(0), parts(p)(1), "ORDER") >= 0)
+                Dim c = Core(parts(p)(0), parts(p)(1), top AndAlso p = 0, lim, parts.Count > 1 AndAlso Not own)
+                sb.Append(If(own, "SELECT * FROM (" & c & ")", c))
             Next
             sb.Append(orderSql)
-            If limit IsNot Nothing AndAlso parts.Count > 1 Then sb.Append(" LIMIT " & limit)
             Return sb.ToString()
+        End Function
+
+        Private Function HasTop(a As Integer) As Boolean
+            If Not T(a).IsWord("SELECT") Then Return False
+            Dim i = a + 1
+            If T(i).IsWord("DISTINCT") OrElse T(i).IsWord("ALL") Then i += 1
+            Return T(i).IsWord("TOP")
         End Function
 
         Private Function OrderList(a As Integer, b As Integer) As String

@@ -219,25 +219,47 @@ Public Class CentralTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The master-data update asks the head office's service (SmartServisWeb, stand-in on the central
+    ''' database JCCentrala of the SQL stand-in) for each table. The program's binding is
+    ''' wsHttpBinding with message security and user name credentials; Mono's WCF client can't build
+    ''' its channel (a secure-conversation session channel), so nothing reaches the service and the
+    ''' update ends at its error, local data unchanged.
+    ''' </summary>
     <Fact>
-    Public Sub Master_data_update_reports_that_the_central_service_is_unreachable_and_keeps_local_data()
+    Public Sub Master_data_update_stops_where_Monos_WCF_client_cannot_build_the_message_security_channel()
+        Using c As New SqlClient.SqlConnection("Data Source=127.0.0.1," & db.Port & ";Initial Catalog=JCCentrala;User ID=sa;Password=test")
+            c.Open()
+            For Each jmj In {"JC kom", "JC kg"}
+                Using cmd As New SqlClient.SqlCommand("INSERT INTO JMJ (NazivJMJ) VALUES (@n)", c)
+                    cmd.Parameters.AddWithValue("@n", jmj)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
         db.Exec("INSERT INTO UdaljeneKonekcije (Server, Baza, KorisnickoIme, Lozinka, Port, Centrala, IDDB) VALUES ('127.0.0.1', 'JCCentrala', 'sa', 'test', @p0, 1, 'JCCENTRALA')", db.Port)
-        Dim artikala = CInt(db.Exec("SELECT COUNT(*) FROM Artikli"))
         Try
-            Using d As New Dialogs(DialogResult.Yes),
+            Using servis As New Usluga("SmartServisWeb", "--sql", "127.0.0.1," & db.Port, "--password", "test"),
+                  p As New Postavka("SmartServisWeb", "127.0.0.1:" & servis.Port),
+                  d As New Dialogs(DialogResult.Yes),
                   z As New Cim(Of frmAzurirajMaticnePodatke)(Function(f) f.btnZatvori.Enabled, Sub(f) Klik(f, "btnZatvori_Click"))
                 Klik(New frmOstaleFunkcije, "btnAzurirajMaticnePodatke_Click")
+                ' Mono's channel constructor leaves an ambient transaction behind when it throws; every
+                ' connection opened on this thread afterwards would join it and hold its locks.
+                Assert.NotNull(Transactions.Transaction.Current)
+                Transactions.Transaction.Current = Nothing
                 Assert.True(z.Odradjeno)
-                Assert.Contains(d.Messages, Function(m) m.StartsWith("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !"))
+                Assert.Contains(d.Messages, Function(m) m.StartsWith("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !") AndAlso m.EndsWith("channel type IRequestSessionChannel is not supported."))
             End Using
             Assert.Equal("GREŠKA PRI AŽURIRANJU MATIČNIH PODATAKA !", Forme.frmAzurirajMaticnePodatke.lblStatus.Text)
-            Assert.Equal(artikala, CInt(db.Exec("SELECT COUNT(*) FROM Artikli")))
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM JMJ WHERE NazivJMJ LIKE 'JC k%'")))
+            Assert.False(File.Exists(Path.Combine(db.Spool, "SmartServisWeb.txt")))
         Finally
             db.Exec("DELETE FROM UdaljeneKonekcije WHERE Baza='JCCentrala'")
         End Try
     End Sub
 
-    <Fact(Skip:="The SQL Server stand-in answers 'database is locked' when the central link opens a second database.")>
+    <Fact>
     Public Sub Master_data_update_needs_exactly_one_central_link_to_another_database()
         Dim upit = Sub(odgovor As String)
                        Using d As New Dialogs(DialogResult.Yes),
@@ -339,34 +361,108 @@ Public Class CentralTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub Statistics_are_marked_sent_only_by_the_statistics_service_except_for_old_receipts()
-        MTRed(9406, "JC Statistika")
-        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060001, 9406, 1, 1, '2017-04-30', 0)")
-        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060002, 9406, 1, 2, @p0, 0)", Date.Today)
-        SaveSetting(modPCKasa.myEXEname, "Param", "Statistika", "True")
-        modRegistracija._statistika_aktivna = 1
-        Try
-            Spremi_Statistiku(False)
-        Finally
-            modRegistracija._statistika_aktivna = 0
-        End Try
-        Assert.Equal("0", GetSetting(modPCKasa.myEXEname, "Param", "Statistika", ""))
-        Assert.Equal(1, CInt(db.Exec("SELECT Statistika FROM MPRGlava WHERE ID=94060001")))
-        Assert.Equal(0, CInt(db.Exec("SELECT Statistika FROM MPRGlava WHERE ID=94060002")))
+    ''' <summary>The background timer's tick, as cls_timer raises it every 10 seconds.</summary>
+    Private Shared Sub TimerTick()
+        GetType(cls_timer).GetMethod("OnTimedEvent", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, {Nothing, Nothing})
     End Sub
 
+    ''' <summary>
+    ''' With statistics on (the licence's answer) the background timer sends the items of unsent
+    ''' receipts to the statistics service and marks the receipts sent on its answer; receipts from
+    ''' before May 2017 are only marked, once.
+    ''' </summary>
     <Fact>
-    Public Sub New_version_is_looked_for_at_most_every_30_minutes_and_nothing_comes_without_the_update_server()
-        Dim prije = Format(Now.AddMinutes(-10), "yyyy-MM-dd HH:mm:ss")
-        SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije)
-        download_nove_verzije()
-        Assert.Equal(prije, GetSetting(modPCKasa.myEXEname, "Param", "LastUPD", ""))
+    Public Sub Timer_sends_the_receipts_items_to_the_statistics_service_and_marks_them_sent()
+        MTRed(9406, "JC Statistika")
+        db.Exec("UPDATE MT SET MTFiskalnaOznaka='JCSTAT' WHERE MT=9406")
+        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, Statistika) VALUES (94060001, 9406, 7, 1, '2017-04-30', 0)")
+        db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('kom')")
+        db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('kg')")
+        Using k As New Blagajna(db, 9406), stat As New Usluga("StatistikaService")
+            k.Postavi("StatistikaServer", "127.0.0.1:" & stat.Port)
+            For Each s In {Tuple.Create(9461, "JC Kruh", 2D, 1.2D, "kom"), Tuple.Create(9462, "JC Sir", 0.5D, 8D, "kg")}
+                k.Narudzba(s.Item1, s.Item2, s.Item3, s.Item4)
+                db.Exec("UPDATE Artikli SET JMJ=(SELECT MAX(IDJMJ) FROM JMJ WHERE NazivJMJ=@p1) WHERE Naziv=@p0", s.Item2, s.Item5)
+                Using d As New Dialogs(DialogResult.Yes)
+                    mod_naplata.naplati_sve(Blagajna.Gotovina, s.Item1)
+                End Using
+            Next
+            ' The till's Z report settles the day's receipts (RacuniG into MPRGlava).
+            Using d As New Dialogs(DialogResult.Yes)
+                modPCKasa.Z_Obračun(True)
+            End Using
+            Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM MPRGlava WHERE MT=9406 AND Statistika=0 AND Datum>'2020-01-01'")))
+            modPCKasa.timeout_provjere_nefiskaliziranih_racuna = 3600
+            modRegistracija._statistika_aktivna = 1
+            Try
+                TimerTick()
+            Finally
+                modRegistracija._statistika_aktivna = 0
+                modPCKasa.timeout_provjere_nefiskaliziranih_racuna = 0
+            End Try
+        End Using
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM MPRGlava WHERE MT=9406 AND Statistika=0")))
+        Dim stavke = File.ReadAllLines(Path.Combine(db.Spool, "Statistika.txt")).Where(Function(l) l.Contains(";JCSTAT;")).ToArray()
+        Assert.Equal(2, stavke.Length)
+        Assert.Contains(stavke, Function(l) l.EndsWith(";JC Kruh;kom;2;1.2;2.4;0"))
+        Assert.Contains(stavke, Function(l) l.EndsWith(";JC Sir;kg;0.5;8;4;0.5"))
+    End Sub
 
-        SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", Format(Now.AddHours(-2), "yyyy-MM-dd HH:mm:ss"))
-        download_nove_verzije()
-        Assert.InRange(CDate(GetSetting(modPCKasa.myEXEname, "Param", "LastUPD", "")), Now.AddMinutes(-1), Now)
-        Assert.Empty(Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.zip"))
+    ''' <summary>
+    ''' With updates allowed (the licence's answer) the background timer asks the update server for
+    ''' the version file at most every 30 minutes, and downloads Ionic.Zip.dll and the program's zip
+    ''' into the program's folder only when the version there is newer.
+    ''' </summary>
+    <Fact>
+    Public Sub Timer_downloads_a_newer_program_version_from_the_update_server()
+        Dim info = Global.SmartPOS.My.MyProject.Application.Info
+        Dim mapa = Path.Combine(db.DataDir, "updates")
+        Directory.CreateDirectory(mapa)
+        Dim verzija = Path.Combine(mapa, info.AssemblyName.ToUpper & info.Version.Major & "_ver.txt")
+        File.WriteAllText(verzija, info.Version.ToString())
+        File.WriteAllText(Path.Combine(mapa, "Ionic.Zip.dll"), "JC Ionic")
+        File.WriteAllText(Path.Combine(mapa, info.AssemblyName & info.Version.Major & ".zip"), "JC nova verzija")
+        ' Named as the program names them (the test runner's base folder has no closing slash).
+        Dim zip = AppDomain.CurrentDomain.BaseDirectory & info.AssemblyName & ".zip"
+        Dim ionic = AppDomain.CurrentDomain.BaseDirectory & "Ionic.Zip.dll"
+        Dim imaIonic = File.Exists(ionic)
+        Dim log = Path.Combine(db.Spool, "UpdateServer.txt")
+        Dim prije = Function(min As Integer) Format(Now.AddMinutes(-min), "yyyy-MM-dd HH:mm:ss")
+        Using upd As New Usluga("UpdateServer", "--dir", mapa), p As New Postavka("UpdateServer", "127.0.0.1:" & upd.Port)
+            modRegistracija._ima_pravo_na_upgrade = True
+            Try
+                ' Looked for 10 minutes ago: not asked again.
+                SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije(10))
+                TimerTick()
+                Assert.False(File.Exists(log))
+                ' The same version: nothing downloaded.
+                SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije(120))
+                TimerTick()
+                Assert.InRange(CDate(GetSetting(modPCKasa.myEXEname, "Param", "LastUPD", "")), Now.AddMinutes(-1), Now)
+                Assert.False(File.Exists(zip))
+                ' A newer revision: both files come.
+                Dim v = info.Version
+                File.WriteAllText(verzija, New Version(v.Major, v.Minor, v.Build, v.Revision + 1).ToString())
+                SaveSetting(modPCKasa.myEXEname, "Param", "LastUPD", prije(120))
+                TimerTick()
+                ' The downloads run while the program's window thread goes on.
+                For i = 1 To 100
+                    If File.Exists(zip) AndAlso File.ReadAllLines(log).Length >= 4 Then Exit For
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(100)
+                Next
+                Threading.Thread.Sleep(300)
+                Assert.Equal("JC nova verzija", File.ReadAllText(zip))
+                If Not imaIonic Then Assert.Equal("JC Ionic", File.ReadAllText(ionic))
+                Dim trazeno = File.ReadAllLines(log)
+                Assert.Equal(2, trazeno.Where(Function(l) l.StartsWith("GET " & Path.GetFileName(verzija) & " 200")).Count())
+                Assert.Contains("GET " & info.AssemblyName & info.Version.Major & ".zip 200 15", trazeno)
+            Finally
+                modRegistracija._ima_pravo_na_upgrade = False
+                File.Delete(zip)
+                If Not imaIonic Then File.Delete(ionic)
+            End Try
+        End Using
     End Sub
 
     ''' <summary>IN2 (Drzava 1 with a fiscal till and option 230): each receipt goes to the local IN2 service.</summary>
@@ -392,30 +488,81 @@ Public Class CentralTests
         End Try
     End Sub
 
-    <Fact(Skip:="The SQL Server stand-in rejects the day-turnover query's ORDER BY mt (a select-list column also in a joined table) as ambiguous, and answers 'database is locked' after the class's earlier tests.")>
-    Public Sub Day_turnover_stays_unposted_while_ThorFIN_does_not_answer()
+    ''' <summary>
+    ''' Closing the day (ThorFIN on) posts the day's cash turnover of the MT to ThorFIN; the stand-in
+    ''' keeps the posting and answers OK, and the day is marked posted.
+    ''' </summary>
+    <Fact>
+    Public Sub Day_close_posts_the_days_cash_turnover_to_ThorFIN()
         MTRed(9409, "JC Thor")
-        Dim dan = Date.Today
-        db.Exec("UPDATE MT SET MTFiskalnaOznaka='JC9409' WHERE MT=9409")
-        If CInt(db.Exec("SELECT COUNT(*) FROM VrstePlacanja WHERE ID=0")) = 0 Then
-            db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (0,'Gotovina',0,1,0,'',0)")
-        End If
-        db.Exec("INSERT INTO Z (Datum, MT, Otvoreno, Z, Godina, thorfin_blagajna_poslano) VALUES (@p0, 9409, 0, 1, @p1, 0)", dan, dan.Year)
-        db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, ZBO) VALUES (94090001, 9409, 1, 1, @p0, 1)", dan)
-        db.Exec("INSERT INTO MPRPlacanja (ID, IDPlacanja, Iznos) VALUES (94090001, 0, 123.45)")
-        SaveSetting(modPCKasa.myEXEname, "Param", "ThorFIN_Server", "127.0.0.1")
-        SaveSetting(modPCKasa.myEXEname, "Param", "ThorFIN_ServerPort", CStr(SlobodanPort()))
-        modNarudzbe.myMT = 9409
-        Try
-            Using d As New Dialogs()
-                UpisiTHORfinBlagajnu(9409)
-                Assert.Contains("refused", d.Messages.Single())
+        db.Exec("UPDATE MT SET MTFiskalnaOznaka='JCTHOR', VanjskiID='94' WHERE MT=9409")
+        Using k As New Blagajna(db, 9409), thor As New Usluga("ThorFIN")
+            k.Postavi("ThorFIN", "1")
+            k.Postavi("ThorFIN_Server", "127.0.0.1")
+            k.Postavi("ThorFIN_ServerPort", CStr(thor.Port))
+            For Each s In {Tuple.Create(9491, "JC Kava", 2D, 1.5D), Tuple.Create(9492, "JC Sok", 1D, 3.2D)}
+                k.Narudzba(s.Item1, s.Item2, s.Item3, s.Item4)
+                Using d As New Dialogs(DialogResult.Yes)
+                    mod_naplata.naplati_sve(Blagajna.Gotovina, s.Item1)
+                End Using
+            Next
+            Using d As New Dialogs(DialogResult.Yes),
+                  zd As New Cim(Of frmZatvaranjeDana)(Function(f) True, Sub(f)
+                                                                          f.btnZatvori.PerformClick()
+                                                                          If Not f.IsDisposed Then f.Close()
+                                                                      End Sub)
+                Forme.frmOstaleFunkcije.Show()
+                Forme.frmOstaleFunkcije.btnObracunBlagajne.PerformClick()
+                Application.DoEvents()
+                Console.WriteLine(String.Join(" | ", d.Messages))
+                Assert.Contains("Fiskalni dan uredno zatvoren", d.Messages)
             End Using
-            Assert.Equal(0, CInt(db.Exec("SELECT thorfin_blagajna_poslano FROM Z WHERE MT=9409")))
-        Finally
-            DeleteSetting(modPCKasa.myEXEname, "Param", "ThorFIN_Server")
-            DeleteSetting(modPCKasa.myEXEname, "Param", "ThorFIN_ServerPort")
-            modNarudzbe.myMT = 0
+            Dim poslano = File.ReadAllLines(Path.Combine(db.Spool, "ThorFIN.txt"))
+            Assert.Equal("B_01JCTHOR    -1        " & Format(Date.Today, "dd-MM-yyyy") & "94 000000000006,20 -> OK 1 6.20", poslano.Single())
+            Assert.Equal(1, CInt(db.Exec("SELECT thorfin_blagajna_poslano FROM Z WHERE MT=9409 AND Z=(SELECT MAX(Z) FROM Z WHERE MT=9409)")))
+        End Using
+    End Sub
+End Class
+
+''' <summary>
+''' Starts a service stand-in (stubs/ime) on a free loopback port, as ProgramDb starts the SQL
+''' Server stand-in, with the given extra arguments; ends it on Dispose.
+''' </summary>
+Public Class Usluga
+    Implements IDisposable
+
+    Public ReadOnly Port As Integer
+    Private ReadOnly server As Process
+
+    Public Sub New(ime As String, ParamArray args() As String)
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Dim exe = Directory.GetFiles(Path.Combine(ProgramDb.RepoRoot, "stubs", ime, "bin"), ime & ".exe", SearchOption.AllDirectories).OrderByDescending(Function(f) File.GetLastWriteTime(f)).First()
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """ --port " & Port & String.Concat(args.Select(Function(a) " """ & a & """")))
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        server = Process.Start(psi)
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Dispose()
+        AddHandler server.OutputDataReceived, Sub(s, e) Console.WriteLine("[" & ime & "] " & e.Data)
+        server.BeginOutputReadLine()
+        For i = 1 To 200
+            Try
+                Using c As New Net.Sockets.TcpClient("127.0.0.1", Port)
+                    Return
+                End Using
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Throw New TimeoutException(ime & " stand-in did not start on port " & Port)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            If Not server.HasExited Then server.Kill()
+        Catch
         End Try
     End Sub
 End Class
