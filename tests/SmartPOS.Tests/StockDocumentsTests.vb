@@ -221,6 +221,66 @@ Public Class StockDocumentsTests
             Forme.frmRobno.Close()
         End Using
     End Sub
+
+    ''' <summary>The Croatian culture of the program's users (dates typed as dd.MM.yyyy) for the test's time.</summary>
+    Private Shared Function Kultura() As IDisposable
+        Dim stara = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("hr-HR")
+        Return New Pospremi(Sub() Threading.Thread.CurrentThread.CurrentCulture = stara)
+    End Function
+
+    <Fact>
+    Public Sub Bar_stock_count_is_entered_by_department_posted_and_printed()
+        If CInt(db.Exec("SELECT COUNT(*) FROM JMJ WHERE NazivJMJ='jmBOC'")) = 0 Then db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('jmBOC')")
+        Dim jmj = CInt(db.Exec("SELECT MAX(IDJMJ) FROM JMJ WHERE NazivJMJ='jmBOC'"))
+        Dim gin = Artikl("JM Gin 0,7", 3, "3850000062011")
+        Dim tonic = Artikl("JM Tonic 0,25", 3, "3850000062012")
+        db.Exec("UPDATE Artikli SET JMJ=@p0 WHERE ID IN (@p1, @p2)", jmj, gin, tonic)
+        Using p1 As New Postavka("NacinRada", "1"), p2 As New Postavka("POSPrinter", "JM SANK"), p3 As New Postavka("BrKase", "62"),
+              d As New Odgovori(DialogResult.Yes, DialogResult.No), k As New Keypad("2,5", "+1", "12"), c = Kultura()
+            ' The bar's till 62 with its receipt printer, taken up as at login.
+            If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=1 AND BrKase=62")) = 0 Then
+                db.Exec("INSERT INTO POSPrinteri (NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init) VALUES ('JM SANK',40,'27,69,1','27,69,0','29,86,66,0','27,112,0,25,250',3,'27,64')")
+                db.Exec("INSERT INTO Kase (MT,BrKase,POSPrinterID,Aktivno,NazivKase,Hea1,Tra1) SELECT 1,62,MAX(IDPrintera),1,'JM Šank','JM Bar d.o.o.','' FROM POSPrinteri WHERE NazivPrintera='JM SANK'")
+            End If
+            modPCKasa.InitKase(1)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            MasterDataTests.Klik(menu, "btnInventuraSanka_Click")
+            Dim f = Forme.frmStanjeSankaUnos
+            Assert.True(f.Visible)
+            Kasa88.Klik(Kasa88.Svi(f).OfType(Of CButtonLib.CButton)().First(Function(b) b.Name.StartsWith("cbtnOdjel") AndAlso b.Visible AndAlso CStr(b.Tag) = "6200"))
+            Dim red = Function(id As Long) f.dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = id)
+            ' A touch on the article's row: mouse down and up on it, then the grid's click.
+            Dim unos = Sub(id As Long)
+                           Dim r = f.dgv.GetRowDisplayRectangle(red(id).Index, True)
+                           Dim m As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+                           Dim t = GetType(Control)
+                           Dim fl = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                           t.GetMethod("OnMouseDown", fl).Invoke(f.dgv, {m})
+                           t.GetMethod("OnMouseUp", fl).Invoke(f.dgv, {m})
+                           t.GetMethod("OnClick", fl).Invoke(f.dgv, {EventArgs.Empty})
+                       End Sub
+            unos(gin)
+            ' "+1" adds to a count the article does not have yet: refused.
+            unos(tonic)
+            unos(tonic)
+            Dim dok = CLng(f.nudIDDok.Value)
+            Assert.Equal(2.5D, CDec(db.Exec("SELECT Popis FROM InventuraSankSKaseS WHERE ID=@p0 AND IDArtikla=@p1", dok, gin)))
+            Assert.Equal(12D, CDec(db.Exec("SELECT Popis FROM InventuraSankSKaseS WHERE ID=@p0 AND IDArtikla=@p1", dok, tonic)))
+            Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM InventuraSankSKaseS WHERE ID=@p0", dok)))
+            Assert.Equal(12D, CDec(red(tonic).Cells("Popis").Value))
+
+            Kasa88.Klik(f.btnZakljuci)
+            Assert.True(CBool(db.Exec("SELECT Zakljuceno FROM InventuraSankSKaseG WHERE ID=@p0", dok)))
+            Assert.Equal(0D, f.nudIDDok.Value)
+            Dim ispis = IO.Directory.GetFiles(db.Spool, "*", IO.SearchOption.AllDirectories).Select(Function(x) IO.File.ReadAllText(x)).LastOrDefault(Function(x) x.Contains("JM Gin 0,7"))
+            Assert.NotNull(ispis)
+            Assert.Contains("JM Tonic 0,25", ispis)
+            Assert.Contains("12", ispis)
+            f.Close()
+        End Using
+    End Sub
 End Class
 
 ''' <summary>
@@ -243,6 +303,38 @@ Friend Class Keypad
             If f.Visible AndAlso f.Modal AndAlso entries.Count > 0 Then
                 f.txtNum.Text = entries.Dequeue()
                 f.ok()
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Stop()
+        timer.Dispose()
+    End Sub
+End Class
+
+''' <summary>Answers the program's message boxes with the given answers in turn (the last one for the rest), recording their texts.</summary>
+Friend Class Odgovori
+    Implements IDisposable
+    Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly answers As Queue(Of DialogResult)
+    Private last As DialogResult
+    Private ReadOnly timer As New Timer With {.Interval = 50}
+
+    Public Sub New(ParamArray answers() As DialogResult)
+        Me.answers = New Queue(Of DialogResult)(answers)
+        last = answers.Last()
+        AddHandler timer.Tick, AddressOf Tick
+        timer.Start()
+    End Sub
+
+    Private Sub Tick(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Messages.Add(If(fld IsNot Nothing, CStr(fld.GetValue(f)), f.Text))
+                f.DialogResult = If(answers.Count > 0, answers.Dequeue(), last)
+                f.Close()
             End If
         Next
     End Sub
