@@ -19,6 +19,8 @@ Public Class LoyaltyTests
     Private ReadOnly k As Kasa88
     Private ReadOnly servis As Process
     Private ReadOnly podaci As String
+    ''' <summary>The dialogs the tests answered: the program closes them without disposing them, so they are disposed while the forms that own them still live.</summary>
+    Private Shared ReadOnly Dijalozi As New List(Of Form)
 
     Public Sub New(db As ProgramDb)
         Me.db = db
@@ -56,6 +58,10 @@ Public Class LoyaltyTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each dijalog In Dijalozi
+            If Not dijalog.IsDisposed Then dijalog.Dispose()
+        Next
+        Dijalozi.Clear()
         k.Dispose()
         For Each s In {"Prepaid=0", "BrKaseInt=0", "PrepaidURL="}
             SaveSetting(modPCKasa.myEXEname, "Param", s.Split("="c)(0), s.Split("="c)(1))
@@ -107,6 +113,7 @@ Public Class LoyaltyTests
     ''' <summary>Answers the card entry dialog (frmLoyalityInput) with the card number typed on its keypad and Enter.</summary>
     Private Shared Function Ocitaj(broj As String) As Kad(Of frmLoyalityInput)
         Return New Kad(Of frmLoyalityInput)(Sub(f)
+                                                 Dijalozi.Add(f)
                                                  f.txtInput.Text = broj
                                                  Kasa88.Tipka(f.txtInput, Keys.Enter)
                                              End Sub)
@@ -170,6 +177,7 @@ Public Class LoyaltyTests
         Dim poruke As New List(Of String)
         Using d As New Dialogs(DialogResult.Yes),
               u As New Kad(Of frmPrepaidUplata)(Sub(f)
+                                                    Dijalozi.Add(f)
                                                     ' OK with no amount is refused; then 50 on the keypad.
                                                     TablesTests.Klik(f.btnOK)
                                                     poruke.Add(Global.SmartPOS.My.MyProject.Forms.frmPoruka.lblPoruka.Text)
@@ -226,6 +234,7 @@ Public Class LoyaltyTests
         Dim vidljivo As New List(Of String)
         Using d As New Dialogs(),
               s As New Kad(Of frmPrepaidStanje)(Sub(f)
+                                                    Dijalozi.Add(f)
                                                     vidljivo.AddRange({f.lblPoruka.Text, f.lblIme.Text, f.lblSaldo.Text, f.lblPrepaidPopust.Text})
                                                     Kasa88.Klik(f.btnOK)
                                                 End Sub)
@@ -298,6 +307,7 @@ Public Class LoyaltyTests
         Dim ponudjeno As Integer
         Using d As New Dialogs(DialogResult.Yes),
               b As New Kad(Of frmLoyalityBodovi)(Sub(f)
+                                                     Dijalozi.Add(f)
                                                      ponudjeno = CInt(f.txtNum.Text)
                                                      ' 55 of the card's 200 points, typed on the keypad.
                                                      f.txtNum.Text = ""
@@ -306,6 +316,7 @@ Public Class LoyaltyTests
                                                      Kasa88.Klik(f.btnOK)
                                                  End Sub),
               p As New Kad(Of frmVisestrukoPlacanje)(Sub(f)
+                                                         Dijalozi.Add(f)
                                                          f.dgv1.ClearSelection()
                                                          f.dgv1.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = 0).Selected = True
                                                          Kasa88.Klik(f.dgv1)
@@ -379,6 +390,7 @@ Public Class LoyaltyTests
         Try
             Using d As New Dialogs(DialogResult.Yes),
                   t As New Kad(Of frmCentTipGosta)(Sub(f)
+                                                       Dijalozi.Add(f)
                                                        tipovi.AddRange(f.dgv.Rows.Cast(Of DataGridViewRow)().Select(Function(x) CStr(x.Cells("Naziv").Value)))
                                                        f.dgv.ClearSelection()
                                                        f.dgv.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells("Sifra").Value) = "5").Selected = True
@@ -424,6 +436,7 @@ Public Class LoyaltyTests
             Kasa88.Stol(859)
             ' Too little money: the "no funds" form; its cancel takes the discount back and books nothing.
             Using c = Ocitaj("JTLOY1009"), n As New Kad(Of frm_prepaid_nema_sredstava)(Sub(f)
+                                                                                          Dijalozi.Add(f)
                                                                                           saldo = f.lblSaldo.Text
                                                                                           Kasa88.Klik(f.btnKraj)
                                                                                       End Sub)
