@@ -923,7 +923,7 @@ Public Class TablesTests
         db.Exec("INSERT INTO GrupeGastroArtikala (NazivGrupe,IDGrupe) VALUES ('JT pecenje',767)")
         db.Exec("INSERT INTO OpcijeArtiklaGastro (NazivOpcije,IDGrupe,IDOpcije,Aktivno) VALUES ('JT krvavo',767,1,1)")
         db.Exec("INSERT INTO OpcijeArtiklaGastro (NazivOpcije,IDGrupe,IDOpcije,Aktivno) VALUES ('JT dobro pecen',767,2,1)")
-        db.Exec("UPDATE Artikli SET Opcija1=767 WHERE ID=@p0", a)
+        db.Exec("UPDATE Artikli SET Opcija1=767,Hrana=1 WHERE ID=@p0", a)
         Dim kasa = F.frmKasaUgo_1024
         Using d As New Dialogs(DialogResult.No)
             Assert.True(OtvoriStol(767))
