@@ -960,4 +960,84 @@ Public Class TablesTests
         Assert.Equal(0, CInt(db.Exec("SELECT OpcijaID1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", b)))
         Zatvori()
     End Sub
+
+    <Fact>
+    Public Sub Del_key_deletes_the_picked_line_only_when_the_option_allows_it()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Pivo 769", 3D), b = Artikl("JT Sok 769", 2.5D)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(769))
+            Kucaj(a)
+            Kucaj(b, 2)
+            Dim kasa = F.frmKasaUgo_1024
+            kasa.dgvKasaUgo.ClearSelection()
+            kasa.dgvKasaUgo.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = a).Selected = True
+            ' With option 248 off the key does nothing.
+            Opcija(248, "0")
+            Tipka(kasa, Keys.Delete)
+            Assert.Equal(1D, Kolicina(769, a))
+            Opcija(248, "1")
+            Try
+                Tipka(kasa, Keys.Delete)
+            Finally
+                Opcija(248, "0")
+            End Try
+            Assert.Empty(d.Messages)
+            Assert.Equal("5.00", kasa.lblIznos.Text.Replace(",", "."))
+        End Using
+        Assert.Equal(0D, Kolicina(769, a))
+        Assert.Equal(2D, Kolicina(769, b))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Predefined_kitchen_message_is_picked_for_a_line_on_the_till_and_in_the_menu()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Steak 770", 22D), b = Artikl("JT Cola 770", 3D)
+        db.Exec("UPDATE Artikli SET Hrana=1 WHERE ID=@p0", a)
+        db.Exec("UPDATE Artikli SET Hrana=0 WHERE ID=@p0", b)
+        db.Exec("INSERT INTO PredefPoruke (Poruka,Hrana,Pice,Ostalo) VALUES ('JT bez soli 770',1,0,0)")
+        db.Exec("INSERT INTO PredefPoruke (Poruka,Hrana,Pice,Ostalo) VALUES ('JT s ledom 770',0,1,0)")
+        Dim ponudjeno As New List(Of String)
+        Dim predef = Sub(f As frmOdabirPrintera)
+                         f.rbPredef.Checked = True
+                         f.btnOdaberi.PerformClick()
+                     End Sub
+        Dim poruka = Function(tekst As String) New Action(Of frmPredefPoruke)(Sub(f)
+                                                                                   ponudjeno.AddRange(f.dgvPoruke.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("colPoruka").Value)))
+                                                                                   f.dgvPoruke.ClearSelection()
+                                                                                   f.dgvPoruke.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("colPoruka").Value) = tekst).Selected = True
+                                                                                   Klik(f.btnOdaberi)
+                                                                               End Sub)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(770))
+            Kucaj(a)
+            Dim kasa = F.frmKasaUgo_1024
+            kasa.dgvKasaUgo.ClearSelection()
+            kasa.dgvKasaUgo.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = a).Selected = True
+            Using p As New Odgovor(Of frmOdabirPrintera)(predef), m As New Odgovor(Of frmPredefPoruke)(poruka("JT bez soli 770"))
+                Klik(FunkTipka(13))
+            End Using
+            ' Food lines are offered the food messages only.
+            Assert.Contains("JT bez soli 770", ponudjeno)
+            Assert.DoesNotContain("JT s ledom 770", ponudjeno)
+            ponudjeno.Clear()
+            ' The menu's key acts on the lines ordered in the menu: none picked, so the last one (the drink) gets a drinks message.
+            Klik(kasa.btnMenu)
+            Klik(Svi(Of CButtonLib.CButton)(F.frmMenu_1024).First(Function(x) x.Name.StartsWith("cbtnOdjel") AndAlso CStr(x.Tag) = "73"))
+            Klik(Svi(Of CButtonLib.CButton)(F.frmMenu_1024).First(Function(x) CStr(x.Tag) = CStr(b)))
+            F.frmMenu_1024.dgvNarudzba.ClearSelection()
+            Using m As New Odgovor(Of frmPredefPoruke)(poruka("JT s ledom 770"))
+                Klik(F.frmMenu_1024.cbtnPredefPoruke)
+            End Using
+            Assert.Contains("JT s ledom 770", ponudjeno)
+            Assert.DoesNotContain("JT bez soli 770", ponudjeno)
+            Assert.Equal("Predef Poruke", F.frmMenu_1024.cbtnPredefPoruke.Text)
+            Klik(F.frmMenu_1024.cbtnOK)
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal("JT bez soli 770", CStr(db.Exec("SELECT OmanFax FROM Narudzbe WHERE Stol=770 AND IDArtikla=@p0", a)))
+        Assert.Equal("JT s ledom 770", CStr(db.Exec("SELECT OmanFax FROM Narudzbe WHERE Stol=770 AND IDArtikla=@p0", b)))
+        Zatvori()
+    End Sub
 End Class
