@@ -1040,4 +1040,50 @@ Public Class TablesTests
         Assert.Equal("JT s ledom 770", CStr(db.Exec("SELECT OmanFax FROM Narudzbe WHERE Stol=770 AND IDArtikla=@p0", b)))
         Zatvori()
     End Sub
+
+    <Fact>
+    Public Sub Delivery_customer_found_by_phone_is_tied_to_the_delivery_order()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Pizza 771", 9D)
+        db.Exec("DELETE FROM AdresarDostava WHERE ID IN (771,772)")
+        db.Exec("DELETE FROM AdresarDostavaDodatno WHERE ID IN (771,772)")
+        db.Exec("INSERT INTO AdresarDostava (ID,MT,Kasa,BrojTelefona) VALUES (771,1,1,'0917710001')")
+        db.Exec("INSERT INTO AdresarDostavaDodatno (ID,ID2,MT,Kasa,Naziv,Adresa,Grad) VALUES (771,1,1,1,'JT Horvat','Ilica 1','Zagreb')")
+        db.Exec("INSERT INTO AdresarDostava (ID,MT,Kasa,BrojTelefona) VALUES (772,1,1,'0917720002')")
+        db.Exec("INSERT INTO AdresarDostavaDodatno (ID,ID2,MT,Kasa,Naziv,Adresa,Grad) VALUES (772,1,1,1,'JT Kovac','Vlaska 2','Zagreb')")
+        SaveSetting(modPCKasa.myEXEname, "Param", "Dostava", "1")
+        Opcija(217, "1")
+        Dim nadjeno As New List(Of String)
+        Try
+            Using d As New Dialogs()
+                F.frmStol.Show()
+                Klik(F.frmStol.btnDostava)
+                Dim kasa = F.frmKasaUgo_1024
+                Dim stol = CInt(kasa.lblStol.Text)
+                Kucaj(a)
+                Assert.True(kasa.btnTelefon.Visible)
+                Using t As New Odgovor(Of frmFindAdresarDostava)(Sub(f)
+                                                                     ' A number nobody has finds nothing; then part of the customer's number.
+                                                                     f.txtInputBrTelefona.Text = "0999"
+                                                                     nadjeno.Add(CStr(f.dgvKupci.RowCount))
+                                                                     f.txtInputBrTelefona.Text = "77200"
+                                                                     nadjeno.AddRange(f.dgvKupci.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Naziv").Value)))
+                                                                     f.dgvKupci.ClearSelection()
+                                                                     f.dgvKupci.Rows(0).Selected = True
+                                                                     f.btnOdaberi.PerformClick()
+                                                                 End Sub)
+                    Klik(kasa.btnTelefon)
+                End Using
+                Assert.Equal({"0", "JT Kovac"}, nadjeno)
+                Assert.Empty(d.Messages)
+                Assert.Equal("0917720002-JT Kovac", CStr(db.Exec("SELECT Naziv FROM StoloviNaziv WHERE MT=1 AND Kasa=1 AND Stol=@p0", stol)))
+                Assert.Equal("772,1", CStr(db.Exec("SELECT AdresarDostava FROM StoloviNaziv WHERE MT=1 AND Kasa=1 AND Stol=@p0", stol)))
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "Dostava", "0")
+            modPCKasa.mDostava = False
+            Opcija(217, "0")
+        End Try
+        Zatvori()
+    End Sub
 End Class
