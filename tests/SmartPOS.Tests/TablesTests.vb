@@ -1086,4 +1086,36 @@ Public Class TablesTests
         End Try
         Zatvori()
     End Sub
+
+    <Fact>
+    Public Sub Long_press_on_a_table_in_the_list_shows_its_balance()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Vino 772", 18D), b = Artikl("JT Voda 772", 2D)
+        Dim saldo As New List(Of String)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(772))
+            Kucaj(a)
+            Kucaj(b, 3)
+            Klik(F.frmKasaUgo_1024.btnKraj)
+            Dim lista = F.frmStol.dg1
+            lista.ClearSelection()
+            lista.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("Stol").Value) = 772).Selected = True
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            Dim kraj = Date.Now.AddSeconds(5)
+            While Not Application.OpenForms.OfType(Of frm_saldo_stola)().Any(Function(x) x.Visible) AndAlso Date.Now < kraj
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            End While
+            Dim s = F.frm_saldo_stola
+            saldo.AddRange(s.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(DirectCast(r.DataBoundItem, DataRowView)("naziv")) & "=" & CDec(DirectCast(r.DataBoundItem, DataRowView)("kol")).ToString("0")))
+            ' Letting go (the click) closes the balance.
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            Application.DoEvents()
+            Assert.False(Application.OpenForms.OfType(Of frm_saldo_stola)().Any())
+            Assert.Empty(d.Messages)
+        End Using
+        saldo.Sort()
+        Assert.Equal({"JT Vino 772=1", "JT Voda 772=3"}, saldo)
+        Zatvori()
+    End Sub
 End Class
