@@ -1118,4 +1118,33 @@ Public Class TablesTests
         Assert.Equal({"JT Vino 772=1", "JT Voda 772=3"}, saldo)
         Zatvori()
     End Sub
+
+    <Fact>
+    Public Sub Table_named_on_the_table_screen_keeps_the_name_and_a_new_name_replaces_it()
+        Prijava("7301", "JT Konobar")
+        Dim ime = Sub(tekst As String)
+                      Using k As New Odgovor(Of frmTipkovnicaFunk)(Sub(f)
+                                                                       f.TextBox1.Text = tekst
+                                                                       Tipka(f.TextBox1, Keys.Enter)
+                                                                   End Sub)
+                          Klik(F.frmStol.btnNazivStola)
+                      End Using
+                  End Sub
+        Using d As New Dialogs()
+            F.frmStol.Show()
+            ' No table number typed: the screen asks for one and names nothing.
+            F.frmStol.txtStol.Text = ""
+            Klik(F.frmStol.btnNazivStola)
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.ODABERITE_STOL, F.frmPoruka.lblPoruka.Text)
+            F.frmStol.txtStol.Text = "773"
+            ime("JT Obitelj Babic")
+            Assert.Equal("JT Obitelj Babic", CStr(db.Exec("SELECT Naziv FROM StoloviNaziv WHERE MT=1 AND Kasa=1 AND Stol=773")))
+            F.frmStol.txtStol.Text = "773"
+            ime("JT Rodjendan")
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM StoloviNaziv WHERE MT=1 AND Kasa=1 AND Stol=773")))
+        Assert.Equal("JT Rodjendan", CStr(db.Exec("SELECT Naziv FROM StoloviNaziv WHERE MT=1 AND Kasa=1 AND Stol=773")))
+        Zatvori()
+    End Sub
 End Class
