@@ -1147,4 +1147,30 @@ Public Class TablesTests
         Assert.Equal("JT Rodjendan", CStr(db.Exec("SELECT Naziv FROM StoloviNaziv WHERE MT=1 AND Kasa=1 AND Stol=773")))
         Zatvori()
     End Sub
+
+    <Fact>
+    Public Sub Printer_key_switches_the_till_to_its_second_receipt_printer_and_back()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Kava 774", 1.5D), b = Artikl("JT Mlijeko 774", 0.5D)
+        PosPrinter()
+        If CInt(db.Exec("SELECT COUNT(*) FROM POSPrinteri WHERE NazivPrintera='JT POS 32'")) = 0 Then
+            db.Exec("INSERT INTO POSPrinteri (NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init,ESCSlika,ESCslip,ESCkontrolna,ESCSlipKrajPapira) VALUES ('JT POS 32',32,'27,69,1','27,69,0','29,86,0','27,112,0',3,'','','','','')")
+        End If
+        Dim drugi = CLng(db.Exec("SELECT MAX(IDPrintera) FROM POSPrinteri WHERE NazivPrintera='JT POS 32'"))
+        db.Exec("UPDATE Kase SET POSPrinterID2=@p0, Funk8=14 WHERE MT=1 AND BrKase=1", drugi.ToString)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(774))
+            Kucaj(a)
+            Kucaj(b)
+            Klik(FunkTipka(14))
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.PRINTER_2, FunkTipka(14).Text)
+            Assert.Equal(drugi, CLng(modPCKasa.myPrinter.ID))
+            Assert.Equal(32, CInt(modPCKasa.myPrinter.ZnakovaUredu))
+            Klik(FunkTipka(14))
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.PRINTER_1, FunkTipka(14).Text)
+            Assert.Equal(40, CInt(modPCKasa.myPrinter.ZnakovaUredu))
+            Assert.Empty(d.Messages)
+        End Using
+        Zatvori()
+    End Sub
 End Class
