@@ -954,9 +954,31 @@ Public Class TablesTests
             Assert.Equal({"JT krvavo", "JT dobro pecen"}, opcije)
             Assert.Single(d.Messages)
             Assert.Equal("21.00", kasa.lblIznos.Text.Replace(",", "."))
+            Assert.Equal(767, CInt(db.Exec("SELECT OpcijaIDGrupe1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", a)))
+            Assert.Equal(2, CInt(db.Exec("SELECT OpcijaID1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", a)))
+
+            ' The one-option-per-group key (9), from the group pop-up: without a picked line it asks for one.
+            db.Exec("DELETE FROM FunkTipkeGrupe WHERE MT=1 AND Kasa=1 AND FunkGrupaID=1")
+            db.Exec("INSERT INTO FunkTipkeGrupe (MT,Kasa,FunkGrupaID,Funk) VALUES (1,1,1,'9')")
+            Dim grupa = New Action(Of frmFunkcijskeTipkeGrupe)(Sub(f) Klik(f.pnlFunkcije.Controls.Cast(Of Control)().Single(Function(x) CInt(x.Tag) = 9)))
+            kasa.dgvKasaUgo.ClearSelection()
+            Using g As New Odgovor(Of frmFunkcijskeTipkeGrupe)(grupa)
+                Klik(FunkTipka(1001))
+            End Using
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.ODABERITE_STAVKU, F.frmPoruka.lblPoruka.Text)
+            kasa.dgvKasaUgo.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = a).Selected = True
+            Using g As New Odgovor(Of frmFunkcijskeTipkeGrupe)(grupa),
+                  o As New Odgovor(Of frmProsireneOpcije)(Sub(f)
+                                                              f.dgvOpcije.ClearSelection()
+                                                              f.dgvOpcije.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("colIDOpcije").Value) = 1).Selected = True
+                                                              Klik(f.btnOdaberi)
+                                                          End Sub)
+                Klik(FunkTipka(1001))
+            End Using
+            Assert.Single(d.Messages)
         End Using
         Assert.Equal(767, CInt(db.Exec("SELECT OpcijaIDGrupe1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", a)))
-        Assert.Equal(2, CInt(db.Exec("SELECT OpcijaID1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", a)))
+        Assert.Equal(1, CInt(db.Exec("SELECT OpcijaID1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", a)))
         Assert.Equal(0, CInt(db.Exec("SELECT OpcijaID1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", b)))
         Zatvori()
     End Sub
