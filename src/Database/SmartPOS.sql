@@ -1295,7 +1295,6 @@ CREATE TABLE [dbo].[OtpisG](
 GO
 
 CREATE TABLE [dbo].[OtpisS](
-    [UnesenaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_UnesenaCijena] DEFAULT ((0)),
     [IDGlave] [bigint] NULL CONSTRAINT [DF_OtpisS_IDGlave] DEFAULT ((0)),
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_OtpisS_IDArtikla] DEFAULT ((0)),
     [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_Kolicina] DEFAULT ((0)),
@@ -1347,7 +1346,6 @@ CREATE TABLE [dbo].[OtpremnicaG](
 GO
 
 CREATE TABLE [dbo].[OtpremnicaS](
-    [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_Ambalaza] DEFAULT ((0)),
     [ID] [bigint] NULL CONSTRAINT [DF_OtpremnicaS_ID] DEFAULT ((0)),
     [BrStavke] [int] NULL CONSTRAINT [DF_OtpremnicaS_BrStavke] DEFAULT ((0)),
     [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_Kolicina] DEFAULT ((0)),
@@ -1891,10 +1889,6 @@ CREATE TABLE [dbo].[VPRGlava](
 GO
 
 CREATE TABLE [dbo].[VPRStavke](
-    [PDVID] [int] NULL CONSTRAINT [DF_VPRStavke_PDVID] DEFAULT ((0)),
-    [PDVStopa] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_PDVStopa] DEFAULT ((0)),
-    [PDVIznos] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_PDVIznos] DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_MPC] DEFAULT ((0)),
     [kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_kolicina] DEFAULT ((0)),
     [VPC] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_VPC] DEFAULT ((0)),
     [ID] [bigint] NULL CONSTRAINT [DF_VPRStavke_ID] DEFAULT ((0)),

@@ -249,9 +249,6 @@ Namespace SqlServer
                 Case "f"
                     If TypeOf v Is String Then
                         Dim d As Double
-                        Dim dt As DateTime
-                        ' A datetime value (kept in its stored text form) converts as SQL Server's datetime does: days since 1900-01-01.
-                        If Not TryNumber(CStr(v), d) AndAlso DateTime.TryParseExact(CStr(v), "yyyy-MM-dd HH:mm:ss.fff", Inv, DateTimeStyles.None, dt) Then Return (dt - New DateTime(1900, 1, 1)).TotalDays
                         If Not TryNumber(CStr(v), d) Then Throw New SqlError(8114, "Error converting data type nvarchar to float.")
                         Return d
                     End If
