@@ -114,6 +114,18 @@ Public Class ProgramDb
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' Forms left hidden (closed dialogs, My.Forms default instances) are disposed here: finalized at
+        ' the domain's unload, a form with an owner throws in Mono's layout and the run ends without its summary.
+        Dim forme = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().ToList()
+        For Each f In GetType(Global.SmartPOS.My.MyProject.MyForms).GetFields(Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If GetType(Windows.Forms.Form).IsAssignableFrom(f.FieldType) Then forme.Add(CType(f.GetValue(Global.SmartPOS.My.MyProject.Forms), Windows.Forms.Form))
+        Next
+        For Each f In forme.Where(Function(x) x IsNot Nothing AndAlso Not x.IsDisposed).Distinct().ToList()
+            Try
+                f.Dispose()
+            Catch
+            End Try
+        Next
         Try
             If modPCKasa.myConnection.State <> ConnectionState.Closed Then modPCKasa.myConnection.Close()
         Catch
