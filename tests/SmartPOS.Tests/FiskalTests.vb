@@ -193,6 +193,9 @@ Public Class FiskalTests
             End Using
         Finally
             If novi Then File.Delete(tom)
+            ' Dialogs closed, not disposed: disposed here, not by the finalizer after the display is gone.
+            F.frmMTPrijava.Dispose()
+            F.frmFiskalizacija.Dispose()
         End Try
         Assert.Equal(CDec(k.MT), mt)
         Assert.Equal(CStr(k.MT), GetSetting(modPCKasa.myEXEname, "Param", "MT", ""))
@@ -267,6 +270,7 @@ Public Class FiskalTests
             Console.WriteLine(String.Join(" | ", d.Messages))
             Assert.DoesNotContain(d.Messages, Function(m) m.StartsWith("GREŠKA"))
         End Using
+        F.frmKontrolaRacuna.Dispose()
         Assert.Equal(1, nadjeno)
         ' The wrong receipt cancelled by its storno (-7.00), then issued anew with its lines' 7.20.
         Assert.Equal(-7D, CDec(db.Exec("SELECT SUM(RacuniP.Iznos) FROM RacuniP INNER JOIN RacuniG ON RacuniG.ID=RacuniP.ID WHERE RacuniG.MT=@p0 AND RacuniG.Stol=778 AND RacuniP.Iznos<0", k.MT)))
