@@ -1163,6 +1163,9 @@ Namespace SqlServer
             End Select
             If tk.IsWord("NULL") Then Return Nothing
             If tk.IsWord("CASE") Then
+                ' the first typed branch decides, except that text branches give the longest text,
+                ' as SQL Server types a CASE by all its result expressions
+                Dim res As SqlType = Nothing
                 For i = a + 1 To b - 1
                     If T(i).IsWord("CASE") Then i = MatchEnd(i, b) - 1 : Continue For
                     If T(i).IsSym("(") Then i = Match(i) : Continue For
@@ -1174,10 +1177,17 @@ Namespace SqlServer
                             e += 1
                         End While
                         Dim ty = InferType(i + 1, e)
-                        If ty IsNot Nothing Then Return ty
+                        If ty IsNot Nothing Then
+                            If res Is Nothing Then
+                                res = ty
+                                If Not ty.IsString Then Return ty
+                            ElseIf ty.IsString AndAlso res.Length <> -1 AndAlso (ty.Length = -1 OrElse ty.Length > res.Length) Then
+                                res = New SqlType With {.Name = res.Name, .Length = ty.Length}
+                            End If
+                        End If
                     End If
                 Next
-                Return Nothing
+                Return res
             End If
             If Not tk.IsName Then Return Nothing
             ' name [. name]* [( args )]
