@@ -7,12 +7,16 @@
 # Without $DISPLAY it runs under Xvfb.
 # The mail server stand-in (stubs/SmtpServer) listens on 127.0.0.1:12325; its certificate is trusted
 # for this user (cert-sync --user) and the program's settings SmtpServer/SmtpServerPort point at it.
+# Head office and accounting services (stubs/ThorFIN 127.0.0.1:10000, stubs/StatistikaService :12316,
+# stubs/SmartServisWeb :12309 on the central database JCCentrala of the SQL stand-in, stubs/UpdateServer
+# :12330 serving data/updates); the program's settings ThorFIN_Server, StatistikaServer, SmartServisWeb
+# and UpdateServer point at them.
 # `bash start.sh --update` also puts the updater stand-in SmartUpdate.exe beside the program and
 # starts from that folder: frmSplashScreen then starts the updater and ends (job S3).
 set -u
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
-for p in stubs/SqlServer stubs/LicService stubs/SmtpServer stubs/SmartUpdate stubs/CardService src; do
+for p in stubs/SqlServer stubs/LicService stubs/SmtpServer stubs/SmartUpdate stubs/CardService stubs/ThorFIN stubs/StatistikaService stubs/SmartServisWeb stubs/UpdateServer src; do
   dotnet build "$p" -c Release -v q -nologo -clp:NoSummary >/dev/null || { echo "build of $p failed"; exit 1; }
 done
 sqlexe=$(ls stubs/SqlServer/bin/Release/*/SqlServer.exe stubs/SqlServer/bin/Release/SqlServer.exe 2>/dev/null | head -1)
@@ -28,12 +32,18 @@ mono "$smtpexe" --port 12325 --cert data/smtp > data/smtpserver.log 2>&1 &
 smtp=$!
 mono "$cardexe" --port 12320 --data data/cardservice --user smartpos --pass smartpos --program SmartPOS > data/cardservice.log 2>&1 &
 card=$!
-trap 'kill $sql $lic $smtp $card 2>/dev/null' EXIT
+mkdir -p data/updates
+for s in "ThorFIN --port 10000" "StatistikaService --port 12316" "SmartServisWeb --port 12309 --sql 127.0.0.1,1433" "UpdateServer --port 12330 --dir data/updates"; do
+  mono $(ls stubs/${s%% *}/bin/Release/*/${s%% *}.exe | head -1) ${s#* } > data/${s%% *}.log 2>&1 &
+  central="${central:-} $!"
+done
+trap 'kill $sql $lic $smtp $card $central 2>/dev/null' EXIT
 [ -f src/bin/Release/SmartPOS.tom ] || echo "127.0.0.1,1433@SmartPOS@sa@sa" > src/bin/Release/SmartPOS.tom
 sleep 2
 for i in $(seq 50); do [ -f data/smtp/SmtpServer.pem ] && break; sleep 0.2; done
 cert-sync --quiet --user data/smtp/SmtpServer.pem >/dev/null
 csharp -r:Microsoft.VisualBasic.dll -e 'Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "SmtpServer", "127.0.0.1"); Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "SmtpServerPort", "12325");'
+csharp -r:Microsoft.VisualBasic.dll -e 'Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "ThorFIN_Server", "127.0.0.1"); Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "ThorFIN_ServerPort", "10000"); Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "StatistikaServer", "127.0.0.1:12316"); Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "SmartServisWeb", "127.0.0.1:12309"); Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "UpdateServer", "127.0.0.1:12330");'
 exe=$(pwd)/src/bin/Release/SmartPOS.exe
 if [ "${1:-}" = "--update" ]; then
   cp stubs/SmartUpdate/bin/Release/*/SmartUpdate.exe src/bin/Release/

@@ -8,8 +8,9 @@ Imports R = SmartPOS.My.Resources.Resources
 ''' Central sync / cloud (jobs.md section 9) through the program's own forms and modules. The other
 ''' location of the info messages is a second database ("JCPoslovnica") on the same SQL Server
 ''' stand-in, used by the program switched to it (its MT setting and connection), as the program at
-''' that location would be. Services that can't be had here (central data service, statistics,
-''' updates, IN2, ThorFIN, the CENT crypt tools) are shown by their error paths. Own numbers:
+''' that location would be. ThorFIN, the statistics service, the update server and the central
+''' master-data service run as stand-ins (stubs/, started by Usluga on a free port); the CENT jobs
+''' stop before their Windows-only parts (tools started by a C:\ path, Jet OLEDB). Own numbers:
 ''' MT 9401-9409.
 ''' </summary>
 <Collection("Program")>
