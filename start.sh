@@ -42,8 +42,15 @@ trap 'kill $sql $lic $smtp $card $central 2>/dev/null' EXIT
 sleep 2
 for i in $(seq 50); do [ -f data/smtp/SmtpServer.pem ] && break; sleep 0.2; done
 cert-sync --quiet --user data/smtp/SmtpServer.pem >/dev/null
-csharp -r:Microsoft.VisualBasic.dll -e 'Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "SmtpServer", "127.0.0.1"); Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "SmtpServerPort", "12325");'
-csharp -r:Microsoft.VisualBasic.dll -e 'Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "ThorFIN_Server", "127.0.0.1"); Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "ThorFIN_ServerPort", "10000"); Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "StatistikaServer", "127.0.0.1:12316"); Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "SmartServisWeb", "127.0.0.1:12309"); Microsoft.VisualBasic.Interaction.SaveSetting("SmartPOS", "Param", "UpdateServer", "127.0.0.1:12330");'
+# setting NAME VALUE: the program's setting Param\NAME (SaveSetting) as Mono keeps it, in the user's registry
+setting() {
+  local f="$HOME/.mono/registry/CurrentUser/software/vb and vba program settings/smartpos/param/values.xml"
+  mkdir -p "$(dirname "$f")"; [ -f "$f" ] || printf '<values>\n</values>\n' > "$f"
+  sed -i -e "/<value name=\"$1\"\$/{N;d}" -e "s|^</values>|<value name=\"$1\"\ntype=\"string\">$2</value>\n</values>|" "$f"
+}
+setting SmtpServer 127.0.0.1; setting SmtpServerPort 12325
+setting ThorFIN_Server 127.0.0.1; setting ThorFIN_ServerPort 10000; setting StatistikaServer 127.0.0.1:12316
+setting SmartServisWeb 127.0.0.1:12309; setting UpdateServer 127.0.0.1:12330
 exe=$(pwd)/src/bin/Release/SmartPOS.exe
 if [ "${1:-}" = "--update" ]; then
   cp stubs/SmartUpdate/bin/Release/*/SmartUpdate.exe src/bin/Release/

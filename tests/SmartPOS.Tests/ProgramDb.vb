@@ -114,6 +114,10 @@ Public Class ProgramDb
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' Forms closed but not disposed are finalized now, while the forms that own them still live:
+        ' at the domain's unload Mono would finalize them after their owners' fonts and end the run.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         Try
             If modPCKasa.myConnection.State <> ConnectionState.Closed Then modPCKasa.myConnection.Close()
         Catch
