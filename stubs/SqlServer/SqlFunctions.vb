@@ -632,6 +632,9 @@ Namespace SqlServer
                 If TryParseDate(CStr(v), d) Then Return FormatDate(d)
                 ' an empty or blank string converts to 1900-01-01
                 If CStr(v).Trim().Length = 0 Then Return FormatDate(New DateTime(1900, 1, 1))
+                ' a number that the column's text affinity stored as text is that many days after 1900-01-01
+                Dim n As Double
+                If TryNumber(CStr(v), n) Then Return FormatDate(New DateTime(1900, 1, 1).AddDays(n))
                 ' any other text is no date: SQL Server refuses the statement (nothing is stored)
                 Return Engine.Guard(Function() ToDate(v))
             End If
