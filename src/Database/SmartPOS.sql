@@ -969,6 +969,7 @@ CREATE TABLE [dbo].[NarucivanjeG](
     [Datum] [datetime] NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
+    [InfokomBroj] [nvarchar](50) NULL CONSTRAINT [DF_NarucivanjeG_InfokomBroj] DEFAULT (''),
     CONSTRAINT [PK_NarucivanjeG] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO

@@ -139,7 +139,7 @@ Public Class StockDocumentsTests
         End Using
     End Sub
 
-    <Fact(Skip:="Not the stand-in (StanjeBezNC answers the receipt's 18, see DatabaseTests): the test starts behind the login, so mStanjeArtikala, which frmLoginUGO reads from Config.StanjeArtikala (1), stays 0 and ZalihaNCSviArtikli asks StanjeBezNC for @tip 0, which lists nothing.")>
+    <Fact>
     Public Sub Stock_list_shows_what_a_receipt_brought_in()
         Dim art = Artikl("JM Vino 0,75", 3, "3850000062005")
         Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes)
@@ -199,7 +199,7 @@ Public Class StockDocumentsTests
         End Using
     End Sub
 
-    <Fact(Skip:="Not the stand-in (StanjeiNCnaDanNew runs, see DatabaseTests): the test has no trade article (Vrsta 9/93/96) when it runs, so the T stock is empty and KreirajPocetnoStanje rightly creates no T opening stock (the test's last assert).")>
+    <Fact>
     Public Sub Opening_stock_of_a_year_takes_the_closing_balance_of_the_year_before()
         Dim art = Artikl("JM Tonic", 3, "3850000062008")
         Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes), k As New Keypad("2061")
@@ -238,12 +238,7 @@ Public Class StockDocumentsTests
         db.Exec("UPDATE Artikli SET JMJ=@p0 WHERE ID IN (@p1, @p2)", jmj, gin, tonic)
         Using p1 As New Postavka("NacinRada", "1"), p2 As New Postavka("POSPrinter", "JM SANK"), p3 As New Postavka("BrKase", "62"),
               d As New Odgovori(DialogResult.Yes, DialogResult.No), k As New Keypad("2,5", "+1", "12"), c = Kultura()
-            ' The bar's till 62 with its receipt printer, taken up as at login.
-            If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=1 AND BrKase=62")) = 0 Then
-                db.Exec("INSERT INTO POSPrinteri (NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init) VALUES ('JM SANK',40,'27,69,1','27,69,0','29,86,66,0','27,112,0,25,250',3,'27,64')")
-                db.Exec("INSERT INTO Kase (MT,BrKase,POSPrinterID,Aktivno,NazivKase,Hea1,Tra1) SELECT 1,62,MAX(IDPrintera),1,'JM Šank','JM Bar d.o.o.','' FROM POSPrinteri WHERE NazivPrintera='JM SANK'")
-            End If
-            modPCKasa.InitKase(1)
+            Sank()
             Dim menu = Forme.frmOstaleFunkcije
             menu.Show()
             MasterDataTests.Klik(menu, "btnInventuraSanka_Click")
@@ -316,6 +311,70 @@ Public Class StockDocumentsTests
             Assert.Equal(2D, Math.Round(CDec(db.Exec("SELECT NC FROM RacuniS WHERE ID=6200021 AND BrStavke=2")), 2))
             f.Close()
         End Using
+    End Sub
+
+    ''' <summary>The bar's till 62 with its receipt printer, taken up as at login (BrKase 62 set by the caller).</summary>
+    Private Sub Sank()
+        If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=1 AND BrKase=62")) = 0 Then
+            db.Exec("INSERT INTO POSPrinteri (NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init) VALUES ('JM SANK',40,'27,69,1','27,69,0','29,86,66,0','27,112,0,25,250',3,'27,64')")
+            db.Exec("INSERT INTO Kase (MT,BrKase,POSPrinterID,Aktivno,NazivKase,Hea1,Tra1) SELECT 1,62,MAX(IDPrintera),1,'JM Šank','JM Bar d.o.o.','' FROM POSPrinteri WHERE NazivPrintera='JM SANK'")
+        End If
+        modPCKasa.InitKase(1)
+    End Sub
+
+    <Fact>
+    Public Sub Goods_order_for_head_office_is_entered_by_department_closed_and_printed()
+        Dim sok = Artikl("JM Sok jabuka 1L", 9, "3850000062031")
+        Dim voda = Artikl("JM Voda 1,5L", 9, "3850000062032")
+        If CInt(db.Exec("SELECT COUNT(*) FROM Z WHERE MT=1 AND Otvoreno=1")) = 0 Then
+            db.Exec("INSERT INTO Z (Datum,MT,Otvoreno,Z,Godina,DatumOtvaranja) VALUES (@p0,1,1,1,@p1,@p0)", Date.Today, Date.Today.Year)
+        End If
+        ' The department screen (frmOdjeliDokumenti) answered with the shop's department each time it opens.
+        Dim odjeli As New Timer With {.Interval = 100}
+        AddHandler odjeli.Tick, Sub()
+                                    Dim o = Application.OpenForms.OfType(Of frmOdjeliDokumenti)().FirstOrDefault(Function(x) x.Visible)
+                                    If o Is Nothing Then Return
+                                    Kasa88.Svi(o).OfType(Of RadioButton)().First(Function(r) CStr(r.Tag) = "6200").PerformClick()
+                                End Sub
+        odjeli.Start()
+        Dim unos = Sub(f As frmNarucivanje, id As Long)
+                       f.dgvArtikli.ClearSelection()
+                       f.dgvArtikli.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = id).Selected = True
+                       GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.dgvArtikli, {EventArgs.Empty})
+                   End Sub
+        Dim dok As Long = 0
+        Dim prije As Integer = -1
+        Using p1 As New Postavka("NacinRada", "1"), p2 As New Postavka("POSPrinter", "JM SANK"), p3 As New Postavka("BrKase", "62"),
+              d As New Dialogs(DialogResult.Yes), k As New Keypad("24", "6"), c = Kultura(),
+              n As New Kad(Of frmNarucivanje)(Sub(f)
+                                                  ' An article picked before the order is created is not written.
+                                                  f.rbTRGArtikli.Checked = True
+                                                  unos(f, sok)
+                                                  prije = CInt(db.Exec("SELECT COUNT(*) FROM NarucivanjeS WHERE IDArtikla=@p0", sok))
+                                                  f.btnKreiraj.PerformClick()
+                                                  dok = CLng(db.Exec("SELECT MAX(ID) FROM NarucivanjeG WHERE MT=1 AND Zakljuceno=0"))
+                                                  f.rbTRGArtikli.Checked = True
+                                                  unos(f, sok)
+                                                  unos(f, voda)
+                                                  f.btnZakljuci.PerformClick()
+                                                  f.btnOdustani.PerformClick()
+                                              End Sub)
+            Sank()
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            MasterDataTests.Klik(menu, "btnDokZaCentralu_Click")
+            Forme.frmDokumentiZaCentralu.btnNarucivanje.PerformClick()
+            Assert.True(n.Odradjeno)
+            Forme.frmDokumentiZaCentralu.Close()
+        End Using
+        odjeli.Stop()
+        Assert.Equal(0, prije)
+        Assert.True(CBool(db.Exec("SELECT Zakljuceno FROM NarucivanjeG WHERE ID=@p0", dok)))
+        Assert.Equal(24D, CDec(db.Exec("SELECT Kolicina FROM NarucivanjeS WHERE IDGlave=@p0 AND IDArtikla=@p1", dok, sok)))
+        Assert.Equal(6D, CDec(db.Exec("SELECT Kolicina FROM NarucivanjeS WHERE IDGlave=@p0 AND IDArtikla=@p1", dok, voda)))
+        Dim ispis = IO.Directory.GetFiles(db.Spool, "*", IO.SearchOption.AllDirectories).Select(Function(x) IO.File.ReadAllText(x)).LastOrDefault(Function(x) x.Contains("JM Voda 1,5L"))
+        Assert.NotNull(ispis)
+        Assert.Contains("JM Sok jabuka 1L", ispis)
     End Sub
 End Class
 
