@@ -153,6 +153,8 @@ Public Class StockDocumentsTests
             f.btnSpremiStavku.PerformClick()
             f.btnOdustani.PerformClick()
 
+            ' Articles with turnover, as the login sets it without a Config row.
+            modPCKasa.mStanjeArtikala = 1
             Forme.frmRobno.btnStanjeZaliha.PerformClick()
             Dim z = Forme.frmStanjeZaliha
             Assert.True(z.rbUgo.Checked)
