@@ -200,4 +200,60 @@ Partial Public Class frmRacunSplit_1024
         End Try
     End Function
 
+    ''' <summary>
+    ''' Free items of the loyalty card on this bill (the bill screen's own LoyalityGratis; the call
+    ''' reached the database upgrade's routine of the same name). An article that the card's prices
+    ''' for this MT mark Gratis (CjenikLoyality.Gratis, every nGratis-th unit free) gives a unit free
+    ''' when the units the card bought before (LoyalityPrometS) and on this bill line reach one more
+    ''' nGratis than the free units it was given (LoyalityGratis). That unit goes to an order line of
+    ''' its own at a 100 % discount, added to the bill as a free line (DodajZaNaplatuGratis) that the
+    ''' payment books (SpremiLoyalityGratis).
+    ''' </summary>
+    Private Sub LoyalityGratis(ByVal Kartica As String)
+        Dim cmd As New SqlCommand("", myConnection, mTransaction)
+        cmd.Parameters.AddWithValue("@Kartica", Kartica)
+        cmd.Parameters.AddWithValue("@MT", CInt(nudMT.Value))
+        cmd.Parameters.Add("@IDArtikla", SqlDbType.BigInt)
+        cmd.Parameters.Add("@ID", SqlDbType.BigInt)
+        For iRow As Integer = dgvZaNaplatu.RowCount - 1 To 0 Step -1
+            Dim red As DataGridViewRow = dgvZaNaplatu.Rows(iRow)
+            Dim kolicina As Decimal = CDec(red.Cells("Kolicina1").Value)
+            If Val("" & red.Cells("nGratis").Value) > 0 Or kolicina < 1 Then Continue For
+            cmd.Parameters("@IDArtikla").Value = CLng(red.Cells("IDArtikla1").Value)
+            cmd.Parameters("@ID").Value = CLng(red.Cells("ID1").Value)
+            cmd.CommandText = "Select isnull(max(nGratis),0) from CjenikLoyality where LoyalityKartica=@Kartica and MT=@MT and IDArtikla=@IDArtikla and Odjel=0 and Gratis=1"
+            Dim n As Integer = CInt(cmd.ExecuteScalar())
+            If n <= 0 Then Continue For
+            cmd.CommandText = "Select isnull(sum(LoyalityPrometS.Kolicina),0) from LoyalityPrometS inner join LoyalityPrometG on LoyalityPrometG.ID=LoyalityPrometS.ID where LoyalityPrometG.Kartica=@Kartica and LoyalityPrometG.MT=@MT and LoyalityPrometS.IDArtikla=@IDArtikla"
+            Dim kupljeno As Decimal = CDec(cmd.ExecuteScalar()) + kolicina
+            cmd.CommandText = "Select count(*) from LoyalityGratis where Kartica=@Kartica and MT=@MT and IDArtikla=@IDArtikla"
+            If Int(kupljeno / n) <= CInt(cmd.ExecuteScalar()) Then Continue For
+
+            If kolicina = 1 Then
+                red.Cells("nGratis").Value = n
+                red.Cells("Cijena1").Value = 0
+                cmd.CommandText = "UPDATE Narudzbe SET Popust=100 where ID=@ID"
+                cmd.ExecuteNonQuery()
+            Else
+                ' The free unit is copied off the order line with quantity 1; the line keeps the rest.
+                Dim narudzba As DataTable = SelectResult("Select * from Narudzbe where ID=" & CLng(red.Cells("ID1").Value), False, Nothing)
+                Dim kolone = narudzba.Columns.Cast(Of DataColumn)().Where(Function(c) c.ColumnName.ToUpper <> "ID").ToList()
+                Dim kopija As New SqlCommand("INSERT INTO Narudzbe (" & String.Join(",", kolone.Select(Function(c) "[" & c.ColumnName & "]")) & ") VALUES (" &
+                                             String.Join(",", kolone.Select(Function(c, i) "@p" & i)) & "); SELECT SCOPE_IDENTITY()", myConnection, mTransaction)
+                For i As Integer = 0 To kolone.Count - 1
+                    Dim v As Object = narudzba.Rows(0)(kolone(i))
+                    If kolone(i).ColumnName.ToUpper = "KOLICINA" Or kolone(i).ColumnName.ToUpper = "ZA_NAPLATU" Then v = 1D
+                    If kolone(i).ColumnName.ToUpper = "POPUST" Then v = 100D
+                    kopija.Parameters.AddWithValue("@p" & i, v)
+                Next
+                Dim noviID As Long = CLng(kopija.ExecuteScalar())
+                cmd.CommandText = "UPDATE Narudzbe SET Kolicina=Kolicina-1 where ID=@ID"
+                cmd.ExecuteNonQuery()
+                red.Cells("Cijena1").Value = CDec(red.Cells("Cijena1").Value) / kolicina * (kolicina - 1)
+                red.Cells("Kolicina1").Value = kolicina - 1
+                DodajZaNaplatuGratis(iRow, n, noviID, 1, 0)
+            End If
+        Next
+    End Sub
+
 End Class

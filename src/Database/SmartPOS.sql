@@ -726,7 +726,11 @@ CREATE TABLE [dbo].[LoyalityCard](
     [Grad] [nvarchar](100) NULL,
     [EmailKorisnika] [nvarchar](100) NULL,
     [iznospopusta] [decimal](18, 4) NULL CONSTRAINT [DF_LoyalityCard_iznospopusta] DEFAULT ((0)),
-    [RazlogNeaktivnosti] [nvarchar](100) NULL
+    [RazlogNeaktivnosti] [nvarchar](100) NULL,
+    [DopustenaPlacanja] [nvarchar](200) NULL CONSTRAINT [DF_LoyalityCard_DopustenaPlacanja] DEFAULT ('0'),
+    [Cjenik] [bit] NULL CONSTRAINT [DF_LoyalityCard_Cjenik] DEFAULT ((0)),
+    [Popust] [bit] NULL CONSTRAINT [DF_LoyalityCard_Popust] DEFAULT ((0)),
+    [BrojCjenika] [int] NULL CONSTRAINT [DF_LoyalityCard_BrojCjenika] DEFAULT ((2))
 ) ON [PRIMARY]
 GO
 

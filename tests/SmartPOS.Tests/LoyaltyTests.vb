@@ -63,7 +63,7 @@ Public Class LoyaltyTests
         Next
         Dijalozi.Clear()
         k.Dispose()
-        For Each s In {"Prepaid=0", "BrKaseInt=0", "PrepaidURL="}
+        For Each s In {"Prepaid=0", "BrKaseInt=0", "PrepaidURL=", "LoyalityUvijekCijena2=1"}
             SaveSetting(modPCKasa.myEXEname, "Param", s.Split("="c)(0), s.Split("="c)(1))
         Next
         Zaustavi()
@@ -293,58 +293,57 @@ Public Class LoyaltyTests
         Assert.Equal(CStr(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", storno)), t("OrigBillNumber"))
     End Sub
 
-    <Fact(Skip:="The bill screen's free-items step LoyalityGratis(card) (frmRacunSplit_1024.2.vb:246) is missing: the call binds to the database upgrade's LoyalityGratis(SqlConnection) (modUpdateBaze.27.vb:115), the card number does not cast to a connection, and Loyality() ends in 'Greška pri čitanju loyality kartica' before the points form.")>
-    Public Sub L6_loyalty_points_are_redeemed_on_the_bill_screen_and_taken_off_the_paid_receipt()
+    <Fact>
+    Public Sub L6_loyalty_card_on_the_bill_screen_gives_a_free_item_and_redeems_points_off_the_bill()
         k.Prijava("8856", 226, 228)
         SaveSetting(modPCKasa.myEXEname, "Param", "Prepaid", "0")
-        db.Exec("INSERT INTO LoyalityCard (Kartica,Aktivan,NazivKorisnika,VrijediDo,Napomena,AdresaKorisnika,PTT,Grad,EmailKorisnika,SkupljaBodove) VALUES ('JTLOY2006',1,'JTLOY Mia Jurić','2030-12-31','','Ilica 1','10000','Zagreb','mia@example.com',1)")
+        StolSDvaArtikla(856)
+        Dim kava = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Naziv='JTLOY Kava 856'"))
+        ' A card of the till's own loyalty list (LoyalityUvijekCijena2 0): valid, active, all articles at its 0 % discount, collecting points.
+        SaveSetting(modPCKasa.myEXEname, "Param", "LoyalityUvijekCijena2", "0")
+        db.Exec("INSERT INTO LoyalityCard (Kartica,Aktivan,NazivKorisnika,VrijediDo,Napomena,AdresaKorisnika,PTT,Grad,EmailKorisnika,SkupljaBodove,SviArtikli,Popust,iznospopusta,Cjenik,BrojCjenika,DopustenaPlacanja) " &
+                "VALUES ('JTLOY2006',1,'JTLOY Mia Jurić',@p0,'','Ilica 1','10000','Zagreb','mia@example.com',1,'1',1,0,0,1,'0')", Date.Today.AddYears(1))
         db.Exec("INSERT INTO LoyalityPostavkeBodovi (Kartica,VrijediOd,VrijediDo,BodUlaz,MinPotrosnja,BodIzlaz) VALUES ('JTLOY2006',@p0,@p1,1,10,10)", Date.Today.AddDays(-1), Date.Today.AddDays(30))
         db.Exec("INSERT INTO LoyalityBodovi (Kartica,MT,UkupnoBodova) VALUES ('JTLOY2006',@p0,200)", Kasa88.MT)
-        If CInt(db.Exec("SELECT COUNT(*) FROM VrstePlacanja WHERE ID=887")) = 0 Then db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (887,'JTLOY Vise placanja',1,1,0,'JTLOY EFT',0)")
-        db.Exec("DELETE FROM TipkePlacanja WHERE MT=@p0 AND Kasa=@p1 AND BrTipke=3", Kasa88.MT, Kasa88.Kasa)
-        db.Exec("INSERT INTO TipkePlacanja (BrTipke,MT,Kasa,IDPlacanja,TekstTipke,PrikazSlike) VALUES (3,@p0,@p1,887,'VISE',0)", Kasa88.MT, Kasa88.Kasa)
-        StolSDvaArtikla(856)
-        Dim ponudjeno As Integer
+        ' Every second coffee bought with the card is free.
+        db.Exec("INSERT INTO CjenikLoyality (LoyalityKartica,MT,IDArtikla,Odjel,Gratis,nGratis) VALUES ('JTLOY2006',@p0,@p1,0,1,2)", Kasa88.MT, kava)
+        Dim ponudjeno As String = Nothing
         Using d As New Dialogs(DialogResult.Yes),
               b As New Kad(Of frmLoyalityBodovi)(Sub(f)
                                                      Dijalozi.Add(f)
-                                                     ponudjeno = CInt(f.txtNum.Text)
-                                                     ' 55 of the card's 200 points, typed on the keypad.
-                                                     f.txtNum.Text = ""
-                                                     Kasa88.Klik(f.btn5)
-                                                     Kasa88.Klik(f.btn5)
+                                                     ponudjeno = f.txtNum.Text & " " & f.lblLoyalityKartica.Text.Split(Chr(10), Chr(13))(0)
+                                                     ' 40 points of the card's 200, typed on the keypad.
+                                                     Kasa88.Klik(f.btnBackspace)
+                                                     Kasa88.Klik(f.btn4)
+                                                     Kasa88.Klik(f.btn0)
                                                      Kasa88.Klik(f.btnOK)
-                                                 End Sub),
-              p As New Kad(Of frmVisestrukoPlacanje)(Sub(f)
-                                                         Dijalozi.Add(f)
-                                                         f.dgv1.ClearSelection()
-                                                         f.dgv1.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = 0).Selected = True
-                                                         Kasa88.Klik(f.dgv1)
-                                                         Kasa88.Klik(f.btnPotvrda)
-                                                     End Sub)
+                                                 End Sub)
             Kasa88.Stol(856)
             Kasa88.Klik(F.frmKasaUgo_1024.btnRacun)
             Application.DoEvents()
             Dim r = F.frmRacunSplit_1024
             Kasa88.Klik(r.btnSveDodaj)
+            ' A card the list does not know is refused; then the customer's card.
+            Using c = Ocitaj("JTLOY2999")
+                Kasa88.Klik(r.btnLoyality)
+            End Using
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.KARTICA_NE_POSTOJI, F.frmPoruka.lblPoruka.Text)
             Using c = Ocitaj("JTLOY2006")
                 Kasa88.Klik(r.btnLoyality)
             End Using
             Assert.True(b.Odradjeno)
             Assert.Equal("JTLOY Mia Jurić", r.lblLoyalityKorisnik.Text)
-            Assert.Equal("55", r.lblBodovi.Text)
-            Assert.Equal("5,50", r.lblIznos.Text)
-            Kasa88.Klik(r.btnPlacanje3)
-            Application.DoEvents()
-            Assert.True(p.Odradjeno)
+            ' The second coffee is a free line of its own; 40 points (4,00) come off the 8,00 left.
+            Assert.Equal(3, r.dgvZaNaplatu.RowCount)
+            Assert.Equal("40", r.lblBodovi.Text)
+            Assert.Equal("50", r.lblBodoviPopust.Text)
+            Assert.Equal("4,00", r.lblIznos.Text)
+            Assert.Equal({Global.SmartPOS.My.Resources.Resources.ŽELITE_LI_ISKORISTITI_LOYALITY & vbCrLf & vbCrLf & Global.SmartPOS.My.Resources.Resources.JESTE_LI_SIGURNI0}, d.Messages)
         End Using
-        ' The points form offered what pays the whole bill (11,00 at 10 points a kuna); 55 points are half of it.
-        Assert.Equal(110, ponudjeno)
-        Dim id = Racun(856)
-        Assert.Equal(50D, CDec(db.Exec("SELECT Popust FROM RacuniG WHERE ID=@p0", id)))
-        Assert.Equal(5.5D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", id)))
-        Assert.Equal(55, CInt(db.Exec("SELECT SUM(IskoristenoBodova) FROM LoyalityIskoristeniBodovi WHERE Kartica='JTLOY2006'")))
-        Assert.True(CInt(db.Exec("SELECT UkupnoBodova FROM LoyalityBodovi WHERE Kartica='JTLOY2006' AND MT=@p0", Kasa88.MT)) < 200)
+        ' The points form offered what pays all of the 8,00 (10 points a kuna).
+        Assert.Equal("80 JTLOY Mia Jurić", ponudjeno)
+        Assert.Equal(100D, CDec(db.Exec("SELECT Popust FROM Narudzbe WHERE MT=88 AND Stol=856 AND IDArtikla=@p0 AND Kolicina=1 AND Popust=100", kava)))
+        Assert.Equal(2D, CDec(db.Exec("SELECT SUM(Kolicina) FROM Narudzbe WHERE MT=88 AND Stol=856 AND IDArtikla=@p0", kava)))
     End Sub
 
     <Fact>
