@@ -12,7 +12,7 @@ Module modIN2
         If Not (GetSetting(myEXEname, "Param", "Drzava", "0") = "1" And GetSetting(myEXEname, "Param", "FiskalnaBlagajna", "0") = "1") Then Exit Sub
         If read_opt(1, 230) = "0" Then Exit Sub
         Try
-            Dim mIn2 = New IN2_connector.IN2_Class(myConnection.ConnectionString, "http://localhost:4321/POSNETWS")
+            Dim mIn2 = New IN2_connector.IN2_Class(myConnection.ConnectionString, GetSetting(myEXEname, "Param", "IN2", "http://localhost:4321/POSNETWS"))
             mIn2.PosaljiRN(myMT, myKasa, myidorg)
             LogOut("IN2 - Poslani račun: " & myidorg.ToString)
         Catch ex As Exception
@@ -39,7 +39,7 @@ Module modIN2
 
         If mRn.Rows.Count > 0 Then
             LogOut("Prijenos u IN2 - Count: " & mRn.Rows.Count.ToString)
-            Dim mIn2 = New IN2_connector.IN2_Class(myConnection.ConnectionString, "http://localhost:4321/POSNETWS")
+            Dim mIn2 = New IN2_connector.IN2_Class(myConnection.ConnectionString, GetSetting(myEXEname, "Param", "IN2", "http://localhost:4321/POSNETWS"))
             For i As Integer = 0 To mRn.Rows.Count - 1
                 LogOut("Prijenos u IN2 - Saljem rn: " & mRn.Rows(i).Item("ID").ToString)
                 mIn2.PosaljiRN(myMT, myKasa, mRn.Rows(i).Item("ID").ToString)
@@ -54,7 +54,7 @@ Module modIN2
         If read_opt(1, 230) = "0" Then Exit Sub
         ' Only Enabled is changed on the passed timer. When none is passed, loading still runs.
         If Not IsNothing(IN2_Timer) Then IN2_Timer.Enabled = True
-        Dim mIn2 = New IN2_connector.IN2_Class(myConnection.ConnectionString, "http://localhost:4321/POSNETWS")
+        Dim mIn2 = New IN2_connector.IN2_Class(myConnection.ConnectionString, GetSetting(myEXEname, "Param", "IN2", "http://localhost:4321/POSNETWS"))
         mIn2.DohvatiOperatere()
         mIn2.UcitajArtikle()
         mIn2.UcitajCjenik(myMT, myKasa)
@@ -64,7 +64,7 @@ Module modIN2
         If Not (GetSetting(myEXEname, "Param", "Drzava", "0") = "1" And GetSetting(myEXEname, "Param", "FiskalnaBlagajna", "0") = "1") Then Exit Sub
         If read_opt(1, 230) = "0" Then Exit Sub
 
-        Dim mIn2 = New IN2_connector.IN2_Class(myConnection.ConnectionString, "http://localhost:4321/POSNETWS")
+        Dim mIn2 = New IN2_connector.IN2_Class(myConnection.ConnectionString, GetSetting(myEXEname, "Param", "IN2", "http://localhost:4321/POSNETWS"))
         mIn2.ZakljuciBlagajnu(brojZakljucka)
 
     End Sub

@@ -2,6 +2,9 @@
 ' here). Each call posts its request as XML to <service address>/<operation>, the address given
 ' to the constructor, and throws when nothing answers there. PosaljiRN sends the receipt read
 ' from the program's database and marks it sent (SmartSRVStatus = 1) once the service took it.
+' DohvatiOperatere, UcitajArtikle and UcitajCjenik write what the service answers into the
+' program's database, as the library does: operators (Operateri, by Sifra), articles (Artikli, by
+' Sifra; the tax rate as the PoreziPDV row of that rate) and the till's prices (Cjenik, MPC1-5).
 
 Imports System.Data
 Imports System.Data.SqlClient
@@ -50,15 +53,61 @@ Namespace Global.IN2_connector
         End Sub
 
         Public Function DohvatiOperatere() As String
-            Return Posalji("DohvatiOperatere", New XElement("DohvatiOperatere"))
+            Dim odg = Posalji("DohvatiOperatere", New XElement("DohvatiOperatere"))
+            Using cn As New SqlConnection(_connectionString)
+                cn.Open()
+                For Each o In XElement.Parse(odg).Elements("Operater")
+                    Dim sifra = CStr(o.Attribute("Sifra")), ime = CStr(o.Attribute("Ime")), lozinka = If(CStr(o.Attribute("Lozinka")), "")
+                    If Izvrsi(cn, "UPDATE Operateri SET ImeOperatera=@p1, UserName=@p1, Pwd=@p2, Aktivno=1 WHERE Sifra=@p0", sifra, ime, lozinka) = 0 Then
+                        Izvrsi(cn, "INSERT INTO Operateri (Aktivno, KratkaSifra, Sifra, UserName, Pwd, ImeOperatera, vanjskiID, AD) VALUES (1, @p0, @p0, @p1, @p2, @p1, @p3, 0)", sifra, ime, lozinka, Val(sifra))
+                    End If
+                Next
+            End Using
+            Return odg
         End Function
 
         Public Function UcitajArtikle() As String
-            Return Posalji("UcitajArtikle", New XElement("UcitajArtikle"))
+            Dim odg = Posalji("UcitajArtikle", New XElement("UcitajArtikle"))
+            Using cn As New SqlConnection(_connectionString)
+                cn.Open()
+                For Each a In XElement.Parse(odg).Elements("Artikl")
+                    Dim sifra = CStr(a.Attribute("Sifra")), naziv = CStr(a.Attribute("Naziv"))
+                    Dim porez As Object
+                    Using cmd As New SqlCommand("SELECT MAX(ID) FROM PoreziPDV WHERE Stopa=@p0", cn)
+                        cmd.Parameters.AddWithValue("@p0", Decimal.Parse(If(CStr(a.Attribute("Porez")), "0"), Globalization.CultureInfo.InvariantCulture))
+                        porez = cmd.ExecuteScalar()
+                    End Using
+                    If IsDBNull(porez) OrElse porez Is Nothing Then porez = 0
+                    If Izvrsi(cn, "UPDATE Artikli SET Naziv=@p1, NAzivKasa=@p1, Porez=@p2, Aktivan=1 WHERE Sifra=@p0", sifra, naziv, porez) = 0 Then
+                        Izvrsi(cn, "INSERT INTO Artikli (Naziv, NAzivKasa, Sifra, Vrsta, Porez, PP, Aktivan, Odjel, Printer, Opcija1, Opcija2, Opcija3, Opcija4, Opcija5, Ambalaza, VanjskiID) " &
+                               "VALUES (@p1, @p1, @p0, 0, @p2, 0, 1, 0, 0, 0, 0, 0, 0, 0, 0, @p3)", sifra, naziv, porez, Val(sifra))
+                    End If
+                Next
+            End Using
+            Return odg
         End Function
 
         Public Function UcitajCjenik(mt As Integer, kasa As Integer) As String
-            Return Posalji("UcitajCjenik", New XElement("UcitajCjenik", New XElement("MT", mt), New XElement("Kasa", kasa)))
+            Dim odg = Posalji("UcitajCjenik", New XElement("UcitajCjenik", New XElement("MT", mt), New XElement("Kasa", kasa)))
+            Using cn As New SqlConnection(_connectionString)
+                cn.Open()
+                For Each c In XElement.Parse(odg).Elements("Cijena")
+                    Dim mpc = Decimal.Parse(CStr(c.Attribute("MPC")), Globalization.CultureInfo.InvariantCulture)
+                    Dim sifra = CStr(c.Attribute("Sifra"))
+                    Izvrsi(cn, "DELETE FROM Cjenik WHERE MT=@p0 AND Kasa=@p1 AND IDArtikla IN (SELECT ID FROM Artikli WHERE Sifra=@p2)", mt, kasa, sifra)
+                    Izvrsi(cn, "INSERT INTO Cjenik (MT, Kasa, IDArtikla, MPC1, MPC2, MPC3, MPC4, MPC5, Aktivan) SELECT @p0, @p1, ID, @p3, @p3, @p3, @p3, @p3, 1 FROM Artikli WHERE Sifra=@p2", mt, kasa, sifra, mpc)
+                Next
+            End Using
+            Return odg
+        End Function
+
+        Private Shared Function Izvrsi(cn As SqlConnection, sql As String, ParamArray p() As Object) As Integer
+            Using cmd As New SqlCommand(sql, cn)
+                For i = 0 To p.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, p(i))
+                Next
+                Return cmd.ExecuteNonQuery()
+            End Using
         End Function
 
         Public Function ZakljuciBlagajnu(brojZakljucka As Integer) As String
