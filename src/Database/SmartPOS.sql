@@ -726,7 +726,11 @@ CREATE TABLE [dbo].[LoyalityCard](
     [Grad] [nvarchar](100) NULL,
     [EmailKorisnika] [nvarchar](100) NULL,
     [iznospopusta] [decimal](18, 4) NULL CONSTRAINT [DF_LoyalityCard_iznospopusta] DEFAULT ((0)),
-    [RazlogNeaktivnosti] [nvarchar](100) NULL
+    [RazlogNeaktivnosti] [nvarchar](100) NULL,
+    [DopustenaPlacanja] [nvarchar](200) NULL CONSTRAINT [DF_LoyalityCard_DopustenaPlacanja] DEFAULT ('0'),
+    [Cjenik] [bit] NULL CONSTRAINT [DF_LoyalityCard_Cjenik] DEFAULT ((0)),
+    [Popust] [bit] NULL CONSTRAINT [DF_LoyalityCard_Popust] DEFAULT ((0)),
+    [BrojCjenika] [int] NULL CONSTRAINT [DF_LoyalityCard_BrojCjenika] DEFAULT ((2))
 ) ON [PRIMARY]
 GO
 
@@ -969,6 +973,7 @@ CREATE TABLE [dbo].[NarucivanjeG](
     [Datum] [datetime] NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
+    [InfokomBroj] [nvarchar](50) NULL CONSTRAINT [DF_NarucivanjeG_InfokomBroj] DEFAULT (''),
     CONSTRAINT [PK_NarucivanjeG] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO
@@ -1573,7 +1578,8 @@ CREATE TABLE [dbo].[PrimkeS](
 GO
 
 CREATE TABLE [dbo].[PrimkeT](
-    [id] [bigint] NULL CONSTRAINT [DF_PrimkeT_id] DEFAULT ((0))
+    [id] [bigint] NULL CONSTRAINT [DF_PrimkeT_id] DEFAULT ((0)),
+    [IznosKn] [decimal](18, 4) NULL CONSTRAINT [DF_PrimkeT_IznosKn] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 

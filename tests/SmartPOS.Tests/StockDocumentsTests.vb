@@ -139,7 +139,7 @@ Public Class StockDocumentsTests
         End Using
     End Sub
 
-    <Fact(Skip:="Not the stand-in (StanjeBezNC answers the receipt's 18, see DatabaseTests): the test starts behind the login, so mStanjeArtikala, which frmLoginUGO reads from Config.StanjeArtikala (1), stays 0 and ZalihaNCSviArtikli asks StanjeBezNC for @tip 0, which lists nothing.")>
+    <Fact>
     Public Sub Stock_list_shows_what_a_receipt_brought_in()
         Dim art = Artikl("JM Vino 0,75", 3, "3850000062005")
         Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes)
@@ -153,6 +153,8 @@ Public Class StockDocumentsTests
             f.btnSpremiStavku.PerformClick()
             f.btnOdustani.PerformClick()
 
+            ' Articles with turnover, as the login sets it without a Config row.
+            modPCKasa.mStanjeArtikala = 1
             Forme.frmRobno.btnStanjeZaliha.PerformClick()
             Dim z = Forme.frmStanjeZaliha
             Assert.True(z.rbUgo.Checked)
@@ -199,7 +201,7 @@ Public Class StockDocumentsTests
         End Using
     End Sub
 
-    <Fact(Skip:="Not the stand-in (StanjeiNCnaDanNew runs, see DatabaseTests): the test has no trade article (Vrsta 9/93/96) when it runs, so the T stock is empty and KreirajPocetnoStanje rightly creates no T opening stock (the test's last assert).")>
+    <Fact>
     Public Sub Opening_stock_of_a_year_takes_the_closing_balance_of_the_year_before()
         Dim art = Artikl("JM Tonic", 3, "3850000062008")
         Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes), k As New Keypad("2061")
@@ -220,6 +222,161 @@ Public Class StockDocumentsTests
             Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM InventuraG WHERE MT=1 AND Godina=2061 AND BrInventure=0 AND VrstaSkladista='T'")))
             Forme.frmRobno.Close()
         End Using
+    End Sub
+
+    ''' <summary>The Croatian culture of the program's users (dates typed as dd.MM.yyyy) for the test's time.</summary>
+    Private Shared Function Kultura() As IDisposable
+        Dim stara = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("hr-HR")
+        Return New Pospremi(Sub() Threading.Thread.CurrentThread.CurrentCulture = stara)
+    End Function
+
+    <Fact>
+    Public Sub Bar_stock_count_is_entered_by_department_posted_and_printed()
+        If CInt(db.Exec("SELECT COUNT(*) FROM JMJ WHERE NazivJMJ='jmBOC'")) = 0 Then db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('jmBOC')")
+        Dim jmj = CInt(db.Exec("SELECT MAX(IDJMJ) FROM JMJ WHERE NazivJMJ='jmBOC'"))
+        Dim gin = Artikl("JM Gin 0,7", 3, "3850000062011")
+        Dim tonic = Artikl("JM Tonic 0,25", 3, "3850000062012")
+        db.Exec("UPDATE Artikli SET JMJ=@p0 WHERE ID IN (@p1, @p2)", jmj, gin, tonic)
+        Using p1 As New Postavka("NacinRada", "1"), p2 As New Postavka("POSPrinter", "JM SANK"), p3 As New Postavka("BrKase", "62"),
+              d As New Odgovori(DialogResult.Yes, DialogResult.No), k As New Keypad("2,5", "+1", "12"), c = Kultura()
+            Sank()
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            MasterDataTests.Klik(menu, "btnInventuraSanka_Click")
+            Dim f = Forme.frmStanjeSankaUnos
+            Assert.True(f.Visible)
+            Kasa88.Klik(Kasa88.Svi(f).OfType(Of CButtonLib.CButton)().First(Function(b) b.Name.StartsWith("cbtnOdjel") AndAlso b.Visible AndAlso CStr(b.Tag) = "6200"))
+            Dim red = Function(id As Long) f.dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = id)
+            ' A touch on the article's row: mouse down and up on it, then the grid's click.
+            Dim unos = Sub(id As Long)
+                           Dim r = f.dgv.GetRowDisplayRectangle(red(id).Index, True)
+                           Dim m As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+                           Dim t = GetType(Control)
+                           Dim fl = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                           t.GetMethod("OnMouseDown", fl).Invoke(f.dgv, {m})
+                           t.GetMethod("OnMouseUp", fl).Invoke(f.dgv, {m})
+                           t.GetMethod("OnClick", fl).Invoke(f.dgv, {EventArgs.Empty})
+                       End Sub
+            unos(gin)
+            ' "+1" adds to a count the article does not have yet: refused.
+            unos(tonic)
+            unos(tonic)
+            Dim dok = CLng(f.nudIDDok.Value)
+            Assert.Equal(2.5D, CDec(db.Exec("SELECT Popis FROM InventuraSankSKaseS WHERE ID=@p0 AND IDArtikla=@p1", dok, gin)))
+            Assert.Equal(12D, CDec(db.Exec("SELECT Popis FROM InventuraSankSKaseS WHERE ID=@p0 AND IDArtikla=@p1", dok, tonic)))
+            Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM InventuraSankSKaseS WHERE ID=@p0", dok)))
+            Assert.Equal(12D, CDec(red(tonic).Cells("Popis").Value))
+
+            Kasa88.Klik(f.btnZakljuci)
+            Assert.True(CBool(db.Exec("SELECT Zakljuceno FROM InventuraSankSKaseG WHERE ID=@p0", dok)))
+            Assert.Equal(0D, f.nudIDDok.Value)
+            Dim ispis = IO.Directory.GetFiles(db.Spool, "*", IO.SearchOption.AllDirectories).Select(Function(x) IO.File.ReadAllText(x)).LastOrDefault(Function(x) x.Contains("JM Gin 0,7"))
+            Assert.NotNull(ispis)
+            Assert.Contains("JM Tonic 0,25", ispis)
+            Assert.Contains("12", ispis)
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Purchase_prices_of_sold_goods_are_updated_from_the_receipts()
+        Dim kava = Artikl("JM Kava 250g", 9, "3850000062021")
+        Dim caj = Artikl("JM Čaj 20 vr.", 9, "3850000062022")
+        Dim jucer = Date.Today.AddDays(-1).AddHours(9)
+        ' Two posted goods receipts of the shop: coffee 10 at 4.00 and 10 at 6.00, tea 5 at 2.00.
+        db.Exec("INSERT INTO PrimkeG (MT,Godina,BrojPrimke,Datum,DatumZaklj,Zakljuceno,VrstaSkladista,PartnerID,Storno) VALUES (1,@p0,6221,@p1,@p1,1,'T',6201,0)", jucer.Year, jucer)
+        Dim p1 = CLng(db.Exec("SELECT MAX(ID) FROM PrimkeG WHERE BrojPrimke=6221"))
+        db.Exec("INSERT INTO PrimkeG (MT,Godina,BrojPrimke,Datum,DatumZaklj,Zakljuceno,VrstaSkladista,PartnerID,Storno) VALUES (1,@p0,6222,@p1,@p1,1,'T',6201,0)", jucer.Year, jucer.AddHours(1))
+        Dim p2 = CLng(db.Exec("SELECT MAX(ID) FROM PrimkeG WHERE BrojPrimke=6222"))
+        db.Exec("INSERT INTO PrimkeS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) VALUES (@p0,1,@p1,10,4)", p1, kava)
+        db.Exec("INSERT INTO PrimkeS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) VALUES (@p0,2,@p1,5,2)", p1, caj)
+        db.Exec("INSERT INTO PrimkeS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) VALUES (@p0,1,@p1,10,6)", p2, kava)
+        ' A receipt of today sold both without a purchase price.
+        db.Exec("INSERT INTO RacuniG (ID, MT, Kasa, Datum, BrRacuna) VALUES (6200021, 1, 1, @p0, 6221)", Date.Today.AddHours(8))
+        db.Exec("INSERT INTO RacuniS (ID, BrStavke, IDArtikla, Kolicina, MPC, Vrsta, NC) VALUES (6200021, 1, @p0, 2, 9, 9, 0)", kava)
+        db.Exec("INSERT INTO RacuniS (ID, BrStavke, IDArtikla, Kolicina, MPC, Vrsta, NC) VALUES (6200021, 2, @p0, 1, 3, 9, 0)", caj)
+        If CInt(db.Exec("SELECT COUNT(*) FROM Z WHERE MT=1 AND Otvoreno=1")) = 0 Then
+            db.Exec("INSERT INTO Z (Datum,MT,Otvoreno,Z,Godina,DatumOtvaranja) VALUES (@p0,1,1,1,@p1,@p0)", Date.Today, Date.Today.Year)
+        End If
+        Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes), c = Kultura()
+            Dim robno As New frmRobno
+            robno.Show()
+            robno.btnAzuriranjeNC.PerformClick()
+            Dim f = Forme.frmAzurirajNC
+            Assert.True(f.Visible)
+            f.dtpOd.Value = Date.Today.AddDays(-1)
+            ' Weighted average purchase price, as the login sets it without a Config row.
+            modPCKasa.mVrstaNC = 1
+            f.btnAzuriraj.PerformClick()
+            Assert.Equal(5D, Math.Round(CDec(db.Exec("SELECT NC FROM RacuniS WHERE ID=6200021 AND BrStavke=1")), 2))
+            Assert.Equal(2D, Math.Round(CDec(db.Exec("SELECT NC FROM RacuniS WHERE ID=6200021 AND BrStavke=2")), 2))
+            f.Close()
+        End Using
+    End Sub
+
+    ''' <summary>The bar's till 62 with its receipt printer, taken up as at login (BrKase 62 set by the caller).</summary>
+    Private Sub Sank()
+        If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=1 AND BrKase=62")) = 0 Then
+            db.Exec("INSERT INTO POSPrinteri (NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init) VALUES ('JM SANK',40,'27,69,1','27,69,0','29,86,66,0','27,112,0,25,250',3,'27,64')")
+            db.Exec("INSERT INTO Kase (MT,BrKase,POSPrinterID,Aktivno,NazivKase,Hea1,Tra1) SELECT 1,62,MAX(IDPrintera),1,'JM Šank','JM Bar d.o.o.','' FROM POSPrinteri WHERE NazivPrintera='JM SANK'")
+        End If
+        modPCKasa.InitKase(1)
+    End Sub
+
+    <Fact>
+    Public Sub Goods_order_for_head_office_is_entered_by_department_closed_and_printed()
+        Dim sok = Artikl("JM Sok jabuka 1L", 9, "3850000062031")
+        Dim voda = Artikl("JM Voda 1,5L", 9, "3850000062032")
+        If CInt(db.Exec("SELECT COUNT(*) FROM Z WHERE MT=1 AND Otvoreno=1")) = 0 Then
+            db.Exec("INSERT INTO Z (Datum,MT,Otvoreno,Z,Godina,DatumOtvaranja) VALUES (@p0,1,1,1,@p1,@p0)", Date.Today, Date.Today.Year)
+        End If
+        ' The department screen (frmOdjeliDokumenti) answered with the shop's department each time it opens.
+        Dim odjeli As New Timer With {.Interval = 100}
+        AddHandler odjeli.Tick, Sub()
+                                    Dim o = Application.OpenForms.OfType(Of frmOdjeliDokumenti)().FirstOrDefault(Function(x) x.Visible)
+                                    If o Is Nothing Then Return
+                                    Kasa88.Svi(o).OfType(Of RadioButton)().First(Function(r) CStr(r.Tag) = "6200").PerformClick()
+                                End Sub
+        odjeli.Start()
+        Dim unos = Sub(f As frmNarucivanje, id As Long)
+                       f.dgvArtikli.ClearSelection()
+                       f.dgvArtikli.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = id).Selected = True
+                       GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.dgvArtikli, {EventArgs.Empty})
+                   End Sub
+        Dim dok As Long = 0
+        Dim prije As Integer = -1
+        Using p1 As New Postavka("NacinRada", "1"), p2 As New Postavka("POSPrinter", "JM SANK"), p3 As New Postavka("BrKase", "62"),
+              d As New Dialogs(DialogResult.Yes), k As New Keypad("24", "6"), c = Kultura(),
+              n As New Kad(Of frmNarucivanje)(Sub(f)
+                                                  ' An article picked before the order is created is not written.
+                                                  f.rbTRGArtikli.Checked = True
+                                                  unos(f, sok)
+                                                  prije = CInt(db.Exec("SELECT COUNT(*) FROM NarucivanjeS WHERE IDArtikla=@p0", sok))
+                                                  f.btnKreiraj.PerformClick()
+                                                  dok = CLng(db.Exec("SELECT MAX(ID) FROM NarucivanjeG WHERE MT=1 AND Zakljuceno=0"))
+                                                  f.rbTRGArtikli.Checked = True
+                                                  unos(f, sok)
+                                                  unos(f, voda)
+                                                  f.btnZakljuci.PerformClick()
+                                                  f.btnOdustani.PerformClick()
+                                              End Sub)
+            Sank()
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            MasterDataTests.Klik(menu, "btnDokZaCentralu_Click")
+            Forme.frmDokumentiZaCentralu.btnNarucivanje.PerformClick()
+            Assert.True(n.Odradjeno)
+            Forme.frmDokumentiZaCentralu.Close()
+        End Using
+        odjeli.Stop()
+        Assert.Equal(0, prije)
+        Assert.True(CBool(db.Exec("SELECT Zakljuceno FROM NarucivanjeG WHERE ID=@p0", dok)))
+        Assert.Equal(24D, CDec(db.Exec("SELECT Kolicina FROM NarucivanjeS WHERE IDGlave=@p0 AND IDArtikla=@p1", dok, sok)))
+        Assert.Equal(6D, CDec(db.Exec("SELECT Kolicina FROM NarucivanjeS WHERE IDGlave=@p0 AND IDArtikla=@p1", dok, voda)))
+        Dim ispis = IO.Directory.GetFiles(db.Spool, "*", IO.SearchOption.AllDirectories).Select(Function(x) IO.File.ReadAllText(x)).LastOrDefault(Function(x) x.Contains("JM Voda 1,5L"))
+        Assert.NotNull(ispis)
+        Assert.Contains("JM Sok jabuka 1L", ispis)
     End Sub
 End Class
 
@@ -243,6 +400,38 @@ Friend Class Keypad
             If f.Visible AndAlso f.Modal AndAlso entries.Count > 0 Then
                 f.txtNum.Text = entries.Dequeue()
                 f.ok()
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Stop()
+        timer.Dispose()
+    End Sub
+End Class
+
+''' <summary>Answers the program's message boxes with the given answers in turn (the last one for the rest), recording their texts.</summary>
+Friend Class Odgovori
+    Implements IDisposable
+    Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly answers As Queue(Of DialogResult)
+    Private last As DialogResult
+    Private ReadOnly timer As New Timer With {.Interval = 50}
+
+    Public Sub New(ParamArray answers() As DialogResult)
+        Me.answers = New Queue(Of DialogResult)(answers)
+        last = answers.Last()
+        AddHandler timer.Tick, AddressOf Tick
+        timer.Start()
+    End Sub
+
+    Private Sub Tick(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Messages.Add(If(fld IsNot Nothing, CStr(fld.GetValue(f)), f.Text))
+                f.DialogResult = If(answers.Count > 0, answers.Dequeue(), last)
+                f.Close()
             End If
         Next
     End Sub
