@@ -378,6 +378,45 @@ Public Class StockDocumentsTests
         Assert.NotNull(ispis)
         Assert.Contains("JM Sok jabuka 1L", ispis)
     End Sub
+
+    <Fact>
+    Public Sub Incoming_price_calculation_is_posted_and_one_from_an_unknown_supplier_is_refused()
+        Dim sir = Artikl("JM Sir gauda", 9, "3850000062041")
+        db.Exec("INSERT INTO Adresar (NazivTvrtke, PB, Dobavljac) VALUES ('JM Centrala d.o.o.', '62000000041', 1)")
+        Dim centrala = CLng(db.Exec("SELECT MAX(ID) FROM Adresar WHERE PB='62000000041'"))
+        ' The shop's own location, as frmMT enters it.
+        If CInt(db.Exec("SELECT COUNT(*) FROM MT WHERE MT=1")) = 0 Then db.Exec("INSERT INTO MT (MT, NazivMT, Adresa, Centrala, KreiranjeDok) VALUES (1, 'JM Trgovina', 'Ilica 1', 0, 0)")
+        If CInt(db.Exec("SELECT COUNT(*) FROM Z WHERE MT=1 AND Otvoreno=1")) = 0 Then
+            db.Exec("INSERT INTO Z (Datum,MT,Otvoreno,Z,Godina,DatumOtvaranja) VALUES (@p0,1,1,1,@p1,@p0)", Date.Today, Date.Today.Year)
+        End If
+        ' Two calculations of this year as the head office sends them (unposted): one from the head office, one from a supplier this shop does not know.
+        Dim dan = Date.Today.AddDays(-1)
+        For Each k In {New With {.ID = 6200041L, .Dob = centrala, .MPC = 12.5D}, New With {.ID = 6200042L, .Dob = 6299999L, .MPC = 13D}}
+            db.Exec("INSERT INTO KalkulacijeG (ID,MT,Godina,Broj,Datum,VrijediOd,VrijediDo,Dobavljac,Zakljuceno,Storno,DeviznaKalk,SmartCommStatus) VALUES (@p0,1,@p1,@p2,@p3,@p3,@p4,@p5,0,0,0,0)", k.ID, dan.Year, k.ID - 6200000, dan, dan.AddYears(1), k.Dob)
+            db.Exec("INSERT INTO KalkulacijeS (ID,RB,IDArtikla,NC,MPC,PDV_ID,PDV_P) SELECT @p0,1,@p1,6,@p2,MAX(ID),25 FROM PoreziPDV WHERE Naziv='JM PDV 25 S'", k.ID, sir, k.MPC)
+        Next
+        Dim red = Function(f As frmPristigliPodaci, id As Long) f.dgvPristigliPodaci.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("ID").Value) = id)
+        Dim aktiviraj = Sub(f As frmPristigliPodaci, id As Long)
+                            f.dgvPristigliPodaci.ClearSelection()
+                            red(f, id).Selected = True
+                            MasterDataTests.Klik(f, "dgvPristigliPodaci_CellContentClick", New DataGridViewCellEventArgs(6, red(f, id).Index))
+                        End Sub
+        Dim redova As Integer = -1
+        Using p As New Postavka("NacinRada", "0"), d As New Dialogs(DialogResult.Yes), c = Kultura(),
+              k As New Kad(Of frmPristigliPodaci)(Sub(f)
+                                                      redova = f.dgvPristigliPodaci.RowCount
+                                                      aktiviraj(f, 6200042)
+                                                      aktiviraj(f, 6200041)
+                                                      f.Close()
+                                                  End Sub)
+            MasterDataTests.Klik(Forme.frmIzbornik, "btnPodaci1_Click")
+            Assert.True(k.Odradjeno)
+            Assert.True(redova >= 2)
+            Assert.Contains(d.Messages, Function(m) m.StartsWith(Global.SmartPOS.My.Resources.DOKUMENT_NIJE_MOGUĆE_AKTIVIRAT))
+        End Using
+        Assert.True(CBool(db.Exec("SELECT Zakljuceno FROM KalkulacijeG WHERE ID=6200041")))
+        Assert.False(CBool(db.Exec("SELECT Zakljuceno FROM KalkulacijeG WHERE ID=6200042")))
+    End Sub
 End Class
 
 ''' <summary>
