@@ -12,7 +12,7 @@ Module mod_MOLcard
         If tablica.Rows.Count = 0 Then Return False
 
         Dim Mol_Dll As MolDLL.MolDLL_class = New MolDLL.MolDLL_class
-        Mol_Dll.InicijalizirajServis(Mol_Dll.def_end_point)
+        Mol_Dll.InicijalizirajServis(GetSetting(myEXEname, "Param", "MolService", Mol_Dll.def_end_point))
 
 
         Mol_Dll.transaction_request.ecrId = GetSetting(myEXEname, "Param", "BrKase", "1")
@@ -117,7 +117,7 @@ Module mod_MOLcard
     ''' </summary>
     Public Function Storniraj_MOL_Karticom(ByVal Org_Br_RN As Integer, ByVal Org_Br_Kase As Integer, ByVal Org_Br_Transakcije As Integer, ByRef MOL_Odgovor As TransactionResponse) As Boolean
         Dim Mol_Dll As MolDLL.MolDLL_class = New MolDLL.MolDLL_class
-        Mol_Dll.InicijalizirajServis(Mol_Dll.def_end_point)
+        Mol_Dll.InicijalizirajServis(GetSetting(myEXEname, "Param", "MolService", Mol_Dll.def_end_point))
 
 
         Mol_Dll.transaction_reversal_request.ecrId = GetSetting(myEXEname, "Param", "BrKase", "1")
@@ -171,7 +171,7 @@ Module mod_MOLcard
     ''' </summary>
     Public Function Posalji_Br_RN_u_MOL_servis(ByVal Br_Transakcije As Integer, ByVal Br_Racuna As Integer) As Boolean
         Dim Mol_Dll As MolDLL.MolDLL_class = New MolDLL.MolDLL_class
-        Mol_Dll.InicijalizirajServis(Mol_Dll.def_end_point)
+        Mol_Dll.InicijalizirajServis(GetSetting(myEXEname, "Param", "MolService", Mol_Dll.def_end_point))
 
         Mol_Dll.receipt_number_request.ecrId = GetSetting(myEXEname, "Param", "BrKase", "1")
         Mol_Dll.receipt_number_request.transactionId = Br_Transakcije

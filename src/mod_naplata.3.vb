@@ -480,6 +480,7 @@ Partial Module mod_naplata
                     & (Right(kasa, 3)).ToString.PadLeft(3, "0"c) _
                     & zBroj.ToString.PadLeft(3, "0"c) _
                     & (Right(R1, 7)).ToString.PadLeft(7, "0"c))
+                MOL_BrRN = R1
 
 
                 ' The newest rate by DatumOrg is used. When none exists, the rate is 1 with no

@@ -2,7 +2,8 @@
 ' at http://localhost/MolService/Service.asmx), which can't be had here. The program's client
 ' (stubs/MolDLL) calls Transaction, TransactionReversal and SetReceiptNumber. The service's card
 ' terminal reads the card: the card on its reader is kept in kartica.txt of the data folder (--dir),
-' one line "PAN;means" (the amount the card may still spend), written by whoever places the card.
+' one line "PAN;means;holder;expiry" (means: the amount the card may still spend; expiry YY-MM),
+' written by whoever places the card.
 ' Transaction approves when the card's means cover the amount (result 0, authorStatus 0, a new
 ' transaction id) and takes it from the means; otherwise authorStatus -33 with the message the
 ' program shows (no card on the reader: authorStatus -1 and cardReadErrorMessage).
@@ -76,18 +77,20 @@ Module Program
         Dim f = Path.Combine(mapa, "kartica.txt")
         If Not File.Exists(f) Then Return Nothing
         Dim d = File.ReadAllText(f).Trim().Split(";"c)
-        Return If(d.Length = 2, d, Nothing)
+        Return If(d.Length = 4, d, Nothing)
     End Function
 
-    Private Function Odgovor(operacija As String, rezultat As Integer, status As Integer, id As Integer, poruka As String, Optional greska As String = "", Optional pan As String = "") As XElement
+    Private Function Odgovor(operacija As String, rezultat As Integer, status As Integer, id As Integer, poruka As String, Optional greska As String = "", Optional k As String() = Nothing) As XElement
+        If k Is Nothing Then k = {"", "0", "", ""}
         Return New XElement(tns + (operacija & "Response"), New XElement(tns + (operacija & "Result"),
             New XElement(tns + "transactionResponseResult", rezultat),
             New XElement(tns + "AuthorizationDocInfo",
                 New XElement(tns + "authorStatus", status), New XElement(tns + "authorMessage", poruka), New XElement(tns + "authorTransactionId", id),
                 New XElement(tns + "cardReadErrorMessage", greska), New XElement(tns + "cardAuthorStatusMessage", If(status = 0, "ODOBRENO", "")),
                 New XElement(tns + "cardAuthorApprovalCode", If(status = 0, id.ToString("000000"), "")),
-                New XElement(tns + "cardAuthorDate", Date.Now.ToString("dd.MM.yyyy")), New XElement(tns + "cardAuthorTime", Date.Now.ToString("HH:mm:ss")),
-                New XElement(tns + "cardPAN", pan))))
+                New XElement(tns + "cardAuthorDate", Date.Now.ToString("yyMMdd")), New XElement(tns + "cardAuthorTime", Date.Now.ToString("HHmmss")),
+                New XElement(tns + "cardAuthorTerminal", "MOL1"), New XElement(tns + "cardAuthorCardIssuer", "MOL"), New XElement(tns + "cardAuthorInvoiceNumber", id),
+                New XElement(tns + "cardReadTrack1", "%B" & k(0) & "^" & k(2) & "^"), New XElement(tns + "cardPAN", k(0)), New XElement(tns + "cardExpired", k(3)))))
     End Function
 
     Private Function Obradi(z As XElement) As XElement
@@ -99,23 +102,23 @@ Module Program
                 Dim sredstva = Decimal.Parse(k(1), inv)
                 If iznos > sredstva Then
                     Zapisi("Transaction ecr " & Polje(z, "ecrId") & " " & k(0) & " " & iznos.ToString("0.00", inv) & " ODBIJENO")
-                    Return Odgovor("Transaction", 0, -33, 0, "Nedovoljno sredstava na kartici (raspoloživo " & sredstva.ToString("0.00", inv) & ")", pan:=k(0))
+                    Return Odgovor("Transaction", 0, -33, 0, "Nedovoljno sredstava na kartici (raspoloživo " & sredstva.ToString("0.00", inv) & ")", k:=k)
                 End If
                 zadnji += 1
                 transakcije(zadnji) = Tuple.Create(k(0), iznos)
-                File.WriteAllText(Path.Combine(mapa, "kartica.txt"), k(0) & ";" & (sredstva - iznos).ToString("0.00", inv))
+                File.WriteAllText(Path.Combine(mapa, "kartica.txt"), String.Join(";", k(0), (sredstva - iznos).ToString("0.00", inv), k(2), k(3)))
                 Zapisi("Transaction " & zadnji & " ecr " & Polje(z, "ecrId") & " " & k(0) & " " & iznos.ToString("0.00", inv) & " stavki " & z.Descendants(tns + "TransactionItem").Count())
-                Return Odgovor("Transaction", 0, 0, zadnji, "", pan:=k(0))
+                Return Odgovor("Transaction", 0, 0, zadnji, "", k:=k)
             Case "TransactionReversal"
                 Dim id = CInt(Polje(z, "transactionId"))
                 If Not transakcije.ContainsKey(id) Then Return Odgovor("TransactionReversal", 0, -33, 0, "Transakcija " & id & " ne postoji")
                 Dim t = transakcije(id)
                 transakcije.Remove(id)
                 Dim k = Kartica()
-                If k IsNot Nothing AndAlso k(0) = t.Item1 Then File.WriteAllText(Path.Combine(mapa, "kartica.txt"), k(0) & ";" & (Decimal.Parse(k(1), inv) + t.Item2).ToString("0.00", inv))
+                If k IsNot Nothing AndAlso k(0) = t.Item1 Then File.WriteAllText(Path.Combine(mapa, "kartica.txt"), String.Join(";", k(0), (Decimal.Parse(k(1), inv) + t.Item2).ToString("0.00", inv), k(2), k(3)))
                 zadnji += 1
                 Zapisi("TransactionReversal " & zadnji & " of " & id & " " & t.Item1 & " " & t.Item2.ToString("0.00", inv) & " rn " & Polje(z, "reversalTransactionNumber"))
-                Return Odgovor("TransactionReversal", 0, 0, zadnji, "", pan:=t.Item1)
+                Return Odgovor("TransactionReversal", 0, 0, zadnji, "", k:=If(k, {t.Item1, "0", "", ""}))
             Case "SetReceiptNumber"
                 Dim id = CInt(Polje(z, "transactionId"))
                 Dim poznata = id > 1000 AndAlso id <= zadnji

@@ -120,4 +120,78 @@ Public Class ServicesTests
         Assert.EndsWith("stavki 2 ukupno 6.10", poslano(0))
         Assert.EndsWith("stavki 1 ukupno 3.60", poslano(1))
     End Sub
+    ''' <summary>The text of the last spool file that contains tekst, or Nothing.</summary>
+    Private Function Ispis(tekst As String) As String
+        Return Directory.GetFiles(db.Spool, "*", SearchOption.AllDirectories).OrderBy(Function(f) File.GetLastWriteTimeUtc(f)).Select(Function(f) File.ReadAllText(f)).LastOrDefault(Function(s) s.Contains(tekst))
+    End Function
+
+    ''' <summary>
+    ''' T30: a table paid on the bill screen's MOL key is charged on the card on the MOL terminal
+    ''' (refused while the card's means don't cover it), the receipt number joined to the
+    ''' transaction and the card slip printed; its storno reverses the charge; receipt numbers
+    ''' that could not be sent are sent again by the login screen's MOL timer.
+    ''' </summary>
+    <Fact>
+    Public Sub MOL_card_payment_storno_and_resend_of_receipt_numbers()
+        Dim mapa = Path.Combine(db.DataDir, "mol")
+        Directory.CreateDirectory(mapa)
+        Dim kartica = Path.Combine(mapa, "kartica.txt")
+        File.WriteAllText(kartica, "7005550000123456;10.00;JS VOZAC;27-12")
+        Using k As New Kasa88(db), mol As New Usluga("MolService", "--dir", mapa),
+              p As New Postavka("MolService", "http://127.0.0.1:" & mol.Port & "/MolService/Service.asmx")
+            k.Prijava("9541", 226)
+            db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (951,'JS MOL',1,1,0,'MOL',0)")
+            db.Exec("INSERT INTO TipkePlacanja (BrTipke,MT,Kasa,IDPlacanja,TekstTipke,PrikazSlike) VALUES (3,88,8,951,'MOL',0)")
+            db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('lit')")
+            db.Exec("INSERT INTO MTPP (Stopa,PPID,MT) VALUES (0,0,88)")
+            Dim ulje = k.ArtiklUgo("JS Motorno ulje", 12.5D)
+            Dim tekucina = k.ArtiklUgo("JS Tekucina", 4D)
+            db.Exec("UPDATE Artikli SET JMJ=(SELECT MAX(IDJMJ) FROM JMJ) WHERE ID IN (@p0,@p1)", ulje, tekucina)
+            k.Narudzba(951, ulje, "JS Motorno ulje", 2, 12.5D)
+            k.Narudzba(951, tekucina, "JS Tekucina", 1, 4D)
+            Using d As New Dialogs(DialogResult.Yes)
+                Kasa88.Stol(951)
+                Kasa88.Klik(Forme.frmKasaUgo_1024.btnRacun)
+                Application.DoEvents()
+                Dim r = Forme.frmRacunSplit_1024
+                Kasa88.Klik(r.btnSveDodaj)
+                Kasa88.Klik(r.btnPlacanje3)
+                Application.DoEvents()
+                Assert.Contains("Nedovoljno sredstava na kartici (raspoloživo 10.00)", d.Messages)
+                Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=951")))
+                File.WriteAllText(kartica, "7005550000123456;100.00;JS VOZAC;27-12")
+                Kasa88.Klik(r.btnPlacanje3)
+                Application.DoEvents()
+            End Using
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=951")))
+            Dim id = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=88 AND Stol=951"))
+            Dim br = CInt(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", id))
+            Assert.Equal(1001, CInt(db.Exec("SELECT MOL_BrojTransakcije FROM RacuniG WHERE ID=@p0", id)))
+            Assert.Equal("7005550000123456;71.00;JS VOZAC;27-12", File.ReadAllText(kartica))
+            Dim slip = Ispis("KARTICNO TERECENJE")
+            Assert.Contains("7005550000123456", slip)
+            Assert.Contains("JS VOZAC", slip)
+
+            ' Storno of the receipt: the charge goes back to the card.
+            Using d As New Dialogs(DialogResult.Yes)
+                modPCKasa.Storno(id, -29D)
+            End Using
+            Assert.Equal("7005550000123456;100.00;JS VOZAC;27-12", File.ReadAllText(kartica))
+            Assert.Contains("STORNO/REFUND", Ispis("KARTICNO TERECENJE"))
+
+            ' Receipt numbers left unsent: the known transaction's goes, the unknown one's stays.
+            db.Exec("INSERT INTO MolNeuspjesnoPoslaniBrRN (BrojTransakcije,BrojRN) VALUES (1001,@p0)", br)
+            db.Exec("INSERT INTO MolNeuspjesnoPoslaniBrRN (BrojTransakcije,BrojRN) VALUES (999,5)")
+            Using d As New Dialogs(), login As New frmLoginUGO
+                login.GetType().GetMethod("timer_MOLcard_Tick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(login, {login, EventArgs.Empty})
+            End Using
+            Assert.Equal("999", CStr(db.Exec("SELECT BrojTransakcije FROM MolNeuspjesnoPoslaniBrRN")))
+            Dim mol_txt = File.ReadAllLines(Path.Combine(db.Spool, "Mol.txt"))
+            Assert.Contains(mol_txt, Function(l) l.StartsWith("Transaction ecr 8 7005550000123456 29.00 ODBIJENO"))
+            Assert.Contains(mol_txt, Function(l) l = "Transaction 1001 ecr 8 7005550000123456 29.00 stavki 2")
+            Assert.Equal(2, mol_txt.Where(Function(l) l = "SetReceiptNumber 1001 rn " & br).Count())
+            Assert.Contains(mol_txt, Function(l) l.StartsWith("TransactionReversal 1002 of 1001 7005550000123456 29.00"))
+            Assert.Contains("SetReceiptNumber 999 rn 5 NEPOZNATA", mol_txt)
+        End Using
+    End Sub
 End Class
