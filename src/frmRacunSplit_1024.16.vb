@@ -235,7 +235,10 @@ Partial Public Class frmRacunSplit_1024
                 cmd.CommandText = "UPDATE Narudzbe SET Popust=100 where ID=@ID"
                 cmd.ExecuteNonQuery()
             Else
-                ' The free unit is copied off the order line with quantity 1; the line keeps the rest.
+                ' The free unit is copied off the order line with quantity 1; the line keeps the rest. The copy
+                ' takes the order's next line number (BrStavke), by which the payment finds the bill's lines (RB1).
+                cmd.CommandText = "Select max(n.BrStavke)+1 from Narudzbe n inner join Narudzbe o on o.MT=n.MT and o.Kasa=n.Kasa and o.Stol=n.Stol and o.BrojNarudzbe=n.BrojNarudzbe where o.ID=@ID"
+                Dim stavka As Integer = CInt(cmd.ExecuteScalar())
                 Dim narudzba As DataTable = SelectResult("Select * from Narudzbe where ID=" & CLng(red.Cells("ID1").Value), False, Nothing)
                 Dim kolone = narudzba.Columns.Cast(Of DataColumn)().Where(Function(c) c.ColumnName.ToUpper <> "ID").ToList()
                 Dim kopija As New SqlCommand("INSERT INTO Narudzbe (" & String.Join(",", kolone.Select(Function(c) "[" & c.ColumnName & "]")) & ") VALUES (" &
@@ -244,6 +247,7 @@ Partial Public Class frmRacunSplit_1024
                     Dim v As Object = narudzba.Rows(0)(kolone(i))
                     If kolone(i).ColumnName.ToUpper = "KOLICINA" Or kolone(i).ColumnName.ToUpper = "ZA_NAPLATU" Then v = 1D
                     If kolone(i).ColumnName.ToUpper = "POPUST" Then v = 100D
+                    If kolone(i).ColumnName.ToUpper = "BRSTAVKE" Then v = stavka
                     kopija.Parameters.AddWithValue("@p" & i, v)
                 Next
                 Dim noviID As Long = CLng(kopija.ExecuteScalar())
@@ -252,6 +256,7 @@ Partial Public Class frmRacunSplit_1024
                 red.Cells("Cijena1").Value = CDec(red.Cells("Cijena1").Value) / kolicina * (kolicina - 1)
                 red.Cells("Kolicina1").Value = kolicina - 1
                 DodajZaNaplatuGratis(iRow, n, noviID, 1, 0)
+                dgvZaNaplatu.Rows(dgvZaNaplatu.RowCount - 1).Cells("RB1").Value = stavka
             End If
         Next
     End Sub
