@@ -339,11 +339,43 @@ Public Class LoyaltyTests
             Assert.Equal("50", r.lblBodoviPopust.Text)
             Assert.Equal("4,00", r.lblIznos.Text)
             Assert.Equal({Global.SmartPOS.My.Resources.Resources.ŽELITE_LI_ISKORISTITI_LOYALITY & vbCrLf & vbCrLf & Global.SmartPOS.My.Resources.Resources.JESTE_LI_SIGURNI0}, d.Messages)
+            ' Paid on the several-payments form (the receipt text keyboard answered empty): the card
+            ' payment (881) is not among the card's payments and is refused, then cash is taken.
+            Using p As New Kad(Of frmVisestrukoPlacanje)(Sub(f)
+                                                             Dijalozi.Add(f)
+                                                             f.dgv1.ClearSelection()
+                                                             f.dgv1.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = Kasa88.Kartica).Selected = True
+                                                             Kasa88.Klik(f.dgv1)
+                                                             f.dgv1.ClearSelection()
+                                                             Kasa88.Klik(f.btnPotvrda)
+                                                         End Sub),
+                  t As New Kad(Of frmTipkovnica)(Sub(f)
+                                                     Dijalozi.Add(f)
+                                                     Kasa88.Klik(f.Button2)
+                                                 End Sub)
+                Kasa88.Klik(r.btnSvaPlacanja)
+                Application.DoEvents()
+                Assert.True(p.Odradjeno)
+            End Using
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.KARTICA_NEMA_OVLASTI_ZA_OVU_VR, d.Messages.Last())
         End Using
         ' The points form offered what pays all of the 8,00 (10 points a kuna).
         Assert.Equal("80 JTLOY Mia Jurić", ponudjeno)
-        Assert.Equal(100D, CDec(db.Exec("SELECT Popust FROM Narudzbe WHERE MT=88 AND Stol=856 AND IDArtikla=@p0 AND Kolicina=1 AND Popust=100", kava)))
-        Assert.Equal(2D, CDec(db.Exec("SELECT SUM(Kolicina) FROM Narudzbe WHERE MT=88 AND Stol=856 AND IDArtikla=@p0", kava)))
+        ' The receipt: the three lines, the free coffee at 100 %, the points' 50 % off the bill, 4,00 paid in cash.
+        Dim id = Racun(856)
+        Assert.Equal("JTLOY2006", CStr(db.Exec("SELECT Loyalty FROM RacuniG WHERE ID=@p0", id)))
+        Assert.Equal(50D, CDec(db.Exec("SELECT Popust FROM RacuniG WHERE ID=@p0", id)))
+        Assert.Equal(3, CInt(db.Exec("SELECT COUNT(*) FROM RacuniS WHERE ID=@p0", id)))
+        Assert.Equal(100D, CDec(db.Exec("SELECT Popust FROM RacuniS WHERE ID=@p0 AND IDArtikla=@p1 AND BrStavke=3", id, kava)))
+        Assert.Equal(4D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0 AND IDPlacanja=0", id)))
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=856")))
+        ' The card: 200 - 40 redeemed + 4 earned on the 4,00 paid; the redemption and the free coffee kept.
+        Assert.Equal(164, CInt(db.Exec("SELECT UkupnoBodova FROM LoyalityBodovi WHERE Kartica='JTLOY2006' AND MT=88")))
+        Assert.Equal(40, CInt(db.Exec("SELECT SUM(IskoristenoBodova) FROM LoyalityIskoristeniBodovi WHERE Kartica='JTLOY2006'")))
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM LoyalityGratis WHERE Kartica='JTLOY2006' AND IDArtikla=@p0", kava)))
+        Dim ispis = k.Ispis("JTLOY Kolac 856")
+        Assert.Contains("-100,00%", ispis)
+        Assert.Contains("Gotovina                            4,00", ispis)
     End Sub
 
     <Fact>
