@@ -8,7 +8,7 @@ Imports SmartPOS
 ''' stand-in (FiskalService) and printed with its ZKI and JIR; a receipt paid while the service is
 ''' down, or before the register was fiscalised, is sent later by the resend job; copies and storno
 ''' from my receipts; the fiscalisation screen's connection test. Own numbers: MT 77, till 7,
-''' operator 7701, payment type 771, tables 771-779, articles named "JC ...".
+''' operator 7701, payment types 771-772, tables 770-779, articles named "JC ...".
 ''' </summary>
 <Collection("Program")>
 Public Class FiskalTests
@@ -280,6 +280,30 @@ Public Class FiskalTests
         Dim ispis = k.Ispis(CStr(novi("JIR")))
         Assert.Contains("7,20", ispis)
         Assert.Contains("JC Juha", ispis)
+    End Sub
+
+    <Fact>
+    Public Sub R1_invoice_is_issued_for_a_receipt_of_the_day_to_the_company_chosen()
+        k.Narudzba(770, "JC Ručak", 2, 9D)
+        Dim id = Plati(770, "JC Desert", 2, 3.5D)
+        db.Exec("INSERT INTO AdresarEvidencijski (MB,PB,Naziv,Adresa,PTT,Grad,MT,UserOrg,DatumOrg,Aktivno) VALUES ('','77000000041','JC Obrt Jure','Savska 17','10000','Zagreb',@p0,'jc',@p1,1)", k.MT, Now)
+        Dim kupac = CLng(db.Exec("SELECT MAX(ID) FROM AdresarEvidencijski WHERE Naziv='JC Obrt Jure'"))
+        Using d As New Dialogs(DialogResult.Yes),
+              p As New Kad(Of frmFindKupac)(Sub(f)
+                                                f.dgvKupci.ClearSelection()
+                                                f.dgvKupci.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = kupac).Selected = True
+                                                f.btnOdaberi_Click(f.btnOdaberi, EventArgs.Empty)
+                                            End Sub)
+            MojiRacuni(id).btnR1.PerformClick()
+            F.frmMojiRacuni_1024.Close()
+            Console.WriteLine(String.Join(" | ", d.Messages))
+            Assert.True(p.Odradjeno)
+        End Using
+        Dim r1 = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=@p0 AND Stol=770 AND Kupac=@p1", k.MT, kupac))
+        Assert.Equal(25D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", r1)))
+        Dim ispis = k.Ispis("JC Obrt Jure")
+        Assert.Contains("77000000041", ispis)
+        Assert.Contains("25,00", ispis)
     End Sub
 
     Private Shared ReadOnly Property F As Global.SmartPOS.My.MyProject.MyForms
