@@ -599,6 +599,49 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Payment_keys_of_the_till_are_defined_and_shown_again()
+        For Each o In {247, 248}
+            If CInt(db.Exec("SELECT COUNT(*) FROM OperateriOpcije WHERE IDOper=6100 AND IDOpcijeOper=@p0", o)) = 0 Then db.Exec("INSERT INTO OperateriOpcije (IDOper, IDOpcijeOper) VALUES (6100, @p0)", o)
+        Next
+        db.Exec("INSERT INTO VrstePlacanja (ID, Naziv, Popust, Aktivno, Vrsta) VALUES (6181, 'JM Gotovina', 0, 1, 0)")
+        db.Exec("INSERT INTO VrstePlacanja (ID, Naziv, Popust, Aktivno, Vrsta) VALUES (6182, 'JM Kartica', 0, 1, 1)")
+        Dim odaberi = Sub(f As frmDefiniranjePlacanja_1024, id As Long)
+                          f.dgvPlacanja.ClearSelection()
+                          f.dgvPlacanja.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDPlacanja").Value) = id).Selected = True
+                      End Sub
+        Using p1 As New Postavka("BrKase", "63"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            Klik(menu, "btnTipkePlacanja_Click")
+            Dim f = Forme.frmDefiniranjePlacanja_1024
+            Assert.True(f.Visible)
+            f.rbPlacanje1.Checked = True
+            ' Without a payment type picked, nothing is saved.
+            f.TextBox1.Text = "GOTOVINA"
+            f.dgvPlacanja.ClearSelection()
+            f.btnSpremi.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM TipkePlacanja WHERE MT=1 AND Kasa=63")))
+            odaberi(f, 6181)
+            f.btnSpremi.PerformClick()
+            f.rbPlacanje2.Checked = True
+            odaberi(f, 6182)
+            f.TextBox1.Text = "KARTICE"
+            f.btnSpremi.PerformClick()
+            Assert.Equal(6181L, CLng(db.Exec("SELECT IDPlacanja FROM TipkePlacanja WHERE MT=1 AND Kasa=63 AND BrTipke=1")))
+            Assert.Equal("KARTICE", db.Exec("SELECT TekstTipke FROM TipkePlacanja WHERE MT=1 AND Kasa=63 AND BrTipke=2"))
+            f.Close()
+            Forme.frmOstaleFunkcije.Close()
+
+            Dim g As New frmDefiniranjePlacanja_1024
+            g.Show()
+            Assert.Equal("GOTOVINA", g.rbPlacanje1.Text)
+            Assert.Equal("KARTICE", g.rbPlacanje2.Text)
+            Assert.Equal(6182L, CLng(g.rbPlacanje2.Tag))
+            g.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub A_new_customer_entered_from_the_customer_search_is_returned_to_the_caller()
         Using d As New Dialogs(DialogResult.Yes),
               k1 As New Kad(Of frmFindKupac)(Sub(f) f.btnNoviKupac.PerformClick()),
