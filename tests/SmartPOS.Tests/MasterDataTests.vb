@@ -642,6 +642,41 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Articles_picked_for_a_vat_rate_change_get_the_new_rate_from_its_date()
+        Dim pdv = Osnova()
+        db.Exec("INSERT INTO PoreziPDV (Naziv, Stopa, Kategorija, NazivRacun, Aktivno) VALUES ('JM PDV 13 novi', 13, '', 'PDV 13%', 1)")
+        Dim novi = CInt(db.Exec("SELECT MAX(ID) FROM PoreziPDV WHERE Naziv='JM PDV 13 novi'"))
+        Dim art = Function(naziv As String) As Long
+                      db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan) VALUES (@p0, @p0, @p0, 9, 6110, @p1, 1)", naziv, pdv)
+                      Return CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Naziv=@p0", naziv))
+                  End Function
+        Dim jaja = art("JM22 Jaja"), brasno = art("JM22 Brašno"), sol = art("JM22 Sol")
+        Dim od = New Date(Date.Today.Year + 1, 1, 1)
+        Using p1 As New Postavka("NacinRada", "1"), p2 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            Klik(menu, "btnPromjenaPDVStope_Click")
+            Dim f = Forme.frmPripremaPodatakaPriPromjeniStopePoreza
+            Assert.True(f.Visible)
+            Odaberi(f.cboOdjeli, 6110)
+            f.btnPrikazi.PerformClick()
+            ' Salt is left unticked and keeps its rate.
+            For Each id In {jaja, brasno}
+                f.dgvArtikli.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = id).Cells("Odabir").Value = True
+            Next
+            Odaberi(f.cboPorez, novi)
+            f.dtpVrijediOd.Value = od
+            f.btnPrebaci.PerformClick()
+            Assert.Equal(novi, CInt(db.Exec("SELECT NoviPorez FROM Artikli WHERE ID=@p0", jaja)))
+            Assert.Equal(novi, CInt(db.Exec("SELECT NoviPorez FROM Artikli WHERE ID=@p0", brasno)))
+            Assert.Equal(od, CDate(db.Exec("SELECT NoviPorezVrijediOd FROM Artikli WHERE ID=@p0", brasno)))
+            Assert.NotEqual(novi, CInt(db.Exec("SELECT NoviPorez FROM Artikli WHERE ID=@p0", sol)))
+            Assert.Equal(pdv, CInt(db.Exec("SELECT Porez FROM Artikli WHERE ID=@p0", jaja)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub A_new_customer_entered_from_the_customer_search_is_returned_to_the_caller()
         Using d As New Dialogs(DialogResult.Yes),
               k1 As New Kad(Of frmFindKupac)(Sub(f) f.btnNoviKupac.PerformClick()),
