@@ -726,7 +726,11 @@ CREATE TABLE [dbo].[LoyalityCard](
     [Grad] [nvarchar](100) NULL,
     [EmailKorisnika] [nvarchar](100) NULL,
     [iznospopusta] [decimal](18, 4) NULL CONSTRAINT [DF_LoyalityCard_iznospopusta] DEFAULT ((0)),
-    [RazlogNeaktivnosti] [nvarchar](100) NULL
+    [RazlogNeaktivnosti] [nvarchar](100) NULL,
+    [DopustenaPlacanja] [nvarchar](200) NULL CONSTRAINT [DF_LoyalityCard_DopustenaPlacanja] DEFAULT ('0'),
+    [Cjenik] [bit] NULL CONSTRAINT [DF_LoyalityCard_Cjenik] DEFAULT ((0)),
+    [Popust] [bit] NULL CONSTRAINT [DF_LoyalityCard_Popust] DEFAULT ((0)),
+    [BrojCjenika] [int] NULL CONSTRAINT [DF_LoyalityCard_BrojCjenika] DEFAULT ((2))
 ) ON [PRIMARY]
 GO
 
@@ -969,6 +973,7 @@ CREATE TABLE [dbo].[NarucivanjeG](
     [Datum] [datetime] NULL,
     [UserOrg] [nvarchar](100) NULL,
     [DatumOrg] [datetime] NULL,
+    [InfokomBroj] [nvarchar](50) NULL CONSTRAINT [DF_NarucivanjeG_InfokomBroj] DEFAULT (''),
     CONSTRAINT [PK_NarucivanjeG] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO
@@ -1309,8 +1314,7 @@ CREATE TABLE [dbo].[OtpisS](
     [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_Ambalaza] DEFAULT ((0)),
     [EAN] [nvarchar](50) NULL,
     [UnesenaKolicina] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_UnesenaKolicina] DEFAULT ((0)),
-    [UdioJMJ] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_UdioJMJ] DEFAULT ((0)),
-    [UnesenaCijena] [decimal](18, 4) NULL
+    [UdioJMJ] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_UdioJMJ] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
@@ -1351,8 +1355,7 @@ CREATE TABLE [dbo].[OtpremnicaS](
     [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_Kolicina] DEFAULT ((0)),
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_OtpremnicaS_IDArtikla] DEFAULT ((0)),
     [NC] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_NC] DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_MPC] DEFAULT ((0)),
-    [Ambalaza] [decimal](18, 4) NULL
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_MPC] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 
@@ -1894,11 +1897,7 @@ CREATE TABLE [dbo].[VPRStavke](
     [ID] [bigint] NULL CONSTRAINT [DF_VPRStavke_ID] DEFAULT ((0)),
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_VPRStavke_IDArtikla] DEFAULT ((0)),
     [NC] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_NC] DEFAULT ((0)),
-    [ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_ambalaza] DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL,
-    [PDVID] [int] NULL,
-    [PDVStopa] [decimal](18, 4) NULL,
-    [PDVIznos] [decimal](18, 4) NULL
+    [ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_ambalaza] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 

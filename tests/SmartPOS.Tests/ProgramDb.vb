@@ -114,8 +114,12 @@ Public Class ProgramDb
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' Forms left hidden (closed dialogs, My.Forms default instances) are disposed here: finalized at
-        ' the domain's unload, a form with an owner throws in Mono's layout and the run ends without its summary.
+        ' Forms closed but not disposed are finalized now, while the forms that own them still live:
+        ' at the domain's unload Mono would finalize them after their owners' fonts and end the run.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        ' Forms still reachable (hidden dialogs, My.Forms default instances) are disposed, so none is left
+        ' to be finalized at the domain's unload either.
         Dim forme = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().ToList()
         For Each f In GetType(Global.SmartPOS.My.MyProject.MyForms).GetFields(Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             If GetType(Windows.Forms.Form).IsAssignableFrom(f.FieldType) Then forme.Add(CType(f.GetValue(Global.SmartPOS.My.MyProject.Forms), Windows.Forms.Form))

@@ -1,0 +1,197 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports SmartPOS
+
+''' <summary>
+''' Outside services (issue 19): IN2, the MOL fuel card, the Gantner wristbands, the lunch orders'
+''' service and the adverts, each against its stand-in in stubs/, through the program's own forms
+''' and keys. Own numbers: MT 9501-9509, articles 95xx.
+''' </summary>
+<Collection("Program")>
+Public Class ServicesTests
+    Private ReadOnly db As ProgramDb
+
+    Public Sub New(db As ProgramDb)
+        Me.db = db
+    End Sub
+
+    Private Shared ReadOnly Property Forme As Global.SmartPOS.My.MyProject.MyForms
+        Get
+            Return Global.SmartPOS.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Sets the till's app option br (read_opt makes its row) to vrijednost.</summary>
+    Private Sub Opcija(mt As Integer, br As Integer, vrijednost As String)
+        read_opt(1, br)
+        db.Exec("UPDATE app_opcije SET Opcija=@p0 WHERE Aplikacija=1 AND MT=@p1 AND Kasa=@p2 AND BrOpcije=@p3", vrijednost, mt, Blagajna.Kasa, br)
+    End Sub
+
+    ''' <summary>The IN2 stand-in with the ERP's master data of these tests (two operators, two articles, prices of MT 9501 and of another MT).</summary>
+    Private Function IN2(mt As Integer) As Usluga
+        Dim mapa = Path.Combine(db.DataDir, "in2")
+        Directory.CreateDirectory(mapa)
+        File.WriteAllText(Path.Combine(mapa, "IN2.xml"),
+            "<IN2><Operater Sifra=""9511"" Ime=""JS Ana"" Lozinka=""11""/><Operater Sifra=""9512"" Ime=""JS Ivo"" Lozinka=""12""/>" &
+            "<Artikl Sifra=""JS9521"" Naziv=""JS Espresso"" Porez=""25""/><Artikl Sifra=""JS9522"" Naziv=""JS Voda"" Porez=""13""/>" &
+            "<Cijena Sifra=""JS9521"" MT=""" & mt & """ Kasa=""7"" MPC=""1.40""/><Cijena Sifra=""JS9522"" MT=""" & mt & """ Kasa=""7"" MPC=""2.10""/>" &
+            "<Cijena Sifra=""JS9521"" MT=""9599"" Kasa=""7"" MPC=""9.99""/></IN2>")
+        Return New Usluga("IN2Service", "--dir", mapa)
+    End Function
+
+    ''' <summary>
+    ''' C3, IN2 branch: on an IN2 till (fiscal till, option 230) "update master data" loads the
+    ''' ERP's operators, articles and this till's prices into the program's database.
+    ''' </summary>
+    <Fact>
+    Public Sub IN2_master_data_update_loads_operators_articles_and_the_tills_prices()
+        Using k As New Blagajna(db, 9501), in2s = IN2(9501), d As New Dialogs(DialogResult.Yes)
+            db.Exec("INSERT INTO PoreziPDV (Naziv,Stopa,Kategorija) VALUES ('JS PDV 13',13,'C')")
+            k.Postavi("IN2", "http://127.0.0.1:" & in2s.Port & "/POSNETWS")
+            ' Option 230 off: the central database's path, which needs a central link.
+            Opcija(9501, 230, "0")
+            k.Postavi("FiskalnaBlagajna", "1")
+            Forme.frmOstaleFunkcije.Show()
+            Forme.frmOstaleFunkcije.btnAzurirajMaticnePodatke.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Artikli WHERE Sifra LIKE 'JS95%'")))
+            Opcija(9501, 230, "1")
+            k.Postavi("Drzava", "1")
+            Forme.frmOstaleFunkcije.btnAzurirajMaticnePodatke.PerformClick()
+            Forme.frmOstaleFunkcije.Close()
+            Assert.Contains("Podaci učitani !", d.Messages)
+        End Using
+        Assert.Equal("JS Ana", db.Exec("SELECT ImeOperatera FROM Operateri WHERE Sifra='9511'"))
+        Assert.Equal("12", db.Exec("SELECT Pwd FROM Operateri WHERE Sifra='9512'"))
+        Assert.Equal(13D, CDec(db.Exec("SELECT p.Stopa FROM Artikli a JOIN PoreziPDV p ON p.ID=a.Porez WHERE a.Sifra='JS9522'")))
+        Assert.Equal(1.4D, CDec(db.Exec("SELECT c.MPC1 FROM Cjenik c JOIN Artikli a ON a.ID=c.IDArtikla WHERE a.Sifra='JS9521' AND c.MT=9501 AND c.Kasa=7")))
+        Assert.Equal(2.1D, CDec(db.Exec("SELECT c.MPC1 FROM Cjenik c JOIN Artikli a ON a.ID=c.IDArtikla WHERE a.Sifra='JS9522' AND c.MT=9501 AND c.Kasa=7")))
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Cjenik WHERE MT=9599")))
+    End Sub
+    ''' <summary>The background timer's tick, as cls_timer raises it every 10 seconds.</summary>
+    Private Shared Sub TimerTick()
+        GetType(cls_timer).GetMethod("OnTimedEvent", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, {Nothing, Nothing})
+    End Sub
+
+    Private Shared Function SlobodanPort() As Integer
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim p = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Return p
+    End Function
+
+    ''' <summary>
+    ''' C8: on an IN2 till (options 230 and 233) each paid receipt goes to IN2 and is marked sent on
+    ''' its answer; one paid while IN2 was down stays unsent until the background timer sends it.
+    ''' </summary>
+    <Fact>
+    Public Sub IN2_paid_receipts_are_sent_to_IN2_and_marked_sent()
+        Using k As New Blagajna(db, 9502)
+            k.Postavi("Drzava", "1")
+            k.Postavi("FiskalnaBlagajna", "1")
+            Opcija(9502, 230, "1")
+            Opcija(9502, 233, "1")
+            k.Postavi("IN2", "http://127.0.0.1:" & SlobodanPort() & "/POSNETWS")
+            k.Narudzba(9531, "JS Kapucino", 2D, 1.8D)
+            Using d As New Dialogs(DialogResult.Yes)
+                mod_naplata.naplati_sve(Blagajna.Gotovina, 9531)
+            End Using
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=9502 AND SmartSRVStatus=0")))
+            Using in2s = IN2(9502)
+                k.Postavi("IN2", "http://127.0.0.1:" & in2s.Port & "/POSNETWS")
+                k.Narudzba(9532, "JS Sok", 1D, 2.5D)
+                k.Narudzba(9532, "JS Voda", 3D, 1.2D)
+                Using d As New Dialogs(DialogResult.Yes)
+                    mod_naplata.naplati_sve(Blagajna.Gotovina, 9532)
+                End Using
+                Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=9502 AND SmartSRVStatus=0")))
+                modPCKasa.timeout_provjere_nefiskaliziranih_racuna = 3600
+                Try
+                    TimerTick()
+                Finally
+                    modPCKasa.timeout_provjere_nefiskaliziranih_racuna = 0
+                End Try
+            End Using
+        End Using
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=9502 AND SmartSRVStatus=0")))
+        Dim poslano = File.ReadAllLines(Path.Combine(db.Spool, "IN2.txt")).Where(Function(l) l.StartsWith("PosaljiRN MT 9502 ")).ToArray()
+        Assert.Equal(2, poslano.Length)
+        Assert.EndsWith("stavki 2 ukupno 6.10", poslano(0))
+        Assert.EndsWith("stavki 1 ukupno 3.60", poslano(1))
+    End Sub
+    ''' <summary>The text of the last spool file that contains tekst, or Nothing.</summary>
+    Private Function Ispis(tekst As String) As String
+        Return Directory.GetFiles(db.Spool, "*", SearchOption.AllDirectories).OrderBy(Function(f) File.GetLastWriteTimeUtc(f)).Select(Function(f) File.ReadAllText(f)).LastOrDefault(Function(s) s.Contains(tekst))
+    End Function
+
+    ''' <summary>
+    ''' T30: a table paid on the bill screen's MOL key is charged on the card on the MOL terminal
+    ''' (refused while the card's means don't cover it), the receipt number joined to the
+    ''' transaction and the card slip printed; its storno reverses the charge; receipt numbers
+    ''' that could not be sent are sent again by the login screen's MOL timer.
+    ''' </summary>
+    <Fact>
+    Public Sub MOL_card_payment_storno_and_resend_of_receipt_numbers()
+        Dim mapa = Path.Combine(db.DataDir, "mol")
+        Directory.CreateDirectory(mapa)
+        Dim kartica = Path.Combine(mapa, "kartica.txt")
+        File.WriteAllText(kartica, "7005550000123456;10.00;JS VOZAC;27-12")
+        Using k As New Kasa88(db), mol As New Usluga("MolService", "--dir", mapa),
+              p As New Postavka("MolService", "http://127.0.0.1:" & mol.Port & "/MolService/Service.asmx")
+            k.Prijava("9541", 226)
+            db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (951,'JS MOL',1,1,0,'MOL',0)")
+            db.Exec("INSERT INTO TipkePlacanja (BrTipke,MT,Kasa,IDPlacanja,TekstTipke,PrikazSlike) VALUES (3,88,8,951,'MOL',0)")
+            db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('lit')")
+            db.Exec("INSERT INTO MTPP (Stopa,PPID,MT) VALUES (0,0,88)")
+            Dim ulje = k.ArtiklUgo("JS Motorno ulje", 12.5D)
+            Dim tekucina = k.ArtiklUgo("JS Tekucina", 4D)
+            db.Exec("UPDATE Artikli SET JMJ=(SELECT MAX(IDJMJ) FROM JMJ) WHERE ID IN (@p0,@p1)", ulje, tekucina)
+            k.Narudzba(951, ulje, "JS Motorno ulje", 2, 12.5D)
+            k.Narudzba(951, tekucina, "JS Tekucina", 1, 4D)
+            Using d As New Dialogs(DialogResult.Yes)
+                Kasa88.Stol(951)
+                Kasa88.Klik(Forme.frmKasaUgo_1024.btnRacun)
+                Application.DoEvents()
+                Dim r = Forme.frmRacunSplit_1024
+                Kasa88.Klik(r.btnSveDodaj)
+                Kasa88.Klik(r.btnPlacanje3)
+                Application.DoEvents()
+                Assert.Contains("Nedovoljno sredstava na kartici (raspoloživo 10.00)", d.Messages)
+                Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=951")))
+                File.WriteAllText(kartica, "7005550000123456;100.00;JS VOZAC;27-12")
+                Kasa88.Klik(r.btnPlacanje3)
+                Application.DoEvents()
+            End Using
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=951")))
+            Dim id = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=88 AND Stol=951"))
+            Dim br = CInt(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", id))
+            Assert.Equal(1001, CInt(db.Exec("SELECT MOL_BrojTransakcije FROM RacuniG WHERE ID=@p0", id)))
+            Assert.Equal("7005550000123456;71.00;JS VOZAC;27-12", File.ReadAllText(kartica))
+            Dim slip = Ispis("KARTICNO TERECENJE")
+            Assert.Contains("7005550000123456", slip)
+            Assert.Contains("JS VOZAC", slip)
+
+            ' Storno of the receipt: the charge goes back to the card.
+            Using d As New Dialogs(DialogResult.Yes)
+                modPCKasa.Storno(id, -29D)
+            End Using
+            Assert.Equal("7005550000123456;100.00;JS VOZAC;27-12", File.ReadAllText(kartica))
+            Assert.Contains("STORNO/REFUND", Ispis("KARTICNO TERECENJE"))
+
+            ' Receipt numbers left unsent: the known transaction's goes, the unknown one's stays.
+            db.Exec("INSERT INTO MolNeuspjesnoPoslaniBrRN (BrojTransakcije,BrojRN) VALUES (1001,@p0)", br)
+            db.Exec("INSERT INTO MolNeuspjesnoPoslaniBrRN (BrojTransakcije,BrojRN) VALUES (999,5)")
+            Using d As New Dialogs(), login As New frmLoginUGO
+                login.GetType().GetMethod("timer_MOLcard_Tick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(login, {login, EventArgs.Empty})
+            End Using
+            Assert.Equal("999", CStr(db.Exec("SELECT BrojTransakcije FROM MolNeuspjesnoPoslaniBrRN")))
+            Dim mol_txt = File.ReadAllLines(Path.Combine(db.Spool, "Mol.txt"))
+            Assert.Contains(mol_txt, Function(l) l.StartsWith("Transaction ecr 8 7005550000123456 29.00 ODBIJENO"))
+            Assert.Contains(mol_txt, Function(l) l = "Transaction 1001 ecr 8 7005550000123456 29.00 stavki 2")
+            Assert.Equal(2, mol_txt.Where(Function(l) l = "SetReceiptNumber 1001 rn " & br).Count())
+            Assert.Contains(mol_txt, Function(l) l.StartsWith("TransactionReversal 1002 of 1001 7005550000123456 29.00"))
+            Assert.Contains("SetReceiptNumber 999 rn 5 NEPOZNATA", mol_txt)
+        End Using
+    End Sub
+End Class
