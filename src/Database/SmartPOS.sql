@@ -1314,7 +1314,8 @@ CREATE TABLE [dbo].[OtpisS](
     [Ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_Ambalaza] DEFAULT ((0)),
     [EAN] [nvarchar](50) NULL,
     [UnesenaKolicina] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_UnesenaKolicina] DEFAULT ((0)),
-    [UdioJMJ] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_UdioJMJ] DEFAULT ((0))
+    [UdioJMJ] [decimal](18, 4) NULL CONSTRAINT [DF_OtpisS_UdioJMJ] DEFAULT ((0)),
+    [UnesenaCijena] [decimal](18, 4) NULL
 ) ON [PRIMARY]
 GO
 
@@ -1355,7 +1356,8 @@ CREATE TABLE [dbo].[OtpremnicaS](
     [Kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_Kolicina] DEFAULT ((0)),
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_OtpremnicaS_IDArtikla] DEFAULT ((0)),
     [NC] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_NC] DEFAULT ((0)),
-    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_MPC] DEFAULT ((0))
+    [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_OtpremnicaS_MPC] DEFAULT ((0)),
+    [Ambalaza] [decimal](18, 4) NULL
 ) ON [PRIMARY]
 GO
 
@@ -1897,7 +1899,11 @@ CREATE TABLE [dbo].[VPRStavke](
     [ID] [bigint] NULL CONSTRAINT [DF_VPRStavke_ID] DEFAULT ((0)),
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_VPRStavke_IDArtikla] DEFAULT ((0)),
     [NC] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_NC] DEFAULT ((0)),
-    [ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_ambalaza] DEFAULT ((0))
+    [ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_ambalaza] DEFAULT ((0)),
+    [MPC] [decimal](18, 4) NULL,
+    [PDVID] [int] NULL,
+    [PDVStopa] [decimal](18, 4) NULL,
+    [PDVIznos] [decimal](18, 4) NULL
 ) ON [PRIMARY]
 GO
 
