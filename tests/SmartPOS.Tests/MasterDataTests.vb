@@ -677,6 +677,41 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Table_names_are_entered_renamed_and_deleted_for_the_till()
+        Using p1 As New Postavka("BrKase", "65"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            Klik(menu, "btnStoloviNazivi_Def_Click")
+            Dim f = Forme.frmStoloviNaziv_DEF
+            Assert.True(f.Visible)
+            ' A name without its table number is not saved.
+            f.txtNaziv.Text = "JM Bez stola"
+            f.btnSpremi.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM StoloviNaziv_DEF WHERE MT=1 AND Kasa=65")))
+            For Each stol In {New With {.Stol = 12, .Naziv = "JM Terasa 1"}, New With {.Stol = 14, .Naziv = "JM Šank"}}
+                f.nudStol.Value = stol.Stol
+                f.txtNaziv.Text = stol.Naziv
+                f.btnSpremi.PerformClick()
+            Next
+            Assert.Equal(2, f.dgvStolovi.RowCount)
+            Dim odaberi = Sub(stol As Integer)
+                              f.dgvStolovi.ClearSelection()
+                              f.dgvStolovi.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("Stol").Value) = stol).Selected = True
+                              Klik(f, "dgvStolovi_Click")
+                          End Sub
+            odaberi(12)
+            Assert.Equal("JM Terasa 1", f.txtNaziv.Text)
+            f.txtNaziv.Text = "JM Terasa A"
+            f.btnSpremi.PerformClick()
+            odaberi(14)
+            f.btnBrisi.PerformClick()
+            Assert.Equal("JM Terasa A", db.Exec("SELECT Naziv FROM StoloviNaziv_DEF WHERE MT=1 AND Kasa=65 AND Stol=12"))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM StoloviNaziv_DEF WHERE MT=1 AND Kasa=65")))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub A_new_customer_entered_from_the_customer_search_is_returned_to_the_caller()
         Using d As New Dialogs(DialogResult.Yes),
               k1 As New Kad(Of frmFindKupac)(Sub(f) f.btnNoviKupac.PerformClick()),
