@@ -417,6 +417,47 @@ Public Class StockDocumentsTests
         Assert.True(CBool(db.Exec("SELECT Zakljuceno FROM KalkulacijeG WHERE ID=6200041")))
         Assert.False(CBool(db.Exec("SELECT Zakljuceno FROM KalkulacijeG WHERE ID=6200042")))
     End Sub
+
+    <Fact>
+    Public Sub Stock_card_lists_an_articles_receipt_and_write_off_with_the_running_balance()
+        Dim art = Artikl("JM Rakija 0,7", 3, "3850000062051")
+        Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes), c = Kultura()
+            modPCKasa.mStanjeArtikala = 1
+            Dim robno As New frmRobno
+            robno.Show()
+            robno.btnPrimka.PerformClick()
+            Dim f = Forme.frmPrimka
+            f.nudDobavljac.Value = 6201
+            f.nudIDArtikla.Value = art
+            f.nudKolicina.Value = 12
+            f.btnSpremiStavku.PerformClick()
+            f.btnOdustani.PerformClick()
+            Forme.frmRobno.btnOtpis.PerformClick()
+            f = Forme.frmPrimka
+            f.txtDokument.Text = "JM razbijeno"
+            f.nudIDArtikla.Value = art
+            f.nudKolicina.Value = 2
+            f.btnSpremiStavku.PerformClick()
+            f.btnOdustani.PerformClick()
+
+            Forme.frmRobno.btnSkladisnaKartica.PerformClick()
+            Dim k = Forme.frmSkladisnaKartica
+            Assert.True(k.Visible)
+            ' Without an article nothing is listed.
+            k.btnPrikazi.PerformClick()
+            Assert.Null(k.dgvKartica.DataSource)
+            k.nudIDArtikla.Value = art
+            Assert.Equal("JM Rakija 0,7", k.lblNazivArtikla.Text)
+            k.btnPrikazi.PerformClick()
+            Dim redovi = k.dgvKartica.Rows.Cast(Of DataGridViewRow)().ToList()
+            Assert.Equal(2, redovi.Count)
+            Assert.Equal("PRIMKA", CStr(redovi(0).Cells("Dokument").Value))
+            Assert.Equal(12D, CDec(redovi(0).Cells("Ulaz").Value))
+            Assert.Equal("OTPIS", CStr(redovi(1).Cells("Dokument").Value))
+            Assert.Equal(10D, CDec(redovi(1).Cells("Stanje").Value))
+            k.Close()
+        End Using
+    End Sub
 End Class
 
 ''' <summary>
