@@ -23,9 +23,9 @@ Public Class ServicesTests
     End Property
 
     ''' <summary>Sets the till's app option br (read_opt makes its row) to vrijednost.</summary>
-    Private Sub Opcija(mt As Integer, br As Integer, vrijednost As String)
+    Private Sub Opcija(mt As Integer, br As Integer, vrijednost As String, Optional kasa As Integer = Blagajna.Kasa)
         read_opt(1, br)
-        db.Exec("UPDATE app_opcije SET Opcija=@p0 WHERE Aplikacija=1 AND MT=@p1 AND Kasa=@p2 AND BrOpcije=@p3", vrijednost, mt, Blagajna.Kasa, br)
+        db.Exec("UPDATE app_opcije SET Opcija=@p0 WHERE Aplikacija=1 AND MT=@p1 AND Kasa=@p2 AND BrOpcije=@p3", vrijednost, mt, kasa, br)
     End Sub
 
     ''' <summary>The IN2 stand-in with the ERP's master data of these tests (two operators, two articles, prices of MT 9501 and of another MT).</summary>
@@ -192,6 +192,55 @@ Public Class ServicesTests
             Assert.Equal(2, mol_txt.Where(Function(l) l = "SetReceiptNumber 1001 rn " & br).Count())
             Assert.Contains(mol_txt, Function(l) l.StartsWith("TransactionReversal 1002 of 1001 7005550000123456 29.00"))
             Assert.Contains("SetReceiptNumber 999 rn 5 NEPOZNATA", mol_txt)
+        End Using
+    End Sub
+    ''' <summary>Pays table stol on the bill screen's key 3 (a payment type with an EFT name: the multiple-payment screen), in cash there.</summary>
+    Private Shared Sub PlatiVise(stol As Integer)
+        ' The multiple-payment screen (amount: the whole bill), then the receipt's note on the keyboard (none).
+        Using d As New Dialogs(DialogResult.Yes), n As New Kad(Of frmKolicina)(Sub(f) f.ok()), t As New Kad(Of frmTipkovnica)(Sub(f) Kasa88.Klik(f.Button2)),
+              p As New Kad(Of frmVisestrukoPlacanje)(Sub(f)
+                                                         f.dgv1.ClearSelection()
+                                                         f.dgv1.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = 0).Selected = True
+                                                         Kasa88.Klik(f.dgv1)
+                                                         Kasa88.Klik(f.btnPotvrda)
+                                                     End Sub)
+            Kasa88.Stol(stol)
+            Kasa88.Klik(Forme.frmKasaUgo_1024.btnRacun)
+            Application.DoEvents()
+            Kasa88.Klik(Forme.frmRacunSplit_1024.btnSveDodaj)
+            Kasa88.Klik(Forme.frmRacunSplit_1024.btnPlacanje3)
+            Application.DoEvents()
+            Assert.True(p.Odradjeno)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' T34: with lunch orders on (options 238, 239) the menus of a paid receipt are posted to the
+    ''' lunch service as {"OrderItems":[...]}; a receipt without menus posts nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub Lunch_menus_of_a_paid_receipt_are_posted_to_the_lunch_service()
+        Using k As New Kasa88(db), lunch As New Usluga("LunchService")
+            k.Prijava("9542", 226)
+            Opcija(Kasa88.MT, 238, "1", Kasa88.Kasa)
+            Opcija(Kasa88.MT, 239, "http://127.0.0.1:" & lunch.Port & "/api/orders", Kasa88.Kasa)
+            db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (952,'JS Vise',1,1,0,'JS EFT',0)")
+            db.Exec("DELETE FROM TipkePlacanja WHERE MT=88 AND Kasa=8 AND BrTipke=3")
+            db.Exec("INSERT INTO TipkePlacanja (BrTipke,MT,Kasa,IDPlacanja,TekstTipke,PrikazSlike) VALUES (3,88,8,952,'VISE',0)")
+            Dim sok = k.ArtiklUgo("JS Sok 953", 3D)
+            Dim meni1 = k.ArtiklUgo("JS Meni A", 8D)
+            Dim meni2 = k.ArtiklUgo("JS Meni B", 9.5D)
+            db.Exec("UPDATE Artikli SET Vrsta=4 WHERE ID IN (@p0,@p1)", meni1, meni2)
+            k.Narudzba(952, sok, "JS Sok 953", 1, 3D)
+            PlatiVise(952)
+            k.Narudzba(953, meni1, "JS Meni A", 2, 8D)
+            k.Narudzba(953, meni2, "JS Meni B", 1, 9.5D)
+            k.Narudzba(953, sok, "JS Sok 953", 1, 3D)
+            db.Exec("UPDATE Narudzbe SET Vrsta=4 WHERE MT=88 AND Stol=953 AND IDArtikla IN (@p0,@p1)", meni1, meni2)
+            PlatiVise(953)
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol IN (952,953)")))
+            Dim poslano = File.ReadAllLines(Path.Combine(db.Spool, "Lunch.txt"))
+            Assert.Equal({"Order 1 /api/orders " & meni1 & " x 2, " & meni2 & " x 1 amount 3"}, poslano)
         End Using
     End Sub
 End Class
