@@ -243,4 +243,46 @@ Public Class ServicesTests
             Assert.Equal({"Order 1 /api/orders " & meni1 & " x 2, " & meni2 & " x 1 amount 3"}, poslano)
         End Using
     End Sub
+    ''' <summary>
+    ''' Adverts: with the ad service on (settings ADCent_*), each printed receipt asks the ad service
+    ''' for an ad; without one nothing is added, with the ad placed in the service's folder the
+    ''' receipt prints it (downloaded once, then from the program's cache) and is marked with its campaign.
+    ''' </summary>
+    <Fact>
+    Public Sub Advert_placed_in_the_ad_service_is_printed_on_the_receipt()
+        Dim mapa = Path.Combine(db.DataDir, "ads")
+        Directory.CreateDirectory(mapa)
+        Using k As New Blagajna(db, 9503), ad As New Usluga("AdService", "--dir", mapa)
+            k.Postavi("ADCent_Aktivno", "1")
+            k.Postavi("ADCent_LicenceId", modRegistracija.Encrypt("9503"))
+            k.Postavi("ADCent_URL_AD", modRegistracija.Encrypt("http://127.0.0.1:" & ad.Port & "/api/ads/requestAd"))
+            k.Postavi("ADCent_URL_Image", modRegistracija.Encrypt("http://127.0.0.1:" & ad.Port & "/api/ads/download"))
+            Dim racuni As New List(Of Long)
+            For Each s In {Tuple.Create(9551, "JS Kroasan", 1.6D), Tuple.Create(9552, "JS Burek", 2.4D), Tuple.Create(9553, "JS Jogurt", 1.1D)}
+                If s.Item1 = 9552 Then
+                    Using b As New Drawing.Bitmap(48, 24)
+                        Using g = Drawing.Graphics.FromImage(b)
+                            g.Clear(Drawing.Color.White)
+                            g.FillRectangle(Drawing.Brushes.Black, 8, 4, 32, 16)
+                        End Using
+                        b.Save(Path.Combine(mapa, "JS Pekara.png"), Drawing.Imaging.ImageFormat.Png)
+                    End Using
+                End If
+                k.Narudzba(s.Item1, s.Item2, 1D, s.Item3)
+                Using d As New Dialogs(DialogResult.Yes)
+                    mod_naplata.naplati_sve(Blagajna.Gotovina, s.Item1)
+                End Using
+                racuni.Add(CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=9503 AND Stol=@p0", s.Item1)))
+            Next
+            ' The ad as ESC/POS bit-image lines (ESC * 33) after the trailer; none without an ad.
+            Assert.DoesNotContain(ChrW(27) & "*!", k.Ispis("JS Kroasan"))
+            Assert.Contains(ChrW(27) & "*!", k.Ispis("JS Burek"))
+            Assert.Contains(ChrW(27) & "*!", k.Ispis("JS Jogurt"))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM ADCentSlike WHERE CampaignName='JS Pekara'")))
+            Dim trazeno = File.ReadAllLines(Path.Combine(db.Spool, "Ads.txt"))
+            Assert.Equal(3, trazeno.Where(Function(l) l.StartsWith("requestAd licence 9503 ")).Count())
+            Assert.Equal(1, trazeno.Where(Function(l) l.StartsWith("download ")).Count())
+            Assert.Equal({0, 1, 1}, racuni.Select(Function(i) CInt("0" & CStr(db.Exec("SELECT ADCentCampaignID FROM RacuniG WHERE ID=@p0", i)))).ToArray())
+        End Using
+    End Sub
 End Class
