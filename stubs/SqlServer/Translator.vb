@@ -301,7 +301,7 @@ Namespace SqlServer
                 j += 1
                 If T(j).IsSym("(") Then j = Match(j) : Continue While
                 If hasRef Then Exit While
-                If T(j).IsName AndAlso String.Equals(T(j).Text, target, StringComparison.OrdinalIgnoreCase) AndAlso Not At(j - 1).IsSym(".") AndAlso Not At(j + 1).IsSym(".") Then
+                If T(j).IsName AndAlso String.Equals(T(j).Text, target, StringComparison.OrdinalIgnoreCase) AndAlso (Not At(j - 1).IsSym(".") OrElse IsSchema(At(j - 2).Text)) AndAlso Not At(j + 1).IsSym(".") Then
                     hasRef = True
                     ' the target named once in FROM with an alias is that instance
                     Dim k = j + 1
@@ -985,10 +985,10 @@ Namespace SqlServer
                         If T(x).IsWord("AS") Then asAt = x : Exit For
                     Next
                     If asAt < 0 Then Throw New SqlError(102, "Incorrect syntax near 'CAST'.")
-                    Return "tsql_convert(" & Lit(TypeText(asAt + 1, k)) & ", " & Expr(j + 1, asAt) & ", NULL, " & If(fname = "TRY_CAST", "1", "0") & ")"
+                    Return "tsql_convert(" & Lit(TypeText(asAt + 1, k)) & ", " & DateAsNumber(TypeText(asAt + 1, k), j + 1, asAt) & ", NULL, " & If(fname = "TRY_CAST", "1", "0") & ")"
                 Case "CONVERT", "TRY_CONVERT"
                     Dim ty = TypeText(ar(0)(0), ar(0)(1))
-                    Return "tsql_convert(" & Lit(ty) & ", " & A(ar(1)) & ", " & If(ar.Count > 2, A(ar(2)), "NULL") & ", " & If(fname = "TRY_CONVERT", "1", "0") & ")"
+                    Return "tsql_convert(" & Lit(ty) & ", " & DateAsNumber(ty, ar(1)(0), ar(1)(1)) & ", " & If(ar.Count > 2, A(ar(2)), "NULL") & ", " & If(fname = "TRY_CONVERT", "1", "0") & ")"
                 Case "DATEADD" : Return "tsql_dateadd(" & PartName(ar(0)) & ", " & A(ar(1)) & ", " & A(ar(2)) & ")"
                 Case "DATEDIFF" : Return "tsql_datediff(" & PartName(ar(0)) & ", " & A(ar(1)) & ", " & A(ar(2)) & ")"
                 Case "DATEPART" : Return "tsql_datepart(" & PartName(ar(0)) & ", " & A(ar(1)) & ")"
@@ -1058,6 +1058,14 @@ Namespace SqlServer
             End Select
             If CtxIsFunc(fname) Then Return "tsql_udf(" & Lit(parts(parts.Count - 1).Text) & If(ar.Count > 0, ", " & all(), "") & ")"
             Throw New SqlError(195, "'" & parts(parts.Count - 1).Text & "' is not a recognized built-in function name.")
+        End Function
+
+        ''' <summary>A datetime converted to a number is its days after 1900-01-01 (to int: rounded).</summary>
+        Private Function DateAsNumber(typeText As String, a As Integer, b As Integer) As String
+            Dim k = KindOf(SqlType.Parse(typeText))
+            If Not IsNumKind(k) OrElse KindOf(InferType(a, b)) <> "d" Then Return Expr(a, b)
+            If k = "i" Then Return "round(tsql_dtdays(" & Expr(a, b) & "))"
+            Return "tsql_dtdays(" & Expr(a, b) & ")"
         End Function
 
         Private Function OverClause(k As Integer) As String
@@ -1163,6 +1171,9 @@ Namespace SqlServer
             End Select
             If tk.IsWord("NULL") Then Return Nothing
             If tk.IsWord("CASE") Then
+                ' the first typed branch decides, except that text branches give the longest text,
+                ' as SQL Server types a CASE by all its result expressions
+                Dim res As SqlType = Nothing
                 For i = a + 1 To b - 1
                     If T(i).IsWord("CASE") Then i = MatchEnd(i, b) - 1 : Continue For
                     If T(i).IsSym("(") Then i = Match(i) : Continue For
@@ -1174,10 +1185,17 @@ Namespace SqlServer
                             e += 1
                         End While
                         Dim ty = InferType(i + 1, e)
-                        If ty IsNot Nothing Then Return ty
+                        If ty IsNot Nothing Then
+                            If res Is Nothing Then
+                                res = ty
+                                If Not ty.IsString Then Return ty
+                            ElseIf ty.IsString AndAlso res.Length <> -1 AndAlso (ty.Length = -1 OrElse ty.Length > res.Length) Then
+                                res = New SqlType With {.Name = res.Name, .Length = ty.Length}
+                            End If
+                        End If
                     End If
                 Next
-                Return Nothing
+                Return res
             End If
             If Not tk.IsName Then Return Nothing
             ' name [. name]* [( args )]
@@ -1198,6 +1216,18 @@ Namespace SqlServer
 
         Public Function ColumnType(qual As String, col As String) As SqlType
             If Ctx Is Nothing Then Return Nothing
+            ' A column of a derived table, (SELECT ...) [AS] qual, has the type of that select's item.
+            If qual IsNot Nothing AndAlso Not Aliases.ContainsKey(qual) AndAlso Not Ctx.IsTable(qual) AndAlso dubina < 16 Then
+                Dim p = DerivedTable(qual)
+                If p >= 0 Then
+                    dubina += 1
+                    Try
+                        Return DerivedColumnType(p, col)
+                    Finally
+                        dubina -= 1
+                    End Try
+                End If
+            End If
             If qual IsNot Nothing Then
                 Dim tbl = If(Aliases.ContainsKey(qual), Aliases(qual), qual)
                 Dim ty = Ctx.ColumnType(tbl, col)
@@ -1206,6 +1236,42 @@ Namespace SqlServer
             For Each tb In Tables
                 Dim ty = Ctx.ColumnType(tb, col)
                 If ty IsNot Nothing Then Return ty
+            Next
+            Return Nothing
+        End Function
+
+        Private dubina As Integer
+
+        ''' <summary>The position of the "(" of the derived table (SELECT ...) [AS] name in this statement, or -1.</summary>
+        Private Function DerivedTable(name As String) As Integer
+            For p = 0 To T.Count - 2
+                If Not (T(p).IsSym("(") AndAlso T(p + 1).IsWord("SELECT")) Then Continue For
+                Dim m = Match(p)
+                Dim k = m + 1
+                If At(k).IsWord("AS") Then k += 1
+                If At(k).IsName AndAlso String.Equals(At(k).Text, name, StringComparison.OrdinalIgnoreCase) Then Return p
+            Next
+            Return -1
+        End Function
+
+        ''' <summary>The type of the item named col in the select list of the derived table opening at p (Nothing when unknown).</summary>
+        Private Function DerivedColumnType(p As Integer, col As String) As SqlType
+            Dim m = Match(p)
+            Dim le = FindTop(p + 2, m, "FROM", "INTO", "WHERE", "GROUP", "HAVING", "ORDER", "FOR", "OPTION", "UNION")
+            If le < 0 Then le = m
+            Dim i = p + 2
+            If T(i).IsWord("DISTINCT") Then i += 1
+            If T(i).IsWord("TOP") Then Return Nothing
+            For Each r In SplitTop(i, le)
+                Dim x = r(0), y = r(1)
+                If y <= x OrElse Not T(y - 1).IsName OrElse Not String.Equals(T(y - 1).Text, col, StringComparison.OrdinalIgnoreCase) Then Continue For
+                Dim e = y
+                If y - x >= 3 AndAlso T(y - 2).IsWord("AS") Then
+                    e = y - 2
+                ElseIf y - x >= 2 AndAlso Not T(y - 2).IsSym(".") AndAlso EndsOperand(y - 2) Then
+                    e = y - 1
+                End If
+                Return InferType(x, e)
             Next
             Return Nothing
         End Function

@@ -19,6 +19,8 @@ Public Class LoyaltyTests
     Private ReadOnly k As Kasa88
     Private ReadOnly servis As Process
     Private ReadOnly podaci As String
+    ''' <summary>The dialogs the tests answered: the program closes them without disposing them, so they are disposed while the forms that own them still live.</summary>
+    Private Shared ReadOnly Dijalozi As New List(Of Form)
 
     Public Sub New(db As ProgramDb)
         Me.db = db
@@ -56,8 +58,12 @@ Public Class LoyaltyTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each dijalog In Dijalozi
+            If Not dijalog.IsDisposed Then dijalog.Dispose()
+        Next
+        Dijalozi.Clear()
         k.Dispose()
-        For Each s In {"Prepaid=0", "BrKaseInt=0", "PrepaidURL="}
+        For Each s In {"Prepaid=0", "BrKaseInt=0", "PrepaidURL=", "LoyalityUvijekCijena2=1"}
             SaveSetting(modPCKasa.myEXEname, "Param", s.Split("="c)(0), s.Split("="c)(1))
         Next
         Zaustavi()
@@ -107,6 +113,7 @@ Public Class LoyaltyTests
     ''' <summary>Answers the card entry dialog (frmLoyalityInput) with the card number typed on its keypad and Enter.</summary>
     Private Shared Function Ocitaj(broj As String) As Kad(Of frmLoyalityInput)
         Return New Kad(Of frmLoyalityInput)(Sub(f)
+                                                 Dijalozi.Add(f)
                                                  f.txtInput.Text = broj
                                                  Kasa88.Tipka(f.txtInput, Keys.Enter)
                                              End Sub)
@@ -170,6 +177,7 @@ Public Class LoyaltyTests
         Dim poruke As New List(Of String)
         Using d As New Dialogs(DialogResult.Yes),
               u As New Kad(Of frmPrepaidUplata)(Sub(f)
+                                                    Dijalozi.Add(f)
                                                     ' OK with no amount is refused; then 50 on the keypad.
                                                     TablesTests.Klik(f.btnOK)
                                                     poruke.Add(Global.SmartPOS.My.MyProject.Forms.frmPoruka.lblPoruka.Text)
@@ -226,6 +234,7 @@ Public Class LoyaltyTests
         Dim vidljivo As New List(Of String)
         Using d As New Dialogs(),
               s As New Kad(Of frmPrepaidStanje)(Sub(f)
+                                                    Dijalozi.Add(f)
                                                     vidljivo.AddRange({f.lblPoruka.Text, f.lblIme.Text, f.lblSaldo.Text, f.lblPrepaidPopust.Text})
                                                     Kasa88.Klik(f.btnOK)
                                                 End Sub)
@@ -284,56 +293,89 @@ Public Class LoyaltyTests
         Assert.Equal(CStr(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", storno)), t("OrigBillNumber"))
     End Sub
 
-    <Fact(Skip:="The bill screen's free-items step LoyalityGratis(card) (frmRacunSplit_1024.2.vb:246) is missing: the call binds to the database upgrade's LoyalityGratis(SqlConnection) (modUpdateBaze.27.vb:115), the card number does not cast to a connection, and Loyality() ends in 'Greška pri čitanju loyality kartica' before the points form.")>
-    Public Sub L6_loyalty_points_are_redeemed_on_the_bill_screen_and_taken_off_the_paid_receipt()
+    <Fact>
+    Public Sub L6_loyalty_card_on_the_bill_screen_gives_a_free_item_and_redeems_points_off_the_bill()
         k.Prijava("8856", 226, 228)
         SaveSetting(modPCKasa.myEXEname, "Param", "Prepaid", "0")
-        db.Exec("INSERT INTO LoyalityCard (Kartica,Aktivan,NazivKorisnika,VrijediDo,Napomena,AdresaKorisnika,PTT,Grad,EmailKorisnika,SkupljaBodove) VALUES ('JTLOY2006',1,'JTLOY Mia Jurić','2030-12-31','','Ilica 1','10000','Zagreb','mia@example.com',1)")
+        StolSDvaArtikla(856)
+        Dim kava = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Naziv='JTLOY Kava 856'"))
+        ' A card of the till's own loyalty list (LoyalityUvijekCijena2 0): valid, active, all articles at its 0 % discount, collecting points.
+        SaveSetting(modPCKasa.myEXEname, "Param", "LoyalityUvijekCijena2", "0")
+        db.Exec("INSERT INTO LoyalityCard (Kartica,Aktivan,NazivKorisnika,VrijediDo,Napomena,AdresaKorisnika,PTT,Grad,EmailKorisnika,SkupljaBodove,SviArtikli,Popust,iznospopusta,Cjenik,BrojCjenika,DopustenaPlacanja) " &
+                "VALUES ('JTLOY2006',1,'JTLOY Mia Jurić',@p0,'','Ilica 1','10000','Zagreb','mia@example.com',1,'1',1,0,0,1,'0')", Date.Today.AddYears(1))
         db.Exec("INSERT INTO LoyalityPostavkeBodovi (Kartica,VrijediOd,VrijediDo,BodUlaz,MinPotrosnja,BodIzlaz) VALUES ('JTLOY2006',@p0,@p1,1,10,10)", Date.Today.AddDays(-1), Date.Today.AddDays(30))
         db.Exec("INSERT INTO LoyalityBodovi (Kartica,MT,UkupnoBodova) VALUES ('JTLOY2006',@p0,200)", Kasa88.MT)
-        If CInt(db.Exec("SELECT COUNT(*) FROM VrstePlacanja WHERE ID=887")) = 0 Then db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (887,'JTLOY Vise placanja',1,1,0,'JTLOY EFT',0)")
-        db.Exec("DELETE FROM TipkePlacanja WHERE MT=@p0 AND Kasa=@p1 AND BrTipke=3", Kasa88.MT, Kasa88.Kasa)
-        db.Exec("INSERT INTO TipkePlacanja (BrTipke,MT,Kasa,IDPlacanja,TekstTipke,PrikazSlike) VALUES (3,@p0,@p1,887,'VISE',0)", Kasa88.MT, Kasa88.Kasa)
-        StolSDvaArtikla(856)
-        Dim ponudjeno As Integer
+        ' Every second coffee bought with the card is free.
+        db.Exec("INSERT INTO CjenikLoyality (LoyalityKartica,MT,IDArtikla,Odjel,Gratis,nGratis) VALUES ('JTLOY2006',@p0,@p1,0,1,2)", Kasa88.MT, kava)
+        Dim ponudjeno As String = Nothing
         Using d As New Dialogs(DialogResult.Yes),
               b As New Kad(Of frmLoyalityBodovi)(Sub(f)
-                                                     ponudjeno = CInt(f.txtNum.Text)
-                                                     ' 55 of the card's 200 points, typed on the keypad.
-                                                     f.txtNum.Text = ""
-                                                     Kasa88.Klik(f.btn5)
-                                                     Kasa88.Klik(f.btn5)
+                                                     Dijalozi.Add(f)
+                                                     ponudjeno = f.txtNum.Text & " " & f.lblLoyalityKartica.Text.Split(Chr(10), Chr(13))(0)
+                                                     ' 40 points of the card's 200, typed on the keypad.
+                                                     Kasa88.Klik(f.btnBackspace)
+                                                     Kasa88.Klik(f.btn4)
+                                                     Kasa88.Klik(f.btn0)
                                                      Kasa88.Klik(f.btnOK)
-                                                 End Sub),
-              p As New Kad(Of frmVisestrukoPlacanje)(Sub(f)
-                                                         f.dgv1.ClearSelection()
-                                                         f.dgv1.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = 0).Selected = True
-                                                         Kasa88.Klik(f.dgv1)
-                                                         Kasa88.Klik(f.btnPotvrda)
-                                                     End Sub)
+                                                 End Sub)
             Kasa88.Stol(856)
             Kasa88.Klik(F.frmKasaUgo_1024.btnRacun)
             Application.DoEvents()
             Dim r = F.frmRacunSplit_1024
             Kasa88.Klik(r.btnSveDodaj)
+            ' A card the list does not know is refused; then the customer's card.
+            Using c = Ocitaj("JTLOY2999")
+                Kasa88.Klik(r.btnLoyality)
+            End Using
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.KARTICA_NE_POSTOJI, F.frmPoruka.lblPoruka.Text)
             Using c = Ocitaj("JTLOY2006")
                 Kasa88.Klik(r.btnLoyality)
             End Using
             Assert.True(b.Odradjeno)
             Assert.Equal("JTLOY Mia Jurić", r.lblLoyalityKorisnik.Text)
-            Assert.Equal("55", r.lblBodovi.Text)
-            Assert.Equal("5,50", r.lblIznos.Text)
-            Kasa88.Klik(r.btnPlacanje3)
-            Application.DoEvents()
-            Assert.True(p.Odradjeno)
+            ' The second coffee is a free line of its own; 40 points (4,00) come off the 8,00 left.
+            Assert.Equal(3, r.dgvZaNaplatu.RowCount)
+            Assert.Equal("40", r.lblBodovi.Text)
+            Assert.Equal("50", r.lblBodoviPopust.Text)
+            Assert.Equal("4,00", r.lblIznos.Text)
+            Assert.Equal({Global.SmartPOS.My.Resources.Resources.ŽELITE_LI_ISKORISTITI_LOYALITY & vbCrLf & vbCrLf & Global.SmartPOS.My.Resources.Resources.JESTE_LI_SIGURNI0}, d.Messages)
+            ' Paid on the several-payments form (the receipt text keyboard answered empty): the card
+            ' payment (881) is not among the card's payments and is refused, then cash is taken.
+            Using p As New Kad(Of frmVisestrukoPlacanje)(Sub(f)
+                                                             Dijalozi.Add(f)
+                                                             f.dgv1.ClearSelection()
+                                                             f.dgv1.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = Kasa88.Kartica).Selected = True
+                                                             Kasa88.Klik(f.dgv1)
+                                                             f.dgv1.ClearSelection()
+                                                             Kasa88.Klik(f.btnPotvrda)
+                                                         End Sub),
+                  t As New Kad(Of frmTipkovnica)(Sub(f)
+                                                     Dijalozi.Add(f)
+                                                     Kasa88.Klik(f.Button2)
+                                                 End Sub)
+                Kasa88.Klik(r.btnSvaPlacanja)
+                Application.DoEvents()
+                Assert.True(p.Odradjeno)
+            End Using
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.KARTICA_NEMA_OVLASTI_ZA_OVU_VR, d.Messages.Last())
         End Using
-        ' The points form offered what pays the whole bill (11,00 at 10 points a kuna); 55 points are half of it.
-        Assert.Equal(110, ponudjeno)
+        ' The points form offered what pays all of the 8,00 (10 points a kuna).
+        Assert.Equal("80 JTLOY Mia Jurić", ponudjeno)
+        ' The receipt: the three lines, the free coffee at 100 %, the points' 50 % off the bill, 4,00 paid in cash.
         Dim id = Racun(856)
+        Assert.Equal("JTLOY2006", CStr(db.Exec("SELECT Loyalty FROM RacuniG WHERE ID=@p0", id)))
         Assert.Equal(50D, CDec(db.Exec("SELECT Popust FROM RacuniG WHERE ID=@p0", id)))
-        Assert.Equal(5.5D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", id)))
-        Assert.Equal(55, CInt(db.Exec("SELECT SUM(IskoristenoBodova) FROM LoyalityIskoristeniBodovi WHERE Kartica='JTLOY2006'")))
-        Assert.True(CInt(db.Exec("SELECT UkupnoBodova FROM LoyalityBodovi WHERE Kartica='JTLOY2006' AND MT=@p0", Kasa88.MT)) < 200)
+        Assert.Equal(3, CInt(db.Exec("SELECT COUNT(*) FROM RacuniS WHERE ID=@p0", id)))
+        Assert.Equal(100D, CDec(db.Exec("SELECT Popust FROM RacuniS WHERE ID=@p0 AND IDArtikla=@p1 AND BrStavke=3", id, kava)))
+        Assert.Equal(4D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0 AND IDPlacanja=0", id)))
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=856")))
+        ' The card: 200 - 40 redeemed + 4 earned on the 4,00 paid; the redemption and the free coffee kept.
+        Assert.Equal(164, CInt(db.Exec("SELECT UkupnoBodova FROM LoyalityBodovi WHERE Kartica='JTLOY2006' AND MT=88")))
+        Assert.Equal(40, CInt(db.Exec("SELECT SUM(IskoristenoBodova) FROM LoyalityIskoristeniBodovi WHERE Kartica='JTLOY2006'")))
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM LoyalityGratis WHERE Kartica='JTLOY2006' AND IDArtikla=@p0", kava)))
+        Dim ispis = k.Ispis("JTLOY Kolac 856")
+        Assert.Contains("-100,00%", ispis)
+        Assert.Contains("Gotovina                            4,00", ispis)
     End Sub
 
     <Fact>
@@ -379,6 +421,7 @@ Public Class LoyaltyTests
         Try
             Using d As New Dialogs(DialogResult.Yes),
                   t As New Kad(Of frmCentTipGosta)(Sub(f)
+                                                       Dijalozi.Add(f)
                                                        tipovi.AddRange(f.dgv.Rows.Cast(Of DataGridViewRow)().Select(Function(x) CStr(x.Cells("Naziv").Value)))
                                                        f.dgv.ClearSelection()
                                                        f.dgv.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells("Sifra").Value) = "5").Selected = True
@@ -424,6 +467,7 @@ Public Class LoyaltyTests
             Kasa88.Stol(859)
             ' Too little money: the "no funds" form; its cancel takes the discount back and books nothing.
             Using c = Ocitaj("JTLOY1009"), n As New Kad(Of frm_prepaid_nema_sredstava)(Sub(f)
+                                                                                          Dijalozi.Add(f)
                                                                                           saldo = f.lblSaldo.Text
                                                                                           Kasa88.Klik(f.btnKraj)
                                                                                       End Sub)

@@ -599,6 +599,119 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Payment_keys_of_the_till_are_defined_and_shown_again()
+        For Each o In {247, 248}
+            If CInt(db.Exec("SELECT COUNT(*) FROM OperateriOpcije WHERE IDOper=6100 AND IDOpcijeOper=@p0", o)) = 0 Then db.Exec("INSERT INTO OperateriOpcije (IDOper, IDOpcijeOper) VALUES (6100, @p0)", o)
+        Next
+        db.Exec("INSERT INTO VrstePlacanja (ID, Naziv, Popust, Aktivno, Vrsta) VALUES (6181, 'JM Gotovina', 0, 1, 0)")
+        db.Exec("INSERT INTO VrstePlacanja (ID, Naziv, Popust, Aktivno, Vrsta) VALUES (6182, 'JM Kartica', 0, 1, 1)")
+        Dim odaberi = Sub(f As frmDefiniranjePlacanja_1024, id As Long)
+                          f.dgvPlacanja.ClearSelection()
+                          f.dgvPlacanja.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDPlacanja").Value) = id).Selected = True
+                      End Sub
+        Using p1 As New Postavka("BrKase", "63"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            Klik(menu, "btnTipkePlacanja_Click")
+            Dim f = Forme.frmDefiniranjePlacanja_1024
+            Assert.True(f.Visible)
+            f.rbPlacanje1.Checked = True
+            ' Without a payment type picked, nothing is saved.
+            f.TextBox1.Text = "GOTOVINA"
+            f.dgvPlacanja.ClearSelection()
+            f.btnSpremi.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM TipkePlacanja WHERE MT=1 AND Kasa=63")))
+            odaberi(f, 6181)
+            f.btnSpremi.PerformClick()
+            f.rbPlacanje2.Checked = True
+            odaberi(f, 6182)
+            f.TextBox1.Text = "KARTICE"
+            f.btnSpremi.PerformClick()
+            Assert.Equal(6181L, CLng(db.Exec("SELECT IDPlacanja FROM TipkePlacanja WHERE MT=1 AND Kasa=63 AND BrTipke=1")))
+            Assert.Equal("KARTICE", db.Exec("SELECT TekstTipke FROM TipkePlacanja WHERE MT=1 AND Kasa=63 AND BrTipke=2"))
+            f.Close()
+            Forme.frmOstaleFunkcije.Close()
+
+            Dim g As New frmDefiniranjePlacanja_1024
+            g.Show()
+            Assert.Equal("GOTOVINA", g.rbPlacanje1.Text)
+            Assert.Equal("KARTICE", g.rbPlacanje2.Text)
+            Assert.Equal(6182L, CLng(g.rbPlacanje2.Tag))
+            g.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Articles_picked_for_a_vat_rate_change_get_the_new_rate_from_its_date()
+        Dim pdv = Osnova()
+        db.Exec("INSERT INTO PoreziPDV (Naziv, Stopa, Kategorija, NazivRacun, Aktivno) VALUES ('JM PDV 13 novi', 13, '', 'PDV 13%', 1)")
+        Dim novi = CInt(db.Exec("SELECT MAX(ID) FROM PoreziPDV WHERE Naziv='JM PDV 13 novi'"))
+        Dim art = Function(naziv As String) As Long
+                      db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan) VALUES (@p0, @p0, @p0, 9, 6110, @p1, 1)", naziv, pdv)
+                      Return CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Naziv=@p0", naziv))
+                  End Function
+        Dim jaja = art("JM22 Jaja"), brasno = art("JM22 Brašno"), sol = art("JM22 Sol")
+        Dim od = New Date(Date.Today.Year + 1, 1, 1)
+        Using p1 As New Postavka("NacinRada", "1"), p2 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            Klik(menu, "btnPromjenaPDVStope_Click")
+            Dim f = Forme.frmPripremaPodatakaPriPromjeniStopePoreza
+            Assert.True(f.Visible)
+            Odaberi(f.cboOdjeli, 6110)
+            f.btnPrikazi.PerformClick()
+            ' Salt is left unticked and keeps its rate.
+            For Each id In {jaja, brasno}
+                f.dgvArtikli.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = id).Cells("Odabir").Value = True
+            Next
+            Odaberi(f.cboPorez, novi)
+            f.dtpVrijediOd.Value = od
+            f.btnPrebaci.PerformClick()
+            Assert.Equal(novi, CInt(db.Exec("SELECT NoviPorez FROM Artikli WHERE ID=@p0", jaja)))
+            Assert.Equal(novi, CInt(db.Exec("SELECT NoviPorez FROM Artikli WHERE ID=@p0", brasno)))
+            Assert.Equal(od, CDate(db.Exec("SELECT NoviPorezVrijediOd FROM Artikli WHERE ID=@p0", brasno)))
+            Assert.NotEqual(novi, CInt(db.Exec("SELECT NoviPorez FROM Artikli WHERE ID=@p0", sol)))
+            Assert.Equal(pdv, CInt(db.Exec("SELECT Porez FROM Artikli WHERE ID=@p0", jaja)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Table_names_are_entered_renamed_and_deleted_for_the_till()
+        Using p1 As New Postavka("BrKase", "65"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            Klik(menu, "btnStoloviNazivi_Def_Click")
+            Dim f = Forme.frmStoloviNaziv_DEF
+            Assert.True(f.Visible)
+            ' A name without its table number is not saved.
+            f.txtNaziv.Text = "JM Bez stola"
+            f.btnSpremi.PerformClick()
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM StoloviNaziv_DEF WHERE MT=1 AND Kasa=65")))
+            For Each stol In {New With {.Stol = 12, .Naziv = "JM Terasa 1"}, New With {.Stol = 14, .Naziv = "JM Šank"}}
+                f.nudStol.Value = stol.Stol
+                f.txtNaziv.Text = stol.Naziv
+                f.btnSpremi.PerformClick()
+            Next
+            Assert.Equal(2, f.dgvStolovi.RowCount)
+            Dim odaberi = Sub(stol As Integer)
+                              f.dgvStolovi.ClearSelection()
+                              f.dgvStolovi.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("Stol").Value) = stol).Selected = True
+                              Klik(f, "dgvStolovi_Click")
+                          End Sub
+            odaberi(12)
+            Assert.Equal("JM Terasa 1", f.txtNaziv.Text)
+            f.txtNaziv.Text = "JM Terasa A"
+            f.btnSpremi.PerformClick()
+            odaberi(14)
+            f.btnBrisi.PerformClick()
+            Assert.Equal("JM Terasa A", db.Exec("SELECT Naziv FROM StoloviNaziv_DEF WHERE MT=1 AND Kasa=65 AND Stol=12"))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM StoloviNaziv_DEF WHERE MT=1 AND Kasa=65")))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub A_new_customer_entered_from_the_customer_search_is_returned_to_the_caller()
         Using d As New Dialogs(DialogResult.Yes),
               k1 As New Kad(Of frmFindKupac)(Sub(f) f.btnNoviKupac.PerformClick()),

@@ -923,7 +923,7 @@ Public Class TablesTests
         db.Exec("INSERT INTO GrupeGastroArtikala (NazivGrupe,IDGrupe) VALUES ('JT pecenje',767)")
         db.Exec("INSERT INTO OpcijeArtiklaGastro (NazivOpcije,IDGrupe,IDOpcije,Aktivno) VALUES ('JT krvavo',767,1,1)")
         db.Exec("INSERT INTO OpcijeArtiklaGastro (NazivOpcije,IDGrupe,IDOpcije,Aktivno) VALUES ('JT dobro pecen',767,2,1)")
-        db.Exec("UPDATE Artikli SET Opcija1=767 WHERE ID=@p0", a)
+        db.Exec("UPDATE Artikli SET Opcija1=767,Hrana=1 WHERE ID=@p0", a)
         Dim kasa = F.frmKasaUgo_1024
         Using d As New Dialogs(DialogResult.No)
             Assert.True(OtvoriStol(767))
@@ -954,10 +954,245 @@ Public Class TablesTests
             Assert.Equal({"JT krvavo", "JT dobro pecen"}, opcije)
             Assert.Single(d.Messages)
             Assert.Equal("21.00", kasa.lblIznos.Text.Replace(",", "."))
+            Assert.Equal(767, CInt(db.Exec("SELECT OpcijaIDGrupe1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", a)))
+            Assert.Equal(2, CInt(db.Exec("SELECT OpcijaID1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", a)))
+
+            ' The one-option-per-group key (9), from the group pop-up: without a picked line it asks for one.
+            db.Exec("DELETE FROM FunkTipkeGrupe WHERE MT=1 AND Kasa=1 AND FunkGrupaID=1")
+            db.Exec("INSERT INTO FunkTipkeGrupe (MT,Kasa,FunkGrupaID,Funk) VALUES (1,1,1,'9')")
+            Dim grupa = New Action(Of frmFunkcijskeTipkeGrupe)(Sub(f) Klik(f.pnlFunkcije.Controls.Cast(Of Control)().Single(Function(x) CInt(x.Tag) = 9)))
+            kasa.dgvKasaUgo.ClearSelection()
+            Using g As New Odgovor(Of frmFunkcijskeTipkeGrupe)(grupa)
+                Klik(FunkTipka(1001))
+            End Using
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.ODABERITE_STAVKU, F.frmPoruka.lblPoruka.Text)
+            kasa.dgvKasaUgo.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = a).Selected = True
+            Using g As New Odgovor(Of frmFunkcijskeTipkeGrupe)(grupa),
+                  o As New Odgovor(Of frmProsireneOpcije)(Sub(f)
+                                                              f.dgvOpcije.ClearSelection()
+                                                              f.dgvOpcije.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("colIDOpcije").Value) = 1).Selected = True
+                                                              Klik(f.btnOdaberi)
+                                                          End Sub)
+                Klik(FunkTipka(1001))
+            End Using
+            Assert.Single(d.Messages)
         End Using
         Assert.Equal(767, CInt(db.Exec("SELECT OpcijaIDGrupe1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", a)))
-        Assert.Equal(2, CInt(db.Exec("SELECT OpcijaID1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", a)))
+        Assert.Equal(1, CInt(db.Exec("SELECT OpcijaID1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", a)))
         Assert.Equal(0, CInt(db.Exec("SELECT OpcijaID1 FROM Narudzbe WHERE Stol=767 AND IDArtikla=@p0", b)))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Del_key_deletes_the_picked_line_only_when_the_option_allows_it()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Pivo 769", 3D), b = Artikl("JT Sok 769", 2.5D)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(769))
+            Kucaj(a)
+            Kucaj(b, 2)
+            Dim kasa = F.frmKasaUgo_1024
+            kasa.dgvKasaUgo.ClearSelection()
+            kasa.dgvKasaUgo.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = a).Selected = True
+            ' With option 248 off the key does nothing.
+            Opcija(248, "0")
+            Tipka(kasa, Keys.Delete)
+            Assert.Equal(1D, Kolicina(769, a))
+            Opcija(248, "1")
+            Try
+                Tipka(kasa, Keys.Delete)
+            Finally
+                Opcija(248, "0")
+            End Try
+            Assert.Empty(d.Messages)
+            Assert.Equal("5.00", kasa.lblIznos.Text.Replace(",", "."))
+        End Using
+        Assert.Equal(0D, Kolicina(769, a))
+        Assert.Equal(2D, Kolicina(769, b))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Predefined_kitchen_message_is_picked_for_a_line_on_the_till_and_in_the_menu()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Steak 770", 22D), b = Artikl("JT Cola 770", 3D)
+        db.Exec("UPDATE Artikli SET Hrana=1 WHERE ID=@p0", a)
+        db.Exec("UPDATE Artikli SET Hrana=0 WHERE ID=@p0", b)
+        db.Exec("INSERT INTO PredefPoruke (Poruka,Hrana,Pice,Ostalo) VALUES ('JT bez soli 770',1,0,0)")
+        db.Exec("INSERT INTO PredefPoruke (Poruka,Hrana,Pice,Ostalo) VALUES ('JT s ledom 770',0,1,0)")
+        Dim ponudjeno As New List(Of String)
+        Dim predef = Sub(f As frmOdabirPrintera)
+                         f.rbPredef.Checked = True
+                         f.btnOdaberi.PerformClick()
+                     End Sub
+        Dim poruka = Function(tekst As String) New Action(Of frmPredefPoruke)(Sub(f)
+                                                                                   ponudjeno.AddRange(f.dgvPoruke.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("colPoruka").Value)))
+                                                                                   f.dgvPoruke.ClearSelection()
+                                                                                   f.dgvPoruke.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("colPoruka").Value) = tekst).Selected = True
+                                                                                   Klik(f.btnOdaberi)
+                                                                               End Sub)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(770))
+            Kucaj(a)
+            Dim kasa = F.frmKasaUgo_1024
+            kasa.dgvKasaUgo.ClearSelection()
+            kasa.dgvKasaUgo.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = a).Selected = True
+            Using p As New Odgovor(Of frmOdabirPrintera)(predef), m As New Odgovor(Of frmPredefPoruke)(poruka("JT bez soli 770"))
+                Klik(FunkTipka(13))
+            End Using
+            ' Food lines are offered the food messages only.
+            Assert.Contains("JT bez soli 770", ponudjeno)
+            Assert.DoesNotContain("JT s ledom 770", ponudjeno)
+            ponudjeno.Clear()
+            ' The menu's key acts on the lines ordered in the menu: none picked, so the last one (the drink) gets a drinks message.
+            Klik(kasa.btnMenu)
+            Klik(Svi(Of CButtonLib.CButton)(F.frmMenu_1024).First(Function(x) x.Name.StartsWith("cbtnOdjel") AndAlso CStr(x.Tag) = "73"))
+            Klik(Svi(Of CButtonLib.CButton)(F.frmMenu_1024).First(Function(x) CStr(x.Tag) = CStr(b)))
+            F.frmMenu_1024.dgvNarudzba.ClearSelection()
+            Using m As New Odgovor(Of frmPredefPoruke)(poruka("JT s ledom 770"))
+                Klik(F.frmMenu_1024.cbtnPredefPoruke)
+            End Using
+            Assert.Contains("JT s ledom 770", ponudjeno)
+            Assert.DoesNotContain("JT bez soli 770", ponudjeno)
+            Assert.Equal("Predef Poruke", F.frmMenu_1024.cbtnPredefPoruke.Text)
+            Klik(F.frmMenu_1024.cbtnOK)
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal("JT bez soli 770", CStr(db.Exec("SELECT OmanFax FROM Narudzbe WHERE Stol=770 AND IDArtikla=@p0", a)))
+        Assert.Equal("JT s ledom 770", CStr(db.Exec("SELECT OmanFax FROM Narudzbe WHERE Stol=770 AND IDArtikla=@p0", b)))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Delivery_customer_found_by_phone_is_tied_to_the_delivery_order()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Pizza 771", 9D)
+        db.Exec("DELETE FROM AdresarDostava WHERE ID IN (771,772)")
+        db.Exec("DELETE FROM AdresarDostavaDodatno WHERE ID IN (771,772)")
+        db.Exec("INSERT INTO AdresarDostava (ID,MT,Kasa,BrojTelefona) VALUES (771,1,1,'0917710001')")
+        db.Exec("INSERT INTO AdresarDostavaDodatno (ID,ID2,MT,Kasa,Naziv,Adresa,Grad) VALUES (771,1,1,1,'JT Horvat','Ilica 1','Zagreb')")
+        db.Exec("INSERT INTO AdresarDostava (ID,MT,Kasa,BrojTelefona) VALUES (772,1,1,'0917720002')")
+        db.Exec("INSERT INTO AdresarDostavaDodatno (ID,ID2,MT,Kasa,Naziv,Adresa,Grad) VALUES (772,1,1,1,'JT Kovac','Vlaska 2','Zagreb')")
+        SaveSetting(modPCKasa.myEXEname, "Param", "Dostava", "1")
+        Opcija(217, "1")
+        Dim nadjeno As New List(Of String)
+        Try
+            Using d As New Dialogs()
+                F.frmStol.Show()
+                Klik(F.frmStol.btnDostava)
+                Dim kasa = F.frmKasaUgo_1024
+                Dim stol = CInt(kasa.lblStol.Text)
+                Kucaj(a)
+                Assert.True(kasa.btnTelefon.Visible)
+                Using t As New Odgovor(Of frmFindAdresarDostava)(Sub(f)
+                                                                     ' A number nobody has finds nothing; then part of the customer's number.
+                                                                     f.txtInputBrTelefona.Text = "0999"
+                                                                     nadjeno.Add(CStr(f.dgvKupci.RowCount))
+                                                                     f.txtInputBrTelefona.Text = "77200"
+                                                                     nadjeno.AddRange(f.dgvKupci.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Naziv").Value)))
+                                                                     f.dgvKupci.ClearSelection()
+                                                                     f.dgvKupci.Rows(0).Selected = True
+                                                                     f.btnOdaberi.PerformClick()
+                                                                 End Sub)
+                    Klik(kasa.btnTelefon)
+                End Using
+                Assert.Equal({"0", "JT Kovac"}, nadjeno)
+                Assert.Empty(d.Messages)
+                Assert.Equal("0917720002-JT Kovac", CStr(db.Exec("SELECT Naziv FROM StoloviNaziv WHERE MT=1 AND Kasa=1 AND Stol=@p0", stol)))
+                Assert.Equal("772,1", CStr(db.Exec("SELECT AdresarDostava FROM StoloviNaziv WHERE MT=1 AND Kasa=1 AND Stol=@p0", stol)))
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "Dostava", "0")
+            modPCKasa.mDostava = False
+            Opcija(217, "0")
+        End Try
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Long_press_on_a_table_in_the_list_shows_its_balance()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Vino 772", 18D), b = Artikl("JT Voda 772", 2D)
+        Dim saldo As New List(Of String)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(772))
+            Kucaj(a)
+            Kucaj(b, 3)
+            Klik(F.frmKasaUgo_1024.btnKraj)
+            Dim lista = F.frmStol.dg1
+            lista.ClearSelection()
+            lista.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("Stol").Value) = 772).Selected = True
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            Dim kraj = Date.Now.AddSeconds(5)
+            While Not Application.OpenForms.OfType(Of frm_saldo_stola)().Any(Function(x) x.Visible) AndAlso Date.Now < kraj
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            End While
+            Dim s = F.frm_saldo_stola
+            saldo.AddRange(s.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(DirectCast(r.DataBoundItem, DataRowView)("naziv")) & "=" & CDec(DirectCast(r.DataBoundItem, DataRowView)("kol")).ToString("0")))
+            ' Letting go (the click) closes the balance.
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lista, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            Application.DoEvents()
+            Assert.False(Application.OpenForms.OfType(Of frm_saldo_stola)().Any())
+            Assert.Empty(d.Messages)
+        End Using
+        saldo.Sort()
+        Assert.Equal({"JT Vino 772=1", "JT Voda 772=3"}, saldo)
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Table_named_on_the_table_screen_keeps_the_name_and_a_new_name_replaces_it()
+        Prijava("7301", "JT Konobar")
+        Dim ime = Sub(tekst As String)
+                      Using k As New Odgovor(Of frmTipkovnicaFunk)(Sub(f)
+                                                                       f.TextBox1.Text = tekst
+                                                                       Tipka(f.TextBox1, Keys.Enter)
+                                                                   End Sub)
+                          Klik(F.frmStol.btnNazivStola)
+                      End Using
+                  End Sub
+        Using d As New Dialogs()
+            F.frmStol.Show()
+            ' No table number typed: the screen asks for one and names nothing.
+            F.frmStol.txtStol.Text = ""
+            Klik(F.frmStol.btnNazivStola)
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.ODABERITE_STOL, F.frmPoruka.lblPoruka.Text)
+            F.frmStol.txtStol.Text = "773"
+            ime("JT Obitelj Babic")
+            Assert.Equal("JT Obitelj Babic", CStr(db.Exec("SELECT Naziv FROM StoloviNaziv WHERE MT=1 AND Kasa=1 AND Stol=773")))
+            F.frmStol.txtStol.Text = "773"
+            ime("JT Rodjendan")
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM StoloviNaziv WHERE MT=1 AND Kasa=1 AND Stol=773")))
+        Assert.Equal("JT Rodjendan", CStr(db.Exec("SELECT Naziv FROM StoloviNaziv WHERE MT=1 AND Kasa=1 AND Stol=773")))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Printer_key_switches_the_till_to_its_second_receipt_printer_and_back()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Kava 774", 1.5D), b = Artikl("JT Mlijeko 774", 0.5D)
+        PosPrinter()
+        If CInt(db.Exec("SELECT COUNT(*) FROM POSPrinteri WHERE NazivPrintera='JT POS 32'")) = 0 Then
+            db.Exec("INSERT INTO POSPrinteri (NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init,ESCSlika,ESCslip,ESCkontrolna,ESCSlipKrajPapira) VALUES ('JT POS 32',32,'27,69,1','27,69,0','29,86,0','27,112,0',3,'','','','','')")
+        End If
+        Dim drugi = CLng(db.Exec("SELECT MAX(IDPrintera) FROM POSPrinteri WHERE NazivPrintera='JT POS 32'"))
+        db.Exec("UPDATE Kase SET POSPrinterID2=@p0, Funk8=14 WHERE MT=1 AND BrKase=1", drugi.ToString)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(774))
+            Kucaj(a)
+            Kucaj(b)
+            Klik(FunkTipka(14))
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.PRINTER_2, FunkTipka(14).Text)
+            Assert.Equal(drugi, CLng(modPCKasa.myPrinter.ID))
+            Assert.Equal(32, CInt(modPCKasa.myPrinter.ZnakovaUredu))
+            Klik(FunkTipka(14))
+            Assert.Equal(Global.SmartPOS.My.Resources.Resources.PRINTER_1, FunkTipka(14).Text)
+            Assert.Equal(40, CInt(modPCKasa.myPrinter.ZnakovaUredu))
+            Assert.Empty(d.Messages)
+        End Using
         Zatvori()
     End Sub
 End Class
