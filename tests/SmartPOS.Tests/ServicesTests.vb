@@ -141,6 +141,7 @@ Public Class ServicesTests
               p As New Postavka("MolService", "http://127.0.0.1:" & mol.Port & "/MolService/Service.asmx")
             k.Prijava("9541", 226)
             db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (951,'JS MOL',1,1,0,'MOL',0)")
+            db.Exec("DELETE FROM TipkePlacanja WHERE MT=88 AND Kasa=8 AND BrTipke=3")
             db.Exec("INSERT INTO TipkePlacanja (BrTipke,MT,Kasa,IDPlacanja,TekstTipke,PrikazSlike) VALUES (3,88,8,951,'MOL',0)")
             db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('lit')")
             db.Exec("INSERT INTO MTPP (Stopa,PPID,MT) VALUES (0,0,88)")
