@@ -23,9 +23,9 @@ Public Class ServicesTests
     End Property
 
     ''' <summary>Sets the till's app option br (read_opt makes its row) to vrijednost.</summary>
-    Private Sub Opcija(mt As Integer, br As Integer, vrijednost As String)
+    Private Sub Opcija(mt As Integer, br As Integer, vrijednost As String, Optional kasa As Integer = Blagajna.Kasa)
         read_opt(1, br)
-        db.Exec("UPDATE app_opcije SET Opcija=@p0 WHERE Aplikacija=1 AND MT=@p1 AND Kasa=@p2 AND BrOpcije=@p3", vrijednost, mt, Blagajna.Kasa, br)
+        db.Exec("UPDATE app_opcije SET Opcija=@p0 WHERE Aplikacija=1 AND MT=@p1 AND Kasa=@p2 AND BrOpcije=@p3", vrijednost, mt, kasa, br)
     End Sub
 
     ''' <summary>The IN2 stand-in with the ERP's master data of these tests (two operators, two articles, prices of MT 9501 and of another MT).</summary>
@@ -141,6 +141,7 @@ Public Class ServicesTests
               p As New Postavka("MolService", "http://127.0.0.1:" & mol.Port & "/MolService/Service.asmx")
             k.Prijava("9541", 226)
             db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (951,'JS MOL',1,1,0,'MOL',0)")
+            db.Exec("DELETE FROM TipkePlacanja WHERE MT=88 AND Kasa=8 AND BrTipke=3")
             db.Exec("INSERT INTO TipkePlacanja (BrTipke,MT,Kasa,IDPlacanja,TekstTipke,PrikazSlike) VALUES (3,88,8,951,'MOL',0)")
             db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('lit')")
             db.Exec("INSERT INTO MTPP (Stopa,PPID,MT) VALUES (0,0,88)")
@@ -192,6 +193,97 @@ Public Class ServicesTests
             Assert.Equal(2, mol_txt.Where(Function(l) l = "SetReceiptNumber 1001 rn " & br).Count())
             Assert.Contains(mol_txt, Function(l) l.StartsWith("TransactionReversal 1002 of 1001 7005550000123456 29.00"))
             Assert.Contains("SetReceiptNumber 999 rn 5 NEPOZNATA", mol_txt)
+        End Using
+    End Sub
+    ''' <summary>Pays table stol on the bill screen's key 3 (a payment type with an EFT name: the multiple-payment screen), in cash there.</summary>
+    Private Shared Sub PlatiVise(stol As Integer)
+        ' The multiple-payment screen (amount: the whole bill), then the receipt's note on the keyboard (none).
+        Using d As New Dialogs(DialogResult.Yes), n As New Kad(Of frmKolicina)(Sub(f) f.ok()), t As New Kad(Of frmTipkovnica)(Sub(f) Kasa88.Klik(f.Button2)),
+              p As New Kad(Of frmVisestrukoPlacanje)(Sub(f)
+                                                         f.dgv1.ClearSelection()
+                                                         f.dgv1.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = 0).Selected = True
+                                                         Kasa88.Klik(f.dgv1)
+                                                         Kasa88.Klik(f.btnPotvrda)
+                                                     End Sub)
+            Kasa88.Stol(stol)
+            Kasa88.Klik(Forme.frmKasaUgo_1024.btnRacun)
+            Application.DoEvents()
+            Kasa88.Klik(Forme.frmRacunSplit_1024.btnSveDodaj)
+            Kasa88.Klik(Forme.frmRacunSplit_1024.btnPlacanje3)
+            Application.DoEvents()
+            Assert.True(p.Odradjeno)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' T34: with lunch orders on (options 238, 239) the menus of a paid receipt are posted to the
+    ''' lunch service as {"OrderItems":[...]}; a receipt without menus posts nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub Lunch_menus_of_a_paid_receipt_are_posted_to_the_lunch_service()
+        Using k As New Kasa88(db), lunch As New Usluga("LunchService")
+            k.Prijava("9542", 226)
+            Opcija(Kasa88.MT, 238, "1", Kasa88.Kasa)
+            Opcija(Kasa88.MT, 239, "http://127.0.0.1:" & lunch.Port & "/api/orders", Kasa88.Kasa)
+            db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,NazivEFT,ObaveznaIdentifikacija) VALUES (952,'JS Vise',1,1,0,'JS EFT',0)")
+            db.Exec("DELETE FROM TipkePlacanja WHERE MT=88 AND Kasa=8 AND BrTipke=3")
+            db.Exec("INSERT INTO TipkePlacanja (BrTipke,MT,Kasa,IDPlacanja,TekstTipke,PrikazSlike) VALUES (3,88,8,952,'VISE',0)")
+            Dim sok = k.ArtiklUgo("JS Sok 953", 3D)
+            Dim meni1 = k.ArtiklUgo("JS Meni A", 8D)
+            Dim meni2 = k.ArtiklUgo("JS Meni B", 9.5D)
+            db.Exec("UPDATE Artikli SET Vrsta=4 WHERE ID IN (@p0,@p1)", meni1, meni2)
+            k.Narudzba(952, sok, "JS Sok 953", 1, 3D)
+            PlatiVise(952)
+            k.Narudzba(953, meni1, "JS Meni A", 2, 8D)
+            k.Narudzba(953, meni2, "JS Meni B", 1, 9.5D)
+            k.Narudzba(953, sok, "JS Sok 953", 1, 3D)
+            db.Exec("UPDATE Narudzbe SET Vrsta=4 WHERE MT=88 AND Stol=953 AND IDArtikla IN (@p0,@p1)", meni1, meni2)
+            PlatiVise(953)
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol IN (952,953)")))
+            Dim poslano = File.ReadAllLines(Path.Combine(db.Spool, "Lunch.txt"))
+            Assert.Equal({"Order 1 /api/orders " & meni1 & " x 2, " & meni2 & " x 1 amount 3"}, poslano)
+        End Using
+    End Sub
+    ''' <summary>
+    ''' Adverts: with the ad service on (settings ADCent_*), each printed receipt asks the ad service
+    ''' for an ad; without one nothing is added, with the ad placed in the service's folder the
+    ''' receipt prints it (downloaded once, then from the program's cache) and is marked with its campaign.
+    ''' </summary>
+    <Fact>
+    Public Sub Advert_placed_in_the_ad_service_is_printed_on_the_receipt()
+        Dim mapa = Path.Combine(db.DataDir, "ads")
+        Directory.CreateDirectory(mapa)
+        Using k As New Blagajna(db, 9503), ad As New Usluga("AdService", "--dir", mapa)
+            k.Postavi("ADCent_Aktivno", "1")
+            k.Postavi("ADCent_LicenceId", modRegistracija.Encrypt("9503"))
+            k.Postavi("ADCent_URL_AD", modRegistracija.Encrypt("http://127.0.0.1:" & ad.Port & "/api/ads/requestAd"))
+            k.Postavi("ADCent_URL_Image", modRegistracija.Encrypt("http://127.0.0.1:" & ad.Port & "/api/ads/download"))
+            Dim racuni As New List(Of Long)
+            For Each s In {Tuple.Create(9551, "JS Kroasan", 1.6D), Tuple.Create(9552, "JS Burek", 2.4D), Tuple.Create(9553, "JS Jogurt", 1.1D)}
+                If s.Item1 = 9552 Then
+                    Using b As New Drawing.Bitmap(48, 24)
+                        Using g = Drawing.Graphics.FromImage(b)
+                            g.Clear(Drawing.Color.White)
+                            g.FillRectangle(Drawing.Brushes.Black, 8, 4, 32, 16)
+                        End Using
+                        b.Save(Path.Combine(mapa, "JS Pekara.png"), Drawing.Imaging.ImageFormat.Png)
+                    End Using
+                End If
+                k.Narudzba(s.Item1, s.Item2, 1D, s.Item3)
+                Using d As New Dialogs(DialogResult.Yes)
+                    mod_naplata.naplati_sve(Blagajna.Gotovina, s.Item1)
+                End Using
+                racuni.Add(CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=9503 AND Stol=@p0", s.Item1)))
+            Next
+            ' The ad as ESC/POS bit-image lines (ESC * 33) after the trailer; none without an ad.
+            Assert.DoesNotContain(ChrW(27) & "*!", k.Ispis("JS Kroasan"))
+            Assert.Contains(ChrW(27) & "*!", k.Ispis("JS Burek"))
+            Assert.Contains(ChrW(27) & "*!", k.Ispis("JS Jogurt"))
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM ADCentSlike WHERE CampaignName='JS Pekara'")))
+            Dim trazeno = File.ReadAllLines(Path.Combine(db.Spool, "Ads.txt"))
+            Assert.Equal(3, trazeno.Where(Function(l) l.StartsWith("requestAd licence 9503 ")).Count())
+            Assert.Equal(1, trazeno.Where(Function(l) l.StartsWith("download ")).Count())
+            Assert.Equal({0, 1, 1}, racuni.Select(Function(i) CInt("0" & CStr(db.Exec("SELECT ADCentCampaignID FROM RacuniG WHERE ID=@p0", i)))).ToArray())
         End Using
     End Sub
 End Class
