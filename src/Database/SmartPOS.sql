@@ -1630,7 +1630,7 @@ CREATE TABLE [dbo].[racuni_gantner](
     [id_artikla] [int] NULL CONSTRAINT [DF_racuni_gantner_id_artikla] DEFAULT ((0)),
     [id_narudzbe] [int] NULL CONSTRAINT [DF_racuni_gantner_id_narudzbe] DEFAULT ((0)),
     [gantner_medij] [nvarchar](100) NULL CONSTRAINT [DF_racuni_gantner_gantner_medij] DEFAULT (''),
-    [postpaid] [int] NULL CONSTRAINT [DF_racuni_gantner_postpaid] DEFAULT ((0))
+    [postpaid] [bit] NULL CONSTRAINT [DF_racuni_gantner_postpaid] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 

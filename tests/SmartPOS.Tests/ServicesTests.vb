@@ -286,4 +286,65 @@ Public Class ServicesTests
             Assert.Equal({0, 1, 1}, racuni.Select(Function(i) CInt("0" & CStr(db.Exec("SELECT ADCentCampaignID FROM RacuniG WHERE ID=@p0", i)))).ToArray())
         End Using
     End Sub
+
+    ''' <summary>
+    ''' T31: key 41 reads the wristband on the Gantner reader and puts its postpaid uses and their
+    ''' overtime (95 min at 30 min a unit: 3) on the table; paying the table settles them in the
+    ''' access system. A wristband with nothing on it says so.
+    ''' </summary>
+    <Fact>
+    Public Sub Gantner_wristband_uses_and_overtime_are_put_on_the_table_and_settled_when_paid()
+        Dim citac = Path.Combine(db.Spool, "Gantner_reader.txt")
+        Using k As New Kasa88(db), g As New Usluga("Gantner", "127.0.0.1"),
+              p1 As New Postavka("SNACFacadeServiceClient", "http://127.0.0.1:" & g.Port & "/SNACFacadeService"),
+              p2 As New Postavka("IOWriterServiceClient", "http://127.0.0.1:" & g.Port & "/IOWriterService"),
+              p3 As New Postavka("snac_gantner", "1")
+            k.Prijava("9543", 226)
+            ' Mono's WCF client holds a reply's connection until the client is collected, and the program
+            ' leaves most of its Gantner clients open: without this, calls queue behind the two-connection limit.
+            Net.ServicePointManager.FindServicePoint(New Uri("http://127.0.0.1:" & g.Port & "/")).ConnectionLimit = 50
+            Dim bazen = k.ArtiklUgo("JS Bazen", 8D)
+            Dim sauna = k.ArtiklUgo("JS Sauna", 12D)
+            Dim dodatak = k.ArtiklUgo("JS Sauna dodatak", 2D)
+            For Each a In {Tuple.Create(bazen, 9561, 0L), Tuple.Create(sauna, 9562, dodatak)}
+                db.Exec("INSERT INTO Artikli_Dodatno (IDArtikla,gantner_id,gantner_postpaid,obavezna_registracija_medija,gantner_min_kol,gantner_max_kol,gantner_id_prekoracenja,multiplikator_kolicine,OtvoreniOpis) VALUES (@p0,@p1,1,1,1,1,@p2,30,0)", a.Item1, a.Item2, a.Item3)
+            Next
+            ' A wristband with no uses on it.
+            File.WriteAllText(citac, "JS-W0")
+            Using d As New Dialogs()
+                Kasa88.Stol(961)
+                Kasa88.Klik(Kasa88.FunkTipka(Forme.frmKasaUgo_1024, 41))
+                Application.DoEvents()
+                Assert.Contains("NEMA PODATAKA !", d.Messages)
+            End Using
+            File.WriteAllText(citac, "JS-W1" & vbLf & "9561;JS Bazen;1;0" & vbLf & "9562;JS Sauna;1;95")
+            Using d As New Dialogs(DialogResult.Yes), n As New Kad(Of frm_gantner_naplata)(Sub(f)
+                                                                                                For Each r As DataGridViewRow In f.DataGridView1.Rows
+                                                                                                    r.Cells("odabir").Value = True
+                                                                                                Next
+                                                                                                Kasa88.Klik(f.btnSpremi)
+                                                                                            End Sub)
+                Kasa88.Klik(Kasa88.FunkTipka(Forme.frmKasaUgo_1024, 41))
+                Application.DoEvents()
+                Assert.True(n.Odradjeno)
+            End Using
+            Assert.Equal(1D, CDec(db.Exec("SELECT SUM(Kolicina) FROM Narudzbe WHERE MT=88 AND Stol=961 AND IDArtikla=@p0", bazen)))
+            Assert.Equal(1D, CDec(db.Exec("SELECT SUM(Kolicina) FROM Narudzbe WHERE MT=88 AND Stol=961 AND IDArtikla=@p0", sauna)))
+            Assert.Equal(3D, CDec(db.Exec("SELECT SUM(Kolicina) FROM Narudzbe WHERE MT=88 AND Stol=961 AND IDArtikla=@p0", dodatak)))
+            Using d As New Dialogs(DialogResult.Yes)
+                Kasa88.Stol(961)
+                Kasa88.Klik(Forme.frmKasaUgo_1024.btnRacun)
+                Application.DoEvents()
+                Kasa88.Klik(Forme.frmRacunSplit_1024.btnSveDodaj)
+                Kasa88.Klik(Forme.frmRacunSplit_1024.btnPlacanje1)
+                Application.DoEvents()
+            End Using
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=961")))
+            Dim id = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=88 AND Stol=961"))
+            Assert.Equal(26D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniS WHERE ID=@p0", id)))
+            Dim log = File.ReadAllLines(Path.Combine(db.Spool, "Gantner.txt"))
+            Assert.Contains("SaleSettle JS-W1 sale 1 product 9561 overtime 0", log)
+            Assert.Contains("SaleSettle JS-W1 sale 2 product 9562 overtime 95", log)
+        End Using
+    End Sub
 End Class
