@@ -15,12 +15,13 @@
 # the card on its reader in data/mol/kartica.txt): the settings IN2 and MolService point at them. The lunch
 # service (stubs/LunchService :12341, app option 239 http://127.0.0.1:12341/...) and the ad service
 # (stubs/AdService :12342, the ad in data/ads; settings ADCent_URL_AD/_Image .../requestAd, .../download).
+# Gantner (stubs/Gantner :12343, the wristband on its reader: Gantner_reader.txt in the spool folder): settings SNACFacadeServiceClient, IOWriterServiceClient.
 # `bash start.sh --update` also puts the updater stand-in SmartUpdate.exe beside the program and
 # starts from that folder: frmSplashScreen then starts the updater and ends (job S3).
 set -u
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
-for p in stubs/SqlServer stubs/LicService stubs/SmtpServer stubs/SmartUpdate stubs/CardService stubs/ThorFIN stubs/StatistikaService stubs/SmartServisWeb stubs/UpdateServer stubs/IN2Service stubs/MolService stubs/LunchService stubs/AdService src; do
+for p in stubs/SqlServer stubs/LicService stubs/SmtpServer stubs/SmartUpdate stubs/CardService stubs/ThorFIN stubs/StatistikaService stubs/SmartServisWeb stubs/UpdateServer stubs/IN2Service stubs/MolService stubs/LunchService stubs/AdService stubs/Gantner src; do
   dotnet build "$p" -c Release -v q -nologo -clp:NoSummary >/dev/null || { echo "build of $p failed"; exit 1; }
 done
 sqlexe=$(ls stubs/SqlServer/bin/Release/*/SqlServer.exe stubs/SqlServer/bin/Release/SqlServer.exe 2>/dev/null | head -1)
@@ -38,7 +39,7 @@ mono "$cardexe" --port 12320 --data data/cardservice --user smartpos --pass smar
 card=$!
 mkdir -p data/updates data/in2 data/mol data/ads
 for s in "ThorFIN --port 10000" "StatistikaService --port 12316" "SmartServisWeb --port 12309 --sql 127.0.0.1,1433" "UpdateServer --port 12330 --dir data/updates" \
-         "IN2Service --port 4321 --dir data/in2" "MolService --port 12340 --dir data/mol" "LunchService --port 12341" "AdService --port 12342 --dir data/ads"; do
+         "IN2Service --port 4321 --dir data/in2" "MolService --port 12340 --dir data/mol" "LunchService --port 12341" "AdService --port 12342 --dir data/ads" "Gantner 127.0.0.1 --port 12343"; do
   mono $(ls stubs/${s%% *}/bin/Release/*/${s%% *}.exe | head -1) ${s#* } > data/${s%% *}.log 2>&1 &
   central="${central:-} $!"
 done
@@ -56,6 +57,7 @@ setting() {
 setting SmtpServer 127.0.0.1; setting SmtpServerPort 12325
 setting ThorFIN_Server 127.0.0.1; setting ThorFIN_ServerPort 10000; setting StatistikaServer 127.0.0.1:12316
 setting SmartServisWeb 127.0.0.1:12309; setting UpdateServer 127.0.0.1:12330
+setting SNACFacadeServiceClient http://127.0.0.1:12343/SNACFacadeService; setting IOWriterServiceClient http://127.0.0.1:12343/IOWriterService
 setting IN2 http://127.0.0.1:4321/POSNETWS; setting MolService http://127.0.0.1:12340/MolService/Service.asmx
 exe=$(pwd)/src/bin/Release/SmartPOS.exe
 if [ "${1:-}" = "--update" ]; then
