@@ -25,15 +25,12 @@ Module Program
         Dim sustav As New Gantner()
         Dim b As New BasicHttpBinding(BasicHttpSecurityMode.None)
         b.MaxReceivedMessageSize = Integer.MaxValue
-        ' One host per service (Mono's WCF listens for one endpoint path per host); the program leaves
-        ' most of its clients open, so the hosts take as many at once as it may hold.
+        ' One host per service (Mono's WCF listens for one endpoint path per host).
         Dim snac As New ServiceHost(sustav, New Uri(adresa, "SNACFacadeService"))
         snac.AddServiceEndpoint(GetType(ISNACFacadeService), b, "")
-        snac.Description.Behaviors.Add(New Description.ServiceThrottlingBehavior With {.MaxConcurrentCalls = 1000, .MaxConcurrentSessions = 1000, .MaxConcurrentInstances = 1000})
         snac.Open()
         Dim iow As New ServiceHost(sustav, New Uri(adresa, "IOWriterService"))
         iow.AddServiceEndpoint(GetType(IIOWriterService), b, "")
-        iow.Description.Behaviors.Add(New Description.ServiceThrottlingBehavior With {.MaxConcurrentCalls = 1000, .MaxConcurrentSessions = 1000, .MaxConcurrentInstances = 1000})
         iow.Open()
         Console.WriteLine("Gantner: " & adresa.ToString & "SNACFacadeService, IOWriterService")
         Threading.Thread.Sleep(Threading.Timeout.Infinite)

@@ -300,9 +300,6 @@ Public Class ServicesTests
               p2 As New Postavka("IOWriterServiceClient", "http://127.0.0.1:" & g.Port & "/IOWriterService"),
               p3 As New Postavka("snac_gantner", "1")
             k.Prijava("9543", 226)
-            ' Mono's WCF client holds a reply's connection until the client is collected, and the program
-            ' leaves most of its Gantner clients open: without this, calls queue behind the two-connection limit.
-            Net.ServicePointManager.FindServicePoint(New Uri("http://127.0.0.1:" & g.Port & "/")).ConnectionLimit = 50
             Dim bazen = k.ArtiklUgo("JS Bazen", 8D)
             Dim sauna = k.ArtiklUgo("JS Sauna", 12D)
             Dim dodatak = k.ArtiklUgo("JS Sauna dodatak", 2D)
