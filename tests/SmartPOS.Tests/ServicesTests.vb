@@ -300,6 +300,8 @@ Public Class ServicesTests
               p2 As New Postavka("IOWriterServiceClient", "http://127.0.0.1:" & g.Port & "/IOWriterService"),
               p3 As New Postavka("snac_gantner", "1")
             k.Prijava("9543", 226)
+            ' Mono's HTTP client otherwise waits for "100 Continue" on each POST and at times never sends the call.
+            Net.ServicePointManager.Expect100Continue = False
             Dim bazen = k.ArtiklUgo("JS Bazen", 8D)
             Dim sauna = k.ArtiklUgo("JS Sauna", 12D)
             Dim dodatak = k.ArtiklUgo("JS Sauna dodatak", 2D)
