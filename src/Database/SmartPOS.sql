@@ -1897,6 +1897,7 @@ CREATE TABLE [dbo].[VPRStavke](
     [kolicina] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_kolicina] DEFAULT ((0)),
     [VPC] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_VPC] DEFAULT ((0)),
     [ID] [bigint] NULL CONSTRAINT [DF_VPRStavke_ID] DEFAULT ((0)),
+    [BrStavke] [int] NULL,
     [IDArtikla] [bigint] NULL CONSTRAINT [DF_VPRStavke_IDArtikla] DEFAULT ((0)),
     [NC] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_NC] DEFAULT ((0)),
     [ambalaza] [decimal](18, 4) NULL CONSTRAINT [DF_VPRStavke_ambalaza] DEFAULT ((0)),

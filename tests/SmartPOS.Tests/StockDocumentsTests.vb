@@ -296,6 +296,9 @@ Public Class StockDocumentsTests
         db.Exec("INSERT INTO RacuniG (ID, MT, Kasa, Datum, BrRacuna) VALUES (6200021, 1, 1, @p0, 6221)", Date.Today.AddHours(8))
         db.Exec("INSERT INTO RacuniS (ID, BrStavke, IDArtikla, Kolicina, MPC, Vrsta, NC) VALUES (6200021, 1, @p0, 2, 9, 9, 0)", kava)
         db.Exec("INSERT INTO RacuniS (ID, BrStavke, IDArtikla, Kolicina, MPC, Vrsta, NC) VALUES (6200021, 2, @p0, 1, 3, 9, 0)", caj)
+        ' An inter-warehouse issue of today (to location 2), without a purchase price: the procedure's last steps.
+        db.Exec("INSERT INTO MedjusklG (ID,Godina,RbMedjuskl,Datum,DatumZaklj,Otpremno,Dopremno,Ulaz,Zakljuceno,VrstaSkladista) VALUES (6200021,@p0,6221,@p1,@p1,1,2,0,1,'T')", Date.Today.Year, Date.Today.AddHours(10))
+        db.Exec("INSERT INTO MedjusklS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) VALUES (6200021,1,@p0,3,0)", kava)
         If CInt(db.Exec("SELECT COUNT(*) FROM Z WHERE MT=1 AND Otvoreno=1")) = 0 Then
             db.Exec("INSERT INTO Z (Datum,MT,Otvoreno,Z,Godina,DatumOtvaranja) VALUES (@p0,1,1,1,@p1,@p0)", Date.Today, Date.Today.Year)
         End If
@@ -311,6 +314,7 @@ Public Class StockDocumentsTests
             f.btnAzuriraj.PerformClick()
             Assert.Equal(5D, Math.Round(CDec(db.Exec("SELECT NC FROM RacuniS WHERE ID=6200021 AND BrStavke=1")), 2))
             Assert.Equal(2D, Math.Round(CDec(db.Exec("SELECT NC FROM RacuniS WHERE ID=6200021 AND BrStavke=2")), 2))
+            Assert.Equal(5D, Math.Round(CDec(db.Exec("SELECT NC FROM MedjusklS WHERE IDGlave=6200021")), 2))
             f.Close()
         End Using
     End Sub
