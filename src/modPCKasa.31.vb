@@ -353,7 +353,6 @@ Partial Module modPCKasa
         Dim dtRet As DataTable = Nothing
         Dim vrati As Integer = -1
 
-        If Not samo_u_centrali Then
             Try
 
                 parametri(0) = New SqlParameter("@MT", SqlDbType.Int)
@@ -388,6 +387,8 @@ Partial Module modPCKasa
                 parametri(9) = New SqlParameter("@centralna_baza", SqlDbType.Int)
                 parametri(9).Value = 0
 
+                ' The parameters serve head office too; the local call is left out when only head office is asked.
+                If Not samo_u_centrali Then
                 dtRet = SelectFromSP("aktivacija_dokumenta", parametri, Nothing, False)
 
                 If dtRet.Rows(0)("result") = "OK" Then
@@ -397,11 +398,11 @@ Partial Module modPCKasa
                     Return vrati
                 End If
 
+                End If
             Catch ex As Exception
                 vrati = -1
                 Return vrati
             End Try
-        End If
         Try
             Dim RS As DataTable = SelectResult("Select * from UdaljeneKonekcije where Centrala = 1", False, Nothing)
             ' With no head-office connection, the local result stands: -2 after a local success,

@@ -107,7 +107,7 @@ CREATE TABLE [dbo].[Artikli](
     [Skladistenje] [nvarchar](100) NULL,
     [ObvezneOpcije] [bit] NOT NULL CONSTRAINT [DF_Artikli_ObvezneOpcije] DEFAULT ((0)),
     [JMJDodatno] [nvarchar](100) NULL,
-    [KoefJMJDodatno] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_KoefJMJDodatno] DEFAULT ((0)),
+    [KoefJMJDodatno] [decimal](18, 4) NULL CONSTRAINT [DF_Artikli_KoefJMJDodatno] DEFAULT ((1)),
     [PredefPoruka] [nvarchar](500) NULL,
     [IDArtiklaVanjski] [int] NULL CONSTRAINT [DF_Artikli_IDArtiklaVanjski] DEFAULT ((0)),
     [UserLast] [nvarchar](100) NULL CONSTRAINT [DF_Artikli_UserLast] DEFAULT (''),
@@ -621,7 +621,8 @@ CREATE TABLE [dbo].[KalkulacijeS](
     [FakturnaCijena] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_FakturnaCijena] DEFAULT ((0)),
     [RbtOsnovni_P] [int] NULL CONSTRAINT [DF_KalkulacijeS_RbtOsnovni_P] DEFAULT ((0)),
     [RbtOsnovni_KN] [int] NULL CONSTRAINT [DF_KalkulacijeS_RbtOsnovni_KN] DEFAULT ((0)),
-    [Marza_P] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_Marza_P] DEFAULT ((0))
+    [Marza_P] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_Marza_P] DEFAULT ((0)),
+    [UkupniRabat_P] [decimal](18, 4) NULL CONSTRAINT [DF_KalkulacijeS_UkupniRabat_P] DEFAULT ((0))
 ) ON [PRIMARY]
 GO
 

@@ -66,6 +66,8 @@ Namespace SqlServer
         Public FetchStatus As Long = -1
         Public ErrNum As Object = DBNull.Value
         Public ErrMsg As Object = DBNull.Value
+        ' @@ERROR: the error of the statement just run, 0 once one has run without error (as SQL Server resets it)
+        Public LastErr As Long = 0
         Public NoCount As Boolean = False
         Public FmtOnly As Boolean = False
         Public UpdatedColumns As List(Of String)
@@ -245,7 +247,7 @@ Namespace SqlServer
                 Select Case nm
                     Case "@__ident" : v = Identity
                     Case "@__rowcount" : v = RowCount
-                    Case "@__error" : v = If(ErrNum Is DBNull.Value, 0L, ErrNum)
+                    Case "@__error" : v = LastErr
                     Case "@__trancount" : v = CLng(TranCount)
                     Case "@__fetch" : v = FetchStatus
                     Case "@__errmsg" : v = ErrMsg
@@ -466,8 +468,10 @@ Namespace SqlServer
             For Each st In stmts
                 Try
                     ExecStmt(st)
+                    LastErr = 0
                 Catch ex As SqlError When mInTry = 0 AndAlso StatementErrors.Contains(ex.Number)
                     ErrNum = CLng(ex.Number)
+                    LastErr = ex.Number
                     Sink.Fail(ex)
                 End Try
             Next
@@ -574,6 +578,7 @@ Namespace SqlServer
                         End Try
                     Catch ex As SqlError
                         ErrNum = CLng(ex.Number)
+                        LastErr = ex.Number
                         ErrMsg = ex.Message
                         If st.B IsNot Nothing Then ExecStmt(st.B)
                     End Try
