@@ -14,7 +14,7 @@ Public Class MasterDataTests
         ' An operator of this class's own with the rights its jobs check (DozvolaOK reads MTOper/OperateriOpcije).
         If CInt(db.Exec("SELECT COUNT(*) FROM MTOper WHERE IDOper=6100")) = 0 Then
             db.Exec("INSERT INTO MTOper (MT, IDOper) VALUES (1, 6100)")
-            For Each o In {2, 3, 17, 18, 20, 21, 273, 322, 332}
+            For Each o In {2, 3, 17, 18, 20, 21, 273, 322, 327, 332}
                 db.Exec("INSERT INTO OperateriOpcije (IDOper, IDOpcijeOper) VALUES (6100, @p0)", o)
             Next
         End If
@@ -712,6 +712,63 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Table_plan_is_designed_with_two_tables_saved_under_its_name_and_read_back()
+        Dim stolovi = Function(f As frmLayout) f.Controls.OfType(Of Button)().Where(Function(b) b.Visible).ToDictionary(Function(b) b.Text, Function(b) b.Location)
+        Using p1 As New Postavka("BrKase", "66"), d As New Dialogs(DialogResult.OK), u As New Upis("7", "7", "8", "JM Terasa")
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            Klik(menu, "btnSmartTable_Click")
+            Dim f = Forme.frmLayout
+            Assert.True(f.Visible)
+            ' Without a table picture no table is placed.
+            f.btnDodajNaPlan.PerformClick()
+            Assert.Equal(Global.SmartPOS.My.Resources.SLIKA_STOLA_NIJE_ODABRANA, Forme.frmPoruka.lblPoruka.Text)
+            Assert.Empty(stolovi(f))
+            ' The table's pictures (empty and taken), as the picture screen loads them from files, saved; the
+            ' designer opened again shows the first picture.
+            f.btnUcitajStol.PerformClick()
+            Dim s = Forme.frmUcitajStol
+            s.pic_prazan.Image = New Drawing.Bitmap(40, 40)
+            s.pic_pun.Image = New Drawing.Bitmap(40, 40)
+            s.btn_spremi.PerformClick()
+            s.Button4.PerformClick()
+            f.Close()
+            menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            Klik(menu, "btnSmartTable_Click")
+            f = Forme.frmLayout
+            ' Table 7, table 7 again (refused: already on the plan), table 8; table 7 dragged elsewhere.
+            f.btnDodajNaPlan.PerformClick()
+            f.btnDodajNaPlan.PerformClick()
+            Assert.Contains(Global.SmartPOS.My.Resources.Stol_broj & "7" & Global.SmartPOS.My.Resources._već_postoji_na_planu0, d.Messages)
+            f.btnDodajNaPlan.PerformClick()
+            f.Controls.OfType(Of Button)().First(Function(b) b.Text = "7").Location = New Drawing.Point(200, 120)
+            Assert.Equal(2, stolovi(f).Count)
+            ' Saved as a new plan under the name asked for.
+            f.btnSpremiPrikaz.PerformClick()
+            Assert.Contains(Global.SmartPOS.My.Resources.Plan_stolova_spremljen, d.Messages)
+            f.Close()
+        End Using
+        Dim plan = CLng(db.Exec("SELECT ID FROM PlanStolovaG WHERE Naziv='JM Terasa' AND MT=1 AND BrKase=66 AND PodBrKase=1"))
+        Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM PlanStolovaS WHERE IDGlave=@p0", plan)))
+        Assert.Equal(200, CInt(db.Exec("SELECT PosX FROM PlanStolovaS WHERE IDGlave=@p0 AND BrojStola=7", plan)))
+        Assert.Equal(10, CInt(db.Exec("SELECT PosX FROM PlanStolovaS WHERE IDGlave=@p0 AND BrojStola=8", plan)))
+        ' Opened again, the plan picked from the list shows both tables where they were put.
+        Using p1 As New Postavka("BrKase", "66"), d As New Dialogs(DialogResult.OK)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            Klik(menu, "btnSmartTable_Click")
+            Dim f = Forme.frmLayout
+            Assert.Empty(stolovi(f))
+            Odaberi(f.ComboBox1, plan)
+            Dim procitani = stolovi(f)
+            Assert.Equal(New Drawing.Point(200, 120), procitani("7"))
+            Assert.Equal(New Drawing.Point(10, 10), procitani("8"))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub A_new_customer_entered_from_the_customer_search_is_returned_to_the_caller()
         Using d As New Dialogs(DialogResult.Yes),
               k1 As New Kad(Of frmFindKupac)(Sub(f) f.btnNoviKupac.PerformClick()),
@@ -757,5 +814,37 @@ Friend Class Pospremi
 
     Public Sub Dispose() Implements IDisposable.Dispose
         akcija()
+    End Sub
+End Class
+
+''' <summary>
+''' Answers the program's InputBox prompts (under Mono a plain modal form with a text box and OK) with
+''' the given entries in turn, as the user types each one and presses OK.
+''' </summary>
+Friend Class Upis
+    Implements IDisposable
+    Private ReadOnly entries As Queue(Of String)
+    Private ReadOnly timer As New Timer With {.Interval = 50}
+
+    Public Sub New(ParamArray entries() As String)
+        Me.entries = New Queue(Of String)(entries)
+        AddHandler timer.Tick, AddressOf Tick
+        timer.Start()
+    End Sub
+
+    Private Sub Tick(sender As Object, e As EventArgs)
+        For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.GetType() Is GetType(Form) AndAlso f.Modal AndAlso f.Visible AndAlso entries.Count > 0 Then
+                Dim t = f.Controls.OfType(Of TextBox)().FirstOrDefault()
+                If t Is Nothing Then Continue For
+                t.Text = entries.Dequeue()
+                f.DialogResult = DialogResult.OK
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Stop()
+        timer.Dispose()
     End Sub
 End Class

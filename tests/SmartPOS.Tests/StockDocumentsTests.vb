@@ -383,8 +383,141 @@ Public Class StockDocumentsTests
         Assert.Contains("JM Sok jabuka 1L", ispis)
     End Sub
 
+    ''' <summary>Answers the department screen (frmOdjeliDokumenti) with the test's own department each time it opens.</summary>
+    Private Shared Function Odjel() As IDisposable
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim o = Application.OpenForms.OfType(Of frmOdjeliDokumenti)().FirstOrDefault(Function(x) x.Visible)
+                               If o Is Nothing Then Return
+                               Kasa88.Svi(o).OfType(Of RadioButton)().First(Function(r) CStr(r.Tag) = "6200").PerformClick()
+                           End Sub
+        t.Start()
+        Return New Pospremi(Sub()
+                                t.Stop()
+                                t.Dispose()
+                            End Sub)
+    End Function
+
     <Fact>
-    Public Sub Incoming_price_calculation_is_posted_and_one_from_an_unknown_supplier_is_refused()
+    Public Sub Return_to_head_office_is_entered_with_a_non_conforming_quantity_closed_and_printed()
+        Dim ulje = Artikl("JM Ulje 1L", 9, "3850000062061")
+        Dim brasno = Artikl("JM Brasno 1kg", 9, "3850000062062")
+        ' Their retail prices at the till, and the posted calculation that set them (the closing checks it).
+        Dim jucer = Date.Today.AddDays(-1)
+        db.Exec("INSERT INTO KalkulacijeG (ID,MT,Godina,Broj,Datum,VrijediOd,VrijediDo,Dobavljac,Zakljuceno,Storno,DeviznaKalk,SmartCommStatus,DatumZaklj,RealDatumZaklj) VALUES (6200061,1,@p0,61,@p1,@p1,@p2,0,1,0,0,2,@p1,@p1)", jucer.Year, jucer, jucer.AddYears(1))
+        For Each a In {New With {.ID = ulje, .RB = 1, .MPC = 12D}, New With {.ID = brasno, .RB = 2, .MPC = 1.5D}}
+            db.Exec("INSERT INTO KalkulacijeS (ID,RB,IDArtikla,NC,MPC,PDV_ID,PDV_P) VALUES (6200061,@p0,@p1,1,@p2,1,25)", a.RB, a.ID, a.MPC)
+            db.Exec("INSERT INTO Cjenik (MT,Kasa,IDArtikla,MPC1,Aktivan,OtvorenaCijena) VALUES (1,62,@p0,@p1,1,0)", a.ID, a.MPC)
+        Next
+        If CInt(db.Exec("SELECT COUNT(*) FROM Z WHERE MT=1 AND Otvoreno=1")) = 0 Then
+            db.Exec("INSERT INTO Z (Datum,MT,Otvoreno,Z,Godina,DatumOtvaranja) VALUES (@p0,1,1,1,@p1,@p0)", Date.Today, Date.Today.Year)
+        End If
+        Dim unos = Sub(f As frmPovrat, id As Long, stupac As String)
+                       f.dgvPovrat.ClearSelection()
+                       f.dgvPovrat.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = id).Cells(stupac).Selected = True
+                       MasterDataTests.Klik(f, "dgvPovrat_Click")
+                   End Sub
+        Dim poruka As String = Nothing
+        Using p1 As New Postavka("NacinRada", "1"), p2 As New Postavka("POSPrinter", "JM SANK"), p3 As New Postavka("BrKase", "62"),
+              d As New Dialogs(DialogResult.Yes), k As New Keypad("5", "8", "2", "3"), c = Kultura(), o = Odjel(),
+              n As New Kad(Of frmPovrat)(Sub(f)
+                                             f.rbTRGArtikli.PerformClick()
+                                             f.btnKreiraj.PerformClick()
+                                             ' 5 bottles of oil back, of which 8 non-conforming (more than all: refused), then 2; 3 bags of flour.
+                                             unos(f, ulje, "KolicinaUK")
+                                             unos(f, ulje, "Nesukladno")
+                                             poruka = Forme.frmPoruka.lblPoruka.Text
+                                             unos(f, ulje, "Nesukladno")
+                                             unos(f, brasno, "KolicinaUK")
+                                             f.btnPotvrdi.PerformClick()
+                                             f.btnOdustani.PerformClick()
+                                         End Sub)
+            Sank()
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            MasterDataTests.Klik(menu, "btnDokZaCentralu_Click")
+            Forme.frmDokumentiZaCentralu.btnPovrat.PerformClick()
+            Assert.True(n.Odradjeno)
+            Forme.frmDokumentiZaCentralu.Close()
+        End Using
+        Assert.Equal(Global.SmartPOS.My.Resources.NESUKLADNO_NE_SMIJE_BITI_VEĆE_, poruka)
+        Dim dok = CLng(db.Exec("SELECT MAX(ID) FROM PovratG WHERE MT=1 AND VrstaSkladista='T'"))
+        Assert.True(CBool(db.Exec("SELECT Zakljuceno FROM PovratG WHERE ID=@p0", dok)))
+        Assert.Equal(1, CInt(db.Exec("SELECT SmartCommStatus FROM PovratG WHERE ID=@p0", dok)))
+        Assert.Equal(5D, CDec(db.Exec("SELECT Kolicina FROM PovratS WHERE IDGlave=@p0 AND IDArtikla=@p1", dok, ulje)))
+        Assert.Equal(2D, CDec(db.Exec("SELECT KolicinaNesukladno FROM PovratS WHERE IDGlave=@p0 AND IDArtikla=@p1", dok, ulje)))
+        Assert.Equal(12D, CDec(db.Exec("SELECT MPC FROM PovratS WHERE IDGlave=@p0 AND IDArtikla=@p1", dok, ulje)))
+        Assert.Equal(3D, CDec(db.Exec("SELECT Kolicina FROM PovratS WHERE IDGlave=@p0 AND IDArtikla=@p1", dok, brasno)))
+        Assert.Equal(0D, CDec(db.Exec("SELECT KolicinaNesukladno FROM PovratS WHERE IDGlave=@p0 AND IDArtikla=@p1", dok, brasno)))
+        Dim ispis = IO.Directory.GetFiles(db.Spool, "*", IO.SearchOption.AllDirectories).Select(Function(x) IO.File.ReadAllText(x)).LastOrDefault(Function(x) x.Contains("JM Ulje 1L"))
+        Assert.NotNull(ispis)
+        Assert.Contains("JM Brasno 1kg", ispis)
+    End Sub
+
+    <Fact>
+    Public Sub Stock_count_for_head_office_is_entered_by_department_corrected_and_printed()
+        Dim sol = Artikl("JM Sol 1kg", 9, "3850000062071")
+        Dim secer = Artikl("JM Secer 1kg", 9, "3850000062072")
+        If CInt(db.Exec("SELECT COUNT(*) FROM Z WHERE MT=1 AND Otvoreno=1")) = 0 Then
+            db.Exec("INSERT INTO Z (Datum,MT,Otvoreno,Z,Godina,DatumOtvaranja) VALUES (@p0,1,1,1,@p1,@p0)", Date.Today, Date.Today.Year)
+        End If
+        Dim unos = Sub(f As frmInventuraUGO, id As Long)
+                       f.dgvArtikli.ClearSelection()
+                       f.dgvArtikli.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("IDArtikla").Value) = id).Selected = True
+                       GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.dgvArtikli, {EventArgs.Empty})
+                   End Sub
+        Dim lista As String = Nothing
+        Using p1 As New Postavka("NacinRada", "1"), p2 As New Postavka("POSPrinter", "JM SANK"), p3 As New Postavka("BrKase", "62"),
+              d As New Dialogs(DialogResult.Yes), k As New Keypad("7", "20", "6"), c = Kultura(), o = Odjel(),
+              n As New Kad(Of frmInventuraUGO)(Sub(f)
+                                                   f.rbTRGArtikli.Checked = True
+                                                   lista = f.lblBrojDok.Text
+                                                   ' 7 of salt (a miscount), 20 of sugar, salt counted again: 6.
+                                                   unos(f, sol)
+                                                   unos(f, secer)
+                                                   unos(f, sol)
+                                                   f.btnIspis.PerformClick()
+                                                   f.btnOdustani.PerformClick()
+                                               End Sub)
+            Sank()
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            MasterDataTests.Klik(menu, "btnDokZaCentralu_Click")
+            Forme.frmDokumentiZaCentralu.btnInventura.PerformClick()
+            Assert.True(n.Odradjeno)
+            Forme.frmDokumentiZaCentralu.Close()
+        End Using
+        Assert.StartsWith("Lista: ", lista)
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM TMP_InventuraSKase WHERE MT=1 AND Kasa=62 AND IDArtikla=@p0", sol)))
+        Assert.Equal(6D, CDec(db.Exec("SELECT Kolicina FROM TMP_InventuraSKase WHERE MT=1 AND Kasa=62 AND Trg=1 AND InfokomStatus=0 AND IDArtikla=@p0", sol)))
+        Assert.Equal(20D, CDec(db.Exec("SELECT Kolicina FROM TMP_InventuraSKase WHERE MT=1 AND Kasa=62 AND Trg=1 AND InfokomStatus=0 AND IDArtikla=@p0", secer)))
+        Dim ispis = IO.Directory.GetFiles(db.Spool, "*", IO.SearchOption.AllDirectories).Select(Function(x) IO.File.ReadAllText(x)).LastOrDefault(Function(x) x.Contains("JM Sol 1kg"))
+        Assert.NotNull(ispis)
+        Assert.Contains("JM Secer 1kg", ispis)
+        Assert.Contains("6,000", ispis)
+    End Sub
+
+    ''' <summary>
+    ''' Runs akcija with the program connected to the head office's database (a second database of the
+    ''' SQL stand-in, made and upgraded by the program as it connects); then back to the shop's.
+    ''' </summary>
+    Private Sub UCentrali(akcija As Action)
+        Dim postavke = Global.SmartPOS.My.MySettings.Default
+        Dim ova = postavke.sql_db
+        Try
+            postavke.sql_db = modRegistracija.Encrypt(BazaCentrale)
+            db.Connect()
+            akcija()
+        Finally
+            postavke.sql_db = ova
+            db.Connect()
+        End Try
+    End Sub
+
+    Private Const BazaCentrale As String = "JMCentrala"
+
+    <Fact>
+    Public Sub Incoming_price_calculation_is_posted_here_and_activated_at_head_office_and_one_from_an_unknown_supplier_is_refused()
         Dim sir = Artikl("JM Sir gauda", 9, "3850000062041")
         db.Exec("INSERT INTO Adresar (NazivTvrtke, PB, Dobavljac) VALUES ('JM Centrala d.o.o.', '62000000041', 1)")
         Dim centrala = CLng(db.Exec("SELECT MAX(ID) FROM Adresar WHERE PB='62000000041'"))
@@ -393,12 +526,20 @@ Public Class StockDocumentsTests
         If CInt(db.Exec("SELECT COUNT(*) FROM Z WHERE MT=1 AND Otvoreno=1")) = 0 Then
             db.Exec("INSERT INTO Z (Datum,MT,Otvoreno,Z,Godina,DatumOtvaranja) VALUES (@p0,1,1,1,@p1,@p0)", Date.Today, Date.Today.Year)
         End If
-        ' Two calculations of this year as the head office sends them (unposted): one from the head office, one from a supplier this shop does not know.
+        ' Two calculations of this year as the head office made and sent them (unposted): one from the head
+        ' office, one from a supplier this shop does not know; the head office keeps both under the same IDs.
         Dim dan = Date.Today.AddDays(-1)
-        For Each k In {New With {.ID = 6200041L, .Dob = centrala, .MPC = 12.5D}, New With {.ID = 6200042L, .Dob = 6299999L, .MPC = 13D}}
-            db.Exec("INSERT INTO KalkulacijeG (ID,MT,Godina,Broj,Datum,VrijediOd,VrijediDo,Dobavljac,Zakljuceno,Storno,DeviznaKalk,SmartCommStatus) VALUES (@p0,1,@p1,@p2,@p3,@p3,@p4,@p5,0,0,0,0)", k.ID, dan.Year, k.ID - 6200000, dan, dan.AddYears(1), k.Dob)
-            db.Exec("INSERT INTO KalkulacijeS (ID,RB,IDArtikla,NC,MPC,PDV_ID,PDV_P) SELECT @p0,1,@p1,6,@p2,MAX(ID),25 FROM PoreziPDV WHERE Naziv='JM PDV 25 S'", k.ID, sir, k.MPC)
-        Next
+        Dim kalkulacije = {New With {.ID = 6200041L, .Dob = centrala, .MPC = 12.5D}, New With {.ID = 6200042L, .Dob = 6299999L, .MPC = 13D}}
+        Dim upisi = Sub()
+                        For Each k In kalkulacije
+                            db.Exec("INSERT INTO KalkulacijeG (ID,MT,Godina,Broj,Datum,VrijediOd,VrijediDo,Dobavljac,Zakljuceno,Storno,DeviznaKalk,SmartCommStatus,DatumOrg) VALUES (@p0,1,@p1,@p2,@p3,@p3,@p4,@p5,0,0,0,0,@p3)", k.ID, dan.Year, k.ID - 6200000, dan, dan.AddYears(1), k.Dob)
+                            db.Exec("INSERT INTO KalkulacijeS (ID,RB,IDArtikla,NC,MPC,PDV_ID,PDV_P) VALUES (@p0,1,@p1,6,@p2,1,25)", k.ID, sir, k.MPC)
+                        Next
+                    End Sub
+        UCentrali(upisi)
+        upisi()
+        ' The shop's link to the head office's database.
+        db.Exec("INSERT INTO UdaljeneKonekcije (Server, Baza, KorisnickoIme, Lozinka, Port, Centrala, IDDB) VALUES ('127.0.0.1', @p0, 'sa', 'test', @p1, 1, 'JMCENTRALA')", BazaCentrale, db.Port)
         Dim red = Function(f As frmPristigliPodaci, id As Long) f.dgvPristigliPodaci.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("ID").Value) = id)
         Dim aktiviraj = Sub(f As frmPristigliPodaci, id As Long)
                             f.dgvPristigliPodaci.ClearSelection()
@@ -406,20 +547,36 @@ Public Class StockDocumentsTests
                             MasterDataTests.Klik(f, "dgvPristigliPodaci_CellContentClick", New DataGridViewCellEventArgs(6, red(f, id).Index))
                         End Sub
         Dim redova As Integer = -1
-        Using p As New Postavka("NacinRada", "0"), d As New Dialogs(DialogResult.Yes), c = Kultura(),
-              k As New Kad(Of frmPristigliPodaci)(Sub(f)
-                                                      redova = f.dgvPristigliPodaci.RowCount
-                                                      aktiviraj(f, 6200042)
-                                                      aktiviraj(f, 6200041)
-                                                      f.Close()
-                                                  End Sub)
-            MasterDataTests.Klik(Forme.frmIzbornik, "btnPodaci1_Click")
-            Assert.True(k.Odradjeno)
-            Assert.True(redova >= 2)
-            Assert.Contains(d.Messages, Function(m) m.StartsWith(Global.SmartPOS.My.Resources.DOKUMENT_NIJE_MOGUĆE_AKTIVIRAT))
-        End Using
+        Try
+            ' The till's location and number, as frmSplashScreen takes them up.
+            modNarudzbe.myMT = 1
+            modNarudzbe.myKasa = 1
+            Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes), c = Kultura(),
+                  k As New Cim(Of frmPristigliPodaci)(Function(f) f.dgvPristigliPodaci.RowCount >= 2 AndAlso Not Application.OpenForms.OfType(Of pnl_radim)().Any(),
+                    Sub(f)
+                                                          redova = f.dgvPristigliPodaci.RowCount
+                                                          aktiviraj(f, 6200042)
+                                                          aktiviraj(f, 6200041)
+                                                          f.Close()
+                                                      End Sub)
+                MasterDataTests.Klik(Forme.frmIzbornik, "btnPodaci1_Click")
+                Assert.True(k.Odradjeno)
+                Assert.True(redova >= 2)
+                Assert.Contains(d.Messages, Function(m) m.StartsWith(Global.SmartPOS.My.Resources.DOKUMENT_NIJE_MOGUĆE_AKTIVIRAT))
+                Assert.Contains(Global.SmartPOS.My.Resources.KALKULACIJA_USPJEŠNO_ZAKLJUČEN0, d.Messages)
+            End Using
+        Finally
+            db.Exec("DELETE FROM UdaljeneKonekcije WHERE Baza=@p0", BazaCentrale)
+        End Try
         Assert.True(CBool(db.Exec("SELECT Zakljuceno FROM KalkulacijeG WHERE ID=6200041")))
         Assert.False(CBool(db.Exec("SELECT Zakljuceno FROM KalkulacijeG WHERE ID=6200042")))
+        ' At the head office: the posted one activated (closed for SmartComm, its price in the price list), the other untouched.
+        UCentrali(Sub()
+                      Assert.Equal(2, CInt(db.Exec("SELECT SmartCommStatus FROM KalkulacijeG WHERE ID=6200041")))
+                      Assert.NotNull(db.Exec("SELECT RealDatumZaklj FROM KalkulacijeG WHERE ID=6200041"))
+                      Assert.Equal(12.5D, CDec(db.Exec("SELECT MPC1 FROM Cjenik WHERE MT=1 AND Kasa=1 AND IDArtikla=@p0", sir)))
+                      Assert.Equal(0, CInt(db.Exec("SELECT SmartCommStatus FROM KalkulacijeG WHERE ID=6200042")))
+                  End Sub)
     End Sub
 
     <Fact>
