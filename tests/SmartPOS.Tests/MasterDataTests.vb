@@ -799,7 +799,8 @@ Friend Class Postavka
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If old Is Nothing Then DeleteSetting(modPCKasa.myEXEname, "Param", key) Else SaveSetting(modPCKasa.myEXEname, "Param", key, old)
+        ' A setting that was not there (GetSetting gives "" for it under Mono) is taken away again.
+        If String.IsNullOrEmpty(old) Then DeleteSetting(modPCKasa.myEXEname, "Param", key) Else SaveSetting(modPCKasa.myEXEname, "Param", key, old)
     End Sub
 End Class
 
