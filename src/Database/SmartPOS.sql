@@ -204,7 +204,8 @@ CREATE TABLE [dbo].[CjenikPriprema](
     [Rabat] [decimal](18, 4) NULL CONSTRAINT [DF_CjenikPriprema_Rabat] DEFAULT ((0)),
     [UserKreiranja] [nvarchar](100) NULL,
     [DatumKreiranja] [datetime] NULL,
-    [Poslano] [int] NULL CONSTRAINT [DF_CjenikPriprema_Poslano] DEFAULT ((0))
+    [Poslano] [int] NULL CONSTRAINT [DF_CjenikPriprema_Poslano] DEFAULT ((0)),
+    [DatumOd] [datetime] NULL CONSTRAINT [DF_CjenikPriprema_DatumOd] DEFAULT (getdate())
 ) ON [PRIMARY]
 GO
 

@@ -517,8 +517,9 @@ Public Class StockDocumentsTests
     Private Const BazaCentrale As String = "JMCentrala"
 
     <Fact>
-    Public Sub Incoming_price_calculation_is_posted_here_and_activated_at_head_office_and_one_from_an_unknown_supplier_is_refused()
+    Public Sub Incoming_calculation_and_price_list_are_activated_here_and_at_head_office_and_one_from_an_unknown_supplier_is_refused()
         Dim sir = Artikl("JM Sir gauda", 9, "3850000062041")
+        Dim jogurt = Artikl("JM Jogurt 1L", 9, "3850000062042")
         db.Exec("INSERT INTO Adresar (NazivTvrtke, PB, Dobavljac) VALUES ('JM Centrala d.o.o.', '62000000041', 1)")
         Dim centrala = CLng(db.Exec("SELECT MAX(ID) FROM Adresar WHERE PB='62000000041'"))
         ' The shop's own location, as frmMT enters it.
@@ -535,6 +536,8 @@ Public Class StockDocumentsTests
                             db.Exec("INSERT INTO KalkulacijeG (ID,MT,Godina,Broj,Datum,VrijediOd,VrijediDo,Dobavljac,Zakljuceno,Storno,DeviznaKalk,SmartCommStatus,DatumOrg) VALUES (@p0,1,@p1,@p2,@p3,@p3,@p4,@p5,0,0,0,0,@p3)", k.ID, dan.Year, k.ID - 6200000, dan, dan.AddYears(1), k.Dob)
                             db.Exec("INSERT INTO KalkulacijeS (ID,RB,IDArtikla,NC,MPC,PDV_ID,PDV_P) VALUES (@p0,1,@p1,6,@p2,1,25)", k.ID, sir, k.MPC)
                         Next
+                        ' And a price list for this till, valid from yesterday: yoghurt at 1,80.
+                        db.Exec("INSERT INTO CjenikPriprema (MT,Kasa,IDArtikla,MPC1,UserKreiranja,DatumKreiranja,DatumOd) VALUES (1,1,@p0,1.8,'jm',@p1,@p1)", jogurt, dan)
                     End Sub
         UCentrali(upisi)
         upisi()
@@ -557,6 +560,8 @@ Public Class StockDocumentsTests
                                                           redova = f.dgvPristigliPodaci.RowCount
                                                           aktiviraj(f, 6200042)
                                                           aktiviraj(f, 6200041)
+                                                          ' The price list's row carries the till's number as its ID.
+                                                          aktiviraj(f, 1)
                                                           f.Close()
                                                       End Sub)
                 MasterDataTests.Klik(Forme.frmIzbornik, "btnPodaci1_Click")
@@ -570,12 +575,17 @@ Public Class StockDocumentsTests
         End Try
         Assert.True(CBool(db.Exec("SELECT Zakljuceno FROM KalkulacijeG WHERE ID=6200041")))
         Assert.False(CBool(db.Exec("SELECT Zakljuceno FROM KalkulacijeG WHERE ID=6200042")))
-        ' At the head office: the posted one activated (closed for SmartComm, its price in the price list), the other untouched.
+        Assert.Equal(1.8D, CDec(db.Exec("SELECT MPC1 FROM Cjenik WHERE MT=1 AND Kasa=1 AND IDArtikla=@p0", jogurt)))
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM CjenikPriprema WHERE MT=1 AND Kasa=1")))
+        ' At the head office: the posted one activated (closed for SmartComm, its price in the price list), the other
+        ' untouched; the price list activated there too.
         UCentrali(Sub()
                       Assert.Equal(2, CInt(db.Exec("SELECT SmartCommStatus FROM KalkulacijeG WHERE ID=6200041")))
                       Assert.NotNull(db.Exec("SELECT RealDatumZaklj FROM KalkulacijeG WHERE ID=6200041"))
                       Assert.Equal(12.5D, CDec(db.Exec("SELECT MPC1 FROM Cjenik WHERE MT=1 AND Kasa=1 AND IDArtikla=@p0", sir)))
                       Assert.Equal(0, CInt(db.Exec("SELECT SmartCommStatus FROM KalkulacijeG WHERE ID=6200042")))
+                      Assert.Equal(1.8D, CDec(db.Exec("SELECT MPC1 FROM Cjenik WHERE MT=1 AND Kasa=1 AND IDArtikla=@p0", jogurt)))
+                      Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM CjenikPriprema WHERE MT=1 AND Kasa=1")))
                   End Sub)
     End Sub
 
