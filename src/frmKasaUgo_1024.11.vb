@@ -84,6 +84,7 @@ Partial Public Class frmKasaUgo_1024
                 Next
             Next
             ' PripremaOtvaranjeStola runs after all template items are ordered.
+            myImeOperatera = myName
             PripremaOtvaranjeStola(dtOtvaranjeStola, lblStol.Text)
             Return True
         End If

@@ -766,7 +766,8 @@ Public Class TablesTests
 
     <Fact>
     Public Sub Table_opened_with_a_template_takes_its_articles_and_prints_the_opening_slip()
-        Prijava("7301", "JT Konobar")
+        ' A waiter of its own: no order of his was printed before in this session.
+        Prijava("7364", "JT Konobar 764")
         Dim a = Artikl("JT Aperitiv 764", 5D), b = Artikl("JT Kruh 764", 1D)
         db.Exec("INSERT INTO PredefPoruke (Poruka,Hrana,Pice,Ostalo) VALUES ('JT dobrodoslica 764',1,0,0)")
         Dim poruka = CLng(db.Exec("SELECT MAX(ID) FROM PredefPoruke WHERE Poruka='JT dobrodoslica 764'"))
@@ -804,6 +805,9 @@ Public Class TablesTests
         Assert.Contains("JT Kruh 764", p2)
         Assert.Contains("JT dobrodoslica 764", p2)
         Assert.Contains("WRITE 3", p1)
+        ' The slip names the waiter who opened the table.
+        Assert.Contains("JT Konobar 764", p1)
+        Assert.Contains("JT Konobar 764", p2)
         Zatvori()
     End Sub
 
@@ -1193,6 +1197,151 @@ Public Class TablesTests
             Assert.Equal(40, CInt(modPCKasa.myPrinter.ZnakovaUredu))
             Assert.Empty(d.Messages)
         End Using
+        Zatvori()
+    End Sub
+
+    ''' <summary>
+    ''' The login screen (default instance) that a job ends on, with its Load detached: that Load
+    ''' checks the licence, and without a valid licence the program ends there. The tests see the
+    ''' hand-over only.
+    ''' </summary>
+    Private Shared Function LoginBezProvjere() As frmLoginUGO
+        Dim login = F.frmLoginUGO
+        GetType(Form).GetEvent("Load").RemoveEventHandler(login, [Delegate].CreateDelegate(GetType(EventHandler), login, "frmLoginUGO_Load"))
+        Return login
+    End Function
+
+    ''' <summary>Types a code on the hand-over form's own number keys.</summary>
+    Private Shared Sub Sifra(forma As frmPredajStol, kod As String)
+        For Each c In kod
+            CType(forma.Controls.Find("btn" & c, True).Single(), Button).PerformClick()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Table_handed_over_to_another_waiter_is_his_and_its_order_goes_to_the_kitchen()
+        Prijava("7367", "JT Drugi 779")
+        Dim drugi = modPCKasa.myID
+        Prijava("7301", "JT Konobar")
+        Dim prvi = modPCKasa.myID
+        Dim a = Artikl("JT Juha 779", 3D), b = Artikl("JT Riba 779", 14D)
+        Dim login = LoginBezProvjere()
+        Try
+            Using d As New Dialogs()
+                Assert.True(OtvoriStol(779))
+                Kucaj(a, 2)
+                Kucaj(b)
+                Klik(FunkTipka(4))
+                Dim predaj = F.frmPredajStol
+                Assert.True(predaj.Visible)
+                Assert.Equal("779", predaj.lblStol.Text)
+                Assert.Equal("JT Konobar", predaj.lblKonobar.Text)
+                Assert.Equal("20.00", predaj.lblIznos.Text.Replace(",", "."))
+                ' A code nobody has is refused: the table stays with its waiter.
+                Sifra(predaj, "7399")
+                predaj.Button3.PerformClick()
+                Assert.Equal(Global.SmartPOS.My.Resources.Resources.NEISPRAVNA_PRIJAVA, F.frmPoruka.lblPoruka.Text)
+                Assert.True(predaj.Visible)
+                Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=1 AND Stol=779 AND Operater=@p0", prvi)))
+                For i = 1 To 4
+                    predaj.btnBackspace.PerformClick()
+                Next
+                Sifra(predaj, "7367")
+                predaj.Button3.PerformClick()
+                Assert.Empty(d.Messages)
+                Assert.True(predaj.IsDisposed)
+                Assert.True(login.Visible)
+            End Using
+        Finally
+            login.Dispose()
+        End Try
+        ' The lines are the new waiter's, sent to the kitchen, and the hand-over is logged.
+        Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=1 AND Stol=779 AND Operater=@p0 AND Ispisano=1", drugi)))
+        Assert.Equal(drugi, modPCKasa.myID)
+        Dim ispis = File.ReadAllText(Spool("JT Riba 779").Single())
+        Assert.Contains("JT Juha 779", ispis)
+        Assert.Contains("JT Printer 1", ispis)
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM LOG WHERE Akcija LIKE '%JT Konobar predao stol 779 djelatniku JT Drugi 779%'")))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Keyboard_till_opens_from_the_login_takes_the_order_by_keys_and_F8_pays_it_in_cash()
+        Using k As New Kasa88(db)
+            k.Prijava("7377", 219, 226)
+            Dim konobar = modPCKasa.myID
+            Dim a = k.ArtiklUgo("JT Pivo 777", 3D), b = k.ArtiklUgo("JT Kikiriki 777", 1.5D)
+            db.Exec("INSERT INTO EAN (EAN,IDArtikla) VALUES (@p0,@p1)", "JT" & a, a)
+            db.Exec("INSERT INTO EAN (EAN,IDArtikla) VALUES (@p0,@p1)", "JT" & b, b)
+            ' The till's cash key F8 (option 247).
+            mod_app_options.read_opt(1, 247, False)
+            db.Exec("UPDATE app_opcije SET Opcija='1' WHERE Aplikacija=1 AND MT=88 AND Kasa=8 AND Podbr=1 AND BrOpcije=247")
+            SaveSetting(modPCKasa.myEXEname, "Param", "NacinRada", "2")
+            SaveSetting(modPCKasa.myEXEname, "Param", "BezStolova", "1")
+            SaveSetting(modPCKasa.myEXEname, "Param", "PrijavaSvakiRacun", "1")
+            SaveSetting(modPCKasa.myEXEname, "Param", "IspisNarudzbi", "0")
+            Dim login = LoginBezProvjere()
+            Dim ulaz = CInt(db.Exec("SELECT COUNT(*) FROM LOG WHERE MT=88"))
+            Try
+                Using d As New Dialogs(DialogResult.Yes)
+                    Dim prijava As New frmLoginUGO
+                    prijava.txtLogin.Text = "7377"
+                    Tipka(prijava, Keys.F2)
+                    ' Straight to the till, no table screen and no entry logged.
+                    Dim kasa = F.frmKasaUgo_1024
+                    Assert.True(kasa.Visible)
+                    Assert.Empty(Application.OpenForms.OfType(Of frmStol)())
+                    Assert.Equal(ulaz, CInt(db.Exec("SELECT COUNT(*) FROM LOG WHERE MT=88")))
+                    Dim stol = CInt(kasa.lblStol.Text)
+                    ' A quantity that is no number is refused, Esc clears it.
+                    kasa.txtEAN.Text = "x"
+                    Tipka(kasa.txtEAN, Keys.Multiply)
+                    Assert.Equal("1", kasa.txtKol.Text)
+                    Tipka(kasa.txtEAN, Keys.Escape)
+                    Assert.Equal("", kasa.txtEAN.Text)
+                    Kucaj(a, 2)
+                    Kucaj(b)
+                    Assert.Equal("7.50", kasa.lblIznos.Text.Replace(",", "."))
+                    Tipka(kasa, Keys.F8)
+                    Application.DoEvents()
+                    Assert.True(kasa.IsDisposed)
+                    Assert.True(login.Visible)
+                    Dim id = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=88 AND Stol=@p0", stol))
+                    Assert.Equal(konobar, CLng(db.Exec("SELECT Operater FROM RacuniG WHERE ID=@p0", id)))
+                    Assert.Equal(2D, CDec(db.Exec("SELECT Kolicina FROM RacuniS WHERE ID=@p0 AND IDArtikla=@p1", id, a)))
+                    Assert.Equal(7.5D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", id)))
+                    Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=@p0", stol)))
+                    Assert.Contains("JT Kikiriki 777", k.Ispis("JT Pivo 777"))
+                End Using
+            Finally
+                login.Dispose()
+                SaveSetting(modPCKasa.myEXEname, "Param", "BezStolova", "0")
+                SaveSetting(modPCKasa.myEXEname, "Param", "PrijavaSvakiRacun", "0")
+            End Try
+        End Using
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Minimise_key_sets_the_till_window_minimised_and_keeps_the_table()
+        Prijava("7301", "JT Konobar")
+        db.Exec("UPDATE Kase SET Funk8=39 WHERE MT=1 AND BrKase=1")
+        Dim a = Artikl("JT Kava 778", 1.5D), b = Artikl("JT Voda 778", 2D)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(778))
+            Kucaj(a)
+            Kucaj(b)
+            ' The state the program sets: Mono keeps it in the form's window_state, while its WindowState
+            ' getter asks the window manager (none under Xvfb) once the form is shown.
+            Dim stanje = GetType(Form).GetField("window_state", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Assert.Equal(FormWindowState.Normal, CType(stanje.GetValue(F.frmKasaUgo_1024), FormWindowState))
+            Klik(FunkTipka(39))
+            Assert.Equal(FormWindowState.Minimized, CType(stanje.GetValue(F.frmKasaUgo_1024), FormWindowState))
+            Assert.False(F.frmKasaUgo_1024.IsDisposed)
+            Assert.Equal("778", F.frmKasaUgo_1024.lblStol.Text)
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal(2D, Kolicina(778))
         Zatvori()
     End Sub
 End Class
