@@ -78,7 +78,7 @@ Partial Public Class frmRacunSplit_1024
             If btnCentTipGosta.Tag = 1 Then
                 ' hraniteljska
                 CentNaplata()
-                If update_kolicina_za_naplatu_split() Then
+                If update_kolicina_za_naplatu_split(bezPoreza) Then
                     naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), False, Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                 End If
                 Dim LoyalityIznos As String = lblIznos.Text
@@ -139,7 +139,7 @@ Partial Public Class frmRacunSplit_1024
                     End If
                     If dgvZaNaplatu.RowCount = 0 Then Exit Sub
                 End If
-                If update_kolicina_za_naplatu_split() Then
+                If update_kolicina_za_naplatu_split(bezPoreza) Then
                     naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                 End If
                 Dim LoyalityIznos As String = lblIznos.Text
@@ -254,7 +254,7 @@ Partial Public Class frmRacunSplit_1024
 
             If GetSetting(myEXEname, "Param", "LoyalityGameWorld", "0") = "0" Then
                 If rd.Rows(0)("ObaveznaIdentifikacija") = False Then
-                    If update_kolicina_za_naplatu_split() Then
+                    If update_kolicina_za_naplatu_split(bezPoreza) Then
                         naplati_sve(k.Tag, lblStol.Text, , IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                     End If
                 ElseIf rd.Rows(0)("ObaveznaIdentifikacija") = True And rd.Rows(0)("Vrsta") = 2 Then
@@ -267,7 +267,7 @@ Partial Public Class frmRacunSplit_1024
                     Else
                         LoyalityGameWorld = btnLoyality.Tag
                     End If
-                    If update_kolicina_za_naplatu_split() Then
+                    If update_kolicina_za_naplatu_split(bezPoreza) Then
                         naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                     End If
                 ElseIf rd.Rows(0)("ObaveznaIdentifikacija") = True And rd.Rows(0)("Vrsta") <> 2 Then
@@ -279,16 +279,25 @@ Partial Public Class frmRacunSplit_1024
                         LoyalityGameWorld = btnLoyality.Tag
                     End If
 
-                    If update_kolicina_za_naplatu_split() Then
+                    If update_kolicina_za_naplatu_split(bezPoreza) Then
                         naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                     End If
                 End If
             Else
-                If update_kolicina_za_naplatu_split() Then
+                If update_kolicina_za_naplatu_split(bezPoreza) Then
                     naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                 End If
             End If
         End If
+
+        ' What stays on the table of a partly billed line gets back the price it had before the exempt bill.
+        For Each ostatak In cijeneOstatka
+            Dim c As New SqlCommand("update Narudzbe set Cijena=@Cijena where ID=@ID", myConnection)
+            c.Parameters.AddWithValue("@Cijena", ostatak.Value)
+            c.Parameters.AddWithValue("@ID", ostatak.Key)
+            c.ExecuteNonQuery()
+        Next
+        cijeneOstatka.Clear()
 
         ' The transaction number is written to the receipt header first. If sending the receipt
         ' number to the MOL service fails, the pair is kept through
@@ -326,7 +335,10 @@ Partial Public Class frmRacunSplit_1024
 
     End Sub
 
-    Private Function update_kolicina_za_naplatu_split() As Boolean
+    ' Prices of the lines an exempt bill of the pay keys lowers, put back on what stays on the table.
+    Private cijeneOstatka As New Dictionary(Of Object, Object)
+
+    Private Function update_kolicina_za_naplatu_split(Optional ByVal cijeneBezPoreza As Boolean = False) As Boolean
         Try
             Dim etsacmd As SqlCommand
             etsacmd = New SqlCommand("", myConnection)
@@ -339,8 +351,10 @@ Partial Public Class frmRacunSplit_1024
                 ' a dot, so 1,5 becomes 1.5.
                 etsacmd.CommandText = "update Narudzbe set za_naplatu=" & Replace(dgvZaNaplatu.Rows(x).Cells("kolicina1").Value, ",", ".") & " where ID=" & dgvZaNaplatu.Rows(x).Cells("ID1").Value
                 etsacmd.ExecuteNonQuery()
-                ' An exempt bill is charged at the line amounts SkiniPorez put on screen.
-                If btnOslobođenoPoreza.Tag = "1" Then
+                ' An exempt bill of the pay keys is charged at the line amounts SkiniPorez put on screen
+                ' (the several-payments path computes them itself from the line's own price).
+                If cijeneBezPoreza Then
+                    cijeneOstatka(dgvZaNaplatu.Rows(x).Cells("ID1").Value) = SelectResult("Select Cijena from Narudzbe where ID=" & dgvZaNaplatu.Rows(x).Cells("ID1").Value, False, Nothing).Rows(0)(0)
                     Dim c As New SqlCommand("update Narudzbe set Cijena=@Iznos/(za_naplatu*(1-Popust/100.0)) where ID=@ID", myConnection)
                     c.Parameters.AddWithValue("@Iznos", CDec(dgvZaNaplatu.Rows(x).Cells("Cijena1").Value))
                     c.Parameters.AddWithValue("@ID", dgvZaNaplatu.Rows(x).Cells("ID1").Value)
