@@ -354,7 +354,9 @@ Partial Public Class frmRacunSplit_1024
                 ' An exempt bill of the pay keys is charged at the line amounts SkiniPorez put on screen
                 ' (the several-payments path computes them itself from the line's own price).
                 If cijeneBezPoreza Then
-                    cijeneOstatka(dgvZaNaplatu.Rows(x).Cells("ID1").Value) = SelectResult("Select Cijena from Narudzbe where ID=" & dgvZaNaplatu.Rows(x).Cells("ID1").Value, False, Nothing).Rows(0)(0)
+                    Dim cijena As New SqlCommand("Select Cijena from Narudzbe where ID=@ID", myConnection)
+                    cijena.Parameters.AddWithValue("@ID", dgvZaNaplatu.Rows(x).Cells("ID1").Value)
+                    cijeneOstatka(dgvZaNaplatu.Rows(x).Cells("ID1").Value) = cijena.ExecuteScalar()
                     Dim c As New SqlCommand("update Narudzbe set Cijena=@Iznos/(za_naplatu*(1-Popust/100.0)) where ID=@ID", myConnection)
                     c.Parameters.AddWithValue("@Iznos", CDec(dgvZaNaplatu.Rows(x).Cells("Cijena1").Value))
                     c.Parameters.AddWithValue("@ID", dgvZaNaplatu.Rows(x).Cells("ID1").Value)
