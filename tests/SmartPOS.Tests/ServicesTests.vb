@@ -292,16 +292,14 @@ Public Class ServicesTests
     ''' overtime (95 min at 30 min a unit: 3) on the table; paying the table settles them in the
     ''' access system. A wristband with nothing on it says so.
     ''' </summary>
-    <Fact(Skip:="Passes alone; in the whole class run FK 41's IOWriterServiceClient() (no-argument constructor) finds no endpoint ('Client endpoint configuration ''*'' was not found in 0 endpoints'): the WCF client configuration is not read from the test host's app.config after the class's earlier tests. Cause not found yet.")>
+    <Fact>
     Public Sub Gantner_wristband_uses_and_overtime_are_put_on_the_table_and_settled_when_paid()
         Dim citac = Path.Combine(db.Spool, "Gantner_reader.txt")
         Using k As New Kasa88(db), g As New Usluga("Gantner", "127.0.0.1"),
               p1 As New Postavka("SNACFacadeServiceClient", "http://127.0.0.1:" & g.Port & "/SNACFacadeService"),
               p2 As New Postavka("IOWriterServiceClient", "http://127.0.0.1:" & g.Port & "/IOWriterService"),
-              p3 As New Postavka("snac_gantner", "1")
+              p3 As New Postavka("snac_gantner", "1"), ui As New BezKontekstaUI()
             k.Prijava("9543", 226)
-            ' Mono's HTTP client otherwise waits for "100 Continue" on each POST and at times never sends the call.
-            Net.ServicePointManager.Expect100Continue = False
             Dim bazen = k.ArtiklUgo("JS Bazen", 8D)
             Dim sauna = k.ArtiklUgo("JS Sauna", 12D)
             Dim dodatak = k.ArtiklUgo("JS Sauna dodatak", 2D)
@@ -345,5 +343,26 @@ Public Class ServicesTests
             Assert.Contains("SaleSettle JS-W1 sale 1 product 9561 overtime 0", log)
             Assert.Contains("SaleSettle JS-W1 sale 2 product 9562 overtime 95", log)
         End Using
+    End Sub
+End Class
+
+''' <summary>
+''' Takes the Windows Forms synchronization context off the test's thread while in use. Mono's HTTP
+''' client (under WCF's synchronous calls) at times posts its completion to the context of the thread
+''' that made the call; on this thread, blocked in the call, nothing runs it and the call ends in
+''' WCF's 60 s TimeoutException. Mono installs the context with every new control unless AutoInstall is off.
+''' </summary>
+Friend Class BezKontekstaUI
+    Implements IDisposable
+    Private ReadOnly prije As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+
+    Public Sub New()
+        WindowsFormsSynchronizationContext.AutoInstall = False
+        Threading.SynchronizationContext.SetSynchronizationContext(New Threading.SynchronizationContext())
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        WindowsFormsSynchronizationContext.AutoInstall = True
+        Threading.SynchronizationContext.SetSynchronizationContext(prije)
     End Sub
 End Class
