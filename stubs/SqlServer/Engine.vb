@@ -877,7 +877,7 @@ Namespace SqlServer
                                       Next
                                       For Each row In rs.Rows
                                           For k = 0 To nc - 1
-                                              ps(k).Value = If(row(k), DBNull.Value)
+                                              ps(k).ResetDbType() : ps(k).Value = If(row(k), DBNull.Value)
                                           Next
                                           Try
                                               cmd.ExecuteNonQuery()
@@ -1046,7 +1046,7 @@ Namespace SqlServer
                     Next
                     For Each row In rs.Rows
                         For k = 0 To cols.Count - 1
-                            ps(k).Value = If(row(k), DBNull.Value)
+                            ps(k).ResetDbType() : ps(k).Value = If(row(k), DBNull.Value)
                         Next
                         cmd.ExecuteNonQuery()
                     Next

@@ -284,14 +284,14 @@ Public Class StockDocumentsTests
         Dim kava = Artikl("JM Kava 250g", 9, "3850000062021")
         Dim caj = Artikl("JM Čaj 20 vr.", 9, "3850000062022")
         Dim jucer = Date.Today.AddDays(-1).AddHours(9)
-        ' Two posted goods receipts of the shop: coffee 10 at 4.00 and 10 at 6.00, tea 5 at 2.00.
+        ' Two posted goods receipts of the shop: coffee 8 at 3.00 and 12 at 3.50, tea 40 at 0.20 (a whole price before broken ones).
         db.Exec("INSERT INTO PrimkeG (MT,Godina,BrojPrimke,Datum,DatumZaklj,Zakljuceno,VrstaSkladista,PartnerID,Storno) VALUES (1,@p0,6221,@p1,@p1,1,'T',6201,0)", jucer.Year, jucer)
         Dim p1 = CLng(db.Exec("SELECT MAX(ID) FROM PrimkeG WHERE BrojPrimke=6221"))
         db.Exec("INSERT INTO PrimkeG (MT,Godina,BrojPrimke,Datum,DatumZaklj,Zakljuceno,VrstaSkladista,PartnerID,Storno) VALUES (1,@p0,6222,@p1,@p1,1,'T',6201,0)", jucer.Year, jucer.AddHours(1))
         Dim p2 = CLng(db.Exec("SELECT MAX(ID) FROM PrimkeG WHERE BrojPrimke=6222"))
-        db.Exec("INSERT INTO PrimkeS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) VALUES (@p0,1,@p1,10,4)", p1, kava)
-        db.Exec("INSERT INTO PrimkeS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) VALUES (@p0,2,@p1,5,2)", p1, caj)
-        db.Exec("INSERT INTO PrimkeS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) VALUES (@p0,1,@p1,10,6)", p2, kava)
+        db.Exec("INSERT INTO PrimkeS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) VALUES (@p0,1,@p1,8,3)", p1, kava)
+        db.Exec("INSERT INTO PrimkeS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) VALUES (@p0,2,@p1,40,0.2)", p1, caj)
+        db.Exec("INSERT INTO PrimkeS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) VALUES (@p0,1,@p1,12,3.5)", p2, kava)
         ' A receipt of today sold both without a purchase price.
         db.Exec("INSERT INTO RacuniG (ID, MT, Kasa, Datum, BrRacuna) VALUES (6200021, 1, 1, @p0, 6221)", Date.Today.AddHours(8))
         db.Exec("INSERT INTO RacuniS (ID, BrStavke, IDArtikla, Kolicina, MPC, Vrsta, NC) VALUES (6200021, 1, @p0, 2, 9, 9, 0)", kava)
@@ -312,9 +312,9 @@ Public Class StockDocumentsTests
             ' Weighted average purchase price, as the login sets it without a Config row.
             modPCKasa.mVrstaNC = 1
             f.btnAzuriraj.PerformClick()
-            Assert.Equal(5D, Math.Round(CDec(db.Exec("SELECT NC FROM RacuniS WHERE ID=6200021 AND BrStavke=1")), 2))
-            Assert.Equal(2D, Math.Round(CDec(db.Exec("SELECT NC FROM RacuniS WHERE ID=6200021 AND BrStavke=2")), 2))
-            Assert.Equal(5D, Math.Round(CDec(db.Exec("SELECT NC FROM MedjusklS WHERE IDGlave=6200021")), 2))
+            Assert.Equal(3.3D, Math.Round(CDec(db.Exec("SELECT NC FROM RacuniS WHERE ID=6200021 AND BrStavke=1")), 2))
+            Assert.Equal(0.2D, Math.Round(CDec(db.Exec("SELECT NC FROM RacuniS WHERE ID=6200021 AND BrStavke=2")), 2))
+            Assert.Equal(3.3D, Math.Round(CDec(db.Exec("SELECT NC FROM MedjusklS WHERE IDGlave=6200021")), 2))
             f.Close()
         End Using
     End Sub
