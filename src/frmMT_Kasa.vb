@@ -127,9 +127,9 @@ Public Class frmMT_Kasa
             ' listed printer. The last line then re-selects the till's own printer and loads its
             ' codes. With no till row, the first printer's codes stay.
             With cboPrinter
-                .DataSource = tblPrinteri
                 .ValueMember = "IDPrintera"
                 .DisplayMember = "NazivPrintera"
+                .DataSource = tblPrinteri
             End With
             If tbl.Rows.Count > 0 Then cboPrinter.SelectedValue = tbl.Rows(0).Item("POSPrinterID")
 

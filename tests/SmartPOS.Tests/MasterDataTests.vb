@@ -599,6 +599,34 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Till_whose_printer_is_listed_first_is_saved_without_blanking_the_printer_codes()
+        ' The till's printer takes the ID below every other printer, so the form lists it first.
+        db.Exec("INSERT INTO POSPrinteri (IDPrintera,NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init,ESCSlika) SELECT ISNULL(MIN(IDPrintera),1)-1,'JM POS 64',40,'27,69,1','27,69,0','29,86,66,0','27,112,0,25,250',3,'27,64','' FROM POSPrinteri")
+        Dim printer = CLng(db.Exec("SELECT IDPrintera FROM POSPrinteri WHERE NazivPrintera='JM POS 64'"))
+        db.Exec("INSERT INTO Kase (MT,BrKase,POSPrinterID,Aktivno,NazivKase,Hea1) VALUES (1,64,@p0,1,'JM Kasa 64','OIB: 64000000064')", printer)
+        Dim oib = modPCKasa.mOIBKorisnika
+        modPCKasa.mOIBKorisnika = "64000000064"
+        Using p1 As New Postavka("BrKase", "64"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            menu.cboMaticniPodaci.SelectedIndex = 6
+            Klik(menu, "btnMaticniPodaci_Click")
+            Dim f = Forme.frmMT_Kasa
+            Assert.Equal(printer, CLng(f.cboPrinter.SelectedValue))
+            Assert.Equal("27,112,0,25,250", f.txtLadica.Text)
+            Assert.Equal("29,86,66,0", f.txtNož.Text)
+            f.btnSpremi.PerformClick()
+            Assert.Equal("27,112,0,25,250", db.Exec("SELECT EscLadica FROM POSPrinteri WHERE IDPrintera=@p0", printer))
+            Assert.Equal("29,86,66,0", db.Exec("SELECT EscNoz FROM POSPrinteri WHERE IDPrintera=@p0", printer))
+            ' The till takes the printer up at once and has a drawer code to open.
+            Assert.Equal("27,112,0,25,250", String.Join(",", modPCKasa.myPrinter.ESCLadica))
+            Assert.True(Forme.frmOstaleFunkcije.Visible)
+            Forme.frmOstaleFunkcije.Close()
+        End Using
+        modPCKasa.mOIBKorisnika = oib
+    End Sub
+
+    <Fact>
     Public Sub Payment_keys_of_the_till_are_defined_and_shown_again()
         For Each o In {247, 248}
             If CInt(db.Exec("SELECT COUNT(*) FROM OperateriOpcije WHERE IDOper=6100 AND IDOpcijeOper=@p0", o)) = 0 Then db.Exec("INSERT INTO OperateriOpcije (IDOper, IDOpcijeOper) VALUES (6100, @p0)", o)
