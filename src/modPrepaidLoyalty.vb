@@ -362,7 +362,7 @@ Module modPrepaidLoyalty
 
         Else
             poruka_radim(True, "", "")
-            PrepaidSpicaPotvrda = SelectResult("Select NOK - " & My.Resources.Nema_autorizacijskog_koda & " rez", False, Nothing)
+            PrepaidSpicaPotvrda = SelectResult("Select 'NOK - " & My.Resources.Nema_autorizacijskog_koda & "' rez", False, Nothing)
 
         End If
     End Function

@@ -48,8 +48,9 @@ Partial Module mod_naplata
             Dim rs As DataTable = Nothing
 
             ' This total covers every line of the table, not only the discounted ones, and gives 0
-            ' when the table is empty. The caller's total becomes this discounted total.
-            rs = SelectResult("Select isnull(sum((Kolicina*cijena)- (Kolicina*cijena* popust/100)),0) as Izn from Narudzbe where MT=" & mt & " and Kasa=" & kasa & " and Stol=" & stol, False, Nothing)
+            ' when the table is empty. The caller's total becomes this discounted total, each line
+            ' and its discount rounded to 2 decimals as the card is charged.
+            rs = SelectResult("Select isnull(sum(round((Kolicina*cijena),2)- round((Kolicina*cijena* popust/100),2)),0) as Izn from Narudzbe where MT=" & mt & " and Kasa=" & kasa & " and Stol=" & stol, False, Nothing)
             mUkupniIznos = CDec(rs.Rows(0)("Izn"))
 
 

@@ -125,6 +125,14 @@ Public Class LoyaltyTests
         k.Narudzba(stol, kolac, "JTLOY Kolac " & stol, 1, 5D)
     End Sub
 
+    ''' <summary>17,20 in three lines (3 × 2,40 + 6,50 + 2 × 1,75): 15 % off each line, rounded line by line, leaves 14,61; off the whole, 14,62.</summary>
+    Private Sub StolSTriArtikla(stol As Integer)
+        Dim sok = k.ArtiklUgo("JTLOY Sok " & stol, 2.4D), jelo = k.ArtiklUgo("JTLOY Jelo " & stol, 6.5D), voda = k.ArtiklUgo("JTLOY Voda " & stol, 1.75D)
+        k.Narudzba(stol, sok, "JTLOY Sok " & stol, 3, 2.4D)
+        k.Narudzba(stol, jelo, "JTLOY Jelo " & stol, 1, 6.5D)
+        k.Narudzba(stol, voda, "JTLOY Voda " & stol, 2, 1.75D)
+    End Sub
+
     Private Shared Sub Tipka(kod As Integer)
         Kasa88.Klik(Kasa88.FunkTipka(F.frmKasaUgo_1024, kod))
         Application.DoEvents()
@@ -146,6 +154,15 @@ Public Class LoyaltyTests
         Kartica("JTLOY1001", "CardUserFullName=Ana Horvat", "CardLoyaltyDiscount=5", "CardLoyaltyEnabled=1")
         StolSDvaArtikla(851)
         Using d As New Dialogs(DialogResult.Yes)
+            Kasa88.Stol(851)
+            ' A card the card service refuses: no receipt, and the table keeps its lines.
+            Using c = Ocitaj("JTLOY1091")
+                Tipka(42)
+            End Using
+            Tipka(7)
+            Assert.Contains("Transakcija karticom nije potvrđena - nije moguće kreirati račun !", d.Messages)
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=88 AND Stol=851")))
+            Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=851")))
             Kasa88.Stol(851)
             Using c = Ocitaj("JTLOY1001")
                 Tipka(42)
@@ -206,8 +223,8 @@ Public Class LoyaltyTests
     <Fact>
     Public Sub L3_bill_paid_by_prepaid_card_gets_the_cards_discount_and_is_taken_off_its_balance()
         k.Prijava("8853", 226)
-        Kartica("JTLOY1003", "CardUserFullName=Iva Kovač", "CardAmount=20.00", "CardPrepaidDiscount=10")
-        StolSDvaArtikla(853)
+        Kartica("JTLOY1003", "CardUserFullName=Iva Kovač", "CardAmount=20.00", "CardPrepaidDiscount=15")
+        StolSTriArtikla(853)
         Using d As New Dialogs(DialogResult.Yes)
             Kasa88.Stol(853)
             Using c = Ocitaj("JTLOY1003")
@@ -215,15 +232,19 @@ Public Class LoyaltyTests
             End Using
         End Using
         Dim id = Racun(853)
-        Assert.Equal(9.9D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0 AND IDPlacanja=@p1", id, PrepaidPlacanje)))
+        ' The card is charged 14,61 and the payment, the receipt and the confirmation say the same.
+        Assert.Equal(14.61D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0 AND IDPlacanja=@p1", id, PrepaidPlacanje)))
         Assert.Equal("JTLOY1003", CStr(db.Exec("SELECT PrepaidKartica FROM RacuniG WHERE ID=@p0", id)))
         Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=853")))
-        Assert.Equal(10.1D, Stanje("JTLOY1003"))
+        Assert.Equal(5.39D, Stanje("JTLOY1003"))
         Dim t = Transakcije("JTLOY1003").Single()
-        Assert.Equal("9.90", t("cardPaymentAmount"))
+        Assert.Equal("14.61", t("cardPaymentAmount"))
+        Assert.Equal("14.61", t("PotvrdaOrigBillAmount"))
         Assert.Equal("P", t("Status"))
         Assert.Equal(CStr(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", id)), t("OrigBillNumber"))
-        Assert.NotNull(k.Ispis("JTLOY Kolac 853"))
+        Dim ispis = k.Ispis("JTLOY Jelo 853")
+        Assert.Contains("Ukupno: kn      14,61", ispis)
+        Assert.Contains("JTLOY Prepaid                      14,61", ispis)
     End Sub
 
     <Fact>
@@ -252,8 +273,8 @@ Public Class LoyaltyTests
     <Fact>
     Public Sub L5_prepaid_receipt_is_cancelled_with_its_own_card_only_and_the_card_is_credited()
         k.Prijava("8855", 226, 233, 234)
-        Kartica("JTLOY1005", "CardUserFullName=Luka Perić", "CardAmount=20.00", "CardPrepaidDiscount=10")
-        StolSDvaArtikla(855)
+        Kartica("JTLOY1005", "CardUserFullName=Luka Perić", "CardAmount=20.00", "CardPrepaidDiscount=15")
+        StolSTriArtikla(855)
         Dim id As Long
         Using d As New Dialogs(DialogResult.Yes)
             Kasa88.Stol(855)
@@ -261,7 +282,7 @@ Public Class LoyaltyTests
                 Tipka(37)
             End Using
             id = Racun(855)
-            Assert.Equal(10.1D, Stanje("JTLOY1005"))
+            Assert.Equal(5.39D, Stanje("JTLOY1005"))
             d.Messages.Clear()
             ' Moji računi from the till's key: the receipt chosen and cancelled, first with another card.
             Kasa88.Stol(855)
@@ -284,11 +305,12 @@ Public Class LoyaltyTests
         End Using
         Dim storno = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=88 AND Stol=855"))
         Assert.NotEqual(id, storno)
-        Assert.Equal(-9.9D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", storno)))
+        Assert.Equal(-14.61D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", storno)))
+        ' The storno gives back what the card was charged: the card holds what it held before the sale.
         Assert.Equal(20D, Stanje("JTLOY1005"))
         Dim t = Transakcije("JTLOY1005").Last()
         Assert.Equal("OUT", t("TransType"))
-        Assert.Equal("-9.90", t("cardPaymentAmount"))
+        Assert.Equal("-14.61", t("cardPaymentAmount"))
         Assert.Equal("P", t("Status"))
         Assert.Equal(CStr(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", storno)), t("OrigBillNumber"))
     End Sub
