@@ -391,7 +391,7 @@ CREATE TABLE [dbo].[H_Porezi](
     [PorezID] [int] NULL CONSTRAINT [DF_H_Porezi_PorezID] DEFAULT ((0)),
     [ID] [bigint] NULL CONSTRAINT [DF_H_Porezi_ID] DEFAULT ((0)),
     [BrStavke] [int] NULL CONSTRAINT [DF_H_Porezi_BrStavke] DEFAULT ((0)),
-    [VrstaPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_H_Porezi_VrstaPoreza] DEFAULT ((0)),
+    [VrstaPoreza] [int] NULL CONSTRAINT [DF_H_Porezi_VrstaPoreza] DEFAULT ((0)),
     [Osnovica] [decimal](18, 4) NULL CONSTRAINT [DF_H_Porezi_Osnovica] DEFAULT ((0)),
     [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_H_Porezi_Stopa] DEFAULT ((0)),
     [IznosPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_H_Porezi_IznosPoreza] DEFAULT ((0))
@@ -407,7 +407,7 @@ CREATE TABLE [dbo].[H_Stavke](
     [Iznos] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_Iznos] DEFAULT ((0)),
     [IznosPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_IznosPoreza] DEFAULT ((0)),
     [Osnovica] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_Osnovica] DEFAULT ((0)),
-    [VrstaPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_VrstaPoreza] DEFAULT ((0)),
+    [VrstaPoreza] [int] NULL CONSTRAINT [DF_H_Stavke_VrstaPoreza] DEFAULT ((0)),
     [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_Stopa] DEFAULT ((0)),
     [MPC] [decimal](18, 4) NULL CONSTRAINT [DF_H_Stavke_MPC] DEFAULT ((0)),
     [Vrsta] [int] NULL CONSTRAINT [DF_H_Stavke_Vrsta] DEFAULT ((0)),
@@ -891,7 +891,7 @@ GO
 CREATE TABLE [dbo].[MPRPorezi](
     [ID] [bigint] NULL CONSTRAINT [DF_MPRPorezi_ID] DEFAULT ((0)),
     [BrStavke] [int] NULL CONSTRAINT [DF_MPRPorezi_BrStavke] DEFAULT ((0)),
-    [VrstaPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_MPRPorezi_VrstaPoreza] DEFAULT ((0)),
+    [VrstaPoreza] [int] NULL CONSTRAINT [DF_MPRPorezi_VrstaPoreza] DEFAULT ((0)),
     [PorezID] [int] NULL CONSTRAINT [DF_MPRPorezi_PorezID] DEFAULT ((0)),
     [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_MPRPorezi_Stopa] DEFAULT ((0)),
     [Osnovica] [decimal](18, 4) NULL CONSTRAINT [DF_MPRPorezi_Osnovica] DEFAULT ((0)),
@@ -1719,7 +1719,7 @@ GO
 CREATE TABLE [dbo].[RacuniPorezi](
     [ID] [bigint] NULL CONSTRAINT [DF_RacuniPorezi_ID] DEFAULT ((0)),
     [BrStavke] [int] NULL CONSTRAINT [DF_RacuniPorezi_BrStavke] DEFAULT ((0)),
-    [VrstaPoreza] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniPorezi_VrstaPoreza] DEFAULT ((0)),
+    [VrstaPoreza] [int] NULL CONSTRAINT [DF_RacuniPorezi_VrstaPoreza] DEFAULT ((0)),
     [PorezID] [int] NULL CONSTRAINT [DF_RacuniPorezi_PorezID] DEFAULT ((0)),
     [Stopa] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniPorezi_Stopa] DEFAULT ((0)),
     [Osnovica] [decimal](18, 4) NULL CONSTRAINT [DF_RacuniPorezi_Osnovica] DEFAULT ((0)),

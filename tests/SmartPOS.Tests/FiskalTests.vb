@@ -8,7 +8,7 @@ Imports SmartPOS
 ''' stand-in (FiskalService) and printed with its ZKI and JIR; a receipt paid while the service is
 ''' down, or before the register was fiscalised, is sent later by the resend job; copies and storno
 ''' from my receipts; the fiscalisation screen's connection test. Own numbers: MT 77, till 7,
-''' operator 7701, payment types 771-772, tables 770-779, articles named "JC ...".
+''' operator 7701, payment types 771-773, tables 770-779, articles named "JC ...".
 ''' </summary>
 <Collection("Program")>
 Public Class FiskalTests
@@ -242,6 +242,32 @@ Public Class FiskalTests
         Dim ispis = k.Ispis("JC Firma d.o.o.")
         Assert.Contains("17,00", ispis)
         Assert.Contains("JC Pizza", ispis)
+    End Sub
+
+    <Fact>
+    Public Sub P10_cash_receipt_of_the_day_is_changed_to_card_on_its_details_with_a_storno_and_a_fiscalised_new_one()
+        k.Narudzba(779, "JC Tost", 2, 4.5D)
+        Dim id = Plati(779, "JC Limunada", 1, 5D)
+        db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,SlanjeUPU,DatumLast,UserLast) VALUES (773,'JC Kartice',1,1,0,1,@p0,'jc')", Now)
+        ' A click on a payment puts the receipt's whole amount on it.
+        k.Postavi("PromjenaPlacanjaUkIznos", "1")
+        Dim klik = Sub(g As DataGridView, dogadjaj As String, stupac As Integer, red As Integer) GetType(DataGridView).GetMethod(dogadjaj, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(stupac, red)})
+        Using d As New Dialogs(DialogResult.Yes)
+            Dim m = MojiRacuni(id)
+            klik(m.dgvGlave, "OnCellContentClick", m.dgvGlave.Columns("odabir").Index, m.dgvGlave.CurrentRow.Index)
+            Dim p = F.frmMojiRacuni_Detalji_1024.dgvPlacanja
+            Dim kartica = p.Rows.Cast(Of DataGridViewRow)().First(Function(x) CInt(x.Cells("ID").Value) = 773)
+            kartica.Selected = True
+            klik(p, "OnCellClick", p.Columns("NazivP").Index, kartica.Index)
+            F.frmMojiRacuni_Detalji_1024.btnOK.PerformClick()
+            F.frmMojiRacuni_1024.Close()
+            Console.WriteLine(String.Join(" | ", d.Messages))
+        End Using
+        Assert.Equal(-14D, CDec(db.Exec("SELECT SUM(RacuniP.Iznos) FROM RacuniP INNER JOIN RacuniG ON RacuniG.ID=RacuniP.ID WHERE RacuniG.MT=@p0 AND RacuniG.Stol=779 AND RacuniP.Iznos<0", k.MT)))
+        Dim r = modPCKasa.SelectResult("SELECT RacuniG.ID, JIR FROM RacuniG INNER JOIN RacuniP ON RacuniP.ID=RacuniG.ID WHERE MT=" & k.MT & " AND Stol=779 AND IDPlacanja=773", False, Nothing).Rows(0)
+        Assert.Equal(14D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", r("ID"))))
+        Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM RacuniPorezi WHERE ID=@p0", r("ID"))))
+        Assert.Matches("^[0-9a-f-]{36}$", CStr(r("JIR")))
     End Sub
 
     <Fact>
