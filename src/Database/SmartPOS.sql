@@ -2106,8 +2106,8 @@ GO
 -- The VAT rates of a Croatian till (25, 13, 5 and 0 %), as the VAT form (frmPoreziPDV) saves a new
 -- rate; its other columns come from the upgrade's defaults. The login's InitPoreza ends the program
 -- when PoreziPDV is empty, and the VAT form opens only after a login.
-INSERT INTO [dbo].[PoreziPDV] ([Naziv], [Stopa], [Kategorija]) VALUES ('PDV 25%', 25, 'A')
-INSERT INTO [dbo].[PoreziPDV] ([Naziv], [Stopa], [Kategorija]) VALUES ('PDV 13%', 13, 'B')
-INSERT INTO [dbo].[PoreziPDV] ([Naziv], [Stopa], [Kategorija]) VALUES ('PDV 5%', 5, 'C')
-INSERT INTO [dbo].[PoreziPDV] ([Naziv], [Stopa], [Kategorija]) VALUES ('PDV 0%', 0, 'D')
+INSERT INTO [dbo].[PoreziPDV] ([Naziv], [Stopa], [Kategorija]) VALUES ('PDV 25%', 25, '')
+INSERT INTO [dbo].[PoreziPDV] ([Naziv], [Stopa], [Kategorija]) VALUES ('PDV 13%', 13, '')
+INSERT INTO [dbo].[PoreziPDV] ([Naziv], [Stopa], [Kategorija]) VALUES ('PDV 5%', 5, '')
+INSERT INTO [dbo].[PoreziPDV] ([Naziv], [Stopa], [Kategorija]) VALUES ('PDV 0%', 0, '')
 GO
