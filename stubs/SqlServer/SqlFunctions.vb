@@ -372,10 +372,14 @@ Namespace SqlServer
         Public Function Str(v As Object, len As Object, dec As Object) As Object
             If IsNull(v) Then Return DBNull.Value
             Dim l = If(IsNull(len), 10, CInt(Convert.ToInt64(len, Inv)))
-            Dim dcount = If(IsNull(dec), 0, CInt(Convert.ToInt64(dec, Inv)))
+            Dim dcount = If(IsNull(dec), 0, Math.Min(16, CInt(Convert.ToInt64(dec, Inv))))
             Dim x As Object = Nothing
             If Not AsNumber(v, x) Then Throw New SqlError(8114, "Error converting data type nvarchar to float.")
-            Dim s = Math.Round(Convert.ToDecimal(x, Inv), dcount, MidpointRounding.AwayFromZero).ToString("F" & dcount, Inv)
+            Dim s As String = Nothing
+            For k = dcount To 0 Step -1 ' decimals are dropped (rounded) until the text fits
+                s = Math.Round(Convert.ToDecimal(x, Inv), k, MidpointRounding.AwayFromZero).ToString("F" & k, Inv)
+                If s.Length <= l Then Exit For
+            Next
             If s.Length > l Then Return New String("*"c, l)
             Return s.PadLeft(l)
         End Function

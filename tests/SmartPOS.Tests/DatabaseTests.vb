@@ -206,11 +206,16 @@ Public Class DatabaseTests
         Dim rac = CLng(db.Exec("SELECT MAX(ID) FROM MPRGlava WHERE MT=14"))
         db.Exec("INSERT INTO MPRStavke (ID, BrStavke, IDArtikla, Kolicina, MPC, Iznos, Ambalaza) VALUES (@p0, 1, @p1, 2, 10, 20, 0)", rac, art)
         db.Exec("INSERT INTO MPRPorezi (ID, BrStavke, VrstaPoreza, PorezID, Osnovica, Stopa, IznosPoreza) VALUES (@p0, 1, 0, 1, 16, 25, 4)", rac)
+        ' and a line of 11,30 with 13 %
+        db.Exec("INSERT INTO MPRStavke (ID, BrStavke, IDArtikla, Kolicina, MPC, Iznos, Ambalaza) VALUES (@p0, 2, @p1, 1, 11.3, 11.3, 0)", rac, art)
+        db.Exec("INSERT INTO MPRPorezi (ID, BrStavke, VrstaPoreza, PorezID, Osnovica, Stopa, IznosPoreza) VALUES (@p0, 2, 0, 2, 10, 13, 1.3)", rac)
 
         ' knjiga_prometa as frm_knjiga_prometa calls it: the tax lines group by the receipts' tax kind
         Dim p = {New SqlParameter("@MT", 14L), New SqlParameter("@period_od", "2030-02-01 00:00:00"), New SqlParameter("@period_do", "2030-02-28 23:59:59"), New SqlParameter("@bez_virmana", 0)}
         Dim ds = modPCKasa.SelectDSFromSP("knjiga_prometa", p, {"tblA", "tblB"}, Nothing, False)
-        Dim porez = ds.Tables(1).Rows(0)
+        ' the rate column as SQL Server's STR gives it: decimals dropped until the rate fits
+        Assert.Equal({"13+ 0", "25+ 0"}, ds.Tables(1).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("stopa"))).OrderBy(Function(x) x))
+        Dim porez = ds.Tables(1).Select("pdvstopa=25")(0)
         Assert.Equal(20D, CDec(porez("brutto")))
         Assert.Equal(16D, Math.Round(CDec(porez("osnovica")), 2))
         Assert.Equal(4D, Math.Round(CDec(porez("PDV")), 2))
