@@ -246,8 +246,8 @@ Public Class FiskalTests
 
     <Fact>
     Public Sub P10_cash_receipt_of_the_day_is_changed_to_card_on_its_details_with_a_storno_and_a_fiscalised_new_one()
-        k.Narudzba(779, "JC Tost", 2, 4.5D)
-        Dim id = Plati(779, "JC Limunada", 1, 5D)
+        k.Narudzba(779, "JC Tost", 2, 0.2D)
+        Dim id = Plati(779, "JC Limunada", 1, 0.4D)
         db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,SlanjeUPU,DatumLast,UserLast) VALUES (773,'JC Kartice',1,1,0,1,@p0,'jc')", Now)
         ' A click on a payment puts the receipt's whole amount on it.
         k.Postavi("PromjenaPlacanjaUkIznos", "1")
@@ -263,11 +263,21 @@ Public Class FiskalTests
             F.frmMojiRacuni_1024.Close()
             Console.WriteLine(String.Join(" | ", d.Messages))
         End Using
-        Assert.Equal(-14D, CDec(db.Exec("SELECT SUM(RacuniP.Iznos) FROM RacuniP INNER JOIN RacuniG ON RacuniG.ID=RacuniP.ID WHERE RacuniG.MT=@p0 AND RacuniG.Stol=779 AND RacuniP.Iznos<0", k.MT)))
+        Assert.Equal(-0.8D, CDec(db.Exec("SELECT SUM(RacuniP.Iznos) FROM RacuniP INNER JOIN RacuniG ON RacuniG.ID=RacuniP.ID WHERE RacuniG.MT=@p0 AND RacuniG.Stol=779 AND RacuniP.Iznos<0", k.MT)))
         Dim r = modPCKasa.SelectResult("SELECT RacuniG.ID, JIR FROM RacuniG INNER JOIN RacuniP ON RacuniP.ID=RacuniG.ID WHERE MT=" & k.MT & " AND Stol=779 AND IDPlacanja=773", False, Nothing).Rows(0)
-        Assert.Equal(14D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", r("ID"))))
+        Assert.Equal(0.8D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", r("ID"))))
         Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM RacuniPorezi WHERE ID=@p0", r("ID"))))
         Assert.Matches("^[0-9a-f-]{36}$", CStr(r("JIR")))
+        ' The original (under 1,00) is marked cancelled with its amount: its details no longer open.
+        Assert.Equal(0.8D, CDec(db.Exec("SELECT Storno FROM RacuniG WHERE ID=@p0", id)))
+        Using d As New Dialogs()
+            Dim m = MojiRacuni(id)
+            klik(m.dgvGlave, "OnCellContentClick", m.dgvGlave.Columns("odabir").Index, m.dgvGlave.CurrentRow.Index)
+            Assert.Contains("Odabrani račun je storniran", d.Messages)
+            Assert.False(Application.OpenForms.OfType(Of frmMojiRacuni_Detalji_1024)().Any())
+            m.Close()
+        End Using
+        Assert.Equal(3, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=@p0 AND Stol=779", k.MT)))
     End Sub
 
     <Fact>
