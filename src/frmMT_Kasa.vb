@@ -462,8 +462,8 @@ Public Class frmMT_Kasa
             tbl.Load(mReader)
             mReader.Close()
             mReader = Nothing
-            ' With no matching row, the fields keep the previous printer's values. Any error, such
-            ' as a null column, is dropped and leaves the fields partly loaded.
+            ' With no matching row, the fields keep the previous printer's values. Any error is
+            ' dropped and leaves the fields partly loaded.
             If tbl.Rows.Count > 0 Then
                 nudZnakovaURedu.Value = tbl.Rows(0).Item("ZnakovaUredu")
                 txtBold.Text = tbl.Rows(0).Item("ESCBold")
@@ -472,7 +472,7 @@ Public Class frmMT_Kasa
                 txtLadica.Text = tbl.Rows(0).Item("ESCLadica")
                 txtNož.Text = tbl.Rows(0).Item("ESCNoz")
                 nudFeed.Value = tbl.Rows(0).Item("Feed")
-                txtSlika.Text = tbl.Rows(0).Item("ESCSlika")
+                txtSlika.Text = "" & tbl.Rows(0).Item("ESCSlika")
                 chkPrintajHeader.Checked = tbl.Rows(0).Item("PrintajHeader")
                 chkPrintajFooter.Checked = tbl.Rows(0).Item("PrintajFooter")
             End If

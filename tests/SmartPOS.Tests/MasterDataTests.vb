@@ -601,7 +601,8 @@ Public Class MasterDataTests
     <Fact>
     Public Sub Till_whose_printer_is_listed_first_is_saved_without_blanking_the_printer_codes()
         ' The till's printer takes the ID below every other printer, so the form lists it first.
-        db.Exec("INSERT INTO POSPrinteri (IDPrintera,NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init,ESCSlika) SELECT ISNULL(MIN(IDPrintera),1)-1,'JM POS 64',40,'27,69,1','27,69,0','29,86,66,0','27,112,0,25,250',3,'27,64','' FROM POSPrinteri")
+        ' It has no logo code (ESCSlika NULL) and prints the header and footer.
+        db.Exec("INSERT INTO POSPrinteri (IDPrintera,NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init,ESCSlika,PrintajHeader,PrintajFooter) SELECT ISNULL(MIN(IDPrintera),1)-1,'JM POS 64',40,'27,69,1','27,69,0','29,86,66,0','27,112,0,25,250',3,'27,64',NULL,1,1 FROM POSPrinteri")
         Dim printer = CLng(db.Exec("SELECT IDPrintera FROM POSPrinteri WHERE NazivPrintera='JM POS 64'"))
         db.Exec("INSERT INTO Kase (MT,BrKase,POSPrinterID,Aktivno,NazivKase,Hea1) VALUES (1,64,@p0,1,'JM Kasa 64','OIB: 64000000064')", printer)
         Dim oib = modPCKasa.mOIBKorisnika
@@ -618,6 +619,8 @@ Public Class MasterDataTests
             f.btnSpremi.PerformClick()
             Assert.Equal("27,112,0,25,250", db.Exec("SELECT EscLadica FROM POSPrinteri WHERE IDPrintera=@p0", printer))
             Assert.Equal("29,86,66,0", db.Exec("SELECT EscNoz FROM POSPrinteri WHERE IDPrintera=@p0", printer))
+            Assert.True(CBool(db.Exec("SELECT PrintajHeader FROM POSPrinteri WHERE IDPrintera=@p0", printer)))
+            Assert.True(CBool(db.Exec("SELECT PrintajFooter FROM POSPrinteri WHERE IDPrintera=@p0", printer)))
             ' The till takes the printer up at once and has a drawer code to open.
             Assert.Equal("27,112,0,25,250", String.Join(",", modPCKasa.myPrinter.ESCLadica))
             Assert.True(Forme.frmOstaleFunkcije.Visible)
