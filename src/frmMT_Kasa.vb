@@ -263,7 +263,7 @@ Public Class frmMT_Kasa
                          ") VALUES(" & 0 + GetSetting(myEXEname, "Param", "MT", "0") & "," &
                     nudBrKase.Value & ",@Korisnik,'" &
                     Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'," &
-                    cboPrinter.SelectedValue & ",1," &
+                    If(cboPrinter.SelectedValue, 1) & ",1," &
                     "@NazivKase," &
                     "@Hea1," &
                     "@Hea2," &
@@ -293,7 +293,7 @@ Public Class frmMT_Kasa
                 ' yyyy-MM-dd HH:mm:ss.
                 tQry = "UPDATE Kase set Userlast=@Korisnik, " &
                 "DatumLast='" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "', " &
-                "PosPrinterID = " & cboPrinter.SelectedValue & ", Aktivno = 1 ," &
+                "PosPrinterID = " & If(cboPrinter.SelectedValue, 1) & ", Aktivno = 1 ," &
                 "NazivKase = @NazivKase," &
                 "Hea1 = @Hea1," &
                 "Hea2 = @Hea2," &

@@ -630,6 +630,37 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Till_saved_on_a_database_without_printers_takes_the_first_printer_that_the_save_creates()
+        ' A new database has no printer, so the form lists none.
+        db.Exec("DELETE FROM POSPrinteri")
+        Dim oib = modPCKasa.mOIBKorisnika
+        modPCKasa.mOIBKorisnika = "65000000065"
+        Using p1 As New Postavka("BrKase", "65"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            ' Saved once as typed, then opened again and saved as loaded.
+            For Each upis In {True, False}
+                Dim menu = Forme.frmOstaleFunkcije
+                menu.Show()
+                menu.cboMaticniPodaci.SelectedIndex = 6
+                Klik(menu, "btnMaticniPodaci_Click")
+                Dim f = Forme.frmMT_Kasa
+                If upis Then
+                    f.nudBrKase.Value = 65
+                    f.txtHEA1.Text = "OIB: 65000000065"
+                    f.txtLadica.Text = "27,112,0,25,250"
+                End If
+                f.btnSpremi.PerformClick()
+                Assert.Equal(1, CInt(db.Exec("SELECT POSPrinterID FROM Kase WHERE MT=1 AND BrKase=65")))
+                Assert.Equal("Printer - kasa", db.Exec("SELECT NazivPrintera FROM POSPrinteri WHERE IDPrintera=1"))
+                Assert.Equal("27,112,0,25,250", db.Exec("SELECT EscLadica FROM POSPrinteri WHERE IDPrintera=1"))
+                Assert.True(CBool(db.Exec("SELECT PrintajHeader FROM POSPrinteri WHERE IDPrintera=1")))
+                Assert.True(CBool(db.Exec("SELECT PrintajFooter FROM POSPrinteri WHERE IDPrintera=1")))
+                Forme.frmOstaleFunkcije.Close()
+            Next
+        End Using
+        modPCKasa.mOIBKorisnika = oib
+    End Sub
+
+    <Fact>
     Public Sub Payment_keys_of_the_till_are_defined_and_shown_again()
         For Each o In {247, 248}
             If CInt(db.Exec("SELECT COUNT(*) FROM OperateriOpcije WHERE IDOper=6100 AND IDOpcijeOper=@p0", o)) = 0 Then db.Exec("INSERT INTO OperateriOpcije (IDOper, IDOpcijeOper) VALUES (6100, @p0)", o)
