@@ -372,7 +372,7 @@ Namespace SqlServer
         Public Function Str(v As Object, len As Object, dec As Object) As Object
             If IsNull(v) Then Return DBNull.Value
             Dim l = If(IsNull(len), 10, CInt(Convert.ToInt64(len, Inv)))
-            Dim dcount = If(IsNull(dec), 0, Math.Min(16, CInt(Convert.ToInt64(dec, Inv))))
+            Dim dcount = If(IsNull(dec), 0, CInt(Convert.ToInt64(dec, Inv)))
             Dim x As Object = Nothing
             If Not AsNumber(v, x) Then Throw New SqlError(8114, "Error converting data type nvarchar to float.")
             Dim s As String = Nothing

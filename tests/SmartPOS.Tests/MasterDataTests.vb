@@ -562,14 +562,7 @@ Public Class MasterDataTests
     Public Sub Till_of_the_location_is_saved_with_its_printer_and_its_header_read_back()
         db.Exec("INSERT INTO POSPrinteri (NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init) VALUES ('JM POS 61',40,'27,69,1','27,69,0','29,86,66,0','27,112,0,25,250',3,'27,64')")
         Dim printer = CLng(db.Exec("SELECT MAX(IDPrintera) FROM POSPrinteri WHERE NazivPrintera='JM POS 61'"))
-        Dim oib = modPCKasa.mOIBKorisnika
-        modPCKasa.mOIBKorisnika = "61000000061"
-        Using p1 As New Postavka("BrKase", "61"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
-            Dim menu = Forme.frmOstaleFunkcije
-            menu.Show()
-            menu.cboMaticniPodaci.SelectedIndex = 6
-            Klik(menu, "btnMaticniPodaci_Click")
-            Dim f = Forme.frmMT_Kasa
+        Kasa(61, Sub(f, d)
             Assert.True(f.Visible)
             f.nudBrKase.Value = 61
             f.txtNazivKase.Text = "JM Kasa 61"
@@ -593,9 +586,7 @@ Public Class MasterDataTests
             Assert.Equal(32, modPCKasa.myPrinter.ZnakovaUredu)
             Assert.Empty(d.Messages.Where(Function(m) m.Contains("DBNull")))
             Assert.True(Forme.frmOstaleFunkcije.Visible)
-            Forme.frmOstaleFunkcije.Close()
-        End Using
-        modPCKasa.mOIBKorisnika = oib
+        End Sub)
     End Sub
 
     <Fact>
@@ -605,14 +596,7 @@ Public Class MasterDataTests
         db.Exec("INSERT INTO POSPrinteri (IDPrintera,NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init,ESCSlika,PrintajHeader,PrintajFooter) SELECT ISNULL(MIN(IDPrintera),1)-1,'JM POS 64',40,'27,69,1','27,69,0','29,86,66,0','27,112,0,25,250',3,'27,64',NULL,1,1 FROM POSPrinteri")
         Dim printer = CLng(db.Exec("SELECT IDPrintera FROM POSPrinteri WHERE NazivPrintera='JM POS 64'"))
         db.Exec("INSERT INTO Kase (MT,BrKase,POSPrinterID,Aktivno,NazivKase,Hea1) VALUES (1,64,@p0,1,'JM Kasa 64','OIB: 64000000064')", printer)
-        Dim oib = modPCKasa.mOIBKorisnika
-        modPCKasa.mOIBKorisnika = "64000000064"
-        Using p1 As New Postavka("BrKase", "64"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
-            Dim menu = Forme.frmOstaleFunkcije
-            menu.Show()
-            menu.cboMaticniPodaci.SelectedIndex = 6
-            Klik(menu, "btnMaticniPodaci_Click")
-            Dim f = Forme.frmMT_Kasa
+        Kasa(64, Sub(f, d)
             Assert.Equal(printer, CLng(f.cboPrinter.SelectedValue))
             Assert.Equal("27,112,0,25,250", f.txtLadica.Text)
             Assert.Equal("29,86,66,0", f.txtNož.Text)
@@ -624,25 +608,16 @@ Public Class MasterDataTests
             ' The till takes the printer up at once and has a drawer code to open.
             Assert.Equal("27,112,0,25,250", String.Join(",", modPCKasa.myPrinter.ESCLadica))
             Assert.True(Forme.frmOstaleFunkcije.Visible)
-            Forme.frmOstaleFunkcije.Close()
-        End Using
-        modPCKasa.mOIBKorisnika = oib
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub Till_saved_on_a_database_without_printers_takes_the_first_printer_that_the_save_creates()
         ' A new database has no printer, so the form lists none.
         db.Exec("DELETE FROM POSPrinteri")
-        Dim oib = modPCKasa.mOIBKorisnika
-        modPCKasa.mOIBKorisnika = "65000000065"
-        Using p1 As New Postavka("BrKase", "65"), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
-            ' Saved once as typed, then opened again and saved as loaded.
-            For Each upis In {True, False}
-                Dim menu = Forme.frmOstaleFunkcije
-                menu.Show()
-                menu.cboMaticniPodaci.SelectedIndex = 6
-                Klik(menu, "btnMaticniPodaci_Click")
-                Dim f = Forme.frmMT_Kasa
+        ' Saved once as typed, then opened again and saved as loaded.
+        For Each upis In {True, False}
+            Kasa(65, Sub(f, d)
                 If upis Then
                     f.nudBrKase.Value = 65
                     f.txtHEA1.Text = "OIB: 65000000065"
@@ -654,8 +629,22 @@ Public Class MasterDataTests
                 Assert.Equal("27,112,0,25,250", db.Exec("SELECT EscLadica FROM POSPrinteri WHERE IDPrintera=1"))
                 Assert.True(CBool(db.Exec("SELECT PrintajHeader FROM POSPrinteri WHERE IDPrintera=1")))
                 Assert.True(CBool(db.Exec("SELECT PrintajFooter FROM POSPrinteri WHERE IDPrintera=1")))
-                Forme.frmOstaleFunkcije.Close()
-            Next
+            End Sub)
+        Next
+    End Sub
+
+    ''' <summary>frmMT_Kasa opened from the back-office menu for till brKase, by a user with the OIB its
+    ''' header needs (brKase 0000000 brKase), every question answered Yes; the menu is closed after.</summary>
+    Private Sub Kasa(brKase As Integer, posao As Action(Of frmMT_Kasa, Dialogs))
+        Dim oib = modPCKasa.mOIBKorisnika
+        modPCKasa.mOIBKorisnika = brKase & "0000000" & brKase
+        Using p1 As New Postavka("BrKase", CStr(brKase)), p2 As New Postavka("NacinRada", "1"), p3 As New Postavka("FiskalniPrinter", "0"), d As New Dialogs(DialogResult.Yes)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            menu.cboMaticniPodaci.SelectedIndex = 6
+            Klik(menu, "btnMaticniPodaci_Click")
+            posao(Forme.frmMT_Kasa, d)
+            Forme.frmOstaleFunkcije.Close()
         End Using
         modPCKasa.mOIBKorisnika = oib
     End Sub
