@@ -24,8 +24,8 @@ Module modFiscalSLO
             mResult = SmartFiskalSLO.Alati.SLO_Racun(myConnection.ConnectionString, ID, mOIBKorisnika, myCertDEMO, "", Zakljuceni, "")
 
             Dim myarrProvjera() = Split(mResult, ";")
-            If myarrProvjera.Count > 0 Then
-                If myarrProvjera(1) = "OK" Then
+            If myarrProvjera.Count > 1 Then
+                If myarrProvjera(1) = "OK" AndAlso myarrProvjera.Count > 2 Then
                     If Not (Zakljuceni) Then
                         mRNO = "UPDATE RacuniG SET ZKI=@ZKI, JIR=@JIR where ID=@ID"
                     Else
@@ -33,7 +33,8 @@ Module modFiscalSLO
                     End If
                     cmd1.Parameters.AddWithValue("@JIR", myarrProvjera(2))
                 Else
-                    ' When the status is not OK, only ZKI is written and JIR keeps its old value.
+                    ' When the status is not OK or no JIR is returned, only ZKI is written and JIR
+                    ' keeps its old value.
                     If Not (Zakljuceni) Then
                         mRNO = "UPDATE RacuniG SET ZKI=@ZKI where ID=@ID"
                     Else
