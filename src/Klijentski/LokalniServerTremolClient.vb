@@ -146,10 +146,9 @@ Namespace Klijentski
                 ' the stream.
                 memoryStream.Seek(0, SeekOrigin.Begin)
 
-                ' No encoding is given here, so the reader takes it from a byte order mark and
-                ' assumes UTF-8 otherwise. The caller's encoding must therefore either write a
-                ' mark or be UTF-8 for the text to decode correctly.
-                streamReader = New StreamReader(memoryStream)
+                ' The caller's encoding is given here, so the bytes are read back as they were
+                ' written. A byte order mark, if present, still decides the encoding.
+                streamReader = New StreamReader(memoryStream, encoding)
 
                 Return streamReader.ReadToEnd()
             Finally
@@ -254,10 +253,9 @@ Namespace Klijentski
                 ' The XML is built before the file is opened, so a serialization error leaves an
                 ' existing file untouched.
                 Dim xmlString As String = Serialize(encoding)
-                ' False overwrites any existing file. The file itself is always UTF-8 with a byte
-                ' order mark, whatever encoding was passed, and WriteLine adds a line break after
-                ' the XML.
-                streamWriter = New StreamWriter(fileName, False, System.Text.Encoding.UTF8)
+                ' False overwrites any existing file. The file is written in the encoding passed,
+                ' matching the XML declaration, and WriteLine adds a line break after the XML.
+                streamWriter = New StreamWriter(fileName, False, encoding)
                 streamWriter.WriteLine(xmlString)
                 ' Close flushes the text. The Finally still closes the file if WriteLine throws
                 ' first.
@@ -308,9 +306,7 @@ Namespace Klijentski
                 ' FileMode.Open throws when the file does not exist; the Boolean overloads turn
                 ' that into False.
                 fileStream = New FileStream(fileName, FileMode.Open, FileAccess.Read)
-                ' StreamReader checks for a byte order mark before using the given encoding. A
-                ' file from SaveToFile, being UTF-8 with a mark, therefore reads as UTF-8, and the
-                ' argument matters only for files without a mark.
+                ' StreamReader checks for a byte order mark before using the given encoding.
                 streamReader = New StreamReader(fileStream, encoding)
 
                 Dim xmlString As String = streamReader.ReadToEnd()
@@ -420,9 +416,8 @@ Namespace Klijentski
                 ' Rewinds so ReadToEnd returns everything written.
                 memoryStream.Seek(0, SeekOrigin.Begin)
 
-                ' Without a given encoding, the reader relies on a byte order mark and assumes
-                ' UTF-8 otherwise.
-                streamReader = New StreamReader(memoryStream)
+                ' The caller's encoding is given, so the bytes are read back as they were written.
+                streamReader = New StreamReader(memoryStream, encoding)
 
                 Return streamReader.ReadToEnd()
             Finally
@@ -509,9 +504,8 @@ Namespace Klijentski
             Dim streamWriter As StreamWriter = Nothing
             Try
                 Dim xmlString As String = Serialize(encoding)
-                ' Overwrites any existing file, always as UTF-8 with a byte order mark, plus a
-                ' trailing line break.
-                streamWriter = New StreamWriter(fileName, False, System.Text.Encoding.UTF8)
+                ' Overwrites any existing file, in the encoding passed, plus a trailing line break.
+                streamWriter = New StreamWriter(fileName, False, encoding)
                 streamWriter.WriteLine(xmlString)
                 streamWriter.Close()
             Finally
@@ -637,7 +631,7 @@ Namespace Klijentski
                 Serializer.Serialize(xmlWriter, Me)
                 ' Rewinds so the whole output is read back.
                 memoryStream.Seek(0, SeekOrigin.Begin)
-                streamReader = New StreamReader(memoryStream)
+                streamReader = New StreamReader(memoryStream, encoding)
                 Return streamReader.ReadToEnd()
             Finally
                 If streamReader IsNot Nothing Then
@@ -721,8 +715,8 @@ Namespace Klijentski
             Dim streamWriter As StreamWriter = Nothing
             Try
                 Dim xmlString As String = Serialize(encoding)
-                ' Always written as UTF-8 with a byte order mark, replacing any existing file.
-                streamWriter = New StreamWriter(fileName, False, System.Text.Encoding.UTF8)
+                ' Written in the encoding passed, replacing any existing file.
+                streamWriter = New StreamWriter(fileName, False, encoding)
                 streamWriter.WriteLine(xmlString)
                 streamWriter.Close()
             Finally
