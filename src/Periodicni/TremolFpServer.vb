@@ -107,7 +107,7 @@ Namespace Periodicni
                 Serializer.Serialize(writer, Me, [nameSpace])
                 ms.Seek(0, SeekOrigin.Begin)
 
-                sr = New StreamReader(ms)
+                sr = New StreamReader(ms, encoding)
                 Return sr.ReadToEnd()
             Finally
                 If sr IsNot Nothing Then sr.Dispose()
@@ -175,8 +175,8 @@ Namespace Periodicni
             Try
                 Dim xml As String = Serialize(encoding)
 
-                ' Written as UTF-8 regardless of the encoding argument.
-                sw = New StreamWriter(fileName, False, Encoding.UTF8)
+                ' Written in the encoding named by the XML declaration.
+                sw = New StreamWriter(fileName, False, encoding)
                 sw.WriteLine(xml)
                 sw.Close()
             Finally
