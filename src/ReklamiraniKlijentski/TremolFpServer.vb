@@ -197,7 +197,7 @@ Namespace ReklamiraniKlijentski
                 Serializer.Serialize(writer, Me, [nameSpace])
                 ms.Seek(0, SeekOrigin.Begin)
 
-                sr = New StreamReader(ms)
+                sr = New StreamReader(ms, encoding)
                 Return sr.ReadToEnd()
             Finally
                 If sr IsNot Nothing Then sr.Dispose()
@@ -264,9 +264,9 @@ Namespace ReklamiraniKlijentski
             Try
                 Dim xml As String = Serialize(encoding)
 
-                ' The output file is always UTF-8 with a byte order mark, independent of the
-                ' encoding argument.
-                sw = New StreamWriter(fileName, False, Encoding.UTF8)
+                ' The output file is written in the encoding argument, matching the XML
+                ' declaration.
+                sw = New StreamWriter(fileName, False, encoding)
                 sw.WriteLine(xml)
                 sw.Close()
             Finally
