@@ -127,7 +127,7 @@ Public Class clsOvaBaza
 
         ' True when another database owns a main cost-centre connection.
         dtBezIDDB_GL = SelectResult("SELECT ID from UdaljeneKonekcije where MTGlavnaDB=1 AND IDDB<>'" & mIDDB.Replace("'", "''") & "'", False, Nothing)
-        If dtBezIDDB_GL.Rows.Count = 0 Then
+        If dtBezIDDB_GL Is Nothing OrElse dtBezIDDB_GL.Rows.Count = 0 Then
             mImaDrugaDBMT = False
         Else
             mImaDrugaDBMT = True
@@ -135,7 +135,7 @@ Public Class clsOvaBaza
 
         ' True when any remote connection row exists.
         dtBezIDDB_GL = SelectResult("SELECT ID from UdaljeneKonekcije", False, Nothing)
-        If dtBezIDDB_GL.Rows.Count = 0 Then
+        If dtBezIDDB_GL Is Nothing OrElse dtBezIDDB_GL.Rows.Count = 0 Then
             mImaUdaljeneKonekcije = False
         Else
             mImaUdaljeneKonekcije = True
