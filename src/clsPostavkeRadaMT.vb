@@ -37,7 +37,7 @@ Public Class clsPostavkeRadaMT
                                               "ISNULL(ukmt.SlanjeDirektnaKomunikacija,ISNULL(ukc.SlanjeDirektnaKomunikacija,0)) SlanjeDirektnaKomunikacija ,ISNULL(ukmt.SmartComm,ISNULL(ukc.SmartComm,0)) SmartComm , " & _
                                               "ISNULL(ukmt.GoogleDiskPath,ISNULL(ukc.GoogleDiskPath,'')) GoogleDiskPath ,ISNULL(ukmt.Server2,ISNULL(ukc.Server2,'')) Server2 ,ISNULL(ukmt.Port2,ISNULL(ukc.Port2,0)) Port2 , " & _
                                               "ISNULL(ukmt.IDDB,ISNULL(ukc.IDDB,'')) IDDB ,ISNULL(ukmt.Naziv,ISNULL(ukc.Naziv,'')) Naziv ,ISNULL(ukmt.MTGlavnaDB,0) " & _
-                                      "FROM dbo.Dozvole_dok_MT dmt  LEFT JOIN (SELECT TOP 1 * FROM dbo.UdaljeneKonekcije WHERE Centrala=1) ukc on 1=1 LEFT JOIN (SELECT TOP 1 * FROM dbo.UdaljeneKonekcije WHERE MTGlavnaDB=1) ukmt ON dmt.mt=ukmt.mt " & _
+                                      "FROM dbo.Dozvole_dok_MT dmt  LEFT JOIN (SELECT TOP 1 * FROM dbo.UdaljeneKonekcije WHERE Centrala=1) ukc on 1=1 LEFT JOIN (SELECT TOP 1 * FROM dbo.UdaljeneKonekcije WHERE MTGlavnaDB=1 AND MT=" & pMT & ") ukmt ON dmt.mt=ukmt.mt " & _
                                       "WHERE dmt.MT = " & pMT, False, Nothing)
         Dim tblDBGlavna As DataTable = SelectResult("SELECT ISNULL(IDDB_GLAVNA,'') IDDB_GLAVNA FROM dbo.DBGLAVNA", False, Nothing)
         Dim tblConfig As DataTable = SelectResult("SELECT ISNULL(IDDB,'') IDDB_BAZE FROM dbo.Config", False, Nothing)
