@@ -123,11 +123,11 @@ Public Class clsPrint : Inherits PrintDocument
         ' Calculate the area the text will be trimmed and the number of 
         ' characters to print.
 
-        ev.Graphics.MeasureString(Mid(strText, Me.UpgradeZeros(q)), Font, New SizeF(PaperMaxWidth, PaperMaxHeight), _
+        ev.Graphics.MeasureString(Mid(strText, q + 1), Font, New SizeF(PaperMaxWidth, PaperMaxHeight), _
         fmt, intCharsFitted, intLinesFilled)
 
         ' Print the trimmed text.
-        ev.Graphics.DrawString(Mid(strText, Me.UpgradeZeros(q)), Font, _
+        ev.Graphics.DrawString(Mid(strText, q + 1), Font, _
         Brushes.Black, rectPrintingArea, fmt)
 
         ' Increment q by the number of characters printed.
@@ -143,7 +143,7 @@ Public Class clsPrint : Inherits PrintDocument
         End If
     End Sub
     ''' <summary>
-    ''' Mid is 1-based and rejects a start of 0, so q = 0 on the first page maps to 1. Other values
+    ''' Mid is 1-based and rejects a start of 0, so an Input of 0 maps to 1. Other values
     ''' pass through unchanged.
     ''' </summary>
     Public Function UpgradeZeros(ByVal Input As Integer) As Integer
