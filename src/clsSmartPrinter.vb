@@ -63,16 +63,23 @@ Public Class clsSmartPrinter
         top_line += args.Graphics.MeasureString("K O N Z U M A C I J A".ToString(), tmp_font).Height
 
         Dim tmp_str2 As String = ("DATUM: " & Format(DatumZBO(), "dd.MM.yyyy")).ToString
+        tmp_font.Dispose()
         tmp_font = New Font("Arial Narrow", 20, FontStyle.Bold, GraphicsUnit.Point)
         args.Graphics.DrawString(tmp_str2, tmp_font, Brushes.Black, 0, top_line)
         top_line += args.Graphics.MeasureString(tmp_str2.ToString(), tmp_font).Height
         args.Graphics.DrawLine(tmp_pen, New Point(0, CInt(top_line)), New Point(500, CInt(top_line)))
         top_line += 10
 
+        tmp_font.Dispose()
         tmp_font = New Font("Arial Narrow", 10, FontStyle.Bold, GraphicsUnit.Point)
         ' The text wraps inside a box 290 wide and 1000 tall. Anything past the box is not drawn.
         args.Graphics.DrawString(TextZaIspis, tmp_font, Brushes.Black, New RectangleF(0, top_line, 290, 1000))
-        top_line += args.Graphics.MeasureString(TextZaIspis(0).ToString(), tmp_font).Height
+        top_line += args.Graphics.MeasureString(Left(TextZaIspis, 1), tmp_font).Height
+
+        tmp_font.Dispose()
+        tmp_pen.Dispose()
+        font2.Dispose()
+        font1.Dispose()
 
     End Sub
 
