@@ -37,7 +37,7 @@ Partial Public Class cls_SmartPrint
                 myStol = stol
             End If
             If BrojNarudzbe <> 0 Then
-                myBrojNarudzbe = myBrojNarudzbe
+                myBrojNarudzbe = BrojNarudzbe
             End If
 
             dtNar = Nothing
@@ -176,7 +176,7 @@ Partial Public Class cls_SmartPrint
                                 End If
                             End If
 
-                            myCommand.ExecuteNonQuery()
+                            Dim strNarUpd As String = myCommand.CommandText
                             If Microsoft.VisualBasic.GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
                                 If FunkIspisNarudzbe = True Then
                                     If Slijed = "" Then
@@ -193,6 +193,8 @@ Partial Public Class cls_SmartPrint
                                 End If
                                 myCommand.ExecuteNonQuery()
                             End If
+                            myCommand.CommandText = strNarUpd
+                            myCommand.ExecuteNonQuery()
                         Else
                             If FunkIspisNarudzbe = True Then
                                 If Slijed = "" Then
@@ -207,7 +209,7 @@ Partial Public Class cls_SmartPrint
                                     myCommand.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme=getdate() where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & " and Tanjur in (" & Slijed & ") and Printer = 0 and Ispisano=0"
                                 End If
                             End If
-                            myCommand.ExecuteNonQuery()
+                            Dim strNarUpd As String = myCommand.CommandText
                             If Microsoft.VisualBasic.GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
                                 If FunkIspisNarudzbe = True Then
                                     If Slijed = "" Then
@@ -224,6 +226,8 @@ Partial Public Class cls_SmartPrint
                                 End If
                                 myCommand.ExecuteNonQuery()
                             End If
+                            myCommand.CommandText = strNarUpd
+                            myCommand.ExecuteNonQuery()
                         End If
                     End If
                     Exit Sub
@@ -256,7 +260,7 @@ Partial Public Class cls_SmartPrint
                             myCommand.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme=getdate() where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And (Printer = " & mBrojPrintera & " or " & mBrojPrintera & " = -1) and BrojNarudzbe=" & myBrojNarudzbe & " and Tanjur in (" & Slijed & ")"
                         End If
                     End If
-                    myCommand.ExecuteNonQuery()
+                    Dim strNarUpd As String = myCommand.CommandText
                     ' NarudzbeCook is matched to Narudzbe by ID. It is only touched when the
                     ' NarudzbeCook setting is "1", and only rows whose ID the Narudzbe subquery
                     ' returns are changed.
@@ -276,6 +280,8 @@ Partial Public Class cls_SmartPrint
                         End If
                         myCommand.ExecuteNonQuery()
                     End If
+                    myCommand.CommandText = strNarUpd
+                    myCommand.ExecuteNonQuery()
                 Else
                     If FunkIspisNarudzbe = True Then
                         If Slijed = "" Then
@@ -291,7 +297,7 @@ Partial Public Class cls_SmartPrint
                         End If
                     End If
 
-                    myCommand.ExecuteNonQuery()
+                    Dim strNarUpd As String = myCommand.CommandText
                     If Microsoft.VisualBasic.GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
                         If FunkIspisNarudzbe = True Then
                             If Slijed = "" Then
@@ -309,6 +315,8 @@ Partial Public Class cls_SmartPrint
 
                         myCommand.ExecuteNonQuery()
                     End If
+                    myCommand.CommandText = strNarUpd
+                    myCommand.ExecuteNonQuery()
                 End If
             End If
 
@@ -346,14 +354,14 @@ Partial Public Class cls_SmartPrint
                 ' A row is laid out when its printer is not set to messages only (SamoPoruke plus
                 ' the printer number = "0"), or when NoCook is 1.
                 If GetSetting(myEXEname, "Param", "SamoPoruke" & dtNar.Rows(I)("Printer").ToString, "0") = "0" Or dtNoCook.Rows(0)("NoCook") = 1 Then
-                    countT = 0
+                    If I = 0 Then countT = 0
                     ' Per-printer overrides are read again for every row. With mBrojPrintera = -1
                     ' the keys for printer 1 are used. PovratakRed -1 means the printer has no
                     ' ticket type of its own, so the global TipNarudzbe applies.
                     PovratakRed = Microsoft.VisualBasic.GetSetting(myEXEname, "Param", "TipNarudzbePrinter" & IIf(mBrojPrintera = -1, "1", mBrojPrintera.ToString), "-1")
                     PovratakString = Microsoft.VisualBasic.GetSetting(myEXEname, "Param", "LokacijaStola" & IIf(mBrojPrintera = -1, "1", mBrojPrintera.ToString), "")
                     FontNar = Microsoft.VisualBasic.GetSetting(myEXEname, "Param", "FontNar" & IIf(mBrojPrintera = -1, "1", mBrojPrintera.ToString), "0")
-                    If Microsoft.VisualBasic.IsNothing(prnt) Or CKNalog = False Then
+                    If Microsoft.VisualBasic.IsNothing(prnt) Then
                         GoTo NastaviIspis
                     End If
                     If GetSetting(myEXEname, "Param", "IspisZaglavljaNaNarudzbi", "0") = "1" Then
@@ -868,7 +876,7 @@ Partial Public Class cls_SmartPrint
                         If PovratakRed = 7 Then
                             args.Graphics.DrawString(IspisKolicineDecimale(dtNar.Rows(I)("kolicina")), myFont, Brushes.Black, 0, yPos)
                             myFont = New System.Drawing.Font("Arial Narrow", 12 + FontNar, System.Drawing.FontStyle.Bold)
-                            args.Graphics.DrawString(" x ", myFont, Brushes.Black, 0, yPos)
+                            args.Graphics.DrawString(" x ", myFont, Brushes.Black, 40, yPos)
                             strOmanFax = Format(dtNar.Rows(I)("Cijena") - ((dtNar.Rows(I)("Cijena") * dtNar.Rows(I)("Popust")) / 100), "#,##0.00").ToString
                             args.Graphics.DrawString(strOmanFax, myFont, Brushes.Black, 60, yPos)
 
@@ -973,6 +981,8 @@ Partial Public Class cls_SmartPrint
                             img = Image.FromStream(myStream)
                             args.Graphics.DrawImage(img, 0, yPos, img.Width, img.Height)
                             yPos = yPos + img.Height
+                            img.Dispose()
+                            myStream.Dispose()
                         End If
                     End If
 
@@ -1008,9 +1018,9 @@ Partial Public Class cls_SmartPrint
                                     ' isnull(..., 0) makes the sum 0 when no rows match, so
                                     ' Rows(0) is always there. Example: 2 × 5.00 and 1 × 10.00 at
                                     ' 10 % give 9.00 + 9.00 = 18.00.
-                                    dtUK = modPCKasa.SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and Printer =" & mBrojPrintera, False, Nothing)
+                                    dtUK = modPCKasa.SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and (Printer = " & mBrojPrintera & " or " & mBrojPrintera & " = -1)", False, Nothing)
                                 Else
-                                    dtUK = modPCKasa.SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and Printer =" & mBrojPrintera & " and Tanjur in (" & Slijed & ")", False, Nothing)
+                                    dtUK = modPCKasa.SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and (Printer = " & mBrojPrintera & " or " & mBrojPrintera & " = -1) and Tanjur in (" & Slijed & ")", False, Nothing)
                                 End If
                                 mStr = Format(dtUK.Rows(0)("Uk"), "#,##0.00")
 
@@ -1058,9 +1068,9 @@ NastaviIspis:
                 If GetSetting(myEXEname, "Param", "NarudzbaUkIznos", "0") = "1" Then
                     Dim dtUK As DataTable
                     If Slijed = "" Then
-                        dtUK = modPCKasa.SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and Printer =" & mBrojPrintera, False, Nothing)
+                        dtUK = modPCKasa.SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and (Printer = " & mBrojPrintera & " or " & mBrojPrintera & " = -1)", False, Nothing)
                     Else
-                        dtUK = modPCKasa.SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and Printer =" & mBrojPrintera & " and Tanjur in (" & Slijed & ")", False, Nothing)
+                        dtUK = modPCKasa.SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and (Printer = " & mBrojPrintera & " or " & mBrojPrintera & " = -1) and Tanjur in (" & Slijed & ")", False, Nothing)
                     End If
                     mStr = My.Resources.Ukupno1 & Format(dtUK.Rows(0)("Uk"), "#,##0.00")
 
