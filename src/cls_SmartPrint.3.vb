@@ -43,6 +43,7 @@ Partial Public Class cls_SmartPrint
             If dtNar.Rows.Count > 0 Then
 
 
+                If myFont IsNot Nothing Then myFont.Dispose()
                 myFont = New Font("Arial narrow", 8, FontStyle.Bold Or FontStyle.Italic)
                 yPos += 10
                 ' The same printer index also selects the KuhinjskiPrinter name shown in this
@@ -128,6 +129,7 @@ Partial Public Class cls_SmartPrint
             ''' DIO ZAGLAVLJA KOJI SE PONAVLJA NA SVAKOJ NARUDZBI
 
             If Len(Hea1) > 0 Then
+                If myFont IsNot Nothing Then myFont.Dispose()
                 myFont = New Font("Arial Narrow", IIf(BoldHea1, 14, 10), IIf(BoldHea1, FontStyle.Bold, FontStyle.Regular), GraphicsUnit.Point)
                 ' This centres the text: half the page width minus half the text width. For
                 ' example, a page 300 wide and text 120 wide starts at 90.
@@ -138,24 +140,28 @@ Partial Public Class cls_SmartPrint
                 yPos += (args.Graphics.MeasureString(Hea1, myFont).Height) - 5
             End If
             If Len(Hea2) > 0 Then
+                If myFont IsNot Nothing Then myFont.Dispose()
                 myFont = New Font("Arial Narrow", IIf(BoldHea2, 14, 10), IIf(BoldHea2, FontStyle.Bold, FontStyle.Regular), GraphicsUnit.Point)
                 poc_mjesto = (args.PageBounds.Width / 2) - (args.Graphics.MeasureString(Hea2, myFont).Width / 2)
                 args.Graphics.DrawString(Hea2, myFont, System.Drawing.Brushes.Black, poc_mjesto, yPos)
                 yPos += (args.Graphics.MeasureString(Hea2, myFont).Height) - 5
             End If
             If Len(Hea3) > 0 Then
+                If myFont IsNot Nothing Then myFont.Dispose()
                 myFont = New Font("Arial Narrow", IIf(BoldHea3, 14, 10), IIf(BoldHea3, FontStyle.Bold, FontStyle.Regular), GraphicsUnit.Point)
                 poc_mjesto = (args.PageBounds.Width / 2) - (args.Graphics.MeasureString(Hea3, myFont).Width / 2)
                 args.Graphics.DrawString(Hea3, myFont, System.Drawing.Brushes.Black, poc_mjesto, yPos)
                 yPos += (args.Graphics.MeasureString(Hea3, myFont).Height) - 5
             End If
             If Len(Hea4) > 0 Then
+                If myFont IsNot Nothing Then myFont.Dispose()
                 myFont = New Font("Arial Narrow", IIf(BoldHea4, 14, 10), IIf(BoldHea4, FontStyle.Bold, FontStyle.Regular), GraphicsUnit.Point)
                 poc_mjesto = (args.PageBounds.Width / 2) - (args.Graphics.MeasureString(Hea4, myFont).Width / 2)
                 args.Graphics.DrawString(Hea4, myFont, System.Drawing.Brushes.Black, poc_mjesto, yPos)
                 yPos += (args.Graphics.MeasureString(Hea4, myFont).Height) - 5
             End If
             If Len(Hea5) > 0 Then
+                If myFont IsNot Nothing Then myFont.Dispose()
                 myFont = New Font("Arial Narrow", IIf(BoldHea5, 14, 10), IIf(BoldHea5, FontStyle.Bold, FontStyle.Regular), GraphicsUnit.Point)
                 poc_mjesto = (args.PageBounds.Width / 2) - (args.Graphics.MeasureString(Hea5, myFont).Width / 2)
                 args.Graphics.DrawString(Hea5, myFont, System.Drawing.Brushes.Black, poc_mjesto, yPos)
@@ -164,7 +170,8 @@ Partial Public Class cls_SmartPrint
 
             ''''''''''' crtica za razdvajanje zaglavlja i stavki
             Dim myPen As New Pen(Drawing.Color.Black, 3)
-            args.Graphics.DrawLine(myPen, New Point(0, yPos), New Point(0, yPos))
+            args.Graphics.DrawLine(myPen, New Point(0, yPos), New Point(args.PageBounds.Width, yPos))
+            myPen.Dispose()
 
 
 
