@@ -26,6 +26,7 @@ Partial Public Class cls_SmartPrint
     Friend vrijeme_od As DateTime
 
     Sub print_n(Optional ByVal Stol As Integer = 0, Optional ByVal BrojNarudzbe As Integer = 0, Optional ByVal ZavrsiIspis As Boolean = True, Optional ByVal FunkIspisNarudzbe As Boolean = False, Optional ByVal Slijed As String = "", Optional ByVal IspisCijelogStola As Boolean = False, Optional ByVal kopija As Boolean = False)
+        Dim mKopijaPoziva As Boolean = kopija
         Try
             Using prnt
                 Dim mResult As DataTable
@@ -78,8 +79,8 @@ Partial Public Class cls_SmartPrint
 
                             prnt.PrinterSettings.PrinterName = GetSetting(myEXEname, "Param", "KuhinjskiPrinter" & mBrojPrintera, "")
                             yPos = 0
-                            ' Setting this skips the counter update at the end, so a control copy
-                            ' never advances the counter.
+                            ' Marks this print as a copy; the counter update at the end follows
+                            ' the value passed in by the caller.
                             kopija = True
                             prnt.Print()
                         End If
@@ -105,7 +106,7 @@ Partial Public Class cls_SmartPrint
                 End If
                 ' The handler is added on every call, so it is removed again here.
                 RemoveHandler prnt.PrintPage, AddressOf print_narudzbe
-                If kopija = False Then
+                If mKopijaPoziva = False Then
                     AzurirajBrojcanik(True, False, False)
                 End If
 
@@ -113,6 +114,8 @@ Partial Public Class cls_SmartPrint
         Catch ex As Exception
             ' Any failure ends the call silently and the counter update is then skipped.
             Exit Sub
+        Finally
+            RemoveHandler prnt.PrintPage, AddressOf print_narudzbe
         End Try
 
     End Sub
@@ -133,6 +136,8 @@ Partial Public Class cls_SmartPrint
             End Using
         Catch ex As Exception
             Exit Sub
+        Finally
+            RemoveHandler prnt.PrintPage, AddressOf print_narudzbe_iz_store_racuna
         End Try
     End Sub
 
@@ -145,11 +150,11 @@ Partial Public Class cls_SmartPrint
         Dim mtekst As String = ""
         ' Font size is a base plus the FontNar1 offset, e.g. an offset of 2 gives 12 pt here and
         ' 16 pt for the titles.
-        myFont = New Font("Arial Narrow", 10 + CInt(GetSetting(myEXEname, "Param", "FontNar1", "0")), FontStyle.Regular, GraphicsUnit.Point)
+        ZamijeniFont(New Font("Arial Narrow", 10 + CInt(GetSetting(myEXEname, "Param", "FontNar1", "0")), FontStyle.Regular, GraphicsUnit.Point))
         Printaj(args, ">-", 0, True)
-        myFont = New Font("Arial Narrow", 14 + CInt(GetSetting(myEXEname, "Param", "FontNar1", "0")), FontStyle.Bold, GraphicsUnit.Point)
+        ZamijeniFont(New Font("Arial Narrow", 14 + CInt(GetSetting(myEXEname, "Param", "FontNar1", "0")), FontStyle.Bold, GraphicsUnit.Point))
         Printaj(args, "NARUDŽBA ZA ŠANK", -2, True)
-        myFont = New Font("Arial Narrow", 10 + CInt(GetSetting(myEXEname, "Param", "FontNar1", "0")), FontStyle.Regular, GraphicsUnit.Point)
+        ZamijeniFont(New Font("Arial Narrow", 10 + CInt(GetSetting(myEXEname, "Param", "FontNar1", "0")), FontStyle.Regular, GraphicsUnit.Point))
 
         Printaj(args, ">-", 0, True)
 
@@ -167,10 +172,18 @@ Partial Public Class cls_SmartPrint
             ukupno_iznos += art_za_ispis.Rows(ndx)("iznos")
         Next
         Printaj(args, ">-", 0, True)
-        myFont = New Font("Arial Narrow", 14 + CInt(GetSetting(myEXEname, "Param", "FontNar1", "0")), FontStyle.Bold, GraphicsUnit.Point)
+        ZamijeniFont(New Font("Arial Narrow", 14 + CInt(GetSetting(myEXEname, "Param", "FontNar1", "0")), FontStyle.Bold, GraphicsUnit.Point))
         Printaj(args, "UKUPNO :", 0, False)
         Printaj(args, Format(ukupno_iznos, "#,##0.00"), -1, True)
 
+    End Sub
+
+    Private Sub ZamijeniFont(ByVal noviFont As Font)
+        Dim stariFont As Font = myFont
+        myFont = noviFont
+        If stariFont IsNot Nothing Then
+            stariFont.Dispose()
+        End If
     End Sub
 
     ''' <summary>
