@@ -28,7 +28,7 @@ Public Class frmAdminOperater
     Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK.Click
 
         If GetSetting("SmartPOS", "Param", "NacinRada", "0") <> "0" Then
-            If Not IsNumeric(txtKratkaSifra.Text) Then
+            If Len(txtKratkaSifra.Text) > 0 AndAlso Not IsNumeric(txtKratkaSifra.Text) Then
                 Poruka(My.Resources.KRATKA_ŠIFRA_JE_ISKLJUČIVO_BRO)
                 My.Application.DoEvents()
                 Threading.Thread.Sleep(1000)
@@ -146,10 +146,14 @@ Public Class frmAdminOperater
                     '#####################################################################################
                 Catch ex As Exception
                     moj_msgbox(My.Resources.GREŠKA_PRI_SNIMANJU_DJELATNIKA, My.Resources.DJELATNICI0, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                    sqlCon.Close()
+                    Exit Sub
                 End Try
 
             Catch ex As Exception
                 moj_msgbox(My.Resources.GREŠKA_PRI_SNIMANJU_OPERATORA, My.Resources.Operatori, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                sqlCon.Close()
+                Exit Sub
             End Try
         Else
             Try
@@ -185,6 +189,8 @@ Public Class frmAdminOperater
                     '#####################################################################################
                 Catch ex As Exception
                     moj_msgbox(My.Resources.GREŠKA_PRI_SNIMANJU_DJELATNIKA, My.Resources.DJELATNICI0, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                    sqlCon.Close()
+                    Exit Sub
                 End Try
 
             Catch ex As Exception
@@ -193,6 +199,7 @@ Public Class frmAdminOperater
                 End If
 
                 moj_msgbox(My.Resources.GREŠKA_PRI_SNIMANJU_PROMJENE_D, My.Resources.DJELATNICI0, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                Exit Sub
             End Try
         End If
         If sqlCon.State = ConnectionState.Open Then
