@@ -48,8 +48,6 @@ Public Class frmAdresar
             cmd.ExecuteNonQuery()
         End If
         id_tvrtke = ""
-        mTransaction = myConnection.BeginTransaction(IsolationLevel.ReadCommitted)
-        cmd.Transaction = mTransaction
 
         Dim id_uid As Guid
         id_uid = Nothing
@@ -79,6 +77,7 @@ Public Class frmAdresar
 
             smartweb.InnerChannel.OperationTimeout = New System.TimeSpan(0, 15, 0)
 
+            Try
             If nudID.Value <> 0 Then
                 Dim dt_1 As DataTable
                 dt_1 = SelectResult("Select gg_uid from Adresar where id=" & nudID.Value, False, Nothing)
@@ -106,6 +105,9 @@ Public Class frmAdresar
                                                New srv_maticni_podaci.ParametarDodavanjaZapisa With {.Naziv = "drzava", .Vrijednost = txtDržava.Text}
                                               }}, {New srv_maticni_podaci.ParametarDodavanjaZapisa With {.Naziv = "id"}, New srv_maticni_podaci.ParametarDodavanjaZapisa With {.Naziv = "gg_uid"}})
             End If
+            Finally
+                If smartweb.State = CommunicationState.Faulted Then smartweb.Abort() Else smartweb.Close()
+            End Try
         End If
         If Not IsNothing(postavke) Then
             If postavke.Length = 0 Then
@@ -114,6 +116,9 @@ Public Class frmAdresar
             id_tvrtke = postavke(0).Vrijednost.ToString
             id_uid = postavke(1).Vrijednost
         End If
+
+        mTransaction = myConnection.BeginTransaction(IsolationLevel.ReadCommitted)
+        cmd.Transaction = mTransaction
 
         Try
             If rbNijePDV.Checked Then
