@@ -74,7 +74,7 @@ Public Class frmAktivneSobe_1024
 
         If Not mbCancel Then
             ' dtSoba is still Nothing here, which callers see instead of an empty table.
-            If dgvAktivneSobe.Rows.Count = 0 Then Return dtSoba
+            If dgvAktivneSobe.Rows.Count = 0 OrElse dgvAktivneSobe.SelectedRows.Count = 0 Then Return dtSoba
 
             Dim tableHotel As New DataTable
             Dim myDataColumnTemp As DataColumn
