@@ -104,30 +104,32 @@ Partial Public Class frmArtikli
         End Try
     End Sub
     Private Sub DataGridView1_RowEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.RowEnter
-        ' Everything reads SelectedRows(0); with no selected row this throws and the empty Catch
-        ' leaves the fields showing the previous item.
+        ' Everything reads the entered row; an error ends in the empty Catch and leaves the later
+        ' fields showing the previous item. A grid refilled by NapuniGrid enters its first row
+        ' before any row is selected; the item shown (just saved) then stays.
+        If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
         Try
-            nudIDartikla.Value = CType(DataGridView1.SelectedRows(0).Cells("IDArtikla").Value, Decimal)
-            txtNaziv.Text = DataGridView1.SelectedRows(0).Cells("Naziv").Value
-            txtNazivKasa.Text = DataGridView1.SelectedRows(0).Cells("NazivKasa").Value
-            txtStraniNaziv.Text = DataGridView1.SelectedRows(0).Cells("StraniNaziv").Value
-            cboOdjel.SelectedValue = DataGridView1.SelectedRows(0).Cells("Odjel").Value
-            cboPDV.SelectedValue = DataGridView1.SelectedRows(0).Cells("Porez").Value
-            cboPP.SelectedValue = DataGridView1.SelectedRows(0).Cells("PP").Value
-            cboPrinter.Text = DataGridView1.SelectedRows(0).Cells("Printer").Value
-            cboPDV2.SelectedValue = DataGridView1.SelectedRows(0).Cells("Porez2").Value
-            nudAmbalaza.Value = CType(DataGridView1.SelectedRows(0).Cells("Ambalaza").Value, Decimal)
-            chkSlike.Checked = DataGridView1.SelectedRows(0).Cells("Slika").Value
-            chkArtiklKaoPoruka.Checked = DataGridView1.SelectedRows(0).Cells("PredefPoruka").Value
-            cboJMJ.SelectedValue = DataGridView1.SelectedRows(0).Cells("JMJ").Value
-            chk_obavezna_registracija_medija.Checked = DataGridView1.SelectedRows(0).Cells("obavezna_registracija_medija").Value
-            nud_vanjski_id.Value = DataGridView1.SelectedRows(0).Cells("vanjski_id").Value
+            nudIDartikla.Value = CType(DataGridView1.Rows(e.RowIndex).Cells("IDArtikla").Value, Decimal)
+            txtNaziv.Text = DataGridView1.Rows(e.RowIndex).Cells("Naziv").Value
+            txtNazivKasa.Text = DataGridView1.Rows(e.RowIndex).Cells("NazivKasa").Value
+            txtStraniNaziv.Text = DataGridView1.Rows(e.RowIndex).Cells("StraniNaziv").Value
+            cboOdjel.SelectedValue = DataGridView1.Rows(e.RowIndex).Cells("Odjel").Value
+            cboPDV.SelectedValue = DataGridView1.Rows(e.RowIndex).Cells("Porez").Value
+            cboPP.SelectedValue = DataGridView1.Rows(e.RowIndex).Cells("PP").Value
+            cboPrinter.Text = DataGridView1.Rows(e.RowIndex).Cells("Printer").Value
+            cboPDV2.SelectedValue = DataGridView1.Rows(e.RowIndex).Cells("Porez2").Value
+            nudAmbalaza.Value = CType(DataGridView1.Rows(e.RowIndex).Cells("Ambalaza").Value, Decimal)
+            chkSlike.Checked = DataGridView1.Rows(e.RowIndex).Cells("Slika").Value
+            chkArtiklKaoPoruka.Checked = DataGridView1.Rows(e.RowIndex).Cells("PredefPoruka").Value
+            cboJMJ.SelectedValue = DataGridView1.Rows(e.RowIndex).Cells("JMJ").Value
+            chk_obavezna_registracija_medija.Checked = DataGridView1.Rows(e.RowIndex).Cells("obavezna_registracija_medija").Value
+            nud_vanjski_id.Value = DataGridView1.Rows(e.RowIndex).Cells("vanjski_id").Value
             ' Any value other than True, including False, selects the second radio button.
-            If DataGridView1.SelectedRows(0).Cells("Hrana").Value = True Then rbHrana.Checked = True Else rbPice.Checked = True
+            If DataGridView1.Rows(e.RowIndex).Cells("Hrana").Value = True Then rbHrana.Checked = True Else rbPice.Checked = True
 
-            If DataGridView1.SelectedRows(0).Cells("Aktivan").Value = True Then rbAktivanDA.Checked = True Else rbAktivanNE.Checked = True
+            If DataGridView1.Rows(e.RowIndex).Cells("Aktivan").Value = True Then rbAktivanDA.Checked = True Else rbAktivanNE.Checked = True
 
-            If DataGridView1.SelectedRows(0).Cells("Slika").Value = True Then
+            If DataGridView1.Rows(e.RowIndex).Cells("Slika").Value = True Then
                 chkSlike.Checked = True
                 btnSlike.Visible = True
                 ' The picture is cleared before loading so the previous item's image never remains
@@ -150,20 +152,20 @@ Partial Public Class frmArtikli
             btnSpremi.Enabled = True
             ' Only Vrsta 0, 1, 2 and 9 map to a radio button; any other value disables saving for
             ' that item.
-            If DataGridView1.SelectedRows(0).Cells("Vrsta").Value = 0 Then
+            If DataGridView1.Rows(e.RowIndex).Cells("Vrsta").Value = 0 Then
                 rbProdajni.Checked = True
-            ElseIf DataGridView1.SelectedRows(0).Cells("Vrsta").Value = 1 Then
+            ElseIf DataGridView1.Rows(e.RowIndex).Cells("Vrsta").Value = 1 Then
                 rbUsluga.Checked = True
-            ElseIf DataGridView1.SelectedRows(0).Cells("Vrsta").Value = 2 Then
+            ElseIf DataGridView1.Rows(e.RowIndex).Cells("Vrsta").Value = 2 Then
                 rbSastojak.Checked = True
-            ElseIf DataGridView1.SelectedRows(0).Cells("Vrsta").Value = 9 Then
+            ElseIf DataGridView1.Rows(e.RowIndex).Cells("Vrsta").Value = 9 Then
                 rbTrgovacki.Checked = True
             Else
                 btnSpremi.Enabled = False
             End If
 
             Dim dtOpcija As DataTable = Nothing
-            dtOpcija = SelectResult("Select Opcija1,Opcija2,Opcija3,Opcija4,Opcija5,ObvezneOpcije,Orderman,MiniBar from Artikli where ID=" & DataGridView1.SelectedRows(0).Cells("IDArtikla").Value, False, Nothing)
+            dtOpcija = SelectResult("Select Opcija1,Opcija2,Opcija3,Opcija4,Opcija5,ObvezneOpcije,Orderman,MiniBar from Artikli where ID=" & DataGridView1.Rows(e.RowIndex).Cells("IDArtikla").Value, False, Nothing)
             ' Slots 0-4 hold Opcija1-Opcija5 and slot 5 holds the mandatory-options flag as 1 or
             ' 0, the same six slots PrazniOpcije clears.
             mOpcijeArtikl(0) = dtOpcija.Rows(0)("Opcija1")
@@ -184,6 +186,7 @@ Partial Public Class frmArtikli
                 chkOtvoreniOpis.Checked = False
                 nud_gantner_id_artikla_prekoracenja.Value = 0
                 nud_gantner_id.Value = 0
+                chk_gantner_postpaid.Checked = False
                 nud_multiplikator_kolicine.Value = 0
                 gantner_min_kol.Value = 1
                 gantner_max_kol.Value = 1
