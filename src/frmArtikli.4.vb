@@ -343,11 +343,11 @@ Partial Public Class frmArtikli
             DataGridView1.DataSource = SelectResult("Select ID as IDArtikla,Naziv,NazivKasa,Odjel,Porez,PP,Printer,Vrsta,Porez2,Artikli.Ambalaza,StraniNaziv,Slika,Aktivan,PredefPoruka,Hrana,JMJ,obavezna_registracija_medija, IDArtiklaVanjski from Artikli inner join Artikli_Dodatno on Artikli.ID = Artikli_Dodatno.IDArtikla order by Naziv", False, Nothing)
         ElseIf (Vrsta = 999 Or Vrsta = -1) And PretragaNaziv <> "" Then
             DataGridView1.DataSource = SelectResult("Select ID as IDArtikla,Naziv,NazivKasa,Odjel,Porez,PP,Printer,Vrsta,Porez2,Artikli.Ambalaza,StraniNaziv,Slika,Aktivan,PredefPoruka,Hrana,JMJ,obavezna_registracija_medija, IDArtiklaVanjski from Artikli inner join Artikli_Dodatno on Artikli.ID = Artikli_Dodatno.IDArtikla where Naziv like '%" & PretragaNaziv & "%' order by Naziv", False, Nothing)
-        ElseIf (Vrsta <> 999 Or Vrsta <> -1 Or Vrsta <> 6) And PretragaNaziv = "" Then
+        ElseIf (Vrsta <> 999 And Vrsta <> -1 And Vrsta <> 6) And PretragaNaziv = "" Then
             DataGridView1.DataSource = SelectResult("Select ID as IDArtikla,Naziv,NazivKasa,Odjel,Porez,PP,Printer,Vrsta,Porez2,Artikli.Ambalaza,StraniNaziv,Slika,Aktivan,PredefPoruka,Hrana,JMJ,obavezna_registracija_medija, IDArtiklaVanjski from Artikli inner join Artikli_Dodatno on Artikli.ID = Artikli_Dodatno.IDArtikla where Vrsta = " & Vrsta & " order by Naziv", False, Nothing)
         ElseIf (Vrsta = 999 Or Vrsta = -1 Or Vrsta <> 6) And PretragaNaziv <> "" Then
             DataGridView1.DataSource = SelectResult("Select ID as IDArtikla,Naziv,NazivKasa,Odjel,Porez,PP,Printer,Vrsta,Porez2,Artikli.Ambalaza,StraniNaziv,Slika,Aktivan,PredefPoruka,Hrana,JMJ,obavezna_registracija_medija, IDArtiklaVanjski from Artikli inner join Artikli_Dodatno on Artikli.ID = Artikli_Dodatno.IDArtikla where Vrsta = " & Vrsta & " and Naziv like '%" & PretragaNaziv & "%' order by Naziv", False, Nothing)
-        ElseIf (Vrsta <> 999 Or Vrsta <> -1 Or Vrsta <> 6) And PretragaNaziv <> "" Then
+        ElseIf (Vrsta <> 999 And Vrsta <> -1 And Vrsta <> 6) And PretragaNaziv <> "" Then
             DataGridView1.DataSource = SelectResult("Select ID as IDArtikla,Naziv,NazivKasa,Odjel,Porez,PP,Printer,Vrsta,Porez2,Artikli.Ambalaza,StraniNaziv,Slika,Aktivan,PredefPoruka,Hrana,JMJ,obavezna_registracija_medija, IDArtiklaVanjski from Artikli inner join Artikli_Dodatno on Artikli.ID = Artikli_Dodatno.IDArtikla where Vrsta = " & Vrsta & " and Naziv like '%" & PretragaNaziv & "%' order by Naziv", False, Nothing)
         ElseIf (Vrsta <> 999 Or Vrsta = 6) And PretragaNaziv <> "" Then
             DataGridView1.DataSource = SelectResult("Select ID as IDArtikla,Naziv,NazivKasa,Odjel,Porez,PP,Printer,Vrsta,Porez2,Artikli.Ambalaza,StraniNaziv,Slika,Aktivan,PredefPoruka,Hrana,JMJ,obavezna_registracija_medija, IDArtiklaVanjski from Artikli inner join Artikli_Dodatno on Artikli.ID = Artikli_Dodatno.IDArtikla where Artikli_Dodatno.DnevnaPonuda = 1 and Artikli.Naziv like '%" & PretragaNaziv & "%' order by Artikli.Naziv", False, Nothing)
@@ -473,7 +473,11 @@ Partial Public Class frmArtikli
         If DialogResult = vbOK Then
             If OpenFileDialog1.CheckFileExists And OpenFileDialog1.CheckPathExists Then
                 lblSlika.Text = OpenFileDialog1.FileName
-                picKasa.Image = New System.Drawing.Bitmap(lblSlika.Text)
+                Dim mStaraSlika As System.Drawing.Image = picKasa.Image
+                Using mSlika As New System.Drawing.Bitmap(lblSlika.Text)
+                    picKasa.Image = New System.Drawing.Bitmap(mSlika)
+                End Using
+                If mStaraSlika IsNot Nothing Then mStaraSlika.Dispose()
                 SpremanjeSlike(nudIDartikla.Value)
             End If
         End If
