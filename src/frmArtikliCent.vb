@@ -103,11 +103,11 @@ Public Class frmArtikliCent
                 ' the earlier fields hold this article's values and the rest keep the previous
                 ' article's.
                 nudPrinter.Value = ArtikliTable.Rows(0)("Printer")
-                nudOpcija1.Value = ArtikliTable.Rows(0)("Opcija1")
-                nudOpcija2.Value = ArtikliTable.Rows(0)("Opcija2")
-                nudOpcija3.Value = ArtikliTable.Rows(0)("Opcija3")
-                nudOpcija4.Value = ArtikliTable.Rows(0)("Opcija4")
-                nudOpcija5.Value = ArtikliTable.Rows(0)("Opcija5")
+                nudOpcija1.Value = Val("" & ArtikliTable.Rows(0)("Opcija1"))
+                nudOpcija2.Value = Val("" & ArtikliTable.Rows(0)("Opcija2"))
+                nudOpcija3.Value = Val("" & ArtikliTable.Rows(0)("Opcija3"))
+                nudOpcija4.Value = Val("" & ArtikliTable.Rows(0)("Opcija4"))
+                nudOpcija5.Value = Val("" & ArtikliTable.Rows(0)("Opcija5"))
                 chkObvezneOpcije.Checked = ArtikliTable.Rows(0)("ObvezneOpcije")
             End If
         Catch ex As Exception
