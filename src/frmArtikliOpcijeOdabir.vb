@@ -33,7 +33,7 @@ Public Class frmArtikliOpcijeOdabir
         End Try
 
 
-        ' mbCancel is set only by the buttons and grid keys; any other close keeps its last value,
+        ' mbCancel is set only by the buttons and the Enter/Escape keys; any other close keeps its last value,
         ' False at first.
         If mbCancel = False Then
             ' An empty or failed list also returns 0.
@@ -65,7 +65,7 @@ Public Class frmArtikliOpcijeOdabir
     End Sub
 
     Private Sub frmOpcijeOdabir_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Keys.Escape Then Me.Close()
+        If e.KeyCode = Keys.Escape Then mbCancel = True : Me.Close()
     End Sub
 
     Private Sub btnOdaberi_Click(sender As Object, e As EventArgs) Handles btnOdaberi.Click
