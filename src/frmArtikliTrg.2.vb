@@ -63,6 +63,7 @@ Partial Public Class frmArtikliTrg
         ' The command starts with no text. Its Transaction is reassigned after each
         ' BeginTransaction below.
         Dim tCmd As SqlCommand = New SqlCommand(StrSQL, myConnection, mTransaction)
+        Dim bNoviArtikl As Boolean = (nudIDArtikla.Value = 0)
 
         Try
 
@@ -95,7 +96,7 @@ Partial Public Class frmArtikliTrg
 
                 Dim PostojiEANBarkod As Boolean = False
                 tblArtikli = SelectResult("select EAN.IDArtikla, EAN.EAN, Artikli.Naziv from EAN inner join Artikli on Artikli.ID = EAN.IDArtikla where EAN.EAN='" & Replace(txtSifraBarcode.Text, "'", "''") & "'", False)
-                If tblArtikli.Rows.Count > 0 Then
+                If tblArtikli.Rows.Count > 0 AndAlso txtSifraBarcode.Text <> "" Then
                     PostojiEANBarkod = True
                     poruka_radim(True)
                     moj_msgbox(My.Resources.OPREZ & vbCrLf & vbCrLf & My.Resources.EAN_Barcode_već_postoji_u_bazi & vbCrLf & My.Resources.ID_Artikla & tblArtikli.Rows(0).Item("IDArtikla") & vbCrLf & My.Resources.Naziv & tblArtikli.Rows(0).Item("Naziv"), My.Resources.PROVJERA)
@@ -141,7 +142,7 @@ Partial Public Class frmArtikliTrg
                     nudIDArtikla.Value = tCmd.ExecuteScalar
                     StrSQL = "Insert into EAN (IDArtikla, EAN, GlavniEAN) Values (" & nudIDArtikla.Value & ",'" & Replace(txtSifraBarcode.Text, "'", "''") & "',1)"
                     tCmd.CommandText = StrSQL
-                    tCmd.ExecuteNonQuery()
+                    If txtSifraBarcode.Text <> "" Then tCmd.ExecuteNonQuery()
                 End If
 
             Else
@@ -226,7 +227,7 @@ Partial Public Class frmArtikliTrg
                     IDstavke = CLng(GetSetting(myEXEname, "Param", "MT", "0").ToString.PadLeft(5, "0") & Mid(DateTime.Now.Year, 3, 2).PadLeft(2, "0") & rRB & "0000000000")
                     ' IDENTITY_INSERT lets the computed ID be stored. The header is written as
                     ' concluded and active, dated and valid from 1 January of the current year.
-                    tCmd.CommandText = "SET IDENTITY_INSERT KalkulacijeG ON; INSERT INTO KalkulacijeG (ID,MT,Godina,Broj,Datum,Dobavljac,VrijediOd,Zakljuceno,Aktivna,UserOrg, DatumOrg, UserZaklj, DatumZaklj,RealDatumZaklj,SmartCommStatus,VrijediDo) VALUES (" & IDstavke & "," & 0 + GetSetting(myEXEname, "Param", "MT", "0") & "," & DateTime.Now.Year & ",0,'" & Format(DateSerial(DateTime.Now.Year, 1, 1), "yyyy-MM-dd") & "',0,'" & DateSerial(DateTime.Now.Year, 1, 1) & "',1,1,'SmartPOS','" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "','SmartPOS','" & Format(DateSerial(DateTime.Now.Year, 1, 1), "yyyy-MM-dd 00:00:00") & "','" & Format(DateSerial(DateTime.Now.Year, 1, 1), "yyyy-MM-dd 00:00:00") & "',2,'" & DateSerial(DateTime.Now.Year, 1, 1) & "'); SET IDENTITY_INSERT KalkulacijeG OFF "
+                    tCmd.CommandText = "SET IDENTITY_INSERT KalkulacijeG ON; INSERT INTO KalkulacijeG (ID,MT,Godina,Broj,Datum,Dobavljac,VrijediOd,Zakljuceno,Aktivna,UserOrg, DatumOrg, UserZaklj, DatumZaklj,RealDatumZaklj,SmartCommStatus,VrijediDo) VALUES (" & IDstavke & "," & 0 + GetSetting(myEXEname, "Param", "MT", "0") & "," & DateTime.Now.Year & ",0,'" & Format(DateSerial(DateTime.Now.Year, 1, 1), "yyyy-MM-dd") & "',0,'" & Format(DateSerial(DateTime.Now.Year, 1, 1), "yyyy-MM-dd") & "',1,1,'SmartPOS','" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "','SmartPOS','" & Format(DateSerial(DateTime.Now.Year, 1, 1), "yyyy-MM-dd 00:00:00") & "','" & Format(DateSerial(DateTime.Now.Year, 1, 1), "yyyy-MM-dd 00:00:00") & "',2,'" & Format(DateSerial(DateTime.Now.Year, 1, 1), "yyyy-MM-dd") & "'); SET IDENTITY_INSERT KalkulacijeG OFF "
                     tCmd.ExecuteNonQuery()
                     'Add Kalk stavka
                     RBstavke = 1
@@ -307,6 +308,7 @@ Partial Public Class frmArtikliTrg
             ' mTransaction is Nothing when the failure came before BeginTransaction. The inner Try
             ' absorbs the resulting Rollback error.
             Try
+                If bNoviArtikl AndAlso mTransaction IsNot Nothing Then nudIDArtikla.Value = 0
                 mTransaction.Rollback()
                 mTransaction = Nothing
                 poruka_radim(True)
