@@ -66,10 +66,10 @@ Partial Public Class frmArtikliTrg
                     rbAktivanNE.Checked=True
                 End If
 
-                txtStraniNaziv.Text=dtArtikli.Rows ( 0 ) ( "StraniNaziv" ) 'IsDBNull
+                txtStraniNaziv.Text="" & dtArtikli.Rows ( 0 ) ( "StraniNaziv" ) 'IsDBNull
 
                 'Šifra artikla koju unosi korisnik
-                txtSifra.Text=dtArtikli.Rows ( 0 ) ( "Sifra" ) 'IsDBNull
+                txtSifra.Text="" & dtArtikli.Rows ( 0 ) ( "Sifra" ) 'IsDBNull
 
                 'Vrsta artikla Roba ili usluga
                 If dtArtikli.Rows ( 0 ) ( "Vrsta" )=9 Then
@@ -178,12 +178,12 @@ Partial Public Class frmArtikliTrg
             ' the procedure's result set in count, order and type. The arguments are the MT
             ' setting (default "0"), the DatumZBO day up to 23:59:59 so all costings of that day
             ' count, and the article ID.
-            SQLUpis="CREATE TABLE #TempKalk1 " & "( IDArtikla bigint, " & " Sifra nvarchar(80), EAN nvarchar(80), naziv nvarchar(50), odjel int, NC decimal (18,3) , MPC decimal (18,3), Vrsta int, PDVID int, Ambalaza decimal (18,2), Broj bigint, Godina int, VrstaDok nvarchar(10) ) " & "INSERT INTO #TempKalk1 EXEC dbo.ZadnjeKalkulacijeTRGJedanArtiklNew " & GetSetting ( myEXEname, "Param", "MT", "0" ) & ", '" & Format ( DatumZBO ( ), "yyyy-MM-dd 23:59:59" ) & "', " & nudIDArtikla.Value
+            SQLUpis="IF OBJECT_ID('tempdb..#TempKalk1') IS NOT NULL DROP TABLE #TempKalk1 " & "CREATE TABLE #TempKalk1 " & "( IDArtikla bigint, " & " Sifra nvarchar(80), EAN nvarchar(80), naziv nvarchar(50), odjel int, NC decimal (18,3) , MPC decimal (18,3), Vrsta int, PDVID int, Ambalaza decimal (18,2), Broj bigint, Godina int, VrstaDok nvarchar(10) ) " & "INSERT INTO #TempKalk1 EXEC dbo.ZadnjeKalkulacijeTRGJedanArtiklNew " & GetSetting ( myEXEname, "Param", "MT", "0" ) & ", '" & Format ( DatumZBO ( ), "yyyy-MM-dd 23:59:59" ) & "', " & nudIDArtikla.Value
             cmdUpis.CommandText=SQLUpis
             cmdUpis.ExecuteNonQuery ( )
             dtArtikli=modPCKasa.SelectResult ( "Select * from #TempKalk1", False, Nothing )
-            ' This drop must run before the next call creates #TempKalk1 again on this session. It
-            ' is skipped when a line between the CREATE and here throws.
+            ' This drop removes #TempKalk1 from this session. It is skipped when a line between the
+            ' CREATE and here throws; the next call then drops the leftover table before creating it.
             SQLUpis="DROP Table #TempKalk1"
             cmdUpis.CommandText=SQLUpis
             cmdUpis.ExecuteNonQuery ( )
@@ -206,7 +206,7 @@ Partial Public Class frmArtikliTrg
             If ( dgArtikli.RowCount > 0 ) Then
                 ' A linear scan selects the first grid row with this ID and scrolls it to the top.
                 ' When no row matches, the selection stays as it was.
-                If ( dgArtikli.SelectedRows ( 0 ).Cells ( "ID" ).Value <> IDArtikla ) Then
+                If ( dgArtikli.SelectedRows.Count = 0 OrElse dgArtikli.SelectedRows ( 0 ).Cells ( "ID" ).Value <> IDArtikla ) Then
                     For j = 0 To dgArtikli.RowCount - 1
                         If ( dgArtikli.Rows ( j ).Cells ( "ID" ).Value=IDArtikla ) Then
                             dgArtikli.Rows ( j ).Selected=True
@@ -280,6 +280,9 @@ Partial Public Class frmArtikliTrg
         nudDirTipka.Value=0
 
         chkDozvoljenUnosCijeneUsluga.Checked=False
+        chkOtvoreniOpis.Checked=False
+        rbAktivanDA.Checked=True
+        rbRoba.Checked=True
         txtSifra.Clear()
     End Sub
 
@@ -600,11 +603,12 @@ Partial Public Class frmArtikliTrg
     End Sub
 
     Private Sub btnSviArtikli_Click ( ByVal sender As System.Object, ByVal e As System.EventArgs ) Handles btnSviArtikli.Click
-        ' Errors from UcitajArtikle are discarded here, and the list keeps whatever it showed
+        ' Errors from UcitajArtikle are shown in a message, and the list keeps whatever it showed
         ' before.
         Try
             UcitajArtikle ( )
         Catch ex As Exception
+            moj_msgbox ( ex.Message, Global.SmartPOS.My.Resources.Resources.Artikli, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1 )
         End Try
 
     End Sub
