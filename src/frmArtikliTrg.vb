@@ -106,6 +106,7 @@ Partial Public Class frmArtikliTrg
 
     Private Sub dgArtikli_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgArtikli.Click
         ' This needs a selected row, whose ID cell gives the article to show.
+        If dgArtikli.SelectedRows.Count = 0 Then Exit Sub
         PrikaziArtikl(Convert.ToInt64(dgArtikli.SelectedRows(0).Cells("ID").Value))
         btnSpremi.Enabled = True
         btnBrisi.Enabled = True
