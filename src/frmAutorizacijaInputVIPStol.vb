@@ -4,6 +4,7 @@ Public Class frmAutorizacijaInputVIPStol
     ''' any other close counts as confirmed when text is present.
     ''' </summary>
     Dim mbCancel As Boolean
+    Dim mbOcisceno As Boolean
 
     Private Sub btn1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn1.Click
         txtInput.Text = txtInput.Text & "1"
@@ -66,23 +67,24 @@ Public Class frmAutorizacijaInputVIPStol
             ' Prefixes are tried in order 1, 2, 3, and only the first match is removed; suffixes
             ' below follow the same rule. With prefix "%" and suffix "?", "%1234?" becomes "1234".
             If (GetSetting(myEXEname, "Param", "MSRPrefix", "") <> "") Or (GetSetting(myEXEname, "Param", "MSRPrefix2", "") <> "") Or (GetSetting(myEXEname, "Param", "MSRPrefix3", "") <> "") Then
-                If Mid(txtInput.Text, 1, Len(GetSetting(myEXEname, "Param", "MSRPrefix", ""))) = GetSetting(myEXEname, "Param", "MSRPrefix", "") Then
+                If GetSetting(myEXEname, "Param", "MSRPrefix", "") <> "" AndAlso Mid(txtInput.Text, 1, Len(GetSetting(myEXEname, "Param", "MSRPrefix", ""))) = GetSetting(myEXEname, "Param", "MSRPrefix", "") Then
                     txtInput.Text = Mid(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRPrefix", "")) + 1)
-                ElseIf Mid(txtInput.Text, 1, Len(GetSetting(myEXEname, "Param", "MSRPrefix2", ""))) = GetSetting(myEXEname, "Param", "MSRPrefix2", "") Then
+                ElseIf GetSetting(myEXEname, "Param", "MSRPrefix2", "") <> "" AndAlso Mid(txtInput.Text, 1, Len(GetSetting(myEXEname, "Param", "MSRPrefix2", ""))) = GetSetting(myEXEname, "Param", "MSRPrefix2", "") Then
                     txtInput.Text = Mid(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRPrefix2", "")) + 1)
                 ElseIf Mid(txtInput.Text, 1, Len(GetSetting(myEXEname, "Param", "MSRPrefix3", ""))) = GetSetting(myEXEname, "Param", "MSRPrefix3", "") Then
                     txtInput.Text = Mid(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRPrefix3", "")) + 1)
                 End If
             End If
             If (GetSetting(myEXEname, "Param", "MSRSufix", "") <> "") Or (GetSetting(myEXEname, "Param", "MSRSufix2", "") <> "") Or (GetSetting(myEXEname, "Param", "MSRSufix3", "") <> "") Then
-                If Strings.Right(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRSufix", ""))) = GetSetting(myEXEname, "Param", "MSRSufix", "") Then
+                If GetSetting(myEXEname, "Param", "MSRSufix", "") <> "" AndAlso Strings.Right(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRSufix", ""))) = GetSetting(myEXEname, "Param", "MSRSufix", "") Then
                     txtInput.Text = Mid(txtInput.Text, 1, Len(txtInput.Text) - Len(GetSetting(myEXEname, "Param", "MSRSufix", "")))
-                ElseIf Strings.Right(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRSufix2", ""))) = GetSetting(myEXEname, "Param", "MSRSufix2", "") Then
+                ElseIf GetSetting(myEXEname, "Param", "MSRSufix2", "") <> "" AndAlso Strings.Right(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRSufix2", ""))) = GetSetting(myEXEname, "Param", "MSRSufix2", "") Then
                     txtInput.Text = Mid(txtInput.Text, 1, Len(txtInput.Text) - Len(GetSetting(myEXEname, "Param", "MSRSufix2", "")))
                 ElseIf Strings.Right(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRSufix3", ""))) = GetSetting(myEXEname, "Param", "MSRSufix3", "") Then
                     txtInput.Text = Mid(txtInput.Text, 1, Len(txtInput.Text) - Len(GetSetting(myEXEname, "Param", "MSRSufix3", "")))
                 End If
             End If
+            mbOcisceno = True
             mbCancel = False
             Me.Close()
         End If
@@ -105,6 +107,7 @@ Public Class frmAutorizacijaInputVIPStol
         Dim dt3 As DataTable = Nothing
         Dim sTmp As String
 
+        mbOcisceno = False
         Try
             ' An exception while showing the dialog is ignored. The checks below run on whatever
             ' txtInput then holds.
@@ -118,22 +121,22 @@ Public Class frmAutorizacijaInputVIPStol
             Return -1
         End If
         ' Potvrdi already stripped the prefix and suffix once before closing. The same chain runs
-        ' again here, so a remainder that still starts or ends with a configured value loses it a
-        ' second time.
+        ' here only when the dialog closed without Potvrdi, so nothing is stripped a second
+        ' time.
         If Not mbCancel Then
-            If (GetSetting(myEXEname, "Param", "MSRPrefix", "") <> "") Or (GetSetting(myEXEname, "Param", "MSRPrefix2", "") <> "") Or (GetSetting(myEXEname, "Param", "MSRPrefix3", "") <> "") Then
-                If Mid(txtInput.Text, 1, Len(GetSetting(myEXEname, "Param", "MSRPrefix", ""))) = GetSetting(myEXEname, "Param", "MSRPrefix", "") Then
+            If Not mbOcisceno AndAlso ((GetSetting(myEXEname, "Param", "MSRPrefix", "") <> "") Or (GetSetting(myEXEname, "Param", "MSRPrefix2", "") <> "") Or (GetSetting(myEXEname, "Param", "MSRPrefix3", "") <> "")) Then
+                If GetSetting(myEXEname, "Param", "MSRPrefix", "") <> "" AndAlso Mid(txtInput.Text, 1, Len(GetSetting(myEXEname, "Param", "MSRPrefix", ""))) = GetSetting(myEXEname, "Param", "MSRPrefix", "") Then
                     txtInput.Text = Mid(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRPrefix", "")) + 1)
-                ElseIf Mid(txtInput.Text, 1, Len(GetSetting(myEXEname, "Param", "MSRPrefix2", ""))) = GetSetting(myEXEname, "Param", "MSRPrefix2", "") Then
+                ElseIf GetSetting(myEXEname, "Param", "MSRPrefix2", "") <> "" AndAlso Mid(txtInput.Text, 1, Len(GetSetting(myEXEname, "Param", "MSRPrefix2", ""))) = GetSetting(myEXEname, "Param", "MSRPrefix2", "") Then
                     txtInput.Text = Mid(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRPrefix2", "")) + 1)
                 ElseIf Mid(txtInput.Text, 1, Len(GetSetting(myEXEname, "Param", "MSRPrefix3", ""))) = GetSetting(myEXEname, "Param", "MSRPrefix3", "") Then
                     txtInput.Text = Mid(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRPrefix3", "")) + 1)
                 End If
             End If
-            If (GetSetting(myEXEname, "Param", "MSRSufix", "") <> "") Or (GetSetting(myEXEname, "Param", "MSRSufix2", "") <> "") Or (GetSetting(myEXEname, "Param", "MSRSufix3", "") <> "") Then
-                If Strings.Right(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRSufix", ""))) = GetSetting(myEXEname, "Param", "MSRSufix", "") Then
+            If Not mbOcisceno AndAlso ((GetSetting(myEXEname, "Param", "MSRSufix", "") <> "") Or (GetSetting(myEXEname, "Param", "MSRSufix2", "") <> "") Or (GetSetting(myEXEname, "Param", "MSRSufix3", "") <> "")) Then
+                If GetSetting(myEXEname, "Param", "MSRSufix", "") <> "" AndAlso Strings.Right(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRSufix", ""))) = GetSetting(myEXEname, "Param", "MSRSufix", "") Then
                     txtInput.Text = Mid(txtInput.Text, 1, Len(txtInput.Text) - Len(GetSetting(myEXEname, "Param", "MSRSufix", "")))
-                ElseIf Strings.Right(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRSufix2", ""))) = GetSetting(myEXEname, "Param", "MSRSufix2", "") Then
+                ElseIf GetSetting(myEXEname, "Param", "MSRSufix2", "") <> "" AndAlso Strings.Right(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRSufix2", ""))) = GetSetting(myEXEname, "Param", "MSRSufix2", "") Then
                     txtInput.Text = Mid(txtInput.Text, 1, Len(txtInput.Text) - Len(GetSetting(myEXEname, "Param", "MSRSufix2", "")))
                 ElseIf Strings.Right(txtInput.Text, Len(GetSetting(myEXEname, "Param", "MSRSufix3", ""))) = GetSetting(myEXEname, "Param", "MSRSufix3", "") Then
                     txtInput.Text = Mid(txtInput.Text, 1, Len(txtInput.Text) - Len(GetSetting(myEXEname, "Param", "MSRSufix3", "")))
@@ -147,11 +150,11 @@ Public Class frmAutorizacijaInputVIPStol
                 End If
                 ' Unless card-only login is set, a numeric entry of up to 10 characters is first
                 ' tried as KratkaSifra. If no operator matches, it is tried as a card code through
-                ' RFIDConvert. Ten digits can exceed the Integer range; CInt then throws, and the
-                ' Catch below reports the error and returns -1.
+                ' RFIDConvert. Ten digits can exceed the Integer range, so the value is converted
+                ' with CLng.
                 If GetSetting(myEXEname, "Param", "PrijavaSamoSKarticom", "0") = "0" Then
                     If IsNumeric(sTmp) And Len(sTmp) <= 10 Then
-                        dt1 = SelectResult("Select * from Operateri where KratkaSifra=" & CInt(sTmp), False, Nothing)
+                        dt1 = SelectResult("Select * from Operateri where KratkaSifra=" & CLng(sTmp), False, Nothing)
                         ' Single quotes are doubled so the converted code stays inside the SQL
                         ' literal.
                         If dt1.Rows.Count = 0 Then dt1 = SelectResult("Select * from Operateri where Sifra='" & Replace(RFIDConvert(sTmp), "'", "''") & "'", False, Nothing)
