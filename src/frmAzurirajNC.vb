@@ -114,7 +114,8 @@ Public Class frmAzurirajNC
                     End If
                 Next
             Catch ex As Exception
-
+                poruka_radim(True, "", "")
+                moj_msgbox(ex.Message, My.Resources.AŽURIRANJE_NC, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
             End Try
         End If
     End Sub
