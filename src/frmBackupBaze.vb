@@ -83,7 +83,7 @@ Public Class frmBackupBaze
                 ' 'C:\O''Neil.bak'.
                 query("backup database [" + lblBaza.Text.Replace("]", "]]") + "] to disk='" + str1.Replace("'", "''") + "'")
             End If
-            If txt_email.Text <> "" Then
+            If dr = DialogResult.OK AndAlso lblStatus.Visible AndAlso txt_email.Text <> "" Then
                 SendMail("Backup baze", txt_email.Text, "Backup " & Format(Date.Now, "dd.MM.yyyy"), str1)
             End If
         ElseIf str = "restore" Then
