@@ -236,7 +236,7 @@ Partial Public Class frmBrzeTipke_1024
             Postavi(layer)
 
         Catch ex As Exception
-            mTransaction.Rollback()
+            If mTransaction IsNot Nothing Then mTransaction.Rollback()
             mTransaction = Nothing
             moj_msgbox(ex.Message, My.Resources.Greška, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
