@@ -23,6 +23,7 @@ Public Class frmCentTipGosta
             moj_msgbox(My.Resources.GREŠKA_PRI_UČITAVANJU_TIPA_GOS & vbCrLf & ex.Message, My.Resources.TIP_GOSTA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
+        mbCancel = True
         Try
             ShowDialog()
         Catch ex As Exception
