@@ -25,6 +25,7 @@ Public Class frmDefiniranjePlacanja_1024
     ''' hides the error.
     ''' </summary>
     Public Sub CitanjeSlike2(IDPlacanja As Integer)
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = Nothing
         Dim mycmdSLIKE As SqlClient.SqlCommand = New SqlClient.SqlCommand("select Slika from VrstePlacanja where ID= " & IDPlacanja, myConnection, mTransaction)
         Try
@@ -162,6 +163,7 @@ Public Class frmDefiniranjePlacanja_1024
             ElseIf rbPlacanje9.Checked Then
                 selradio = 9
             End If
+            If selradio = 0 Then Exit Sub
 
 
             ' This method keeps one row per MT, Kasa and BrTipke. It updates the button's row when
@@ -539,8 +541,8 @@ Public Class frmDefiniranjePlacanja_1024
     End Sub
 
     ''' <summary>
-    ''' Deletes the checked button's row for this MT and Kasa. Errors are swallowed, so on failure
-    ''' there is no message and the buttons are not refreshed.
+    ''' Deletes the checked button's row for this MT and Kasa. On failure the error is shown in a
+    ''' message and the buttons are refreshed.
     ''' </summary>
     Private Sub btnBrisi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrisi.Click
 
@@ -570,6 +572,7 @@ Public Class frmDefiniranjePlacanja_1024
             ElseIf rbPlacanje9.Checked = True Then
                 selradio = 9
             End If
+            If selradio = 0 Then Exit Sub
 
             SQLquery = "Delete from TipkePlacanja WHERE MT = @MT AND Kasa = @Kasa and BrTipke=@BrTipke"
 
@@ -584,6 +587,8 @@ Public Class frmDefiniranjePlacanja_1024
 
             Prikaz()
         Catch ex As Exception
+            moj_msgbox(ex.Message, "Msgbox", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
+            Prikaz()
         End Try
 
     End Sub
@@ -620,6 +625,7 @@ Public Class frmDefiniranjePlacanja_1024
             If OpenFileDialog1.CheckFileExists And OpenFileDialog1.CheckPathExists Then
                 lblSlika.Text = OpenFileDialog1.FileName
                 ' A Bitmap built from a file path keeps that file locked while the Bitmap lives.
+                If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
                 PictureBox1.Image = New Bitmap(lblSlika.Text)
                 SpremanjeSlike(dgvPlacanja.SelectedRows(0).Cells("IDPlacanja").Value)
             End If
