@@ -31,6 +31,7 @@ Public Class frmDetaljiNarudzbe
         gPath.CloseFigure()
         ' Only the area inside the path is painted or receives mouse input.
         Me.Region = New Region(gPath)
+        gPath.Dispose()
 
     End Sub
 
