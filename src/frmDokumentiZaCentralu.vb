@@ -26,6 +26,7 @@ Public Class frmDokumentiZaCentralu
             frmNarucivanje.ShowDialog()
 
         Catch ex As Exception
+            moj_msgbox(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
@@ -40,6 +41,7 @@ Public Class frmDokumentiZaCentralu
 
             frmPovrat.ShowDialog()
         Catch ex As Exception
+            moj_msgbox(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
@@ -54,6 +56,7 @@ Public Class frmDokumentiZaCentralu
             frmInventuraUGO.ShowDialog()
 
         Catch ex As Exception
+            moj_msgbox(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
