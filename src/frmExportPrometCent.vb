@@ -196,8 +196,7 @@ Public Class frmExportPrometCent
                  & " MPRGlava.Stol,  'Z' as OTVOREN, MPRGlava.DatumRacuna, MPRGlava.Sat, isnull(Operateri.ImeOperatera,'') as ImeOperatera, MPRGlava.TipGosta, '1' as JEZIK, MPRGlava.Storno,MPRGlava.StornoVezaID, MPRGlava.ZKI,MPRGlava.JIR" _
                  & " FROM MPRGlava" _
                  & " inner join Kase on Kase.BrKase = MPRGlava.Kasa" _
-                 & " inner join MPRPlacanja on MPRGlava.ID=mprplacanja.ID" _
-                 & " inner join VrstePlacanja on VrstePlacanja.ID=MPRPlacanja.IDPlacanja" _
+                 & " inner join (select distinct MPRPlacanja.ID from MPRPlacanja inner join VrstePlacanja on VrstePlacanja.ID=MPRPlacanja.IDPlacanja) P on MPRGlava.ID=P.ID" _
                  & " inner join MT on MT.MT = MPRGlava.MT" _
                  & " left join Operateri on MPRGlava.Operater = Operateri.ID" _
                  & " where MPRGlava.MT = " & MT _
@@ -336,7 +335,7 @@ Public Class frmExportPrometCent
 
 
             sql = " Select MPRGlava.ID, Kase.VanjskiID as Kasa, MPRGlava.BrRacuna " _
-                  & " from MPRGlava inner join MPRPlacanja on MPRGlava.ID = MPRPlacanja.ID " _
+                  & " from MPRGlava inner join (select distinct ID from MPRPlacanja) P on MPRGlava.ID = P.ID " _
                    & " inner join Kase on Kase.BrKase=MPRGlava.Kasa" _
                   & " where MPRGlava.MT = " & MT _
                   & " and MPRGlava.Datum between '" & Format(Convert.ToDateTime(txtOd.Text), "yyyy-MM-dd 00:00:00") & "'" _
@@ -604,7 +603,7 @@ Public Class frmExportPrometCent
         Try
             ' Because Shell waits here, the caller can delete the source file as soon as this
             ' returns.
-            Shell("C:\Smart\Cript\SCR.EXE " + mFile + " " + mFileName, AppWinStyle.Hide, True)
+            Shell("C:\Smart\Cript\SCR.EXE """ + mFile + """ """ + mFileName + """", AppWinStyle.Hide, True)
             Return True
         Catch ex As Exception
             moj_msgbox(My.Resources.GREŠKA_PRI_DEKRIPTIRANJU_DATOT + mFile + " !" + vbNewLine + ex.Message, My.Resources.DEKRIPTIRANJE, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
