@@ -7,6 +7,7 @@ Imports System.IO
 Public Class frmExportSLO_PU
     Dim mMTPostoje As Boolean = False
     Dim mKasePostoje As Boolean = False
+    Dim mRadim As Boolean = False
 
     Private Sub frmExportSLO_PU_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         prog.Visible = False
@@ -50,6 +51,7 @@ Public Class frmExportSLO_PU
 
 
     Private Sub btnKreiraj_Click(sender As Object, e As EventArgs) Handles btnKreiraj.Click
+        If mRadim Then Exit Sub
 
         ' Both flags are set only in Load, so this check reflects the data at the time the form
         ' was opened.
@@ -103,6 +105,7 @@ Public Class frmExportSLO_PU
             Dim sZadnjihDeset As String = ""
             ' A StreamWriter created without an encoding writes UTF-8, which covers the š and č in
             ' the column titles.
+            mRadim = True
             Using SWRacunGlave As StreamWriter = New StreamWriter(txtLokacija.Text & "\IZPIS RACUNI GLAVE.TXT", True)
                 Dim sLinija As String
 
@@ -130,6 +133,7 @@ Public Class frmExportSLO_PU
 
             End Using
 
+            mRadim = False
             If Dir(txtLokacija.Text & "\IZPIS RACUNI GLAVE META PODATKI.TXT") <> "" Then Kill(txtLokacija.Text & "\IZPIS RACUNI GLAVE META PODATKI.TXT")
 
             Using SwRacunGlaveMeta As StreamWriter = New StreamWriter(txtLokacija.Text & "\IZPIS RACUNI GLAVE META PODATKI.TXT", True)
@@ -162,6 +166,7 @@ Public Class frmExportSLO_PU
         Catch ex As Exception
             ' This Catch does not exit, so a failure in the header export still lets the line-item
             ' export below run.
+            mRadim = False
             poruka_radim(True, "", "")
             prog.Value = 0
             prog.Visible = False
@@ -195,6 +200,7 @@ Public Class frmExportSLO_PU
 
             Dim sPrvihDeset As String = ""
             Dim sZadnjihDeset As String = ""
+            mRadim = True
             Using SwRacunPostavke As StreamWriter = New StreamWriter(txtLokacija.Text & "\IZPIS RACUNI POSTAVKE.TXT", True)
                 Dim sLinija As String
 
@@ -220,6 +226,7 @@ Public Class frmExportSLO_PU
             End Using
 
 
+            mRadim = False
             If Dir(txtLokacija.Text & "\IZPIS RACUNI POSTAVKE META PODATKI.TXT") <> "" Then Kill(txtLokacija.Text & "\IZPIS RACUNI POSTAVKE META PODATKI.TXT")
 
             Using SWRacunPostavkeMeta As StreamWriter = New StreamWriter(txtLokacija.Text & "\IZPIS RACUNI POSTAVKE META PODATKI.TXT", True)
@@ -252,6 +259,7 @@ Public Class frmExportSLO_PU
             poruka_radim(True, "", "")
             prog.Value = 0
             prog.Visible = False
+            mRadim = False
             moj_msgbox("GREŠKA PRI EXPORTU PODATAKA ZA SLO PU - IZPIS RACUNI POSTAVKE.TXT" & vbCrLf & vbCrLf & ex.Message, "SLO PU", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
@@ -261,6 +269,10 @@ Public Class frmExportSLO_PU
 
     Private Sub btnIzlaz_Click(sender As Object, e As EventArgs) Handles btnIzlaz.Click
         Me.Close()
+    End Sub
+
+    Private Sub frmExportSLO_PU_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+        If mRadim Then e.Cancel = True
     End Sub
 
     Private Sub btnLokacija_Click(sender As Object, e As EventArgs) Handles btnLokacija.Click
