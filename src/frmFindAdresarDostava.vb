@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Imports DevExpress.XtraEditors
 Public Class frmFindAdresarDostava
     ''' <summary>
-    ''' True when the dialog was dismissed with Escape or btnOdustani, False when a row was chosen.
+    ''' True when the dialog was dismissed without choosing a row, False when a row was chosen.
     ''' FindAdresarDostava reads it after ShowDialog.
     ''' </summary>
     Private mbCancel As Boolean
@@ -22,9 +22,9 @@ Public Class frmFindAdresarDostava
         txtInput.BackColor = Color.White
     End Sub
     Private Sub txtInput_TextChanged(sender As Object, e As System.EventArgs) Handles txtInput.TextChanged
-        ' Unlike the first load in FindAdresarDostava, this narrows to Telefon whenever Telefon is
-        ' set, whether or not DignutaSlusalica is True.
-        If Telefon = Nothing And DignutaSlusalica = False Then
+        ' Like the first load in FindAdresarDostava, this narrows to Telefon only while
+        ' DignutaSlusalica is True.
+        If DignutaSlusalica = False Then
             ' The left join acts as an inner join, because the WHERE tests AdresarDostava columns
             ' and those are NULL for unmatched rows. Quotes are doubled for the SQL literal, but a
             ' typed % or _ still acts as a LIKE wildcard. MT and Kasa come unquoted from settings
@@ -77,9 +77,9 @@ Public Class frmFindAdresarDostava
             txtInput.Text = txtInput.Text & "Ž"
         ElseIf e.KeyCode = Keys.OemQuotes Then
             txtInput.Text = txtInput.Text & "Ć"
-        Else
+        ElseIf (e.KeyCode >= Keys.A And e.KeyCode <= Keys.Z) Or (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or e.KeyCode = Keys.Space Then
             ' Chr of the key code gives uppercase letters and plain digits regardless of Shift.
-            ' Other keys, such as the numeric keypad, append whatever character shares their code.
+            ' Other keys are not appended.
             txtInput.Text = txtInput.Text & Chr(e.KeyCode)
         End If
     End Sub
@@ -107,6 +107,7 @@ Public Class frmFindAdresarDostava
         ' SendKeys only queues the keystroke. It is processed once ShowDialog starts the dialog's
         ' message loop, which is after Load has cleared the selection.
         SendKeys.Send("{DOWN}")
+        mbCancel = True
         Me.ShowDialog()
         If mbCancel = False Then
             If txtKupac.Text = "" Then sReturn = Nothing Else sReturn = txtKupac.Text
@@ -261,9 +262,9 @@ Public Class frmFindAdresarDostava
                     frmNoviAdresarDostava.nudID.Value = dgvKupci.SelectedRows.Item(0).Cells("ID").Value
                     frmNoviAdresarDostava.nudID2.Value = dgvKupci.SelectedRows.Item(0).Cells("ID2").Value
                     ' At least one row must match MT, Kasa, ID and ID2, and the fields read below
-                    ' must not be DBNull, or the assignments throw. Here MT and Kasa default to 1
-                    ' when unset, while the list queries default to 0.
-                    dt = SelectResult("Select * from AdresarDostavaDodatno where MT=" & GetSetting(myEXEname, "Param", "MT", "1") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "1") & " and ID=" & dgvKupci.SelectedRows.Item(0).Cells("ID").Value & " and ID2=" & dgvKupci.SelectedRows.Item(0).Cells("ID2").Value, False, Nothing)
+                    ' must not be DBNull, or the assignments throw. Here MT and Kasa default to 0
+                    ' when unset, as in the list queries.
+                    dt = SelectResult("Select * from AdresarDostavaDodatno where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and ID=" & dgvKupci.SelectedRows.Item(0).Cells("ID").Value & " and ID2=" & dgvKupci.SelectedRows.Item(0).Cells("ID2").Value, False, Nothing)
                     frmNoviAdresarDostava.txtTelefon.Text = dgvKupci.SelectedRows.Item(0).Cells("BrojTelefona").Value
                     frmNoviAdresarDostava.txtNaziv.Text = dt.Rows(0)("Naziv")
                     frmNoviAdresarDostava.txtAdresa.Text = dt.Rows(0)("Adresa")
@@ -305,7 +306,7 @@ Public Class frmFindAdresarDostava
         If dgvKupci.FirstDisplayedScrollingRowIndex > 18 Then
             dgvKupci.FirstDisplayedScrollingRowIndex = dgvKupci.FirstDisplayedScrollingRowIndex - 18
         Else
-            dgvKupci.FirstDisplayedScrollingRowIndex = 0
+            If dgvKupci.Rows.Count > 0 Then dgvKupci.FirstDisplayedScrollingRowIndex = 0
         End If
     End Sub
     Private Sub btnDown_Click(sender As System.Object, e As System.EventArgs) Handles btnDown.Click
@@ -317,19 +318,19 @@ Public Class frmFindAdresarDostava
         End If
     End Sub
     Private Sub frmFindAdresarDostava_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        ' SelectionChanged fires here but finds no selected row, so txtKupac is left as it was.
+        ' SelectionChanged fires here but finds no selected row, so txtKupac is cleared.
         dgvKupci.ClearSelection()
     End Sub
     Private Sub dgvKupci_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvKupci.CellContentClick
     End Sub
     ''' <summary>
     ''' This is the only place txtKupac gets its "ID,ID2" value, which FindAdresarDostava returns.
-    ''' The empty Catch covers moments with no selected row, such as after ClearSelection or a new
-    ''' DataSource, when SelectedRows.Item(0) throws.
+    ''' With no selected row, such as after ClearSelection or a new DataSource, txtKupac is
+    ''' cleared.
     ''' </summary>
     Private Sub dgvKupci_SelectionChanged(sender As Object, e As System.EventArgs) Handles dgvKupci.SelectionChanged
         Try
-            If dgvKupci.RowCount > 0 Then txtKupac.Text = dgvKupci.SelectedRows.Item(0).Cells("ID").Value & "," & dgvKupci.SelectedRows.Item(0).Cells("ID2").Value
+            If dgvKupci.RowCount > 0 And dgvKupci.SelectedRows.Count > 0 Then txtKupac.Text = dgvKupci.SelectedRows.Item(0).Cells("ID").Value & "," & dgvKupci.SelectedRows.Item(0).Cells("ID2").Value Else txtKupac.Text = ""
         Catch ex As Exception
         End Try
     End Sub
@@ -338,7 +339,7 @@ Public Class frmFindAdresarDostava
     ''' number.
     ''' </summary>
     Private Sub txtInputBrTelefona_TextChanged(sender As Object, e As System.EventArgs) Handles txtInputBrTelefona.TextChanged
-        If Telefon = Nothing And DignutaSlusalica = False Then
+        If DignutaSlusalica = False Then
             dgvKupci.DataSource = SelectResult("Select AdresarDostavaDodatno.ID,ID2,AdresarDostava.BrojTelefona,AdresarDostavaDodatno.MT,AdresarDostavaDodatno.Kasa,Naziv,Adresa,Grad,KontaktOsoba,OIB,Email,Odjel,Kat,Napomena1,Napomena2 from AdresarDostavaDodatno left join AdresarDostava on AdresarDostava.ID = AdresarDostavaDodatno.ID WHERE AdresarDostava.MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and AdresarDostava.Kasa =" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and AdresarDostava.BrojTelefona like '%" & Replace(txtInputBrTelefona.Text, "'", "''") & "%' order by ID,ID2", False, Nothing)
         Else
             ' With Telefon set, the exact match already fixes the number, so the LIKE can only
