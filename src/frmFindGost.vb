@@ -68,7 +68,7 @@ Public Class frmFindGost
                 txtInput.Text = txtInput.Text & "Ž"
             ElseIf e.KeyCode = Keys.OemQuotes Then
                 txtInput.Text = txtInput.Text & "Ć"
-            Else
+            ElseIf (e.KeyCode >= Keys.A And e.KeyCode <= Keys.Z) Or (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or e.KeyCode = Keys.Space Then
                 ' For letter and digit keys the key code equals the uppercase character code, e.g.
                 ' Keys.A = 65 gives "A".
                 txtInput.Text = txtInput.Text & Chr(e.KeyCode)
@@ -90,6 +90,9 @@ Public Class frmFindGost
 
     Public Function FindGost() As Long
 
+        mNoviGost = False
+        mIzmjenaGosta = False
+        mGost = 0
         lblNaslov.Text = My.Resources.PRETRAŽIVANJE_UNOS_IZMJENA_GOS ' PRETRAŽIVANJE, UNOS, IZMJENA GOSTA"
         btnNoviGost.Visible = True
         btnIzmjenaGosta.Visible = True
@@ -98,9 +101,10 @@ Public Class frmFindGost
         ' running.
         System.Windows.Forms.SendKeys.Send("{DOWN}")
         Grid()
+        mbCancel = True
         Me.ShowDialog()
         If Not mbCancel Then
-            If Not mNoviGost And Not mIzmjenaGosta Then
+            If (Not mNoviGost And Not mIzmjenaGosta) Or mGost = 0 Then
                 ' With no rows the function returns the Long default, 0.
                 If dgvGosti.Rows.Count = 0 Then Exit Function
                 ' MultiSelect is off and FullRowSelect is on, so at most one row is selected.
