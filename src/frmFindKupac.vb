@@ -31,7 +31,7 @@ Public Class frmFindKupac
             If GetSetting(myEXEname, "Param", "SortNazivArtikla", False) = False Then
                 dgvKupci.DataSource = SelectResult("Select ID,Naziv,grad,pb oib  from AdresarEvidencijski WHERE MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and (Naziv like '%" & Trazi & "%' or pb like '%" & Trazi & "%' or Grad like '%" & Trazi & "%') and Aktivno=1 order by naziv", False, Nothing)
             Else
-                dgvKupci.DataSource = SelectResult("Select ID,Naziv,grad,pb oib  from AdresarEvidencijski WHERE MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and (Naziv like '%" & Trazi & "%' or pb like '%" & Trazi & "%' or Grad like '%" & Trazi & "%') and Aktivno=1 order by naziv", False, Nothing)
+                dgvKupci.DataSource = SelectResult("Select ID,Naziv,grad,pb oib  from AdresarEvidencijski WHERE MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and (Naziv like '" & Trazi & "%' or pb like '" & Trazi & "%' or Grad like '" & Trazi & "%') and Aktivno=1 order by naziv", False, Nothing)
             End If
         ElseIf mVrstaPlacanja = 3 Then
             If Not mDobavljac Then
@@ -86,7 +86,9 @@ Public Class frmFindKupac
             txtInput.Text = txtInput.Text & "Ž"
         ElseIf e.KeyCode = Keys.OemQuotes Then
             txtInput.Text = txtInput.Text & "Ć"
-        Else
+        ElseIf e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9 Then
+            txtInput.Text = txtInput.Text & Chr(CInt(e.KeyCode) - CInt(Keys.NumPad0) + 48)
+        ElseIf (e.KeyCode >= Keys.A And e.KeyCode <= Keys.Z) Or (e.KeyCode >= Keys.D0 And e.KeyCode <= Keys.D9) Or e.KeyCode = Keys.Space Then
             txtInput.Text = txtInput.Text & Chr(e.KeyCode)
         End If
     End Sub
@@ -102,6 +104,9 @@ Public Class frmFindKupac
     End Sub
 
     Public Function FindKupac(Optional ByVal mVirman As Boolean = True, Optional ByVal Dobavljac As Boolean = False) As Long
+        mNoviKupac = False
+        mIzmjenaKupca = False
+        mKupac = 0
         If Dobavljac Then
             mDobavljac = True
             btnNoviKupac.Visible = False
@@ -131,9 +136,10 @@ Public Class frmFindKupac
         End If
         SendKeys.Send("{DOWN}")
         Grid()
+        mbCancel = True
         ShowDialog()
         If Not mbCancel Then
-            If Not mNoviKupac And Not mIzmjenaKupca Then
+            If (Not mNoviKupac And Not mIzmjenaKupca) Or mKupac = 0 Then
                 Dim PB As DataTable
                 If dgvKupci.Rows.Count = 0 Then Exit Function
                 If GetSetting(myEXEname, "Param", "FiskalnaBlagajna", "0") = "1" And Not KasaPrebacena Then
@@ -149,6 +155,8 @@ Public Class frmFindKupac
                             My.Application.DoEvents()
                             Return 0
                         End If
+                        FindKupac = dgvKupci.SelectedRows.Item(0).Cells("ID").Value
+                    Else
                         FindKupac = dgvKupci.SelectedRows.Item(0).Cells("ID").Value
                     End If
                 Else
@@ -166,13 +174,20 @@ Public Class frmFindKupac
                 End If
                 If dgvKupci.Rows.Count = 0 Then Exit Function
                 If GetSetting(myEXEname, "Param", "FiskalnaBlagajna", "0") = "1" And Not KasaPrebacena Then
-                    If GetSetting(myEXEname, "Param", "FiskalniPrinter", "0") = "1" Or GetSetting(myEXEname, "Param", "FiskalniPrinter", "0") = "3" Or GetSetting(myEXEname, "Param", "FiskalniPrinter", "0") = "4" Then
-                        Dim PB As DataTable = SelectResult("Select PB from Adresar where ID=" & mKupac, False, Nothing)
+                    If GetSetting(myEXEname, "Param", "FiskalniPrinter", "0") = "1" Or GetSetting(myEXEname, "Param", "FiskalniPrinter", "0") = "3" Or GetSetting(myEXEname, "Param", "FiskalniPrinter", "0") = "4" Or GetSetting(myEXEname, "Param", "FiskalniPrinter", "0") = "6" Then
+                        Dim PB As DataTable
+                        If mVirman Then
+                            PB = SelectResult("Select PB from Adresar where ID=" & mKupac, False, Nothing)
+                        Else
+                            PB = SelectResult("Select PB from AdresarEvidencijski where ID=" & mKupac, False, Nothing)
+                        End If
                         If Len(PB.Rows(0)("PB")) <> 13 Then
                             Poruka("IBK MORA SADRŽAVATI 13 ZNAMENAKA !")
                             My.Application.DoEvents()
                             Return 0
                         End If
+                        FindKupac = mKupac
+                    Else
                         FindKupac = mKupac
                     End If
                 Else
@@ -329,7 +344,7 @@ Public Class frmFindKupac
 
     Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
         If dgvKupci.FirstDisplayedScrollingRowIndex <= 10 Then
-            dgvKupci.FirstDisplayedScrollingRowIndex = 0
+            If dgvKupci.Rows.Count > 0 Then dgvKupci.FirstDisplayedScrollingRowIndex = 0
         Else
             dgvKupci.FirstDisplayedScrollingRowIndex = dgvKupci.FirstDisplayedScrollingRowIndex - 10
         End If
