@@ -13,7 +13,7 @@ Public Class frmFindOper
         If e.KeyCode = Keys.Escape Then
             mbCancel = True
             Me.Close()
-        ElseIf e.KeyCode = Keys.F4 Then
+        ElseIf e.KeyCode = Keys.F4 AndAlso Not e.Alt Then
             mbCancel = False
             Me.Close()
         End If
@@ -28,6 +28,7 @@ Public Class frmFindOper
         dgvOper.DataSource = SelectResult("Select ID, ImeOperatera from Operateri where aktivno=1 ORDER BY ImeOperatera", False, Nothing)
         Call Grid()
 
+        mbCancel = True
         Try
             Me.ShowDialog()
 
