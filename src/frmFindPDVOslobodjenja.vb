@@ -7,13 +7,13 @@ Public Class frmFindPDVOslobodjenja
 
     Private Sub dgv_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgv.Click
         If dgv.Rows.Count = 0 Then Exit Sub
-        lblTekstRacun.Text = dgv.SelectedRows(0).Cells("Opis").Value
+        lblTekstRacun.Text = Convert.ToString(dgv.SelectedRows(0).Cells("Opis").Value)
 
         My.Application.DoEvents()
     End Sub
 
     ''' <summary>
-    ''' Starts False, so any close that doesn't set it to True counts as a confirmation.
+    ''' Set True before the dialog opens, so only a confirming close sets it to False.
     ''' </summary>
     Private mbCancel As Boolean
 
@@ -102,6 +102,7 @@ Public Class frmFindPDVOslobodjenja
         dgv.DataSource = dtk
 
         dtk = Nothing
+        mbCancel = True
         Try
             Me.ShowDialog()
         Catch ex As Exception
