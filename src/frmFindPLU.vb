@@ -47,7 +47,7 @@ If GetSetting(myEXEname, "Param", "MPCIzKalkNula", "0") = "0" Then
                 ' a main barcode therefore still appear, with '-' in the EAN column.
                 Artikli1DataGridView.DataSource = SelectResult(" Select Artikli.ID,Artikli.Sifra,Artikli.Naziv,isnull(EAN.EAN,'-') as EAN from Artikli left join ean  on Artikli.ID=EAN.IDArtikla and EAN.GlavniEAN=1 where Artikli.Aktivan=1 and (Artikli.Naziv like '%" & SqlTekst(txtInput.Text) & "%' or Artikli.Sifra like '%" & SqlTekst(txtInput.Text) & "%')  and ( " & gFilt & " )  ORDER BY Artikli.Naziv ", False, Nothing)
             Else
-                Artikli1DataGridView.DataSource = SelectResult(" Select Artikli.ID,Artikli.Sifra,Artikli.Naziv, isnull(EAN.EAN,'-') as EAN from Artikli left join ean  on Artikli.ID=EAN.IDArtikla and EAN.GlavniEAN=1 where Artikli.Aktivan=1 and (Artikli.Naziv like '%" & SqlTekst(txtInput.Text) & "%' or Artikli.Sifra like '%" & SqlTekst(txtInput.Text) & "%') and ( " & gFilt & " )  ORDER BY Artikli.Naziv ", False, Nothing)
+                Artikli1DataGridView.DataSource = SelectResult(" Select Artikli.ID,Artikli.Sifra,Artikli.Naziv, isnull(EAN.EAN,'-') as EAN from Artikli left join ean  on Artikli.ID=EAN.IDArtikla and EAN.GlavniEAN=1 where Artikli.Aktivan=1 and (Artikli.Naziv like '" & SqlTekst(txtInput.Text) & "%' or Artikli.Sifra like '" & SqlTekst(txtInput.Text) & "%') and ( " & gFilt & " )  ORDER BY Artikli.Naziv ", False, Nothing)
             End If
 
             Grid()
@@ -72,6 +72,7 @@ Else
 
             Grid()
         Else
+            gPattern = txtInput.Text
             ugo_prikaz()
             GridUGO()
         End If
@@ -250,6 +251,7 @@ Else
 
         Grid()
 
+        mbCancel = True
         Try
             ' An exception while the dialog is shown counts as a cancel. Close on a modal dialog
             ' only hides it, so the grid and its selection can still be read below.
@@ -311,7 +313,9 @@ Else
             gFilt = gFilt & " OR VRSTA=" & Vrsta3
         End If
 
+        gVrstaArtikla = VrstaArtikla
         txtInput.Text = Pattern
+        gPattern = Pattern
         If samo_s_cijenom = True Then
             ' The text starts with " and" so it appends straight after the other WHERE conditions.
             ' The empty string adds nothing. Only the "0" branch of ugo_prikaz uses it, because
@@ -334,6 +338,7 @@ Else
             GridUGO()
 
 
+        mbCancel = True
         Try
             Me.ShowDialog()
 
@@ -412,8 +417,10 @@ Else
             Artikli1DataGridView.Columns.Item(2).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             Artikli1DataGridView.Columns.Item(3).Width = 190
             Artikli1DataGridView.Columns.Item(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-            Artikli1DataGridView.Columns.Item(4).Width = 120
-            Artikli1DataGridView.Columns.Item(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            If Artikli1DataGridView.Columns.Count > 4 Then
+                Artikli1DataGridView.Columns.Item(4).Width = 120
+                Artikli1DataGridView.Columns.Item(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            End If
             Artikli1DataGridView.Columns.Item(1).HeaderText = My.Resources.Šifra_artikla
             Artikli1DataGridView.Columns.Item(2).HeaderText = My.Resources.Naziv_artikla0
             Artikli1DataGridView.Columns.Item(3).HeaderText = My.Resources.EAN_Barcode0
