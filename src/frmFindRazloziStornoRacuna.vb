@@ -129,7 +129,7 @@ Public Class frmFindRazloziStornoRacuna
         ' Pages are 10 rows. Any start at or below 10 snaps to 0, so the index never goes
         ' negative.
         If dgv.FirstDisplayedScrollingRowIndex <= 10 Then
-            dgv.FirstDisplayedScrollingRowIndex = 0
+            If dgv.Rows.Count > 0 Then dgv.FirstDisplayedScrollingRowIndex = 0
             Exit Sub
         End If
         dgv.FirstDisplayedScrollingRowIndex = dgv.FirstDisplayedScrollingRowIndex - 10
@@ -151,6 +151,7 @@ Public Class frmFindRazloziStornoRacuna
     Public Function FindRazloziStornoRacuna() As String
         Try
             dgv.DataSource = SelectResult("Select ID, Opis from RazloziStornoRacuna where Aktivno=1 ORDER BY ID", False, Nothing)
+            mbCancel = True
             Try
                 Me.ShowDialog()
             Catch ex As Exception
