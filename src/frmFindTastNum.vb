@@ -63,6 +63,7 @@ Public Class frmFindTastNum
     ''' </summary>
     Public Function FindTastNum(ByVal Natpis As String) As Integer
 
+        mbCancel = True
         Try
             lblNatpis.Text = Natpis
             Me.ShowDialog()
@@ -75,7 +76,9 @@ Public Class frmFindTastNum
             Else
                 ' Only the digit buttons write to the read-only box, so the text holds digits
                 ' alone. Leading zeros drop, so "007" returns 7.
-                Return CInt(txtBroj.Text)
+                Dim nBroj As Integer
+                If Integer.TryParse(txtBroj.Text, nBroj) Then Return nBroj
+                Return 0
             End If
         Else
             Return 0
