@@ -90,7 +90,9 @@ Public Class frmFiskalizacija
                     ' The copy overwrites any file already stored for this OIB. A .p12 source is
                     ' also saved under a .pfx name. A failed copy is reported by the Catch below,
                     ' and the boxes are cleared.
-                    IO.File.Copy(txtCertPath.Text, "C:\Smart\Cert\DEMO" & mOIBKorisnika & ".pfx", True)
+                    If Not String.Equals(IO.Path.GetFullPath(txtCertPath.Text), IO.Path.GetFullPath("C:\Smart\Cert\DEMO" & mOIBKorisnika & ".pfx"), StringComparison.OrdinalIgnoreCase) Then
+                        IO.File.Copy(txtCertPath.Text, "C:\Smart\Cert\DEMO" & mOIBKorisnika & ".pfx", True)
+                    End If
                     myCertDEMO = True
                     myCertPwd = txtCertPwd.Text
                     Return True
@@ -100,7 +102,9 @@ Public Class frmFiskalizacija
                     txtCertPwd.Clear()
                     Return False
                 Else
-                    IO.File.Copy(txtCertPath.Text, "C:\Smart\Cert\" & mOIBKorisnika & ".pfx", True)
+                    If Not String.Equals(IO.Path.GetFullPath(txtCertPath.Text), IO.Path.GetFullPath("C:\Smart\Cert\" & mOIBKorisnika & ".pfx"), StringComparison.OrdinalIgnoreCase) Then
+                        IO.File.Copy(txtCertPath.Text, "C:\Smart\Cert\" & mOIBKorisnika & ".pfx", True)
+                    End If
                     myCertDEMO = False
                     myCertPwd = txtCertPwd.Text
                     Return True
@@ -126,8 +130,8 @@ Public Class frmFiskalizacija
     ''' any Drzava other than "0" or "2" falls through to "Greska".
     ''' </summary>
     Private Function ProvjeriCertifikat(CertPwd As String) As String
+        Dim cert As New X509Certificate2
         Try
-            Dim cert As New X509Certificate2
             Dim ImeCert As String
 
             cert = DohvatiCertifikat("FISKAL 1")
@@ -183,6 +187,10 @@ Public Class frmFiskalizacija
             ' Any exception while reading the certificate yields "Greska" with no message of its
             ' own.
             Return "Greska"
+        Finally
+            If cert IsNot Nothing Then
+                cert.Reset()
+            End If
         End Try
 
     End Function
@@ -578,7 +586,7 @@ Public Class frmFiskalizacija
                     btnFiskaliziraj.Enabled = False
                 ElseIf Len(DT.Rows(0).Item("CertPwdDemo")) = 0 And Len(DT.Rows(0).Item("CertPwd")) = 0 Then 'jos nije radjeno nista
                     lblStatus.Text = My.Resources.DEMO_BLAGAJNA_JE_USPJEŠNO_PRIP
-                    lblStatus.Visible = True
+                    lblStatus.Visible = False
                     gbPripremaFiskalizacije.Enabled = True
                     btnPostaviDemoCert.Enabled = True
                     btnPostaviProdukcijskiCert.Enabled = True
