@@ -52,7 +52,7 @@ Public Class frmHappyHour
     Private Sub chkHH_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkHH.CheckedChanged
         If chkHH.Checked = True Then
             gbHHOdabir.Enabled = True
-            gbRucno.Enabled = False
+            gbRucno.Enabled = rbRucno.Checked
         Else
             gbHHOdabir.Enabled = False
             gbRucno.Enabled = False
