@@ -320,7 +320,7 @@ Public Class frmInfoPoruke_NovaPoruka
                 Next
                 ispis &= vbLf & vbLf
                 ispis &= My.Resources._P_O_R_U_K_A & vbLf & vbLf
-                ispis &= My.Resources.ŠALJE & cboSalje.Text & My.Resources._MT & cboSalje.Text & ")" & vbLf
+                ispis &= My.Resources.ŠALJE & cboSalje.Text & My.Resources._MT & mt_data.Rows(0)("MTSalje").ToString & ")" & vbLf
                 ispis &= My.Resources.PREDMET_PORUKE & vbLf
                 ispis &= mt_data.Rows(0)("PredmetPoruke") & vbLf
                 For i = 1 To myPrinter.ZnakovaUredu
