@@ -104,7 +104,7 @@ Public Class frmInventura
     ''' <summary>
     ''' Reads a 13-character scale label. The label starts with a Flag from table Vaga, followed by
     ''' ZnamSifre digits of article code, then the weight up to position 12. The 13th character is
-    ''' left out. Rows are tried in descending Flag order, and the loop does not stop at the first
+    ''' left out. Rows are tried in descending Flag order, and the loop stops at the first
     ''' match.
     ''' </summary>
     Private Function NađiArtikl_Vaga() As Boolean
@@ -135,6 +135,7 @@ Public Class frmInventura
                         txtEAN.Text = dTbl.Rows(i).Item("Flag") + txtEAN.Text
                         NađiArtikl_Vaga = NađiArtikl_EAN()
                     End If
+                    Exit For
                 End If
             Next i
         End If
@@ -161,7 +162,7 @@ Public Class frmInventura
                     Upit = ""
                 End If
                 NS.CommandText = Upit
-                NS.ExecuteNonQuery()
+                If Upit <> "" Then NS.ExecuteNonQuery()
 
                 dTbl = SelectResult("SELECT MT,RB,Naziv,KolicinaZbirno as KolZbir,Kolicina as Kol ,KolicinaZbirno*Kolicina as UkKol, MPC,IDArtikla, KalkulacijaOK, EAN,Kasa,BrListe  from TMP_InventuraSKase WHERE MT=" & nudMT.Value & " AND Kasa=" & nudBrKase.Value & " AND BrListe=" & nudBrListe.Value & " ORDER BY RB", False, Nothing)
                 dgvInvKasa.DataSource = dTbl
@@ -270,6 +271,7 @@ Public Class frmInventura
 
     Private Sub nudBrListe_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles nudBrListe.KeyDown
         If e.KeyCode = Keys.F8 Then
+            If DozvolaOK(218, myID, True) = False Then Exit Sub
             NovaLista()
         End If
     End Sub
