@@ -45,7 +45,7 @@ Partial Public Class frmKasa
                 dtUsluge = SelectResult("Select DozvoljenUnosCijeneUsluga,OtvoreniOpis from Artikli_Dodatno where IDArtikla=" & Me.nudIDArtikla.Value, False, Nothing)
 
                 If dtUsluge.Rows.Count > 0 Then
-                    If dtUsluge.Rows(0).Item("DozvoljenUnosCijeneUsluga") = True Then
+                    If dtUsluge.Rows(0).Item("DozvoljenUnosCijeneUsluga") <> 0 Then
                         Usluga = True
                     Else
                         Usluga = False
@@ -103,6 +103,8 @@ Partial Public Class frmKasa
 
                 If ArtikliVrsta = 1 Then
                     Me.btnUnosCijene.Visible = True
+                    Dim dtUsluge As DataTable = SelectResult("Select DozvoljenUnosCijeneUsluga from Artikli_Dodatno where IDArtikla=" & Me.nudIDArtikla.Value, False, Nothing)
+                    Me.btnUnosCijene.Enabled = dtUsluge.Rows.Count > 0 AndAlso dtUsluge.Rows(0).Item("DozvoljenUnosCijeneUsluga") <> 0
                 Else
                     Me.btnUnosCijene.Visible = False
                 End If
@@ -323,9 +325,13 @@ Partial Public Class frmKasa
                 dt0 = mIzracunajFinParametre(dt1.Rows(mbfor).Item("Kolicina"), dt1.Rows(mbfor).Item("MPC"), dt1.Rows(mbfor).Item("Ambalaza"), Stopa, 0, dt1.Rows(mbfor).Item("PopustS"), dt1.Rows(mbfor).Item("PopustG"), IIf(mSUSPDV = 0, False, True), True, True)
                 ' Rebuilds the unit price before the line discount so that the stored line
                 ' discount still applies on top of it. For example, if the calculated MPC is 90.00
-                ' and PopustS is 10, then 90.00 / 0.90 = 100.00. A PopustS of 100 makes the
-                ' divisor zero.
-                NewMPC = Math.Round(dt0.Rows(0).Item("MPC") / (1 - (dt1.Rows(mbfor).Item("PopustS") / 100)), 2, MidpointRounding.AwayFromZero)
+                ' and PopustS is 10, then 90.00 / 0.90 = 100.00. A PopustS of 100 would make the
+                ' divisor zero, so that price is calculated with no line discount instead.
+                If dt1.Rows(mbfor).Item("PopustS") = 100 Then
+                    NewMPC = Math.Round(mIzracunajFinParametre(dt1.Rows(mbfor).Item("Kolicina"), dt1.Rows(mbfor).Item("MPC"), dt1.Rows(mbfor).Item("Ambalaza"), Stopa, 0, 0, dt1.Rows(mbfor).Item("PopustG"), IIf(mSUSPDV = 0, False, True), True, True).Rows(0).Item("MPC"), 2, MidpointRounding.AwayFromZero)
+                Else
+                    NewMPC = Math.Round(dt0.Rows(0).Item("MPC") / (1 - (dt1.Rows(mbfor).Item("PopustS") / 100)), 2, MidpointRounding.AwayFromZero)
+                End If
                 NewIznos = dt0.Rows(0).Item("IznosKodOsl")
                 query = ""
                 ' The decimal-to-text conversion follows the current culture, so a comma separator
