@@ -20,6 +20,9 @@ Partial Public Class frmKasa
         Dim cmd As SqlCommand
         Dim SQL As String = ""
         Dim dtNezK As DataTable = Nothing
+        Dim NoviRacun As Boolean = (nudIDRacuna.Value = 0)
+        Dim BrStavkeIspis As Integer = dgvKasa.RowCount + 1
+        Dim Spremljeno As Boolean = False
 
 
         ' This command is built with whatever transaction exists at this point; its Transaction is
@@ -29,7 +32,7 @@ Partial Public Class frmKasa
         Dim ZBR As Long = ZBO(Year(DatumZBO), nudMT.Value, nudBrKase.Value)
         ' The company header is printed only for the first line of a new receipt, and only when
         ' neither whole-receipt printing nor the fiscal register is in use.
-        If GetSetting(myEXEname, "Param", "IspisKompletnogRacuna", False) = "0" Then
+        If GetSetting(myEXEname, "Param", "IspisKompletnogRacuna", "0") = "0" Then
             If nudIDRacuna.Value = 0 Then
                 If GetSetting(myEXEname, "Param", "FiskalnaBlagajna", "0") = "0" Then
                     POSIspis(ZaglavljeFirme(-1, False, False, False, False), False, "")
@@ -164,6 +167,7 @@ Partial Public Class frmKasa
             ' can undo the saved line.
             mTransaction.Commit()
             mTransaction = Nothing
+            Spremljeno = True
 
             If GetSetting(myEXEname, "Param", "RazlogOdlaskaUMinus", "0") = "1" Then
                 ' Only the first character of the quantity text decides whether it is negative.
@@ -184,20 +188,22 @@ Partial Public Class frmKasa
 
         Catch ex As Exception
 
-            ' Resetting to 0 makes the next save create a new header, because the rolled-back
-            ' header no longer exists.
-            nudIDRacuna.Value = 0
-            mTransaction.Rollback()
-            mTransaction = Nothing
+            ' For a new receipt, resetting to 0 makes the next save create a new header, because
+            ' the rolled-back header no longer exists.
+            If mTransaction IsNot Nothing Then
+                If NoviRacun Then nudIDRacuna.Value = 0
+                mTransaction.Rollback()
+                mTransaction = Nothing
+            End If
             moj_msgbox(My.Resources.GREŠKA_SpremiPrethodni & vbNewLine & ex.Message, My.Resources.Greška, MessageBoxButtons.OK, MessageBoxIcon.Error, _
                        MessageBoxDefaultButton.Button1)
 
         End Try
 
 
-        If GetSetting(myEXEname, "Param", "IspisKompletnogRacuna", False) = "0" Then
+        If Spremljeno AndAlso GetSetting(myEXEname, "Param", "IspisKompletnogRacuna", "0") = "0" Then
             If GetSetting(myEXEname, "Param", "FiskalnaBlagajna", "0") = "0" Then
-                POSIspis(IspisStavkeRačuna(nudIDRacuna.Value, dgvKasa.RowCount + 1, False, False, "", False, False), False, "")
+                POSIspis(IspisStavkeRačuna(nudIDRacuna.Value, BrStavkeIspis, False, False, "", False, False), False, "")
             End If
         End If
         ČistiPrethodni()
