@@ -86,9 +86,10 @@ Partial Public Class frmKasa
             End If
 
             ' The ## prefix makes this a global temp table, so SelectResult can read it even if it
-            ' uses another connection. It must be dropped before the next call, or the CREATE
-            ' fails because the table already exists.
-            sSQL = "CREATE TABLE ##TempKalk ( IDArtikla bigint,  Sifra nvarchar(80), EAN nvarchar(80), naziv nvarchar(50), odjel int, NC decimal (18,3) , MPC decimal (18,3), Vrsta int, PDVID int, Ambalaza decimal (18,2), " & _
+            ' uses another connection. A table left behind by a failed call is dropped before the
+            ' CREATE.
+            sSQL = "IF OBJECT_ID('tempdb..##TempKalk') IS NOT NULL DROP TABLE ##TempKalk " & _
+                   "CREATE TABLE ##TempKalk ( IDArtikla bigint,  Sifra nvarchar(80), EAN nvarchar(80), naziv nvarchar(50), odjel int, NC decimal (18,3) , MPC decimal (18,3), Vrsta int, PDVID int, Ambalaza decimal (18,2), " & _
                    "Broj bigint, Godina int, VrstaDok nvarchar(10) ) " & _
                    "INSERT INTO ##TempKalk " & _
                    "EXEC dbo.ZadnjeKalkulacijeTRGJedanArtiklNew " & nudMT.Value & ", " & "'" & Format(dtpDatum.Value, "yyyy-MM-dd 23:59:59") & "', " & nudIDArtikla.Value
@@ -425,6 +426,7 @@ Partial Public Class frmKasa
         If GetSetting(myEXEname, "Param", "ModelVage", "0") = "1" Then
             For svaka = 1 To Len(Buffer)
                 Buffer = Buffer + vbEtx + Buffer
+                Exit For
             Next
 
             mBuff = Buffer
