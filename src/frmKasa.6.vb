@@ -92,6 +92,7 @@ Partial Public Class frmKasa
                                 mTransaction.Rollback()
                                 mTransaction = Nothing
                                 moj_msgbox(My.Resources.GREŠKA_PRI_SPREMANJU_VIRMANSKO, My.Resources.GREŠKA4, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                                Return
                             End Try
                         ElseIf mTablePlacanja.Rows(RedniBroj)("BrojPotvrde") <> 0 And mTablePlacanja.Rows(RedniBroj)("BrojRata") = "00" Then
                             Stringic = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum,Sifra,BrojKartice,BrojPotvrde,BrojOdobrenja,BrojRata,Odgoda) VALUES (" & nudIDRacuna.Value & "," & mTablePlacanja.Rows(RedniBroj)("ID") & "," & Replace(mTablePlacanja.Rows(RedniBroj)("Iznos"), ",", ".") & ",'',@Sifra,@BrojKartice,@BrojPotvrde,@BrojOdobrenja,@BrojRata,@Odgoda)"
@@ -178,10 +179,12 @@ Partial Public Class frmKasa
                     End If
                 Next REDX
             Catch ex As Exception
-                ' Anything failing in the save phase undoes all payment, tax and discount writes,
+                ' Anything failing before the commit undoes all payment, tax and discount writes,
                 ' and the method leaves before fiscalisation and printing.
-                mTransaction.Rollback()
-                mTransaction = Nothing
+                If Not IsNothing(mTransaction) Then
+                    mTransaction.Rollback()
+                    mTransaction = Nothing
+                End If
                 moj_msgbox(My.Resources.GREŠKA_PRI_SPREMANJU_PLAĆANJA_ & vbNewLine & ex.Message, My.Resources.GREŠKA4, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 Return
             End Try
