@@ -66,7 +66,8 @@ Partial Public Class frmKasa
                 IDPlacanja = dtIDPlacanja.Rows(0)("ID")
             End If
         Catch ex As Exception
-
+            moj_msgbox(My.Resources.GREŠKA8 & vbNewLine & ex.Message, My.Resources.GREŠKA4)
+            Exit Sub
         End Try
 
         Try
@@ -97,6 +98,7 @@ Partial Public Class frmKasa
 
         Catch ex As Exception
             moj_msgbox(My.Resources.GREŠKA8 & q & vbNewLine & ex.Message, My.Resources.GREŠKA4)
+            Exit Sub
         End Try
 
         Try
@@ -292,6 +294,7 @@ Partial Public Class frmKasa
                         txtEAN.Text = dt.Rows(i).Item("Flag") + txtEAN.Text
                         Pronađeno = NađiArtikl_EAN()
                     End If
+                    Exit For
                 End If
             Next
         End If
@@ -326,9 +329,7 @@ Partial Public Class frmKasa
                     mTransaction = Nothing
                     ' The receipt ID is cleared only after a successful commit.
                     nudIDRacuna.Value = 0
-                    ' The default here is "False", not "0", so a cancellation is printed only when
-                    ' the setting is stored explicitly as "0".
-                    If GetSetting(myEXEname, "Param", "IspisKompletnogRacuna", CStr(False)) = "0" Then
+                    If GetSetting(myEXEname, "Param", "IspisKompletnogRacuna", "0") = "0" Then
                         POSIspis(RačunPoništen())
                         POSIspis(KrajIspisa)
                     End If
