@@ -257,6 +257,8 @@ Partial Public Class frmKasa
             nudPopust.Value = dtPartnera.Rows(0).Item("Rabat")
 
         Catch ex As Exception
+            BrisiPartnera()
+            Poruka(ex.Message)
 
         End Try
 
