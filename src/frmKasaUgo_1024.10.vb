@@ -22,11 +22,11 @@ Partial Public Class frmKasaUgo_1024
 
             Dim dmaxdt As DataTable = SelectResult("select isnull(max(DatumZatvaranja),'1900-01-01') datum from Z where otvoreno=0 and mt=" & myMT, False, Nothing)
 
-            ' Finds the order number of the latest batch moved from this table onto a VIP table
+            ' Finds the order number of the latest batch moved from this table onto this VIP table
             ' since the last closed Z for this site. It relies on stol_old and vip_time, which
             ' PrebaciNarNaVIPStol stamps on every moved row. With no closed Z, the cut-off is
             ' 1900-01-01, so every moved batch counts. With no moved rows, the number is 0.
-            Dim dtmaxBrojnar As DataTable = SelectResult("select isnull(max(BrojNarudzbe),0) Br from Narudzbe where vip_time > '" & Format(dmaxdt.Rows(0).Item("datum"), "yyyy-MM-dd HH:mm:ss") & "' and stol_old=" & stol, False, Nothing)
+            Dim dtmaxBrojnar As DataTable = SelectResult("select isnull(max(BrojNarudzbe),0) Br from Narudzbe where vip_time > '" & Format(dmaxdt.Rows(0).Item("datum"), "yyyy-MM-dd HH:mm:ss") & "' and stol_old=" & stol & " and stol=" & vip_stol & " and MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0"), False, Nothing)
 
             Dim narudzba_br As Integer = dtmaxBrojnar.Rows(0).Item("Br")
             Dim rst As DataTable
@@ -169,9 +169,16 @@ Partial Public Class frmKasaUgo_1024
                 End If
             End If
 
+            If GetSetting(myEXEname, "Param", "TipPonude", "0") = "0" Then
+                ponudaTekst &= POSIspis(Trailer(False, False, "", False, 0), True, "")
+            End If
+            ponudaTekst &= POSIspis(KrajIspisa(), True, "")
+
+            p.EndDoc()
+
             ' Marks the whole order as printed, so a repeated call finds no unprinted rows and
-            ' prints nothing. This runs before the trailer and EndDoc, so a failure after it
-            ' leaves the items marked even if the page never came out.
+            ' prints nothing. This runs after the trailer and EndDoc, so a failure before it
+            ' leaves the items unprinted and they can be printed again.
             SqlAktZaduzeni = "update narudzbe set ispisano=1 where MT=" & GetSetting(myEXEname, "Param", "MT", "0") &
                 " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") &
                 " and BrojNarudzbe=" & narudzba_br &
@@ -179,12 +186,6 @@ Partial Public Class frmKasaUgo_1024
 
             cmd = New SqlClient.SqlCommand(SqlAktZaduzeni, myConnection, mTransaction)
             cmd.ExecuteNonQuery()
-            If GetSetting(myEXEname, "Param", "TipPonude", "0") = "0" Then
-                ponudaTekst &= POSIspis(Trailer(False, False, "", False, 0), True, "")
-            End If
-            ponudaTekst &= POSIspis(KrajIspisa(), True, "")
-
-            p.EndDoc()
 
         Catch ex As Exception
             moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_POTVRDE_KONZ,
@@ -273,7 +274,7 @@ Partial Public Class frmKasaUgo_1024
             Me.Tag = ""
             Return True
         Catch ex As Exception
-            mTransaction.Rollback()
+            If mTransaction IsNot Nothing Then mTransaction.Rollback()
             mTransaction = Nothing
             moj_msgbox(ex.Message, "Msgbox", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
             Return False
