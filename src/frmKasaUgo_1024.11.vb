@@ -414,6 +414,7 @@ Partial Public Class frmKasaUgo_1024
 
         Catch ex As Exception
             'GREŠKA
+            MsgBox(ex.Message)
         End Try
     End Sub
 
