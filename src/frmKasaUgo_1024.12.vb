@@ -44,7 +44,7 @@ Partial Public Class frmKasaUgo_1024
 
         If GetSetting(myEXEname, "Param", "ModelVage", "0") = "1" Then
 
-            For i = 1 To Len(Buffer)
+            For i = 1 To 1
                 Buffer = Buffer & Chr(3) & Buffer
             Next
 
@@ -75,7 +75,7 @@ Partial Public Class frmKasaUgo_1024
 
                 Call PromjeniKolicinuStavkeZbogVage()
             Catch ex As Exception
-
+                Poruka(ex.Message)
             End Try
 
         ElseIf GetSetting(myEXEname, "Param", "ModelVage", "0") = "2" Then
@@ -108,7 +108,7 @@ Partial Public Class frmKasaUgo_1024
 
                 Call PromjeniKolicinuStavkeZbogVage()
             Catch ex As Exception
-
+                Poruka(ex.Message)
             End Try
         ElseIf GetSetting(myEXEname, "Param", "ModelVage", "0") = "4" Then
             ' Fields are separated by Chr(28) and the sixth one holds the weight. A missing or
@@ -293,12 +293,21 @@ Partial Public Class frmKasaUgo_1024
         lbl_cekam_medij.Visible = True
         My.Application.DoEvents()
 
-        Dim medij As SmartPOS.SmartNETGAT.WaitForMediumDTO = gantner.WaitForMedium(10000)
+        Dim medij As SmartPOS.SmartNETGAT.WaitForMediumDTO = Nothing
+        Try
+            medij = gantner.WaitForMedium(10000)
+        Finally
+            If gantner.State = System.ServiceModel.CommunicationState.Faulted Then
+                gantner.Abort()
+            Else
+                gantner.Close()
+            End If
+        End Try
         lbl_cekam_medij.Visible = False
         My.Application.DoEvents()
 
         ' The service connection is closed right after the single MediumInfo call. The gantner
-        ' client is not closed here.
+        ' client was closed above.
         Dim response As MediumInfoDTO = service.MediumInfo(medij.MediumNumber)
         service.Close()
 
