@@ -239,16 +239,18 @@ Partial Public Class frmKasaUgo_1024
 
                     If GetSetting(myEXEname, "Param", "snac_gantner", "0") = "1" Then
                         If gantner_medij_obavezan Then
+                            Dim gantner_wcf_io_writer_client As SmartNETGAT.IOWriterServiceClient = Nothing
+                            Dim gantner_wcf_client As SmartNET_web_service.SNACFacadeServiceClient = Nothing
                             Try
-                                Dim gantner_wcf_io_writer_client As New SmartNETGAT.IOWriterServiceClient
-                                Dim gantner_wcf_client As New SmartNET_web_service.SNACFacadeServiceClient
+                                gantner_wcf_io_writer_client = New SmartNETGAT.IOWriterServiceClient
+                                gantner_wcf_client = New SmartNET_web_service.SNACFacadeServiceClient
                                 Dim response As SmartNET_web_service.MediumInfoDTO
 
                                 ' There are three cases. Without a passed medium and not postpaid,
                                 ' the media are read at the till for this order line. Postpaid
                                 ' without a passed medium sells directly on the ticketing service
                                 ' and ends the method without writing an order line. A passed
-                                ' medium on a postpaid article fills the first slot.
+                                ' medium on a postpaid article fills the only slot written.
                                 If Not gantner_narudzba_s_medija And Not gantner_postpaid Then
                                     If gantner_max_kol > 1 Then
                                         ' Entering -1 cancels the whole order. A count outside
@@ -285,6 +287,9 @@ Partial Public Class frmKasaUgo_1024
                                                 End If
 
                                                 waitForMedium_response = gantner_wcf_io_writer_client.WaitForMedium(10)
+                                            Else
+                                                Poruka("Medij nije pročitan. Greška " & waitForMedium_response.ResponseCode)
+                                                Exit Sub
                                             End If
                                         Loop
 
@@ -299,6 +304,7 @@ Partial Public Class frmKasaUgo_1024
                                             End If
 
                                             i -= 1
+                                            Continue For
                                         Else
                                             gantneri(i - 1) = waitForMedium_response.MediumNumber
                                         End If
@@ -345,6 +351,11 @@ Partial Public Class frmKasaUgo_1024
                                     Dim waitForMedium_response = gantner_wcf_io_writer_client.WaitForMedium(10)
                                     lbl_cekam_medij.Visible = False : My.Application.DoEvents()
 
+                                    If waitForMedium_response.ResponseCode <> 0 Then
+                                        Poruka("Medij nije pročitan. Greška " & waitForMedium_response.ResponseCode)
+                                        Exit Sub
+                                    End If
+
                                     Dim response_gantner_medij As SmartNET_web_service.SaleCreateDTO
                                     response_gantner_medij = gantner_wcf_client.SaleCreateSingle(GetSetting(myEXEname, "Param", "Ticketing_POSID", "0"), gantner_id_operatera(myID), waitForMedium_response.MediumNumber, False, gantner_find_gantner_id_usluge(IDArtikla))
 
@@ -356,14 +367,23 @@ Partial Public Class frmKasaUgo_1024
                                         End If
                                     End If
 
+                                    If response_gantner_medij.ResponseCode <> 0 Then
+                                        Poruka("Artikl " & dtPLU.Rows(0)("Naziv").ToString.Trim & " nije aktiviran. Greška " & response_gantner_medij.ResponseCode)
+                                        Exit Sub
+                                    End If
+
                                     moj_msgbox("Artikl " & dtPLU.Rows(0)("Naziv").ToString.Trim & " uspješno aktiviran !", "Aktivacija artikla", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                                     Exit Sub
                                 ElseIf gantner_narudzba_s_medija And gantner_postpaid Then
-                                    gantneri(0) = gantner_medij
+                                    gantneri(gantner_min_kol - 1) = gantner_medij
+                                    gantner_max_kol = gantner_min_kol
                                 End If
                             Catch ex As Exception
                                 Poruka("Greška " + ex.Message)
                                 Exit Sub
+                            Finally
+                                gantner_zatvori_klijent(gantner_wcf_io_writer_client)
+                                gantner_zatvori_klijent(gantner_wcf_client)
                             End Try
                         End If
                     End If
@@ -437,6 +457,8 @@ Partial Public Class frmKasaUgo_1024
                             myRB0.ExecuteNonQuery()
                             CijenaNarudzbe = CijenaOriginalna
                         End If
+                    Else
+                        CijenaNarudzbe = CijenaOriginalna
                     End If
                 Else
                     CijenaNarudzbe = CijenaOriginalna
@@ -509,9 +531,16 @@ Partial Public Class frmKasaUgo_1024
                 ' An overdraft sale with a passed medium is recorded as postpaid even when the
                 ' article does not require a medium.
                 If gantner_narudzba_s_medija And gantner_overdraft Then
-                    naznaka = "insert into gantner_narudzbe (IDNarudzbe,gantner_medij,postpaid) VALUES (" & NoviID & ",'" & Replace(gantner_medij, "'", "''") & "',1)"
-                    myRB0.CommandText = naznaka
-                    myRB0.ExecuteNonQuery()
+                    Try
+                        naznaka = "insert into gantner_narudzbe (IDNarudzbe,gantner_medij,postpaid) VALUES (" & NoviID & ",'" & Replace(gantner_medij, "'", "''") & "',1)"
+                        myRB0.CommandText = naznaka
+                        myRB0.ExecuteNonQuery()
+                    Catch ex As Exception
+                        mTransaction.Rollback()
+                        mTransaction = Nothing
+                        Poruka("Greška " + ex.Message)
+                        Exit Sub
+                    End Try
                 End If
             End If
         End If
@@ -546,13 +575,14 @@ Partial Public Class frmKasaUgo_1024
             ' Menu components are numbered from 1 under this line's BrStavke. Opening a table
             ' gives every component the Kolicina argument; otherwise each keeps its MenuDesigner
             ' quantity. Quantities are negated for vouchers and returns.
+            Try
             For i As Integer = 0 To MenuArtikl.Rows.Count - 1
                 naznaka = "INSERT INTO NarudzbeMenu(MT,Kasa,Stol,BrojNarudzbe,BrStavkeNarudzbe,BrStavkeMenu,IDMenu,IDArtikla,Kolicina,Grupa,PDVID,PPID,ID) VALUES(" _
                     & GetSetting(myEXEname, "Param", "MT", "0") & "," _
                     & GetSetting(myEXEname, "Param", "BrKase", "0") & "," _
                     & lblStol.Text & "," & lblNarudzba.Text & "," & BrStavke & "," & i + 1 & "," & MenuArtikl.Rows(i)("IDMenu") & "," & MenuArtikl.Rows(i)("IDArtikla") & "," & _
-                    IIf(Bon Or Povrat, -IIf(OtvaranjeStola, Replace(Kolicina, ",", ".") _
-                                     , Replace(MenuArtikl.Rows(i)("Kolicina"), ",", ".")) _
+                    IIf(Bon Or Povrat, IIf(OtvaranjeStola, Replace(-Kolicina, ",", ".") _
+                                     , Replace(-MenuArtikl.Rows(i)("Kolicina"), ",", ".")) _
                                      , IIf(OtvaranjeStola, Replace(Kolicina, ",", ".") _
                                      , Replace(MenuArtikl.Rows(i)("Kolicina"), ",", "."))) & "," & _
                     MenuArtikl.Rows(i)("Grupa") & "," & MenuArtikl.Rows(i)("PDVID") & "," & MenuArtikl.Rows(i)("PPID") & "," & NoviID & ")"
@@ -563,8 +593,8 @@ Partial Public Class frmKasaUgo_1024
                         & GetSetting(myEXEname, "Param", "MT", "0") & "," _
                         & GetSetting(myEXEname, "Param", "BrKase", "0") & "," _
                         & lblStol.Text & "," & lblNarudzba.Text & "," & BrStavke & "," & i + 1 & "," & MenuArtikl.Rows(i)("IDMenu") & "," & MenuArtikl.Rows(i)("IDArtikla") & "," & _
-                        IIf(Bon Or Povrat, -IIf(OtvaranjeStola, Replace(Kolicina, ",", ".") _
-                                         , Replace(MenuArtikl.Rows(i)("Kolicina"), ",", ".")) _
+                        IIf(Bon Or Povrat, IIf(OtvaranjeStola, Replace(-Kolicina, ",", ".") _
+                                         , Replace(-MenuArtikl.Rows(i)("Kolicina"), ",", ".")) _
                                          , IIf(OtvaranjeStola, Replace(Kolicina, ",", ".") _
                                          , Replace(MenuArtikl.Rows(i)("Kolicina"), ",", "."))) & "," & _
                         MenuArtikl.Rows(i)("Grupa") & "," & MenuArtikl.Rows(i)("PDVID") & "," & MenuArtikl.Rows(i)("PPID") & "," & NoviID & ")"
@@ -573,6 +603,12 @@ Partial Public Class frmKasaUgo_1024
                     myRB0.ExecuteNonQuery()
                 End If
             Next
+            Catch ex As Exception
+                mTransaction.Rollback()
+                mTransaction = Nothing
+                moj_msgbox(My.Resources.GREŠKA_PRI_INSERTU_PODATAKA_NA & " " & naznaka, My.Resources.NARUDZBA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                Exit Sub
+            End Try
         End If
         ' Nothing is visible to other readers as committed until every insert above has succeeded.
         mTransaction.Commit()
@@ -646,6 +682,19 @@ Partial Public Class frmKasaUgo_1024
         ' Seconds and Milliseconds are components, not totals: 1.25 s shows "s: 1 m: 250", and
         ' 65.2 s shows "s: 5".
         lblTime.Text = "s: " & ts.Seconds & " m: " & ts.Milliseconds
+    End Sub
+
+    Private Sub gantner_zatvori_klijent(ByVal klijent As System.ServiceModel.ICommunicationObject)
+        If klijent Is Nothing Then Return
+        Try
+            If klijent.State = System.ServiceModel.CommunicationState.Faulted Then
+                klijent.Abort()
+            Else
+                klijent.Close()
+            End If
+        Catch
+            klijent.Abort()
+        End Try
     End Sub
 #End Region
 
