@@ -78,6 +78,8 @@ Partial Public Class frmKasaUgo_1024
 
                     btn_p.Text = naziv_podstola
 
+                Catch ex As SqlException
+                    moj_msgbox(ex.Message, "SmartPOS", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 Catch ex As Exception
 
                 End Try
@@ -140,8 +142,12 @@ FROM Narudzbe
 WHERE Stol=" & old_stol & " and BrojNarudzbe=" & max_br
                 cmd.CommandText = sql
 
-                cmd.ExecuteNonQuery()
-                Me.Tag = "VIP_VRACENO"
+                Try
+                    cmd.ExecuteNonQuery()
+                    Me.Tag = "VIP_VRACENO"
+                Catch ex As Exception
+                    moj_msgbox(ex.Message, "SmartPOS", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                End Try
                 PrikažiStol(CInt(lblStol.Text), "", "", True, False, -1)
 
             End If
