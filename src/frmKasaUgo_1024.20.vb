@@ -66,6 +66,12 @@ Partial Public Class frmKasaUgo_1024
 
                 End If
 
+                If GetSetting(myEXEname, "Param", "snac_gantner", "0") = "1" AndAlso GetSetting(myEXEname, "Param", "NarudzbeCook", "0") <> "1" Then
+                    rst = SelectResult("Select ID from Narudzbe  where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " AND Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") _
+                                & " AND Stol=" & lblStol.Text & " and BrojNarudzbe=" & dgvKasaUgo.Rows(indeksStavke).Cells("BrojNarudzbe").Value & " and BrStavke=" & dgvKasaUgo.Rows(indeksStavke).Cells("BrStavke").Value, False, Nothing)
+                    If rst IsNot Nothing AndAlso rst.Rows.Count > 0 Then ID = CLng(rst.Rows(0).Item("ID")) Else ID = 0
+                End If
+
                 ' The one command is reused for every statement in the loop. Its parameters are
                 ' cleared each pass so that adding the same names again does not leave duplicates.
                 welrelorUpit.Parameters.Clear()
@@ -93,7 +99,7 @@ Partial Public Class frmKasaUgo_1024
                     welrelorUpit.ExecuteNonQuery()
                 End If
 
-                If dgvKasaUgo.Rows(0).Cells("BrojNarudzbe").Value <> lblNarudzba.Text Then
+                If dgvKasaUgo.Rows(indeksStavke).Cells("BrojNarudzbe").Value <> lblNarudzba.Text Then
                     obrisane_stavke += dgvKasaUgo.Rows(indeksStavke).Cells("naziv").Value & "<BR>"
                     iznos_obrisane_narudzbe += (dgvKasaUgo.Rows(indeksStavke).Cells("kolicina").Value * dgvKasaUgo.Rows(indeksStavke).Cells("cijena").Value)
                 End If
