@@ -236,9 +236,9 @@ Partial Public Class frmKasaUgo_1024
 
                 If Plus Then
                     If dgvKasaUgo.SelectedRows(0).Cells("Ispisano").Value = False Then
-                        ' Here any negative quantity jumps to 1, for example -3 becomes 1. On the
-                        ' last-row path only exactly -1 does.
-                        If dgvKasaUgo.SelectedRows(0).Cells("Kolicina").Value < 0 Then
+                        ' As on the last-row path, only exactly -1 jumps to 1. Any other value is
+                        ' raised by one, for example -3 becomes -2.
+                        If dgvKasaUgo.SelectedRows(0).Cells("Kolicina").Value = -1 Then
                             MyCommand.CommandText = "UPDATE Narudzbe SET Kolicina=1 where ID=" & dgvKasaUgo.SelectedRows(0).Cells("ID").Value
                             MyCommand.ExecuteNonQuery()
                         Else
