@@ -78,7 +78,7 @@ Partial Public Class frmKasaUgo_1024
             End If
 
             Dim mSifra As DataTable = Nothing
-            Dim myFontSize As Single = GetSetting(myEXEname, "Param", "FontVelicinaBrze", "8.25")
+            Dim myFontSize As Single = GetSetting(myEXEname, "Param", "FontVelicinaBrze", CStr(8.25!))
 
             Dim ID As Integer = 0
             ' The loop's upper bound is min(BrzeTipke setting, row count) - 1. With the default of
@@ -96,7 +96,8 @@ Partial Public Class frmKasaUgo_1024
                     myBrzaTipka.iColor = New Color() {Color.FromArgb(&H40, &H0, &H0), Color.FromArgb(&HFFFF8080), Color.FromArgb(&HFFFF8080), Color.FromArgb(&H40, &H0, &H0)}
                 End If
 
-                Dim font As Font = New System.Drawing.Font("Arial", myFontSize, FontStyle.Regular)
+                Dim font As Font = mButtonFavorit(ID).Font
+                If font Is Nothing OrElse font.Name <> "Arial" OrElse font.Size <> myFontSize OrElse font.Style <> FontStyle.Regular Then font = New System.Drawing.Font("Arial", myFontSize, FontStyle.Regular)
 
                 mButtonFavorit(ID).Visible = True
                 mButtonFavorit(ID).Enabled = True
@@ -339,6 +340,7 @@ Partial Public Class frmKasaUgo_1024
             Me.lblIznos.Text = Format(mIznos.Rows(0).Item("Izn"), "#,##0.00")
 
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
