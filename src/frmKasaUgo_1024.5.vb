@@ -92,18 +92,18 @@ Partial Public Class frmKasaUgo_1024
         Else
             ' Picked row n goes to slot n+1, and each Narudzbe update is followed by the matching
             ' NarudzbeCook update. Writing stops once every returned row has a slot. For example,
-            ' two picks write slots 1 and 2 and leave slots 3 to 5 as they were stored. Any rows
+            ' two picks write slots 1 and 2 and leave slots 3 to 5 cleared to 0. Any rows
             ' past the fifth are ignored.
             If TmpPrikaz = True Then
 
-                ' Only the two columns of one slot are set per statement, so the other slots are
-                ' not overwritten here.
-                komanda.CommandText = "Update Narudzbe set OpcijaIDGrupe1=" & CLng(TmpTable.Rows(0).Item("IDGrupe")) & ", " & "OpcijaID1=" & CLng(TmpTable.Rows(0).Item("IDOpcije")) & " where ID=" & CLng(dgvKasaUgo.SelectedRows.Item(0).Cells("ID").Value)
+                ' The slot 1 statement also clears slots 2 to 5. Each later statement sets only the
+                ' two columns of its own slot.
+                komanda.CommandText = "Update Narudzbe set OpcijaIDGrupe1=" & CLng(TmpTable.Rows(0).Item("IDGrupe")) & ", " & "OpcijaID1=" & CLng(TmpTable.Rows(0).Item("IDOpcije")) & ", OpcijaIDGrupe2=0, OpcijaID2=0, OpcijaIDGrupe3=0, OpcijaID3=0, OpcijaIDGrupe4=0, OpcijaID4=0, OpcijaIDGrupe5=0, OpcijaID5=0" & " where ID=" & CLng(dgvKasaUgo.SelectedRows.Item(0).Cells("ID").Value)
 
                 komanda.ExecuteNonQuery()
 
                 If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                    komanda.CommandText = "Update NarudzbeCook set OpcijaIDGrupe1=" & CLng(TmpTable.Rows(0).Item("IDGrupe")) & ", " & "OpcijaID1=" & CLng(TmpTable.Rows(0).Item("IDOpcije")) & " where ID=" & CLng(dgvKasaUgo.SelectedRows.Item(0).Cells("ID").Value)
+                    komanda.CommandText = "Update NarudzbeCook set OpcijaIDGrupe1=" & CLng(TmpTable.Rows(0).Item("IDGrupe")) & ", " & "OpcijaID1=" & CLng(TmpTable.Rows(0).Item("IDOpcije")) & ", OpcijaIDGrupe2=0, OpcijaID2=0, OpcijaIDGrupe3=0, OpcijaID3=0, OpcijaIDGrupe4=0, OpcijaID4=0, OpcijaIDGrupe5=0, OpcijaID5=0" & " where ID=" & CLng(dgvKasaUgo.SelectedRows.Item(0).Cells("ID").Value)
 
                     komanda.ExecuteNonQuery()
                 End If
@@ -170,12 +170,12 @@ Partial Public Class frmKasaUgo_1024
             Else
                 ' This mirrors the selected-row branch, but the target is always the last grid
                 ' row.
-                komanda.CommandText = "Update Narudzbe set OpcijaIDGrupe1=" & CLng(TmpTable.Rows(0).Item("IDGrupe")) & ", " & "OpcijaID1=" & CLng(TmpTable.Rows(0).Item("IDOpcije")) & " where ID=" & CLng(dgvKasaUgo.Rows(dgvKasaUgo.Rows.Count - 1).Cells("ID").Value)
+                komanda.CommandText = "Update Narudzbe set OpcijaIDGrupe1=" & CLng(TmpTable.Rows(0).Item("IDGrupe")) & ", " & "OpcijaID1=" & CLng(TmpTable.Rows(0).Item("IDOpcije")) & ", OpcijaIDGrupe2=0, OpcijaID2=0, OpcijaIDGrupe3=0, OpcijaID3=0, OpcijaIDGrupe4=0, OpcijaID4=0, OpcijaIDGrupe5=0, OpcijaID5=0" & " where ID=" & CLng(dgvKasaUgo.Rows(dgvKasaUgo.Rows.Count - 1).Cells("ID").Value)
 
                 komanda.ExecuteNonQuery()
 
                 If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                    komanda.CommandText = "Update NarudzbeCook set OpcijaIDGrupe1=" & CLng(TmpTable.Rows(0).Item("IDGrupe")) & ", " & "OpcijaID1=" & CLng(TmpTable.Rows(0).Item("IDOpcije")) & " where ID=" & CLng(dgvKasaUgo.Rows(dgvKasaUgo.Rows.Count - 1).Cells("ID").Value)
+                    komanda.CommandText = "Update NarudzbeCook set OpcijaIDGrupe1=" & CLng(TmpTable.Rows(0).Item("IDGrupe")) & ", " & "OpcijaID1=" & CLng(TmpTable.Rows(0).Item("IDOpcije")) & ", OpcijaIDGrupe2=0, OpcijaID2=0, OpcijaIDGrupe3=0, OpcijaID3=0, OpcijaIDGrupe4=0, OpcijaID4=0, OpcijaIDGrupe5=0, OpcijaID5=0" & " where ID=" & CLng(dgvKasaUgo.Rows(dgvKasaUgo.Rows.Count - 1).Cells("ID").Value)
 
                     komanda.ExecuteNonQuery()
                 End If
