@@ -115,8 +115,8 @@ Partial Public Class frmKasaUgo_1024
                 ' change.
                 If dtPREPAIDrn.Rows(0).Item("Status") = 1 Then
 
-                    ' Any failure inside this block is ignored. lblIznos then keeps its previous
-                    ' amount, and the balance check below still runs on it.
+                    ' Any failure inside this block goes to the outer handler, which shows the
+                    ' error, so the balance check and the charge below do not run.
                     Try
                         Dim update_query_naplata As String = ""
                         Dim command_naplati_sve As SqlCommand
@@ -177,7 +177,7 @@ Partial Public Class frmKasaUgo_1024
                         dt = SelectResult("Select isnull(sum(round((Kolicina*cijena),2)- round((Kolicina*cijena* popust/100),2)),0) as Izn from Narudzbe where MT=" + GetSetting(myEXEname, "Param", "MT", "0") + " and Kasa=" + GetSetting(myEXEname, "Param", "BrKase", "0") + " and Stol=" + lblStol.Text)
                         lblIznos.Text = Format(dt.Rows(0).Item("Izn"), "#,##0.00")
                     Catch ex As Exception
-
+                        Throw
                     End Try
 
                     poruka_radim(True, "", "")
@@ -206,7 +206,7 @@ Partial Public Class frmKasaUgo_1024
                         If neimasredstava = True Then
                             ' Cancel path: sets Popust back to 0 on the eligible rows, drops their
                             ' breakdown, recomputes the total and leaves without changing screens.
-                            ' Any failure in this block is ignored.
+                            ' Any failure in this block goes to the outer handler, which shows it.
                             Try
                                 Dim update_query_naplata As String = ""
 
@@ -227,11 +227,11 @@ Partial Public Class frmKasaUgo_1024
                                 command_naplati_sve.CommandText = update_query_naplata
                                 command_naplati_sve.ExecuteNonQuery()
                                 Dim dt As DataTable = Nothing
-                                dt = SelectResult("Select isnull(sum((Kolicina*cijena)- (Kolicina*cijena* popust/100)),0) as Izn from Narudzbe where MT=" + GetSetting(myEXEname, "Param", "MT", "0") + " and Kasa=" + GetSetting(myEXEname, "Param", "BrKase", "0") + " and Stol=" + lblStol.Text)
+                                dt = SelectResult("Select isnull(sum(round((Kolicina*cijena),2)- round((Kolicina*cijena* popust/100),2)),0) as Izn from Narudzbe where MT=" + GetSetting(myEXEname, "Param", "MT", "0") + " and Kasa=" + GetSetting(myEXEname, "Param", "BrKase", "0") + " and Stol=" + lblStol.Text)
                                 lblIznos.Text = Format(dt.Rows(0).Item("Izn"), "#,##0.00")
                                 _ukljuciti_poseban_popust = 0
                             Catch ex As Exception
-
+                                Throw
                             End Try
                             Exit Sub
                         Else
@@ -282,9 +282,9 @@ Partial Public Class frmKasaUgo_1024
                             End If
                             Dim dt As DataTable = Nothing
 
-                            ' This total sums unrounded line amounts, unlike the full-balance path
-                            ' above.
-                            dt = SelectResult("Select isnull(sum((Kolicina*cijena)- (Kolicina*cijena* popust/100)),0) as Izn from Narudzbe where MT=" + GetSetting(myEXEname, "Param", "MT", "0") + " and Kasa=" + GetSetting(myEXEname, "Param", "BrKase", "0") + " and Stol=" + lblStol.Text)
+                            ' This total sums line amounts rounded to 2 decimals, like the
+                            ' full-balance path above.
+                            dt = SelectResult("Select isnull(sum(round((Kolicina*cijena),2)- round((Kolicina*cijena* popust/100),2)),0) as Izn from Narudzbe where MT=" + GetSetting(myEXEname, "Param", "MT", "0") + " and Kasa=" + GetSetting(myEXEname, "Param", "BrKase", "0") + " and Stol=" + lblStol.Text)
                             lblIznos.Text = Format(dt.Rows(0).Item("Izn"), "#,##0.00")
 
 
