@@ -177,7 +177,7 @@ Partial Public Class frmKasaUgo_1024
                 End If
 
             Catch ex As Exception
-
+                moj_msgbox(My.Resources.GREŠKA3 & vbCrLf & vbCrLf & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
             End Try
 
         Else
