@@ -7,6 +7,7 @@ Public Class frmKnjigaPopisa
         ' Button2 makes No the default, so a stray Enter does not print.
         If moj_msgbox(My.Resources.ŽELITE_LI_ISPISATI_KNJIGU_POPI, My.Resources.KNJIGA_POPISA, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Microsoft.VisualBasic.MsgBoxResult.No Then Exit Sub
         Dim rpt As rptKnjigaPopisaPOSPrinter = New rptKnjigaPopisaPOSPrinter
+        Try
         ' The report takes the grid's data source, so it prints every loaded row whatever the
         ' scroll position.
         rpt.SetDataSource(Me.dgv.DataSource)
@@ -31,6 +32,11 @@ Public Class frmKnjigaPopisa
 
         rpt.PrintOptions.PrinterName = GetSetting(myEXEname, "Param", "POSPrinter", "")
         rpt.PrintToPrinter(1, False, 0, 0)
+        Finally
+            If frmCR.CrystalReportViewer1.ReportSource Is rpt Then frmCR.CrystalReportViewer1.ReportSource = Nothing
+            rpt.Close()
+            rpt.Dispose()
+        End Try
     End Sub
 
     Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
