@@ -25,6 +25,7 @@ Public Class frmKnjigaPopisaOdDo
         x.AddArc(New Rectangle(0, Me.Height - 40, 40, 40), 90, 90)
         x.CloseFigure()
         Me.Region = New Region(x)
+        x.Dispose()
 
     End Sub
 
@@ -167,6 +168,8 @@ Public Class frmKnjigaPopisaOdDo
             If cnn.State = ConnectionState.Open Then
                 cnn.Close()
             End If
+        Finally
+            cnn.Close()
         End Try
 
     End Sub
