@@ -201,9 +201,10 @@ Public Class frmKnjigaPrometa_ZakljucnoStanje
         End Try
 
         ' Any failure in this block, including a date CDate cannot parse or a printer error, ends
-        ' with no message shown.
+        ' with the error message shown.
+        Dim myrptKnjigaPrometa As rptKnjigaPrometa = Nothing
         Try
-            Dim myrptKnjigaPrometa As New rptKnjigaPrometa
+            myrptKnjigaPrometa = New rptKnjigaPrometa
 
             ' This prints the table from the last display, so it follows the filters chosen then,
             ' not the current state of the boxes.
@@ -234,6 +235,12 @@ Public Class frmKnjigaPrometa_ZakljucnoStanje
 
         Catch ex As Exception
             poruka_radim(True, "", "")
+            Poruka(ex.Message)
+        Finally
+            If myrptKnjigaPrometa IsNot Nothing Then
+                myrptKnjigaPrometa.Close()
+                myrptKnjigaPrometa.Dispose()
+            End If
         End Try
 
     End Sub
