@@ -33,6 +33,7 @@ Public Class frmKolicina
         r.AddArc(New Rectangle(0, Me.Height - 120, 120, 120), 90, 90)
         r.CloseFigure()
         Me.Region = New Region(r)
+        r.Dispose()
 
         ' Only "0" switches to the light colour scheme; a missing setting reads as "1" and keeps
         ' the designer colours.
