@@ -11,8 +11,8 @@ Partial Public Class frmKontrolaRacuna
         Dim sSQL As String = ""
         Dim DT As DataTable = Nothing
         Try
-            ' This is called with False before the query and with True only after a successful
-            ' load, so an exception skips the True call.
+            ' This is called with False before the query and with True after a successful
+            ' load or in the handler below, so an exception also makes the True call.
             poruka_radim(False, "", "")
             ' Lets the form repaint before the query blocks the UI thread.
             My.Application.DoEvents()
@@ -114,7 +114,7 @@ Partial Public Class frmKontrolaRacuna
             " and RacuniG.StornoVezaID = 0" & vbLf & _
             " and (VrstePlacanja.Vrsta <> 2 and VrstePlacanja.Vrsta <> 3 and VrstePlacanja.Vrsta <> 4 " & vbLf & _
             " and VrstePlacanja.Vrsta <> 5)" & vbLf & _
-            " and x.PorezArt > x.PorezRac" & vbLf & _
+            " and x.PorezArt <> x.PorezRac" & vbLf & _
             " UNION ALL" & vbLf & _
             " Select x.ID, MPRGlava.Datum, MPRGlava.Sat, MPRGlava.DatumRacuna, MPRGlava.BrRacuna, 1 as Zakljuceni," & vbLf & _
             " 1 as SlanjePU, 'GREŠKA U RAČUNU' as Greska from" & vbLf & _
@@ -137,7 +137,7 @@ Partial Public Class frmKontrolaRacuna
             " and MPRGlava.StornoVezaID = 0" & vbLf & _
             " and (VrstePlacanja.Vrsta <> 2 and VrstePlacanja.Vrsta <> 3 and VrstePlacanja.Vrsta <> 4 " & vbLf & _
             " and VrstePlacanja.Vrsta <> 5)" & vbLf & _
-            " and x.PorezArt > x.PorezRac" & vbLf & _
+            " and x.PorezArt <> x.PorezRac" & vbLf & _
             " UNION ALL" & vbLf & _
             " Select x.ID, RacuniG.Datum, RacuniG.Sat, RacuniG.DatumRacuna, RacuniG.BrRacuna, 0 as Zakljuceni," & vbLf & _
             " 0 as SlanjePU, 'GREŠKA U RAČUNU' as Greska from" & vbLf & _
@@ -200,6 +200,7 @@ Partial Public Class frmKontrolaRacuna
 
         Catch ex As Exception
             ' Shows the error message. The grid and the count keep the previous result.
+            poruka_radim(True, "", "")
             moj_msgbox("GREŠKA PRI KONTROLI RAČUNA." & vbCrLf & vbCrLf & ex.Message, "KONTROLA RAČUNA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
