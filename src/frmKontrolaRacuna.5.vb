@@ -127,8 +127,8 @@ Partial Public Class frmKontrolaRacuna
         poruka_radim(False, "", "")
         My.Application.DoEvents()
 
-        ' For each marked row the old receipt is reversed first and then a new one is created from
-        ' the same ID, Zakljuceni and SlanjePU values. An error message does not stop the loop, so
+        ' For each marked row the old receipt is reversed first and, only if that succeeds, a new one
+        ' is created from the same ID, Zakljuceni and SlanjePU values. An error message does not stop the loop, so
         ' the remaining marked rows are still handled.
         For oIndex1 = 0 To dgv.Rows.Count - 1
             If dgv.Rows(oIndex1).Cells("Odabir").Value = True Then
@@ -141,8 +141,7 @@ Partial Public Class frmKontrolaRacuna
                                "Broj računa: " & dgv.Rows(oIndex1).Cells("BrRacuna").Value, _
                         "KONTROLA RAČUNA", _
                         MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
-                End If
-                If KreirajNoviRacun(dgv.Rows(oIndex1).Cells("ID").Value, dgv.Rows(oIndex1).Cells("Zakljuceni").Value, dgv.Rows(oIndex1).Cells("SlanjePU").Value, ispisati) = False Then
+                ElseIf KreirajNoviRacun(dgv.Rows(oIndex1).Cells("ID").Value, dgv.Rows(oIndex1).Cells("Zakljuceni").Value, dgv.Rows(oIndex1).Cells("SlanjePU").Value, ispisati) = False Then
                     poruka_radim(True, "", "")
                     moj_msgbox("GREŠKA PRI KREIRANJU NOVOG RAČUNA !" & vbCrLf & vbCrLf & _
                                "Stari ID: " & dgv.Rows(oIndex1).Cells("ID").Value & vbCrLf & _
