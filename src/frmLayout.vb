@@ -52,7 +52,6 @@ Public Class frmLayout
             mTag = "Delete from PlanStolovaS where IDGlave=" & ComboBox1.SelectedValue & " and BrojStola=" & sender.text
             mCmdDelStol.CommandText = mTag
             mCmdDelStol.ExecuteNonQuery()
-            Prikaz(ComboBox1.SelectedValue)
             c.visible = False
           End If
         End If
@@ -285,7 +284,9 @@ Public Class frmLayout
     If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
       ' ImageLayout.None draws the plan at its own size from the top-left corner, so the saved
       ' table positions match the unscaled image.
-      Me.BackgroundImage = Image.FromFile(OpenFileDialog1.FileName)
+      Dim mStaraPodloga As Image = Me.BackgroundImage
+      Me.BackgroundImage = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(OpenFileDialog1.FileName)))
+      If mStaraPodloga IsNot Nothing Then mStaraPodloga.Dispose()
       Me.BackgroundImageLayout = ImageLayout.None
 
     End If
