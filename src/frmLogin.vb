@@ -82,7 +82,7 @@ Public Class frmLogin
             frmIzbornik.Show()
             Close()
         Catch ex As Exception
-
+            moj_msgbox(ex.Message, My.Resources.PRIJAVA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
     End Sub
