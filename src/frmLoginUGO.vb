@@ -79,7 +79,10 @@ Partial Public Class frmLoginUGO
             ' Card reads would call Potvrda while the on-screen keyboard is open, so the reader
             ' port is closed first.
             CloseMySerialPort()
-            If LoginOK(True, frmTipkovnica.ABC(True, False, False, False, False, ""), "Username") = 0 Then Exit Sub
+            If LoginOK(True, frmTipkovnica.ABC(True, False, False, False, False, ""), "Username") = 0 Then
+                PonovoOtvoriCitac()
+                Exit Sub
+            End If
         Else
             If LoginOK(True, txtLogin.Text, "Username") = 0 Then Exit Sub
         End If
@@ -161,6 +164,7 @@ Partial Public Class frmLoginUGO
         path.AddArc(New Rectangle(0, Me.Height - 120, 120, 120), 90, 90)
         path.CloseFigure()
         Me.Region = New Region(path)
+        path.Dispose()
 
         ' Clears the previous user; Potvrda stops while myID stays 0.
         myID = 0
@@ -739,6 +743,17 @@ Partial Public Class frmLoginUGO
         End If
     End Sub
 
+    Private Sub PonovoOtvoriCitac()
+        If GetSetting(myEXEname, "Param", "RFIDcitac", "0") <> "1" Then Exit Sub
+        Dim brzina As Integer = 9600
+        If GetSetting(myEXEname, "Param", "RFIDColumbus", "0") <> "0" Or GetSetting(myEXEname, "Param", "RFIDMifareTunity", "0") = "1" Then brzina = 115200
+        Try
+            OpenMySerialPort(GetSetting(myEXEname, "Param", "RFIDCOM", ""), brzina)
+        Catch ex As Exception
+            moj_msgbox(ex.Message, My.Resources.Greška_pri_otvaranju_COM_porta, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+
     Public Sub SerialInput(sender As Object, e As System.IO.Ports.SerialDataReceivedEventArgs) Handles COMPort.DataReceived
         Try
             If GetSetting(myEXEname, "Param", "RFIDMifareTunity", "0") = "0" Then
@@ -968,6 +983,7 @@ Partial Public Class frmLoginUGO
         path.AddArc(New Rectangle(0, Me.Height - 120, 120, 120), 90, 90)
         path.CloseFigure()
         Me.Region = New Region(path)
+        path.Dispose()
 
         InitPOSDisplay(False)
 
