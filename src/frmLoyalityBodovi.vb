@@ -17,6 +17,7 @@ Public Class frmLoyalityBodovi
         ' allowance.
         txtNum.Text = MaksZaIskoristiti.ToString
 
+        mbCancel = True
         Try
             Me.ShowDialog()
         Catch ex As Exception
@@ -108,8 +109,8 @@ Public Class frmLoyalityBodovi
                     mbCancel = True
                     Me.Close()
                 Else
-                    ' Reset explicitly. mbCancel is never cleared when the dialog opens, so a True
-                    ' left by an earlier cancel on the same instance would otherwise stand.
+                    ' Reset explicitly. mbCancel is set to True when the dialog opens, so any other
+                    ' way of closing counts as a cancel.
                     mbCancel = False
                     Me.Close()
                 End If
