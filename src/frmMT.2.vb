@@ -87,10 +87,10 @@ Partial Public Class frmMT
             End If
 
             Dim sSQL_konekcija As String = ""
-            Dim cnSQL_konekcije As New SqlConnection(sSQL_konekcija)
+            Using cnSQL_konekcije As New SqlConnection(sSQL_konekcija)
             Dim cmd_konekcije As New SqlCommand("", cnSQL_konekcije)
             Dim konekcije(4) As String
-            Dim objReader As New StreamReader(Application.StartupPath & "\" & "SmartPOS.tom")
+            Using objReader As New StreamReader(Application.StartupPath & "\" & "SmartPOS.tom")
             konekcije = Split(objReader.ReadLine, "@")
 
             ' The server, database, user and password come from settings and are decrypted here. A
@@ -100,6 +100,7 @@ Partial Public Class frmMT
                 ";Persist Security Info=True;User ID=" & Decrypt(My.Settings.sql_usr) & _
                 ";Password=" & Decrypt(My.Settings.sql_pwd) & ";Connect Timeout=100"
             objReader.Close()
+            End Using
 
             cnSQL_konekcije.ConnectionString = sSQL_konekcija
             ' The connection is opened only when it is closed, so the same command object serves
@@ -186,6 +187,7 @@ Partial Public Class frmMT
                 cmd_konekcije.ExecuteNonQuery()
             End If
             If cnSQL_konekcije.State = ConnectionState.Open Then cnSQL_konekcije.Close()
+            End Using
             ' The saved MT number is remembered under Param/MT only after the insert or update has
             ' run without an exception.
             SaveSetting(myEXEname, "Param", "MT", nudID.Value)
