@@ -15,8 +15,8 @@ Partial Public Class frmMT
 
         Try
             Dim myTable As DataTable = Nothing
-            ' The row is read for the MT stored under Param/MT in the settings, defaulting to 1.
-            myTable = SelectResult("Select * from MT where MT=" & CLng(GetSetting(myEXEname, "Param", "MT", "1")), False, Nothing)
+            ' The row is read for the MT passed in mMT.
+            myTable = SelectResult("Select * from MT where MT=" & CLng(mMT), False, Nothing)
             If myTable.Rows.Count = 0 Then
                 poruka_radim(True, "", "")
                 moj_msgbox(My.Resources.MJESTO_TROŠKA_NE_POSTOJI_U_TAB & vbCrLf & vbCrLf & My.Resources.UNESITE_MJESTO_TROŠKA, My.Resources.PROVJERA_MT, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
