@@ -14,14 +14,16 @@ Public Class frmMTPrijava
     ''' a failed check, a No answer or an error all give False.
     ''' </summary>
     Public Function PrijavaMT() As Boolean
-        ' An exception raised while the dialog is shown is caught here, and the code below still
-        ' runs with whatever mbCancel holds.
+        ' An exception raised while the dialog is shown is caught here, and the call ends with
+        ' False.
+        mbCancel = True
         Try
             Me.ShowDialog()
         Catch ex As Exception
+            Return False
         End Try
-        ' mbCancel is only True after Cancel was pressed, so any other way of closing the dialog
-        ' goes on to the checks and the save.
+        ' mbCancel is only False after btnPrijaviMT was pressed, so any other way of closing the
+        ' dialog skips the checks and the save.
         If Not mbCancel Then
             Try
                 ' The name and address checks run after the dialog has closed; a blank field ends
@@ -47,11 +49,12 @@ Public Class frmMTPrijava
                 If moj_msgbox(My.Resources.JESTE_LI_SIGURNI0, My.Resources.POTVRDA_FISKALIZACIJE, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = MsgBoxResult.No Then
                     Return Nothing
                 End If
-                ' Application.Exit only asks the message loops to end, so execution carries on to
-                ' the next line.
+                ' Application.Exit only asks the message loops to end, so the call returns False
+                ' right after it.
                 If Not My.Computer.FileSystem.FileExists(myEXEname & ".tom") Then
                     moj_msgbox(My.Resources.NEDOSTAJE_SmartPOS_tom, My.Resources.MT)
                     Application.Exit()
+                    Return False
                 End If
 
                 Dim strCon As String = ""
@@ -61,9 +64,8 @@ Public Class frmMTPrijava
                 ReDim strConStampa(4)
 
                 Dim myStream As IO.StreamReader
-                ' This reads SmartPOS.tom from the startup folder, while the check above looks for
-                ' myEXEname & ".tom".
-                myStream = New IO.StreamReader(Application.StartupPath & "\SmartPOS.tom")
+                ' This reads the same myEXEname & ".tom" file that the check above looks for.
+                myStream = New IO.StreamReader(myEXEname & ".tom")
                 strConStampa = Split(myStream.ReadLine(), "@")
 
                 ' The server, database, user and password come from the decrypted settings.
@@ -75,6 +77,7 @@ Public Class frmMTPrijava
                 If conSQL.State = ConnectionState.Closed Then conSQL.Open()
                 Dim dtbSQL As New DataTable
                 Dim strSQL As String = ""
+                Try
                 ' The row count of this lookup decides the statement: no row for nudID means
                 ' INSERT, otherwise UPDATE.
                 strSQL = "Select * from MT where MT=" & nudID.Value
@@ -150,6 +153,10 @@ Public Class frmMTPrijava
                     cmdSQL.ExecuteNonQuery()
                 End If
                 If conSQL.State = ConnectionState.Open Then conSQL.Close()
+                Finally
+                    cmdSQL.Dispose()
+                    conSQL.Dispose()
+                End Try
                 ' The location number is remembered under Param\MT only after the write succeeded.
                 SaveSetting(myEXEname, "Param", "MT", nudID.Value)
             Catch ex As Exception
@@ -304,10 +311,11 @@ Public Class frmMTPrijava
             Next
 
         End If
-        ' Application.Exit does not stop this handler; the database code below still runs.
+        ' Application.Exit does not stop this handler, so it is left right after the call.
         If Not My.Computer.FileSystem.FileExists(myEXEname.ToString & ".tom") Then
             moj_msgbox(My.Resources.NEDOSTAJE_SmartPOS_tom, My.Resources.MT)
             Application.Exit()
+            Exit Sub
         End If
 
         Dim strCon As String = ""
@@ -322,6 +330,7 @@ Public Class frmMTPrijava
         End If
         Dim dtbSQL As New DataTable
         Dim strSQL As String = ""
+        Try
         ' Load reads the record for myMT, while PrijavaMT later checks and writes the record for
         ' nudID, which the operator can change. With no record yet, nudID keeps myMT.
         nudID.Value = myMT
@@ -339,6 +348,9 @@ Public Class frmMTPrijava
         If conSQL.State = ConnectionState.Open Then
             conSQL.Close()
         End If
+        Finally
+            conSQL.Dispose()
+        End Try
 
         ' With no matching row the designer defaults stay, which are 06:00 to 23:00 on every day.
         If dtbSQL.Rows.Count > 0 Then
