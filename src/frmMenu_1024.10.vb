@@ -23,6 +23,13 @@ Partial Public Class frmMenu_1024
             sqlSignal.Parameters.AddWithValue("@ID", dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
             sqlSignal.ExecuteNonQuery()
 
+            If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
+                sqlSignal.CommandText = "Update NarudzbeCook set Stolica=0, Kolicina=1 where id=@ID"
+                sqlSignal.Parameters.Clear()
+                sqlSignal.Parameters.AddWithValue("@ID", dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
+                sqlSignal.ExecuteNonQuery()
+            End If
+
             fnPolPol = False
             lblPolaPola.Visible = fnPolPol
             lblStolica.Text = "0"
@@ -68,6 +75,7 @@ Partial Public Class frmMenu_1024
 
     Private Sub dgvNarudzba_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvNarudzba.CellClick
         If dgvNarudzba.Rows.Count = 0 Then Exit Sub
+        If dgvNarudzba.SelectedRows.Count = 0 Then Exit Sub
 
         ' Only tills with 33 in any of Funk1 to Funk8 get the small-portion button; on other tills
         ' its visibility is left unchanged.
