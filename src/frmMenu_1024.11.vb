@@ -326,7 +326,7 @@ Partial Public Class frmMenu_1024
             "" & myID & "," &
             "" & btnSlijed.Text & "," &
             "" & IDArtikla & ",@Naziv," &
-            "" & IIf((bon Or povratnaglava) = True, -Replace(IIf(fnPolPol, 0.5, 1), ",", "."), Replace(IIf(fnPolPol, 0.5, 1), ",", ".")) & "," &
+            "" & Replace(IIf((bon Or povratnaglava) = True, -IIf(fnPolPol, 0.5, 1), IIf(fnPolPol, 0.5, 1)), ",", ".") & "," &
             "" & Replace(ispravna_cijena, ",", ".") & "," &
             "" & menu.Rows(0).Item("Vrsta") & "," &
             "" & menu.Rows(0).Item("Printer") & "," &
@@ -388,7 +388,7 @@ Partial Public Class frmMenu_1024
                 "" & myID & "," &
                 "" & btnSlijed.Text & "," &
                 "" & IDArtikla & ",'" & Replace(menu.Rows(0).Item("Naziv"), "'", "") & "'," &
-                "" & IIf((bon Or povratnaglava) = True, -Replace(IIf(fnPolPol, 0.5, 1), ",", "."), Replace(IIf(fnPolPol, 0.5, 1), ",", ".")) & "," &
+                "" & Replace(IIf((bon Or povratnaglava) = True, -IIf(fnPolPol, 0.5, 1), IIf(fnPolPol, 0.5, 1)), ",", ".") & "," &
                 "" & Replace(ispravna_cijena, ",", ".") & "," &
                 "" & menu.Rows(0).Item("Vrsta") & "," &
                 "" & menu.Rows(0).Item("Printer") & "," &
@@ -432,7 +432,7 @@ Partial Public Class frmMenu_1024
                           "" & z + 1 & "," &
                           "" & dt_menu.Rows(z).Item("IDMenu") & "," &
                           "" & dt_menu.Rows(z).Item("IDArtikla") & "," &
-                          "" & IIf(bon Or povratnaglava, -Replace(dt_menu.Rows(z).Item("Kolicina"), ",", "."), Replace(dt_menu.Rows(z).Item("Kolicina"), ",", ".")) & "," &
+                          "" & Replace(IIf(bon Or povratnaglava, -dt_menu.Rows(z).Item("Kolicina"), dt_menu.Rows(z).Item("Kolicina")), ",", ".") & "," &
                           "" & dt_menu.Rows(z).Item("Grupa") & "," &
                           "" & dt_menu.Rows(z).Item("PDVID") & "," &
                           "" & dt_menu.Rows(z).Item("PPID") & "," &
@@ -451,7 +451,7 @@ Partial Public Class frmMenu_1024
                             "" & z + 1 & "," &
                             "" & dt_menu.Rows(z).Item("IDMenu") & "," &
                             "" & dt_menu.Rows(z).Item("IDArtikla") & "," &
-                            "" & IIf(bon Or povratnaglava, -Replace(dt_menu.Rows(z).Item("Kolicina"), ",", "."), Replace(dt_menu.Rows(z).Item("Kolicina"), ",", ".")) & "," &
+                            "" & Replace(IIf(bon Or povratnaglava, -dt_menu.Rows(z).Item("Kolicina"), dt_menu.Rows(z).Item("Kolicina")), ",", ".") & "," &
                             "" & dt_menu.Rows(z).Item("Grupa") & "," &
                             "" & dt_menu.Rows(z).Item("PDVID") & "," &
                             "" & dt_menu.Rows(z).Item("PPID") & "," &
@@ -468,10 +468,10 @@ Partial Public Class frmMenu_1024
             mTransaction.Rollback()
             mTransaction = Nothing
             moj_msgbox(ex.Message, "Sub Narudzba", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Exit Sub
         End Try
 
-        ' This runs after both a commit and a caught failure, because the Catch block does not
-        ' exit.
+        ' This runs only after a commit, because the Catch block exits.
         PrikazNarudzbe()
         ' The format depends on culture. For example, 1234.5 is shown as "1,234.50" under en-US.
         Dim str1 As String = Format(ispravna_cijena, "#,##0.00")
