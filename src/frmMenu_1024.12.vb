@@ -211,6 +211,7 @@ Partial Public Class frmMenu_1024
     Private Sub dgvNarudzba_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvNarudzba.DoubleClick
         ' This setting defaults to "1", so a double-click copies the selected article into the
         ' order unless it is switched off.
+        If dgvNarudzba.SelectedRows.Count = 0 Then Exit Sub
         If GetSetting(myEXEname, "Param", "KopirajNarudzbuDblClick", "1") = "1" Then
             Narudzba(dgvNarudzba.SelectedRows(0).Cells("IDArtikla").Value)
         End If
