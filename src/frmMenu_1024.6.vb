@@ -73,7 +73,7 @@ Partial Public Class frmMenu_1024
                 End If
                 AddHandler MyControlArray(i).MouseUp, AddressOf PLUGumb_Klik
                 MyControlArray(i).Cursor = Cursors.Hand
-                Dim ciFont As Single = CType(GetSetting(myEXEname, "Param", "FontVelicinaBrze", "8.25"), Single)
+                Dim ciFont As Single = CType(GetSetting(myEXEname, "Param", "FontVelicinaBrze", CStr(8.25!)), Single)
                 Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMenu_1024))
                 Dim fb As New CButtonLib.cBlendItems()
                 ' With SlikaDA set, the stored picture for this same position, layer, MT and
@@ -568,7 +568,7 @@ Partial Public Class frmMenu_1024
                 Cmd.ExecuteNonQuery()
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
