@@ -165,9 +165,9 @@ Partial Public Class frmMenu_1024
             ' The customer display shows the unit price and price times quantity to two decimals,
             ' for example 2.50 × 3 gives "7.50". The name is cut or padded to exactly 20
             ' characters.
-            PosDisp(dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("Cijena").Value.ToString, Format(dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("Cijena").Value * dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("Kolicina").Value, "#,##0.00"), dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("Kolicina").Value.ToString, "", Mid(dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("Naziv").Value, 1, 20).PadRight(20, " "), False)
+            PosDisp(dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("Cijena").Value.ToString, Format(dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("Cijena").Value * Kolicinu, "#,##0.00"), Kolicinu.ToString, "", Mid(dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("Naziv").Value, 1, 20).PadRight(20, " "), False)
         Else
-            PosDisp(dgvNarudzba.SelectedRows(0).Cells("Cijena").Value.ToString, Format(dgvNarudzba.SelectedRows(0).Cells("Cijena").Value * dgvNarudzba.SelectedRows(0).Cells("Kolicina").Value, "#,##0.00"), dgvNarudzba.SelectedRows(0).Cells("Kolicina").Value.ToString, "", Mid(dgvNarudzba.SelectedRows(0).Cells("Naziv").Value, 1, 20).PadRight(20, " "), False)
+            PosDisp(dgvNarudzba.SelectedRows(0).Cells("Cijena").Value.ToString, Format(dgvNarudzba.SelectedRows(0).Cells("Cijena").Value * Kolicinu, "#,##0.00"), Kolicinu.ToString, "", Mid(dgvNarudzba.SelectedRows(0).Cells("Naziv").Value, 1, 20).PadRight(20, " "), False)
         End If
 
         ' The grid is reloaded from the database after all updates have run.
