@@ -111,17 +111,17 @@ Partial Public Class frmMenu_1024
         Else
             ' Dt row k goes into slot k+1 as a group and option pair. Dt must have IDGrupe and
             ' IDOpcije columns that convert to Long. Only slots up to Dt.Rows.Count are written,
-            ' and higher slots keep their stored values. Rows after the fifth are ignored.
+            ' and higher slots are reset to 0 with slot 1. Rows after the fifth are ignored.
             If Grade Then  'resem
                 ' With three rows in Dt, slots 1 to 3 are written and the Exit Sub before slot 4
                 ' ends the method.
                 SQLc.CommandText = "Update Narudzbe set OpcijaIDGrupe1=" & CLng(Dt.Rows(0).Item("IDGrupe")) & ", " &
-                                   "OpcijaID1=" & CLng(Dt.Rows(0).Item("IDOpcije")) & " where ID=" & CLng(dgvNarudzba.SelectedRows(0).Cells("ID").Value)
+                                   "OpcijaID1=" & CLng(Dt.Rows(0).Item("IDOpcije")) & ", OpcijaIDGrupe2=0, OpcijaID2=0, OpcijaIDGrupe3=0, OpcijaID3=0, OpcijaIDGrupe4=0, OpcijaID4=0, OpcijaIDGrupe5=0, OpcijaID5=0 where ID=" & CLng(dgvNarudzba.SelectedRows(0).Cells("ID").Value)
                 SQLc.ExecuteNonQuery()
 
                 If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
                     SQLc.CommandText = "Update NarudzbeCook set OpcijaIDGrupe1=" & CLng(Dt.Rows(0).Item("IDGrupe")) & ", " &
-                        "OpcijaID1=" & CLng(Dt.Rows(0).Item("IDOpcije")) & " where ID=" & CLng(dgvNarudzba.SelectedRows(0).Cells("ID").Value)
+                        "OpcijaID1=" & CLng(Dt.Rows(0).Item("IDOpcije")) & ", OpcijaIDGrupe2=0, OpcijaID2=0, OpcijaIDGrupe3=0, OpcijaID3=0, OpcijaIDGrupe4=0, OpcijaID4=0, OpcijaIDGrupe5=0, OpcijaID5=0 where ID=" & CLng(dgvNarudzba.SelectedRows(0).Cells("ID").Value)
                     SQLc.ExecuteNonQuery()
                 End If
 
@@ -178,12 +178,12 @@ Partial Public Class frmMenu_1024
                 ' No row is selected, so every write is keyed by the last grid row. The target
                 ' must match the one the article was read from.
                 SQLc.CommandText = "Update Narudzbe set OpcijaIDGrupe1=" & CLng(Dt.Rows(0).Item("IDGrupe")) & ", " &
-                                   "OpcijaID1=" & CLng(Dt.Rows(0).Item("IDOpcije")) & " where ID=" & CLng(dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
+                                   "OpcijaID1=" & CLng(Dt.Rows(0).Item("IDOpcije")) & ", OpcijaIDGrupe2=0, OpcijaID2=0, OpcijaIDGrupe3=0, OpcijaID3=0, OpcijaIDGrupe4=0, OpcijaID4=0, OpcijaIDGrupe5=0, OpcijaID5=0 where ID=" & CLng(dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
                 SQLc.ExecuteNonQuery()
 
                 If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
                     SQLc.CommandText = "Update NarudzbeCook set OpcijaIDGrupe1=" & CLng(Dt.Rows(0).Item("IDGrupe")) & ", " &
-                        "OpcijaID1=" & CLng(Dt.Rows(0).Item("IDOpcije")) & " where ID=" & CLng(dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
+                        "OpcijaID1=" & CLng(Dt.Rows(0).Item("IDOpcije")) & ", OpcijaIDGrupe2=0, OpcijaID2=0, OpcijaIDGrupe3=0, OpcijaID3=0, OpcijaIDGrupe4=0, OpcijaID4=0, OpcijaIDGrupe5=0, OpcijaID5=0 where ID=" & CLng(dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
                     SQLc.ExecuteNonQuery()
                 End If
 
