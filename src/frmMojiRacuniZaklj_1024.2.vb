@@ -204,7 +204,7 @@ Partial Public Class frmMojiRacuniZaklj_1024
             End If
 
         Catch ex As Exception
-
+            moj_msgbox(ex.Message, My.Resources.PAŽNJA2, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
@@ -219,6 +219,7 @@ Partial Public Class frmMojiRacuniZaklj_1024
             moj_msgbox(My.Resources.OPREZ & vbNewLine & vbNewLine & My.Resources.POSLOVNICA_JE_ZATVORENA, My.Resources.PROVJERA_POSLOVNICE, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
         Else
 
+            If e.RowIndex < 0 Then Exit Sub
             If dgvGlave.Rows(e.RowIndex).Cells("info").ColumnIndex = e.ColumnIndex Then
                 ' User 99999999 can't open receipts once myFiskalizirano is set.
                 If myID = 99999999 And myFiskalizirano = True Then Exit Sub
