@@ -105,6 +105,8 @@ Partial Public Class frmMojiRacuniZaklj_1024
             ' Any exception ends up here and is shown with its message, including an empty
             ' selection, since SelectedRows(0) throws then.
             Call moj_msgbox(My.Resources.GREŠKA_PRI_PROMJENI_R1_KUPCA & vbNewLine & vbNewLine & ex.Message, My.Resources.R1_RAČUN, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        Finally
+            CommType.Dispose()
         End Try
 
     End Sub
