@@ -220,8 +220,9 @@ Partial Public Class frmMojiRacuniZaklj_1024
         Dim dtStorno As DataTable
         dtStorno = Nothing
         ' The Storno flag is read from MPRGlava rather than from the grid, so a receipt cancelled
-        ' since the grid was loaded is still caught.
-        dtStorno = SelectResult("Select Storno from MPRGlava where ID=" & CLng(dgvGlave.SelectedRows(0).Cells("ID").Value), False, Nothing)
+        ' since the grid was loaded is still caught. MPRGlava has no IDOrg column: a closed
+        ' receipt's ID is the IDOrg it had in RacuniG.
+        dtStorno = SelectResult("Select Storno, ID as IDOrg from MPRGlava where ID=" & CLng(dgvGlave.SelectedRows(0).Cells("ID").Value), False, Nothing)
 
         If dtStorno.Rows(0).Item("Storno") <> 0 Then
             Call moj_msgbox(My.Resources.ODABRANI_RAČUN_JE_VEĆ_STORNIRA, My.Resources.STORNO, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
