@@ -1,5 +1,6 @@
 Imports System.Data.SqlClient
 Public Class frmMojiRacuniZaklj_Detalji_1024
+    Private StornoUspjesno As Boolean = False
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim dt As DataTable = SelectResult(" Select VrstePlacanja.Vrsta from MPRPlacanja inner join VrstePlacanja on VrstePlacanja.ID = MPRPlacanja.IDPlacanja where MPRPlacanja.ID =" & nudIDRacuna.Value)
         ' The first payment row's kind decides. Kinds 2, 3, 4 and 5 cannot be changed; these are
@@ -256,6 +257,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
         ' Storno must run before the numbering query below. It inserts its own RacuniG row, so
         ' MAX(BrRacuna)+1 here gives the number after the reversal's number.
         Storno(nudIDRacuna.Value, True)
+        If StornoUspjesno = False Then Exit Sub
 
 
 
@@ -300,6 +302,8 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
                     zki = modFiskal.ZKI(DateNow, BrojRacuna, FiskMTOznaka(Convert.ToInt32(GetSetting(myEXEname, "Param", "MT", "0"))), Convert.ToInt32(GetSetting(myEXEname, "Param", "BrKase", "0")), Format(Convert.ToDecimal(lblIznosP.Text), "#,##0.00"))
                     If zki = "" Then
                         moj_msgbox(My.Resources.ZKI_NIJE_GENERIRAN & vbNewLine & vbNewLine & My.Resources.NIJE_MOGUĆE_ISPISATI_RAČUN, My.Resources.PAŽNJA2, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        mTransaction.Rollback()
+                        mTransaction = Nothing
                         Exit Sub
                     End If
 
@@ -313,7 +317,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
             ' ID, and the new ID comes back from SCOPE_IDENTITY in the same batch. Datum combines
             ' the business date DatumZBO with the current clock time.
             sqlstr = "INSERT INTO RacuniG (Godina,MT,Kasa,Z,BrRacuna,Datum,Sat,Stol,DatumRacuna,Operater,Kupac,BrojR1,Popust,ZBO, " & _
-                     "Konobar,Loyalty,Tekst,IDOrg,BezPoreza,Sank,ZKI,ParagonBrRacun,StornoVezaID,NazivStola,USusPDV,IDPoziva,LoyalityRucnoID,PDVOslID,Orderman" & _
+                     "Konobar,Loyalty,Tekst,IDOrg,BezPoreza,Sank,ZKI,ParagonBrRacun,StornoVezaID,NazivStola,USusPDV,IDPoziva,LoyalityRucnoID,PDVOslID,Orderman,Dostava,Dostavljac" & _
                       ") " & _
                      "VALUES (" & Year(DatumPrometa1) & "," & _
                      GetSetting(myEXEname, "Param", "MT", "0") & "," & _
@@ -338,7 +342,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
                      IIf(dt.Rows(0)("USusPDV"), 1, 0) & ",'" & _
                      Replace(dt.Rows(0)("IDPoziva").ToString, "'", "''") & "'," & _
                      dt.Rows(0)("LoyalityRucnoID") & "," & dt.Rows(0)("PDVOslID") & "," & _
-                     IIf(dt.Rows(0)("Orderman"), 1, 0) & "); " & _
+                     IIf(dt.Rows(0)("Orderman"), 1, 0) & ",(SELECT Dostava FROM MPRGlava WHERE ID=" & dt.Rows(0)("ID") & "),(SELECT Dostavljac FROM MPRGlava WHERE ID=" & dt.Rows(0)("ID") & ")); " & _
                      "SELECT ID FROM RacuniG WHERE (ID = SCOPE_IDENTITY())"
 
             myQueryUpdate.CommandText = sqlstr
@@ -439,7 +443,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
 
 
         Catch ex As Exception
-            mTransaction.Rollback()
+            If mTransaction IsNot Nothing Then mTransaction.Rollback()
             mTransaction = Nothing
             moj_msgbox(ex.Message, My.Resources.Greška, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -469,6 +473,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
         Dim DateNow As DateTime = DateTime.Now
         Dim d As DataTable = SelectResult("Select IDSastojka,Sum(Kolicina*Normativ)as Kolicina from MPRNorm where ID=" & mIDRacuna & " group by IDSastojka")
 
+        StornoUspjesno = False
         mTransaction = myConnection.BeginTransaction()
 
         myQueryUpdate.Transaction = mTransaction
@@ -503,6 +508,8 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
                         zki = modFiskal.ZKI(DateNow, BrojRacuna, FiskMTOznaka(Convert.ToInt32(GetSetting(myEXEname, "Param", "MT", "0"))), Convert.ToInt32(GetSetting(myEXEname, "Param", "BrKase", "0")), Format(Convert.ToDecimal(lblIznosP.Text * -1), "#,##0.00"))
                         If zki = "" Then
                             moj_msgbox(My.Resources.ZKI_NIJE_GENERIRAN & vbNewLine & vbNewLine & My.Resources.NIJE_MOGUĆE_ISPISATI_RAČUN, My.Resources.PAŽNJA2, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            mTransaction.Rollback()
+                            mTransaction = Nothing
                             Exit Sub
                         End If
                     End If
@@ -606,6 +613,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
 
             mTransaction.Commit()
             mTransaction = Nothing
+            StornoUspjesno = True
 
             ' The reversal is fiscalized only after commit, and only when SlanjeUPU is True.
             If SlanjeUPU = True Then
@@ -628,7 +636,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
 
 
         Catch ex As Exception
-            mTransaction.Rollback()
+            If mTransaction IsNot Nothing Then mTransaction.Rollback()
             mTransaction = Nothing
             moj_msgbox(ex.Message, My.Resources.Greška, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
