@@ -120,6 +120,8 @@ Partial Public Class frmMojiRacuni_1024
             Exit Sub
         End If
 
+        If e.RowIndex < 0 Then Exit Sub
+
         If dgvGlave.Rows(e.RowIndex).Cells("odabir").ColumnIndex = e.ColumnIndex Then
 
             ' For this user ID with myFiskalizirano set, the click is ignored without a message.
@@ -216,13 +218,12 @@ Partial Public Class frmMojiRacuni_1024
 
         If Not form_loaded Then Exit Sub
 
-        prikaz_stavaka()
+        Me.BeginInvoke(New MethodInvoker(AddressOf prikaz_stavaka))
 
     End Sub
 
     Sub prikaz_stavaka()
-        ' Any failure, including no selected row, is swallowed, and the items grid keeps whatever
-        ' it showed before.
+        ' Any failure, including no selected row, is swallowed, and the items grid is cleared.
         Try
 
             ' Rows with the same article, price and discount are merged. Iznos applies the
@@ -232,7 +233,7 @@ Partial Public Class frmMojiRacuni_1024
             Me.DataGridView1.ClearSelection()
 
         Catch ex As Exception
-
+            Me.DataGridView1.DataSource = Nothing
         End Try
 
     End Sub
