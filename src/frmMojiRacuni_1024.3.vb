@@ -92,14 +92,12 @@ Partial Public Class frmMojiRacuni_1024
         If moj_msgbox(My.Resources.JESTE_LI_SIGURNI0, My.Resources.STORNO_RAČUNA, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then
             Exit Sub
         End If
-        ' The notice is pushed right after confirmation, so it is sent even if the reason prompt
-        ' or loyalty reversal later exits.
-        push_poruka(_smart_mobile_id, "Napravljen storno računa " & dgvGlave.SelectedRows(0).Cells("broj").Value & "<BR> (" & myUserName & ")")
 
         If (GetSetting(myEXEname, "Param", "FiskalnaBlagajna", "0") = "1") And (KasaPrebacena = False) Then
             ' Printer types 1, 3 and 4 hand the whole reversal to StornirajRacun by IDOrg. The
             ' reason prompt, loyalty reversal and Storno are all skipped on this path.
             If GetSetting(myEXEname, "Param", "FiskalniPrinter", "0") = "1" Or GetSetting(myEXEname, "Param", "FiskalniPrinter", "0") = "3" Or GetSetting(myEXEname, "Param", "FiskalniPrinter", "0") = "4" Then
+                push_poruka(_smart_mobile_id, "Napravljen storno računa " & dgvGlave.SelectedRows(0).Cells("broj").Value & "<BR> (" & myUserName & ")")
                 StornirajRacun(dvGlave.Rows(0).Item("IDOrg"))
                 Prikaz()
                 Exit Sub
@@ -148,6 +146,7 @@ Partial Public Class frmMojiRacuni_1024
         End If
 
         poruka_radim(True, "", "")
+        push_poruka(_smart_mobile_id, "Napravljen storno računa " & dgvGlave.SelectedRows(0).Cells("broj").Value & "<BR> (" & myUserName & ")")
         ' The grid amount is negated, so 125.50 is stored as -125.50.
         Storno(dgvGlave.SelectedRows(0).Cells("ID").Value, -dgvGlave.SelectedRows(0).Cells("Iznos").Value, False, KomentarStorno, dd_loy, False)
 
@@ -228,6 +227,7 @@ Partial Public Class frmMojiRacuni_1024
                     PosDisp("", "", "", "", "", False)
                     Return My.Resources.KRIVO_JE_DEFINIRAN_TERMINAL_ID
                 Else
+                    poruka_radim(True, "", "")
                     PosDisp("", "", "", "", "", False)
                     Return My.Resources.GREŠKA_PRI_PROVJERI_PREPAID_KA
                 End If
