@@ -15,7 +15,7 @@ Partial Public Class frmMojiRacuni_1024
     Inherits System.Windows.Forms.Form
 
     Public Sub Prikaz()
-        ' Any error ends the refresh silently, leaving the grid and labels as far as they got.
+        ' Any error ends the refresh with a message, leaving the grid and labels as far as they got.
         Try
             Dim where_uvjet As String = ""
 
@@ -151,6 +151,7 @@ Partial Public Class frmMojiRacuni_1024
                 Next
             End If
         Catch ex As Exception
+            moj_msgbox(ex.Message, My.Resources.Resources.Greška, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
     End Sub
