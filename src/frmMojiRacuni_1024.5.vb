@@ -124,6 +124,7 @@ Partial Public Class frmMojiRacuni_1024
 
                 goIOW.Endpoint.Address = New System.ServiceModel.EndpointAddress(GetSetting(myEXEname, "Param", "IOWriterServiceClient", ""))
                 goSNAC.Endpoint.Address = New System.ServiceModel.EndpointAddress(GetSetting(myEXEname, "Param", "SNACFacadeServiceClient", ""))
+                Try
 
 
                 For i_gantner As Integer = 0 To RsRacun_gantner.Rows.Count - 1
@@ -135,7 +136,7 @@ Partial Public Class frmMojiRacuni_1024
                         For i1 As Integer = 0 To lo.Items.Count - 1
                             ' A sale is deleted only when the medium currently holds the product
                             ' mapped from this receipt line.
-                            If lo.Items(i1).ProductId = gantner_find_gantner_id_usluge(RsRacun_gantner.Rows(i_gantner)("IDArtikla")) Then
+                            If lo.Items(i1).ProductId = gantner_find_gantner_id_usluge(CInt(RsRacun_gantner.Rows(i_gantner)("id_artikla"))) Then
                                 Dim lo2 As SmartNET_web_service.SNACFacadeDTO = goSNAC.SaleDelete(gantner_find_gantner_id_usluge(CInt(RsRacun_gantner.Rows(i_gantner)("id_artikla"))))
 
                             End If
@@ -143,7 +144,10 @@ Partial Public Class frmMojiRacuni_1024
                     End If
                 Next
 
-                goSNAC.Close()
+                Finally
+                    If goSNAC.State = System.ServiceModel.CommunicationState.Faulted Then goSNAC.Abort() Else goSNAC.Close()
+                    If goIOW.State = System.ServiceModel.CommunicationState.Faulted Then goIOW.Abort() Else goIOW.Close()
+                End Try
 
             End If
 
