@@ -3,20 +3,26 @@ Imports System.Threading
 
 Public Class frmNapomenaTrg
     Dim mbCancel As Boolean
+    Dim mbUcitano As Boolean
+    Dim mbNapomenaUGlavi As Boolean
 
 #Region " Events "
     ''' <summary>
-    ''' This runs on every activation, not only after Load, so the box is reloaded from the database
-    ''' each time the form regains focus.
+    ''' This runs on every activation, but the box is loaded only once per opening of the form,
+    ''' so text being edited is kept when the form regains focus.
     ''' </summary>
     Private Sub frmNapomenaTrg_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
 
-        UcitajNapomenu()
+        If mbUcitano = False Then
+            mbUcitano = True
+            UcitajNapomenu()
+        End If
 
     End Sub
     Private Sub frmNapomenaTrg_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Clears the selection in the cashier grid once this dialog closes.
         frmKasa.dgvKasa.ClearSelection()
+        mbUcitano = False
     End Sub
     Private Sub frmNapomenaTrg_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
@@ -67,7 +73,7 @@ Public Class frmNapomenaTrg
                 If nudBrStavke.Value <> 0 Then
                     dtTmp = SelectResult("Select Opis1,Opis2,Opis3,Opis4,Opis5 from RacuniS where ID=" & nudIDRacuna.Value & " and BrStavke=" & nudBrStavke.Value, False, Nothing)
                 End If
-                If dtTmp.Rows.Count = 0 Then
+                If dtTmp Is Nothing OrElse dtTmp.Rows.Count = 0 Then
                     txtNapomena.Clear()
                     txtNapomena.Focus()
                     Exit Sub
@@ -111,7 +117,7 @@ Public Class frmNapomenaTrg
         End If
 
         txtNapomena.Clear()
-        If chkOtvoreniOpis.Checked = False Then
+        If chkOtvoreniOpis.Checked = False Or mbNapomenaUGlavi = True Then
             ' 255 is the size of one note column, and 1275 is five columns of 255 for Opis1–Opis5.
             txtNapomena.MaxLength = 255
         Else
@@ -119,6 +125,7 @@ Public Class frmNapomenaTrg
         End If
 
         UcitajNapomenu()
+        mbUcitano = True
 
     End Sub
     Private Sub btnOdustani_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOdustani.Click
@@ -141,9 +148,9 @@ Public Class frmNapomenaTrg
         Dim myQuery As String = ""
         Dim myCommand As SqlCommand = New SqlCommand(myQuery, modPCKasa.myConnection, modPCKasa.mTransaction)
 
-        ' When NacinRada is not "0", the description is not written here. The dialog closes with
-        ' mbCancel False and DodatniOpis returns the split text to the caller.
-        If chkOtvoreniOpis.Checked = True And GetSetting(modPCKasa.myEXEname, "Param", "NacinRada", "1") <> "0" Then
+        ' When NacinRada is not "0", or the line number is zero, the description is not written here.
+        ' The dialog closes with mbCancel False and DodatniOpis returns the split text to the caller.
+        If chkOtvoreniOpis.Checked = True And (GetSetting(modPCKasa.myEXEname, "Param", "NacinRada", "1") <> "0" Or nudBrStavke.Value = 0) Then
             mbCancel = False
             Me.Close()
         ElseIf chkOtvoreniOpis.Checked = True And GetSetting(modPCKasa.myEXEname, "Param", "NacinRada", "1") = "0" Then
@@ -161,6 +168,12 @@ Public Class frmNapomenaTrg
             Opis3 = Trim(Mid(txtNapomena.Text, 511, 255))
             Opis4 = Trim(Mid(txtNapomena.Text, 766, 255))
             Opis5 = Trim(Mid(txtNapomena.Text, 1021, 255))
+
+            If Len(txtNapomena.Text) > 1275 Then
+                Poruka(My.Resources.PREDUGAČAK_TEKST_MAX_1275_ZNAK)
+                txtNapomena.Focus()
+                Exit Sub
+            End If
 
             Try
                 ' The shared modPCKasa transaction is assigned to the command, which was created
@@ -182,7 +195,7 @@ Public Class frmNapomenaTrg
                 Me.Close()
 
             Catch ex As Exception
-                mTransaction.Rollback()
+                If mTransaction IsNot Nothing Then mTransaction.Rollback()
                 mTransaction = Nothing
                 moj_msgbox(My.Resources.GREŠKA_PRI_SPREMANJU_DODATNOG_, My.Resources.DODATNI_OPIS, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
             End Try
@@ -209,7 +222,7 @@ Public Class frmNapomenaTrg
                 Me.Close()
 
             Catch ex As Exception
-                mTransaction.Rollback()
+                If mTransaction IsNot Nothing Then mTransaction.Rollback()
                 mTransaction = Nothing
                 moj_msgbox(My.Resources.GREŠKA_PRI_SPREMANJU_NAPOMENE, My.Resources.NAPOMENA_NA_RAČUNU, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
             End Try
@@ -261,6 +274,7 @@ Public Class frmNapomenaTrg
             lblTekst.Text = My.Resources.DODATNI_OPIS_ARTIKLA
         End If
 
+        mbNapomenaUGlavi = NapomenaUGlaviRacuna
         If NapomenaUGlaviRacuna = True Then
             txtNapomena.MaxLength = 255
         End If
