@@ -147,25 +147,25 @@ Public Class frmNeposlaniFiskalniRacuni
                 mTable = modPCKasa.SelectResult("Select RacuniG.ID, RacuniG.ZKI, 0 as Zakljuceni, RacuniG.IDOrg" & _
                                               " from RacuniG inner join RacuniP on RacuniG.ID = RacuniP.ID inner join VrstePlacanja on RacuniP.IDPlacanja = VrstePlacanja.ID where RacuniG.MT=" & GetSetting(modPCKasa.myEXEname, "Param", "MT", "0") & " and RacuniG.Kasa=" & GetSetting(modPCKasa.myEXEname, "Param", "BrKase", "0") & _
                                               " and RacuniG.JIR = '' and RacuniG.ZKI <> '' and RacuniG.ZKI <> '$' and RacuniG.Datum >='2013-01-01 00:00:00' and " & provjeraVrstePlacanja & " VrstePlacanja.Vrsta=0 or VrstePlacanja.Vrsta=1)" & _
-                                              " UNION ALL " & _
+                                              " UNION " & _
                                               "Select MPRGlava.ID, MPRGlava.ZKI, 1 as Zakljuceni, -1 as IDOrg" & _
                                               " from MPRGlava inner join MPRPlacanja on MPRGlava.ID = MPRPlacanja.ID inner join VrstePlacanja on MPRPlacanja.IDPlacanja = VrstePlacanja.ID where MPRGlava.MT=" & GetSetting(modPCKasa.myEXEname, "Param", "MT", "0") & " and MPRGlava.Kasa=" & GetSetting(modPCKasa.myEXEname, "Param", "BrKase", "0") & _
                                               " and MPRGlava.JIR = '' and MPRGlava.ZKI <> '' and MPRGlava.ZKI <> '$' and MPRGlava.Datum >='2013-01-01 00:00:00' and " & provjeraVrstePlacanja & " VrstePlacanja.Vrsta=0 or VrstePlacanja.Vrsta=1)", False, Nothing)
             Else
                 ' When Prepaid is not "0", the same two selects also run for the register number
-                ' BrKaseInt, giving four UNION ALL parts.
+                ' BrKaseInt, giving four UNION parts.
                 mTable = modPCKasa.SelectResult("Select RacuniG.ID, RacuniG.ZKI, 0 as Zakljuceni, RacuniG.IDOrg" & _
                                               " from RacuniG inner join RacuniP on RacuniG.ID = RacuniP.ID inner join VrstePlacanja on RacuniP.IDPlacanja = VrstePlacanja.ID where RacuniG.MT=" & GetSetting(modPCKasa.myEXEname, "Param", "MT", "0") & " and RacuniG.Kasa=" & GetSetting(modPCKasa.myEXEname, "Param", "BrKase", "0") & _
                                               " and RacuniG.JIR = '' and RacuniG.ZKI <> '' and RacuniG.ZKI <> '$' and RacuniG.Datum >='2013-01-01 00:00:00' and " & provjeraVrstePlacanja & " VrstePlacanja.Vrsta=0 or VrstePlacanja.Vrsta=1)" & _
-                                              " UNION ALL " & _
+                                              " UNION " & _
                                               "Select MPRGlava.ID, MPRGlava.ZKI, 1 as Zakljuceni, -1 as IDOrg" & _
                                               " from MPRGlava inner join MPRPlacanja on MPRGlava.ID = MPRPlacanja.ID inner join VrstePlacanja on MPRPlacanja.IDPlacanja = VrstePlacanja.ID where MPRGlava.MT=" & GetSetting(modPCKasa.myEXEname, "Param", "MT", "0") & " and MPRGlava.Kasa=" & GetSetting(modPCKasa.myEXEname, "Param", "BrKase", "0") & _
                                               " and MPRGlava.JIR = '' and MPRGlava.ZKI <> '' and MPRGlava.ZKI <> '$' and MPRGlava.Datum >='2013-01-01 00:00:00' and " & provjeraVrstePlacanja & " VrstePlacanja.Vrsta=0 or VrstePlacanja.Vrsta=1)" & _
-                                              " UNION ALL " & _
+                                              " UNION " & _
                                               "Select RacuniG.ID, RacuniG.ZKI, 0 as Zakljuceni, RacuniG.IDOrg" & _
                                               " from RacuniG inner join RacuniP on RacuniG.ID = RacuniP.ID inner join VrstePlacanja on RacuniP.IDPlacanja = VrstePlacanja.ID where RacuniG.MT=" & GetSetting(modPCKasa.myEXEname, "Param", "MT", "0") & " and RacuniG.Kasa=" & GetSetting(modPCKasa.myEXEname, "Param", "BrKaseInt", "0") & _
                                               " and RacuniG.JIR = '' and RacuniG.ZKI <> '' and RacuniG.ZKI <> '$' and RacuniG.Datum >='2013-01-01 00:00:00' and " & provjeraVrstePlacanja & " VrstePlacanja.Vrsta=0 or VrstePlacanja.Vrsta=1)" & _
-                                              " UNION ALL " & _
+                                              " UNION " & _
                                               "Select MPRGlava.ID, MPRGlava.ZKI, 1 as Zakljuceni, -1 IDOrg" & _
                                               " from MPRGlava inner join MPRPlacanja on MPRGlava.ID = MPRPlacanja.ID inner join VrstePlacanja on MPRPlacanja.IDPlacanja = VrstePlacanja.ID where MPRGlava.MT=" & GetSetting(modPCKasa.myEXEname, "Param", "MT", "0") & " and MPRGlava.Kasa=" & GetSetting(modPCKasa.myEXEname, "Param", "BrKaseInt", "0") & _
                                               " and MPRGlava.JIR = '' and MPRGlava.ZKI <> '' and MPRGlava.ZKI <> '$' and MPRGlava.Datum >='2013-01-01 00:00:00' and " & provjeraVrstePlacanja & " VrstePlacanja.Vrsta=0 or VrstePlacanja.Vrsta=1)", False, Nothing)
@@ -178,14 +178,14 @@ Public Class frmNeposlaniFiskalniRacuni
             mTable = modPCKasa.SelectResult("Select RacuniG.ID, RacuniG.ZKI, 0 as Zakljuceni, RacuniG.IDOrg" & _
                                               " from RacuniG inner join RacuniP on RacuniG.ID = RacuniP.ID inner join VrstePlacanja on RacuniP.IDPlacanja = VrstePlacanja.ID where RacuniG.MT=" & GetSetting(modPCKasa.myEXEname, "Param", "MT", "0") & " and RacuniG.Kasa=" & GetSetting(modPCKasa.myEXEname, "Param", "BrKase", "0") & _
                                               " and RacuniG.JIR = '' and (RacuniG.ZKI <> '' or RacuniG.ZKI = '') and RacuniG.Datum >= '2015-12-30 00:00:00' and " & provjeraVrstePlacanja & " VrstePlacanja.Vrsta=0 or VrstePlacanja.Vrsta=1)" & _
-                                              " UNION ALL " & _
+                                              " UNION " & _
                                               "Select MPRGlava.ID, MPRGlava.ZKI, 1 as Zakljuceni, -1 IDOrg" & _
                                               " from MPRGlava inner join MPRPlacanja on MPRGlava.ID = MPRPlacanja.ID inner join VrstePlacanja on MPRPlacanja.IDPlacanja = VrstePlacanja.ID where MPRGlava.MT=" & GetSetting(modPCKasa.myEXEname, "Param", "MT", "0") & " and MPRGlava.Kasa=" & GetSetting(modPCKasa.myEXEname, "Param", "BrKase", "0") & _
                                               " and MPRGlava.JIR = '' and (MPRGlava.ZKI <> '' or MPRGlava.ZKI = '') and MPRGlava.Datum >= '2015-12-30 00:00:00' and " & provjeraVrstePlacanja & " VrstePlacanja.Vrsta=0 or VrstePlacanja.Vrsta=1)", False, Nothing)
 
         End If
 
-        If mTable.Rows.Count > 0 Then
+        If mTable IsNot Nothing AndAlso mTable.Rows.Count > 0 Then
             Me.lblPoruka.Text = My.Resources.POSTOJE + mTable.Rows.Count.ToString + My.Resources._NE_POSLANIH_RAČUNA
             My.Application.DoEvents()
         Else
