@@ -37,9 +37,11 @@ Public Class frmNoviKupac
 
                 If nudIDKupca.Value = 0 Then 'unos novog kupca
 
-                    Dim DT As DataTable
-                    DT = SelectResult("Select Count(ID) as Br from AdresarEvidencijski where MT=" & GetSetting(myEXEname, "Param", "MT", ""), False, Nothing)
-                    Dim IDS As Int64 = CStr(99) & GetSetting(myEXEname, "Param", "MT", "").ToString.PadLeft(5, "0") & Mid(GetSetting(myEXEname, "Param", "BrKase", ""), 1, 3).ToString.PadLeft(3, "0") & (DT.Rows(0)("Br") + 1).ToString.PadLeft(8, "0")
+                    Dim Prefiks As String = CStr(99) & GetSetting(myEXEname, "Param", "MT", "").ToString.PadLeft(5, "0") & Mid(GetSetting(myEXEname, "Param", "BrKase", ""), 1, 3).ToString.PadLeft(3, "0")
+                    MyCommand.CommandText = "Select IsNull(Max(ID) % 100000000, 0) as Br from AdresarEvidencijski where MT=" & GetSetting(myEXEname, "Param", "MT", "") & " and ID between @Od and @Do"
+                    MyCommand.Parameters.AddWithValue("@Od", CLng(Prefiks & "00000000"))
+                    MyCommand.Parameters.AddWithValue("@Do", CLng(Prefiks & "99999999"))
+                    Dim IDS As Int64 = Prefiks & (MyCommand.ExecuteScalar + 1).ToString.PadLeft(8, "0")
                     Sql = "SET IDENTITY_INSERT AdresarEvidencijski ON; " _
                             & "INSERT INTO AdresarEvidencijski (ID,MB,PB,Naziv,Adresa,PTT,Grad,MT,UserOrg,DatumOrg,PTT2,Drzava,id_drzave) VALUES(" _
                             & IDS & ",'" & Replace(txtMB.Text, "'", "''") & "','" & Replace(txtOIB.Text, "'", "''") & "','" _
@@ -104,6 +106,7 @@ Public Class frmNoviKupac
             frmFindKupac.mKupac = nudIDKupca.Value
         Catch ex As Exception
             moj_msgbox(My.Resources.Greška_pri_spremanju_podataka_1 & vbCrLf & ex.Message, My.Resources.R_1_kupci, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Exit Sub
         End Try
         Me.Close()
         frmFindKupac.btnOdaberi_Click(sender, e)
@@ -154,15 +157,15 @@ Public Class frmNoviKupac
                 'običan kupac
                 dt = SelectResult("Select * from AdresarEvidencijski where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and MB='" & Replace(txtMB.Text, "'", "''") & "'", False, Nothing)
                 If dt.Rows.Count > 0 Then
-                    txtMB.Text = dt.Rows(0)("MB")
-                    txtOIB.Text = dt.Rows(0)("PB")
-                    txtNaziv.Text = dt.Rows(0)("Naziv")
+                    txtMB.Text = dt.Rows(0)("MB").ToString
+                    txtOIB.Text = dt.Rows(0)("PB").ToString
+                    txtNaziv.Text = dt.Rows(0)("Naziv").ToString
                     nudIDKupca.Value = dt.Rows(0)("ID")
-                    txtAdresa.Text = dt.Rows(0)("Adresa")
-                    txtGrad.Text = dt.Rows(0)("Grad")
-                    txtPTT.Text = dt.Rows(0)("PTT")
-                    txtDrzava.Text = dt.Rows(0)("Drzava")
-                    nudIDDrzave.Value = dt.Rows(0)("id_drzave")
+                    txtAdresa.Text = dt.Rows(0)("Adresa").ToString
+                    txtGrad.Text = dt.Rows(0)("Grad").ToString
+                    txtPTT.Text = dt.Rows(0)("PTT").ToString
+                    txtDrzava.Text = dt.Rows(0)("Drzava").ToString
+                    nudIDDrzave.Value = Val(dt.Rows(0)("id_drzave").ToString)
                 Else
                     If chkNoviKupac.Checked = True Then
                         txtNaziv.Text = ""
@@ -178,15 +181,15 @@ Public Class frmNoviKupac
             Else
                 dt = SelectResult("Select * from Adresar where MB='" & Replace(txtMB.Text, "'", "''") & "'", False, Nothing)
                 If dt.Rows.Count > 0 Then
-                    txtMB.Text = dt.Rows(0)("MB")
-                    txtOIB.Text = dt.Rows(0)("PB")
-                    txtNaziv.Text = dt.Rows(0)("NazivTvrtke")
+                    txtMB.Text = dt.Rows(0)("MB").ToString
+                    txtOIB.Text = dt.Rows(0)("PB").ToString
+                    txtNaziv.Text = dt.Rows(0)("NazivTvrtke").ToString
                     nudIDKupca.Value = dt.Rows(0)("ID")
-                    txtAdresa.Text = dt.Rows(0)("Adresa")
-                    txtGrad.Text = dt.Rows(0)("Grad")
-                    txtPTT.Text = dt.Rows(0)("PTT")
-                    txtDrzava.Text = dt.Rows(0)("Drzava")
-                    nudIDDrzave.Value = dt.Rows(0)("id_drzave")
+                    txtAdresa.Text = dt.Rows(0)("Adresa").ToString
+                    txtGrad.Text = dt.Rows(0)("Grad").ToString
+                    txtPTT.Text = dt.Rows(0)("PTT").ToString
+                    txtDrzava.Text = dt.Rows(0)("Drzava").ToString
+                    nudIDDrzave.Value = Val(dt.Rows(0)("id_drzave").ToString)
                 Else
                     If chkNoviKupac.Checked = True Then
                         txtNaziv.Text = ""
@@ -212,15 +215,15 @@ Public Class frmNoviKupac
                 'obični kupac
                 dt = SelectResult("Select * from AdresarEvidencijski where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and PB='" & Replace(txtOIB.Text, "'", "''") & "'", False, Nothing)
                 If dt.Rows.Count > 0 Then
-                    txtMB.Text = dt.Rows(0)("MB")
-                    txtOIB.Text = dt.Rows(0)("PB")
-                    txtNaziv.Text = dt.Rows(0)("Naziv")
+                    txtMB.Text = dt.Rows(0)("MB").ToString
+                    txtOIB.Text = dt.Rows(0)("PB").ToString
+                    txtNaziv.Text = dt.Rows(0)("Naziv").ToString
                     nudIDKupca.Value = dt.Rows(0)("ID")
-                    txtAdresa.Text = dt.Rows(0)("Adresa")
-                    txtGrad.Text = dt.Rows(0)("Grad")
-                    txtPTT.Text = dt.Rows(0)("PTT")
-                    txtDrzava.Clear()
-                    nudIDDrzave.Value = 0
+                    txtAdresa.Text = dt.Rows(0)("Adresa").ToString
+                    txtGrad.Text = dt.Rows(0)("Grad").ToString
+                    txtPTT.Text = dt.Rows(0)("PTT").ToString
+                    txtDrzava.Text = dt.Rows(0)("Drzava").ToString
+                    nudIDDrzave.Value = Val(dt.Rows(0)("id_drzave").ToString)
                 Else
                     If chkNoviKupac.Checked = True Then
                         txtNaziv.Text = ""
@@ -236,15 +239,15 @@ Public Class frmNoviKupac
             Else
                 dt = SelectResult("Select * from Adresar where PB='" & Replace(txtOIB.Text, "'", "''") & "'", False, Nothing)
                 If dt.Rows.Count > 0 Then
-                    txtMB.Text = dt.Rows(0)("MB")
-                    txtOIB.Text = dt.Rows(0)("PB")
-                    txtNaziv.Text = dt.Rows(0)("NazivTvrtke")
+                    txtMB.Text = dt.Rows(0)("MB").ToString
+                    txtOIB.Text = dt.Rows(0)("PB").ToString
+                    txtNaziv.Text = dt.Rows(0)("NazivTvrtke").ToString
                     nudIDKupca.Value = dt.Rows(0)("ID")
-                    txtAdresa.Text = dt.Rows(0)("Adresa")
-                    txtGrad.Text = dt.Rows(0)("Grad")
-                    txtPTT.Text = dt.Rows(0)("PTT")
-                    txtDrzava.Clear()
-                    nudIDDrzave.Value = 0
+                    txtAdresa.Text = dt.Rows(0)("Adresa").ToString
+                    txtGrad.Text = dt.Rows(0)("Grad").ToString
+                    txtPTT.Text = dt.Rows(0)("PTT").ToString
+                    txtDrzava.Text = dt.Rows(0)("Drzava").ToString
+                    nudIDDrzave.Value = Val(dt.Rows(0)("id_drzave").ToString)
                 Else
                     If chkNoviKupac.Checked = True Then
                         txtNaziv.Text = ""
