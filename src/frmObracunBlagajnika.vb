@@ -62,6 +62,7 @@ Public Class frmObracunBlagajnika
         oPath.AddArc(New Rectangle(0, Me.Height - 40, 40, 40), 90, 90)
         oPath.CloseFigure()
         Me.Region = New Region(oPath)
+        oPath.Dispose()
 
         ' Key hints are shown only in NacinRada mode 2.
         If GetSetting(myEXEname, "Param", "NacinRada", "0") = "2" Then
@@ -127,6 +128,7 @@ Public Class frmObracunBlagajnika
             If GetSetting(myEXEname, "Param", "UnosNovcanika", "0") = "1" Then
                 brNovcanika = 0
                 brNovcanika = ObracunNovcanika(GetSetting(myEXEname, "Param", "MT", "0"), GetSetting(myEXEname, "Param", "BrKase", "0"), myID)
+                If brNovcanika = 0 Then Exit Sub
                 ' Only receipts not yet closed and not yet tied to a count get this count's key.
                 myCommand.CommandText = "Update RacuniG set KonobarZakljucen = 1, IDNovcanika=" & brNovcanika & " where Konobar=" & myID & " and MT=@MT and Kasa=@Kasa and KonobarZakljucen=0 and IDNovcanika=0"
                 myCommand.Parameters.AddWithValue("@MT", CLng(GetSetting(myEXEname, "Param", "MT", "0")))
@@ -165,6 +167,7 @@ Public Class frmObracunBlagajnika
         Dim dr As DataTable
         Dim KeyField, RBr As Long
         Dim i As Integer
+        Dim zaglavljeUpisano As Boolean = False
 
         myCommand = New SqlCommand("", myConnection, mTransaction)
         dr = Nothing
@@ -197,6 +200,7 @@ Public Class frmObracunBlagajnika
                     myCommand.Parameters.Clear()
                     myCommand.Parameters.AddWithValue("@UserZaklj", "" & myUserName)
                     myCommand.ExecuteNonQuery()
+                    zaglavljeUpisano = True
                 End If
 
                 ' A comma decimal separator is turned into a dot so the amount reads as one SQL
@@ -213,7 +217,18 @@ Public Class frmObracunBlagajnika
             ObracunNovcanika = KeyField
         Catch ex As Exception
             moj_msgbox(My.Resources.GREŠKA_PRI_SPREMANJU_OBRAČUNA_ & vbNewLine & vbNewLine & ex.Message, My.Resources.OBRAČUN_DJELATNIKA, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
-            ' 0 means the save failed. The caller still runs its update with IDNovcanika=0.
+            If zaglavljeUpisano Then
+                Try
+                    myCommand.Parameters.Clear()
+                    myCommand.Parameters.AddWithValue("@ID", KeyField)
+                    myCommand.CommandText = "DELETE FROM NovcanikS WHERE ID=@ID"
+                    myCommand.ExecuteNonQuery()
+                    myCommand.CommandText = "DELETE FROM NovcanikG WHERE ID=@ID"
+                    myCommand.ExecuteNonQuery()
+                Catch
+                End Try
+            End If
+            ' 0 means the save failed. The caller then stops without closing the receipts.
             ObracunNovcanika = 0
         End Try
 
