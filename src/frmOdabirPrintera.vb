@@ -2,12 +2,16 @@ Public Class frmOdabirPrintera
 
     Private mbCancel As Boolean
     Private Odabir As Integer
+    Private mbPrvaAktivacija As Boolean
 
     Private Sub frmOdabirPrintera_Activated(sender As Object, e As EventArgs) Handles Me.Activated
 
-        DataGridView1.ClearSelection()
-        ' Runs on every activation, so regaining focus also drops the printer that was clicked.
-        Odabir = 0
+        If mbPrvaAktivacija Then
+            mbPrvaAktivacija = False
+            DataGridView1.ClearSelection()
+            ' Runs only on the first activation of each showing, so regaining focus keeps the printer that was clicked.
+            Odabir = 0
+        End If
 
     End Sub
 
@@ -50,6 +54,8 @@ Public Class frmOdabirPrintera
 
         End If
 
+        mbCancel = True
+        mbPrvaAktivacija = True
         Me.ShowDialog()
 
         If Not mbCancel Then
