@@ -59,9 +59,9 @@ Public Class frmOdjeli
             ' ID from being changed.
             nudOdjelID.Enabled = False
             nudOdjelID.Value = red.Cells("ID").Value
-            txtOdjelNaziv.Text = red.Cells("Naziv").Value
-            txtOdjelStraniNaziv.Text = red.Cells("StraniNaziv").Value
-            nudSort.Value = red.Cells("Sort").Value
+            txtOdjelNaziv.Text = red.Cells("Naziv").Value.ToString()
+            txtOdjelStraniNaziv.Text = red.Cells("StraniNaziv").Value.ToString()
+            nudSort.Value = If(IsDBNull(red.Cells("Sort").Value), nudSort.Minimum, CDec(red.Cells("Sort").Value))
 
             picKasa.Image = Nothing
             ' mjesto_primjene=1 together with the department ID is the key used by every image
