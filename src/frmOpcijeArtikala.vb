@@ -163,12 +163,21 @@ Public Class frmOpcijeArtikala
             Dim mSQL As String = ""
             ' The command starts with empty text. The text is replaced before each statement,
             ' while both parameters stay attached and are reused by every statement. It runs
-            ' on the shared connection and transaction.
+            ' on the shared connection, and the delete and insert run inside the shared
+            ' transaction or, when there is none, a local one.
             Dim myCommand As New SqlClient.SqlCommand(mSQL, myConnection, mTransaction)
             myCommand.Parameters.AddWithValue("@NazivOpcije", txtNazivOpcije.Text)
             myCommand.Parameters.AddWithValue("@User", My.User.Name)
+            Dim mLokalnaTransakcija As SqlClient.SqlTransaction = Nothing
+            Dim mOpcijaSpremljena As Boolean = False
 
             Try
+                If mTransaction Is Nothing Then
+                    mLokalnaTransakcija = myConnection.BeginTransaction()
+                    myCommand.Transaction = mLokalnaTransakcija
+                Else
+                    mTransaction.Save("SpremanjeOpcije")
+                End If
                 ' Delete-then-insert acts as the save for an option. An option is keyed by
                 ' group and option number together, so re-saving an existing pair replaces its
                 ' name and resets UserOrg, DatumOrg and Aktivno to 1. The same option number
@@ -182,6 +191,11 @@ Public Class frmOpcijeArtikala
                                           " VALUES ( " & nudIDGrupe.Value & "," & nudIDOpcije.Value & ",@NazivOpcije,@User,'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "',@User,'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "',1)"
                 myCommand.CommandText = mSQL
                 myCommand.ExecuteNonQuery()
+                If mLokalnaTransakcija IsNot Nothing Then
+                    mLokalnaTransakcija.Commit()
+                    myCommand.Transaction = mTransaction
+                End If
+                mOpcijaSpremljena = True
 
                 ' Reloads by the group number field, which may differ from the highlighted
                 ' group row if the number was typed.
@@ -199,6 +213,16 @@ Public Class frmOpcijeArtikala
                 Poruka(My.Resources.PODACI_SNIMLJENI0)
 
             Catch ex As Exception
+                If Not mOpcijaSpremljena Then
+                    Try
+                        If mLokalnaTransakcija IsNot Nothing Then
+                            mLokalnaTransakcija.Rollback()
+                        ElseIf mTransaction IsNot Nothing Then
+                            mTransaction.Rollback("SpremanjeOpcije")
+                        End If
+                    Catch
+                    End Try
+                End If
                 moj_msgbox(My.Resources.GREŠKA_PRI_SNIMANJU_OPCIJE, My.Resources.GRUPE_I_OPCIJE_GASTRO_ARTIKALA0, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             End Try
 
