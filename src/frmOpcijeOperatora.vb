@@ -61,6 +61,7 @@ Public Class frmOpcijeOperatora
                 tvOpcije.EndUpdate()
             End If
         Catch ex As Exception
+            tvOpcije.EndUpdate()
             poruka_radim(True, "", "")
             moj_msgbox(My.Resources.Greška_kod_učitavanja_opcija, My.Resources.Opcije_operatera, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
@@ -136,6 +137,7 @@ Public Class frmOpcijeOperatora
         Catch ex As Exception
             poruka_radim(True, "", "")
             moj_msgbox(My.Resources.GREŠKA_PRI_BRISANJU_OPCIJA_DJE, My.Resources.Djelatnici, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            Exit Sub
         End Try
         Dim dt, dtGrupe As DataTable
         dt = SelectResult("Select * from OpcijeSOSP order by IDOpcije", False, Nothing)
@@ -195,7 +197,7 @@ Public Class frmOpcijeOperatora
         Catch ex As Exception
             poruka_radim(True, "", "")
             moj_msgbox(My.Resources.GREŠKA_PRI_SNIMANJU_OPCIJA_DJE, My.Resources.Djelatnici, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-            Exit Sub
+            Throw
         End Try
     End Sub
 
