@@ -71,8 +71,9 @@ Public Class frmOstaleFunkcije
         End If
         push_poruka(_smart_mobile_id, "Napravljen međuobračun blagajne <BR>(" & myUserName & ")")
         ' poruka_radim(False) plus DoEvents lets the busy message paint before the long print.
-        ' poruka_radim(True) at the end is reached only if nothing throws.
+        ' poruka_radim(True) clears it at the end, and also before an error message is shown.
         poruka_radim(False)
+        Try
         My.Application.DoEvents()
         ' Fiscal printing is used only when FiskalnaBlagajna is "1" and KasaPrebacena is False. A
         ' FiskalniPrinter value not listed below prints nothing, yet the LOG entries after this If
@@ -150,6 +151,11 @@ Public Class frmOstaleFunkcije
                 CInt(GetSetting(myEXEname, "Param", "BrKaseInt", "0")), My.Resources.MEĐUOBRAČUN_X_SmartPOS_UGO)
         End If
         poruka_radim(True)
+        Catch ex As Exception
+            poruka_radim(True)
+            moj_msgbox(ex.Message, My.Resources.MEĐUOBRAČUN_x, _
+                    MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
     End Sub
 
     ''' <summary>
@@ -456,7 +462,7 @@ Public Class frmOstaleFunkcije
     ''' Keys call the click handlers directly, so a key works even when Load hid or disabled its
     ''' button; only the DozvolaOK check inside each handler still applies. KeyPreview is set in the
     ''' designer so these keys arrive even while a button has focus. Any exception from a handler is
-    ''' swallowed by the empty Catch below.
+    ''' shown in a message by the Catch below.
     ''' </summary>
     Private Sub frmOstaleFunkcije_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
@@ -487,7 +493,8 @@ Public Class frmOstaleFunkcije
 
             End If
         Catch ex As Exception
-
+            moj_msgbox(ex.Message, Me.Text, _
+                    MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
