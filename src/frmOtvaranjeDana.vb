@@ -23,6 +23,7 @@ Public Class frmOtvaranjeDana
             .CloseFigure()
         End With
         Me.Region = New Region(myPath)
+        myPath.Dispose()
 
     End Sub
 
@@ -66,6 +67,7 @@ Public Class frmOtvaranjeDana
             .CloseFigure()
         End With
         Me.Region = New Region(myPath)
+        myPath.Dispose()
 
         dtpDatum.Value = Date.Now.Date
 
@@ -94,7 +96,7 @@ Public Class frmOtvaranjeDana
     Private Sub btnOdustani_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOdustani.Click
         If GetSetting(myEXEname, "Param", "NacinRada", "1") = "2" Then
             Call frmLoginUGO.Show()
-        ElseIf GetSetting(myEXEname, "Param", "NacinRada", "0") = "0" Then
+        ElseIf GetSetting(myEXEname, "Param", "NacinRada", "1") = "0" Then
             Call frmIzbornik.Show()
         ElseIf nudForma.Value = 1 Then
             Call frmOstaleFunkcije.Show()
