@@ -387,7 +387,7 @@ Partial Module modNarudzbe
                                     End If
 
                                 End If
-                                cmdN.ExecuteNonQuery()
+                                Dim strNarUpd As String = cmdN.CommandText
                                 'dodao 30.6.2016
                                 'koristi se when mora ispisati samo stavke sa printera koji ima defiran no cook
                                 If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
@@ -412,6 +412,8 @@ Partial Module modNarudzbe
                                     cmdN.ExecuteNonQuery()
 
                                 End If
+                                cmdN.CommandText = strNarUpd
+                                cmdN.ExecuteNonQuery()
 
 
                             Else
@@ -431,7 +433,7 @@ Partial Module modNarudzbe
                                     End If
                                 End If
 
-                                cmdN.ExecuteNonQuery()
+                                Dim strNarUpd As String = cmdN.CommandText
                                 'koristi se when mora ispisati samo stavke sa printera koji ima defiran no cook
                                 If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
                                     'posebna update naudžba ako je NO_COOK na printeru
@@ -457,6 +459,8 @@ Partial Module modNarudzbe
                                     cmdN.ExecuteNonQuery()
 
                                 End If
+                                cmdN.CommandText = strNarUpd
+                                cmdN.ExecuteNonQuery()
 
                             End If
                         End If
@@ -494,7 +498,7 @@ Partial Module modNarudzbe
                                 cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & " and Tanjur in (" + Slijed + ")"
                             End If
                         End If
-                        cmdN.ExecuteNonQuery()
+                        Dim strNarUpd As String = cmdN.CommandText
                         'koristi se when mora ispisati samo stavke sa printera koji ima defiran no cook
                         If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
 
@@ -516,6 +520,8 @@ Partial Module modNarudzbe
 
                             cmdN.ExecuteNonQuery()
                         End If
+                        cmdN.CommandText = strNarUpd
+                        cmdN.ExecuteNonQuery()
 
                     Else
                         If FunkIspisNarudzbe Then
@@ -532,7 +538,7 @@ Partial Module modNarudzbe
                             End If
 
                         End If
-                        cmdN.ExecuteNonQuery()
+                        Dim strNarUpd As String = cmdN.CommandText
                         'koristi se when mora ispisati samo stavke sa printera koji ima defiran no cook
                         If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
 
@@ -555,6 +561,8 @@ Partial Module modNarudzbe
                             cmdN.ExecuteNonQuery()
 
                         End If
+                        cmdN.CommandText = strNarUpd
+                        cmdN.ExecuteNonQuery()
                     End If
                 End If
 
