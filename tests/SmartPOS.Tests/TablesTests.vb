@@ -511,6 +511,26 @@ Public Class TablesTests
     End Sub
 
     <Fact>
+    Public Sub Kitchen_screen_copy_of_a_line_without_a_printer_is_marked_printed_with_it()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Voda 796", 2D, 0)
+        SaveSetting(modPCKasa.myEXEname, "Param", "NarudzbeCook", "1")
+        Try
+            Using d As New Dialogs()
+                Assert.True(OtvoriStol(796))
+                Kucaj(a)
+                Klik(F.frmKasaUgo_1024.btnKraj)
+                Assert.Empty(d.Messages)
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "NarudzbeCook", "0")
+        End Try
+        Assert.Equal(1, CInt(db.Exec("SELECT Ispisano FROM Narudzbe WHERE Stol=796")))
+        Assert.Equal(1, CInt(db.Exec("SELECT Ispisano FROM NarudzbeCook WHERE Stol=796")))
+        Zatvori()
+    End Sub
+
+    <Fact>
     Public Sub Sub_tables_keep_their_own_lines_and_the_table_total_covers_all()
         Prijava("7301", "JT Konobar")
         Dim a = Artikl("JT Pizza 748", 10D), b = Artikl("JT Pasta 748", 9D)
