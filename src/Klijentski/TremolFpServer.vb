@@ -183,7 +183,7 @@ Namespace Klijentski
                 Serializer.Serialize(xmlWriter, Me, namespaces)
                 memoryStream.Seek(0, SeekOrigin.Begin)
 
-                streamReader = New StreamReader(memoryStream)
+                streamReader = New StreamReader(memoryStream, encoding)
                 Return streamReader.ReadToEnd()
             Finally
                 If streamReader IsNot Nothing Then streamReader.Dispose()
@@ -250,9 +250,9 @@ Namespace Klijentski
             Dim streamWriter As StreamWriter = Nothing
             Try
                 Dim xml = Serialize(encoding)
-                ' The file is always UTF-8 with a byte-order mark; the encoding argument affects
-                ' only the XML text. WriteLine adds a trailing line break.
-                streamWriter = New StreamWriter(fileName, False, Encoding.UTF8)
+                ' The file is written in the encoding argument, matching the XML declaration.
+                ' WriteLine adds a trailing line break.
+                streamWriter = New StreamWriter(fileName, False, encoding)
                 streamWriter.WriteLine(xml)
                 streamWriter.Close()
             Finally
