@@ -84,9 +84,8 @@ Namespace Obicni
                 ' ReadToEnd returns an empty string.
                 ms.Seek(0, SeekOrigin.Begin)
 
-                ' The reader relies on a byte order mark to pick the encoding and falls back to
-                ' UTF-8 when there is none.
-                sr = New StreamReader(ms)
+                ' The caller's encoding is given, so the bytes are read back as they were written.
+                sr = New StreamReader(ms, encoding)
                 Return sr.ReadToEnd()
             Finally
                 ' Disposing the reader also closes the memory stream, so the second Dispose has no
@@ -156,8 +155,8 @@ Namespace Obicni
             SaveToFile(fileName, Encoding.UTF8)
         End Sub
         ''' <summary>
-        ''' The encoding argument only shapes the generated XML. The file itself is always written
-        ''' as UTF-8 with a byte order mark, and any existing file is overwritten.
+        ''' The file is written in the encoding argument, matching the XML declaration, and any
+        ''' existing file is overwritten.
         ''' </summary>
         Overridable Sub SaveToFile(ByVal fileName As String, ByVal encoding As Encoding)
             Dim sw As StreamWriter = Nothing
@@ -165,7 +164,7 @@ Namespace Obicni
             Try
                 Dim xml As String = Serialize(encoding)
 
-                sw = New StreamWriter(fileName, False, Encoding.UTF8)
+                sw = New StreamWriter(fileName, False, encoding)
                 ' WriteLine adds a line break after the document, so the file is one newline
                 ' longer than Serialize returns.
                 sw.WriteLine(xml)
@@ -284,7 +283,7 @@ Namespace Obicni
                 ' Rewinding is required, or the returned string is empty.
                 ms.Seek(0, SeekOrigin.Begin)
 
-                sr = New StreamReader(ms)
+                sr = New StreamReader(ms, encoding)
                 Return sr.ReadToEnd()
             Finally
                 If sr IsNot Nothing Then sr.Dispose()
@@ -345,8 +344,7 @@ Namespace Obicni
             SaveToFile(fileName, Encoding.UTF8)
         End Sub
         ''' <summary>
-        ''' The file is always written as UTF-8 whatever encoding is passed. The encoding only
-        ''' affects the XML declaration text.
+        ''' The file is written in the encoding passed, matching the XML declaration.
         ''' </summary>
         Overridable Sub SaveToFile(ByVal fileName As String, ByVal encoding As Encoding)
             Dim sw As StreamWriter = Nothing
@@ -354,7 +352,7 @@ Namespace Obicni
             Try
                 Dim xml As String = Serialize(encoding)
 
-                sw = New StreamWriter(fileName, False, Encoding.UTF8)
+                sw = New StreamWriter(fileName, False, encoding)
                 sw.WriteLine(xml)
                 sw.Close()
             Finally
