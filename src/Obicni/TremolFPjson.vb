@@ -118,9 +118,8 @@ Namespace Obicni
                 Serializer.Serialize(xmlWriter, Me, settingsXML)
                 ' Rewinds so the reader starts at the first byte.
                 memoryStream.Seek(0, SeekOrigin.Begin)
-                ' The reader takes its encoding from a byte order mark and assumes UTF-8
-                ' otherwise.
-                streamReader = New StreamReader(memoryStream)
+                ' The caller's encoding is given, so the bytes are read back as they were written.
+                streamReader = New StreamReader(memoryStream, encoding)
                 Return streamReader.ReadToEnd()
             Finally
                 If streamReader IsNot Nothing Then
@@ -204,9 +203,9 @@ Namespace Obicni
                 ' Built before the file is opened, so a serialization error leaves an existing
                 ' file as it was.
                 Dim xmlString As String = Serialize(encoding)
-                ' Overwrites any existing file, always as UTF-8 with a byte order mark whatever
-                ' encoding was passed, and adds a trailing line break.
-                streamWriter = New StreamWriter(fileName, False, System.Text.Encoding.UTF8)
+                ' Overwrites any existing file, in the encoding passed, and adds a trailing line
+                ' break.
+                streamWriter = New StreamWriter(fileName, False, encoding)
                 streamWriter.WriteLine(xmlString)
                 streamWriter.Close()
             Finally
@@ -249,8 +248,7 @@ Namespace Obicni
             Try
                 ' A missing file throws here; the Boolean overloads return False instead.
                 fileStream = New FileStream(fileName, FileMode.Open, FileAccess.Read)
-                ' A byte order mark in the file takes precedence over the given encoding, so files
-                ' from SaveToFile read as UTF-8.
+                ' A byte order mark in the file takes precedence over the given encoding.
                 streamReader = New StreamReader(fileStream, encoding)
                 Dim xmlString As String = streamReader.ReadToEnd()
                 ' The file is released before parsing begins.
@@ -412,7 +410,7 @@ Namespace Obicni
                 ' Rewinds before reading back the written bytes.
                 memoryStream.Seek(0, SeekOrigin.Begin)
 
-                streamReader = New StreamReader(memoryStream)
+                streamReader = New StreamReader(memoryStream, encoding)
 
                 Return streamReader.ReadToEnd()
             Finally
@@ -498,8 +496,8 @@ Namespace Obicni
             Dim streamWriter As StreamWriter = Nothing
             Try
                 Dim xmlString As String = Serialize(encoding)
-                ' Always UTF-8 with a byte order mark, replacing any existing file.
-                streamWriter = New StreamWriter(fileName, False, System.Text.Encoding.UTF8)
+                ' Written in the encoding passed, replacing any existing file.
+                streamWriter = New StreamWriter(fileName, False, encoding)
                 streamWriter.WriteLine(xmlString)
                 streamWriter.Close()
             Finally
