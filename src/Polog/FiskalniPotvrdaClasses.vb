@@ -90,9 +90,10 @@ Namespace Polog
                 Serializer.Serialize(xmlWriter, Me, namespaces)
                 memoryStream.Seek(0, SeekOrigin.Begin)
 
-                ' Reading starts from position 0. StreamReader detects a byte-order mark, such as
-                ' the one Encoding.UTF8 writes, and leaves it out of the returned string.
-                streamReader = New StreamReader(memoryStream)
+                ' Reading starts from position 0, in the given encoding. StreamReader detects a
+                ' byte-order mark, such as the one Encoding.UTF8 writes, and leaves it out of the
+                ' returned string.
+                streamReader = New StreamReader(memoryStream, encoding)
                 Return streamReader.ReadToEnd()
             Finally
                 If streamReader IsNot Nothing Then streamReader.Dispose()
@@ -168,10 +169,9 @@ Namespace Polog
             Dim streamWriter As StreamWriter = Nothing
             Try
                 Dim xml = Serialize(encoding)
-                ' The file is always written as UTF-8 with a byte-order mark, whatever encoding is
-                ' passed; that argument only shapes the XML text and its declaration. False
+                ' The file is written in the encoding passed, matching the XML declaration. False
                 ' overwrites an existing file.
-                streamWriter = New StreamWriter(fileName, False, Encoding.UTF8)
+                streamWriter = New StreamWriter(fileName, False, encoding)
                 ' WriteLine adds a line break after the XML.
                 streamWriter.WriteLine(xml)
                 ' Close flushes the text to the file. The Dispose in Finally covers a WriteLine
@@ -216,7 +216,7 @@ Namespace Polog
             Try
                 fileStream = New FileStream(fileName, FileMode.Open, FileAccess.Read)
                 ' The encoding is used only when the file has no byte-order mark, since a mark
-                ' takes precedence. Files from SaveToFile carry a UTF-8 mark.
+                ' takes precedence.
                 textReader = New StreamReader(fileStream, encoding)
                 Dim xml As String = textReader.ReadToEnd()
                 textReader.Close()
@@ -285,7 +285,7 @@ Namespace Polog
                 Serializer.Serialize(xmlWriter, Me)
                 memoryStream.Seek(0, SeekOrigin.Begin)
 
-                streamReader = New StreamReader(memoryStream)
+                streamReader = New StreamReader(memoryStream, encoding)
                 Return streamReader.ReadToEnd()
             Finally
                 If streamReader IsNot Nothing Then streamReader.Dispose()
@@ -352,7 +352,7 @@ Namespace Polog
             Dim streamWriter As StreamWriter = Nothing
             Try
                 Dim xml = Serialize(encoding)
-                streamWriter = New StreamWriter(fileName, False, Encoding.UTF8)
+                streamWriter = New StreamWriter(fileName, False, encoding)
                 streamWriter.WriteLine(xml)
                 streamWriter.Close()
             Finally
