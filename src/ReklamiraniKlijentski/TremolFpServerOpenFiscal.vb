@@ -76,7 +76,7 @@ Namespace ReklamiraniKlijentski
                 ' The stream position is at the end after writing. Rewinding is what lets the
                 ' reader see the document.
                 ms.Seek(0, SeekOrigin.Begin)
-                sr = New StreamReader(ms)
+                sr = New StreamReader(ms, encoding)
                 xml = sr.ReadToEnd
             Finally
                 If Not sr Is Nothing Then
@@ -167,9 +167,8 @@ Namespace ReklamiraniKlijentski
             Try
                 Dim xml As String = Serialize(encoding)
 
-                ' Files are always written as UTF-8 with a byte-order mark, and the mark decides
-                ' the decoding on load.
-                sw = New StreamWriter(fileName, append:=False, encoding:=Encoding.UTF8)
+                ' Files are written in the encoding passed, matching the XML declaration.
+                sw = New StreamWriter(fileName, append:=False, encoding:=encoding)
                 sw.WriteLine(xml)
                 sw.Close()
             Finally
@@ -263,8 +262,8 @@ Namespace ReklamiraniKlijentski
         Private Shared sSerializer As XmlSerializer
 
         ''' <summary>
-        ''' The string is decoded from the written bytes by their byte-order mark, or as UTF-8 when
-        ''' there is none.
+        ''' The string is decoded from the written bytes in the given encoding, or by their
+        ''' byte-order mark when there is one.
         ''' </summary>
         Public Overridable Function Serialize(encoding As Encoding) As String
             Dim xml As String = Nothing
@@ -276,7 +275,7 @@ Namespace ReklamiraniKlijentski
                 Dim xw As XmlWriter = XmlWriter.Create(ms, New XmlWriterSettings With {.Encoding = encoding})
                 Serializer.Serialize(xw, Me)
                 ms.Seek(0, SeekOrigin.Begin)
-                sr = New StreamReader(ms)
+                sr = New StreamReader(ms, encoding)
                 xml = sr.ReadToEnd
             Finally
                 If Not sr Is Nothing Then
@@ -360,7 +359,7 @@ Namespace ReklamiraniKlijentski
             Try
                 Dim xml As String = Serialize(encoding)
 
-                sw = New StreamWriter(fileName, append:=False, encoding:=Encoding.UTF8)
+                sw = New StreamWriter(fileName, append:=False, encoding:=encoding)
                 sw.WriteLine(xml)
                 sw.Close()
             Finally
