@@ -91,10 +91,9 @@ Namespace ReklamiraniObicni
                 ' The serializer flushes the writer, but it leaves the position at the end.
                 ' Without rewinding, ReadToEnd would return an empty string.
                 ms.Seek(0, SeekOrigin.Begin)
-                ' No encoding is given here. A byte-order mark written for the chosen encoding
-                ' picks the decoding and is dropped from the text; without a mark the bytes are
-                ' read as UTF-8.
-                sr = New StreamReader(ms)
+                ' The chosen encoding is given here; a byte-order mark, if written, still picks
+                ' the decoding and is dropped from the text.
+                sr = New StreamReader(ms, encoding)
                 xml = sr.ReadToEnd
             Finally
                 ' Disposing the reader also disposes ms, so the later Dispose on ms has nothing
@@ -195,9 +194,8 @@ Namespace ReklamiraniObicni
             Try
                 Dim xml As String = Serialize(encoding)
 
-                ' The UTF-8 byte-order mark written here lets LoadFromFile decode the file
-                ' whatever encoding it is given.
-                sw = New StreamWriter(fileName, append:=False, encoding:=Encoding.UTF8)
+                ' Written in the encoding named by the XML declaration.
+                sw = New StreamWriter(fileName, append:=False, encoding:=encoding)
                 sw.WriteLine(xml)
                 ' Close flushes the text to disk. The Dispose in Finally only matters when writing
                 ' throws.
@@ -337,7 +335,7 @@ Namespace ReklamiraniObicni
                 ' xmlns:xsi and xmlns:xsd.
                 Serializer.Serialize(xw, Me)
                 ms.Seek(0, SeekOrigin.Begin)
-                sr = New StreamReader(ms)
+                sr = New StreamReader(ms, encoding)
                 xml = sr.ReadToEnd
             Finally
                 If Not sr Is Nothing Then
@@ -417,7 +415,7 @@ Namespace ReklamiraniObicni
             Try
                 Dim xml As String = Serialize(encoding)
 
-                sw = New StreamWriter(fileName, append:=False, encoding:=Encoding.UTF8)
+                sw = New StreamWriter(fileName, append:=False, encoding:=encoding)
                 sw.WriteLine(xml)
                 sw.Close()
             Finally
@@ -520,7 +518,7 @@ Namespace ReklamiraniObicni
                 Dim xw As XmlWriter = XmlWriter.Create(ms, New XmlWriterSettings With {.Encoding = encoding})
                 Serializer.Serialize(xw, Me)
                 ms.Seek(0, SeekOrigin.Begin)
-                sr = New StreamReader(ms)
+                sr = New StreamReader(ms, encoding)
                 xml = sr.ReadToEnd
             Finally
                 If Not sr Is Nothing Then
@@ -597,7 +595,7 @@ Namespace ReklamiraniObicni
             Try
                 Dim xml As String = Serialize(encoding)
 
-                sw = New StreamWriter(fileName, append:=False, encoding:=Encoding.UTF8)
+                sw = New StreamWriter(fileName, append:=False, encoding:=encoding)
                 sw.WriteLine(xml)
                 sw.Close()
             Finally
