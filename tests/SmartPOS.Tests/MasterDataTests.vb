@@ -299,6 +299,45 @@ Public Class MasterDataTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub A_retail_article_saved_without_a_barcode_gets_no_empty_barcode()
+        Dim pdv = Osnova()
+        Using d As New Dialogs(DialogResult.Yes)
+            Dim f As New frmArtikliTrg
+            f.Show()
+            f.btnNoviUnos.PerformClick()
+            f.txtNazivArtikla.Text = "JM Vrećica"
+            f.txtNazivKasa.Text = "JM Vrećica"
+            f.txtSifra.Text = "JM616"
+            Odaberi(f.cboJMJ, 6110)
+            Odaberi(f.cboOdjel, 6110)
+            Odaberi(f.cboPorez, pdv)
+            f.nudMPC.Value = 0.1D
+            f.btnSpremi.PerformClick()
+            Dim id = CLng(db.Exec("SELECT ID FROM Artikli WHERE Sifra='JM616'"))
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM EAN WHERE IDArtikla=@p0", id)))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub A_retail_article_found_by_barcode_after_a_name_search_is_shown()
+        Dim pdv = Osnova()
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan, JMJ) VALUES ('JM Sol 1kg', 'JM Sol', 'JM617', 9, 6110, @p0, 1, 6110)", pdv)
+        Dim id = CLng(db.Exec("SELECT ID FROM Artikli WHERE Sifra='JM617'"))
+        db.Exec("INSERT INTO EAN (IDArtikla, EAN, GlavniEAN) VALUES (@p0, '3850000061701', 1)", id)
+        Using d As New Dialogs(DialogResult.Yes)
+            Dim f As New frmArtikliTrg
+            f.Show()
+            f.txtPretraga.Text = "JM S"
+            f.txtTraziSifraBarcode.Text = "3850000061701"
+            Klik(f, "txtTraziSifraBarcode_KeyDown", New KeyEventArgs(Keys.Enter))
+            Assert.Equal("JM Sol 1kg", f.txtNazivArtikla.Text)
+            Assert.Empty(d.Messages)
+            f.Close()
+        End Using
+    End Sub
+
     Private Shared ReadOnly Property Forme As Global.SmartPOS.My.MyProject.MyForms
         Get
             Return Global.SmartPOS.My.MyProject.Forms
@@ -485,6 +524,22 @@ Public Class MasterDataTests
             f.btnBrisanje.PerformClick()
             Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Artikli WHERE ID=@p0", id)))
             Assert.Equal(2, d.Messages.Count)
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Daily_offer_articles_are_listed_under_the_daily_offer_kind()
+        Dim pdv = Osnova()
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan) VALUES ('JM Juha dana', 'JM Juha', 'JM615', 0, 6110, @p0, 1)", pdv)
+        Dim id = CLng(db.Exec("SELECT ID FROM Artikli WHERE Sifra='JM615'"))
+        db.Exec("INSERT INTO Artikli_Dodatno (IDArtikla, DnevnaPonuda) VALUES (@p0, 1)", id)
+        Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes)
+            Dim f As New frmArtikli
+            f.Show()
+            f.cboSortVrstaArtikla.SelectedIndex = 7
+            Klik(f, "cboSortVrstaArtikla_SelectionChangeCommitted")
+            Assert.Contains(f.DataGridView1.Rows.Cast(Of DataGridViewRow), Function(r) CLng(r.Cells("IDArtikla").Value) = id)
             f.Close()
         End Using
     End Sub
