@@ -108,8 +108,8 @@ Partial Public Class frmKasaUgo_1024
 
     ''' <summary>
     ''' Raw-text form of Ispis_VIPStolWIN: the confirmation for the items just moved from a table to
-    ''' a VIP table (the last moved order with its not yet printed lines, summed by name, price and
-    ''' discount) on the receipt printer. The lines are then marked printed.
+    ''' a VIP table (the last order moved from this table onto it, with its not yet printed lines,
+    ''' summed by name, price and discount) on the receipt printer. The lines are then marked printed.
     ''' </summary>
     Public Sub Ispis_VIPStol(ByVal stol As Integer, ByVal vip_stol As Integer)
         Dim zapis As String = ""
@@ -119,17 +119,17 @@ Partial Public Class frmKasaUgo_1024
             cmd.Parameters.AddWithValue("@MT", myMT)
             Dim DatumZ As Date = CDate(cmd.ExecuteScalar())
 
-            cmd.CommandText = "select isnull(max(BrojNarudzbe),0) from Narudzbe where vip_time > @DatumZ and stol_old=@Stol"
+            cmd.CommandText = "select isnull(max(BrojNarudzbe),0) from Narudzbe where vip_time > @DatumZ and stol_old=@Stol and stol=@VipStol and MT=@MTp and Kasa=@Kasa"
             cmd.Parameters.AddWithValue("@DatumZ", DatumZ)
             cmd.Parameters.AddWithValue("@Stol", stol)
+            cmd.Parameters.AddWithValue("@VipStol", vip_stol)
+            cmd.Parameters.AddWithValue("@MTp", CInt(Val(GetSetting(myEXEname, "Param", "MT", "0"))))
+            cmd.Parameters.AddWithValue("@Kasa", CInt(Val(GetSetting(myEXEname, "Param", "BrKase", "0"))))
             Dim narudzba_br As Integer = CInt(cmd.ExecuteScalar())
 
             Dim rst As New DataTable
             cmd.CommandText = "Select Naziv,SUM(Isnull(Kolicina,0)) as Kolicina, Cijena,Popust,sum((Kolicina*Cijena)-abs(Kolicina*Cijena*popust/100)) as Iznos FROM Narudzbe " &
                               "where stol=@VipStol AND MT=@MTp and Kasa=@Kasa and BrojNarudzbe=@Br and ispisano = 0 group by Naziv,Cijena,Popust order by Naziv"
-            cmd.Parameters.AddWithValue("@VipStol", vip_stol)
-            cmd.Parameters.AddWithValue("@MTp", CInt(Val(GetSetting(myEXEname, "Param", "MT", "0"))))
-            cmd.Parameters.AddWithValue("@Kasa", CInt(Val(GetSetting(myEXEname, "Param", "BrKase", "0"))))
             cmd.Parameters.AddWithValue("@Br", narudzba_br)
             Using reader As SqlDataReader = cmd.ExecuteReader()
                 rst.Load(reader)
@@ -160,6 +160,9 @@ Partial Public Class frmKasaUgo_1024
             zapis &= Crta & vbLf
             zapis &= ESC2String(myPrinter.ESCBold) & My.Resources.UKUPNO & Format(Ukupno, "#,##0.00").PadLeft(Math.Max(myPrinter.ZnakovaUredu - My.Resources.UKUPNO.Length, 1)) & ESC2String(myPrinter.ESCUnBold) & vbLf
 
+            zapis &= POSIspis(KrajIspisa(), True, "")
+            POSIspis(zapis, False, "")
+
             cmd.Parameters.Clear()
             cmd.CommandText = "update narudzbe set ispisano=1 where MT=@MT and Kasa=@Kasa and BrojNarudzbe=@Br and stol=@VipStol"
             cmd.Parameters.AddWithValue("@MT", CInt(Val(GetSetting(myEXEname, "Param", "MT", "0"))))
@@ -167,9 +170,6 @@ Partial Public Class frmKasaUgo_1024
             cmd.Parameters.AddWithValue("@Br", narudzba_br)
             cmd.Parameters.AddWithValue("@VipStol", vip_stol)
             cmd.ExecuteNonQuery()
-
-            zapis &= POSIspis(KrajIspisa(), True, "")
-            POSIspis(zapis, False, "")
         Catch ex As Exception
             moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_POTVRDE_KONZ, My.Resources.GREŠKA4, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
