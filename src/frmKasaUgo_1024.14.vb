@@ -260,7 +260,7 @@ Partial Public Class frmKasaUgo_1024
 
             Dim dtOdjeli As DataTable = Nothing
 
-            Dim FVB As Single = CSng(GetSetting(myEXEname, "Param", "FontVelicinaBrze", "8.25"))
+            Dim FVB As Single = CSng(GetSetting(myEXEname, "Param", "FontVelicinaBrze", CStr(8.25!)))
           
             Dim Skrojena_Slika As String = read_opt(1, 211)
 
