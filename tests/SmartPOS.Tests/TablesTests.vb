@@ -428,6 +428,47 @@ Public Class TablesTests
     End Sub
 
     <Fact>
+    Public Sub VIP_key_prints_the_confirmation_of_the_items_just_moved()
+        Dim konobar = Prijava("7381", "JT VIP 781")
+        db.Exec("UPDATE Operateri SET VIPStol=1781 WHERE ID=@p0", konobar)
+        Dim a = Artikl("JT Merlot 781", 30D)
+        PosPrinter()
+        SaveSetting(modPCKasa.myEXEname, "Param", "IspisiPotvrduZaVIPStol", "1")
+        ' An earlier round of table 781 went onto another VIP table as its order 9.
+        db.Exec("INSERT INTO Narudzbe (MT,Kasa,Stol,BrojNarudzbe,BrStavke,IDArtikla,Naziv,Kolicina,Cijena,Ispisano,stol_old,vip_time) VALUES (1,1,1782,9,1,@p0,'JT Merlot 781',1,30,1,781,GETDATE())", a)
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(781))
+            Kucaj(a)
+            Klik(FunkTipka(30))
+            Assert.Empty(d.Messages)
+        End Using
+        SaveSetting(modPCKasa.myEXEname, "Param", "IspisiPotvrduZaVIPStol", "0")
+        Assert.Contains("1781", File.ReadAllText(Spool("JT Merlot 781").Single()))
+        Assert.Equal(1, CInt(db.Exec("SELECT Ispisano FROM Narudzbe WHERE Stol=1781 AND stol_old=781")))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Plus_key_on_a_picked_returned_line_raises_it_by_one()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Sok 782", 3D)
+        db.Exec("UPDATE Kase SET Funk13=34,Funk14=35 WHERE MT=1 AND BrKase=1")
+        Using d As New Dialogs()
+            Assert.True(OtvoriStol(782))
+            Kucaj(a)
+            ' Minus twice on the new line: 1 skips 0 to -1, then -2.
+            Klik(FunkTipka(34))
+            Klik(FunkTipka(34))
+            Assert.Equal(-2D, Kolicina(782, a))
+            F.frmKasaUgo_1024.dgvKasaUgo.Rows(0).Selected = True
+            Klik(FunkTipka(35))
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal(-1D, Kolicina(782, a))
+        Zatvori()
+    End Sub
+
+    <Fact>
     Public Sub Reservation_made_on_the_floor_plan_is_listed_for_its_table_and_on_the_till_key()
         Prijava("7301", "JT Konobar")
         db.Exec("INSERT INTO PlanStolovaG (Naziv,MT,BrKase,PodBrKase) VALUES ('JT Sala',1,1,1)")
