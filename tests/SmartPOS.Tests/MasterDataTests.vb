@@ -875,6 +875,28 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Deleting_a_table_from_a_plan_keeps_the_other_tables_unsaved_moves()
+        db.Exec("INSERT INTO PlanStolovaG (Naziv,UserOrg,DatumOrg,MT,BrKase,PodBrKase,Dostava) VALUES ('JM Vrt','','2024-01-01',1,67,1,0)")
+        Dim plan = CLng(db.Exec("SELECT ID FROM PlanStolovaG WHERE Naziv='JM Vrt' AND BrKase=67"))
+        db.Exec("INSERT INTO PlanStolovaS (IDGlave,BrojStola,IDSlike,PosX,PosY,Height,Width) VALUES (@p0,7,0,10,10,80,80)", plan)
+        db.Exec("INSERT INTO PlanStolovaS (IDGlave,BrojStola,IDSlike,PosX,PosY,Height,Width) VALUES (@p0,8,0,100,10,80,80)", plan)
+        Using p1 As New Postavka("BrKase", "67"), d As New Dialogs(DialogResult.OK)
+            Dim menu = Forme.frmOstaleFunkcije
+            menu.Show()
+            Klik(menu, "btnSmartTable_Click")
+            Dim f = Forme.frmLayout
+            Odaberi(f.ComboBox1, plan)
+            ' Table 7 dragged elsewhere, not saved yet; then table 8 deleted with the Delete key.
+            Dim stol = Function(t As String) f.Controls.OfType(Of Button)().First(Function(b) b.Visible AndAlso b.Text = t)
+            stol("7").Location = New Drawing.Point(200, 120)
+            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(stol("8"), {New KeyEventArgs(Keys.Delete)})
+            Assert.Equal({"7"}, f.Controls.OfType(Of Button)().Where(Function(b) b.Visible).Select(Function(b) b.Text).ToArray())
+            Assert.Equal(New Drawing.Point(200, 120), stol("7").Location)
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub A_new_customer_entered_from_the_customer_search_is_returned_to_the_caller()
         Using d As New Dialogs(DialogResult.Yes),
               k1 As New Kad(Of frmFindKupac)(Sub(f) f.btnNoviKupac.PerformClick()),
