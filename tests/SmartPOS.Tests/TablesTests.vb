@@ -1129,6 +1129,32 @@ Public Class TablesTests
     End Sub
 
     <Fact>
+    Public Sub Half_and_half_undone_in_the_menu_puts_the_kitchen_copy_back_to_a_whole_portion()
+        Prijava("7301", "JT Konobar")
+        Dim pizza = Artikl("JT Pizza 781", 10D)
+        SaveSetting(modPCKasa.myEXEname, "Param", "NarudzbeCook", "1")
+        Try
+            Using d As New Dialogs()
+                Assert.True(OtvoriStol(781))
+                Klik(F.frmKasaUgo_1024.btnMenu)
+                Klik(Svi(Of CButtonLib.CButton)(F.frmMenu_1024).First(Function(b) b.Name.StartsWith("cbtnOdjel") AndAlso CStr(b.Tag) = "73"))
+                Klik(Svi(Of CButtonLib.CButton)(F.frmMenu_1024).First(Function(b) CStr(b.Tag) = CStr(pizza)))
+                ' Split into halves, then undone: one whole pizza on seat 0 again.
+                Klik(F.frmMenu_1024.cbtnPolPol)
+                Klik(F.frmMenu_1024.cbtnPolPol)
+                Klik(F.frmMenu_1024.cbtnOK)
+                Console.WriteLine(String.Join(" | ", d.Messages))
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "NarudzbeCook", "0")
+        End Try
+        Assert.Equal(1D, Kolicina(781, pizza))
+        Assert.Equal(1D, CDec(db.Exec("SELECT Kolicina FROM NarudzbeCook WHERE IDArtikla=@p0", pizza)))
+        Assert.Equal(0, CInt(db.Exec("SELECT Stolica FROM NarudzbeCook WHERE IDArtikla=@p0", pizza)))
+        Zatvori()
+    End Sub
+
+    <Fact>
     Public Sub Delivery_customer_found_by_phone_is_tied_to_the_delivery_order()
         Prijava("7301", "JT Konobar")
         Dim a = Artikl("JT Pizza 771", 9D)
