@@ -8,7 +8,7 @@ Imports SmartPOS
 ''' stand-in (FiskalService) and printed with its ZKI and JIR; a receipt paid while the service is
 ''' down, or before the register was fiscalised, is sent later by the resend job; copies and storno
 ''' from my receipts; the fiscalisation screen's connection test. Own numbers: MT 77, till 7,
-''' operator 7701, payment types 771-773, tables 770-779, articles named "JC ...".
+''' operator 7701, payment types 771-773, tables 770-780, articles named "JC ...".
 ''' </summary>
 <Collection("Program")>
 Public Class FiskalTests
@@ -81,6 +81,29 @@ Public Class FiskalTests
         Assert.Equal(zki, CStr(db.Exec("SELECT ZKI FROM RacuniG WHERE ID=@p0", id)))
         Assert.Contains("<tns:NakDost>true</tns:NakDost>", ZadnjiZahtjev())
         Assert.Equal(DateSerial(2000, 1, 1), modPCKasa.ImaNeposlanihRacunaUPU())
+    End Sub
+
+    <Fact>
+    Public Sub Receipt_paid_in_two_payment_lines_is_sent_once_by_the_resend_job()
+        k.Narudzba(780, "JC Tost 780", 1, 4D)
+        k.Servis.Stop()
+        Using d As New Dialogs()
+            mod_naplata.naplati_sve(Blagajna.Gotovina, 780)
+        End Using
+        Dim id = CLng(db.Exec("SELECT ID FROM RacuniG WHERE MT=@p0 AND Stol=780", k.MT))
+        Dim zki = CStr(db.Exec("SELECT ZKI FROM RacuniG WHERE ID=@p0", id))
+        ' Paid in two cash amounts, as the payment screen stores a split payment.
+        db.Exec("UPDATE RacuniP SET Iznos=1.5 WHERE ID=@p0", id)
+        db.Exec("INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum) VALUES (@p0,@p1,2.5,@p2)", id, Blagajna.Gotovina, Now)
+        k.Servis.Start()
+        Using d As New Dialogs()
+            Dim f As New frmNeposlaniFiskalniRacuni()
+            f.Show()
+            Application.DoEvents()
+            Klik(f.btnOK)
+            f.Close()
+        End Using
+        Assert.Equal(1, Directory.GetFiles(k.Servis.Log, "*-zahtjev.xml").Count(Function(x) File.ReadAllText(x).Contains(zki)))
     End Sub
 
     <Fact>
