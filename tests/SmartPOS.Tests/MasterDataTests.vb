@@ -912,6 +912,23 @@ Public Class MasterDataTests
             Assert.Equal("61000000002", db.Exec("SELECT PB FROM Adresar WHERE ID=@p0", id))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub A_customer_found_by_OIB_keeps_its_country_when_saved()
+        db.Exec("INSERT INTO Adresar (MB,PB,NazivTvrtke,Adresa,PTT,Grad,Kupac,Dobavljac,Aktivan,UserOrg,DatumOrg,Drzava,id_drzave) VALUES ('','61000000019','JM Kupac Ljubljana','Celovška 1','1000','Ljubljana',1,0,1,'jm',@p0,'Slovenija',5)", Now)
+        Using d As New Dialogs(DialogResult.Yes),
+              k1 As New Kad(Of frmFindKupac)(Sub(f) f.btnNoviKupac.PerformClick()),
+              k2 As New Kad(Of frmNoviKupac)(Sub(f)
+                                                 f.txtOIB.Text = "61000000019"
+                                                 f.NađiPoOIBu()
+                                                 f.txtAdresa.Text = "Celovška 2"
+                                                 f.btnOdaberi.PerformClick()
+                                             End Sub)
+            Forme.frmFindKupac.FindKupac(True)
+        End Using
+        Assert.Equal("Celovška 2", db.Exec("SELECT Adresa FROM Adresar WHERE PB='61000000019'"))
+        Assert.Equal("Slovenija", db.Exec("SELECT Drzava FROM Adresar WHERE PB='61000000019'"))
+    End Sub
 End Class
 
 ''' <summary>Sets one of the program's settings (GetSetting(myEXEname, "Param", key)) for a test and puts the old value back.</summary>
