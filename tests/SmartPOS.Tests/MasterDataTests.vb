@@ -929,6 +929,36 @@ Public Class MasterDataTests
         Assert.Equal("Celovška 2", db.Exec("SELECT Adresa FROM Adresar WHERE PB='61000000019'"))
         Assert.Equal("Slovenija", db.Exec("SELECT Drzava FROM Adresar WHERE PB='61000000019'"))
     End Sub
+
+    <Fact>
+    Public Sub Customer_picked_after_the_new_customer_entry_was_cancelled_is_returned()
+        db.Exec("INSERT INTO Adresar (NazivTvrtke,PB,Kupac,Aktivan) VALUES ('JM Stari kupac d.o.o.','62000000003',1,1)")
+        Dim stari = CLng(db.Exec("SELECT MAX(ID) FROM Adresar WHERE NazivTvrtke='JM Stari kupac d.o.o.'"))
+        Using d As New Dialogs(DialogResult.Yes),
+              k1 As New Kad(Of frmFindKupac)(Sub(f)
+                                                 f.btnNoviKupac.PerformClick()
+                                                 f.dgvKupci.ClearSelection()
+                                                 f.dgvKupci.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = stari).Selected = True
+                                                 f.btnOdaberi.PerformClick()
+                                             End Sub),
+              k2 As New Kad(Of frmNoviKupac)(Sub(f) f.btnOdustani.PerformClick())
+            Assert.Equal(stari, Forme.frmFindKupac.FindKupac(True))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Customer_picked_at_a_fiscal_register_with_a_printer_of_another_type_is_returned()
+        db.Exec("INSERT INTO AdresarEvidencijski (MB,PB,Naziv,Adresa,PTT,Grad,MT,UserOrg,DatumOrg) VALUES ('','63000000004','JM Obrt Ana','','','Zadar',1,'jm',@p0)", Now)
+        Dim id = CLng(db.Exec("SELECT MAX(ID) FROM AdresarEvidencijski WHERE Naziv='JM Obrt Ana'"))
+        Using p1 As New Postavka("MT", "1"), p2 As New Postavka("FiskalnaBlagajna", "1"), p3 As New Postavka("FiskalniPrinter", "2"), d As New Dialogs(DialogResult.Yes),
+              k1 As New Kad(Of frmFindKupac)(Sub(f)
+                                                 f.dgvKupci.ClearSelection()
+                                                 f.dgvKupci.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = id).Selected = True
+                                                 f.btnOdaberi.PerformClick()
+                                             End Sub)
+            Assert.Equal(id, Forme.frmFindKupac.FindKupac(False))
+        End Using
+    End Sub
 End Class
 
 ''' <summary>Sets one of the program's settings (GetSetting(myEXEname, "Param", key)) for a test and puts the old value back.</summary>
