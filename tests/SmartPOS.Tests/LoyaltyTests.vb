@@ -186,6 +186,20 @@ Public Class LoyaltyTests
     End Sub
 
     <Fact>
+    Public Sub L1_loyalty_card_read_with_the_readers_second_prefix_is_taken_without_it()
+        k.Prijava("8863", 226)
+        Kartica("JTLOY1063", "CardUserFullName=Iva Kos", "CardLoyaltyDiscount=5", "CardLoyaltyEnabled=1")
+        StolSDvaArtikla(863)
+        Using p As New Postavka("MSRPrefix2", ";"), d As New Dialogs(DialogResult.Yes)
+            Kasa88.Stol(863)
+            Using c = Ocitaj(";JTLOY1063")
+                Tipka(42)
+            End Using
+            Assert.Equal("JTLOY1063", F.frmKasaUgo_1024.lbl_loyalty_card.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub L2_prepaid_top_up_books_a_pay_in_and_the_card_service_credits_the_card()
         k.Prijava("8852", 226)
         Kartica("JTLOY1002", "CardUserFullName=Marko Marić", "CardAmount=5.00")
