@@ -294,7 +294,7 @@ Public Class frmOtvoreniStolovi_Artikli
                     If ProdajniArtikli Then
                         ' UNION ALL joins two separately grouped halves, regular tables and
                         ' deliveries. The same item can therefore come back as two rows.
-                        sql = "select idArtikla,naziv,sum(Kolicina) Kolicina from Narudzbe  Left JOIN Operateri on Narudzbe.Operater=Operateri.ID where Narudzbe.MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Narudzbe.Kasa = " & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Narudzbe.Stol <= " & Convert.ToInt32(GetSetting(myEXEname, "Param", "DefStol", "999")) & " group by IDArtikla,Naziv  UNION ALL select idArtikla,naziv,sum(Kolicina) Kolicina from Narudzbe  Left JOIN Operateri on Narudzbe.Operater=Operateri.ID where Narudzbe.MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Narudzbe.Kasa = " & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Narudzbe.Dostava = 1 group by IDArtikla,Naziv order by Naziv"
+                        sql = "select idArtikla,naziv,sum(Kolicina) Kolicina from Narudzbe  Left JOIN Operateri on Narudzbe.Operater=Operateri.ID where Narudzbe.MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Narudzbe.Kasa = " & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Narudzbe.Stol <= " & Convert.ToInt32(GetSetting(myEXEname, "Param", "DefStol", "999")) & " and Narudzbe.Dostava = 0 group by IDArtikla,Naziv  UNION ALL select idArtikla,naziv,sum(Kolicina) Kolicina from Narudzbe  Left JOIN Operateri on Narudzbe.Operater=Operateri.ID where Narudzbe.MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Narudzbe.Kasa = " & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Narudzbe.Dostava = 1 group by IDArtikla,Naziv order by Naziv"
                     Else
                         ' The ingredient version joins the same two sets with OR, so it returns
                         ' one row per ingredient.
@@ -334,7 +334,7 @@ Public Class frmOtvoreniStolovi_Artikli
                               "inner join Narudzbe on normg.idartikla = narudzbe.IDArtikla " & vbLf & _
                               "inner join artikli on norms.idsastojka = artikli.ID " & vbLf & _
                               "where normg.mt=" & myMT & " " & vbLf & _
-                              "and Narudzbe.MT= " & myMT & " and Narudzbe.Kasa=" & myKasa & " and Narudzbe.Stol <=" & Convert.ToInt32(GetSetting(myEXEname, "Param", "DefStol", "999")) & " and Narudzbe.Dostava=1 " & vbLf & _
+                              "and Narudzbe.MT= " & myMT & " and Narudzbe.Kasa=" & myKasa & " and Narudzbe.Stol <=" & Convert.ToInt32(GetSetting(myEXEname, "Param", "DefStol", "999")) & " and Narudzbe.Dostava=0 " & vbLf & _
                               "group by norms.IDSastojka,Artikli.Naziv order by Artikli.Naziv " & vbLf & _
                               "end " & vbLf & _
                               "else " & vbLf & _
@@ -344,7 +344,7 @@ Public Class frmOtvoreniStolovi_Artikli
                               "inner join Narudzbe on normg.idartikla = narudzbe.IDArtikla " & vbLf & _
                               "inner join artikli on norms.idsastojka = artikli.ID " & vbLf & _
                               "where normg.mt=-1 " & vbLf & _
-                              "and Narudzbe.MT= " & myMT & " and Narudzbe.Kasa=" & myKasa & " and Narudzbe.Stol <=" & Convert.ToInt32(GetSetting(myEXEname, "Param", "DefStol", "999")) & " and Narudzbe.Dostava=1 " & vbLf & _
+                              "and Narudzbe.MT= " & myMT & " and Narudzbe.Kasa=" & myKasa & " and Narudzbe.Stol <=" & Convert.ToInt32(GetSetting(myEXEname, "Param", "DefStol", "999")) & " and Narudzbe.Dostava=0 " & vbLf & _
                               "group by normS.IDSastojka,Artikli.Naziv order by Artikli.Naziv " & vbLf & _
                               "end "
 
