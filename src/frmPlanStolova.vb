@@ -131,7 +131,7 @@ Public Class frmPlanStolova
         If dtSQL.Rows.Count > 0 Then
             ' VrijemeZaOznakuStola is in minutes, and 0 turns marking off. For example, with 60, a
             ' first order at 12:00 and the time now 13:05, 65 > 60 and the table turns yellow.
-            If CDbl(GetSetting(myEXEname, "Param", "VrijemeZaOznakuStola", "0")) > 0 And DateDiff(DateInterval.Minute, dtSQL.Rows(0).Item("vr"), Date.Now) > CDbl(GetSetting(myEXEname, "Param", "VrijemeZaOznakuStola", "0")) Then
+            If CDbl(GetSetting(myEXEname, "Param", "VrijemeZaOznakuStola", "0")) > 0 And DateDiff(DateInterval.Minute, dtSQL.Compute("Min(vr)", ""), Date.Now) > CDbl(GetSetting(myEXEname, "Param", "VrijemeZaOznakuStola", "0")) Then
                 MyControlArrayTM(MyControlArrayTM.Count - 1).BackColor = Color.Yellow
             Else
                 MyControlArrayTM(MyControlArrayTM.Count - 1).BackColor = Color.Transparent
@@ -148,7 +148,7 @@ Public Class frmPlanStolova
                 With MyControlArrayTM(MyControlArrayTM.Count - 1)
                     ' Appends the open amount on a new line, e.g. 1234.5 shows as "(1,234.50)".
                     ' Separators follow the current culture.
-                    .Text += IIf(MyControlArrayTM(MyControlArrayTM.Count - 1).Text = "", "", vbLf) & "(" & Format(dtSQL.Rows(0).Item("izn"), "#,##0.00") & ")"
+                    .Text += IIf(MyControlArrayTM(MyControlArrayTM.Count - 1).Text = "", "", vbLf) & "(" & Format(dtSQL.Compute("Sum(izn)", ""), "#,##0.00") & ")"
                 End With
             Else
             End If
@@ -261,6 +261,7 @@ Public Class frmPlanStolova
             frmMojiRacuni_1024.Show()
             Me.Close()
         ElseIf StatusbtnNazivStola = 1 Then
+            cekaj_dugi_klik = False
             Call UnosNazivaStola(CType(CType(sender, System.Windows.Forms.Button).Tag, Long))
             StatusbtnNazivStola = 0
         Else
@@ -410,7 +411,9 @@ Public Class frmPlanStolova
 
                     Dim bytes As Byte() = DirectCast(command.ExecuteScalar(), Byte())
                     Dim img As Image = Image.FromStream(New IO.MemoryStream(bytes))
+                    Dim stariTlocrt As Image = Me.BackgroundImage
                     Me.BackgroundImage = img
+                    If stariTlocrt IsNot Nothing Then stariTlocrt.Dispose()
                     Me.BackgroundImageLayout = ImageLayout.None
                 Else
                     Me.BackgroundImage = Nothing
@@ -424,7 +427,12 @@ Public Class frmPlanStolova
             ' last draw, and that many are removed before redrawing.
             Dim BrojevokontrolnaArray As Integer = 0
             For Each ctr As System.Windows.Forms.Control In Controls
-                If TypeOf ctr Is Button Then BrojevokontrolnaArray = BrojevokontrolnaArray + 1
+                If TypeOf ctr Is Button Then
+                    BrojevokontrolnaArray = BrojevokontrolnaArray + 1
+                    Dim staraSlikaStola As Image = ctr.BackgroundImage
+                    ctr.BackgroundImage = Nothing
+                    If staraSlikaStola IsNot Nothing Then staraSlikaStola.Dispose()
+                End If
             Next
             For n As Integer = 0 To BrojevokontrolnaArray - 1
                 MyControlArrayTM.Remove()
