@@ -111,6 +111,8 @@ Public Class frmPolog
     End Sub
 
     Private Sub btnZarez_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnZarez.Click
+        If InStr(UneseniIznos, ",") > 0 Then Exit Sub
+        If UneseniIznos = "" Then UneseniIznos = "0"
         UneseniIznos = UneseniIznos & ","
         nudPolog.Value = UneseniIznos
     End Sub
