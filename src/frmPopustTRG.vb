@@ -100,7 +100,11 @@ Public Class frmPopustTRG
         Else
             ' Amount mode: the percent is derived from the amount, e.g. 30.00 off 200.00 is stored
             ' as 15.00000.
-            nudPopust1.Value = Format((CDec(nudPopust.Value) / CDec(lblIznos.Text)) * 100, "#,##0.00000")
+            If CDec(lblIznos.Text) = 0 Then
+                nudPopust1.Value = 0
+            Else
+                nudPopust1.Value = Format((CDec(nudPopust.Value) / CDec(lblIznos.Text)) * 100, "#,##0.00000")
+            End If
             frmKasa.lblPrIznos.Text = CDec(lblIznos.Text) - CDec(nudPopust.Value)
             frmKasa.lblPrIznos.Text = Format(CDec(frmKasa.lblPrIznos.Text), "#,##0.00")
             frmKasa.lblPrPopust.Text = Format(CDec(nudPopust1.Value), "#,##0.00000")
@@ -144,6 +148,8 @@ Public Class frmPopustTRG
             Else
                 nudPopust.Value = iznosX
             End If
+        ElseIf iznosX > nudPopust.Maximum Or iznosX < nudPopust.Minimum Then
+            nudPopust.Value = 0
         Else
             nudPopust.Value = iznosX
         End If
