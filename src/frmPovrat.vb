@@ -114,7 +114,7 @@ Public Class frmPovrat
                 Next
             End If
         Catch ex As Exception
-
+            moj_msgbox(My.Resources.GREŠKA_PRI_SPREMANJU_STAVKE, My.Resources.POVRAT, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
     End Sub
@@ -758,8 +758,9 @@ Public Class frmPovrat
             End If
 
         Catch ex As Exception
-            ' This Catch only hides the busy message. No error is shown.
+            ' This Catch hides the busy message and shows the closing error.
             poruka_radim(True, "", "")
+            moj_msgbox(My.Resources.GREŠKA_PRI_ZAKLJUČENJU_POVRATA, My.Resources.POVRAT, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
 
