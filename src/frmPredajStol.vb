@@ -81,7 +81,8 @@ Public Class frmPredajStol
                 sqlComm.CommandText = "UPDATE Narudzbe SET " & _
                                       "Operater = " & myID & _
                                       " WHERE MT=" & CInt(GetSetting(myEXEname, "Param", "MT", "0")) & _
-                                      " and Kasa=" & CInt(GetSetting(myEXEname, "Param", "BrKase", "0")) & myms2
+                                      " and Kasa=" & CInt(GetSetting(myEXEname, "Param", "BrKase", "0")) & myms2 & _
+                                      IIf(chk_prebaci_sve_stolove.Checked = True, " and Operater=" & CInt(Me.nudIDOperatera.Value), "")
 
                 sqlComm.ExecuteNonQuery()
 
@@ -90,7 +91,8 @@ Public Class frmPredajStol
                     sqlComm.CommandText = "UPDATE NarudzbeCook SET " & _
                                           "Operater = " & myID & _
                                           " WHERE MT=" & CInt(GetSetting(myEXEname, "Param", "MT", "0")) & _
-                                          " and Kasa=" & CInt(GetSetting(myEXEname, "Param", "BrKase", "0")) & myms2
+                                          " and Kasa=" & CInt(GetSetting(myEXEname, "Param", "BrKase", "0")) & myms2 & _
+                                          IIf(chk_prebaci_sve_stolove.Checked = True, " and Operater=" & CInt(Me.nudIDOperatera.Value), "")
                     sqlComm.ExecuteNonQuery()
                 End If
 
@@ -99,7 +101,7 @@ Public Class frmPredajStol
                 ' and order pair once.
                 Dim myDT As DataTable = SelectResult(" Select Stol,BrojNarudzbe from Narudzbe where MT=" & CInt(GetSetting(myEXEname, "Param", "MT", "0")) & _
                                                      " and Kasa=" & CInt(GetSetting(myEXEname, "Param", "BrKase", "0")) & _
-                                                     myms2 & " and Ispisano=0 group by Stol,BrojNarudzbe", False, Nothing)
+                                                     myms2 & IIf(chk_prebaci_sve_stolove.Checked = True, " and Operater=" & myID, "") & " and Ispisano=0 group by Stol,BrojNarudzbe", False, Nothing)
 
                 For i As Integer = 0 To myDT.Rows.Count - 1
 
@@ -140,7 +142,7 @@ Public Class frmPredajStol
 
                             End If
 
-                            LOG(GetSetting(myEXEname, "Param", "MT", "0"), GetSetting(myEXEname, "Param", "BrKase", "0"), My.Resources.DJELATNIK0 & lblKonobar.Text & My.Resources._PREDAO_STOL & lblStol.Text & My.Resources._DJELATNIKU & sImeOperatera)
+                            LOG(GetSetting(myEXEname, "Param", "MT", "0"), GetSetting(myEXEname, "Param", "BrKase", "0"), My.Resources.DJELATNIK0 & lblKonobar.Text & My.Resources._PREDAO_STOL & myStol & My.Resources._DJELATNIKU & sImeOperatera)
 
 
                         Catch ex As Exception
@@ -276,10 +278,10 @@ Public Class frmPredajStol
     Public Sub ProcessSerialData(ByVal Buffer As String)
         ' The 12-character prefix is followed by the card code, which is taken as the next 10
         ' characters. For example, "EVT_OC_READ_0123456789" gives "0123456789".
-        If Mid(Buffer, 1, 12) = "EVT_OC_READ_" Then
+        If Mid(Buffer, InStr(Buffer, Chr(2)) + 1, 12) = "EVT_OC_READ_" Then
             System.Console.Beep(CInt(GetSetting(myEXEname, "Param", "FrekvancijaZvukaRFID", "1000")), CInt(GetSetting(myEXEname, "Param", "DuzinaZvukaRFID", "200")))
 
-            txtLogin.Text = Mid(Buffer, 13, 10)
+            txtLogin.Text = Mid(Buffer, InStr(Buffer, Chr(2)) + 13, 10)
             Potvrda()
 
         Else
