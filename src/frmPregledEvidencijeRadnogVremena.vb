@@ -99,6 +99,7 @@ Public Class frmPregledEvidencijeRadnogVremena
             Catch ex As Exception
                 ' Closes the busy message so it does not stay open after a failure.
                 poruka_radim(True, "", "")
+                moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_DOKUMENTA & vbCrLf & ex.Message, My.Resources.ISPIS_DOKUMENTA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             End Try
         Else
             IspisEvidencijaRV()
