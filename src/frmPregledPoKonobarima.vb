@@ -49,15 +49,15 @@ Public Class frmPregledPoKonobarima
         ' waiter on this till.
         If Not DozvolaOK(308, myID, False) Then
             Tablica = SelectResult("select Operateri.ID as IDOperatera, ImeOperatera, SUM(Iznos) as Iznos from  RacuniG inner Join RacuniS on RacuniG.ID=RacuniS.ID " & _
-                " left join Operateri on RacuniG.Operater=Operateri.ID " & _
+                " left join Operateri on RacuniG.Konobar=Operateri.ID " & _
                 " where racuniG.MT=" & 0 + GetSetting(myEXEname, "Param", "MT", "0") & _
                 " and RacuniG.Kasa=" & 0 + GetSetting(myEXEname, "Param", "BrKase", "0") & _
                 " and RacuniG.KonobarZakljucen = 0 " & _
-                " and RacuniG.Operater = " & myID & _
+                " and RacuniG.Konobar = " & myID & _
                 " group by Operateri.ID, Operateri.ImeOperatera ", False, Nothing)
         Else
             Tablica = SelectResult("select Operateri.ID as IDOperatera, ImeOperatera, SUM(Iznos) as Iznos from  RacuniG inner Join RacuniS on RacuniG.ID=RacuniS.ID " & _
-                " left join Operateri on RacuniG.Operater=Operateri.ID " & _
+                " left join Operateri on RacuniG.Konobar=Operateri.ID " & _
                 " where racuniG.MT=" & 0 + GetSetting(myEXEname, "Param", "MT", "0") & _
                 " and RacuniG.Kasa=" & 0 + GetSetting(myEXEname, "Param", "BrKase", "0") & _
                 " and RacuniG.KonobarZakljucen = 0 " & _
@@ -115,14 +115,13 @@ Public Class frmPregledPoKonobarima
                                 Call FiskalniIspisObracunOperatera_2()
                             ElseIf GetSetting(myEXEname, "Param", "FiskalniPrinter", "0") = "3" Then
                                 Call ObracunKase(0 + GetSetting(myEXEname, "Param", "MT", "0"), 0 + GetSetting(myEXEname, "Param", "BrKase", "0"), 0, "01011000", "01011000", True, 0, False, True, "", False, False)
-                                Exit Sub
                             End If
                         Else
                             Call ObracunKase(0 + GetSetting(myEXEname, "Param", "MT", "0"), 0 + GetSetting(myEXEname, "Param", "BrKase", "0"), 0, "01011000", "01011000", True, 0, False, True, "", False, False)
                         End If
 
-                        ' Closes every open bill of this waiter on this location and till, not
-                        ' just the ones listed.
+                        ' Closes the open bills of this waiter on this location and till, the
+                        ' same set that is listed.
                         Za_Komand.CommandText = "Update RacuniG set KonobarZakljucen = 1 where Konobar = @Konobar and MT = @MT and Kasa = @Kasa"
                         Za_Komand.Parameters.AddWithValue("@Konobar", DataGridView1.SelectedRows(0).Cells("IDOperatera").Value)
                         Za_Komand.Parameters.AddWithValue("@MT", GetSetting(myEXEname, "Param", "MT", "0"))
