@@ -60,6 +60,7 @@ Public Class frmPregledUplataIsplata
     End Sub
 
     Private Sub Prikazi(VrstaDok As Int32)
+        mVrstaDok = VrstaDok
         Try
             ' Point of sale and till number come from the registry settings, and both default to
             ' 0. The till is stored as text with a BLAG prefix.
@@ -219,8 +220,9 @@ Public Class frmPregledUplataIsplata
             ' found above. The second argument is True for a deposit and False for a withdrawal,
             ' read from the label text.
             UplatiIsplati(0, IIf(dgv.SelectedRows(0).Cells("UplataIsplata").Value = "UPLATA", True, False), 0, True, dgv.SelectedRows(0).Cells("ID").Value)
+            Prikazi(mVrstaDok)
         Catch ex As Exception
-
+            moj_msgbox(ex.Message, My.Resources.STORNO, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
 
@@ -250,6 +252,24 @@ Public Class frmPregledUplataIsplata
     End Sub
 
     Private Sub btnSve_MouseUp(sender As Object, e As MouseEventArgs) Handles btnSve.MouseUp
+        Dim myButtonFillBlendUplata As New CButtonLib.cBlendItems
+        Dim myButtonFillBlendIsplata As New CButtonLib.cBlendItems
+
+        With myButtonFillBlendUplata
+            .iColor = {System.Drawing.Color.FromArgb(64, 0, 0),
+                       System.Drawing.Color.FromArgb(238, 232, 170)}
+            .iPoint = {0.0F, 1.0F}
+        End With
+
+        With myButtonFillBlendIsplata
+            .iColor = {System.Drawing.Color.FromArgb(64, 0, 0),
+                       System.Drawing.Color.FromArgb(255, 0, 0)}
+            .iPoint = {0.0F, 1.0F}
+        End With
+
+        Me.btnUplata.ColorFillBlend = myButtonFillBlendUplata
+        Me.btnIsplata.ColorFillBlend = myButtonFillBlendUplata
+        Me.btnSve.ColorFillBlend = myButtonFillBlendIsplata
 
         Prikazi(0)
     End Sub
