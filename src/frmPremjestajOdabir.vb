@@ -127,6 +127,7 @@ Public Class frmPremjestajOdabir
     Private Sub dgv1_Click(sender As Object, e As EventArgs) Handles dgv1.Click
         Try
             If dgv1.RowCount > 0 Then
+                If dgv1.SelectedRows.Count = 0 Then Exit Sub
                 mGostOdabran = True
                 nudIDGosta.Value = dgv1.SelectedRows(0).Cells("IDGosta").Value
                 txtGost.Text = dgv1.SelectedRows(0).Cells("NazivGosta").Value
@@ -245,9 +246,9 @@ Public Class frmPremjestajOdabir
                 bIsDostava = False
             End If
 
-            ' IsNumeric above only rejects non-numeric text. The entry is still converted to Int32
-            ' here.
-            NoviStol = Convert.ToInt32(txtNum.Text)
+            ' IsNumeric above only rejects non-numeric text. An entry that does not fit Int32 is
+            ' ignored here.
+            If Integer.TryParse(txtNum.Text, NoviStol) = False Then Exit Sub
             StariStol = Convert.ToInt32(lblStariStol.Text)
 
             If bIsDostava = True Then
@@ -304,9 +305,9 @@ Public Class frmPremjestajOdabir
                 If mGostOdabran = True Then 'gledaj jel ima gosta bez obzira jel bjezi ili ne
                     If dgv1.RowCount > 0 Then
                         For i As Integer = 0 To dgv1.RowCount - 1
-                            If NoviStol = dgv1.SelectedRows(0).Cells("Stol").Value Then 'gost sa stola na koji premjestamo
-                                intIDdruge = dgv1.SelectedRows(0).Cells("IDGosta").Value
-                                strNazivDruge = dgv1.SelectedRows(0).Cells("NazivGosta").Value
+                            If NoviStol = dgv1.Rows(i).Cells("Stol").Value Then 'gost sa stola na koji premjestamo
+                                intIDdruge = dgv1.Rows(i).Cells("IDGosta").Value
+                                strNazivDruge = dgv1.Rows(i).Cells("NazivGosta").Value
                                 bImaGosta = True
                                 Exit For
                             End If
