@@ -304,11 +304,18 @@ Public Class frmPremjestaj_1024
                     i += 1
 
                     ' If the same ID is still in the old-table grid, only part of the quantity
-                    ' moved, so the source row stays. Otherwise the whole row moved and the source
-                    ' rows are deleted.
+                    ' moved, so the source row stays. The source also stays while a later
+                    ' new-table row with the same ID has yet to be copied. Otherwise the whole row
+                    ' moved and the source rows are deleted.
                     bl = False
                     For tl = 0 To dgvNaStolu.RowCount - 1
                         If dgvNaNovomStolu.Rows(j).Cells("ID1").Value = dgvNaStolu.Rows(tl).Cells("ID").Value Then
+                            bl = True
+                            Exit For
+                        End If
+                    Next
+                    For tl = j + 1 To dgvNaNovomStolu.RowCount - 1
+                        If dgvNaNovomStolu.Rows(j).Cells("ID1").Value = dgvNaNovomStolu.Rows(tl).Cells("ID1").Value Then
                             bl = True
                             Exit For
                         End If
@@ -578,7 +585,7 @@ Public Class frmPremjestaj_1024
         br = frmKolicina.Num(False, My.Resources.BROJ_NARUDŽBE, False, 0D, False, False, False, -1L, -1D, False)
         If br = 0 Then Exit Sub
         For p = 0 To dgvNaNovomStolu.RowCount - 1
-            If dgvNaNovomStolu.Rows(p).Cells("N1").Value = br Then
+            If dgvNaNovomStolu.Rows(p).Cells("N1").Value = br AndAlso dgvNaNovomStolu.Rows(p).Cells("BioNaStolu1").Value = 0 Then
                 MasivPodataka(0) = dgvNaNovomStolu.Rows(p).Cells("N1").Value
                 MasivPodataka(1) = dgvNaNovomStolu.Rows(p).Cells("RB1").Value
                 MasivPodataka(2) = dgvNaNovomStolu.Rows(p).Cells("IDArtikla1").Value
@@ -591,7 +598,7 @@ Public Class frmPremjestaj_1024
             End If
         Next
         For p = dgvNaNovomStolu.RowCount - 1 To 0 Step -1
-            If dgvNaNovomStolu.Rows(p).Cells("N1").Value = br Then dgvNaNovomStolu.Rows.Remove(dgvNaNovomStolu.Rows(p))
+            If dgvNaNovomStolu.Rows(p).Cells("N1").Value = br AndAlso dgvNaNovomStolu.Rows(p).Cells("BioNaStolu1").Value = 0 Then dgvNaNovomStolu.Rows.Remove(dgvNaNovomStolu.Rows(p))
         Next
         Iznos()
     End Sub
@@ -607,6 +614,7 @@ Public Class frmPremjestaj_1024
         ' the decimal separator, and it cancels.
         MasivPodataka(4) = Format(frmKolicina.Num(True, My.Resources.KOLIČINA1, False, 0D, False, False, False, -1L, -1D, False), "#,##0.000")
         If MasivPodataka(4) = "0,000" Then Exit Sub
+        If CDec(MasivPodataka(4)) > CDec(dgvNaStolu.SelectedRows(0).Cells("Kolicina").Value) Then Exit Sub
         ' Entering the row's full quantity moves the whole row, so the ID is left only in the new
         ' grid. Any other amount leaves the same ID in both grids, so OK copies the moved part and
         ' keeps the source row.
