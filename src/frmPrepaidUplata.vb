@@ -63,6 +63,7 @@ Public Class frmPrepaidUplata
 
         ' An exception from ShowDialog is ignored. The result is still built from mbCancel and the
         ' current control values.
+        mbCancel = True
         Try
             Me.ShowDialog()
         Catch ex As Exception
@@ -183,7 +184,8 @@ Public Class frmPrepaidUplata
     End Sub
 
     Private Sub btnStorno_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnStorno.MouseUp
-        If Len(txtBroj.Text) = 0 Then
+        Dim dIznos As Decimal
+        If Len(txtBroj.Text) = 0 OrElse Not Decimal.TryParse(txtBroj.Text, dIznos) Then
             Poruka(My.Resources.ODABERITE_VRIJEDNOST_STORNA)
             My.Application.DoEvents()
             Exit Sub
