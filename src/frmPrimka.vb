@@ -554,7 +554,7 @@ Public Class frmPrimka
                 Dim mNazivMT As String = ""
                 Dim resNazivMT As DataTable
 
-                resNazivMT = SelectResult("Select NazivMT from MT where MT=" & GetSetting(myEXEname, "Param", "MT", "0"), False, Nothing)
+                resNazivMT = SelectResult("Select NazivMT from MT where MT=" & GetSetting(myEXEname, "Param", "MT", "1"), False, Nothing)
                 If resNazivMT.Rows.Count > 0 Then mNazivMT = resNazivMT.Rows(0)("NazivMT")
 
                 Dim rptRobni = New rptRobniDokumenti
@@ -601,6 +601,7 @@ Public Class frmPrimka
 
             Catch ex As Exception
                 poruka_radim(True, "", "")
+                moj_msgbox(ex.Message, My.Resources.ODABIR_ISPISA, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
             End Try
 
         Else
