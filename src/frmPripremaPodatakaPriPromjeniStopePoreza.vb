@@ -79,6 +79,7 @@ Public Class frmPripremaPodatakaPriPromjeniStopePoreza
         Catch ex As Exception
             ' The closing poruka_radim call is repeated here so it also runs on error.
             poruka_radim(True, "", "")
+            moj_msgbox(ex.Message, My.Resources.PRIPREMA_PRI_PROMJENI_STOPE_PO, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
         End Try
 
     End Sub
@@ -240,6 +241,13 @@ Public Class frmPripremaPodatakaPriPromjeniStopePoreza
 
         Catch ex As Exception
             poruka_radim(True, "", "")
+            If mTransaction IsNot Nothing Then
+                Try
+                    mTransaction.Rollback()
+                Catch
+                End Try
+                mTransaction = Nothing
+            End If
             moj_msgbox(My.Resources.GREŠKA_PRI_SPREMANJU_PODATAKA_2 & ID & " !" & vbCrLf & vbCrLf & ex.Message, My.Resources.PRIPREMA_PODATAKA_KOD_PROMJENE, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
         End Try
 
