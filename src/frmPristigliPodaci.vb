@@ -838,7 +838,7 @@ Public Class frmPristigliPodaci
 
                     Dim rpt As New rptPristigliDokument
                     rpt.SetDataSource(myTbl)
-                    frmCR.CrystalReportViewer1.ReportSource = rpt
+                    PostaviIzvjestaj(rpt)
 
                     rpt.SetParameterValue("NazivKorisnika", mNazivKorisnika)
                     rpt.SetParameterValue("AdresaKorisnika", mAdresaKorisnika)
@@ -898,7 +898,7 @@ Public Class frmPristigliPodaci
 
                     Dim rpt As New rptPristigliDokument
                     rpt.SetDataSource(myTbl)
-                    frmCR.CrystalReportViewer1.ReportSource = rpt
+                    PostaviIzvjestaj(rpt)
 
                     rpt.SetParameterValue("NazivKorisnika", mNazivKorisnika)
                     rpt.SetParameterValue("AdresaKorisnika", mAdresaKorisnika)
@@ -942,7 +942,7 @@ Public Class frmPristigliPodaci
 
                     Dim rpt As New rptPristigliDokument
                     rpt.SetDataSource(myTbl)
-                    frmCR.CrystalReportViewer1.ReportSource = rpt
+                    PostaviIzvjestaj(rpt)
 
                     rpt.SetParameterValue("NazivKorisnika", mNazivKorisnika)
                     rpt.SetParameterValue("AdresaKorisnika", mAdresaKorisnika)
@@ -998,7 +998,7 @@ Public Class frmPristigliPodaci
                     If mVrstaSkladista = "T" Or mVrstaSkladista = "K" Then
                         Dim rpt As New rptPristigliDokument
                         rpt.SetDataSource(myTbl)
-                        frmCR.CrystalReportViewer1.ReportSource = rpt
+                        PostaviIzvjestaj(rpt)
 
                         rpt.SetParameterValue("NazivKorisnika", mNazivKorisnika)
                         rpt.SetParameterValue("AdresaKorisnika", mAdresaKorisnika)
@@ -1025,7 +1025,7 @@ Public Class frmPristigliPodaci
                     Else
                         Dim rpt As New rptPristiglaMSUGO
                         rpt.SetDataSource(myTbl)
-                        frmCR.CrystalReportViewer1.ReportSource = rpt
+                        PostaviIzvjestaj(rpt)
                         rpt.SetParameterValue("NazivKorisnika", mNazivKorisnika)
                         rpt.SetParameterValue("AdresaKorisnika", mAdresaKorisnika)
                         rpt.SetParameterValue("Tel", mTelefon)
@@ -1059,7 +1059,7 @@ Public Class frmPristigliPodaci
 
                     Dim rpt As New rptPristigliCjenik
                     rpt.SetDataSource(myTbl)
-                    frmCR.CrystalReportViewer1.ReportSource = rpt
+                    PostaviIzvjestaj(rpt)
 
                     rpt.SetParameterValue("NazivKorisnika", mNazivKorisnika)
                     rpt.SetParameterValue("AdresaKorisnika", mAdresaKorisnika)
@@ -1113,7 +1113,7 @@ Public Class frmPristigliPodaci
 
                     Dim rpt As New rptPristigliDokument
                     rpt.SetDataSource(myTbl)
-                    frmCR.CrystalReportViewer1.ReportSource = rpt
+                    PostaviIzvjestaj(rpt)
 
                     rpt.SetParameterValue("NazivKorisnika", mNazivKorisnika)
                     rpt.SetParameterValue("AdresaKorisnika", mAdresaKorisnika)
@@ -1144,6 +1144,7 @@ Public Class frmPristigliPodaci
                     rpt.SetParameterValue("rptInfo", " SmartPOS Ver:" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Build & ", " & My.Computer.Name & ", " & My.User.Name & ", " & Format(Date.Now, "dd.MM.yyyy HH:mm:ss"))
                     frmCR.WindowState = FormWindowState.Maximized
                     poruka_radim(True, "", "")
+                    If frmCR.Visible Then frmCR.Hide()
                     frmCR.ShowDialog()
 
 
@@ -1161,7 +1162,7 @@ Public Class frmPristigliPodaci
 
                     Dim rpt As New rptPristigliDokument
                     rpt.SetDataSource(myTbl)
-                    frmCR.CrystalReportViewer1.ReportSource = rpt
+                    PostaviIzvjestaj(rpt)
 
                     rpt.SetParameterValue("NazivKorisnika", mNazivKorisnika)
                     rpt.SetParameterValue("AdresaKorisnika", mAdresaKorisnika)
@@ -1192,6 +1193,7 @@ Public Class frmPristigliPodaci
                     rpt.SetParameterValue("rptInfo", " SmartPOS Ver:" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Build & ", " & My.Computer.Name & ", " & My.User.Name & ", " & Format(Date.Now, "dd.MM.yyyy HH:mm:ss"))
                     frmCR.WindowState = FormWindowState.Maximized
                     poruka_radim(True, "", "")
+                    If frmCR.Visible Then frmCR.Hide()
                     frmCR.ShowDialog()
 
 
@@ -1204,7 +1206,7 @@ Public Class frmPristigliPodaci
 
                     Dim rpt As New rptPristigliDokument
                     rpt.SetDataSource(myTbl)
-                    frmCR.CrystalReportViewer1.ReportSource = rpt
+                    PostaviIzvjestaj(rpt)
 
                     rpt.SetParameterValue("NazivKorisnika", mNazivKorisnika)
                     rpt.SetParameterValue("AdresaKorisnika", mAdresaKorisnika)
@@ -1234,6 +1236,7 @@ Public Class frmPristigliPodaci
                     rpt.SetParameterValue("rptInfo", " SmartPOS Ver:" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Build & ", " & My.Computer.Name & ", " & My.User.Name & ", " & Format(Date.Now, "dd.MM.yyyy HH:mm:ss"))
                     frmCR.WindowState = FormWindowState.Maximized
                     poruka_radim(True, "", "")
+                    If frmCR.Visible Then frmCR.Hide()
                     frmCR.ShowDialog()
 
                 Case "SAST"
@@ -1245,7 +1248,7 @@ Public Class frmPristigliPodaci
 
                     Dim rpt As New rptPristigliDokument
                     rpt.SetDataSource(myTbl)
-                    frmCR.CrystalReportViewer1.ReportSource = rpt
+                    PostaviIzvjestaj(rpt)
 
                     rpt.SetParameterValue("NazivKorisnika", mNazivKorisnika)
                     rpt.SetParameterValue("AdresaKorisnika", mAdresaKorisnika)
@@ -1275,6 +1278,7 @@ Public Class frmPristigliPodaci
                     rpt.SetParameterValue("rptInfo", " SmartPOS Ver:" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Build & ", " & My.Computer.Name & ", " & My.User.Name & ", " & Format(Date.Now, "dd.MM.yyyy HH:mm:ss"))
                     frmCR.WindowState = FormWindowState.Maximized
                     poruka_radim(True, "", "")
+                    If frmCR.Visible Then frmCR.Hide()
                     frmCR.ShowDialog()
 
                 Case Else
@@ -1289,12 +1293,22 @@ Public Class frmPristigliPodaci
 
         Catch ex As Exception
             poruka_radim(True, "", "")
+            moj_msgbox(My.Resources.Resources.Greška5 & vbCrLf & ex.Message, My.Resources.Resources.Prikaz_dokumenta, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
 
         End Try
     End Sub
 
     Private Sub btnOdustani_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOdustani.Click
         Me.Close()
+    End Sub
+
+    Private Sub PostaviIzvjestaj(ByVal rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument)
+        Dim stari As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(frmCR.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+        frmCR.CrystalReportViewer1.ReportSource = rpt
+        If stari IsNot Nothing AndAlso stari IsNot rpt Then
+            stari.Close()
+            stari.Dispose()
+        End If
     End Sub
 
     Private Sub dgvPristigliPodaci_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvPristigliPodaci.KeyDown
