@@ -122,6 +122,7 @@ Partial Public Class frmRacunSplit_1024
                     Next
                 End If
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         End If
         ' The table number must be set before Show so the register screen opens on this table.
@@ -169,7 +170,7 @@ Partial Public Class frmRacunSplit_1024
                 dgvNaStolu.Rows(I).Cells("Cijena").Value = dgvNaStolu.Rows(I).Cells("Kolicina").Value * dtTemp.Rows(0)("Cijena")
             End If
 
-            If myCentPovecanjeCijene <> 0 Then
+            If myCentPovecanjeCijene <> 0 AndAlso dtTemp.Rows.Count > 0 Then
                 ' With a surcharge, a unit price of 10, 20% and quantity 3 give (10 + 2) × 3 = 36.
                 dgvNaStolu.Rows(I).Cells("Cijena").Value = (dtTemp.Rows(0)("Cijena") + dtTemp.Rows(0)("Cijena") * myCentPovecanjeCijene / 100) * dgvNaStolu.Rows(I).Cells("Kolicina").Value
             End If
@@ -184,7 +185,7 @@ Partial Public Class frmRacunSplit_1024
                 dgvZaNaplatu.Rows(J).Cells("Cijena1").Value = dgvZaNaplatu.Rows(J).Cells("Kolicina1").Value * dtTemp.Rows(0)("Cijena")
             End If
 
-            If myCentPovecanjeCijene <> 0 Then
+            If myCentPovecanjeCijene <> 0 AndAlso dtTemp.Rows.Count > 0 Then
                 dgvZaNaplatu.Rows(J).Cells("Cijena1").Value = (dtTemp.Rows(0)("Cijena") + dtTemp.Rows(0)("Cijena") * myCentPovecanjeCijene / 100) * dgvZaNaplatu.Rows(J).Cells("Kolicina1").Value
             End If
         Next
@@ -217,15 +218,14 @@ Partial Public Class frmRacunSplit_1024
                 myCommand.ExecuteNonQuery()
             End If
 
-            If myCentPovecanjeCijene <> 0 Then
+            If myCentPovecanjeCijene <> 0 AndAlso dtTemp.Rows.Count > 0 Then
                 dgvZaNaplatu.Rows(J).Cells("Cijena1").Value = (dtTemp.Rows(0)("Cijena") + dtTemp.Rows(0)("Cijena") * myCentPovecanjeCijene / 100) * dgvZaNaplatu.Rows(J).Cells("Kolicina1").Value
                 ' The surcharge is saved as a negative discount, while the stored price stays the
                 ' list price.
                 strUpdate = "UPDATE Narudzbe SET Popust = @Popust where ID = @ID"
                 myCommand.Parameters.Clear()
-                ' A positive surcharge is negated, so 15 is stored as -15; a negative value is
-                ' stored unchanged.
-                myCommand.Parameters.AddWithValue("@Popust", IIf(myCentPovecanjeCijene > 0, -myCentPovecanjeCijene, myCentPovecanjeCijene))
+                ' The price change is negated, so 15 is stored as -15 and -15 is stored as 15.
+                myCommand.Parameters.AddWithValue("@Popust", -myCentPovecanjeCijene)
                 myCommand.Parameters.AddWithValue("@ID", dgvZaNaplatu.Rows(J).Cells("ID1").Value)
                 myCommand.CommandText = strUpdate
                 myCommand.ExecuteNonQuery()
