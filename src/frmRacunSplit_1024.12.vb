@@ -367,6 +367,7 @@ Partial Public Class frmRacunSplit_1024
         Catch ex As Exception
             ' Any error returns False, and callers then skip naplati_sve. These updates share no
             ' transaction, so rows written before the error stay written.
+            moj_msgbox(ex.Message, My.Resources.NAPLATA, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
     End Function
