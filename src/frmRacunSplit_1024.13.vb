@@ -326,6 +326,8 @@ Partial Public Class frmRacunSplit_1024
             moj_msgbox(My.Resources.GREŠKA_PRI_KONEKCIJI_NA_ORACLE & vbNewLine & vbNewLine & ex.Message, My.Resources.ORACLE_KONEKCIJA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             ' 100 marks a connection or query failure, apart from the database's own codes.
             Return 100
+        Finally
+            orConn.Dispose()
         End Try
     End Function
 
@@ -456,7 +458,7 @@ Partial Public Class frmRacunSplit_1024
         ' Tag "1" is read by the delivery toggle to run SkiniPorez again.
         btnOslobođenoPoreza.Tag = "1"
 
-        CbrPorez0.iColor = {Color.FromArgb(64, 0, 0), Color.FromArgb(128, 0, 0), Color.FromArgb(64, 0, 0)}
+        CbrPorez0.iColor = {Color.FromArgb(64, 0, 0), Color.FromArgb(0, 128, 0), Color.FromArgb(64, 0, 0)}
         CbrPorez0.iPoint = {0.0F, 0.5061728!, 1.0F} ' Positions of iColor
         btnOslobođenoPoreza.ColorFillBlend = CbrPorez0
 
