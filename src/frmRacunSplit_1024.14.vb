@@ -263,7 +263,7 @@ Partial Public Class frmRacunSplit_1024
 
         ' Payment from this screen requires SmartPOS.d. The first line holds two values separated
         ' by "@".
-        If Dir("SmartPOS.d", FileAttribute.Normal) = "" Then Exit Sub
+        If Dir(Application.StartupPath & "\SmartPOS.d", FileAttribute.Normal) = "" Then Exit Sub
 
         If moj_msgbox(My.Resources.Jeste_li_sigurni, "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = MsgBoxResult.No Then Exit Sub
         objStr = New System.IO.StreamReader(Application.StartupPath & "\SmartPOS.d")
