@@ -170,6 +170,7 @@ Partial Public Class frmRacunSplit_1024
         ' The bound is the row count at the start. Each pass works on whichever row is selected at
         ' that moment, so a row of the wrong kind is checked again on the next pass.
         For i As Integer = 0 To dgvNaStolu.RowCount - 1
+            If dgvNaStolu.SelectedRows.Count = 0 Then Exit For
             mID = dgvNaStolu.SelectedRows(0).Cells("ID").Value
             dtartikl = SelectResult("select hrana from Artikli where id=" & dgvNaStolu.SelectedRows(0).Cells("IDArtikla").Value, False, Nothing)
             If (dtartikl.Rows(0)("hrana") = False And _vrsta = 0) Or (dtartikl.Rows(0)("hrana") = True And _vrsta = 1) Then
