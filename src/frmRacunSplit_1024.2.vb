@@ -127,7 +127,7 @@ Partial Public Class frmRacunSplit_1024
                             Cijena = BrojCjenika
                             ' The column name comes from the card's list number, so BrojCjenika 3
                             ' reads MPC3.
-                            rs = SelectResult("Select MPC" & Cijena.ToString & " as Cijena from Cjenik where MT=" & nudMT.Value & " and Kasa=" & nudBrKase.Value & " and IDArtikla=" & dgvZaNaplatu.Rows(iRow).Cells("IDartikla1").Value, False, Nothing)
+                            rs = SelectResult("Select MPC" & Cijena.ToString & " as Cijena from Cjenik where MPC" & Cijena.ToString & " <> 0 and MT=" & nudMT.Value & " and Kasa=" & nudBrKase.Value & " and IDArtikla=" & dgvZaNaplatu.Rows(iRow).Cells("IDartikla1").Value, False, Nothing)
                             If rs.Rows.Count > 0 Then
                                 CijenaKasa = CijenaMPC1
                                 CijenaVeleprodaja = rs.Rows(0).Item("Cijena")
@@ -217,7 +217,7 @@ Partial Public Class frmRacunSplit_1024
                                         sCmd.ExecuteNonQuery()
                                     Else
                                         RecNrOdjel = rsOdjel.Rows(0).Item("BrojCjenika")
-                                        ds0 = SelectResult("Select MPC" & RecNrOdjel.ToString & " as Cijena from Cjenik where MT=" & nudMT.Value & " and Kasa=" & nudBrKase.Value & " and IDArtikla=" & dgvZaNaplatu.Rows(iRow).Cells("IDartikla1").Value, False, Nothing)
+                                        ds0 = SelectResult("Select MPC" & RecNrOdjel.ToString & " as Cijena from Cjenik where MPC" & RecNrOdjel.ToString & " <> 0 and MT=" & nudMT.Value & " and Kasa=" & nudBrKase.Value & " and IDArtikla=" & dgvZaNaplatu.Rows(iRow).Cells("IDartikla1").Value, False, Nothing)
                                         If ds0.Rows.Count > 0 Then
                                             CijenaKasa = CijenaMPC1
                                             CijenaVeleprodaja = ds0.Rows(0).Item("Cijena")
