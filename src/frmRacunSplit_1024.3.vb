@@ -35,7 +35,11 @@ Partial Public Class frmRacunSplit_1024
         Dim myupita As String = ""
 
         Dim cmdUpit As New SqlCommand(myupita, myConnection, mTransaction)
+        ' The caller runs this before its own transaction, so the rows get one of their own and
+        ' are undone together when one of them fails.
+        Dim mVlastita As Boolean = IsNothing(mTransaction)
         Try
+            If mVlastita Then mTransaction = myConnection.BeginTransaction : cmdUpit.Transaction = mTransaction
             For i As Integer = 0 To dgvZaNaplatu.RowCount - 1
                 ' Rows whose nGratis is 0 or -1 are skipped; every other row is saved as a
                 ' freebie.
@@ -62,13 +66,15 @@ Partial Public Class frmRacunSplit_1024
 
                 End If
             Next
+            If mVlastita Then mTransaction.Commit() : mTransaction = Nothing
 
         Catch ex As Exception
+            If mVlastita AndAlso Not IsNothing(mTransaction) Then mTransaction.Rollback() : mTransaction = Nothing
             If Application.OpenForms.OfType(Of pnl_radim).Any() Then
                 poruka_radim(True, "", "")
             End If
             ' The error is shown here and not rethrown, so the caller continues. Commands that
-            ' already ran remain in mTransaction.
+            ' already ran were rolled back above.
             moj_msgbox(My.Resources.GREŠKA_PRI_SPREMANJU_LOYALITY_, My.Resources.LOYALITY_GRATIS, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
