@@ -17,8 +17,12 @@ Partial Public Class frmRacunSplit_1024
         Dim myCommand As SqlClient.SqlCommand = New SqlCommand(str, myConnection, mTransaction)
         Dim myDT As DataTable = Nothing
         Dim _Osnovica As Decimal = 0
+        ' The caller has already committed the receipt, so these statements get their own
+        ' transaction and are undone together when one of them fails.
+        Dim mVlastita As Boolean = IsNothing(mTransaction)
 
         Try
+            If mVlastita Then mTransaction = myConnection.BeginTransaction : myCommand.Transaction = mTransaction
 
             If Not Hotel Then
                 ' The comma is replaced so a decimal typed with a comma separator reaches SQL with
@@ -113,10 +117,12 @@ Partial Public Class frmRacunSplit_1024
             ' below.
             myCommand.CommandText = str
             myCommand.ExecuteNonQuery()
+            If mVlastita Then mTransaction.Commit() : mTransaction = Nothing
 
         Catch ex As Exception
-            ' The busy panel is closed if open and the error is shown. The exception is not
-            ' rethrown, so the caller continues.
+            ' The busy panel is closed if open and the error is shown. The statements already run
+            ' are rolled back, so the receipt keeps its header and tax lines as they were.
+            If mVlastita AndAlso Not IsNothing(mTransaction) Then mTransaction.Rollback() : mTransaction = Nothing
             If Application.OpenForms.OfType(Of pnl_radim)().Any Then poruka_radim(True, "", "")
             moj_msgbox(My.Resources.GREŠKA_PRI_SPREMANJU_POPUSTA_K, My.Resources.LOYALITY_BODOVI, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
