@@ -269,7 +269,7 @@ Izlaz:
             mTableR1 = SelectResult("Select Rabat from Adresar where ID = " & mIDKupac, False, Nothing)
             If mTableR1.Rows.Count > 0 Then mPopustNaCollapse = mTableR1.Rows(0).Item("Rabat")
         Else
-            If (btnR1.Tag = "1") And (Not mVirman Or Not mJedanakroz Or Not mHotel Or Not mKatalog) Then
+            If (btnR1.Tag = "1") And (Not mVirman And Not mJedanakroz And Not mHotel And Not mKatalog) Then
                 If DozvolaOK(227, myID, True) = False Then
                     Exit Sub
                 End If
@@ -543,7 +543,7 @@ Izlaz:
                         mPolja = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,ID_HH,Opis1,Opis2,Opis3,Opis4,Opis5,UkIznos,IDOper,MalaPorcija,gantner_id) VALUES (" & CStr(mIDRacunaNovi) & "," & CInt(i + 1) & "," & mTableVrstaCijene.Rows(0).Item("IDArtikla") & "," & mTableVrstaCijene.Rows(0).Item("Vrsta") & "," & Replace(CStr(0 + dgvZaNaplatu.Rows(i).Cells("Kolicina1").Value), ",", ".") & ",0," & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Cijena")), ",", ".") &
                                            "," & IIf(mTableVrstaCijene.Rows(0).Item("ID_HH") = 0, Replace(CStr(mTableVrstaCijene.Rows(0).Item("Popust")), ",", "."), Replace(CStr(mTableVrstaCijene.Rows(0).Item("Popust")), ",", ".")) & "," & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Ambalaza")), ",", ".") & ",'" &
                                            Replace(CStr(mTableVrstaCijene.Rows(0).Item("Naziv")), "'", " ") & "'," & Replace(CStr((0 + dgvZaNaplatu.Rows(i).Cells("Kolicina1").Value * mTableVrstaCijene.Rows(0).Item("Cijena")) - (0 + dgvZaNaplatu.Rows(i).Cells("Kolicina1").Value * mTableVrstaCijene.Rows(0).Item("Cijena") * mTableVrstaCijene.Rows(0).Item("Popust") / 100)), ",", ".") & "," & mTableVrstaCijene.Rows(0).Item("VrstaCijene") &
-                                           ",'" & mTableVrstaCijene.Rows(0).Item("NazivAkcije") & "'," & mTableVrstaCijene.Rows(0).Item("ID_HH") &
+                                           ",'" & Replace(mTableVrstaCijene.Rows(0).Item("NazivAkcije") & "", "'", "''") & "'," & mTableVrstaCijene.Rows(0).Item("ID_HH") &
                                            ",'" & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis1")), "'", "''") & "','" & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis2")), "'", "''") & "','" & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis3")), "'", "''") & "','" &
                                            Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis4")), "'", "''") & "','" & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis5")), "'", "''") & "'," & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Cijena")), ",", ".") & "," & mTableVrstaCijene.Rows(0).Item("IDKonobar") & "," & IIf(mTableVrstaCijene.Rows(0).Item("MalaPorcija"), 1, 0) & "," & mIDGostaPDV & ")"
                     Else
@@ -554,13 +554,19 @@ Izlaz:
                                                      StopaPoreza(mPorezId), StopaPP(mTableVrstaCijene.Rows(0).Item("PP")),
                                                      mTableVrstaCijene.Rows(0).Item("Popust"), 0, IIf(mSUSPDV = 0, False, True), True, True)
 
-                        mNeoporezivoNapomena = Round(mTableFinParamZero.Rows(0).Item("MPC") / (1 - (mTableVrstaCijene.Rows(0).Item("Popust") / 100)), 2, MidpointRounding.AwayFromZero)
+                        If mTableVrstaCijene.Rows(0).Item("Popust") = 100 Then
+                            mNeoporezivoNapomena = Round(mIzracunajFinParametre(dgvZaNaplatu.Rows(i).Cells("Kolicina1").Value, mTableVrstaCijene.Rows(0).Item("Cijena"), mTableVrstaCijene.Rows(0).Item("Ambalaza"),
+                                                     StopaPoreza(mPorezId), StopaPP(mTableVrstaCijene.Rows(0).Item("PP")),
+                                                     0, 0, IIf(mSUSPDV = 0, False, True), True, True).Rows(0).Item("MPC"), 2, MidpointRounding.AwayFromZero)
+                        Else
+                            mNeoporezivoNapomena = Round(mTableFinParamZero.Rows(0).Item("MPC") / (1 - (mTableVrstaCijene.Rows(0).Item("Popust") / 100)), 2, MidpointRounding.AwayFromZero)
+                        End If
                         mIznosKodOslobodjenja = mTableFinParamZero.Rows(0).Item("IznosKodOsl")
 
                         mPolja = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,ID_HH,Opis1,Opis2,Opis3,Opis4,Opis5,UkIznos,PDVStopa,PPStopa,IDOper,MalaPorcija,gantner_id) VALUES (" & CStr(mIDRacunaNovi) & "," & CInt(i + 1) & "," & mTableVrstaCijene.Rows(0).Item("IDArtikla") & "," & mTableVrstaCijene.Rows(0).Item("Vrsta") & "," & Replace(CStr(0 + dgvZaNaplatu.Rows(i).Cells("Kolicina1").Value), ",", ".") & ",0," & Replace(CStr(mNeoporezivoNapomena), ",", ".") &
                                            "," & IIf(mTableVrstaCijene.Rows(0).Item("ID_HH") = 0, Replace(CStr(mTableVrstaCijene.Rows(0).Item("Popust")), ",", "."), Replace(CStr(mTableVrstaCijene.Rows(0).Item("Popust")), ",", ".")) & "," & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Ambalaza")), ",", ".") & ",'" &
                                            Replace(CStr(mTableVrstaCijene.Rows(0).Item("Naziv")), "'", " ") & "'," & Replace(CStr(0 + mIznosKodOslobodjenja), ",", ".") & "," & mTableVrstaCijene.Rows(0).Item("VrstaCijene") &
-                                           ",'" & mTableVrstaCijene.Rows(0).Item("NazivAkcije") & "'," & mTableVrstaCijene.Rows(0).Item("ID_HH") &
+                                           ",'" & Replace(mTableVrstaCijene.Rows(0).Item("NazivAkcije") & "", "'", "''") & "'," & mTableVrstaCijene.Rows(0).Item("ID_HH") &
                                            ",'" & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis1")), "'", "''") & "','" & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis2")), "'", "''") & "','" & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis3")), "'", "''") & "','" &
                                            Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis4")), "'", "''") & "','" & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis5")), "'", "''") & "'," & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Cijena")), ",", ".") & "," & Replace(CStr(StopaPoreza(mPorezId)), ",", ".") & "," & Replace(CStr(StopaPP(mTableVrstaCijene.Rows(0).Item("PP"))), ",", ".") & "," & mTableVrstaCijene.Rows(0).Item("IDKonobar") & "," & IIf(mTableVrstaCijene.Rows(0).Item("MalaPorcija"), 1, 0) & "," & mIDGostaPDV & ")"
                     End If
@@ -737,7 +743,7 @@ Izlaz:
 
                         mPolja = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,ID_HH,Opis1,Opis2,Opis3,Opis4,Opis5,IDOper,MalaPorcija,gantner_id) VALUES (" & CStr(mIDRacunaNovi) & "," & CInt(i + 1) & "," & mTableVrstaCijene.Rows(0).Item("IDArtikla") & "," & mTableVrstaCijene.Rows(0).Item("Vrsta") & "," & Replace(CStr(0 + dgvZaNaplatu.Rows(i).Cells("Kolicina1").Value), ",", ".") & ",0,0,0,0,'" &
                                     Replace(CStr(mTableVrstaCijene.Rows(0).Item("Naziv")), "'", " ") & "',0," & mTableVrstaCijene.Rows(0).Item("VrstaCijene") &
-                                    ",'" & mTableVrstaCijene.Rows(0).Item("NazivAkcije") & "'," & mTableVrstaCijene.Rows(0).Item("ID_HH") &
+                                    ",'" & Replace(mTableVrstaCijene.Rows(0).Item("NazivAkcije") & "", "'", "''") & "'," & mTableVrstaCijene.Rows(0).Item("ID_HH") &
                                     ",'" & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis1")), "'", "''") & "','" & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis2")), "'", "''") & "','" & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis3")), "'", "''") & "','" &
                                     Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis4")), "'", "''") & "','" & Replace(CStr(mTableVrstaCijene.Rows(0).Item("Opis5")), "'", "''") & "'," & mTableVrstaCijene.Rows(0).Item("IDKonobar") & "," & IIf(mTableVrstaCijene.Rows(0).Item("MalaPorcija"), 1, 0) & "," & mIDGostaPDV & ")"
 
@@ -903,7 +909,8 @@ HHNew:
 
 
         Catch ex As Exception
-            If Not IsNothing(mTransaction) Then
+            Dim mVracenaTransakcija As Boolean = Not IsNothing(mTransaction)
+            If mVracenaTransakcija Then
                 mTransaction.Rollback()
             End If
             mTransaction = Nothing
@@ -912,6 +919,7 @@ HHNew:
                 poruka_radim(True, "", "")
             End If
             moj_msgbox(ex.Message, My.Resources.Greška, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            If mVracenaTransakcija Then Exit Sub
         End Try
 
         If btnLoyality.Tag <> "" And btnLoyality.Tag <> "XX" And Not IsNothing(btnLoyality.Tag) Then
