@@ -110,7 +110,7 @@ Partial Public Class frmRacunSplit_1024
                 ' #tempPon lives only in the session of myConnection and is dropped after the
                 ' items are printed. A second STAVKE row can only create it again because of that
                 ' drop.
-                c.CommandText = "CREATE TABLE #tempPon (Kolicina DECIMAL (18,5),MPC DECIMAL(18,2),Popust DECIMAL(18,5),Naziv nvarchar (50),iznos DECIMAL (18,2) )"
+                c.CommandText = "IF OBJECT_ID('tempdb..#tempPon') IS NOT NULL DROP TABLE #tempPon; CREATE TABLE #tempPon (Kolicina DECIMAL (18,5),MPC DECIMAL(18,2),Popust DECIMAL(18,5),Naziv nvarchar (50),iznos DECIMAL (18,2) )"
                 c.ExecuteNonQuery()
 
                 Dim StrSQL As String = ""
@@ -156,6 +156,7 @@ Partial Public Class frmRacunSplit_1024
                         Next
 
                         sb.Append(vbCrLf)
+                        bingo = bingo + 2
                         i = 1
                     End If
                     For k = 1 To slip_template.Rows(l).Item("kolona") - 1
@@ -180,7 +181,7 @@ Partial Public Class frmRacunSplit_1024
                             bingo = bingo + 1
                         Next
 
-                        For x = 0 To dTemplate.Rows(0).Item("kolona")
+                        For x = 1 To dTemplate.Rows(0).Item("kolona") - 1
                             sb.Append(" ")
                         Next
                         sb.Append(dTemplate.Rows(0).Item("tekst_ispred"))
@@ -209,6 +210,7 @@ Partial Public Class frmRacunSplit_1024
                             sb.Append("=")
                         Next
                         sb.Append(vbCrLf)
+                        bingo = bingo + 2
                     End If
 
                 Next
