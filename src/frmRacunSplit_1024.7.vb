@@ -57,7 +57,7 @@ Partial Public Class frmRacunSplit_1024
             Next
 
         Catch ex As Exception
-
+            Throw
         End Try
 
 
@@ -204,11 +204,11 @@ Partial Public Class frmRacunSplit_1024
 
         ' A quantity above the row's amount is refused. An equal quantity is a whole-row move, so
         ' it goes through PrebaciSve and takes the linked rows too.
-        If MyArray(4) > dgvNaStolu.SelectedRows(0).Cells("Kolicina").Value Then
+        If Convert.ToDecimal(MyArray(4)) > Convert.ToDecimal(dgvNaStolu.SelectedRows(0).Cells("Kolicina").Value) Then
             Poruka(My.Resources.PREVELIKA_KOLIČINA)
             My.Application.DoEvents()
             Exit Sub
-        ElseIf MyArray(4) = dgvNaStolu.SelectedRows(0).Cells("Kolicina").Value Then
+        ElseIf Convert.ToDecimal(MyArray(4)) = Convert.ToDecimal(dgvNaStolu.SelectedRows(0).Cells("Kolicina").Value) Then
             PrebaciSve()
             Exit Sub
         End If
