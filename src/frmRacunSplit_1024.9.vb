@@ -103,7 +103,8 @@ Partial Public Class frmRacunSplit_1024
             End If
 
         Catch ex As Exception
-
+            moj_msgbox(My.Resources.GREŠKA_LOYALITY_DODATNI_POPUST & vbCrLf & vbCrLf & ex.Message, My.Resources.NAPLATA, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error, System.Windows.Forms.MessageBoxDefaultButton.Button1)
+            Exit Sub
         End Try
         'loyality -dodatni popust  END
 
@@ -254,7 +255,7 @@ Partial Public Class frmRacunSplit_1024
 
                         If provjero = True Then
                             For ArtiklPonuda = 0 To dgvZaNaplatu.RowCount - 1
-                                If dgvZaNaplatu.Rows(ArtiklPonuda).Cells("ArtikliBON").Value = False Then
+                                If dgvZaNaplatu.Rows(ArtiklPonuda).Cells("ArtikliBON1").Value = False Then
                                     ' Type 0 replaces the row's discount.
                                     If newdtIznosHostorijVrsta = 0 Then  'standardna vrsta popusta 
                                         sql = "UPDATE Narudzbe SET Popust = " & Replace(DodatniPopust, ",", ".") & " where ID = " & dgvZaNaplatu.Rows(ArtiklPonuda).Cells("ID1").Value
