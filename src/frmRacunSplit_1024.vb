@@ -158,7 +158,7 @@ Partial Public Class frmRacunSplit_1024
     Sub CitanjeSlike(IDPlacanja As Integer, BrojTipke As Integer)
 
         Dim conn As SqlClient.SqlConnection = New SqlClient.SqlConnection(myconnection.ConnectionString)
-        Dim cmd As SqlClient.SqlCommand = New SqlClient.SqlCommand("select Slika from VrstePlacanja where ID= @IDPlacanja", myconnection, mTransaction)
+        Dim cmd As SqlClient.SqlCommand = New SqlClient.SqlCommand("select Slika from VrstePlacanja where ID= @IDPlacanja", conn)
         cmd.Parameters.AddWithValue("@IDPlacanja", IDPlacanja)
         Try
             ' The image is only loaded when QuickOpen reports success. Otherwise the button is
