@@ -65,6 +65,8 @@ Public Class frmRezervacije
             End If
 
             DataGridView1.DataSource = SelectResult(SqlText, False, Nothing)
+            ' SelectResult gives Nothing instead of raising when the query fails.
+            If IsNothing(DataGridView1.DataSource) Then Throw New Exception(My.Resources.GREŠKA_PRI_PRIKAZU)
 
             ' After a save, delete or close, the row with this ID is reselected and scrolled into
             ' view. If it is no longer in the result, nothing stays selected.
@@ -83,6 +85,7 @@ Public Class frmRezervacije
 
             End If
         Catch ex As Exception
+            moj_msgbox(ex.Message, My.Resources.Resources.GREŠKA4, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
