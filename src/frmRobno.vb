@@ -225,7 +225,8 @@ Public Class frmRobno
             End If
             poruka_radim(True, "", "")
         Catch ex As Exception
-
+            poruka_radim(True, "", "")
+            moj_msgbox("POČETNO STANJE NIJE U POTPUNOSTI KREIRANO." & vbNewLine & vbNewLine & ex.Message, "POČETNO STANJE", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 End Class
