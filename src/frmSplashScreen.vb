@@ -10,7 +10,7 @@ Public NotInheritable Class frmSplashScreen
             'provjeriti da li postoji related exe file i ako postoji, ako se verzije razlikuju odmah učitati u temp folder i pokrenuti download i kopiranje nove verzije.
             If Command() = "" Then
                 If Dir("SmartUpdate.exe") <> "" Then
-                    Shell(System.AppDomain.CurrentDomain.BaseDirectory & "SmartUpdate.exe " & myEXEname & "," & My.Application.Info.Version.Major.ToString & "." & My.Application.Info.Version.Minor.ToString & "." & My.Application.Info.Version.Build.ToString, AppWinStyle.NormalFocus)
+                    Shell("""" & System.AppDomain.CurrentDomain.BaseDirectory & "SmartUpdate.exe"" " & myEXEname & "," & My.Application.Info.Version.Major.ToString & "." & My.Application.Info.Version.Minor.ToString & "." & My.Application.Info.Version.Build.ToString, AppWinStyle.NormalFocus)
                     End ' ova naredba ubija program BEZ ikakvog zatvaranja baze (eventualnih unlocka) tako da ovo treba koristiti u situaciji kada je sve čisto.
                 End If
             End If
