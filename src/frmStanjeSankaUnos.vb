@@ -459,12 +459,13 @@ Public Class frmStanjeSankaUnos
         Catch ex As Exception
             ' After a failed save the label is cleared.
             lblNapomena.Text = ""
+            moj_msgbox(My.Resources.GREŠKA_PRI_SPREMANJU_PODATAKA & vbCrLf & vbCrLf & ex.Message, My.Resources.INVENTURA_ŠANKA, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
 
     Private Sub dgv_Click(sender As Object, e As System.EventArgs) Handles dgv.Click
-        If dgv.RowCount = 0 Then Exit Sub
+        If dgv.RowCount = 0 OrElse dgv.SelectedRows.Count = 0 Then Exit Sub
         Dim Tekst As String = ""
 
         Dim cmd As New SqlClient.SqlCommand("", myConnection, mTransaction)
@@ -712,6 +713,7 @@ Public Class frmStanjeSankaUnos
             End If
         Catch ex As Exception
             poruka_radim(True, "", "")
+            moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_DOKUMENTA & vbCrLf & ex.Message, My.Resources.ISPIS_DOKUMENTA, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
@@ -872,6 +874,7 @@ Public Class frmStanjeSankaUnos
             p.EndDoc()
         Catch ex As Exception
             moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_DOKUMENTA & vbCrLf & ex.Message, My.Resources.ISPIS_DOKUMENTA, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
+            p.KillDoc()
         End Try
 
     End Sub
@@ -903,7 +906,7 @@ Public Class frmStanjeSankaUnos
                             ' that is 2.5, formatted as "2,500", and ParseKolicina reads it back
                             ' as 2.5. The text never starts with "+", so imports always replace
                             ' existing counts.
-                            Kolicina = Format(0 + CDec(mTable.Rows(m).Item("izmjereno").ToString.Replace(".", ",")), "#,##0.000")
+                            Kolicina = Format(0 + CDec(mTable.Rows(m).Item("izmjereno").ToString.Replace(".", ",")), "0.000")
                             SpremiStavku(dgv.Rows(d).Cells("IDArtikla").Value, Kolicina)
                         End If
                     Next
