@@ -212,8 +212,9 @@ Public Class frmStanjeZaliha
                 dx_ispis("xrpt_stanje_zaliha_bez_nc", DataGridView1.DataSource, Nothing, Nothing, "STANJE ZALIHA", NazivMT, "", "", "", lblDatum.Text, "", "", False, "", "", Nothing)
                 poruka_radim(True, "", "")
             Catch ex As Exception
-                ' Here a failure only closes the busy message, and no error box is shown.
+                ' Here a failure closes the busy message and shows an error box.
                 poruka_radim(True, "", "")
+                moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_DOKUMENTA & vbCrLf & ex.Message, My.Resources.ISPIS_DOKUMENTA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             End Try
         Else
             IspisStanjeZalihe()
@@ -305,6 +306,7 @@ Public Class frmStanjeZaliha
 
         Try
             If DataGridView1.RowCount = 0 Then
+                p.KillDoc()
                 Exit Sub
             Else
                 Ispis = Ispis & POS_Sredina(My.Resources._STANJE_ZALIHA, False, myPrinter.ZnakovaUredu, False, False)
@@ -334,6 +336,7 @@ Public Class frmStanjeZaliha
             End If
         Catch ex As Exception
             moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_DOKUMENTA & vbCrLf & ex.Message, My.Resources.ISPIS_DOKUMENTA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            p.KillDoc()
             Exit Sub
         End Try
     End Sub
