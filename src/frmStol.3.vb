@@ -16,7 +16,7 @@ Partial Public Class frmStol
             Return False
         End If
         If GetSetting(myEXEname, "Param", "BezStolova", "0") = "1" Then
-            If Convert.ToInt32(GetSetting(myEXEname, "Param", "DefStol", "999")) < Convert.ToUInt32(txtStol.Text) Then
+            If Convert.ToInt32(GetSetting(myEXEname, "Param", "DefStol", "999")) < Convert.ToInt32(txtStol.Text) Then
                 txtStol.Clear()
                 txtStol.Focus()
                 Return False
@@ -123,7 +123,7 @@ Partial Public Class frmStol
                     myCom.CommandText = myUpdate
                     myCom.ExecuteNonQuery()
                     myUpdate = " UPDATE NarudzbeCook SET Stol = @NoviStol, " & _
-                               "BrStavke = " & CStr(myNova) & _
+                               "BrojNarudzbe=" & CStr(myNova) & ", BrStavke = " & CStr(i + 1) & _
                                " Where Stol = @StariStol" & _
                                " and ID  = @ID" & _
                                " and BrojNarudzbe = @BrojNarudzbe"
@@ -131,14 +131,14 @@ Partial Public Class frmStol
                     myCom.ExecuteNonQuery()
                     If mySelect1.Rows(i).Item("Vrsta") = 4 Then
                         myUpdate = " UPDATE NarudzbeMenu SET Stol = @NoviStol, " & _
-                                   "BrStavkeNarudzbe = " & CStr(myNova) & _
+                                   "BrojNarudzbe=" & CStr(myNova) & ", BrStavkeNarudzbe = " & CStr(i + 1) & _
                                    " Where Stol = @StariStol" & _
                                    " and ID  = @ID" & _
                                    " and BrojNarudzbe = @BrojNarudzbe"
                         myCom.CommandText = myUpdate
                         myCom.ExecuteNonQuery()
                         myUpdate = " UPDATE NarudzbeMenuCook SET Stol = @NoviStol, " & _
-                                   "BrStavkeNarudzbe = " & CStr(myNova) & _
+                                   "BrojNarudzbe=" & CStr(myNova) & ", BrStavkeNarudzbe = " & CStr(i + 1) & _
                                    " Where Stol = @StariStol" & _
                                    " and ID  = @ID" & _
                                    " and BrojNarudzbe = @BrojNarudzbe"
