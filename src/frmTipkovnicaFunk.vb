@@ -416,7 +416,7 @@ Public Class frmTipkovnicaFunk
     End Sub
 
     Private Sub Button19_Click(sender As System.Object, e As System.EventArgs) Handles Button19.Click
-        TextBox1.Text = TextBox1.Text & Button19.Text
+        TextBox1.Text = TextBox1.Text & Replace(Button19.Text, "&&", "&")
         If chkShiftCtrl.Checked = True Then Layer(2)
     End Sub
 
@@ -789,14 +789,14 @@ Public Class frmTipkovnicaFunk
         ' 02    EVT_OC_READ_<10>  <CR> <03>
         '       Hex Evt  Ser #          End of String
 
-        If Mid(Buffer, 1, 12) = "EVT_OC_READ_" Then
+        If Mid(Buffer, InStr(Buffer, Chr(2)) + 1, 12) = "EVT_OC_READ_" Then
             ' Both settings are converted from strings to Integer. A non-numeric value throws, and
             ' Console.Beep only accepts frequencies from 37 to 32767.
             System.Console.Beep(GetSetting(myEXEname, "Param", "FrekvancijaZvukaRFID", "1000"), GetSetting(myEXEname, "Param", "DuzinaZvukaRFID", "200"))
             ' Takes the 10 characters after the 12-character "EVT_OC_READ_" prefix. For example,
             ' "EVT_OC_READ_0123456789" gives "0123456789", and a shorter tail gives fewer
             ' characters.
-            TextBox1.Text = Mid(Buffer, 13, 10)
+            TextBox1.Text = Mid(Buffer, InStr(Buffer, Chr(2)) + 13, 10)
             mbCancel = False
             ' A card read confirms the dialog just like OK, so ABC returns the code, with the "0"
             ' prefix if chkSlobodniNaziv is checked.
