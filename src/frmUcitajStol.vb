@@ -15,8 +15,13 @@ Public Class frmUcitajStol
 
         'popunjava polje sa dijalog search
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' Image.FromFile keeps the file locked for as long as the image is in use.
-            pic_prazan.Image = Image.FromFile(OpenFileDialog1.FileName)
+            ' Image.FromFile keeps the file locked for as long as the image is in use, so a copy is
+            ' shown and the file is released at once.
+            Dim staraSlika As Image = pic_prazan.Image
+            Using novaSlika As Image = Image.FromFile(OpenFileDialog1.FileName)
+                pic_prazan.Image = New Bitmap(novaSlika)
+            End Using
+            If staraSlika IsNot Nothing Then staraSlika.Dispose()
         End If
         ' The dialog can change the process's working directory, so it is reset to the startup
         ' folder.
@@ -130,8 +135,7 @@ Public Class frmUcitajStol
 
                 cmdSQL.CommandText = "select SlikaPrazan from PlanStolovaSlike where ID=" & ImgList.Rows(0).Item("ID")
                 ' A NULL image column makes this cast throw, and the Catch below ends loading.
-                ' Images are read in this order, so an empty lock column also leaves the offered
-                ' image unloaded.
+                ' The lock and offered columns may be empty and are loaded only when present.
                 pic_prazan.Image = Image.FromStream(New IO.MemoryStream(CType(cmdSQL.ExecuteScalar, Byte())))
 
 
@@ -139,10 +143,12 @@ Public Class frmUcitajStol
                 pic_pun.Image = Image.FromStream(New IO.MemoryStream(CType(cmdSQL.ExecuteScalar, Byte())))
 
                 cmdSQL.CommandText = "select SlikaLock from PlanStolovaSlike where ID=" & ImgList.Rows(0).Item("ID")
-                pic_lock.Image = Image.FromStream(New IO.MemoryStream(CType(cmdSQL.ExecuteScalar, Byte())))
+                Dim lockBytes As Object = cmdSQL.ExecuteScalar
+                If TypeOf lockBytes Is Byte() Then pic_lock.Image = Image.FromStream(New IO.MemoryStream(CType(lockBytes, Byte())))
 
                 cmdSQL.CommandText = "select SlikaPonuda from PlanStolovaSlike where ID=" & ImgList.Rows(0).Item("ID")
-                pic_ponuda.Image = Image.FromStream(New IO.MemoryStream(CType(cmdSQL.ExecuteScalar, Byte())))
+                Dim ponudaBytes As Object = cmdSQL.ExecuteScalar
+                If TypeOf ponudaBytes Is Byte() Then pic_ponuda.Image = Image.FromStream(New IO.MemoryStream(CType(ponudaBytes, Byte())))
             End If
         Catch ex As Exception
         End Try
@@ -192,7 +198,11 @@ Public Class frmUcitajStol
 
         'popunjava polje sa dijalog search
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            pic_pun.Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim staraSlika As Image = pic_pun.Image
+            Using novaSlika As Image = Image.FromFile(OpenFileDialog1.FileName)
+                pic_pun.Image = New Bitmap(novaSlika)
+            End Using
+            If staraSlika IsNot Nothing Then staraSlika.Dispose()
         End If
         ChDir(Application.StartupPath)
     End Sub
@@ -207,7 +217,11 @@ Public Class frmUcitajStol
 
         'popunjava polje sa dijalog search
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            pic_lock.Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim staraSlika As Image = pic_lock.Image
+            Using novaSlika As Image = Image.FromFile(OpenFileDialog1.FileName)
+                pic_lock.Image = New Bitmap(novaSlika)
+            End Using
+            If staraSlika IsNot Nothing Then staraSlika.Dispose()
         End If
         ChDir(Application.StartupPath)
     End Sub
@@ -222,13 +236,18 @@ Public Class frmUcitajStol
 
         'popunjava polje sa dijalog search
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            pic_ponuda.Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim staraSlika As Image = pic_ponuda.Image
+            Using novaSlika As Image = Image.FromFile(OpenFileDialog1.FileName)
+                pic_ponuda.Image = New Bitmap(novaSlika)
+            End Using
+            If staraSlika IsNot Nothing Then staraSlika.Dispose()
         End If
         ChDir(Application.StartupPath)
     End Sub
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        ' Tag must hold a numeric id here. CInt fails on the empty Tag set for a new set.
+        ' A new set has an empty Tag and no id yet, so there is nothing to move forward from.
+        If Not IsNumeric(Me.Tag) Then Exit Sub
         Dim NextSlikaID As DataTable = SelectResult("select id from PlanStolovaSlike where id > " & CInt(Me.Tag) & " order by id", False, Nothing)
         If NextSlikaID.Rows.Count > 0 Then
             Prazni()
@@ -238,6 +257,7 @@ Public Class frmUcitajStol
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ' The nearest lower id is the first row because of the descending order.
+        If Not IsNumeric(Me.Tag) Then Exit Sub
         Dim PriorSlikaID As DataTable = SelectResult("select id from PlanStolovaSlike where id < " & Me.Tag & " order by id DESC", False, Nothing)
         If PriorSlikaID.Rows.Count > 0 Then
             Prazni()
