@@ -37,7 +37,7 @@ Public Class frmUpgradeApp
                 pInfo.UserName = mKorisnik
                 pInfo.Password = ssPwd
                 pInfo.FileName = "wyUpdate.exe"
-                pInfo.Arguments = "/skipinfo -updatepath=" & LokacijaUpdate
+                pInfo.Arguments = "/skipinfo -updatepath=""" & LokacijaUpdate & If(LokacijaUpdate.EndsWith("\"), "\", "") & """"
                 ' Starting a process under other credentials requires UseShellExecute to be False.
                 pInfo.UseShellExecute = False
                 pInfo.RedirectStandardOutput = True
@@ -50,7 +50,7 @@ Public Class frmUpgradeApp
                 System.Windows.Forms.Application.Exit()
             Else
                 pInfo.FileName = "wyUpdate.exe"
-                pInfo.Arguments = "/skipinfo -updatepath=" & LokacijaUpdate
+                pInfo.Arguments = "/skipinfo -updatepath=""" & LokacijaUpdate & If(LokacijaUpdate.EndsWith("\"), "\", "") & """"
                 pInfo.UseShellExecute = False
                 pInfo.RedirectStandardOutput = True
                 pInfo.RedirectStandardInput = True
