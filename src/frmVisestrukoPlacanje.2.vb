@@ -54,6 +54,7 @@ Partial Public Class frmVisestrukoPlacanje
         nudPopustRacunIznos.Minimum = -99999999999999D
         nudPopustRacunIznos.Maximum = 99999999999999D
         nudPopustRacunIznos.Value = 0
+        AdvanceCheckk = False
         poruka_radim(True, "", "")
         CloseMySerialPort()
     End Sub
@@ -80,10 +81,11 @@ Partial Public Class frmVisestrukoPlacanje
         ElseIf (e.KeyCode = Keys.F8) And btnEFT8.Visible Then
             eft8()
         ElseIf e.KeyCode = Keys.F9 Then
-            ' Both discounts are cleared and the totals are restored from the main till label, so
+            ' Both discounts are cleared (the amount discount to 0, or to the nearest allowed value
+            ' when its range excludes 0) and the totals are restored from the main till label, so
             ' only the newly typed percentage applies.
             nudPopustCijeliRacun.Value = 0
-            nudPopustRacunIznos.Value = 0
+            nudPopustRacunIznos.Value = Math.Max(Math.Min(0D, nudPopustRacunIznos.Maximum), nudPopustRacunIznos.Minimum)
 
             nudPopustCijeliRacun.Select(0, Len(nudPopustCijeliRacun.Text))
             nudIznosRacuna.Value = Convert.ToDecimal(frmKasa.lblIznosRacuna.Text)
@@ -95,7 +97,7 @@ Partial Public Class frmVisestrukoPlacanje
 
             ' Same reset as F9, but focus goes to the amount discount instead.
             nudPopustCijeliRacun.Value = 0
-            nudPopustRacunIznos.Value = 0
+            nudPopustRacunIznos.Value = Math.Max(Math.Min(0D, nudPopustRacunIznos.Maximum), nudPopustRacunIznos.Minimum)
 
             nudPopustRacunIznos.Select(0, Len(nudPopustRacunIznos.Text))
             nudIznosRacuna.Value = Convert.ToDecimal(frmKasa.lblIznosRacuna.Text)
