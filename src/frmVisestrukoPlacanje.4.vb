@@ -233,8 +233,8 @@ Partial Public Class frmVisestrukoPlacanje
                             dgv1.Rows(x).Cells("NazivEFT").Value = ""
                             dgv1.Rows(x).Cells("Sifra").Value = ""
                             dgv1.Rows(x).Cells("ObaveznaIdentifikacija").Value = False
-                            ' ID ends as 0 because this overwrites the value set from tbl above.
-                            dgv1.Rows(x).Cells("ID").Value = 0
+                            ' ID keeps the payment-type ID read from tbl above.
+                            dgv1.Rows(x).Cells("ID").Value = tbl.Rows(0)("ID")
                             dgv1.Rows(x).Cells("Odabir").Value = True  'default selected
                             Exit For
                         End If
