@@ -109,7 +109,7 @@ Partial Public Class frmVisestrukoPlacanje
                     Dim mPopust As Decimal = 0
                     ' The voucher becomes one percentage applied to every order line. For example,
                     ' 50.00 on 200.00 gives 25 percent.
-                    mPopust = (dKolicina / mGSum) * 100
+                    If mGSum <> 0 Then mPopust = (dKolicina / mGSum) * 100
 
                     For i1 = 0 To frmRacunSplit_1024.dgvZaNaplatu.RowCount - 1
                         Dim mySQL1 As String
