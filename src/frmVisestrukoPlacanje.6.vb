@@ -13,6 +13,10 @@ Partial Public Class frmVisestrukoPlacanje
 
 #Region "Načini plaćanja"
 
+    ' Set when a MultiPlusCard voucher has lowered the line prices; cleared when it is undone or
+    ' the dialog closes.
+    Private AdvanceCheckk As Boolean = False
+
     ''' <summary>
     ''' Handles the payment type picked in dgv1. It checks that the type is allowed for the loyalty
     ''' card or guest type. Then, by Vrsta, it asks for an amount, applies a MultiPlusCard voucher,
@@ -21,7 +25,6 @@ Partial Public Class frmVisestrukoPlacanje
     Private Sub VisestrukoHR()
 
         Dim Grp As Integer
-        Dim AdvanceCheckk As Boolean = False
 
 
         Dim MultiCard() As String
@@ -135,7 +138,7 @@ Partial Public Class frmVisestrukoPlacanje
                         ' The voucher becomes one percentage discount spread over every bill line.
                         ' Example: lines worth 200 at full price and a voucher of 50 give Popust
                         ' 25, so each line drops by a quarter and the lines then sum to 150.
-                        PoPromjeni = Bon / UkupanNeAkBon * 100
+                        If UkupanNeAkBon <> 0 Then PoPromjeni = Bon / UkupanNeAkBon * 100
 
                         For i As Integer = 0 To frmRacunSplit_1024.dgvZaNaplatu.RowCount - 1
                             Dim strSQL As String = "UPDATE Narudzbe SET Popust = @Popust where ID = @ID"
@@ -269,6 +272,7 @@ Partial Public Class frmVisestrukoPlacanje
                         Next
                         frmRacunSplit_1024.Iznos()
                         nudIznosRacuna.Value = Convert.ToDecimal(frmRacunSplit_1024.lblIznos.Text)
+                        AdvanceCheckk = False
 
                     End If
 
@@ -276,6 +280,7 @@ Partial Public Class frmVisestrukoPlacanje
                     If Virman() = False Then Exit Sub
 
                 ElseIf dgv1.Rows(i1).Selected = True And dgv1.Rows(i1).Cells("Vrsta").Value = 2 Then
+                    Grp = i1
                     If lblTrgovina.Text = "1" Then
                         ' Type 2 needs permission 207 when lblTrgovina is "1" and 230 otherwise.
                         If DozvolaOK(207, myID) = False Then Exit Sub
@@ -301,6 +306,7 @@ Partial Public Class frmVisestrukoPlacanje
                         Next
                         frmRacunSplit_1024.Iznos()
                         nudIznosRacuna.Value = Convert.ToDecimal(frmRacunSplit_1024.lblIznos.Text)
+                        AdvanceCheckk = False
 
                     End If
 
@@ -431,8 +437,9 @@ Partial Public Class frmVisestrukoPlacanje
                         If DozvolaOK(229, myID) = False Then Exit Sub
                     End If
 
-                    Virman()
+                    If Virman() = False Then Exit Sub
                 ElseIf dgv1.Rows(i1).Selected = True And dgv1.Rows(i1).Cells("Vrsta").Value = 2 Then
+                    Grp = i1
                     If lblTrgovina.Text = "1" Then
                         If DozvolaOK(207, myID) = False Then Exit Sub
                     Else
