@@ -10,9 +10,9 @@ Partial Public Class frmVisestrukoPlacanje
         For lIndex As Integer = 0 To dgv1.RowCount - 1
             Uplaceno += dgv1.Rows(lIndex).Cells("Iznos").Value
         Next lIndex
-        ' The remaining amount is written only while it stays above zero. Once the rows cover the
-        ' bill or exceed it, the control keeps its last value.
-        If nudIznosRacuna.Value - Uplaceno > 0 Then nudPreostaliIznos.Value = nudIznosRacuna.Value - Uplaceno
+        ' The remaining amount is written while it stays above zero. Once the rows cover the
+        ' bill or exceed it, the control is set to zero (a negative bill keeps its remaining amount).
+        If nudIznosRacuna.Value - Uplaceno > 0 Then nudPreostaliIznos.Value = nudIznosRacuna.Value - Uplaceno Else If nudIznosRacuna.Value > 0 Then nudPreostaliIznos.Value = 0
     End Sub
 
     ''' <summary>
@@ -21,7 +21,7 @@ Partial Public Class frmVisestrukoPlacanje
     ''' "3". Every other case goes to VisestrukoHR.
     ''' </summary>
     Private Sub dgv1_Click(sender As Object, e As EventArgs) Handles dgv1.Click
-        If dgv1.SelectedRows(0).Cells("Vrsta").Value = 6 Then
+        If dgv1.SelectedRows.Count = 0 OrElse dgv1.SelectedRows(0).Cells("Vrsta").Value = 6 Then
         ElseIf GetSetting(myEXEname, "Param", "FiskalnaBlagajna", "0") = "1" And Not KasaPrebacena Then
             If GetSetting(myEXEname, "Param", "FiskalniPrinter", "0") = "3" Then
                 VisestrukoBIH()
@@ -116,7 +116,7 @@ Partial Public Class frmVisestrukoPlacanje
         ElseIf e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Then
             If dgv1.RowCount > 0 Then
                 dgv1.Select()
-                dgv1.Rows(1).Selected = True
+                dgv1.Rows(Math.Min(1, dgv1.RowCount - 1)).Selected = True
             End If
         End If
     End Sub
