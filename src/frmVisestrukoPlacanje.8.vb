@@ -152,10 +152,11 @@ Partial Public Class frmVisestrukoPlacanje
 
     Private Sub btnUP_MouseUp(sender As Object, e As MouseEventArgs) Handles btnUP.MouseUp
 
-        ' Near the top the grid jumps straight to row index 1 instead of going below it.
+        ' Near the top the grid jumps straight to the first visible row (the first cash row is hidden
+        ' by Activated) instead of going below it.
         If dgv1.FirstDisplayedScrollingRowIndex <= 10 Then
 
-            dgv1.FirstDisplayedScrollingRowIndex = 1
+            If dgv1.Rows.GetFirstRow(DataGridViewElementStates.Visible) >= 0 Then dgv1.FirstDisplayedScrollingRowIndex = dgv1.Rows.GetFirstRow(DataGridViewElementStates.Visible)
 
         Else
 
@@ -361,7 +362,7 @@ Partial Public Class frmVisestrukoPlacanje
     ''' Only one kind of discount applies at a time.
     ''' </summary>
     Private Sub nudPopustRacunIznos_GotFocus(sender As Object, e As EventArgs) Handles nudPopustRacunIznos.GotFocus
-        nudPopustRacunIznos.Value = 0
+        nudPopustRacunIznos.Value = Math.Max(Math.Min(0D, nudPopustRacunIznos.Maximum), nudPopustRacunIznos.Minimum)
         nudPopustRacunIznos.Select(0, Len(nudPopustRacunIznos.Text))
         nudPopustCijeliRacun.Value = 0
         nudIznosRacuna.Value = CDec(frmKasa.lblIznosRacuna.Text)
