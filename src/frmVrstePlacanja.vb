@@ -22,7 +22,11 @@ Public Class frmVrstePlacanja
         If voResult = DialogResult.OK Then
             If OpenFileDialog1.CheckFileExists And OpenFileDialog1.CheckPathExists Then
                 lblSlika.Text = OpenFileDialog1.FileName
-                PictureBox1.Image = New Bitmap(lblSlika.Text)
+                Dim staraSlika As Image = PictureBox1.Image
+                Using bmp As New Bitmap(lblSlika.Text)
+                    PictureBox1.Image = New Bitmap(bmp)
+                End Using
+                If staraSlika IsNot Nothing Then staraSlika.Dispose()
 
                 Call SpremanjeSlike(Convert.ToInt32(nudID.Value))
 
@@ -306,20 +310,20 @@ Public Class frmVrstePlacanja
     Private Sub dgvVrstePlacanja_RowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvVrstePlacanja.RowEnter
         Try
             If dgvVrstePlacanja.RowCount > 0 Then
-                nudID.Value = dgvVrstePlacanja.SelectedRows(0).Cells("ID").Value
-                txtNaziv.Text = dgvVrstePlacanja.SelectedRows(0).Cells("Naziv").Value
-                nudPopust.Value = dgvVrstePlacanja.SelectedRows(0).Cells("Popust").Value
-                chkAktivno.Checked = dgvVrstePlacanja.SelectedRows(0).Cells("Aktivno").Value
-                nudIDPlacanjaVanjski.Value = dgvVrstePlacanja.SelectedRows(0).Cells("IDPlacanjaVanjski").Value
-                cboVrsta.SelectedIndex = dgvVrstePlacanja.SelectedRows(0).Cells("Vrsta").Value
-                chkSlanjeUPU.Checked = dgvVrstePlacanja.SelectedRows(0).Cells("SlanjeUPU").Value
-                chkMultiPlusCard.Checked = dgvVrstePlacanja.SelectedRows(0).Cells("MultiPlusCard").Value
-                chk_naknadno_fakturiranje.Checked = dgvVrstePlacanja.SelectedRows(0).Cells("naknadno_fakturiranje").Value
-                nud_mojcaffe_voucher.Value = dgvVrstePlacanja.SelectedRows(0).Cells("mojcaffe_voucher").Value
+                nudID.Value = dgvVrstePlacanja.Rows(e.RowIndex).Cells("ID").Value
+                txtNaziv.Text = dgvVrstePlacanja.Rows(e.RowIndex).Cells("Naziv").Value
+                nudPopust.Value = dgvVrstePlacanja.Rows(e.RowIndex).Cells("Popust").Value
+                chkAktivno.Checked = dgvVrstePlacanja.Rows(e.RowIndex).Cells("Aktivno").Value
+                nudIDPlacanjaVanjski.Value = dgvVrstePlacanja.Rows(e.RowIndex).Cells("IDPlacanjaVanjski").Value
+                cboVrsta.SelectedIndex = dgvVrstePlacanja.Rows(e.RowIndex).Cells("Vrsta").Value
+                chkSlanjeUPU.Checked = dgvVrstePlacanja.Rows(e.RowIndex).Cells("SlanjeUPU").Value
+                chkMultiPlusCard.Checked = dgvVrstePlacanja.Rows(e.RowIndex).Cells("MultiPlusCard").Value
+                chk_naknadno_fakturiranje.Checked = dgvVrstePlacanja.Rows(e.RowIndex).Cells("naknadno_fakturiranje").Value
+                nud_mojcaffe_voucher.Value = dgvVrstePlacanja.Rows(e.RowIndex).Cells("mojcaffe_voucher").Value
 
                 nudID.Enabled = False
 
-                If dgvVrstePlacanja.SelectedRows(0).Cells("Vrsta").Value = 3 Then
+                If dgvVrstePlacanja.Rows(e.RowIndex).Cells("Vrsta").Value = 3 Then
                     chk_naknadno_fakturiranje.Visible = True
                 Else
                     chk_naknadno_fakturiranje.Visible = False
