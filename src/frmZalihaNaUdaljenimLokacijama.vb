@@ -154,6 +154,7 @@ Public Class frmZalihaNaUdaljenimLokacijama
                                       " Vrsta int,ProsUlNC decimal(18,5))" & _
                                       " INSERT INTO #TempStanjeNaUdaljenojLok (IDArtikla, Saldo,NC,UkUlaz,UkIzlaz,id_inv_U,datum_inv_U,id_inv_T,datum_inv_T,NazivArtikla,Vrsta,ProsUlNC)" & _
                                       " EXEC dbo.StanjeNaDanNew " & dt_URKone.Rows(ik).Item("MT") & ", '" & Format(Date.Now, "yyyy-MM-dd 23:59:59") & "','" & TempVRST & "'," & nudIDArtikla.Value & ",0," & mStanjeArtikala
+                Try
                 cmd1.CommandText = strCommand
                 cmd1.ExecuteNonQuery()
 
@@ -168,6 +169,7 @@ Public Class frmZalihaNaUdaljenimLokacijama
 
                 cmd1.CommandText = "DROP TABLE #TempStanjeNaUdaljenojLok"
                 cmd1.ExecuteNonQuery()
+                Finally
 
                 cmd1.Dispose()
                 cmd1 = Nothing
@@ -176,6 +178,7 @@ Public Class frmZalihaNaUdaljenimLokacijama
                 If cn2.State = ConnectionState.Open Then cn2.Close()
                 cn1.Dispose()
                 cn2.Dispose()
+                End Try
                 Dim nZaliha As Decimal = 0
                 If dtStanje.Rows.Count > 0 Then
                     If IsDBNull(dtStanje.Rows(0).Item("Saldo")) Then
@@ -196,7 +199,7 @@ Public Class frmZalihaNaUdaljenimLokacijama
                 dt_m = SelectResult("Select NazivMT from MT where MT=" & dt_URKone.Rows(ik).Item("MT"), False, Nothing)
                 If dt_m.Rows.Count = 0 Then
                     moj_msgbox("Mjesto troška " & dt_URKone.Rows(ik).Item("MT") & " nije definirano u bazi !", "Greška", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
-                    Exit Sub
+                    Continue For
                 End If
                 Dim drNew As DataRow = dtResult.NewRow
                 drNew.Item("MT") = dt_m.Rows(0).Item("NazivMT") & My.Resources._MT0 & dt_URKone.Rows(ik).Item("MT")
