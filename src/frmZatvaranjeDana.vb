@@ -85,9 +85,9 @@ Public Class frmZatvaranjeDana
             btnZatvori.BackColor = Color.Transparent
         End If
 
-        ' With no NacinRada setting stored, this check reads it as 0 and shows the shortcut
-        ' labels, while the check above reads it as 1.
-        If GetSetting(MyEXEname, "Param", "NacinRada", "0") = "2" Or GetSetting(MyEXEname, "Param", "NacinRada", "0") = "0" Then
+        ' With no NacinRada setting stored, this check reads it as 1, like the check above, and
+        ' hides the shortcut labels.
+        If GetSetting(MyEXEname, "Param", "NacinRada", "1") = "2" Or GetSetting(MyEXEname, "Param", "NacinRada", "1") = "0" Then
             lblEsc.Visible = True
             lblF4.Visible = True
         Else
