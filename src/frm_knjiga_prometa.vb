@@ -70,8 +70,14 @@ Public Class frm_knjiga_prometa
 
             ' On any error the screen stays open and no report is printed.
             dsKnjiga = SelectDSFromSP("knjiga_prometa", prm, sParamName, Nothing, False)
+            ' SelectDSFromSP gives Nothing instead of an error.
+            If IsNothing(dsKnjiga) Then Throw New Exception("Greška pri dohvatu knjige prometa !")
 
-        Catch ex As Exception : Exit Sub : End Try
+        Catch ex As Exception
+            lbl_pricekajte.Visible = False
+            Poruka(ex.Message)
+            Exit Sub
+        End Try
 
         ' Shop name and address come from the MT row whose key is stored in settings; Rows(0)
         ' requires that row to exist.
