@@ -118,7 +118,8 @@ Public Class frm_postavi_prepaid
 
             Me.Tag = nudBrKaseInt.Value
         Catch ex As Exception
-
+            moj_msgbox("Greška pri čitanju prepaid postavki !" + vbLf + ex.Message, "Uuups", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Me.Close()
         End Try
     End Sub
 
