@@ -11,6 +11,7 @@ Imports System.Windows.Forms.ComboBox
 Public Class frm_rezervacije_stolova
     Private MyControlArrayTM As clsArrayTM 'stolovi i vize
     Private SelControl
+    Private PrikazGreskaOtvorena As Boolean = False
     Private Drag1, Drag2, Drag3, Drag4, isMoving As Boolean
     Public BrojStolaGraficki As String = "-1"
     Private StatusbtnNazivStola As Integer = 0 'Status = 0 onemogucavanje dodavanja artikala za specificni sto
@@ -233,7 +234,7 @@ Public Class frm_rezervacije_stolova
 
     ''' <summary>
     ''' Shows the plan picture of one area, removes the old table buttons and adds one button per
-    ''' table row. Any error is swallowed, which can leave the layout only partly drawn.
+    ''' table row. Any error is shown to the user, and the layout can stay only partly drawn.
     ''' </summary>
     Public Sub Prikaz(ByVal IDPrikaza As Integer)
         Dim br As Integer
@@ -292,8 +293,14 @@ Public Class frm_rezervacije_stolova
                 DodajStol(dtLis.Rows(i).Item("PosX"), dtLis.Rows(i).Item("PosY"), dtLis.Rows(i).Item("Height"), dtLis.Rows(i).Item("Width"), dtLis.Rows(i).Item("idSlike"), dtLis.Rows(i).Item("BrojStola"))
 
             Next i
+            PrikazGreskaOtvorena = False
         Catch ex As Exception
-
+            ' Activated redraws the plan when the message closes, so the same error is shown only once
+            ' until a redraw succeeds.
+            If Not PrikazGreskaOtvorena Then
+                PrikazGreskaOtvorena = True
+                MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
         End Try
 
     End Sub
