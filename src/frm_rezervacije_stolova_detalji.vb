@@ -21,7 +21,7 @@ Public Class frm_rezervacije_stolova_detalji
     ''' press is released off the button.
     ''' </summary>
     Private Sub btnIzlaz_MouseUp(sender As Object, e As MouseEventArgs) Handles btnIzlaz.MouseUp
-        Me.Close()
+        If e.Button = MouseButtons.Left AndAlso btnIzlaz.ClientRectangle.Contains(e.Location) Then Me.Close()
     End Sub
 
     Private Sub btnDalje_ClickButtonArea(Sender As Object, e As System.Windows.Forms.MouseEventArgs)
