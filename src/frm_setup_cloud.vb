@@ -9,7 +9,7 @@ Public Class frm_setup_cloud
                 cmd.Parameters.AddWithValue("@lozinka", txt_pwd.Text)
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
-
+                moj_msgbox(ex.Message, "Greška", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1) : Exit Sub
             End Try
         End If
         ' Runs for both choices, so non-cloud shops also get the update.
