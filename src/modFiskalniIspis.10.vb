@@ -64,7 +64,7 @@ Partial Module modFiskalniIspis
                 ' while the printer works. Dates are passed as dd/MM/yyyy.
                 Dim PathProgramaPDP As String = GetSetting(myEXEname, "Param", "FiskalniPrinterProgram", "")
                 'komanda na cekanju -------------------------------------
-                Shell(PathProgramaPDP & " FUN MEM " & mOdDatuma.ToString("dd/MM/yyyy") & " " & mDoDatuma.ToString("dd/MM/yyyy"), vbHide, True)
+                Shell(PathProgramaPDP & " FUN MEM " & mOdDatuma.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " " & mDoDatuma.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), vbHide, True)
             End Using
             ' Both the success and the error path call poruka_radim(True, ...) to undo the
             ' poruka_radim(False, ...) made before the work.
@@ -180,10 +180,9 @@ Partial Module modFiskalniIspis
 
             Select Case My.Computer.FileSystem.DirectoryExists(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\ODGOVOR\")
                 Case True 'C:\T1994\ODGOVOR\odgovor.eln
-                    ' The directory check above uses the PathFiskalniPrinter setting, but the
-                    ' reply is always opened from this fixed path, so the two must point to the
-                    ' same folder.
-                    Using ReadFromFile As New StreamReader("C:\T1994\ODGOVOR\odgovor.eln", System.Text.Encoding.Default)
+                    ' The directory check above and the reply path both use the
+                    ' PathFiskalniPrinter setting, so they point to the same folder.
+                    Using ReadFromFile As New StreamReader(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\ODGOVOR\odgovor.eln", System.Text.Encoding.Default)
                         ispis = ReadFromFile.ReadLine : Dim IDRacunaOS As Long
                         While ispis IsNot Nothing
                             If Not mStorno Then
