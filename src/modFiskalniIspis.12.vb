@@ -65,7 +65,7 @@ Partial Module modFiskalniIspis
                                                 " sum(RacuniS.Kolicina) as Kolicina, Racunis.MPC, CONVERT(DECIMAL(18,2),RacuniS.Popust) as Popust, " &
                                                 " substring(Artikli.Naziv,1,32) as Naziv, Artikli.Porez, VrstePlacanja.Vrsta from RacuniS " &
                                                 " inner join RacuniG on RacuniS.ID = RacuniG.ID inner join Artikli on RacuniS.IDArtikla = Artikli.ID " &
-                                                " inner join RacuniP on RacuniS.ID = RacuniP.ID inner join VrstePlacanja on VrstePlacanja.ID = RacuniP.IDPlacanja " &
+                                                " inner join VrstePlacanja on VrstePlacanja.ID = (Select top 1 RacuniP.IDPlacanja from RacuniP where RacuniP.ID = RacuniS.ID) " &
                                                 " where RacuniS.ID = " & IDRacuna &
                                                 " group by RacuniG.BrRacuna, RacuniG.Kupac, RacuniG.BrojR1, RacuniG.Operater, RacuniS.IDArtikla," &
                                                 "Racunis.MPC, RacuniS.Popust, Artikli.Naziv, " &
@@ -105,7 +105,7 @@ Partial Module modFiskalniIspis
                         mNazivKupca = Trim(Mid(DkupAdresar.Rows(0)("NazivTvrtke"), 1, 32))
                     End If
 
-                    mAdresaKupca = Trim(Mid(DkupAdresar.Rows(0)("Adresa"), 1, 32))
+                    mAdresaKupca = Trim(Mid(DkupAdresar.Rows(0)("Adresa").ToString, 1, 32))
                     ' Postal code, city and country share one field. It is cut to 32 characters
                     ' before trimming, so the result may be shorter than 32.
                     mPTTBrojKupca = Trim(Mid(DkupAdresar.Rows(0)("PTT") & " " & DkupAdresar.Rows(0)("Grad") & " " & DkupAdresar.Rows(0)("Drzava"), 1, 32))
