@@ -72,7 +72,7 @@ Partial Module modFiskalniIspis
                     & " sum(RacuniS.Kolicina) as Kolicina, Racunis.MPC, CONVERT(DECIMAL(18,2),RacuniS.Popust) as Popust, " _
                     & " substring(Artikli.Naziv,1,32) as Naziv, Artikli.Porez, VrstePlacanja.Vrsta from RacuniS " _
                     & " inner join RacuniG on RacuniS.ID = RacuniG.ID inner join Artikli on RacuniS.IDArtikla = Artikli.ID " _
-                    & " inner join RacuniP on RacuniS.ID = RacuniP.ID inner join VrstePlacanja on VrstePlacanja.ID = RacuniP.IDPlacanja " _
+                    & " inner join VrstePlacanja on VrstePlacanja.ID = (Select top 1 RacuniP.IDPlacanja from RacuniP where RacuniP.ID = RacuniS.ID) " _
                     & " where RacuniS.ID = " & CStr(IDRacuna) & " group by RacuniG.BrRacuna, RacuniG.Kupac, RacuniG.BrojR1, RacuniG.Operater, " _
                     & "RacuniS.IDArtikla,Racunis.MPC, RacuniS.Popust, Artikli.Naziv, " _
                     & " Artikli.Porez, VrstePlacanja.Vrsta)x where x.Kolicina>0 order by Naziv", False, Nothing)
@@ -118,7 +118,7 @@ Partial Module modFiskalniIspis
                         ' Buyer lines are cut to 24 characters each.
                         mnazivtvrtke = Mid(PretvoriHRSlova(dtKupac.Rows(0).Item("NazivTvrtke")), 1, 24)
                     End If
-                    madresatvrtke1 = Mid(PretvoriHRSlova(dtKupac.Rows(0).Item("Adresa")), 1, 24)
+                    madresatvrtke1 = Mid(PretvoriHRSlova(dtKupac.Rows(0).Item("Adresa").ToString), 1, 24)
                     mmadresatvrtke2 =
                         Mid(
                             dtKupac.Rows(0).Item("PTT") & " " & PretvoriHRSlova(dtKupac.Rows(0).Item("Grad")) & " " _
@@ -163,7 +163,7 @@ Partial Module modFiskalniIspis
                         sw.Write(mline)
                     Next
 
-                    ' Without buyer data, only Vrsta "1" and "0" set a closing line.
+                    ' Without buyer data, Vrsta "0" closes with the default type; any other Vrsta is passed on.
                     If mnaslovuRacunima = True Then
                         mline = "T,1,______,_,__;3" & vbNewLine
                     Else
@@ -171,6 +171,8 @@ Partial Module modFiskalniIspis
                             mline = "T,1,______,_,__;1" & vbNewLine
                         ElseIf mTipPlacanja = "0" Then
                             mline = "T,1,______,_,__;" & vbNewLine
+                        Else
+                            mline = "T,1,______,_,__;" & mTipPlacanja & vbNewLine
                         End If
                     End If
                     sw.Write(mline)
@@ -201,7 +203,9 @@ Partial Module modFiskalniIspis
                                     Replace(dtRacun.Rows(i).Item("MPC"), ",", ".") & ";" & _
                                     Replace(dtRacun.Rows(i).Item("Kolicina"), ",", ".") & ";1;1;" & _
                                     mPDVID(dtRacun.Rows(i).Item("IDArtikla"), False) & ";0;" & _
-                                    dtRacun.Rows(i).Item("IDArtikla") & ";" & vbNewLine
+                                    dtRacun.Rows(i).Item("IDArtikla") & ";" & IIf(dtRacun.Rows(i).Item("Popust") > 0,
+                                                                                  Replace(dtRacun.Rows(i).Item("Popust"), ",",
+                                                                                          "."), "") & ";" & vbNewLine
                             sw.Write(mline)
                         End If
                     Next
@@ -212,6 +216,8 @@ Partial Module modFiskalniIspis
                             mline = "T,1,______,_,__;1" & vbNewLine
                         ElseIf mTipPlacanja = "0" Then
                             mline = "T,1,______,_,__;" & vbNewLine
+                        Else
+                            mline = "T,1,______,_,__;" & mTipPlacanja & vbNewLine
                         End If
                     End If
                     sw.Write(mline)
