@@ -172,7 +172,7 @@ Partial Module modFiskalniIspis
                         ' them, so 19 characters of the number remain.
                         nazivTvrtke = Mid(PretvoriHRSlova(dtKupac.Rows(0)("NazivTvrtke")), 1, 24)
                     End If
-                    adresa = Mid(PretvoriHRSlova(dtKupac.Rows(0)("Adresa")), 1, 24)
+                    adresa = Mid(PretvoriHRSlova(dtKupac.Rows(0)("Adresa").ToString), 1, 24)
                     pttgrad = Mid(dtKupac.Rows(0)("PTT") & " " & PretvoriHRSlova(dtKupac.Rows(0)("Grad")) & " " & PretvoriHRSlova(dtKupac.Rows(0)("Drzava")), 1, 24)
                     tel = Mid("Tel: " & dtKupac.Rows(0)("Tel1"), 1, 24)
                     fax = Mid("Fax: " & dtKupac.Rows(0)("Fax"), 1, 24)
@@ -245,8 +245,8 @@ Partial Module modFiskalniIspis
                                     stringsheader = "T,1,______,_,__;0;" & Replace(dtVrstePlacanja.Rows(i)("Iznos"), ",", ".") & vbCrLf
                                 ElseIf dtVrstePlacanja.Rows(i)("Vrsta") = 1 Then
                                     stringsheader = "T,1,______,_,__;1;" & Replace(dtVrstePlacanja.Rows(i)("Iznos"), ",", ".") & vbCrLf
-                                ElseIf dtVrstePlacanja.Rows(i)("Vrsta") = 2 Then
-                                    stringsheader = "T,1,______,_,__;2;" & Replace(dtVrstePlacanja.Rows(i)("Iznos"), ",", ".") & vbCrLf
+                                Else
+                                    stringsheader = "T,1,______,_,__;" & dtVrstePlacanja.Rows(i)("Vrsta") & ";" & Replace(dtVrstePlacanja.Rows(i)("Iznos"), ",", ".") & vbCrLf
                                 End If
 
                                 s.Write(stringsheader)
@@ -257,8 +257,8 @@ Partial Module modFiskalniIspis
                                 stringsheader = "T,1,______,_,__;" & vbCrLf
                             ElseIf dtVrstePlacanja.Rows(0)("Vrsta") = 1 Then
                                 stringsheader = "T,1,______,_,__;1" & vbCrLf
-                            ElseIf dtVrstePlacanja.Rows(0)("Vrsta") = 2 Then
-                                stringsheader = "T,1,______,_,__;2" & vbCrLf
+                            Else
+                                stringsheader = "T,1,______,_,__;" & dtVrstePlacanja.Rows(0)("Vrsta") & vbCrLf
                             End If
                             s.Write(stringsheader)
                         End If
@@ -306,9 +306,9 @@ Partial Module modFiskalniIspis
                                 If dtVrstePlacanja.Rows(i)("Vrsta") = 0 Then
                                     stringsheader = "T,1,______,_,__;0;" & Replace(dtVrstePlacanja.Rows(i)("Iznos"), ",", ".") & vbCrLf
                                 ElseIf dtVrstePlacanja.Rows(i)("Vrsta") = 1 Then
-                                    stringsheader = "T,1,______,_,__;0;" & Replace(dtVrstePlacanja.Rows(i)("Iznos"), ",", ".") & vbCrLf
-                                ElseIf dtVrstePlacanja.Rows(i)("Vrsta") = 2 Then
-                                    stringsheader = "T,1,______,_,__;2;" & Replace(dtVrstePlacanja.Rows(i)("Iznos"), ",", ".") & vbCrLf
+                                    stringsheader = "T,1,______,_,__;1;" & Replace(dtVrstePlacanja.Rows(i)("Iznos"), ",", ".") & vbCrLf
+                                Else
+                                    stringsheader = "T,1,______,_,__;" & dtVrstePlacanja.Rows(i)("Vrsta") & ";" & Replace(dtVrstePlacanja.Rows(i)("Iznos"), ",", ".") & vbCrLf
                                 End If
 
                                 s.Write(stringsheader)
@@ -319,8 +319,8 @@ Partial Module modFiskalniIspis
                                 stringsheader = "T,1,______,_,__;" & vbCrLf
                             ElseIf dtVrstePlacanja.Rows(0)("Vrsta") = 1 Then
                                 stringsheader = "T,1,______,_,__;1" & vbCrLf
-                            ElseIf dtVrstePlacanja.Rows(0)("Vrsta") = 2 Then
-                                stringsheader = "T,1,______,_,__;2" & vbCrLf
+                            Else
+                                stringsheader = "T,1,______,_,__;" & dtVrstePlacanja.Rows(0)("Vrsta") & vbCrLf
                             End If
                             s.Write(stringsheader)
                         End If
@@ -367,10 +367,10 @@ Partial Module modFiskalniIspis
                     dat = "storno_" & dat
                 End If
                 ' The two-argument File.Copy does not overwrite. If a file of that name is still
-                ' in the folder, the exception is dropped below and the call still returns True.
+                ' in the folder, the exception goes on to the outer Catch and the call returns False.
                 System.IO.File.Copy(pathDir & "Racun.tom", GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\" & dat)
             Catch ex As Exception
-
+                Throw
             End Try
             ' Blocks the UI thread for 2 seconds before the busy message is cleared.
             Threading.Thread.Sleep(2000)
