@@ -125,7 +125,7 @@ Partial Module modFiskalniIspis
                     End If
 
                     CompanyHQ = Trim(Mid(mTable.Rows(0)("Drzava"), 1, 18))
-                    CompanyAddress = Trim(Mid(mTable.Rows(0)("Adresa"), 1, 18))
+                    CompanyAddress = Trim(Mid(mTable.Rows(0)("Adresa").ToString, 1, 18))
                     CompanyCity = Trim(Mid((mTable.Rows(0)("PTT").ToString & " " & mTable.Rows(0)("Grad").ToString), 1, 18))
 
                 End If
@@ -164,13 +164,13 @@ Partial Module modFiskalniIspis
                     Next
 
 
-                    ' A buyer receipt always sends a single Virman payment. Its amount is taken
-                    ' only from the first payment-type row, so any further rows are not sent.
+                    ' A buyer receipt always sends a single Virman payment. Its amount is the
+                    ' sum of all payment-type rows.
                     paymentType = "Virman"
 
                     Dim FA As New SmartPOS.Klijentski.TremolFpServerPayment
                     FA.Type = paymentType
-                    FA.Amount = mrows2.Rows(0)("Iznos")
+                    FA.Amount = mrows2.Compute("Sum(Iznos)", "")
                     FP.Payment.Add(FA)
 
                     ' Only non-empty footer entries are sent, each trimmed and cut to 20
