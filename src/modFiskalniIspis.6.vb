@@ -71,8 +71,7 @@ Partial Module modFiskalniIspis
                                 ", VrstePlacanja.Vrsta from RacuniS " & _
                                 " inner join RacuniG on RacuniS.ID = RacuniG.ID" & _
                                 " inner join Artikli on RacuniS.IDArtikla = Artikli.ID " & _
-                                " inner join RacuniP on RacuniS.ID = RacuniP.ID" & _
-                                " inner join VrstePlacanja on VrstePlacanja.ID = RacuniP.IDPlacanja " & _
+                                " inner join VrstePlacanja on VrstePlacanja.ID = (Select top 1 RacuniP.IDPlacanja from RacuniP where RacuniP.ID = RacuniS.ID) " & _
                                 " where RacuniS.ID = " & IDRacuna & _
                                 " group by RacuniG.BrRacuna, RacuniG.Kupac, RacuniG.BrojR1, RacuniG.Operater, RacuniS.IDArtikla," & _
                                 "Racunis.MPC, RacuniS.Popust, Artikli.Naziv, " & _
@@ -120,7 +119,7 @@ Partial Module modFiskalniIspis
                         mKupacTvr = Mid(dttt.Rows(0).Item("NazivTvrtke"), 1, 32)
                     End If
 
-                    mKupacAdr = Mid(dttt.Rows(0).Item("Adresa"), 1, 32)
+                    mKupacAdr = Mid(dttt.Rows(0).Item("Adresa").ToString, 1, 32)
                     mKupacMjesto = Mid(dttt.Rows(0).Item("PTT") & " " & dttt.Rows(0).Item("Grad") & " " & dttt.Rows(0).Item("Drzava"), 1, 32)
                     ' The "Tel: " and "Fax: " prefixes count toward the 32-character limit.
                     mKupacTel = Mid("Tel: " & dttt.Rows(0).Item("Tel1"), 1, 32)
