@@ -172,13 +172,13 @@ Partial Module modFiskalniIspis
          System.Windows.Forms.Application.DoEvents()
          Dim mIOSA As String = GetSetting(myEXEname, "Param", "IOSA", "")
 
-         ' The fixed C:\T1994\SALJI\Z.inp is used instead of the path and file name settings. No
+         ' Z.inp in the SALJI folder of the path setting is used instead of the file name setting. No
          ' program is started; the file is only written.
-         If Dir("C:\T1994\SALJI\Z.inp", FileAttribute.Normal) <> "" Then
-            Kill("C:\T1994\SALJI\Z.inp")
+         If Dir(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\Z.inp", FileAttribute.Normal) <> "" Then
+            Kill(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\Z.inp")
          End If
 
-         Using sw As StreamWriter = New StreamWriter("C:\T1994\SALJI\Z.inp", True, System.Text.Encoding.Default)
+         Using sw As StreamWriter = New StreamWriter(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\Z.inp", True, System.Text.Encoding.Default)
             Dim msFiskalizacijaStavka As String
             msFiskalizacijaStavka = IIf(mObracun = "2", "X,1,______,_,__;" & vbNewLine, "Z,1,______,_,__;" & vbNewLine)
             msFiskalizacijaStavka = msFiskalizacijaStavka & "V,1,______,_,__;[43]" & vbNewLine
@@ -244,7 +244,7 @@ Partial Module modFiskalniIspis
 
    ''' <summary>
    ''' Date-range report request. Start and End are written as yyyy-MM-dd, and the file goes to the
-   ''' fixed C:\T1994\SALJI folder.
+   ''' SALJI folder of the path setting.
    ''' </summary>
    Public Function FiskalniIspisPeriodicniObracunPoDatumu_4(ByVal mOdDatuma As Date, ByVal mDoDatuma As Date) As Boolean
       Try
@@ -269,7 +269,7 @@ Partial Module modFiskalniIspis
 
          strRez = myInput.Serialize
 
-         myInput.SaveToFile("C:\T1994\SALJI\Period_od_" & Format(mOdDatuma, "yyyy-MM-dd") & "_do_" & Format(mDoDatuma, "yyyy-MM-dd") & Format(Date.Now, "dd-MM-yy HH-mm-ss") & "_" & mFiskalnaDatSend, System.Text.Encoding.UTF8)
+         myInput.SaveToFile(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\Period_od_" & Format(mOdDatuma, "yyyy-MM-dd") & "_do_" & Format(mDoDatuma, "yyyy-MM-dd") & Format(Date.Now, "dd-MM-yy HH-mm-ss") & "_" & mFiskalnaDatSend, System.Text.Encoding.UTF8)
 
 
          poruka_radim(True)
@@ -284,7 +284,7 @@ Partial Module modFiskalniIspis
    End Function
 
    ''' <summary>
-   ''' Cash deposit as a Tremol CashIn request, saved under C:\T1994\SALJI with a POLOG_ prefix.
+   ''' Cash deposit as a Tremol CashIn request, saved under the path setting's SALJI with a POLOG_ prefix.
    ''' </summary>
    Public Function FiskalniPolog_4(ByVal IznosPologa As Decimal) As Boolean
       Try
@@ -311,7 +311,7 @@ Partial Module modFiskalniIspis
 
          strRez = myInput.Serialize
 
-         myInput.SaveToFile("C:\T1994\SALJI\POLOG_" & Format(Date.Now, "dd-MM-yy HH-mm-ss") & "_" & mFiskalnaDatSend, System.Text.Encoding.UTF8)
+         myInput.SaveToFile(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\POLOG_" & Format(Date.Now, "dd-MM-yy HH-mm-ss") & "_" & mFiskalnaDatSend, System.Text.Encoding.UTF8)
 
 
          poruka_radim(True)
@@ -357,6 +357,7 @@ Partial Module modFiskalniIspis
          End If
 
       End If
+      Return statusServera AndAlso OdgovorFiskal.VrstaOdgovora <> VrsteOdgovora.GRESKA
    End Function
    ''' <summary>
    ''' Cash deposit as a single command written to the send file and passed to the configured sender
@@ -370,13 +371,14 @@ Partial Module modFiskalniIspis
       Using sw As StreamWriter = New StreamWriter(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\" & GetSetting(myEXEname, "Param", "FiskalnaDatSend", ""), True)
          Dim msFiskalizacijaStavka As String
          ' No group separator here, and the sign is written explicitly. 1234.5 becomes "+1234.50";
-         ' the decimal mark follows the current culture.
-         msFiskalizacijaStavka = "70,1,______,_,__;+" & Format(IznosPologa, "###0.00") & ";" & vbNewLine
+         ' a decimal comma is turned into a dot.
+         msFiskalizacijaStavka = "70,1,______,_,__;+" & Replace(Format(IznosPologa, "###0.00"), ",", ".") & ";" & vbNewLine
          sw.Write(msFiskalizacijaStavka)
          sw.Flush()
          sw.Close()
          Shell(GetSetting(myEXEname, "Param", "FiskalniPrinterProgram", "") & " COM1 115200 " & GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\" & GetSetting(myEXEname, "Param", "FiskalnaDatSend", ""), vbHide, True)
       End Using
+      Return True
    End Function
 
 
@@ -401,11 +403,11 @@ Partial Module modFiskalniIspis
          System.Windows.Forms.Application.DoEvents()
          Dim mIOSA As String = GetSetting(myEXEname, "Param", "IOSA", "")
 
-         If Dir("C:\T1994\SALJI\Brisi.inp", FileAttribute.Normal) <> "" Then
-            Kill("C:\T1994\SALJI\Brisi.inp")
+         If Dir(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\Brisi.inp", FileAttribute.Normal) <> "" Then
+            Kill(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\Brisi.inp")
          End If
 
-         Using sw As StreamWriter = New StreamWriter("C:\T1994\SALJI\Brisi.inp", True, System.Text.Encoding.Default)
+         Using sw As StreamWriter = New StreamWriter(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\Brisi.inp", True, System.Text.Encoding.Default)
             Dim msFiskalizacijaStavka As String
             msFiskalizacijaStavka = "O,1,______,_,__;ALL" & vbNewLine
             sw.Write(msFiskalizacijaStavka + vbNewLine)
