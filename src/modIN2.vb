@@ -26,6 +26,7 @@ Module modIN2
         If read_opt(1, 230) = "0" Then Exit Sub
         If prijenos_RN_u_tijeku = True Then Exit Sub
         prijenos_RN_u_tijeku = True
+        Try
         LogOut("Prijenos u IN2 - Start")
         ' Pending IDs from RacuniG and MprGlava for this MT and Kasa are merged into one ID
         ' column, so both kinds go through the same PosaljiRN call.
@@ -46,7 +47,9 @@ Module modIN2
             Next
         End If
         LogOut("Prijenos u IN2 - End ")
-        prijenos_RN_u_tijeku = False
+        Finally
+            prijenos_RN_u_tijeku = False
+        End Try
     End Sub
     Public Sub IN2_Ucitaj_Maticne_Podatke(Optional ByRef IN2_Timer As Timer = Nothing)
 
@@ -58,7 +61,7 @@ Module modIN2
         mIn2.DohvatiOperatere()
         mIn2.UcitajArtikle()
         mIn2.UcitajCjenik(myMT, myKasa)
-        moj_msgbox("Podaci učitani !", "IN2", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        moj_msgbox("Podaci učitani !", "IN2", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
     Public Sub IN2_ZakljuciBlagajnu(brojZakljucka As Integer)
         If Not (GetSetting(myEXEname, "Param", "Drzava", "0") = "1" And GetSetting(myEXEname, "Param", "FiskalnaBlagajna", "0") = "1") Then Exit Sub
