@@ -89,6 +89,12 @@ Module modLoyaltyBonus
 
         Catch ex As Exception
             Return False
+        Finally
+            Try
+                SmartLicService.Close()
+            Catch
+                SmartLicService.Abort()
+            End Try
         End Try
 
 
