@@ -156,13 +156,13 @@ Partial Module modNarudzbe
                             LOKACIJA = ""
                         End If
 
-                        ' This is recorded before the skip below, so rows that follow for the same
-                        ' printer do not re-enter the header block.
-                        PrijasnjiPrinter = rst.Rows(i).Item("Printer")
-
                         ' Printer numbers outside 1 to 5, or a printer object that is Nothing,
                         ' jump past this row without printing it.
                         If IsNothing(prnNar) Or DrugoPamcenje = False Then GoTo sljededrugaKopija
+
+                        ' This is recorded after the skip above, so rows that follow for the same
+                        ' printer do not re-enter the header block.
+                        PrijasnjiPrinter = rst.Rows(i).Item("Printer")
 
                         ' The font is set before each TextWidth call because the width is measured
                         ' in the current font. Centering uses ScaleWidth/2 - TextWidth/2, e.g.
@@ -789,6 +789,8 @@ Partial Module modNarudzbe
                     ' full header.
                     If i = rst.Rows.Count - 1 Then
                         PrijasnjiPrinter = 0
+                        PrijasnjiStol = 0
+                        StampanoUGrupi = False
                         zh = False
                     End If
                 End If
