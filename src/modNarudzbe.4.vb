@@ -88,6 +88,7 @@ Partial Module modNarudzbe
         Dim varSIFL5 As String = ""
         Dim varWaiterPass As Boolean = False
         Dim varPrinterStampao As Integer = 0
+        Dim varPreskociPrinter As Boolean = False
 
         Dim varTanjur As Integer = 0
         Dim rsOmanGrupa As DataTable = Nothing
@@ -215,7 +216,8 @@ Partial Module modNarudzbe
 
                     ' Rows with no printer object, or with a printer number outside 1 to 5, are
                     ' skipped here.
-                    If IsNothing(prnNar) Or Not PrintajOCijenu Then Continue For
+                    varPreskociPrinter = IsNothing(prnNar) Or Not PrintajOCijenu
+                    If varPreskociPrinter Then Continue For
 
 
                     If GetSetting(myEXEname, "Param", "IspisZaglavljaNaNarudzbi", "0") = "1" Then
@@ -438,6 +440,7 @@ Partial Module modNarudzbe
                     prnNar.Print("**********************************************************************")
                     prnNar.FontBold = False
                 End If
+                If varPreskociPrinter Then Continue For
 
                 ' varTanjur starts at 0, so when the order has more than one course the first
                 ' course also gets a header. For example, courses 1 and 2 print "1 / 2" and "2 /
@@ -814,6 +817,8 @@ Partial Module modNarudzbe
                         pic = Image.FromStream(stmBLOBData2)
 
                         prnNar.PaintPicture(pic, 1000, prnNar.CurrentY, , , 0, 0)
+                        pic.Dispose()
+                        stmBLOBData2.Dispose()
                         prnNar.CurrentY = prnNar.CurrentY + 1700
                     End If
                 End If
@@ -834,13 +839,16 @@ Partial Module modNarudzbe
                         End If
                     End If
 
-                    ' The total is recomputed in SQL over the printed printer's rows, and over the
-                    ' listed courses when Slijed is set. isnull returns 0 when no rows match.
+                    ' The total is recomputed in SQL over the printed printer's rows (the flagged
+                    ' printers' rows for a control copy), and over the listed courses when Slijed
+                    ' is set on a normal copy. isnull returns 0 when no rows match.
                     If GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "0" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "1" Or _
                        GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "2" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "5" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "7" Then
                         If GetSetting(myEXEname, "Param", "NarudzbaUkIznos", "0") = "1" Then
                             Dim rsUk As DataTable
-                            If Slijed = "" Then
+                            If kontrolna_narudzba Then
+                                rsUk = SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & varPrinteriKontrola, False, Nothing)
+                            ElseIf Slijed = "" Then
                                 rsUk = SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and Printer =" & varPrinterStampao, False, Nothing)
                             Else
                                 rsUk = SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and Printer =" & varPrinterStampao & " and Tanjur in (" & Slijed & ")", False, Nothing)
