@@ -75,13 +75,16 @@ SljPrinter:
 
             ' One slip per ordered unit: a quantity of 3 gives three slips, each ended by its own
             ' EndDoc. A quantity below 1 gives no slip.
+            Dim NazivGlavne As String = NazivStavke
             For J = 1 To NarTogo.Rows(I)("Kolicina")
+                Dim imageStream As System.IO.MemoryStream = Nothing
+                Dim bimage As Image = Nothing
                 prnNar.FontBold = True
                 prnNar.FontSize = 12
                 prnNar.CurrentX = 0
                 prnNar.Print(GetSetting(myEXEname, "Param", "TekstNaFormiStol", My.Resources.STOL1) & Stol)
                 prnNar.CurrentX = 400
-                prnNar.Print(NarTogo.Rows(I)("Naziv"))
+                prnNar.Print(NazivGlavne)
 
                 ' Menu parts belong to this item through BrStavkeNarudzbe matching its BrStavke.
                 tmp = SelectResult("Select BrStavkeMenu,Naziv from NarudzbeMenu inner join Artikli on NarudzbeMenu.IDArtikla = Artikli.ID where MT=" & MT _
@@ -107,8 +110,6 @@ SljPrinter:
                     ' The picture is printed only when the flag is set and the stored bytes have
                     ' more than one element.
                     If NarTogo.Rows(I)("Fax").GetUpperBound(0) > 0 Then
-                        Dim imageStream As System.IO.MemoryStream
-                        Dim bimage As Image = Nothing
                         Dim responseData As Byte() = CType(NarTogo.Rows(I)("Fax"), Byte())
                         imageStream = New System.IO.MemoryStream(responseData)
                         bimage = Image.FromStream(imageStream)
@@ -135,6 +136,8 @@ SljPrinter:
                     prnNar.Print(NazivStavke)
                 Next J1
                 prnNar.EndDoc()
+                If bimage IsNot Nothing Then bimage.Dispose()
+                If imageStream IsNot Nothing Then imageStream.Dispose()
 
             Next J
         Next I
