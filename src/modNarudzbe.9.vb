@@ -308,10 +308,14 @@ Partial Module modNarudzbe
                 OPrinter.Print(mTablePodaci.Rows(i).Item("Opis"))
             Next
             OPrinter.Print("-------------------------------------------------------------------------------------------------")
-            ' The slip is sent only at EndDoc. An exception before this point leaves the page
-            ' unfinished and shows the error.
+            ' The slip is sent only at EndDoc. An exception before this point discards the
+            ' unfinished page and shows the error.
             OPrinter.EndDoc()
         Catch ex As Exception
+            Try
+                OPrinter.KillDoc()
+            Catch
+            End Try
             moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_OTVARANJA_ST & vbNewLine & vbNewLine & ex.Message, "SmartPOS", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
