@@ -34,7 +34,7 @@ Partial Module modNarudzbe
 		myParams(2).Value = myID
 
 		myParams(3) = New SqlParameter("@vrijeme_od", SqlDbType.DateTime)
-		myParams(3).Value = zapamceno_vrijeme
+		myParams(3).Value = vrijeme_od
 
 		Dim tbl_za_ispis As DataTable
 		tbl_za_ispis = SelectFromSP("zbirna_narudzba", myParams, Nothing, False)
