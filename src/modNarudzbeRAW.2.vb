@@ -89,6 +89,7 @@ Partial Module modNarudzbeRAW
                         moj_msgbox(ex.Message, My.Resources.Ispis_narudžbe0, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                     End Try 'End Try update narudzbe
                     NoviSon.Close()
+                    myStol = PrvoStol
                     Exit Sub
                 End If
                 SamoInit()
@@ -162,6 +163,7 @@ Partial Module modNarudzbeRAW
                             End If
                         End If
                     End If
+                    NoviSon.Close()
                     Exit Sub
                 Else
                     ' Rows are marked printed here, before any ticket is sent. An error later in
@@ -335,6 +337,8 @@ Partial Module modNarudzbeRAW
                                 DobarPrinter = False
                                 PrinterNarudzbe = -1
                                 LokacijaStola = ""
+                                Printer = ""
+                                Continue For
                             End If
                             ' y is set before the check below. Later rows with the same printer
                             ' number then skip this header block.
