@@ -27,9 +27,9 @@ Partial Module modNarudzbeRAW
         OdPrinter = 0
         LastTanjur = 0
         mastermeni = Nothing
-        mpodmeni = SelectResult("Select NoCook from MT where MT=" & myMT, False, Nothing)
+        mpodmeni = SelectResult("Select NoCook from MT where MT=" & mMT, False, Nothing)
         mNaziv = ""
-        TrenPrinter = 1
+        TrenPrinter = mNarudzbe.DefaultView.ToTable(True, "Tanjur").Rows.Count
         Dim x1, x2, x3, x4, x5 As Integer
         ' An empty setting gives -1, meaning this printer has no own order type. The price check
         ' at 262 then falls back to the global TipNarudzbe. A non-numeric value fails the
@@ -172,7 +172,7 @@ Partial Module modNarudzbeRAW
                         ' delivery wins over the table name. In no-tables mode without delivery,
                         ' none of these lines is printed.
                         If GetSetting(myEXEname, "Param", "KasaSamoBon", "0") = "1" Then
-                            mTekstNaNar2 = mTekstNaNar2 & ESC2String(myPrinter.ESCBold) & My.Resources.BON0 & myBrojNarudzbe.ToString & ESC2String(myPrinter.ESCUnBold) & vbLf
+                            mTekstNaNar2 = mTekstNaNar2 & ESC2String(myPrinter.ESCBold) & My.Resources.BON0 & mBrojNarudzbe.ToString & ESC2String(myPrinter.ESCUnBold) & vbLf
                         ElseIf mNarudzbe.Rows(i2).Item("Dostava") = True Then
                             ' Delivery orders keep their number in Stol offset by 100000, so Stol
                             ' 100007 prints as delivery 7.
@@ -189,7 +189,7 @@ Partial Module modNarudzbeRAW
                             mTekstNaNar2 = mTekstNaNar2 & vbLf
                             Dim mNaziviStolova As DataTable = Nothing, mKupacNaziv As String = "", mKupacPB As String = "", mKupacPTT As String = "", mKupacAdresa As String = "", mKupacGrad As String = ""
                             Dim mAdresaDostavaBroj As String = "", mAdresaDostavaNaziv As String = "", mAdresaDostavaAdresa As String = "", mAdresaDostavaGrad As String = "", mNapomena1 As String = ""
-                            mNaziviStolova = SelectResult("Select * from StoloviNaziv where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Stol=" & myStol, False, Nothing)
+                            mNaziviStolova = SelectResult("Select * from StoloviNaziv where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Stol=" & mStol, False, Nothing)
                             If mNaziviStolova.Rows.Count > 0 Then
                                 ' AdresarDostava "0,0" means no delivery address. With no customer
                                 ' as well, only the table name is printed, up to 40 characters.
@@ -383,14 +383,14 @@ Partial Module modNarudzbeRAW
                             If GetSetting(myEXEname, "Param", "NarudzbaUkIznos", "0") = "1" Then
                                 ' The total covers every line of this order on OdPrinter. isnull
                                 ' turns an empty sum into 0.
-                                Dim mNar7 As DataTable = SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and Printer =" & OdPrinter, False, Nothing)
+                                Dim mNar7 As DataTable = SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & mMT & " and Kasa=" & mKasa & " and Stol=" & mStol & " and BrojNarudzbe=" & mBrojNarudzbe & " and Printer =" & OdPrinter, False, Nothing)
                                 ' The amount is padded to the paper width minus 8, leaving room
                                 ' for the Ukupno2 label.
                                 mTekstNaNar2 = mTekstNaNar2 & My.Resources.Ukupno2 & Format(mNar7.Rows(0).Item("Uk"), "#,##0.00").PadLeft(myPrinter.ZnakovaUredu - 8, " ") & vbLf
                             End If
                         End If
-                        mTekstNaNar2 = mTekstNaNar2 & PratiPrinterRAW(myMT, myKasa, myStol, myBrojNarudzbe, OdPrinter, mNarudzbe.Rows(i2).Item("Tanjur"))
-                        PrintBonovaRAW(myMT, myKasa, myStol, myBrojNarudzbe, OdPrinter, mPrinterCM, mPrinterID)
+                        mTekstNaNar2 = mTekstNaNar2 & PratiPrinterRAW(mMT, mKasa, mStol, mBrojNarudzbe, OdPrinter, mNarudzbe.Rows(i2).Item("Tanjur"))
+                        PrintBonovaRAW(mMT, mKasa, mStol, mBrojNarudzbe, OdPrinter, mPrinterCM, mPrinterID)
                     Else
                         ' The dash separator goes in only when the next row starts a new item
                         ' (IDVeza = 0), so linked rows stay in one block with their parent.
@@ -405,12 +405,12 @@ Partial Module modNarudzbeRAW
                             If GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "0" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "1" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "2" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "5" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "7" Then
                                 'printaj ukupan iznos narudžbe
                                 If GetSetting(myEXEname, "Param", "NarudzbaUkIznos", "0") = "1" Then
-                                    Dim mNar7 As DataTable = SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and Printer =" & OdPrinter, False, Nothing)
+                                    Dim mNar7 As DataTable = SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & mMT & " and Kasa=" & mKasa & " and Stol=" & mStol & " and BrojNarudzbe=" & mBrojNarudzbe & " and Printer =" & OdPrinter, False, Nothing)
                                     mTekstNaNar2 = mTekstNaNar2 & My.Resources.Ukupno2 & Format(mNar7.Rows(0).Item("Uk"), "#,##0.00").PadLeft(myPrinter.ZnakovaUredu - 8, " ") & vbLf
                                 End If
                             End If
-                            mTekstNaNar2 = mTekstNaNar2 & PratiPrinterRAW(myMT, myKasa, myStol, myBrojNarudzbe, OdPrinter, mNarudzbe.Rows(i2).Item("Tanjur"))
-                            PrintBonovaRAW(myMT, myKasa, myStol, myBrojNarudzbe, OdPrinter, mPrinterCM, mPrinterID)
+                            mTekstNaNar2 = mTekstNaNar2 & PratiPrinterRAW(mMT, mKasa, mStol, mBrojNarudzbe, OdPrinter, mNarudzbe.Rows(i2).Item("Tanjur"))
+                            PrintBonovaRAW(mMT, mKasa, mStol, mBrojNarudzbe, OdPrinter, mPrinterCM, mPrinterID)
                         End If
                     End If
                     ' Each row's text is sent to the printer as a separate chunk, after any totals
