@@ -24,9 +24,9 @@ Partial Module modNarudzbeRAW
         Dim TrenutniPrinter As Integer = 0
         Dim TrenutniTanjur As Integer = 0
         Dim dt6 As DataTable = Nothing
-        Dim dtMT As DataTable = SelectResult("Select NoCook from MT where MT=" & myMT, False, Nothing)
+        Dim dtMT As DataTable = SelectResult("Select NoCook from MT where MT=" & mMT, False, Nothing)
         Dim Naziv1 As String = ""
-        Dim Broj As Integer = 1
+        Dim Broj As Integer = dt.DefaultView.ToTable(True, "Tanjur").Rows.Count
         Dim tipNarudzbePrinter1 As Integer
         Dim tipNarudzbePrinter2 As Integer
         Dim tipNarudzbePrinter3 As Integer
@@ -132,12 +132,11 @@ Partial Module modNarudzbeRAW
                         Isp = ""
                     End If
 
-                    TrenutniPrinter = dt.Rows(ic)("Printer")
-
                     ' Continue For skips the whole row, item text included, not just the header.
-                    ' TrenutniPrinter is already set at this point, so later rows of the same
-                    ' printer do not enter the header block again.
-                    If IsNothing(PosPrinter) Or (PrinterPostoji = False) Then Continue For
+                    ' TrenutniPrinter is set only after it, so later rows of a missing printer are
+                    ' skipped too; nothing is open on it to end.
+                    If IsNothing(PosPrinter) Or (PrinterPostoji = False) Then ZavrsniPrinter = False : Continue For
+                    TrenutniPrinter = dt.Rows(ic)("Printer")
 
                     '-- Ispis aplikacijskog naziva na narudžbam
                     If GetSetting(myEXEname, "Param", "IspisZaglavljaNaNarudzbi", "0") = "1" Then
@@ -215,7 +214,7 @@ Partial Module modNarudzbeRAW
                         Dim GradDost As String = ""
 
 
-                        dtStolovi = SelectResult("Select * from StoloviNaziv where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Stol=" & myStol, False, Nothing)
+                        dtStolovi = SelectResult("Select * from StoloviNaziv where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Stol=" & mStol, False, Nothing)
                         If dtStolovi.Rows.Count > 0 Then
                             ' There are three cases. With neither a customer nor a delivery
                             ' address set, the table name prints (first 40 characters). A customer
@@ -453,15 +452,15 @@ Partial Module modNarudzbeRAW
                     If GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "0" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "1" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "2" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "5" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "7" Then
                         If GetSetting(myEXEname, "Param", "NarudzbaUkIznos", "0") = "1" Then
                             Dim dt3 As DataTable
-                            dt3 = SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and Printer =" & TrenutniPrinter, False, Nothing)
+                            dt3 = SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & mMT & " and Kasa=" & mKasa & " and Stol=" & mStol & " and BrojNarudzbe=" & mBrojNarudzbe & " and Printer =" & TrenutniPrinter, False, Nothing)
                             Tekst = Tekst & My.Resources.Ukupno2 & Format(dt3.Rows(0)("Uk"), "#,##0.00").PadLeft(myPrinter.ZnakovaUredu - 8, " ") & vbLf
 
                         End If
                     End If
 
-                    Tekst = Tekst & PratiPrinterRAW(myMT, myKasa, myStol, myBrojNarudzbe, TrenutniPrinter, dt.Rows(ic)("Tanjur"))
+                    Tekst = Tekst & PratiPrinterRAW(mMT, mKasa, mStol, mBrojNarudzbe, TrenutniPrinter, dt.Rows(ic)("Tanjur"))
 
-                    PrintBonovaRAW(myMT, myKasa, myStol, myBrojNarudzbe, TrenutniPrinter, PosPrinter, TipPrintera)
+                    PrintBonovaRAW(mMT, mKasa, mStol, mBrojNarudzbe, TrenutniPrinter, PosPrinter, TipPrintera)
                 Else
                     ' Reading row ic + 1 is safe here because the last row is handled by the If
                     ' branch above. A dash separator is drawn only when the next row is a new item
@@ -479,12 +478,12 @@ Partial Module modNarudzbeRAW
                         If GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "0" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "1" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "2" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "5" Or GetSetting(myEXEname, "Param", "TipNarudzbe", 0) = "7" Then
                             If GetSetting(myEXEname, "Param", "NarudzbaUkIznos", "0") = "1" Then
                                 Dim dt3 As DataTable
-                                dt3 = SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " and BrojNarudzbe=" & myBrojNarudzbe & " and Printer =" & TrenutniPrinter, False, Nothing)
+                                dt3 = SelectResult("Select isnull(sum(Kolicina*Cijena*(1-Popust/100)),0) as Uk from Narudzbe where MT=" & mMT & " and Kasa=" & mKasa & " and Stol=" & mStol & " and BrojNarudzbe=" & mBrojNarudzbe & " and Printer =" & TrenutniPrinter, False, Nothing)
                                 Tekst = Tekst & My.Resources.Ukupno2 & Format(dt3.Rows(0)("Uk"), "#,##0.00").PadLeft(myPrinter.ZnakovaUredu - 8, " ") & vbLf
                             End If
                         End If
-                        Tekst = Tekst & PratiPrinterRAW(myMT, myKasa, myStol, myBrojNarudzbe, TrenutniPrinter, dt.Rows(ic)("Tanjur"))
-                        PrintBonovaRAW(myMT, myKasa, myStol, myBrojNarudzbe, TrenutniPrinter, PosPrinter, TipPrintera)
+                        Tekst = Tekst & PratiPrinterRAW(mMT, mKasa, mStol, mBrojNarudzbe, TrenutniPrinter, dt.Rows(ic)("Tanjur"))
+                        PrintBonovaRAW(mMT, mKasa, mStol, mBrojNarudzbe, TrenutniPrinter, PosPrinter, TipPrintera)
                     End If
                 End If
 
