@@ -88,7 +88,7 @@ Partial Module modNarudzbeRAW
 
         ' Only a printer whose device name starts with "BON" gets slips; any other printer prints
         ' nothing.
-        If Strings.Left(p.DeviceName, 3) <> "BON" Then
+        If Strings.Left(mNazivPrintera, 3) <> "BON" Then
         Else
             Dim dTnBr As String = ""
             Dim Message As String = ""
@@ -102,6 +102,7 @@ Partial Module modNarudzbeRAW
                     dtNazivKasa = SelectResult("Select NazivKasa from Artikli where ID=" & NarudzbaZaStampu.Rows(a).Item("IDArtikla"))
                     If Len(dtNazivKasa.Rows(0).Item("NazivKasa")) > 0 Then dTnBr = dtNazivKasa.Rows(0).Item("NazivKasa")
                 End If
+                Dim dNazivStavke As String = dTnBr
                 ' One slip per unit: Kolicina 3 gives three slips, 2.5 gives two (b = 1, 2), and
                 ' zero or less gives none.
                 For b = 1 To NarudzbaZaStampu.Rows(a).Item("Kolicina")
@@ -110,10 +111,10 @@ Partial Module modNarudzbeRAW
                     If GetSetting(myEXEname, "Param", "BezStolova", "0") = "0" Then
                         Message = Message & ESC2String(myPrinter.ESCBold) & GetSetting(myEXEname, "Param", "TekstNaFormiStol", My.Resources.STOL1) & Stol.ToString & ESC2String(myPrinter.ESCUnBold) & vbLf
                     End If
-                    Message = Message & NarudzbaZaStampu.Rows(a).Item("Naziv") & vbLf
+                    Message = Message & dNazivStavke & vbLf
                     dtDodatak = SelectResult("Select BrStavkeMenu,Naziv from NarudzbeMenu inner join Artikli on NarudzbeMenu.IDArtikla = Artikli.ID where MT=" & MT & " and Kasa=" & Kasa & " and BrojNarudzbe=" & BrojNarudzbe & " and BrStavkeNarudzbe=" & NarudzbaZaStampu.Rows(a).Item("BrStavke") & " order by BrStavkeMenu")
                     For x = 0 To dtDodatak.Rows.Count - 1
-                        Message = Message & dtDodatak.Rows(x).Item("Naziv")
+                        Message = Message & dtDodatak.Rows(x).Item("Naziv") & vbLf
                     Next
                     ' A group ID of 0 means that option slot is empty; up to five options are
                     ' printed.
