@@ -136,7 +136,7 @@ Partial Module modPCKasa
 
                 Exit Sub
             End If
-            ' A null column makes CStr throw. The catch ignores it, so settings written before
+            ' A null column makes CStr throw. The catch reports it, but settings written before
             ' that column stay saved and the rest keep their old values.
             SaveSetting(myEXEname, "Param", "HEA1", CStr(dtTmp.Rows(0).Item("Hea1")))
             SaveSetting(myEXEname, "Param", "HEA2", CStr(dtTmp.Rows(0).Item("Hea2")))
@@ -162,6 +162,7 @@ Partial Module modPCKasa
 
         Catch ex As Exception
             err = ex
+            moj_msgbox(ex.Message, "Init", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
