@@ -35,7 +35,7 @@ Partial Module modPCKasa
         'Prije svega reorganizacija glave i stavki ako je BrKaseInt vise blagajni malo stavljeno
         Try
             ' Only rows still without a final number (IDOrg=0) are numbered. Any error in this
-            ' pass is ignored and the close carries on.
+            ' pass ends the close before anything is moved.
             rs = SelectResult("Select  * from RacuniG where mt=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKaseInt", "0") & " and IDOrg=0", False, Nothing)
             If rs.Rows.Count > 0 Then
                 For r As Integer = 0 To rs.Rows.Count - 1
@@ -54,6 +54,9 @@ Partial Module modPCKasa
                 Next
             End If
         Catch ex As Exception
+            poruka_radim(True, "", "")
+            If Not tihi_obracun Then moj_msgbox(My.Resources.GREŠKA_PRI_ZAKLJUČENJU_INTERNE & vbCrLf & My.Resources.INTERNU_BLAGAJNU_NIJE_MOGUĆE_Z & vbCrLf & ex.Message, My.Resources.GREŠKA_ZAKLJUČENJA0, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
+            Exit Sub
         End Try
 
         ' The settings go through CDbl, so a non-numeric MT or BrKaseInt throws and ends in the
@@ -95,10 +98,9 @@ Partial Module modPCKasa
                         ' The document number is Z * 1000000 + Kasa, e.g. Z=7, Kasa=5 gives
                         ' 7000005. The amount posted is gross less line and header discounts.
                         SrediKP(0 + CDbl(GetSetting(myEXEname, "Param", "MT", "0")), Year(rs.Rows(r)!Datum), rs.Rows(r)!Datum, rs.Rows(r)!Kasa, 7, (rs.Rows(r)!Z * 1000000) + rs.Rows(r)!Kasa, 0, rs.Rows(r)!Uk - rs.Rows(r)!Popust - rs.Rows(r)!PopustG)
-                        ' The discount entry is only written when the line discount is positive,
-                        ' and it then carries both discounts; a header-only discount gets no
-                        ' entry.
-                        If rs.Rows(r)!Popust > 0 Then
+                        ' The discount entry is written when the line or header discount is
+                        ' positive, and it carries both discounts.
+                        If rs.Rows(r)!Popust > 0 Or rs.Rows(r)!PopustG > 0 Then
                             SrediKP(0 + CDbl(GetSetting(myEXEname, "Param", "MT", "0")), Year(rs.Rows(r)!Datum), rs.Rows(r)!Datum, rs.Rows(r)!Kasa, 8, (rs.Rows(r)!Z * 1000000) + rs.Rows(r)!Kasa, -(rs.Rows(r)!Popust + rs.Rows(r)!PopustG), 0)    'Oboje popusti
                         End If
                     Next
@@ -180,7 +182,7 @@ Partial Module modPCKasa
             Spremi_Z_Log(Year(ZBO_Datum(0 + CDbl(GetSetting(myEXEname, "Param", "MT", "0")))), 0 + CDbl(GetSetting(myEXEname, "Param", "MT", "0")), 0 + CDbl(GetSetting(myEXEname, "Param", "BrKaseInt", "0")), maxZ + 1, 0)
 
             ' A silent close stops here, without printing.
-            If tihi_obracun = True Then Exit Sub
+            If tihi_obracun = True Then poruka_radim(True, "", "") : Exit Sub
 
             If GetSetting(myEXEname, "Param", "IspisRacunaA4", "0") = "1" Then
                 'Isprintaj blagajnu
