@@ -59,6 +59,7 @@ Partial Module modPCKasa
             If CDbl(Mid(UneseniDatum, 1, 2)) < 1 Then GoTo ERR
             If CDbl(Mid(UneseniDatum, 3, 2)) > 12 Then GoTo ERR
             If CDbl(Mid(UneseniDatum, 3, 2)) < 1 Then GoTo ERR
+            If DateSerial(CInt(Mid(UneseniDatum, 5, 4)), CInt(Mid(UneseniDatum, 3, 2)), CInt(Mid(UneseniDatum, 1, 2))).Day <> CInt(Mid(UneseniDatum, 1, 2)) Then GoTo ERR
             If CDbl(Mid(UneseniDatum, 9, 2)) > 23 Then GoTo ERR
             If CDbl(Mid(UneseniDatum, 11, 2)) > 59 Then GoTo ERR
             If CDbl(Mid(UneseniDatum, 13, 2)) > 59 Then GoTo ERR
