@@ -220,10 +220,15 @@ Partial Module modPCKasa
                 'Sredi saldo za sve rb vece od RB -> update
                 tmpDataTable = (SelectResult("Select * from KnjigaPopisa where MT=" & MT & " and Godina=" & Godina & " and RB > " & RB & " order by RB ASC", False, Nothing))
 
-                ' Every later row is re-summed in RB order. Rows are addressed as RB + i + 1, so
+                ' Every later row is re-summed in RB order, and an opening balance or stocktake row
+                ' resets the balance to its Zaduzenje. Rows are addressed as RB + i + 1, so
                 ' numbering after RB must have no gaps, or balances land on the wrong rows.
                 For i = 0 To tmpDataTable.Rows.Count - 1
-                    Saldo = Saldo + tmpDataTable.Rows(i)!Zaduzenje - tmpDataTable.Rows(i)!Razduzenje
+                    If tmpDataTable.Rows(i)!VrstaDok = 1 Then
+                        Saldo = tmpDataTable.Rows(i)!Zaduzenje
+                    Else
+                        Saldo = Saldo + tmpDataTable.Rows(i)!Zaduzenje - tmpDataTable.Rows(i)!Razduzenje
+                    End If
                     sqlS = "Update KnjigaPopisa set Saldo=" & Replace(Saldo, ",", ".") & " Where MT=" & MT & " and Godina=" & Godina & " and RB=" & (RB + i + 1)
                     cmd.CommandText = sqlS
                     cmd.ExecuteNonQuery()
