@@ -171,9 +171,12 @@ Partial Module modPCKasa
             End If
 
             mDocument.Save(PutanjaHotelExport & "\" & Autor & "_" & Mid(YearR, 3, 2).PadLeft(2, "0") & IDRacuna.ToString.PadLeft(11, "0") & ".XML")
-            ' The second copy goes to a fixed folder. If Save throws here, the function returns
-            ' False even though the hotel file was already written.
-            mDocument.Save(FolderDefault & "\" & Autor & "_" & Mid(YearR, 3, 2).PadLeft(2, "0") & IDRacuna.ToString.PadLeft(11, "0") & ".XML")
+            ' The second copy goes to a fixed folder. If Save throws here, the result is not
+            ' changed, because the hotel file was already written.
+            Try
+                mDocument.Save(FolderDefault & "\" & Autor & "_" & Mid(YearR, 3, 2).PadLeft(2, "0") & IDRacuna.ToString.PadLeft(11, "0") & ".XML")
+            Catch
+            End Try
             ExportRacuniSobeMilenij = True
 
         Catch ex As Exception
@@ -252,6 +255,7 @@ SkipExport:
                     exportHotel.Flush()
                     exportHotel.Close()
                 End Using
+                ExportRacuniSobeGastroDAT = True
             End If
         End If
     End Function
@@ -288,8 +292,8 @@ SkipExport:
             XMLFromFile = SR.ReadToEnd()
         End Using
 
-        ' These values are not reset between guests, so a guest missing a field inherits the
-        ' previous guest's value. Dates start at 1900-01-01.
+        ' These values are reset after each guest, so a guest missing a field gets the starting
+        ' value. Dates start at 1900-01-01.
         Dim brsobe As String = ""
         Dim Imegosta As String = ""
         Dim Prezimegosta As String = ""
@@ -391,6 +395,12 @@ SkipExport:
                                     mConnection.Parameters.AddWithValue("@DatumDolaska", Format(datDolaska, "yyyy-MM-dd"))
                                     mConnection.Parameters.AddWithValue("@DatumOdlaska", Format(datOdlaska, "yyyy-MM-dd"))
                                     mConnection.ExecuteNonQuery()
+                                    brsobe = ""
+                                    Imegosta = ""
+                                    Prezimegosta = ""
+                                    datDolaska = DateSerial(1900, 1, 1)
+                                    datOdlaska = DateSerial(1900, 1, 1)
+                                    brrez = 0
                             End Select
                     End Select
                 End While
