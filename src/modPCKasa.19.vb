@@ -274,6 +274,7 @@ Partial Module modPCKasa
 
                 Next
                 If aktivacija_podataka(myMT, myKasa, Now, myUserName, False, False, -1, idzapisnika, -1, True) <> 0 Then
+                    If GetSetting(myEXEname, "Param", "NacinRada", "1") <> "0" Then Return False
                 End If
 
             End If
@@ -324,7 +325,7 @@ Partial Module modPCKasa
                 DS_Kal = SelectResult("Select MT,Godina,DatumZaklj,BrojPrimke from PrimkeG where ID=" & IDKalkulacije, False, Nothing)
                 If DS_Kal.Rows.Count > 0 Then
                     DS_Iznos = SelectResult("Select sum(kolicina*mpc) as Iznos from PrimkeS where IDGlave=" & IDKalkulacije, False, Nothing)
-                    If DS_Iznos.Rows.Count = 0 Then
+                    If DS_Iznos.Rows.Count = 0 OrElse IsDBNull(DS_Iznos.Rows(0)("Iznos")) Then
                         iznos = 0
                     Else
                         iznos = DS_Iznos.Rows(0)("Iznos")
