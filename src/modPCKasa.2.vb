@@ -112,6 +112,8 @@ Partial Module modPCKasa
             ' warned and the method stops.
             If vTable.Rows.Count = 0 Then
                 moj_msgbox(My.Resources.Resources.Nepostojeće_plaćanje, My.Resources.Resources.Greška_plaćanja0, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                mTransaction.Rollback()
+                mTransaction = Nothing
                 Exit Sub
             End If
 
@@ -121,6 +123,8 @@ Partial Module modPCKasa
 
             If vTable.Rows.Count = 0 Then
                 moj_msgbox(My.Resources.Resources.Nepostojeće_plaćanje, My.Resources.Resources.Greška_plaćanja0, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                mTransaction.Rollback()
+                mTransaction = Nothing
                 Exit Sub
             End If
 
