@@ -147,7 +147,11 @@ Partial Module modPCKasa
             End If
 
             dt = SelectResult("select Datum from KalkulacijeProizvG where ID=" & mIDKalkulacije, False, Nothing)
-            If dt.Rows.Count = 0 Then Return False
+            If dt.Rows.Count = 0 Then
+                mTransaction.Rollback()
+                mTransaction = Nothing
+                Return False
+            End If
 
             ' The booked closing date is the booking date when FiskalniDan is on, otherwise the
             ' document date, in both cases with the current time of day.
@@ -191,7 +195,7 @@ Partial Module modPCKasa
 
             Return True
         Catch ex As Exception
-            mTransaction.Rollback()
+            If mTransaction IsNot Nothing Then mTransaction.Rollback()
             mTransaction = Nothing
             ' The progress panel is closed only if it is still open.
             If Application.OpenForms.OfType(Of pnl_radim).Any Then
@@ -252,12 +256,16 @@ Partial Module modPCKasa
             ' A cost center with no registers has no price list to refresh, so the closing is
             ' refused.
             If dtr1.Rows.Count = 0 Then
+                mTransaction.Rollback()
+                mTransaction = Nothing
                 moj_msgbox(My.Resources.ZA_ODABRANO_MJESTO_TROŠKA_NISU, My.Resources.ZAKLJUČENJE_KALKULACIJE, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 Return False
             End If
 
             'SmartPOS_Storno
             If aktivacija_podataka(myMT, myKasa, Date.Now, myUserName, False, False, -1, mIDZapisnik, -1, True) <> 0 Then
+                mTransaction.Rollback()
+                mTransaction = Nothing
                 Return False
             End If
 
@@ -303,7 +311,7 @@ Partial Module modPCKasa
             ' Stock value change is the sum of Zaliha times (NovaMPC minus StaraMPC), e.g. 10
             ' units going from 5.00 to 6.00 add 10.00; price drops give a negative amount.
             dt = SelectResult("Select sum(Zaliha*(NovaMPC-StaraMPC)) as Iznos from ZapisnikS where IDZapisnika=" & mIDZapisnik, False, Nothing)
-            If dt.Rows.Count = 0 Then
+            If dt.Rows.Count = 0 OrElse IsDBNull(dt.Rows(0).Item("Iznos")) Then
                 ukupni_rabat_3 = 0
             Else
                 ukupni_rabat_3 = dt.Rows(0).Item("Iznos")
@@ -328,7 +336,7 @@ Partial Module modPCKasa
             Return True
 
         Catch ex As Exception
-            mTransaction.Rollback()
+            If mTransaction IsNot Nothing Then mTransaction.Rollback()
             mTransaction = Nothing
             If Application.OpenForms.OfType(Of pnl_radim).Any Then
                 poruka_radim(True, "", "")
