@@ -4,8 +4,8 @@ Partial Module modPCKasa
 
     ''' <summary>
     ''' Closes the transfer, or cancels it when Storno is set, inside the caller's mTransaction. It
-    ''' returns False only when an exception is caught. The early exits return True with nothing
-    ''' written: no header, fiscal day not open, no lines, or articles without a price calculation.
+    ''' returns False when an exception is caught or articles lack a price calculation. The other
+    ''' early exits return True with nothing written: no header, fiscal day not open, no lines.
     ''' </summary>
     Public Function ZakljuciMedjuskladisnicu(ByVal mIDMedjuskl As Long, ByVal Storno As Boolean, ByVal TrgDok As Boolean, ByVal Konsignacija As Boolean) As Boolean
         Dim myComm As SqlCommand
@@ -174,7 +174,7 @@ Partial Module modPCKasa
                             frmArtikliBezKalkulacije.mOtpremnoBezKalk = mOtp
                             frmArtikliBezKalkulacije.mDatumDokBezKalk = mDatumZaklj
                             frmArtikliBezKalkulacije.ShowDialog()
-                            Return True
+                            Return False
                         End If
                     End If
                 End If
