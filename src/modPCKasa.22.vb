@@ -61,9 +61,9 @@ Partial Module modPCKasa
             For i = 0 To mDataTable2.Rows.Count - 1
                 Dim mSastojak As Boolean = False
 
-                ' Vrsta 93 passes this test, so a 93 ingredient is checked against mTableU.
+                ' Vrsta 93 fails this test, so a 93 ingredient is checked against mTableT.
                 ' Ingredients of Vrsta 1 or 5 fall to the last Else and are never checked.
-                If mDataTable2.Rows(i)("Vrsta") <> 9 And mDataTable2.Rows(i)("Vrsta") <> 96 And mDataTable2.Rows(i)("Vrsta") <> 1 And mDataTable2.Rows(i)("Vrsta") <> 5 Then
+                If mDataTable2.Rows(i)("Vrsta") <> 9 And mDataTable2.Rows(i)("Vrsta") <> 96 And mDataTable2.Rows(i)("Vrsta") <> 93 And mDataTable2.Rows(i)("Vrsta") <> 1 And mDataTable2.Rows(i)("Vrsta") <> 5 Then
                     If ds.Tables("mTableU").Rows.Count > 0 Then
                         If GetSetting(myEXEname, "Param", "NedozvoljenOdlazakUMinusUGO", "0") = "1" Then
                             Try
@@ -120,12 +120,15 @@ Partial Module modPCKasa
             mDataTable2 = SelectResult(SqlSelect, False, Nothing)
             For i = 0 To mDataTable2.Rows.Count - 1
                 Dim mSastojak As Boolean = False
-                If mDataTable2.Rows(i)("Vrsta") <> 9 And mDataTable2.Rows(i)("Vrsta") <> 96 And mDataTable2.Rows(i)("Vrsta") <> 1 And mDataTable2.Rows(i)("Vrsta") <> 5 Then
+                If mDataTable2.Rows(i)("Vrsta") <> 9 And mDataTable2.Rows(i)("Vrsta") <> 96 And mDataTable2.Rows(i)("Vrsta") <> 93 And mDataTable2.Rows(i)("Vrsta") <> 1 And mDataTable2.Rows(i)("Vrsta") <> 5 Then
                     If ds.Tables("mTableU").Rows.Count > 0 Then
                         If GetSetting(myEXEname, "Param", "NedozvoljenOdlazakUMinusUGO", "0") = "1" Then
-                            ' This branch has no Try. An ingredient with no row in mTableU makes
-                            ' the index 0 throw out of this function.
-                            mOst = ds.Tables("mTableU").Select("idartikla=" & mDataTable2.Rows(i)("IDSastojka"))(0)("saldo")
+                            ' An ingredient with no row in mTableU counts as 0 on hand.
+                            Try
+                                mOst = ds.Tables("mTableU").Select("idartikla=" & mDataTable2.Rows(i)("IDSastojka"))(0)("saldo")
+                            Catch ex As Exception
+                                mOst = 0
+                            End Try
                             mSastojak = True
                         End If
                     Else
@@ -134,7 +137,11 @@ Partial Module modPCKasa
                 ElseIf mDataTable2.Rows(i)("Vrsta") = 9 Or mDataTable2.Rows(i)("Vrsta") = 96 Or mDataTable2.Rows(i)("Vrsta") = 93 Then
                     If ds.Tables("mTableT").Rows.Count > 0 Then
                         If GetSetting(myEXEname, "Param", "NedozvoljenOdlazakUMinusTRG", "0") = "1" Then
-                            mOst = ds.Tables("mTableT").Select("idartikla=" & mDataTable2.Rows(i)("IDSastojka"))(0)("saldo")
+                            Try
+                                mOst = ds.Tables("mTableT").Select("idartikla=" & mDataTable2.Rows(i)("IDSastojka"))(0)("saldo")
+                            Catch ex As Exception
+                                mOst = 0
+                            End Try
                             mSastojak = True
                         End If
                     Else
@@ -157,7 +164,11 @@ Partial Module modPCKasa
             ' mTableT skips the check.
             If ds.Tables("mTableT").Rows.Count > 0 Then
                 If GetSetting(myEXEname, "Param", "NedozvoljenOdlazakUMinusTRG", "0") = "1" Then
-                    mOst = ds.Tables("mTableT").Select("idartikla=" & IDArtikla)(0)("saldo")
+                    Try
+                        mOst = ds.Tables("mTableT").Select("idartikla=" & IDArtikla)(0)("saldo")
+                    Catch ex As Exception
+                        mOst = 0
+                    End Try
                     If mOst - (mUkupno) < 0 Then
                         moj_msgbox(My.Resources.ARTIKLA_NEMA_DOVOLJNO_NA_ZALIH & vbNewLine & My.Resources.NIJE_DOZVOLJENA_PRODAJA, My.Resources.PROVJERA_ZALIHE, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
                         Return False
