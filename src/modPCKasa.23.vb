@@ -52,10 +52,10 @@ Partial Module modPCKasa
                 ' created, read and dropped within one session.
                 Dim myConnQry As New SqlClient.SqlConnection(myConnection.ConnectionString)
                 myConnQry.Open()
-                Dim myCmd As New SqlClient.SqlCommand(query, myConnQry)
-                myCmd.CommandTimeout = 0
-                myCmd.ExecuteNonQuery()
                 Try
+                    Dim myCmd As New SqlClient.SqlCommand(query, myConnQry)
+                    myCmd.CommandTimeout = 0
+                    myCmd.ExecuteNonQuery()
                     Dim SelCmd As New SqlClient.SqlCommand("Select * from #ZadnjaMpcTRG", myConnQry)
                     Dim SDReader As SqlClient.SqlDataReader = SelCmd.ExecuteReader
                     Dim DTSel1 As New DataTable
@@ -133,10 +133,10 @@ Partial Module modPCKasa
         Catch ex As Exception
             ' The same cleanup runs on failure, so a retry on this connection can recreate the
             ' tables.
-            query = "DROP Table #CjenikTRGArtikli"
+            query = "IF OBJECT_ID('tempdb..#CjenikTRGArtikli') IS NOT NULL DROP Table #CjenikTRGArtikli"
             cmkk.CommandText = query
             cmkk.ExecuteNonQuery()
-            query = "DROP Table #CjenikTRG"
+            query = "IF OBJECT_ID('tempdb..#CjenikTRG') IS NOT NULL DROP Table #CjenikTRG"
             cmkk.CommandText = query
             cmkk.ExecuteNonQuery()
             Return Nothing
@@ -160,7 +160,7 @@ Partial Module modPCKasa
             sqlParams(4) = New SqlParameter("@hranapice", SqlDbType.Int)
             sqlParams(4).Value = HranaPice
             sqlParams(5) = New SqlParameter("@tip", SqlDbType.Int)
-            sqlParams(5).Value = mStanjeArtikala
+            sqlParams(5).Value = Tip
             sqlParams(6) = New SqlParameter("@Sort", SqlDbType.Int)
             sqlParams(6).Value = Sort
             Dim DTbl As DataTable = Nothing
@@ -304,7 +304,7 @@ Partial Module modPCKasa
                             myIznosN = 0
                         Else
                             myIznosS = mStavkeDT.Rows(0)("IznosS")
-                            myIznosN = mNetoDT.Rows(0)("IznosN")
+                            myIznosN = IIf(IsDBNull(mNetoDT.Rows(0)("IznosN")), 0, mNetoDT.Rows(0)("IznosN"))
                             ' Type 21 posts the retail value of the produced items (IznosS) and of
                             ' the ingredients used (IznosN).
                             SrediKP(mGlavaDTSel.Rows(0)("MT"), mGlavaDTSel.Rows(0)("Godina"), mGlavaDTSel.Rows(0)("DatumZaklj"), mGlavaDTSel.Rows(0)("BrojProizvodnje"), 21, mIDSas, myIznosS, myIznosN)
@@ -320,7 +320,7 @@ Partial Module modPCKasa
                             myIznosN = 0
                         Else
                             myIznosS = mStavkeDT.Rows(0)("IznosS")
-                            myIznosN = mNetoDT.Rows(0)("IznosN")
+                            myIznosN = IIf(IsDBNull(mNetoDT.Rows(0)("IznosN")), 0, mNetoDT.Rows(0)("IznosN"))
                             ' A cancellation posts type 22 with both amounts negated, so it
                             ' offsets the type-21 entry. For example, 150.00 at closing becomes
                             ' −150.00.
