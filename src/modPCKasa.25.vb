@@ -120,7 +120,7 @@ Partial Module modPCKasa
                         frmArtikliBezKalkulacije.mDatumDokBezKalk = DatZaklj
 
                         frmArtikliBezKalkulacije.ShowDialog()
-                        ZakljuciPrimku = True
+                        ZakljuciPrimku = False
                         Exit Function
 
                     End If
@@ -128,6 +128,15 @@ Partial Module modPCKasa
 
             End If
 
+            If Not TrgDok Then
+                SQLP1.CommandText = "SELECT DISTINCT IDArtikla FROM PrimkeS WHERE IDGlave=@IDGlave"
+                SQLP1.Parameters.AddWithValue("@IDGlave", mIDPrimke)
+                dt1 = New DataTable
+                Using r = SQLP1.ExecuteReader()
+                    dt1.Load(r)
+                End Using
+                SQLP1.Parameters.Clear()
+            End If
             For i As Integer = 0 To dt1.Rows.Count - 1
                 If Not Storno Then
                     ' Deleting the pair before inserting it leaves exactly one supplier link per
