@@ -77,6 +77,7 @@ Partial Module modPCKasa
 
 
             For x As Integer = 0 To rs.Rows.Count - 1
+                pass = False
                 If rs.Rows(x).Item("DaniUTjednu") <> 0 Then
                     ' DaniUTjednu is read as a seven-character bit string. Position 7 (the last
                     ' character) is Monday and position 1 is Sunday. The left padding keeps these
