@@ -149,6 +149,7 @@ Partial Module modPCKasa
         myCommand.CommandTimeout = 0
 
         Dim mOBrisati As Boolean = True
+        Dim mTransakcijaPocela As Boolean = False
         Dim mDataTable As DataTable = Nothing
         Try
             ' Each lookup runs only if the one before found nothing, so the first table that still
@@ -283,12 +284,13 @@ Partial Module modPCKasa
                 mDataTableEans = SelectResult("Select EAN from EAN where IDArtikla = " & mIDArtikla, False, Nothing)
 
                 Dim mDataTableKalk As New DataTable
-                mDataTableKalk = SelectResult("Select ID, RB from KalkulacijeS where IDArtikla=" & mIDArtikla, False, Nothing)
+                mDataTableKalk = SelectResult("Select ID, RB from KalkulacijeS where IDArtikla=" & mIDArtikla & " order by ID, RB desc", False, Nothing)
 
                 ' Every delete below runs in one transaction, so the article and all its related
                 ' rows are removed together or not at all.
                 mTransaction = myConnection.BeginTransaction()
                 myCommand.Transaction = mTransaction
+                mTransakcijaPocela = True
 
                 mtext = "DELETE FROM Artikli_Pretvorba where IDArtikla=" & mIDArtikla
                 myCommand.CommandText = mtext
@@ -428,8 +430,8 @@ Partial Module modPCKasa
             End If
 
         Catch ex As Exception
-            ' Only this branch can have opened the transaction, so rollback is tied to mOBrisati.
-            If mOBrisati Then
+            ' Rollback is done only when this function has opened the transaction.
+            If mTransakcijaPocela AndAlso mTransaction IsNot Nothing Then
                 mTransaction.Rollback()
                 mTransaction = Nothing
             End If
