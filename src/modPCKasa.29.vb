@@ -91,7 +91,7 @@ Partial Module modPCKasa
                     ' IDENTITY_INSERT is needed because the ID is computed here. It is switched
                     ' off in the same batch because SQL Server allows it on for only one table per
                     ' session.
-                    tmpSQL = "SET IDENTITY_INSERT InventuraG ON; INSERT INTO InventuraG (ID,Godina, MT, BrInventure, VrstaInventure, Datum,DatumZaklj, Napomena, IznosPrije, IznosPoslije, Zakljuceno, Storno, VrstaSkladista, UserOrg, DatumOrg, ExportZaklj,ExportStorno, Z,UserZaklj,RealDatumZaklj) VALUES (" & IDInv & "," & Godina - 1 & "," & MT & "," & BrIdzem & ",1,'" & DatumPS & "','" & DatumPS & "','ZAKLJUČNA INVENTURA',0,0,1,0,@VrstaSkladista,@Korisnik,'" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "',0,0," & 0 & ",@Korisnik,'" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "'); SET IDENTITY_INSERT InventuraG OFF "
+                    tmpSQL = "SET IDENTITY_INSERT InventuraG ON; INSERT INTO InventuraG (ID,Godina, MT, BrInventure, VrstaInventure, Datum,DatumZaklj, Napomena, IznosPrije, IznosPoslije, Zakljuceno, Storno, VrstaSkladista, UserOrg, DatumOrg, ExportZaklj,ExportStorno, Z,UserZaklj,RealDatumZaklj) VALUES (" & IDInv & "," & Godina - 1 & "," & MT & "," & BrIdzem & ",1,'" & DatumPS & "','" & DatumPS & "','ZAKLJUČNA INVENTURA',0,0,0,0,@VrstaSkladista,@Korisnik,'" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "',0,0," & 0 & ",@Korisnik,'" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "'); SET IDENTITY_INSERT InventuraG OFF "
                     cmd.CommandText = tmpSQL
                     cmd.ExecuteNonQuery()
                     ' Item numbers follow the stored procedure's row order, starting at 1.
@@ -157,6 +157,9 @@ Partial Module modPCKasa
                             cmd.ExecuteNonQuery()
                         End If
                     Next
+                    cmd.CommandText = "UPDATE InventuraG SET Zakljuceno=1 WHERE ID=@IDInv"
+                    cmd.Parameters.AddWithValue("@IDInv", IDInv)
+                    cmd.ExecuteNonQuery()
                 End If
 
 
