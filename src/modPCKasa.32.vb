@@ -94,11 +94,11 @@ Partial Module modPCKasa
                 myqueryP.Parameters.Clear()
                 myqueryP.Parameters.AddWithValue("@NoviPorez", dt_porez_25.Rows(0)("ID"))
                 myqueryP.Parameters.AddWithValue("@StariPorez", dt_porez_13.Rows(0)("ID"))
-                ' Both tax columns are set together. The second statement catches rows where only
-                ' Porez2 held the old rate.
-                myqueryP.CommandText = "UPDATE ARTIKLI Set Porez=@NoviPorez, Porez2=@NoviPorez where Vrsta <> 1 and Porez=@StariPorez"
+                ' Each tax column is set separately. The second statement changes Porez2 only
+                ' where Porez2 held the old rate.
+                myqueryP.CommandText = "UPDATE ARTIKLI Set Porez=@NoviPorez where Vrsta <> 1 and Porez=@StariPorez"
                 myqueryP.ExecuteNonQuery()
-                myqueryP.CommandText = "UPDATE ARTIKLI Set Porez=@NoviPorez, Porez2=@NoviPorez where Vrsta <> 1 and Porez2=@StariPorez"
+                myqueryP.CommandText = "UPDATE ARTIKLI Set Porez2=@NoviPorez where Vrsta <> 1 and Porez2=@StariPorez"
                 myqueryP.ExecuteNonQuery()
 
                 ' This recheck has no Vrsta filter, so rows with Vrsta = 1 still at 13% show the
