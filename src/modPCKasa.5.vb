@@ -43,6 +43,7 @@ Partial Module modPCKasa
                 Return False
             Else
                 ArtiklaID = dt.Rows(0)("IDArtikla")
+                BrStavke = dt.Rows(0)("BrStavke")
             End If
         Else
             ArtiklaID = IDArtikla
@@ -84,8 +85,8 @@ Partial Module modPCKasa
             ' MT and BrKase come from the registry and default to "0" when they are not set.
             dt = SelectResult("Select * From Kase Where MT=" & (0 + CDbl(GetSetting(myEXEname, "Param", "MT", "0"))) & " AND BrKase=" & (0# + CDbl(GetSetting(myEXEname, "Param", "BrKase", "0"))), False, Nothing)
             If dt.Rows.Count <> 0 Then
-                ' When POSPrinterID is null, myPrinter.ID keeps the value it already had.
-                If Not IsDBNull(dt.Rows(0)("POSPrinterID")) Then
+                ' When the chosen printer id is null, myPrinter.ID keeps the value it already had.
+                If Not IsDBNull(dt.Rows(0)(If(mPrinter = 1, "POSPrinterID", "POSPrinterID2"))) Then
                     myPrinter.ID = IIf(mPrinter = 1, dt.Rows(0)("POSPrinterID"), dt.Rows(0)("POSPrinterID2"))
                 End If
                 lang = SelectResult("SELECT * from POSPrinteri where IDPrintera=" & myPrinter.ID, False, Nothing)
