@@ -156,14 +156,14 @@ Partial Module modPCKasa
 
     ''' <summary>
     ''' Errors are swallowed, so the caller cannot tell whether the log row was written. The
-    ''' operator values come from myID and myUserName.
+    ''' operator ID comes from myID and the date from the server clock.
     ''' </summary>
     Public Sub Spremi_Z_Log(ByVal Godina, ByVal MT, ByVal Kasa, ByVal Z, ByVal Vrsta)
         Dim myCo As New SqlCommand("", myConnection, mTransaction)
         Try
             myCo.CommandText = "INSERT INTO Z_log (" & "Godina" & "," & "MT" & "," & "Kasa" & "," & "Z" & "," & "IDOperatera" & "," & _
             "Datum" & "," & "Vrsta" & ")" & " VALUES(" & Godina & "," & MT & "," & Kasa & "," & Z & "," & myID & "," & _
-            "'" & Replace(myUserName, "'", "''") & "'," & Vrsta & ")"
+            "GETDATE()," & Vrsta & ")"
             myCo.ExecuteNonQuery()
         Catch ex As Exception
         End Try
