@@ -116,7 +116,7 @@ Partial Module modPCKasa
             "FROM InventuraG INNER JOIN InventuraS ON InventuraG.ID = InventuraS.ID " &
             "WHERE (InventuraG.MT = " & mt & ") and InventuraG.Zakljuceno = 1 AND VrstaInventure=1 And (InventuraS.IDArtikla = " & idartikla & ") and InventuraG.DatumZaklj >= '" & Format(StartKalk, "yyyy-MM-dd HH:mm:ss") & "' and InventuraG.DatumZaklj <= '" & Format(DoDatuma, "yyyy-MM-dd HH:mm:ss") & "' " &
             "UNION ALL " &
-            "SELECT 10 as Ident,InventuraG.Godina, 'INVENTURA - STORNO' as Dok,1 as Dok1, InventuraG.BrInventure as BrDok,InventuraG.DatumStorno as Datum, cast(CONVERT(varchar,InventuraG.DatumStorno,101)as DateTime) as Datum1, -InventuraS.KolicinaPoslije as Ulaz, InventuraS.KolicinaPrije AS Izlaz, InventuraS.NC,  InventuraS.MPC, 0 As Saldo, InventuraG.ID " &
+            "SELECT 10 as Ident,InventuraG.Godina, 'INVENTURA - STORNO' as Dok,1 as Dok1, InventuraG.BrInventure as BrDok,InventuraG.DatumStorno as Datum, cast(CONVERT(varchar,InventuraG.DatumStorno,101)as DateTime) as Datum1, -InventuraS.KolicinaPoslije as Ulaz, -InventuraS.KolicinaPrije AS Izlaz, InventuraS.NC,  InventuraS.MPC, 0 As Saldo, InventuraG.ID " &
             "FROM InventuraG INNER JOIN InventuraS ON InventuraG.ID = InventuraS.ID " &
             "WHERE (InventuraG.Zakljuceno=1) and (InventuraG.Storno=1) AND VrstaInventure=1 and (InventuraG.MT = " & mt & ") And (InventuraS.IDArtikla = " & idartikla & ") and InventuraG.DatumStorno >= '" & Format(StartKalk, "yyyy-MM-dd HH:mm:ss") & "' and InventuraG.DatumStorno <= '" & Format(DoDatuma, "yyyy-MM-dd HH:mm:ss") & "' " &
             "UNION ALL " &
@@ -246,7 +246,7 @@ Partial Module modPCKasa
             End If
             Dim i As Integer
             For i = 0 To dtPom1.Rows.Count - 1
-                ' A row that throws is dropped from the card and therefore from the average. If
+                ' A row that throws ends the run in the error path, so nothing is written. If
                 ' the exception comes after the balance line, ZalihaPom already includes that row.
                 Try
                     ' Rows whose Dok label is exactly INVENTURA, POČETNO STANJE or INVENTURA
@@ -261,7 +261,7 @@ Partial Module modPCKasa
                     End If
                     Dim drInvK As DataRow = dtKartica.NewRow
                     ' Datum1 has its time cut off, so every card row carries midnight of its day.
-                    drInvK("Datum") = Format(dtPom1.Rows(i)("Datum1"), "dd.MM.yyyy HH:mm:ss")
+                    drInvK("Datum") = dtPom1.Rows(i)("Datum1")
                     drInvK("Dokument") = dtPom1.Rows(i)("Dok")
                     drInvK("DokumentID") = dtPom1.Rows(i)("Dok1")
                     drInvK("Broj") = dtPom1.Rows(i)("BrDok")
@@ -274,7 +274,7 @@ Partial Module modPCKasa
                     drInvK("ID") = dtPom1.Rows(i)("ID")
                     dtKartica.Rows.Add(drInvK)
                 Catch ex As Exception
-
+                    Throw
                 End Try
             Next
 
