@@ -134,54 +134,48 @@ Partial Module modPCKasa
             tbl = SelectResult("Select PonOd, PonDo, UtoOd, UtoDo, SriOd, SriDo, CetOd, CetDo, PetOd, PetDo, SubOd, SubDo, NedOd, NedDo from MT where MT=" & CLng(Val(GetSetting(myEXEname, "Param", "MT", "0"))), False)
             ' The weekday is taken from DatumZBO, not from today's calendar date.
             If mDatumZBO.DayOfWeek = DayOfWeek.Sunday Then
-                ' Open when now is after the opening time or before the closing time. This lets
+                ' When closing is later than opening, now must lie between them. Otherwise it is
+                ' open when now is after the opening time or before the closing time. This lets
                 ' hours run past midnight: with 22:00 to 02:00, both 23:00 and 01:00 count as
                 ' open. Both comparisons are strict, so exactly 22:00 is not after the opening
                 ' time.
-                If mTrenutnoVrijeme > TimeSerial(Convert.ToDateTime(tbl.Rows(0)("NedOd")).Hour, Convert.ToDateTime(tbl.Rows(0)("NedOd")).Minute, 0) _
-                Or mTrenutnoVrijeme < TimeSerial(Convert.ToDateTime(tbl.Rows(0)("NedDo")).Hour, Convert.ToDateTime(tbl.Rows(0)("NedDo")).Minute, 0) Then
+                If UnutarRadnogVremena(mTrenutnoVrijeme, tbl.Rows(0)("NedOd"), tbl.Rows(0)("NedDo")) Then
                     RadnoVrijemeMT = True
                 Else
                     RadnoVrijemeMT = False
                 End If
             ElseIf mDatumZBO.DayOfWeek = DayOfWeek.Monday Then
-                If mTrenutnoVrijeme > TimeSerial(Convert.ToDateTime(tbl.Rows(0)("PonOd")).Hour, Convert.ToDateTime(tbl.Rows(0)("PonOd")).Minute, 0) _
-                Or mTrenutnoVrijeme < TimeSerial(Convert.ToDateTime(tbl.Rows(0)("PonDo")).Hour, Convert.ToDateTime(tbl.Rows(0)("PonDo")).Minute, 0) Then
+                If UnutarRadnogVremena(mTrenutnoVrijeme, tbl.Rows(0)("PonOd"), tbl.Rows(0)("PonDo")) Then
                     RadnoVrijemeMT = True
                 Else
                     RadnoVrijemeMT = False
                 End If
             ElseIf mDatumZBO.DayOfWeek = DayOfWeek.Tuesday Then
-                If mTrenutnoVrijeme > TimeSerial(Convert.ToDateTime(tbl.Rows(0)("UtoOd")).Hour, Convert.ToDateTime(tbl.Rows(0)("UtoOd")).Minute, 0) _
-                Or mTrenutnoVrijeme < TimeSerial(Convert.ToDateTime(tbl.Rows(0)("UtoDo")).Hour, Convert.ToDateTime(tbl.Rows(0)("UtoDo")).Minute, 0) Then
+                If UnutarRadnogVremena(mTrenutnoVrijeme, tbl.Rows(0)("UtoOd"), tbl.Rows(0)("UtoDo")) Then
                     RadnoVrijemeMT = True
                 Else
                     RadnoVrijemeMT = False
                 End If
             ElseIf mDatumZBO.DayOfWeek = DayOfWeek.Wednesday Then
-                If mTrenutnoVrijeme > TimeSerial(Convert.ToDateTime(tbl.Rows(0)("SriOd")).Hour, Convert.ToDateTime(tbl.Rows(0)("SriOd")).Minute, 0) _
-                Or mTrenutnoVrijeme < TimeSerial(Convert.ToDateTime(tbl.Rows(0)("SriDo")).Hour, Convert.ToDateTime(tbl.Rows(0)("SriDo")).Minute, 0) Then
+                If UnutarRadnogVremena(mTrenutnoVrijeme, tbl.Rows(0)("SriOd"), tbl.Rows(0)("SriDo")) Then
                     RadnoVrijemeMT = True
                 Else
                     RadnoVrijemeMT = False
                 End If
             ElseIf mDatumZBO.DayOfWeek = DayOfWeek.Thursday Then
-                If mTrenutnoVrijeme > TimeSerial(Convert.ToDateTime(tbl.Rows(0)("CetOd")).Hour, Convert.ToDateTime(tbl.Rows(0)("CetOd")).Minute, 0) _
-                Or mTrenutnoVrijeme < TimeSerial(Convert.ToDateTime(tbl.Rows(0)("CetDo")).Hour, Convert.ToDateTime(tbl.Rows(0)("CetDo")).Minute, 0) Then
+                If UnutarRadnogVremena(mTrenutnoVrijeme, tbl.Rows(0)("CetOd"), tbl.Rows(0)("CetDo")) Then
                     RadnoVrijemeMT = True
                 Else
                     RadnoVrijemeMT = False
                 End If
             ElseIf mDatumZBO.DayOfWeek = DayOfWeek.Friday Then
-                If mTrenutnoVrijeme > TimeSerial(Convert.ToDateTime(tbl.Rows(0)("PetOd")).Hour, Convert.ToDateTime(tbl.Rows(0)("PetOd")).Minute, 0) _
-                Or mTrenutnoVrijeme < TimeSerial(Convert.ToDateTime(tbl.Rows(0)("PetDo")).Hour, Convert.ToDateTime(tbl.Rows(0)("PetDo")).Minute, 0) Then
+                If UnutarRadnogVremena(mTrenutnoVrijeme, tbl.Rows(0)("PetOd"), tbl.Rows(0)("PetDo")) Then
                     RadnoVrijemeMT = True
                 Else
                     RadnoVrijemeMT = False
                 End If
             ElseIf mDatumZBO.DayOfWeek = DayOfWeek.Saturday Then
-                If mTrenutnoVrijeme > TimeSerial(Convert.ToDateTime(tbl.Rows(0)("SubOd")).Hour, Convert.ToDateTime(tbl.Rows(0)("SubOd")).Minute, 0) _
-                Or mTrenutnoVrijeme < TimeSerial(Convert.ToDateTime(tbl.Rows(0)("SubDo")).Hour, Convert.ToDateTime(tbl.Rows(0)("SubDo")).Minute, 0) Then
+                If UnutarRadnogVremena(mTrenutnoVrijeme, tbl.Rows(0)("SubOd"), tbl.Rows(0)("SubDo")) Then
                     RadnoVrijemeMT = True
                 Else
                     RadnoVrijemeMT = False
@@ -196,6 +190,16 @@ Partial Module modPCKasa
             ' After the message the function returns its default, False.
             moj_msgbox(My.Resources.GREŠKA_PRI_PROVJERI_RADNOG_VRE & vbCrLf & vbCrLf & ex.Message, My.Resources.PROVJERA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
+    End Function
+
+    Private Function UnutarRadnogVremena(ByVal sada As DateTime, ByVal vrijemeOd As Object, ByVal vrijemeDo As Object) As Boolean
+        Dim mOdVr As DateTime = TimeSerial(Convert.ToDateTime(vrijemeOd).Hour, Convert.ToDateTime(vrijemeOd).Minute, 0)
+        Dim mDoVr As DateTime = TimeSerial(Convert.ToDateTime(vrijemeDo).Hour, Convert.ToDateTime(vrijemeDo).Minute, 0)
+        If mOdVr < mDoVr Then
+            Return sada > mOdVr And sada < mDoVr
+        Else
+            Return sada > mOdVr Or sada < mDoVr
+        End If
     End Function
 
     Public Function RadnoVrijemeOperatera() As Boolean
@@ -238,10 +242,10 @@ Partial Module modPCKasa
             mVrijemeUlazaOperatera = tbl.Rows(0)("Datum")
 
             vrijemeOdRada = mTrenutnoVrijeme.Subtract(mVrijemeUlazaOperatera)
-            ' TimeSpan.Hours is only the hours part: 7h55m gives 7 and 25h gives 1. With SatiRada
+            ' TotalHours counts the whole span, days included. With SatiRada
             ' 8, a first sale at 08:10 allows entry at 16:05 (7h55m) and refuses it at 16:10
             ' (8h00m).
-            If vrijemeOdRada.Hours >= SatiRada Then
+            If vrijemeOdRada.TotalHours >= SatiRada Then
                 'nema pravo na ulaz u prodaju
                 Return False
             Else
@@ -298,9 +302,10 @@ Partial Module modPCKasa
             vrijemePrekida = tbl.Rows(0)("Datum")
 
             vrijemeOdRada = mTrenutnoVrijeme.Subtract(vrijemePrekida)
-            ' Entry is refused while Hours is up to and including SatiOdmora. With 8 hours of rest
+            ' Entry is refused while the whole hours of the span, days included, are up to and
+            ' including SatiOdmora. With 8 hours of rest
             ' and a last receipt at 22:00, 06:30 (8h30m) is refused and 07:00 (9h00m) is allowed.
-            If vrijemeOdRada.Hours <= SatiOdmora Then
+            If Floor(vrijemeOdRada.TotalHours) <= SatiOdmora Then
                 'nema pravo na ulaz u prodaju
                 Return False
             Else
@@ -382,6 +387,7 @@ Partial Module modPCKasa
         ' Only the first line is read. It must hold server, database, user and password separated
         ' by "@". With fewer than four fields, building the string throws out of this function.
         Pom = Split(myReader.ReadLine(), "@")
+        myReader.Close()
 
         connection_string = ""
 
@@ -398,9 +404,12 @@ Partial Module modPCKasa
                 comm.CommandText = SQL_Query
                 reader = comm.ExecuteReader
                 table.Load(reader)
+                reader.Close()
                 reader = Nothing
+                conn.Close()
                 Return table
             Catch ex As Exception
+                conn.Close()
                 reader = Nothing
                 table = Nothing
                 Return Nothing
@@ -462,6 +471,12 @@ Partial Module modPCKasa
 
             Return table
         Catch ex As Exception
+            If Not IsNothing(cmd) Then
+                cmd.Dispose()
+            End If
+            If Not IsNothing(SQLConnection) Then
+                SQLConnection.Close()
+            End If
             Return Nothing
         End Try
 
