@@ -45,11 +45,11 @@ Partial Module modPCKasa
 
     Public Function SelectDSFromSP(ByVal spname As String, ByVal arPar() As SqlClient.SqlParameter, ByVal mTables() As String, Optional ByVal mSQLConn As SqlConnection = Nothing,
                                    Optional ByVal konekcija2 As Boolean = False) As DataSet
+        Dim myComm = New SqlClient.SqlCommand()
+        Dim vlastitaKonekcija As Boolean = False
         Try
-            Dim myComm = New SqlClient.SqlCommand()
             Dim mDS = New DataSet()
             Dim mDTSD As SqlDataReader
-            Dim vlastitaKonekcija As Boolean = False
             ' When konekcija2 is True and mOIBKorisnika matches this value, the procedure runs on
             ' a separate connection opened here and closed before returning. Otherwise it uses
             ' mSQLConn, or myConnection when that is Nothing, and leaves the connection open.
@@ -80,6 +80,8 @@ Partial Module modPCKasa
             If vlastitaKonekcija Then mSQLConn.Close()
             Return mDS
         Catch ex As Exception
+            myComm.Dispose()
+            If vlastitaKonekcija Then mSQLConn.Close()
             Return Nothing
         End Try
     End Function
@@ -135,7 +137,7 @@ Partial Module modPCKasa
 
         ' When db_version is higher than the stored DB value, UpdateBaze runs before the
         ' application version is recorded.
-        If db_version > dt.Rows(0).Item("DB") Then ' AKO imamo razliku u verzijama baze, poziovemo updateBAzu za razliku u verzijama
+        If dt.Rows.Count > 0 AndAlso db_version > dt.Rows(0).Item("DB") Then ' AKO imamo razliku u verzijama baze, poziovemo updateBAzu za razliku u verzijama
             UpdateBaze(False, Nothing)
         End If
         If verzije0 < My.Application.Info.Version.Major Or
