@@ -122,7 +122,7 @@ Partial Module modPCKasa
         For i As Integer = bits.Length - 1 To 0 Step -1
             Dim bitValue As Integer = Val(bits(i))
             If bitValue = 1 Then result += bitValue * bitWeight
-            bitWeight *= 2
+            If i > 0 Then bitWeight *= 2
         Next
         Return result
     End Function
@@ -199,7 +199,7 @@ Partial Module modPCKasa
             Rs = SelectResult("Select ID,MT,Kasa,Stol,BrojNarudzbe,BrStavke from Narudzbe where IDRacuna=" + ID.ToString + " order by BRStavke", False, Nothing)
             If Rs.Rows.Count > 0 Then
                 For i As Integer = 0 To Rs.Rows.Count - 1
-                    sSQL = " UPDATE NarudzbeMenu SET ID=" & Rs.Rows(i)("ID") & " where MT=" & Rs.Rows(i)("MT") & " and Kasa=" & Rs.Rows(i)("Kasa") & " and Stol=" & Rs.Rows(i)("Stol") & " and BrojNarudzbe=" & Rs.Rows(i)("BrojNarudzbe") & " and BrStavkeNarudzbe=" & Rs.Rows(i)("BrStavke")
+                    sSQL = " UPDATE NarudzbeMenu SET ID=" & Rs.Rows(i)("ID") & " where MT=" & Rs.Rows(i)("MT") & " and Kasa=" & Rs.Rows(i)("Kasa") & " and Stol=" & Rs.Rows(i)("Stol") & " and BrojNarudzbe=" & Rs.Rows(i)("BrojNarudzbe") & " and BrStavkeNarudzbe=" & Rs.Rows(i)("BrStavke") & " and ID=0"
                     myCommand.CommandText = sSQL
                     myCommand.ExecuteNonQuery()
                 Next
