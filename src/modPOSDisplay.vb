@@ -345,6 +345,7 @@ Module modPOSDisplay
 
                         With mDisp
                             .Open("posdisplay")
+                            Try
                             ' Waits up to 1000 ms for exclusive access. If another application
                             ' holds the device, this throws and the outer Catch reports it.
                             .Claim(1000)
@@ -362,10 +363,12 @@ Module modPOSDisplay
                                 .DisplayTextAt(1, 0, Poruka, 0)
                                 .DisplayTextAt(2, 0, Linija2, 0)
                             End If
+                            Finally
                             ' The device is released and closed even after a successful write, so
                             ' other applications can claim it between calls.
-                            .ReleaseDevice()
+                            If .Claimed Then .ReleaseDevice()
                             .Close()
+                            End Try
 
                         End With
 
@@ -605,7 +608,7 @@ Module modPOSDisplay
                             TekstPrviRed = Replace(TekstPrviRed, "Đ", Chr(92))
                             TekstPrviRed = Replace(TekstPrviRed, "č", Chr(126))
                             TekstPrviRed = Replace(TekstPrviRed, "š", Chr(123))
-                            TekstPrviRed = Replace(TekstPrviRed, "ž", Chr(64))
+                            TekstPrviRed = Replace(TekstPrviRed, "ž", Chr(96))
                             TekstPrviRed = Replace(TekstPrviRed, "đ", Chr(124))
 
                             TekstDrugiRed = Replace(TekstDrugiRed, "ć", Chr(125))
@@ -616,7 +619,7 @@ Module modPOSDisplay
                             TekstDrugiRed = Replace(TekstDrugiRed, "Đ", Chr(92))
                             TekstDrugiRed = Replace(TekstDrugiRed, "č", Chr(126))
                             TekstDrugiRed = Replace(TekstDrugiRed, "š", Chr(123))
-                            TekstDrugiRed = Replace(TekstDrugiRed, "ž", Chr(64))
+                            TekstDrugiRed = Replace(TekstDrugiRed, "ž", Chr(96))
                             TekstDrugiRed = Replace(TekstDrugiRed, "đ", Chr(124))
 
                             Dim ifPravilniBrojCijena1 As String = ""
@@ -942,6 +945,7 @@ Module modPOSDisplay
                                 ' reasons.
                                 With mDisp
                                     .Open("display")
+                                    Try
                                     .Claim(1000)
                                     .DeviceEnabled = True
                                     .CharacterSet = 852
@@ -955,8 +959,10 @@ Module modPOSDisplay
                                         .DisplayTextAt(1, 0, Linija1, 0)
                                         .DisplayTextAt(0, 0, Linija2, 0)
                                     End If
-                                    .ReleaseDevice()
+                                    Finally
+                                    If .Claimed Then .ReleaseDevice()
                                     .Close()
+                                    End Try
 
                                 End With
 

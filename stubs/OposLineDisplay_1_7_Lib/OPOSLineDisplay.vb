@@ -34,6 +34,12 @@ Namespace Global.OposLineDisplay_1_7_Lib
             Return OPOS_SUCCESS
         End Function
 
+        Public ReadOnly Property Claimed As Boolean
+            Get
+                Return _claimed
+            End Get
+        End Property
+
         Public Property DeviceEnabled As Boolean
             Get
                 Return _enabled
