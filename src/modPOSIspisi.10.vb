@@ -10,7 +10,7 @@ Partial Module modPOSIspisi
             p.CurrentX = p.ScaleWidth - p.TextWidth(tekst)
             p.Print(tekst)
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
