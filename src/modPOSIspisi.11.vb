@@ -197,6 +197,8 @@ Partial Module modPOSIspisi
                     End If
                 Catch ex As Exception
 
+                Finally
+                    If Not IsNothing(bmp) Then bmp.Dispose()
                 End Try
             End If
             ' Without a customer, the receipt number and date go on two lines, and the time
