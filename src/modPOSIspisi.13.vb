@@ -398,7 +398,7 @@ Partial Module modPOSIspisi
                         ' invoice. Example: 150.00 with Tecaj 1.5 gives 100.00. A Tecaj of 0
                         ' throws on Decimal division, and the function returns "". The code is cut
                         ' or padded to 3 characters so the amount column does not shift.
-                        mSS = mSS & ESC2String(myPrinter.ESCBold) & My.Resources.TOTAL & Mid(DrugaValuta, 1, 3).PadLeft(3, " ") & ":" & Format(Uk_Iznos / Tecaj, "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu / 2 - 10) & ESC2String(myPrinter.ESCUnBold)
+                        mSS = mSS & ESC2String(myPrinter.ESCBold) & My.Resources.TOTAL & Mid(DrugaValuta, 1, 3).PadLeft(3, " ") & ":" & Format(Uk_Iznos / Tecaj, "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu / 2 - 10) & ESC2String(myPrinter.ESCUnBold) & vbLf
                     Else
                         mSS = mSS & My.Resources.TOTAL & Mid(DrugaValuta, 1, 3).PadLeft(3, " ") & ":" & Format(Uk_Iznos / Tecaj, "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 10) & vbLf
                     End If
