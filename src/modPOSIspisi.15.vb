@@ -137,7 +137,7 @@ Partial Module modPOSIspisi
             ' name are shown.
             If GetSetting(myEXEname, "Param", "KoristiDruguValutu", "0") = "1" Then
                 If GetSetting(myEXEname, "Param", "DrugaValutaBold", "0") = "1" Then
-                    mTekst = mTekst & ESC2String(myPrinter.ESCBold) & My.Resources.TOTAL & Mid(mDrugaValuta, 1, 3).PadLeft(3, " ") & ":" & Format(Ukupno / mTecaj, "#,##0.00").ToString.PadLeft(CInt(myPrinter.ZnakovaUredu / 2 - 10)) & ESC2String(myPrinter.ESCUnBold)
+                    mTekst = mTekst & ESC2String(myPrinter.ESCBold) & My.Resources.TOTAL & Mid(mDrugaValuta, 1, 3).PadLeft(3, " ") & ":" & Format(Ukupno / mTecaj, "#,##0.00").ToString.PadLeft(CInt(myPrinter.ZnakovaUredu / 2 - 10)) & ESC2String(myPrinter.ESCUnBold) & vbLf
                 Else
                     mTekst = mTekst & My.Resources.TOTAL & Mid(mDrugaValuta, 1, 3).PadLeft(3, " ") & ":" & Format(Ukupno / mTecaj, "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 10) & vbLf
                 End If
