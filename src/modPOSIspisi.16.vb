@@ -150,11 +150,10 @@ Partial Module modPOSIspisi
                     Dim clanci As Integer
 
                     If Len(stringOstalo) > myPrinter.ZnakovaUredu Then
-                        ' The Integer assignment rounds the quotient. With a width of 42, 100
-                        ' characters give 2 chunks plus a 16-character tail via Right. 110
-                        ' characters give 3 chunks, the last clipped by Mid, and a negative tail
-                        ' that is skipped.
-                        clanci = Len(stringOstalo) / myPrinter.ZnakovaUredu
+                        ' The quotient is rounded up. With a width of 42, 50 characters give 2
+                        ' chunks and 100 or 110 characters give 3 chunks, the last clipped by
+                        ' Mid, and a negative tail that is skipped.
+                        clanci = Math.Ceiling(Len(stringOstalo) / myPrinter.ZnakovaUredu)
                         For ixClan = 0 To clanci - 1
                             If ixClan = 0 Then
                                 p.Print(Mid(stringOstalo, 1, myPrinter.ZnakovaUredu))
