@@ -188,8 +188,8 @@ Partial Module modPOSIspisi
                 Dim encoder As New ThoughtWorks.QRCode.Codec.QRCodeEncoder
                 Dim strUrl As String = ""
                 ' Numeric mode and the fixed version 2 mean the string from FiscalSLO_QR must be
-                ' digits only and short enough to fit. Otherwise Encode fails and the empty Catch
-                ' drops the code without stopping the receipt.
+                ' digits only and short enough to fit. Otherwise Encode fails and the Catch shows
+                ' the error without stopping the receipt.
                 encoder.QRCodeEncodeMode = ThoughtWorks.QRCode.Codec.QRCodeEncoder.ENCODE_MODE.NUMERIC
 
                 encoder.QRCodeScale = 3
@@ -216,7 +216,7 @@ Partial Module modPOSIspisi
                     End If
                 End If
             Catch ex As Exception
-
+                moj_msgbox(ex.Message, My.Resources.GREŠKA4, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
             End Try
 
 
