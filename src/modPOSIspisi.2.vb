@@ -365,10 +365,6 @@ Partial Module modPOSIspisi
                 Next
                 result_firma = result_firma + vbLf
                 result_firma = result_firma + My.Resources.Datum2 + Format(DateTime.Now, "dd.MM.yyyy HH:mm").ToString.PadLeft(myPrinter.ZnakovaUredu - 17) + vbLf
-
-                p.Write(My.Resources.Datum3)
-
-                POSDesno(Format(DateTime.Now, "dd.MM.yyyy HH:mm"))
                 result_firma = result_firma + My.Resources.Tvrtka_nositelj0 + Mid(mTablePrepaid.Rows(0).Item("ImeTvrtke").ToString.PadLeft(myPrinter.ZnakovaUredu - 17), 1, myPrinter.ZnakovaUredu - 17) + vbLf
                 result_firma = result_firma + My.Resources.Ime0 + Mid(mTablePrepaid.Rows(0).Item("ImeOsobe").ToString.PadLeft(myPrinter.ZnakovaUredu - 17), 1, myPrinter.ZnakovaUredu - 17) + vbLf
                 result_firma = result_firma + vbLf
