@@ -132,6 +132,8 @@ Partial Module modPOSIspisi
                 ' range. Any code that tests OBJ = 3 therefore also runs for the waiter report
                 ' unless it checks ObrKonobara separately.
                 OBJ = 3
+                RazdvojiVirmane = False
+                RazdvojiPrometPoDanima = False
 
                 ' Every aggregate in this branch has two halves joined by UNION ALL. The first
                 ' half takes bills straight from RacuniG. The second reaches the same bills again
@@ -272,6 +274,7 @@ Partial Module modPOSIspisi
                 ' Z = 0 reports open bills from RacuniG, RacuniP and RacuniS, not from the MPR
                 ' tables that closings and date ranges read.
                 OBJ = 0
+                RazdvojiVirmane = False
                 SQL_Brutto = " Select sum(x.Brutto) as Brutto from (" &
                              "Select sum(Iznos) as Brutto from RacuniP " &
                              "where ID IN (Select ID from RacuniG where MT=" & MT & " AND Kasa=" & Kasa & mAdd & ") " &
@@ -383,10 +386,10 @@ Partial Module modPOSIspisi
                                     "where RacuniG.MT=" & MT & " AND RacuniG.Kasa=" & Kasa & mAdd & ")x"
 
                 ' For open bills, the refund line looks at the Z one above Zadnji_Z for the fiscal
-                ' year, combined with Godina as passed. It does not use the Z that Akontacije
+                ' year, filtered on that same fiscal year. It does not use the Z that Akontacije
                 ' picks from the open bills below.
                 SQL_Zadnji_PovratPoreza = "Select sum (IznosPovrata) PovPor from PovratPoreza " &
-                                          "where mt=" & MT & " and Kasa=" & Kasa & " and Godina=" & Godina & " and Z=" & (Zadnji_Z(Year(ZBO_Datum(MT))) + 1)
+                                          "where mt=" & MT & " and Kasa=" & Kasa & " and Godina=" & Year(ZBO_Datum(MT)) & " and Z=" & (Zadnji_Z(Year(ZBO_Datum(MT))) + 1)
 
                 ' isnull makes this return 0 instead of NULL when there are no bills, so the guest
                 ' line prints 0 rather than being skipped.
@@ -563,7 +566,7 @@ Partial Module modPOSIspisi
                                  "INNER join MPRGlava on MPRPlacanja.ID=MPRGlava.ID " &
                                  "LEFT JOIN Operateri on MPRGlava.Operater=Operateri.ID " &
                                  "inner join MPRK on MPRK.IDRacuna=MPRGlava.ID " &
-                                 "where MPRGlava.MT=" & MT & " AND MPRGlava.Kasa=" & Kasa & mAdd & " " &
+                                 "where MPRGlava.MT=" & MT & " AND MPRGlava.Kasa=" & Kasa & " AND MPRGlava.Z=" & Z & " AND MPRGlava.Godina=" & Godina & " " &
                                  "GROUP BY MPRGlava.Operater,Operateri.ImeOperatera"
 
                 SQL_PopustNaStavke = " Select sum(x.PopustKn) as PopustKn from (Select sum(MprStavke.Kolicina*MprStavke.MPC * MprStavke.popust/100) as PopustKn from MPRStavke " &
@@ -1571,14 +1574,14 @@ Partial Module modPOSIspisi
                                     ' layout is 4 + 2 + 6 + 10 + (W − 22), and amounts drop the
                                     ' thousands separator to fit, so 1234.5 prints as 1234.50.
                                     ZAGLAVLJE = ZAGLAVLJE & Format(tbl.Rows(ii).Item("Stopa"), "#,##0.00").ToString.PadLeft(5) & "% " & _
-                                                            Left(tbl.Rows(ii).Item("Naziv"), 12).ToString.PadRight(12) & _
+                                                            Left(tbl.Rows(ii).Item("Naziv").ToString, 12).ToString.PadRight(12) & _
                                                             Format(E, "#,##0.00").ToString.PadLeft(12) & _
                                                             Format(R1_V, "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 31)
 
                                     ZAGLAVLJE = ZAGLAVLJE & vbNewLine
                                 Else
                                     ZAGLAVLJE = ZAGLAVLJE & Format(tbl.Rows(ii).Item("Stopa"), "#,##0.00").ToString.PadLeft(4) & "% " & _
-                                                            Left(tbl.Rows(ii).Item("Naziv"), 6).ToString.PadRight(6) & _
+                                                            Left(tbl.Rows(ii).Item("Naziv").ToString, 6).ToString.PadRight(6) & _
                                                             Format(E, "##0.00").ToString.PadLeft(10) & _
                                                             Format(R1_V, "##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 22)
 
@@ -1759,14 +1762,14 @@ Partial Module modPOSIspisi
 
                                 If myPrinter.ZnakovaUredu >= 40 Then
                                     ZAGLAVLJE = ZAGLAVLJE & Format(tbl.Rows(ii).Item("Stopa"), "#,##0.00").ToString.PadLeft(5) & "% " & _
-                                                            Left(tbl.Rows(ii).Item("Naziv"), 12).ToString.PadRight(12) & _
+                                                            Left(tbl.Rows(ii).Item("Naziv").ToString, 12).ToString.PadRight(12) & _
                                                             Format(E, "#,##0.00").ToString.PadLeft(12) & _
                                                             Format(R1_V, "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 31)
 
                                     ZAGLAVLJE = ZAGLAVLJE & vbNewLine
                                 Else
                                     ZAGLAVLJE = ZAGLAVLJE & Format(tbl.Rows(ii).Item("Stopa"), "#,##0.00").ToString.PadLeft(4) & "% " & _
-                                                            Left(tbl.Rows(ii).Item("Naziv"), 6).ToString.PadRight(6) & _
+                                                            Left(tbl.Rows(ii).Item("Naziv").ToString, 6).ToString.PadRight(6) & _
                                                             Format(E, "##0.00").ToString.PadLeft(10) & _
                                                             Format(R1_V, "##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 22)
 
@@ -1810,14 +1813,14 @@ Partial Module modPOSIspisi
 
                                 If myPrinter.ZnakovaUredu >= 40 Then
                                     ZAGLAVLJE = ZAGLAVLJE & Format(tbl.Rows(ii).Item("Stopa"), "#,##0.00").ToString.PadLeft(5) & "% " & _
-                                                            Left(tbl.Rows(ii).Item("Naziv"), 12).ToString.PadRight(12) & _
+                                                            Left(tbl.Rows(ii).Item("Naziv").ToString, 12).ToString.PadRight(12) & _
                                                             Format(E, "#,##0.00").ToString.PadLeft(12) & _
                                                             Format(R1_V, "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 31)
 
                                     ZAGLAVLJE = ZAGLAVLJE & vbNewLine
                                 Else
                                     ZAGLAVLJE = ZAGLAVLJE & Format(tbl.Rows(ii).Item("Stopa"), "#,##0.00").ToString.PadLeft(4) & "% " & _
-                                                            Left(tbl.Rows(ii).Item("Naziv"), 6).ToString.PadRight(6) & _
+                                                            Left(tbl.Rows(ii).Item("Naziv").ToString, 6).ToString.PadRight(6) & _
                                                             Format(E, "##0.00").ToString.PadLeft(10) & _
                                                             Format(R1_V, "##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 22)
 
