@@ -137,8 +137,8 @@ Partial Module modPOSIspisi
                                     " and KonobarZakljucen = 0) " & _
                                     " group by RacuniS.IDArtikla,RacuniS.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                     "LEFT JOIN " & _
-                                    " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                    " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                    " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                    " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                     "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                     " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                                     "ORDER BY " & Naziv3
@@ -153,8 +153,8 @@ Partial Module modPOSIspisi
                                     " and KonobarZakljucen = 0) and Artikli.Vrsta <> 1 " & _
                                     " group by RacuniS.IDArtikla,RacuniS.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                     "LEFT JOIN " & _
-                                    " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                    " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                    " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                    " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                     "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                     " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                                     "UNION ALL " & _
@@ -165,11 +165,11 @@ Partial Module modPOSIspisi
                                     " and KonobarZakljucen = 0) and Artikli.Vrsta = 1 " & _
                                     " group by RacuniS.IDArtikla,RacuniS.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                     "LEFT JOIN " & _
-                                    " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                    " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                    " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                    " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                     "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                     " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
-                                    "ORDER BY y.Hrana"
+                                    "ORDER BY Usluga, Hrana"
                 ElseIf Sort = 3 Then
 
                     'Artikli po odjelima
@@ -180,8 +180,8 @@ Partial Module modPOSIspisi
                                     " and KonobarZakljucen = 0) " & _
                                     " group by RacuniS.IDArtikla,RacuniS.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                     "LEFT JOIN " & _
-                                    " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                    " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                    " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                    " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                     "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                     " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                                     "ORDER BY y.Odjel,y.Naziv"
@@ -221,8 +221,8 @@ Partial Module modPOSIspisi
                                     "(Select Z from Z where MT=" & MT & " and Otvoreno=1 and Godina=" & Date.Now.Year & " ))" & _
                                     " group by H_Stavke.IDArtikla,H_Stavke.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                     "LEFT JOIN " & _
-                                    " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                    " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                    " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                    " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                     "FROM dbo.EAN WHERE ean.IDArtikla IN (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x " & _
                                     "ON x.IDArtikla = y.IDArtikla ORDER BY y.Odjel", False, Nothing)
                     End If
@@ -235,8 +235,8 @@ Partial Module modPOSIspisi
                                         "where RacuniS.ID IN (Select ID from RacuniG where MT=" & MT & " AND Kasa=" & Kasa & ispSmjene & ") " & _
                                         " group by RacuniS.IDArtikla,RacuniS.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                         "LEFT JOIN " & _
-                                        " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                        " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                         "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                                         "ORDER BY " & Naziv3
@@ -250,8 +250,8 @@ Partial Module modPOSIspisi
                                         "where RacuniS.ID IN (Select ID from RacuniG where MT=" & MT & " AND Kasa=" & Kasa & ispSmjene & ") and Artikli.Vrsta <> 1 " & _
                                         " group by RacuniS.IDArtikla,RacuniS.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                         "LEFT JOIN " & _
-                                        " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                        " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                         "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                                         "UNION ALL " & _
@@ -261,11 +261,11 @@ Partial Module modPOSIspisi
                                         "where RacuniS.ID IN (Select ID from RacuniG where MT=" & MT & " AND Kasa=" & Kasa & ispSmjene & ") and Artikli.Vrsta = 1 " & _
                                         " group by RacuniS.IDArtikla,RacuniS.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                         "LEFT JOIN " & _
-                                        " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                        " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                         "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
-                                        "ORDER BY y.Hrana"
+                                        "ORDER BY Usluga, Hrana"
                     ElseIf Sort = 3 Then
 
                         'Artikli po odjelima
@@ -275,8 +275,8 @@ Partial Module modPOSIspisi
                                         "where RacuniS.ID IN (Select ID from RacuniG where MT=" & MT & " AND Kasa=" & Kasa & ispSmjene & ") " & _
                                         " group by RacuniS.IDArtikla,RacuniS.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                         "LEFT JOIN " & _
-                                        " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                        " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                         "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                                         "ORDER BY y.Odjel"
@@ -298,18 +298,17 @@ Partial Module modPOSIspisi
                     ispis = 2
                     'Za minibar 
                     If GetSetting(myEXEname, "Param", "IspisiArtikleHotel", "0") = "1" Then
-                        ' This is the same hotel query as in the open-bills branch. It also uses
-                        ' open Z records of the current year, not the closed settlement passed in
-                        ' Z.
+                        ' This is the hotel query of the open-bills branch, restricted to the
+                        ' bills of settlement Z of this till in the year of datZBO.
                         dtMinibar = SelectResult(" SELECT y.IDArtikla,y.Naziv,y.NazivArtikla,y.Odjel,y.Hrana,y.kol,y.Izn, x.EAN from " & _
                                     "(Select  H_Stavke.idartikla," & Naziv1 & ",Artikli.Odjel, Artikli.Hrana,sum(H_Stavke.kolicina) as kol, " & _
                                     "sum(H_Stavke.Iznos) as Izn from  H_Stavke inner join Artikli on H_Stavke.IDArtikla=Artikli.ID   " & _
-                                    "where H_Stavke.ID IN (Select ID from H_Glava where MT=" & MT & " AND Kasa=" & Kasa & " and ZBO in " & _
-                                    "(Select Z from Z where MT=" & MT & " and Otvoreno=1 and Godina=" & Date.Now.Year & " ))" & _
+                                    "where H_Stavke.ID IN (Select ID from H_Glava where MT=" & MT & " AND Kasa=" & Kasa & " and Z=" & Z & _
+                                    " and Godina=" & datZBO.Year & ")" & _
                                     " group by H_Stavke.IDArtikla,H_Stavke.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                     "LEFT JOIN " & _
-                                    " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                    " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                    " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                    " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                     "FROM dbo.EAN WHERE ean.IDArtikla IN (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x " & _
                                     "ON x.IDArtikla = y.IDArtikla ORDER BY y.Odjel", False, Nothing)
                     End If
@@ -326,8 +325,8 @@ Partial Module modPOSIspisi
                                         " AND Z=" & Z & " AND Godina=" & datZBO.Year & ") " & _
                                         " group by MPRStavke.IDArtikla,MPRStavke.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                         "LEFT JOIN " & _
-                                        " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                        " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                         "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                                         "ORDER BY " & Naziv3
@@ -340,8 +339,8 @@ Partial Module modPOSIspisi
                                         "where MPRStavke.ID IN (Select ID from MPRGlava where MT=" & MT & " AND Kasa=" & Kasa & " AND Z=" & Z & " AND Godina=" & datZBO.Year & ") and Artikli.Vrsta <> 1 " & _
                                         " group by MPRStavke.IDArtikla,MPRStavke.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                         "LEFT JOIN " & _
-                                        " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                        " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                         "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                                         "UNION ALL " & _
@@ -351,11 +350,11 @@ Partial Module modPOSIspisi
                                         "where MPRStavke.ID IN (Select ID from MPRGlava where MT=" & MT & " AND Kasa=" & Kasa & " AND Z=" & Z & " AND Godina=" & datZBO.Year & ") and Artikli.Vrsta = 1 " & _
                                         " group by MPRStavke.IDArtikla,MPRStavke.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                         "LEFT JOIN " & _
-                                        " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                        " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                         "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
-                                        "ORDER BY y.Hrana"
+                                        "ORDER BY Usluga, Hrana"
                     ElseIf Sort = 3 Then
                         'Artikli po odjelima
                         strSQLObracun = " SELECT y.IDArtikla,y.Naziv,y.NazivArtikla,y.Odjel,y.Hrana,y.kol,y.Izn, x.EAN from " & _
@@ -365,8 +364,8 @@ Partial Module modPOSIspisi
                                         " AND Godina=" & datZBO.Year & ") " & _
                                         " group by MPRStavke.IDArtikla,MPRStavke.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                         "LEFT JOIN " & _
-                                        " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                        " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                         "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                                         "ORDER BY y.Odjel"
@@ -422,8 +421,8 @@ Partial Module modPOSIspisi
                                         " AND Datum between '" & Format(datOD, "yyyy-MM-dd") & "' AND '" & Format(datDo, "yyyy-MM-dd 23:59:59") & "') " & _
                                         " group by H_Stavke.IDArtikla,H_Stavke.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                         "LEFT JOIN " & _
-                                        " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                        " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                         "FROM dbo.EAN WHERE ean.IDArtikla IN (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x " & _
                                         "ON x.IDArtikla = y.IDArtikla ORDER BY y.Odjel", False, Nothing)
                         End If
@@ -437,8 +436,8 @@ Partial Module modPOSIspisi
                                             " AND Datum between '" & Format(datOD, "yyyy-MM-dd") & "' AND '" & Format(datDo, "yyyy-MM-dd 23:59:59") & "') " & _
                                             " group by MPRStavke.IDArtikla,MPRStavke.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                             "LEFT JOIN " & _
-                                            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                             "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                             " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                                             "ORDER BY " & Naziv3
@@ -453,8 +452,8 @@ Partial Module modPOSIspisi
                                             " AND Datum between '" & Format(datOD, "yyyy-MM-dd") & "' AND '" & Format(datDo, "yyyy-MM-dd 23:59:59") & "') and Artikli.Vrsta <> 1 " & _
                                             " group by MPRStavke.IDArtikla,MPRStavke.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                             "LEFT JOIN " & _
-                                            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                             "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                             " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                                             "UNION ALL " & _
@@ -465,11 +464,11 @@ Partial Module modPOSIspisi
                                             " AND Datum between '" & Format(datOD, "yyyy-MM-dd") & "' AND '" & Format(datDo, "yyyy-MM-dd 23:59:59") & "') and Artikli.Vrsta = 1 " & _
                                             " group by MPRStavke.IDArtikla,MPRStavke.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                             "LEFT JOIN " & _
-                                            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                             "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                             " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
-                                            "ORDER BY y.Hrana"
+                                            "ORDER BY Usluga, Hrana"
                         ElseIf Sort = 3 Then
 
                             'Artikli po odjelima
@@ -480,8 +479,8 @@ Partial Module modPOSIspisi
                                             " AND Datum between '" & Format(datOD, "yyyy-MM-dd") & "' AND '" & Format(datDo, "yyyy-MM-dd 23:59:59") & "') " & _
                                             " group by MPRStavke.IDArtikla,MPRStavke.Popust," & Naziv2 & ",Artikli.Odjel,Artikli.Hrana)y " & _
                                             "LEFT JOIN " & _
-                                            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
+                                            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN " & _
                                             "FROM dbo.EAN WHERE ean.IDArtikla IN " & _
                                             " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                                             "ORDER BY y.odjel"
@@ -561,7 +560,7 @@ Partial Module modPOSIspisi
                         ' row, so rows must arrive grouped by both values. If a pair that was
                         ' already closed comes back later, it gets a second heading and a second
                         ' subtotal.
-                        If (dtArtikli.Rows(i).Item("Hrana") <> spojenaHrana) Or (dtArtikli.Rows(i).Item("Usluga") <> spojenaUsluga) Then
+                        If (dtArtikli.Rows(i).Item("Hrana") <> spojenaHrana) Or (CBool(dtArtikli.Rows(i).Item("Usluga")) <> spojenaUsluga) Then
                             ReturnMesage = IspisIznos(ReturnMesage, spojenaIznOdjela)
                             spojenaIznOdjela = 0
                             ReturnMesage = IspisPiceHrana(ReturnMesage, dtArtikli.Rows(i).Item("Hrana"), dtArtikli.Rows(i).Item("Usluga"))
