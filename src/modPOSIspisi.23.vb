@@ -93,6 +93,7 @@ Partial Module modPOSIspisi
                 dt = ds.Tables(0)
                 dtNepoznati = ds.Tables(1)
             End If
+            If dt Is Nothing Then Exit Sub
             Dim red As Integer
             p.Print()
             If GetSetting(myEXEname, "Param", "Drzava", "0") = "2" Then
@@ -153,15 +154,15 @@ Partial Module modPOSIspisi
                     ' quantities, so the name keeps its full 20 characters. A shorter one is
                     ' prefixed to the name instead.
                     If Len(EAN) > 4 Then
-                        p.Write(IIf(Len((dt.Rows(red).Item("Naziv"))) = 0, Mid(IIf(IsDBNull(dt.Rows(red).Item("Naziv")), "???", dt.Rows(red).Item("Naziv")), 1, 20), Mid(dt.Rows(red).Item("Naziv"), 1, 20)).ToString)
+                        p.Write(Mid(IIf(IsDBNull(dt.Rows(red).Item("Naziv")), "???", dt.Rows(red).Item("Naziv")), 1, 20).ToString)
                     Else
                         ' The name is shortened so that barcode, space and name fit in 20
                         ' characters. For example, the barcode "123" leaves 20 - 3 - 1 = 16
                         ' characters for the name.
-                        p.Write(EAN & " " & (IIf(Len((dt.Rows(red).Item("Naziv"))) = 0, Mid(IIf(IsDBNull(dt.Rows(red).Item("Naziv")), "???", dt.Rows(red).Item("Naziv")), 1, 20 - Len(EAN) - 1), Mid(dt.Rows(red).Item("Naziv"), 1, 20 - Len(EAN) - 1))).ToString)
+                        p.Write(EAN & " " & (Mid(IIf(IsDBNull(dt.Rows(red).Item("Naziv")), "???", dt.Rows(red).Item("Naziv")), 1, 20 - Len(EAN) - 1)).ToString)
                     End If
                 Else
-                    p.Write((IIf(Len((dt.Rows(red).Item("Naziv"))) = 0, Mid(IIf(IsDBNull(dt.Rows(red).Item("Naziv")), "???", dt.Rows(red).Item("Naziv")), 1, 20), Mid(dt.Rows(red).Item("Naziv"), 1, 20))).ToString)
+                    p.Write((Mid(IIf(IsDBNull(dt.Rows(red).Item("Naziv")), "???", dt.Rows(red).Item("Naziv")), 1, 20)).ToString)
                 End If
 
                 p.CurrentX = 2600 - p.TextWidth(dt.Rows(red).Item("Kol").ToString.PadLeft(4))
@@ -201,7 +202,7 @@ Partial Module modPOSIspisi
             For red = 0 To dt.Rows.Count - 1
                 ' Unknown rows have no sold or opened columns, so the name gets 30 characters
                 ' instead of 20.
-                p.Write(IIf(Len((dt.Rows(red).Item("Naziv"))) = 0, Mid(IIf(IsDBNull(dt.Rows(red).Item("Naziv")), "???", dt.Rows(red).Item("Naziv")), 1, 30), Mid(dt.Rows(red).Item("Naziv"), 1, 30)).ToString)
+                p.Write(Mid(IIf(IsDBNull(dt.Rows(red).Item("Naziv")), "???", dt.Rows(red).Item("Naziv")), 1, 30).ToString)
                 p.CurrentX = 3100 - p.TextWidth(dt.Rows(red).Item("azNlu").ToString.PadLeft(4))
                 p.Write(dt.Rows(red).Item("azNlu").ToString.PadLeft(4))
                 p.CurrentX = 3600 - p.TextWidth(dt.Rows(red).Item("azSize").ToString.PadLeft(4))
