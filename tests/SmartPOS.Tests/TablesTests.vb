@@ -1353,6 +1353,40 @@ Public Class TablesTests
     End Sub
 
     <Fact>
+    Public Sub All_tables_handed_over_are_only_the_handing_waiters_own()
+        Prijava("7368", "JT Treci 791")
+        Dim treci = modPCKasa.myID
+        Prijava("7367", "JT Drugi 779")
+        Dim drugi = modPCKasa.myID
+        Dim a = Artikl("JT Juha 791", 3D)
+        Dim login = LoginBezProvjere()
+        Try
+            Using d As New Dialogs(DialogResult.Yes)
+                ' Another waiter's open table.
+                Prijava("7368", "JT Treci 791")
+                Assert.True(OtvoriStol(791))
+                Kucaj(a)
+                Klik(F.frmKasaUgo_1024.btnKraj)
+                ' This waiter hands all his tables over to JT Drugi.
+                Prijava("7369", "JT Prvi 792")
+                Assert.True(OtvoriStol(792))
+                Kucaj(a)
+                Klik(FunkTipka(4))
+                Dim predaj = F.frmPredajStol
+                predaj.chk_prebaci_sve_stolove.Checked = True
+                Sifra(predaj, "7367")
+                predaj.Button3.PerformClick()
+                Assert.True(predaj.IsDisposed)
+            End Using
+        Finally
+            login.Dispose()
+        End Try
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=1 AND Stol=792 AND Operater=@p0", drugi)))
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=1 AND Stol=791 AND Operater=@p0", treci)))
+        Zatvori()
+    End Sub
+
+    <Fact>
     Public Sub Keyboard_till_opens_from_the_login_takes_the_order_by_keys_and_F8_pays_it_in_cash()
         Using k As New Kasa88(db)
             k.Prijava("7377", 219, 226)
