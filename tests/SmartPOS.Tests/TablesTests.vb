@@ -1387,6 +1387,37 @@ Public Class TablesTests
     End Sub
 
     <Fact>
+    Public Sub Line_moved_in_two_parts_reaches_the_new_table_whole()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Pivo 793", 4D)
+        Using d As New Dialogs(), k As New Keypad("1", "2")
+            Assert.True(OtvoriStol(793))
+            Kucaj(a, 3)
+            Klik(F.frmKasaUgo_1024.btnKraj)
+            Assert.True(OtvoriStol(793))
+            Klik(FunkTipka(2))
+            Klik(F.frmPremjestajOdabir.btn7)
+            Klik(F.frmPremjestajOdabir.btn9)
+            Klik(F.frmPremjestajOdabir.btn4)
+            Klik(F.frmPremjestajOdabir.btnPotvrdaStola)
+            Dim p = F.frmPremjestaj_1024
+            Assert.True(p.Visible)
+            ' 1 of the 3 moved, then the other 2.
+            For i = 1 To 2
+                p.dgvNaStolu.ClearSelection()
+                p.dgvNaStolu.Rows(0).Selected = True
+                Klik(p.btnKolicinaDodaj)
+            Next
+            Assert.Equal(0, p.dgvNaStolu.RowCount)
+            Klik(p.btnOK)
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal(0D, Kolicina(793))
+        Assert.Equal(3D, Kolicina(794, a))
+        Zatvori()
+    End Sub
+
+    <Fact>
     Public Sub Keyboard_till_opens_from_the_login_takes_the_order_by_keys_and_F8_pays_it_in_cash()
         Using k As New Kasa88(db)
             k.Prijava("7377", 219, 226)
