@@ -46,6 +46,7 @@ Partial Module modPOSIspisi
             ' further and without showing a message.
             If Tablica1.Rows.Count = 0 Then
                 Tablica1 = Nothing
+                p.KillDoc()
                 Exit Sub
             End If
 
@@ -110,12 +111,13 @@ Partial Module modPOSIspisi
             POS_Sredina("________________________", False, myPrinter.ZnakovaUredu, False, False)
             POS_Sredina(My.Resources.Potpis, False, 0, False, False)
 
-            ' EndDoc is not reached after an exception, and the message box reports the error
-            ' instead.
+            ' EndDoc is not reached after an exception: the message box reports the error and
+            ' the document is abandoned.
             p.EndDoc()
 
         Catch ex As Exception
             moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_DOKUMENTA & vbCrLf & ex.Message, My.Resources.ISPIS_DOKUMENTA, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
+            p.KillDoc()
         End Try
 
     End Sub
