@@ -811,9 +811,9 @@ Partial Public Class frmLoginUGO
         If GetSetting(myEXEname, "Param", "RFIDMifareTunity", "0") = "0" Then 'Orderman-Columbus...
             ' A buffer such as "EVT_OC_READ_0123456789" gives the login "0123456789": the
             ' 12-character prefix is skipped and the next 10 characters are taken.
-            If Mid(Buffer, 1, 12) = "EVT_OC_READ_" Then
+            If Mid(Buffer, InStr(Buffer, Chr(2)) + 1, 12) = "EVT_OC_READ_" Then
                 Console.Beep(GetSetting(myEXEname, "Param", "FrekvancijaZvukaRFID", "1000"), GetSetting(myEXEname, "Param", "DuzinaZvukaRFID", "200"))
-                txtLogin.Text = Mid(Buffer, 13, 10)
+                txtLogin.Text = Mid(Buffer, InStr(Buffer, Chr(2)) + 13, 10)
                 Potvrda()
             ElseIf Buffer = "ACK_CMD_OC_ON" Then
             Else
