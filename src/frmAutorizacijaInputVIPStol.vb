@@ -383,9 +383,9 @@ Public Class frmAutorizacijaInputVIPStol
     Public Sub ProcessSerialData(ByVal Buffer As String)
         ' In Columbus mode the 12-character "EVT_OC_READ_" header is followed by the card number.
         ' At most 10 characters of it are kept.
-        If Mid(Buffer, 1, 12) = "EVT_OC_READ_" Then
+        If Mid(Buffer, InStr(Buffer, Chr(2)) + 1, 12) = "EVT_OC_READ_" Then
             Console.Beep(CInt(GetSetting(myEXEname, "Param", "FrekvancijaZvukaRFID", "1000")), CInt(GetSetting(myEXEname, "Param", "DuzinaZvukaRFID", "200")))
-            txtInput.Text = Mid(Buffer, 13, 10)
+            txtInput.Text = Mid(Buffer, InStr(Buffer, Chr(2)) + 13, 10)
             Potvrdi()
             Exit Sub
         ElseIf Buffer = "ACK_CMD_OC_ON" Then
