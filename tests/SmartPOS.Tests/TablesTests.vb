@@ -815,6 +815,32 @@ Public Class TablesTests
         Zatvori()
     End Sub
 
+    <Fact>
+    Public Sub Order_parked_from_the_default_table_takes_its_kitchen_lines_along_to_the_table_typed()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Kola 793", 3D), b = Artikl("JT Tost 793", 4.5D)
+        PosPrinter()
+        SaveSetting(modPCKasa.myEXEname, "Param", "BezStolova", "1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "NarudzbeCook", "1")
+        Try
+            Using d As New Dialogs()
+                Assert.True(OtvoriStol(999))
+                Kucaj(a, 2)
+                Kucaj(b)
+                Klik(FunkTipka(15))
+                F.frmStol.txtStol.Text = "793"
+                Klik(F.frmStol.btnPotvrdaStola)
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "BezStolova", "0")
+            SaveSetting(modPCKasa.myEXEname, "Param", "NarudzbeCook", "0")
+        End Try
+        ' The kitchen's lines carry the order and item numbers of the table's lines they belong to.
+        Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM NarudzbeCook WHERE Stol=793")))
+        Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM NarudzbeCook c INNER JOIN Narudzbe n ON n.ID=c.ID WHERE n.Stol=793 AND c.BrojNarudzbe=n.BrojNarudzbe AND c.BrStavke=n.BrStavke")))
+        Zatvori()
+    End Sub
+
     ''' <summary>The till's receipt printer "JT POS" (40 characters a line), loaded as the login does (InitKase).</summary>
     Private Sub PosPrinter()
         If CInt(db.Exec("SELECT COUNT(*) FROM POSPrinteri WHERE NazivPrintera='JT POS'")) = 0 Then
