@@ -163,10 +163,9 @@ Partial Module modPCKasa
                         SrediKP(0 + GetSetting(myEXEname, "Param", "MT", "0"), Year(CDate(dtbRSObracun.Rows(i).Item("Datum"))), CDate(dtbRSObracun.Rows(i).Item("Datum")), dtbRSObracun.Rows(i).Item("Kasa"), _
                           TipIzvjestaja.Obracun, dtbRSObracun.Rows(i).Item("Z") * 1000000 + dtbRSObracun.Rows(i).Item("Kasa"), _
                           0, dtbRSObracun.Rows(i).Item("Uk") - dtbRSObracun.Rows(i).Item("Popust") - dtbRSObracun.Rows(i).Item("PopustG"))
-                        ' The discount entry is written only when line discounts exist. It then
-                        ' carries the negated sum of line and header discount. A header discount
-                        ' alone lowers the net entry but gets no entry of its own.
-                        If dtbRSObracun.Rows(i).Item("Popust") > 0 Then
+                        ' The discount entry is written when line or header discounts exist. It
+                        ' carries the negated sum of line and header discount.
+                        If dtbRSObracun.Rows(i).Item("Popust") > 0 Or dtbRSObracun.Rows(i).Item("PopustG") > 0 Then
                             SrediKP(0 + GetSetting(myEXEname, "Param", "MT", "0"), Year(CDate(dtbRSObracun.Rows(i).Item("Datum"))), CDate(dtbRSObracun.Rows(i).Item("Datum")), dtbRSObracun.Rows(i).Item("Kasa"), _
                               TipIzvjestaja.ObracunPopust, dtbRSObracun.Rows(i).Item("Z") * 1000000 + dtbRSObracun.Rows(i).Item("Kasa"), _
                               -(dtbRSObracun.Rows(i).Item("Popust") + dtbRSObracun.Rows(i).Item("PopustG")), 0)
