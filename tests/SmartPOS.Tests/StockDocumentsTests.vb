@@ -590,6 +590,23 @@ Public Class StockDocumentsTests
     End Sub
 
     <Fact>
+    Public Sub Inventory_book_keeps_a_later_stock_count_as_the_balance_when_an_earlier_receipt_is_posted_again()
+        Dim godina = Date.Today.Year
+        Using d As New Dialogs(DialogResult.Yes)
+            ' A receipt worth 100,00, a stock count of 80,00 and a write-off of 5,00, in this order.
+            Assert.True(modPCKasa.SrediKP(6290, godina, Date.Today, 1, 2, 6290001, 100D, 0D))
+            Assert.True(modPCKasa.SrediKP(6290, godina, Date.Today, 1, 1, 6290002, 80D, 0D))
+            Assert.True(modPCKasa.SrediKP(6290, godina, Date.Today, 1, 3, 6290003, 0D, 5D))
+            ' The receipt posted again at 150,00 changes the balances up to the count only.
+            Assert.True(modPCKasa.SrediKP(6290, godina, Date.Today, 1, 2, 6290001, 150D, 0D))
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Equal(150D, CDec(db.Exec("SELECT Saldo FROM KnjigaPopisa WHERE MT=6290 AND VrstaDok=2")))
+        Assert.Equal(80D, CDec(db.Exec("SELECT Saldo FROM KnjigaPopisa WHERE MT=6290 AND VrstaDok=1")))
+        Assert.Equal(75D, CDec(db.Exec("SELECT Saldo FROM KnjigaPopisa WHERE MT=6290 AND VrstaDok=3")))
+    End Sub
+
+    <Fact>
     Public Sub Stock_card_lists_an_articles_receipt_and_write_off_with_the_running_balance()
         Dim art = Artikl("JM Rakija 0,7", 3, "3850000062051")
         Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes), c = Kultura()
