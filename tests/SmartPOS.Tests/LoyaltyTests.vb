@@ -235,6 +235,31 @@ Public Class LoyaltyTests
     End Sub
 
     <Fact>
+    Public Sub L2_prepaid_top_up_closed_with_the_window_close_box_books_nothing()
+        k.Prijava("8864", 226)
+        Kartica("JTLOY1064", "CardUserFullName=Ana Marić", "CardAmount=5.00")
+        StolSDvaArtikla(864)
+        Opcija(246, "1")
+        Using d As New Dialogs(DialogResult.Yes),
+              u As New Kad(Of frmPrepaidUplata)(Sub(f)
+                                                    Dijalozi.Add(f)
+                                                    ' 50 on the keypad, then the window is closed without OK.
+                                                    TablesTests.Klik(f.btn5)
+                                                    TablesTests.Klik(f.btn0)
+                                                    f.Close()
+                                                End Sub)
+            Kasa88.Stol(864)
+            Using c = Ocitaj("JTLOY1064")
+                Tipka(36)
+            End Using
+            Assert.True(u.Odradjeno)
+        End Using
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM UplateIsplate WHERE IDKartice='JTLOY1064'")))
+        Assert.Equal(5D, Stanje("JTLOY1064"))
+        Assert.Empty(Transakcije("JTLOY1064"))
+    End Sub
+
+    <Fact>
     Public Sub L3_bill_paid_by_prepaid_card_gets_the_cards_discount_and_is_taken_off_its_balance()
         k.Prijava("8853", 226)
         Kartica("JTLOY1003", "CardUserFullName=Iva Kovač", "CardAmount=20.00", "CardPrepaidDiscount=15")
