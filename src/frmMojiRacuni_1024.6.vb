@@ -182,12 +182,11 @@ Partial Public Class frmMojiRacuni_1024
             'RacuniS
             podaci = SelectResult("Select * from RacuniS where ID=" & racunID, False, Nothing)
             For i As Integer = 0 To podaci.Rows.Count - 1
-                ' BrStavke is renumbered 1..n in read order here, while RacuniPorezi, RacuniN,
-                ' RacuniMenu and RacuniIdent copy BrStavke unchanged. Those rows match their items
-                ' only if the original lines were already numbered 1..n in the same order.
+                ' BrStavke is copied unchanged, as RacuniPorezi, RacuniN, RacuniMenu and
+                ' RacuniIdent copy it, so those rows still match their items.
                 mSQL = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,UkIznos) " & _
                        "VALUES (" & myNewRacID & "," & _
-                                    i + 1 & "," & _
+                                    podaci.Rows(i).Item("BrStavke") & "," & _
                                     podaci.Rows(i).Item("IDArtikla") & "," & _
                                     podaci.Rows(i).Item("Vrsta") & "," & _
                                     Replace(0 + podaci.Rows(i).Item("Kolicina"), ",", ".") & "," & _
