@@ -180,9 +180,9 @@ Partial Public Class frmMojiRacuni_1024
 
             For f = 0 To myResult.Rows.Count - 1
 
-                ' Lines are renumbered 1..n in result order. The tax, recipe, menu and ident rows
-                ' below keep the BrStavke values they had on the original.
-                UpitString = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,UkIznos) VALUES (" & IDStareRealizacije & "," & f + 1 & "," & myResult.Rows(f).Item("IDArtikla") & "," & myResult.Rows(f).Item("Vrsta") & "," & Replace(CStr(0 + myResult.Rows(f).Item("Kolicina")), ",", ".") & "," & Replace(CStr(myResult.Rows(f).Item("NC")), ",", ".") & "," & Replace(CStr(0 + myResult.Rows(f).Item("MPC")), ",", ".") & "," & Replace(CStr(myResult.Rows(f).Item("Popust")), ",", ".") & "," & Replace(CStr(0 + myResult.Rows(f).Item("Ambalaza")), ",", ".") & ",'" & Replace(myResult.Rows(f).Item("NazivArtikla"), "'", " ") & "'," & Replace(CStr(0 + myResult.Rows(f).Item("Iznos")), ",", ".") & "," & myResult.Rows(f).Item("VrstaCijene") & ",'" & Replace(myResult.Rows(f).Item("NazivAkcije") & "", "'", "''") & "'," & Replace(CStr(myResult.Rows(f).Item("UkIznos")), ",", ".") & ")"
+                ' Lines keep their BrStavke, as the tax, recipe, menu and ident rows below keep
+                ' the BrStavke values they had on the original.
+                UpitString = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,UkIznos) VALUES (" & IDStareRealizacije & "," & myResult.Rows(f).Item("BrStavke") & "," & myResult.Rows(f).Item("IDArtikla") & "," & myResult.Rows(f).Item("Vrsta") & "," & Replace(CStr(0 + myResult.Rows(f).Item("Kolicina")), ",", ".") & "," & Replace(CStr(myResult.Rows(f).Item("NC")), ",", ".") & "," & Replace(CStr(0 + myResult.Rows(f).Item("MPC")), ",", ".") & "," & Replace(CStr(myResult.Rows(f).Item("Popust")), ",", ".") & "," & Replace(CStr(0 + myResult.Rows(f).Item("Ambalaza")), ",", ".") & ",'" & Replace(myResult.Rows(f).Item("NazivArtikla"), "'", " ") & "'," & Replace(CStr(0 + myResult.Rows(f).Item("Iznos")), ",", ".") & "," & myResult.Rows(f).Item("VrstaCijene") & ",'" & Replace(myResult.Rows(f).Item("NazivAkcije") & "", "'", "''") & "'," & Replace(CStr(myResult.Rows(f).Item("UkIznos")), ",", ".") & ")"
                 myUpit.CommandText = UpitString
 
                 myUpit.ExecuteNonQuery()
