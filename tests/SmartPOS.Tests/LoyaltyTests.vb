@@ -510,6 +510,41 @@ Public Class LoyaltyTests
         Assert.Equal(2.5D, CDec(db.Exec("SELECT MPC FROM RacuniS WHERE ID=@p0 AND NazivArtikla='JTLOY Kava 862'", id)))
     End Sub
 
+    <Fact>
+    Public Sub L8_guest_type_with_a_price_reduction_charges_and_stores_the_reduced_bill()
+        k.Prijava("8865", 226)
+        SaveSetting(modPCKasa.myEXEname, "Param", "Cent", "1")
+        db.Exec("DELETE FROM TipGosta WHERE Sifra='7'")
+        db.Exec("INSERT INTO TipGosta (Sifra,Naziv,Tip_cijene,Pov_cijene,Unos_ukup,Def_iznos,Potr_kart,Dop_tip_pl,Zab_tip_pl) VALUES ('7','JTLOY Stalni gost',1,-10,'N',0,'0','','')")
+        StolSDvaArtikla(865)
+        Try
+            Using d As New Dialogs(DialogResult.Yes),
+                  t As New Kad(Of frmCentTipGosta)(Sub(f)
+                                                       Dijalozi.Add(f)
+                                                       f.dgv.ClearSelection()
+                                                       f.dgv.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells("Sifra").Value) = "7").Selected = True
+                                                       Kasa88.Klik(f.btnOdaberi)
+                                                   End Sub)
+                Kasa88.Stol(865)
+                Kasa88.Klik(F.frmKasaUgo_1024.btnRacun)
+                Application.DoEvents()
+                Dim r = F.frmRacunSplit_1024
+                Kasa88.Klik(r.btnSveDodaj)
+                Kasa88.Klik(r.btnCentTipGosta)
+                Assert.True(t.Odradjeno)
+                ' 2 × 3,00 + 5,00 less 10 %.
+                Assert.Equal("9,90", r.lblIznos.Text)
+                Kasa88.Klik(r.btnPlacanje1)
+                Application.DoEvents()
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "Cent", "0")
+        End Try
+        Dim id = Racun(865)
+        Assert.Equal(10D, CDec(db.Exec("SELECT MAX(Popust) FROM RacuniS WHERE ID=@p0", id)))
+        Assert.Equal(9.9D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", id)))
+    End Sub
+
     ''' <summary>An option of this till (app_opcije), as the options screen stores it.</summary>
     Private Sub Opcija(broj As Integer, vrijednost As String)
         mod_app_options.read_opt(1, broj, False)
