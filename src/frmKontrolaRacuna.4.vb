@@ -202,13 +202,12 @@ Partial Public Class frmKontrolaRacuna
 
                 dt = SelectResult("Select * from MPRStavke where ID=" & mIDRacuna, False, Nothing)
                 For mCnt As Integer = 0 To dt.Rows.Count - 1
-                    ' Items are renumbered 1..n in read order. The tax and norm rows below keep
-                    ' the source BrStavke, so they match these items only when the source items
-                    ' are already numbered 1..n in that order. Apostrophes in NazivArtikla become
-                    ' spaces rather than being doubled.
+                    ' Items keep the source BrStavke, as the tax and norm rows below do, so they
+                    ' still match these items. Apostrophes in NazivArtikla become spaces rather
+                    ' than being doubled.
                     mSQL = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,Opis1,Opis2,Opis3,Opis4,Opis5) VALUES (" & _
                         mIDRacunaNovi & "," & _
-                        mCnt + 1 & "," & _
+                        dt.Rows(mCnt)("BrStavke") & "," & _
                         dt.Rows(mCnt)("IDArtikla") & "," & _
                         dt.Rows(mCnt)("Vrsta") & "," & _
                         Replace(0 + dt.Rows(mCnt)("Kolicina"), ",", ".") & "," & _
@@ -558,7 +557,7 @@ Partial Public Class frmKontrolaRacuna
                 For mCnt As Integer = 0 To dt.Rows.Count - 1
                     mSQL = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,Opis1,Opis2,Opis3,Opis4,Opis5) VALUES (" & _
                         mIDRacunaNovi & "," & _
-                        mCnt + 1 & "," & _
+                        dt.Rows(mCnt)("BrStavke") & "," & _
                         dt.Rows(mCnt)("IDArtikla") & "," & _
                         dt.Rows(mCnt)("Vrsta") & "," & _
                         Replace(0 + dt.Rows(mCnt)("Kolicina"), ",", ".") & "," & _
