@@ -159,7 +159,7 @@ Partial Public Class frmMojiRacuniZaklj_1024
             For i = 0 To myRes.Rows.Count - 1
                 INSql = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,UkIznos) VALUES (" _
                      & NoviIDOtv & "," _
-                     & i + 1 & "," _
+                     & myRes.Rows(i).Item("BrStavke") & "," _
                      & myRes.Rows(i).Item("IDArtikla") & "," _
                      & myRes.Rows(i).Item("Vrsta") & "," _
                      & Replace(0 + myRes.Rows(i).Item("Kolicina"), ",", ".") & "," _
