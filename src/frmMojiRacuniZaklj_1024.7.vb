@@ -218,14 +218,13 @@ Partial Public Class frmMojiRacuniZaklj_1024
                 Dim MySQLID As Long = mySQLCmdIns.ExecuteScalar()
 
                 dohvati = SelectResult("Select * from MPRStavke where ID=" & IDGlave, False, Nothing)
-                ' Items get fresh BrStavke values 1..n in the order the rows are returned. Taxes,
-                ' norms, menus and idents below keep the source BrStavke.
+                ' Items keep the source BrStavke, as the taxes, norms, menus and idents below do.
                 For nRed As Integer = 0 To dohvati.Rows.Count - 1
                     ' Culture-formatted decimals have their comma turned into a dot for the SQL
                     ' literal, so 12,50 becomes 12.50. Apostrophes in the item name become spaces
                     ' here, while the ident names below double them.
                     mySQLUpd = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,UkIznos) VALUES " +
-                    "(" & MySQLID & "," & nRed + 1 & "," & dohvati.Rows(nRed).Item("IDArtikla") & "," & dohvati.Rows(nRed).Item("Vrsta") & "," & Replace(0 + dohvati.Rows(nRed).Item("Kolicina"), ",", ".") & "," & Replace(dohvati.Rows(nRed).Item("NC"), ",", ".") & "," & Replace(0 + dohvati.Rows(nRed).Item("MPC"), ",", ".") & "," & Replace(dohvati.Rows(nRed).Item("Popust"), ",", ".") & "," & Replace(0 + dohvati.Rows(nRed).Item("Ambalaza"), ",", ".") & ",'" & Replace(dohvati.Rows(nRed).Item("NazivArtikla"), "'", " ") & "'," & Replace(0 + dohvati.Rows(nRed).Item("Iznos"), ",", ".") & "," & dohvati.Rows(nRed).Item("VrstaCijene") & ",@NazivAkcije," & Replace(dohvati.Rows(nRed).Item("UkIznos"), ",", ".") & ")"
+                    "(" & MySQLID & "," & dohvati.Rows(nRed).Item("BrStavke") & "," & dohvati.Rows(nRed).Item("IDArtikla") & "," & dohvati.Rows(nRed).Item("Vrsta") & "," & Replace(0 + dohvati.Rows(nRed).Item("Kolicina"), ",", ".") & "," & Replace(dohvati.Rows(nRed).Item("NC"), ",", ".") & "," & Replace(0 + dohvati.Rows(nRed).Item("MPC"), ",", ".") & "," & Replace(dohvati.Rows(nRed).Item("Popust"), ",", ".") & "," & Replace(0 + dohvati.Rows(nRed).Item("Ambalaza"), ",", ".") & ",'" & Replace(dohvati.Rows(nRed).Item("NazivArtikla"), "'", " ") & "'," & Replace(0 + dohvati.Rows(nRed).Item("Iznos"), ",", ".") & "," & dohvati.Rows(nRed).Item("VrstaCijene") & ",@NazivAkcije," & Replace(dohvati.Rows(nRed).Item("UkIznos"), ",", ".") & ")"
                     mySQLCmdIns.CommandText = mySQLUpd
                     mySQLCmdIns.Parameters.Clear()
                     mySQLCmdIns.Parameters.AddWithValue("@NazivAkcije", dohvati.Rows(nRed).Item("NazivAkcije").ToString)
