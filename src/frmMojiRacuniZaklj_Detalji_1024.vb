@@ -351,10 +351,10 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
 
             dt = SelectResult("Select * from MPRStavke where ID=" & nudIDRacuna.Value)
             For r = 0 To dt.Rows.Count - 1
-                ' Items are renumbered 1..n in the order the rows come back. The tax, norm, menu
-                ' and ident rows copied below keep the original BrStavke.
+                ' Items keep their BrStavke, as the tax, norm, menu and ident rows copied below
+                ' keep the original BrStavke.
                 sqlstr = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,UkIznos) " & _
-                    "VALUES (" & idg & "," & r + 1 & "," & dt.Rows(r)("IDArtikla") & "," & dt.Rows(r)("Vrsta") & "," & Replace(0 + dt.Rows(r)("Kolicina"), ",", ".") & "," & Replace(dt.Rows(r)("NC"), ",", ".") & "," & Replace(0 + dt.Rows(r)("MPC"), ",", ".") & "," & Replace(dt.Rows(r)("Popust"), ",", ".") & "," & Replace(0 + dt.Rows(r)("Ambalaza"), ",", ".") & ",'" & Replace(dt.Rows(r)("NazivArtikla"), "'", " ") & "'," & Replace(0 + dt.Rows(r)("Iznos"), ",", ".") & "," & dt.Rows(r)("VrstaCijene") & ",'" & Replace(dt.Rows(r)("NazivAkcije").ToString, "'", "''") & "'," & _
+                    "VALUES (" & idg & "," & dt.Rows(r)("BrStavke") & "," & dt.Rows(r)("IDArtikla") & "," & dt.Rows(r)("Vrsta") & "," & Replace(0 + dt.Rows(r)("Kolicina"), ",", ".") & "," & Replace(dt.Rows(r)("NC"), ",", ".") & "," & Replace(0 + dt.Rows(r)("MPC"), ",", ".") & "," & Replace(dt.Rows(r)("Popust"), ",", ".") & "," & Replace(0 + dt.Rows(r)("Ambalaza"), ",", ".") & ",'" & Replace(dt.Rows(r)("NazivArtikla"), "'", " ") & "'," & Replace(0 + dt.Rows(r)("Iznos"), ",", ".") & "," & dt.Rows(r)("VrstaCijene") & ",'" & Replace(dt.Rows(r)("NazivAkcije").ToString, "'", "''") & "'," & _
                     Replace(dt.Rows(r)("UkIznos"), ",", ".") & ")"
 
                 myQueryUpdate.CommandText = sqlstr
