@@ -68,8 +68,8 @@ Partial Module modPOSIspisi
                 " group by" & _
                 " RacuniS.IDArtikla,RacuniS.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                 ")y LEFT JOIN " & _
-                " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                 "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                 "ORDER BY " & IsprazniNaziv
                 ElseIf Sort = 2 Then
@@ -90,8 +90,8 @@ Partial Module modPOSIspisi
                         " group by" & _
                         " RacuniS.IDArtikla,RacuniS.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                         ")y LEFT JOIN " & _
-                        " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                        " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                         "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                         "UNION ALL " & _
                         "SELECT y.IDArtikla,y.Naziv,y.NazivArtikla,y.Odjel,y.Hrana,y.kol,y.Izn, x.EAN, 1 as Usluga" & _
@@ -105,10 +105,10 @@ Partial Module modPOSIspisi
                         " group by" & _
                         " RacuniS.IDArtikla,RacuniS.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                         ")y LEFT JOIN " & _
-                        " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                        " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                         "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
-                        "ORDER BY y.Hrana"
+                        "ORDER BY Usluga, Hrana"
                 ElseIf Sort = 3 Then
 
                     SQLCmd = _
@@ -123,8 +123,8 @@ Partial Module modPOSIspisi
                 " group by" & _
                 " RacuniS.IDArtikla,RacuniS.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                 ")y LEFT JOIN " & _
-            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
             "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
             "ORDER BY y.Odjel"
 
@@ -164,8 +164,8 @@ Partial Module modPOSIspisi
              " group by" & _
              " H_Stavke.IDArtikla,H_Stavke.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
              ")y LEFT JOIN " & _
-                        " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                        " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                        " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                         "WHERE ean.IDArtikla IN (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
              "ORDER BY y.Odjel", False)
                     End If
@@ -182,8 +182,8 @@ Partial Module modPOSIspisi
                             " group by" & _
                             " RacuniS.IDArtikla,RacuniS.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                             ")y LEFT JOIN " & _
-                            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                             "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER BY " & IsprazniNaziv
 
 
@@ -201,8 +201,8 @@ Partial Module modPOSIspisi
                             " group by" & _
                             " RacuniS.IDArtikla,RacuniS.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                             ")y LEFT JOIN " & _
-                            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                             "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                             "UNION ALL SELECT y.IDArtikla,y.Naziv,y.NazivArtikla,y.Odjel,y.Hrana,y.kol,y.Izn, x.EAN, 1 as Usluga" & _
                             " from" & _
@@ -215,9 +215,9 @@ Partial Module modPOSIspisi
                             " group by" & _
                             " RacuniS.IDArtikla,RacuniS.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                             ")y LEFT JOIN " & _
-                            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
-                            "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER BY y.Hrana"
+                            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                            "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER BY Usluga, Hrana"
 
                     ElseIf Sort = 3 Then
                         SQLCmd = _
@@ -232,8 +232,8 @@ Partial Module modPOSIspisi
                 " group by" & _
                 " RacuniS.IDArtikla,RacuniS.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                 ")y LEFT JOIN " & _
-                " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                 "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                 "ORDER BY y.Odjel"
                     ElseIf Sort = 4 Then
@@ -252,8 +252,7 @@ Partial Module modPOSIspisi
                     ' Closed day end: the items come from MPRStavke/MPRGlava, matched on Z and on
                     ' datD's year.
                     dn = 2
-                    ' This hotel query filters H_Glava the same way as in the open-day branch:
-                    ' open Z rows of the current calendar year.
+                    ' This hotel query takes the bills of settlement Z of this till in datD's year.
                     If GetSetting(myEXEname, "Param", "IspisiArtikleHotel", "0") = "1" Then
                         dt = SelectResult( _
                  " SELECT y.IDArtikla,y.Naziv,y.NazivArtikla,y.Odjel,y.Hrana,y.kol,y.Izn, x.EAN" & _
@@ -263,12 +262,12 @@ Partial Module modPOSIspisi
                  " from " & _
                  " H_Stavke inner join Artikli on H_Stavke.IDArtikla=Artikli.ID " & _
                  "  where H_Stavke.ID IN" & _
-                 " (Select ID from H_Glava where MT=" & MT & " AND Kasa=" & Kasa & " and ZBO in (Select Z from Z where MT=" & MT & " and Otvoreno=1 and Godina=" & Date.Now.Year & " ))" & _
+                 " (Select ID from H_Glava where MT=" & MT & " AND Kasa=" & Kasa & " and Z=" & Z & " and Godina=" & datD.Year & ")" & _
                  " group by" & _
                  " H_Stavke.IDArtikla,H_Stavke.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                  ")y LEFT JOIN " & _
-                         " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                         " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                          "WHERE ean.IDArtikla IN (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                  "ORDER BY y.Odjel", False)
                     End If
@@ -286,8 +285,8 @@ Partial Module modPOSIspisi
                             " group by" & _
                             " MPRStavke.IDArtikla,MPRStavke.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                             ")y LEFT JOIN " & _
-                            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                             "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER BY " & IsprazniNaziv
                     ElseIf Sort = 2 Then
                         SQLCmd = _
@@ -302,8 +301,8 @@ Partial Module modPOSIspisi
                             " group by" & _
                             " MPRStavke.IDArtikla,MPRStavke.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                             ")y LEFT JOIN " & _
-                            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                             "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                             "UNION ALL SELECT y.IDArtikla,y.Naziv,y.NazivArtikla,y.Odjel,y.Hrana,y.kol,y.Izn, x.EAN, 1 as Usluga" & _
                             " from" & _
@@ -316,9 +315,9 @@ Partial Module modPOSIspisi
                             " group by" & _
                             " MPRStavke.IDArtikla,MPRStavke.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                             ")y LEFT JOIN " & _
-                            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
-                            "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER BY y.Hrana"
+                            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                            "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER BY Usluga, Hrana"
 
                     ElseIf Sort = 3 Then
                         SQLCmd = _
@@ -333,8 +332,8 @@ Partial Module modPOSIspisi
              " group by" & _
              " MPRStavke.IDArtikla,MPRStavke.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
              ")y LEFT JOIN " & _
-             " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+             " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
             "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
              "ORDER BY y.Odjel"
                     ElseIf Sort = 4 Then
@@ -384,8 +383,8 @@ Partial Module modPOSIspisi
              " group by" & _
              " H_Stavke.IDArtikla,H_Stavke.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
              ")y LEFT JOIN " & _
-                         " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                         " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                          "WHERE ean.IDArtikla IN (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
              "ORDER BY y.Odjel", False)
                     End If
@@ -403,8 +402,8 @@ Partial Module modPOSIspisi
                          " group by" & _
                          " MPRStavke.IDArtikla,MPRStavke.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                          ")y LEFT JOIN " & _
-                         " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                         " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                         " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                          "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER BY " & IsprazniNaziv
                     ElseIf Sort = 2 Then
 
@@ -420,8 +419,8 @@ Partial Module modPOSIspisi
                             " group by" & _
                             " MPRStavke.IDArtikla,MPRStavke.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                             ")y LEFT JOIN " & _
-                            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                             "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & _
                             "UNION ALL SELECT y.IDArtikla,y.Naziv,y.NazivArtikla,y.Odjel,y.Hrana,y.kol,y.Izn, x.EAN, 1 as Usluga" & _
                             " from" & _
@@ -434,9 +433,9 @@ Partial Module modPOSIspisi
                             " group by" & _
                             " MPRStavke.IDArtikla,MPRStavke.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                             ")y LEFT JOIN " & _
-                            " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
-                            "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER BY y.Hrana"
+                            " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                            "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER BY Usluga, Hrana"
 
                     ElseIf Sort = 3 Then
                         SQLCmd = _
@@ -451,8 +450,8 @@ Partial Module modPOSIspisi
                           " group by" & _
                           " MPRStavke.IDArtikla,MPRStavke.Popust," & Uvjet2 & ",Artikli.Odjel,Artikli.Hrana" & _
                           ")y LEFT JOIN " & _
-                          " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
-                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
+                          " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN " & _
+                            " (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN " & _
                             "WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER BY y.odjel"
 
                     ElseIf Sort = 4 Then
@@ -511,7 +510,7 @@ Partial Module modPOSIspisi
                     Else
                         ' On a change, the previous group's subtotal is printed before the new
                         ' heading. iznos is then reset so the current row starts the new group.
-                        If dtRac.Rows(i).Item("Hrana") <> kon_H Or dtRac.Rows(i).Item("Usluga") <> prijasnji_prodaj_uslugu Then
+                        If dtRac.Rows(i).Item("Hrana") <> kon_H Or CBool(dtRac.Rows(i).Item("Usluga")) <> prijasnji_prodaj_uslugu Then
                             IspisIznosWIN(tmpstring, iznos)
                             iznos = 0
                             IspisPiceHrana(tmpstring, dtRac.Rows(i).Item("Hrana"), dtRac.Rows(i).Item("Usluga"))
