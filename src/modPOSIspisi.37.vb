@@ -290,7 +290,7 @@ Partial Module modPOSIspisi
                                 " from  RacuniS inner join Artikli on RacuniS.IDArtikla=Artikli.ID  " & _
                                 " where RacuniS.ID IN (Select ID from RacuniG where MT=" & mMT & " AND Kasa=" & mBrKase & ") " & _
                                 " group by RacuniS.IDArtikla,RacuniS.Popust," & mWrite3 & ",Artikli.Odjel,Artikli.Hrana)y LEFT JOIN " & _
-                                " (SELECT TOP 1 EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER" & _
+                                " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER" & _
                                 " BY " & mWrite4
             End If
 
