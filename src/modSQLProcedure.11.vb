@@ -66,8 +66,8 @@ Partial Module modSQLProcedure
              "and RacuniS.IDArtikla in (Select IDArtikla from Artikli_Azbar where MT=@mt AND Kasa=@kasa) " & vbLf &
              "group by RacuniS.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & vbLf &
@@ -80,8 +80,8 @@ Partial Module modSQLProcedure
              "and Narudzbe.IDArtikla in (Select IDArtikla from Artikli_Azbar where MT=@mt AND Kasa=@kasa) " & vbLf &
              "group by Narudzbe.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & vbLf &
@@ -93,8 +93,8 @@ Partial Module modSQLProcedure
              "where AzbarSN.MT=@mt AND AzbarSN.Kasa=@kasa and AzbarSN.Istoceno=1 " & vbLf &
              "group by AzbarSN.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla)z " & vbLf &
@@ -115,8 +115,8 @@ Partial Module modSQLProcedure
              "and RacuniS.IDArtikla in (Select IDArtikla from Artikli_Azbar where MT=@mt AND Kasa=@kasa) " & vbLf &
              "group by RacuniS.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & vbLf &
@@ -129,8 +129,8 @@ Partial Module modSQLProcedure
              "and Narudzbe.IDArtikla in (Select IDArtikla from Artikli_Azbar where MT=@mt AND Kasa=@kasa) " & vbLf &
              "group by Narudzbe.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & vbLf &
@@ -142,8 +142,8 @@ Partial Module modSQLProcedure
              "where AzbarSN.MT=@mt AND AzbarSN.Kasa=@kasa and AzbarSN.Istoceno=1 " & vbLf &
              "group by AzbarSN.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla)z " & vbLf &
@@ -169,8 +169,8 @@ Partial Module modSQLProcedure
              "and MPRStavke.IDArtikla in (Select IDArtikla from Artikli_Azbar where MT=@mt AND Kasa=@kasa) " & vbLf &
              "group by MPRStavke.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & vbLf &
@@ -182,8 +182,8 @@ Partial Module modSQLProcedure
              "where AzbarSZ.MT=@mt AND AzbarSZ.Kasa=@kasa and AzbarSZ.Istoceno=1 and AzbarSZ.DatumFisk between @dateStart and @dateEnd " & vbLf &
              "group by AzbarSZ.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla)z " & vbLf &
@@ -204,8 +204,8 @@ Partial Module modSQLProcedure
              "and MPRStavke.IDArtikla in (Select IDArtikla from Artikli_Azbar where MT=@mt AND Kasa=@kasa) " & vbLf &
              "group by MPRStavke.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & vbLf &
@@ -217,8 +217,8 @@ Partial Module modSQLProcedure
              "where AzbarSZ.MT=@mt AND AzbarSZ.Kasa=@kasa and AzbarSZ.Istoceno=1 and AzbarSZ.DatumFisk between @dateStart and @dateEnd " & vbLf &
              "group by AzbarSZ.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla)z " & vbLf &
@@ -241,8 +241,8 @@ Partial Module modSQLProcedure
              "and MPRStavke.IDArtikla in (Select IDArtikla from Artikli_Azbar where MT=@mt AND Kasa=@kasa) " & vbLf &
              "group by MPRStavke.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & vbLf &
@@ -254,8 +254,8 @@ Partial Module modSQLProcedure
              "where AzbarSZ.MT=@mt AND AzbarSZ.Kasa=@kasa and AzbarSZ.Istoceno=1 and AzbarSZ.Z=@Z " & vbLf &
              "group by AzbarSZ.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla)z " & vbLf &
@@ -276,8 +276,8 @@ Partial Module modSQLProcedure
              "and MPRStavke.IDArtikla in (Select IDArtikla from Artikli_Azbar where MT=@mt AND Kasa=@kasa) " & vbLf &
              "group by MPRStavke.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & vbLf &
@@ -289,8 +289,8 @@ Partial Module modSQLProcedure
              "where AzbarSZ.MT=@mt AND AzbarSZ.Kasa=@kasa and AzbarSZ.Istoceno=1 and AzbarSZ.Z=@Z " & vbLf &
              "group by AzbarSZ.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla)z " & vbLf &
@@ -311,8 +311,8 @@ Partial Module modSQLProcedure
              "and RacuniS.IDArtikla in (Select IDArtikla from Artikli_Azbar where MT=@mt AND Kasa=@kasa) " & vbLf &
              "group by RacuniS.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & vbLf &
@@ -325,8 +325,8 @@ Partial Module modSQLProcedure
              "and Narudzbe.IDArtikla in (Select IDArtikla from Artikli_Azbar where MT=@mt AND Kasa=@kasa) " & vbLf &
              "group by Narudzbe.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla " & vbLf &
@@ -338,8 +338,8 @@ Partial Module modSQLProcedure
              "where AzbarSN.MT=@mt AND AzbarSN.Kasa=@kasa and AzbarSN.Istoceno=1 " & vbLf &
              "group by AzbarSN.IDArtikla,Artikli.Naziv,Artikli.Odjel)y " & vbLf &
              "LEFT JOIN " & vbLf &
-             "(SELECT TOP 1 EAN.IDArtikla, EAN.EAN " & vbLf &
-             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) " & vbLf &
+             "(SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN " & vbLf &
+             "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla " & vbLf &
              "UNION ALL " & vbLf &
              "SELECT EAN.IDArtikla, EAN.EAN " & vbLf &
              "FROM EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla)z " & vbLf &
