@@ -90,6 +90,8 @@ Partial Module modPOSIspisi
             If ObrKonobara = True Then
                 'GET RACUNI
                 RS_Sentenca = 3
+                RazdvojiVirmane = False
+                RazdvojiPrometPoDanima = False
                 ' Waiter mode takes only bills of myID whose KonobarZakljucen is 0, so bills
                 ' already settled for the waiter drop out. Like most sums here, it adds two parts
                 ' with UNION ALL. One part is the payments of the bills themselves. The other is
@@ -142,6 +144,7 @@ Partial Module modPOSIspisi
             Else
                 If Z = 0 Then
                     RS_Sentenca = 0
+                    RazdvojiVirmane = False
                     ' Open bills are still in RacuniG and RacuniP, while closed ones live in the
                     ' MPR tables. The second part wraps its sum in isnull, so the outer sum is 0
                     ' rather than NULL when there are no bills.
@@ -166,7 +169,7 @@ Partial Module modPOSIspisi
                     ' Open bills have no Z yet, so their refunds are looked up under the next Z.
                     ' When Zadnji_Z returns 41, the filter is Z=42. The year passed to Zadnji_Z
                     ' comes from the MT in the settings, not from the MT argument.
-                    SqlPovratPoreza = "Select sum (IznosPovrata) PovPor from PovratPoreza where mt=" & MT & " and Kasa=" & Kasa & " and Godina=" & Godina & " and Z=" & Zadnji_Z(Year(ZBO_Datum(CInt(GetSetting(myEXEname, "Param", "MT", "0"))))) + 1
+                    SqlPovratPoreza = "Select sum (IznosPovrata) PovPor from PovratPoreza where mt=" & MT & " and Kasa=" & Kasa & " and Godina=" & Year(ZBO_Datum(CInt(GetSetting(myEXEname, "Param", "MT", "0")))) & " and Z=" & Zadnji_Z(Year(ZBO_Datum(CInt(GetSetting(myEXEname, "Param", "MT", "0"))))) + 1
                     ' Guest counts are looked up under the same next-Z number, within the year of
                     ' the first order.
                     SqlBrojOsoba = "select sum(Broj_osoba) Uk from broj_osoba where year(prva_narudzba) = " & ZBO_Datum(MT).Year & " and mt=" & MT & " and brkase=" & Kasa & " and z= " & Zadnji_Z(Year(ZBO_Datum(MT))) + 1
@@ -261,7 +264,7 @@ Partial Module modPOSIspisi
                         SqlPorezi5itd = " Select Sum(Osnovica) as Osn,sum(IznosPoreza) as Porez, Stopa,Neoporezivo from MPRPorezi  inner join MPRGlava on MPRGlava.id=MPRPorezi.id  inner join MPRStavke on MPRStavke.id=MPRPorezi.id and MPRStavke.BrStavke=MPRPorezi.BrStavke  inner join Artikli on Artikli.ID=MPRStavke.IDArtikla  where MPRGlava.MT=" & MT & " AND MPRGlava.Kasa=" & Kasa & " AND MPRGlava.Z=" & Z & " AND MPRGlava.Godina=" & Godina & "  and Artikli.Vrsta = 1  and MPRPorezi.VrstaPoreza=0  group by Stopa,Neoporezivo"
                         SqlPorezi4RSR = " Select x.PorezID,x.Naziv,sum(x.Osn) as Osn,sum(x.Porez) as Porez,x.Stopa from (Select PorezID, PoreziPP.Naziv, Sum(Osnovica) as Osn, sum(IznosPoreza) as Porez, Stopa from MPRPorezi left join PoreziPP on MprPorezi.POREZID=PoreziPP.ID where VrstaPoreza=1 and MprPorezi.ID IN (Select ID from MprGlava where MT=" & MT & " AND Kasa=" & Kasa & " AND Z=" & Z & " AND Godina=" & Godina & ") GROUP BY PorezID,Naziv,Stopa UNION ALL Select PorezID, PoreziPP.Naziv, Sum(Osnovica) as Osn, sum(IznosPoreza) as Porez, Stopa from MPRPorezi left join PoreziPP on MprPorezi.POREZID=PoreziPP.ID inner join MPRK on MPRK.IDRacuna=MPRPorezi.ID inner join MPRGlava on MPRGlava.ID=MPRK.IDRacuna where VrstaPoreza=1 and MPRGlava.MT=" & MT & " AND MPRGlava.Kasa=" & Kasa & " AND Z=" & Z & " AND Godina=" & Godina & " GROUP BY PorezID,Naziv,Stopa)x GROUP BY x.PorezID,x.Naziv,x.Stopa"
                         SqlOper2 = "Select MPRGlava.Operater, Operateri.ImeOperatera, Sum(Iznos) as Izn from MprPlacanja INNER join MprGlava on MPRPlacanja.ID=MprGlava.ID LEFT JOIN Operateri on MprGlava.Operater=Operateri.ID where MprGlava.MT = " & MT & " And MprGlava.Kasa = " & Kasa & " and MprGlava.Z=" & Z & " AND Godina=" & Godina & " GROUP BY MprGlava.Operater,Operateri.ImeOperatera"
-                        SqlOper2Usluga = "Select MPRGlava.Operater, Operateri.ImeOperatera, Sum(Iznos) as Izn from MPRPlacanja INNER join MPRGlava on MPRPlacanja.ID=MPRGlava.ID LEFT JOIN Operateri on MPRGlava.Operater=Operateri.ID inner join MPRK on MPRK.IDRacuna=MPRGlava.ID where MPRGlava.MT=" & MT & " AND MPRGlava.Kasa=" & Kasa & StrDatumOB & " GROUP BY MPRGlava.Operater,Operateri.ImeOperatera"
+                        SqlOper2Usluga = "Select MPRGlava.Operater, Operateri.ImeOperatera, Sum(Iznos) as Izn from MPRPlacanja INNER join MPRGlava on MPRPlacanja.ID=MPRGlava.ID LEFT JOIN Operateri on MPRGlava.Operater=Operateri.ID inner join MPRK on MPRK.IDRacuna=MPRGlava.ID where MPRGlava.MT=" & MT & " AND MPRGlava.Kasa=" & Kasa & " AND MPRGlava.Z=" & Z & " AND MPRGlava.Godina=" & Godina & " GROUP BY MPRGlava.Operater,Operateri.ImeOperatera"
                         SqlPopust = " Select sum(x.PopustKn) as PopustKn from (Select sum(MprStavke.Kolicina*MprStavke.MPC * MprStavke.popust/100) as PopustKn from MPRStavke where ID IN (Select ID from MprGlava where MT=" & MT & " AND Kasa=" & Kasa & " AND Z=" & Z & " AND Godina=" & Godina & " ) and MPRStavke.Popust <> 0 UNION ALL Select sum(MprStavke.Kolicina*MprStavke.MPC * MprStavke.popust/100) as PopustKn from MPRStavke inner join MPRK on MPRK.IDRacuna=MPRStavke.ID inner join MPRGlava on MPRGlava.ID=MPRK.IDRacuna where MPRGlava.MT=" & MT & " AND MPRGlava.Kasa=" & Kasa & " AND Z=" & Z & " AND Godina=" & Godina & "  and MPRStavke.Popust <> 0)x"
                         SqlDostava = "Select sum(Iznos) as UkDostava from MPRStavke where ID IN (Select ID from MprGlava where MT=" & MT & " AND Kasa=" & Kasa & " AND Z=" & Z & " AND Godina=" & Godina & " and Dostava = 1)"
                         SqlDostava2 = "Select MprGlava.Dostavljac, Dostavljaci.Ime, Sum(Iznos) as UkDostava from MPRPlacanja INNER join MprGlava on MPRPlacanja.ID=MprGlava.ID LEFT JOIN Dostavljaci on MprGlava.Dostavljac=Dostavljaci.ID where MprGlava.MT = " & MT & " And MprGlava.Kasa = " & Kasa & " and MprGlava.Z=" & Z & " AND Godina=" & Godina & " and MprGlava.Dostava = 1 GROUP BY MprGlava.Dostavljac,Dostavljaci.Ime"
@@ -976,7 +979,7 @@ Partial Module modPOSIspisi
                                 ' The rate goes at the left and the name, cut to 12 characters, at
                                 ' x 800. The base is right-aligned at x 3000 and the tax at the
                                 ' right edge. A name wider than the gap runs into the base column.
-                                p.CurrentX = 800 : p.Write(Left(DtPom.Rows(I).Item("Naziv"), 12).ToString)
+                                p.CurrentX = 800 : p.Write(Left(DtPom.Rows(I).Item("Naziv").ToString, 12).ToString)
                                 p.CurrentX = 3000 - p.TextWidth(Format(BrutoPromet, "#,##0.00").ToString)
                                 p.Write(Format(BrutoPromet, "#,##0.00").ToString)
                                 POSDesno(Format(PorezIznos, "#,##0.00").ToString)
@@ -1058,7 +1061,7 @@ Partial Module modPOSIspisi
                                 If IsDBNull(DtPom.Rows(I).Item("Osn")) = True Then BrutoPromet = 0 Else BrutoPromet = CDec(DtPom.Rows(I).Item("Osn"))
                                 If IsDBNull(DtPom.Rows(I).Item("Porez")) = True Then PorezIznos = 0 Else PorezIznos = CDec(DtPom.Rows(I).Item("Porez"))
                                 p.Write(Format(DtPom.Rows(I).Item("Stopa"), "#,##0.00").ToString & " %")
-                                p.CurrentX = 800 : p.Write(Left(DtPom.Rows(I).Item("Naziv"), 12).ToString)
+                                p.CurrentX = 800 : p.Write(Left(DtPom.Rows(I).Item("Naziv").ToString, 12).ToString)
                                 p.CurrentX = 3000 - p.TextWidth(Format(BrutoPromet, "#,##0.00").ToString)
                                 p.Write(Format(BrutoPromet, "#,##0.00").ToString)
                                 POSDesno(Format(PorezIznos, "#,##0.00").ToString)
@@ -1078,7 +1081,7 @@ Partial Module modPOSIspisi
                                 If IsDBNull(DtPom.Rows(I).Item("Osn")) = True Then BrutoPromet = 0 Else BrutoPromet = CDec(DtPom.Rows(I).Item("Osn"))
                                 If IsDBNull(DtPom.Rows(I).Item("Porez")) = True Then PorezIznos = 0 Else PorezIznos = CDec(DtPom.Rows(I).Item("Porez"))
                                 p.Write(Format(DtPom.Rows(I).Item("Stopa"), "#,##0.00").ToString & " %")
-                                p.CurrentX = 800 : p.Write(Left(DtPom.Rows(I).Item("Naziv"), 12).ToString)
+                                p.CurrentX = 800 : p.Write(Left(DtPom.Rows(I).Item("Naziv").ToString, 12).ToString)
                                 p.CurrentX = 3000 - p.TextWidth(Format(BrutoPromet, "#,##0.00").ToString)
                                 p.Write(Format(BrutoPromet, "#,##0.00").ToString)
                                 POSDesno(Format(PorezIznos, "#,##0.00").ToString)
