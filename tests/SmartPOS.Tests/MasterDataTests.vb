@@ -875,6 +875,31 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Table_picture_set_without_a_lock_picture_keeps_its_offered_picture_when_saved_again()
+        ' A set with its empty, taken and offered pictures and no lock picture.
+        Dim png As New IO.MemoryStream
+        Using b As New Drawing.Bitmap(20, 20)
+            b.Save(png, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        db.Exec("INSERT INTO PlanStolovaSlike (SlikaPrazan,SlikaPun,SlikaPonuda) VALUES (@p0,@p0,@p0)", png.ToArray())
+        Dim id = CLng(db.Exec("SELECT MAX(ID) FROM PlanStolovaSlike"))
+        Using d As New Dialogs(DialogResult.OK)
+            Dim s = Forme.frmUcitajStol
+            s.Show()
+            ' Forward through the sets to this one, then saved again as it was read.
+            For i = 1 To 50
+                If CLng(s.Tag) = id Then Exit For
+                s.Button8.PerformClick()
+            Next
+            Assert.Equal(id, CLng(s.Tag))
+            s.btn_spremi.PerformClick()
+            s.Button4.PerformClick()
+        End Using
+        Assert.False(IsDBNull(db.Exec("SELECT SlikaPonuda FROM PlanStolovaSlike WHERE ID=@p0", id)))
+        Assert.True(IsDBNull(db.Exec("SELECT SlikaLock FROM PlanStolovaSlike WHERE ID=@p0", id)))
+    End Sub
+
+    <Fact>
     Public Sub Deleting_a_table_from_a_plan_keeps_the_other_tables_unsaved_moves()
         db.Exec("INSERT INTO PlanStolovaG (Naziv,UserOrg,DatumOrg,MT,BrKase,PodBrKase,Dostava) VALUES ('JM Vrt','','2024-01-01',1,67,1,0)")
         Dim plan = CLng(db.Exec("SELECT ID FROM PlanStolovaG WHERE Naziv='JM Vrt' AND BrKase=67"))
