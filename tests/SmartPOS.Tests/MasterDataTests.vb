@@ -900,6 +900,21 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
+    Public Sub Table_picture_screen_takes_the_forward_and_back_buttons_on_a_new_set()
+        Using d As New Dialogs(DialogResult.OK)
+            Dim s = Forme.frmUcitajStol
+            s.Show()
+            ' A new set, then forward and back as the user presses them.
+            s.Button9.PerformClick()
+            s.Button8.PerformClick()
+            s.Button7.PerformClick()
+            Assert.Equal("", CStr(s.Tag))
+            Assert.Null(s.pic_prazan.Image)
+            s.Button4.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Deleting_a_table_from_a_plan_keeps_the_other_tables_unsaved_moves()
         db.Exec("INSERT INTO PlanStolovaG (Naziv,UserOrg,DatumOrg,MT,BrKase,PodBrKase,Dostava) VALUES ('JM Vrt','','2024-01-01',1,67,1,0)")
         Dim plan = CLng(db.Exec("SELECT ID FROM PlanStolovaG WHERE Naziv='JM Vrt' AND BrKase=67"))
