@@ -183,13 +183,12 @@ Public Class DatabaseTests
         c.ExecuteNonQuery()
         Assert.Null(modPCKasa.SelectResult("SELECT * FROM #tempPon", False, Nothing))
 
-        ' Spremi_Z_Log puts the operator's name into Z_log.Datum: SQL Server refuses it, so no
-        ' row is stored and Z_log reads back
+        ' Spremi_Z_Log stores the Z's row with the date in Z_log.Datum, and Z_log reads back
         modPCKasa.myUserName = "Ana"
         modPCKasa.Spremi_Z_Log(2031, 13, 1, 7, 1)
-        Assert.Equal(0, Count("SELECT COUNT(*) FROM Z_log WHERE Godina=2031"))
+        Assert.Equal(1, Count("SELECT COUNT(*) FROM Z_log WHERE Godina=2031"))
         db.Exec("INSERT INTO Z_log (Godina, MT, Kasa, Z, Datum, Vrsta) VALUES (2031, 13, 1, 8, '2031-01-02 21:00', 1)")
-        Dim z = modPCKasa.SelectResult("SELECT * FROM Z_Log WHERE Godina=2031", False, Nothing)
+        Dim z = modPCKasa.SelectResult("SELECT * FROM Z_Log WHERE Godina=2031 AND Z=8", False, Nothing)
         Assert.Equal(New DateTime(2031, 1, 2, 21, 0, 0), CDate(z.Rows(0)("Datum")))
     End Sub
 
