@@ -319,6 +319,41 @@ Public Class StockDocumentsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Purchase_prices_are_updated_from_the_receipts_in_the_English_language_too()
+        Dim sok = Artikl("JM Sok naranča", 9, "3850000062061")
+        ' As the trade articles form (frmArtikliTrg) enters it.
+        db.Exec("UPDATE Artikli SET Uskladjenje=0 WHERE ID=@p0", sok)
+        ' A year before 2014, which the form recalculates article by article (AzurirajNC).
+        Dim god = 2013
+        ' Two posted goods receipts of the shop on the 14th and 15th of January: 8 at 3.00 and 12 at 3.50.
+        db.Exec("INSERT INTO PrimkeG (MT,Godina,BrojPrimke,Datum,DatumZaklj,Zakljuceno,VrstaSkladista,PartnerID,Storno) VALUES (1,@p0,6261,@p1,@p1,1,'T',6201,0)", god, New Date(god, 1, 14, 9, 0, 0))
+        db.Exec("INSERT INTO PrimkeS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) SELECT MAX(ID),1,@p0,8,3 FROM PrimkeG WHERE BrojPrimke=6261", sok)
+        db.Exec("INSERT INTO PrimkeG (MT,Godina,BrojPrimke,Datum,DatumZaklj,Zakljuceno,VrstaSkladista,PartnerID,Storno) VALUES (1,@p0,6262,@p1,@p1,1,'T',6201,0)", god, New Date(god, 1, 15, 9, 0, 0))
+        db.Exec("INSERT INTO PrimkeS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) SELECT MAX(ID),1,@p0,12,3.5 FROM PrimkeG WHERE BrojPrimke=6262", sok)
+        ' A receipt of the 20th sold 2 without a purchase price.
+        db.Exec("INSERT INTO RacuniG (ID, MT, Kasa, Datum, BrRacuna) VALUES (6200061, 1, 1, @p0, 6261)", New Date(god, 1, 20, 8, 0, 0))
+        db.Exec("INSERT INTO RacuniS (ID, BrStavke, IDArtikla, Kolicina, MPC, Vrsta, NC) VALUES (6200061, 1, @p0, 2, 9, 9, 0)", sok)
+        If CInt(db.Exec("SELECT COUNT(*) FROM Z WHERE MT=1 AND Otvoreno=1")) = 0 Then
+            db.Exec("INSERT INTO Z (Datum,MT,Otvoreno,Z,Godina,DatumOtvaranja) VALUES (@p0,1,1,1,@p1,@p0)", Date.Today, Date.Today.Year)
+        End If
+        ' The culture the program's start sets for the English language (frmSplashScreen).
+        Dim stara = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Using p As New Postavka("NacinRada", "1"), d As New Dialogs(DialogResult.Yes), c As New Pospremi(Sub() Threading.Thread.CurrentThread.CurrentCulture = stara)
+            Dim robno As New frmRobno
+            robno.Show()
+            robno.btnAzuriranjeNC.PerformClick()
+            Dim f = Forme.frmAzurirajNC
+            f.dtpOd.Value = New Date(god, 1, 13)
+            f.dtpDo.Value = New Date(god, 12, 31)
+            modPCKasa.mVrstaNC = 1
+            f.btnAzuriraj.PerformClick()
+            Assert.Equal(3.3D, Math.Round(CDec(db.Exec("SELECT NC FROM RacuniS WHERE ID=6200061")), 2))
+            f.Close()
+        End Using
+    End Sub
+
     ''' <summary>The bar's till 62 with its receipt printer, taken up as at login (BrKase 62 set by the caller).</summary>
     Private Sub Sank()
         If CInt(db.Exec("SELECT COUNT(*) FROM Kase WHERE MT=1 AND BrKase=62")) = 0 Then
