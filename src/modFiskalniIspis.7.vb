@@ -156,7 +156,7 @@ Partial Module modFiskalniIspis
                 ' The clock is set only when the query reply contains ERR. It is sent as local
                 ' time in dd/MM/yyyy HH:mm:ss format.
                 If errExist = True Then
-                    mParam = "DATETIME " & DateTime.Now.ToString("dd/MM/yyyy") + " " + DateTime.Now.ToString("HH:mm:ss")
+                    mParam = "DATETIME " & DateTime.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) + " " + DateTime.Now.ToString("HH:mm:ss")
                     Shell(FPP + " " + mParam)
                 End If
                 reader.Close() : reader.Dispose()
@@ -283,7 +283,7 @@ Partial Module modFiskalniIspis
 
                         ' Each customer line is cut to 32 characters, matching the item and
                         ' operator name limits.
-                        mOZ = Mid(tblK.Rows(0)("Adresa"), 1, 32)
+                        mOZ = Mid(tblK.Rows(0)("Adresa").ToString, 1, 32)
 
                         mPB = Mid(tblK.Rows(0)("PTT") & " " & tblK.Rows(0)("Grad") & " " & tblK.Rows(0)("Drzava"), 1, 32)
 
