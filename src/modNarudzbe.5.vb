@@ -133,10 +133,10 @@ Partial Module modNarudzbe
                             Exit For
                         End If
                     Next tmpObject
-                    ' Printer is set even when no installed device matched, so later rows of the
-                    ' same printer do not retry the header block.
-                    Printer = dt.Rows(i)("Printer")
+                    ' Printer is set only when an installed device matched, so later rows of a
+                    ' missing printer are skipped too.
                     If IsNothing(p) Or bStampaj = False Then Continue For
+                    Printer = dt.Rows(i)("Printer")
 
                     '-Configurator-
                     prnNar.CurrentX = 0
