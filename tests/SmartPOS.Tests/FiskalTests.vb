@@ -107,6 +107,28 @@ Public Class FiskalTests
     End Sub
 
     <Fact>
+    Public Sub Receipt_paid_in_two_payment_lines_goes_to_the_fiscal_printer_with_each_item_once()
+        Dim id = Plati(781, "JC Tost 781", 2, 3D)
+        ' Paid in two cash amounts, as the payment screen stores a split payment.
+        db.Exec("UPDATE RacuniP SET Iznos=2 WHERE ID=@p0", id)
+        db.Exec("INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum) VALUES (@p0,@p1,4,@p2)", id, Blagajna.Gotovina, Now)
+        ' The fiscal printer of type 1: the command file goes to its SALJI folder.
+        Dim mapa = Path.Combine(db.DataDir, "fp781")
+        Directory.CreateDirectory(Path.Combine(mapa, "SALJI"))
+        k.Postavi("IOSA", "JC781")
+        k.Postavi("FiskalnaDatSend", "racun.inp")
+        k.Postavi("PathFiskalniPrinter", mapa)
+        Using d As New Dialogs()
+            Assert.True(modFiskalniIspis.FiskalniIspisFiskalniRacun_1(id, False))
+            Console.WriteLine(String.Join(" | ", d.Messages))
+        End Using
+        Dim stavke = File.ReadAllLines(Path.Combine(mapa, "SALJI", "racun.inp")).Where(Function(l) l.StartsWith("S,")).ToArray()
+        Console.WriteLine(String.Join(" | ", stavke))
+        Assert.Single(stavke)
+        Assert.Contains(";JC Tost 781;3.0000;2.0000;", stavke(0))
+    End Sub
+
+    <Fact>
     Public Sub Without_a_usable_certificate_the_receipt_is_refused_and_the_order_stays_on_the_table()
         modPCKasa.myCertPwd = "kriva-lozinka"
         k.Narudzba(776, "JC Kava", 1, 1.8D)
