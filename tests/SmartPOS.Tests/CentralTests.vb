@@ -489,6 +489,42 @@ Public Class CentralTests
         End Try
     End Sub
 
+    ''' <summary>IN2: a resend of pending receipts that failed while IN2 was down does not stop the next one.</summary>
+    <Fact>
+    Public Sub IN2_pending_receipt_is_sent_on_the_next_resend_after_one_failed()
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        SaveSetting(modPCKasa.myEXEname, "Param", "Drzava", "1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "FiskalnaBlagajna", "1")
+        SaveSetting(modPCKasa.myEXEname, "Param", "MT", "9407")
+        SaveSetting(modPCKasa.myEXEname, "Param", "IN2", "http://127.0.0.1:" & port & "/POSNETWS")
+        modNarudzbe.myMT = 9407
+        modNarudzbe.myKasa = 1
+        Try
+            read_opt(1, 230)
+            db.Exec("UPDATE app_opcije SET Opcija='1' WHERE Aplikacija=1 AND MT=9407 AND BrOpcije=230")
+            db.Exec("INSERT INTO MPRGlava (ID, MT, Kasa, BrRacuna, Datum, SmartSRVStatus) VALUES (94070001, 9407, 1, 1, @p0, 0)", Date.Today)
+            db.Exec("INSERT INTO MprStavke (ID, BrStavke, IDArtikla, Kolicina, Iznos, NazivArtikla, MPC) VALUES (94070001, 1, 1, 2, 3, 'JC Kava', 1.5)")
+            Assert.ThrowsAny(Of Exception)(Sub() IN2_Posalji_NeposlaneRN())
+            Dim mapa = Path.Combine(db.DataDir, "in2-9407")
+            Directory.CreateDirectory(mapa)
+            Using in2s As New Usluga("IN2Service", "--dir", mapa)
+                SaveSetting(modPCKasa.myEXEname, "Param", "IN2", "http://127.0.0.1:" & in2s.Port & "/POSNETWS")
+                IN2_Posalji_NeposlaneRN()
+            End Using
+            Assert.Equal(1, CInt(db.Exec("SELECT SmartSRVStatus FROM MPRGlava WHERE ID=94070001")))
+        Finally
+            DeleteSetting(modPCKasa.myEXEname, "Param", "Drzava")
+            DeleteSetting(modPCKasa.myEXEname, "Param", "FiskalnaBlagajna")
+            DeleteSetting(modPCKasa.myEXEname, "Param", "IN2")
+            SaveSetting(modPCKasa.myEXEname, "Param", "MT", "1")
+            modNarudzbe.myMT = 0
+            modNarudzbe.myKasa = 0
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Closing the day (ThorFIN on) posts the day's cash turnover of the MT to ThorFIN; the stand-in
     ''' keeps the posting and answers OK, and the day is marked posted.
