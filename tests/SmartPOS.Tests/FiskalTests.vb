@@ -129,6 +129,26 @@ Public Class FiskalTests
     End Sub
 
     <Fact>
+    Public Sub R1_receipt_to_a_company_with_no_address_goes_to_the_fiscal_printer()
+        Dim id = Plati(782, "JC Tost 782", 1, 3D)
+        ' A company in the address book entered without an address (Adresa stays NULL).
+        db.Exec("INSERT INTO Adresar (NazivTvrtke,MB,PB,PTT,Grad,Drzava,Tel1,Fax,Kupac,Aktivan) VALUES ('JC Tvrtka 782','','','10000','Zagreb','HR','','',1,1)")
+        db.Exec("UPDATE RacuniG SET Kupac=(SELECT MAX(ID) FROM Adresar WHERE NazivTvrtke='JC Tvrtka 782'), BrojR1=1 WHERE ID=@p0", id)
+        ' The fiscal printer of type 7: the command file goes to its SALJI folder and its program sends it.
+        Dim mapa = Path.Combine(db.DataDir, "fp782")
+        Directory.CreateDirectory(Path.Combine(mapa, "SALJI"))
+        k.Postavi("IOSA", "JC782")
+        k.Postavi("FiskalnaDatSend", "racun.inp")
+        k.Postavi("PathFiskalniPrinter", mapa)
+        k.Postavi("FiskalniPrinterProgram", "/bin/true")
+        Using d As New Dialogs()
+            Assert.True(modFiskalniIspis.FiskalniIspisFiskalniRacun_7(id, False))
+            Console.WriteLine(String.Join(" | ", d.Messages))
+        End Using
+        Assert.Contains("55,1,______,_,__;1234567890123;JC Tvrtka 782;10000 Zagreb HR;;", File.ReadAllText(Path.Combine(mapa, "SALJI", "racun.inp")))
+    End Sub
+
+    <Fact>
     Public Sub Without_a_usable_certificate_the_receipt_is_refused_and_the_order_stays_on_the_table()
         modPCKasa.myCertPwd = "kriva-lozinka"
         k.Narudzba(776, "JC Kava", 1, 1.8D)
