@@ -282,7 +282,7 @@ Partial Module modPOSIspisi
                     ElseIf GetSetting(myEXEname, "Param", "IspisStavkiNaRacunuOrderBy", "1") = "2" Then
                         strSQL = " select MPRStavke.id,MPRStavke.idartikla,MPRStavke.nazivartikla,sum(MPRStavke.kolicina) as kolicina, MPRStavke.MPC,sum(MPRStavke.Iznos) as iznos, pdv.pdvid as PorezID, sum(pdv.pdvosn) as Osnovica, pdv.pdvstopa as Stopa, " & _
                                  " sum(pdv.pdviznosporeza) as IznosPoreza,  pp.ppid,isnull(sum(pp.pposn),0) as pposn ,isnull(pp.ppstopa,0) as ppstopa, isnull(sum(pp.ppiznosporeza),0) as ppiznosporeza, " & _
-                                 " sum(MPRStavke.ambalaza) as ambalaza,MPRStavke.popust,MPRStavke.napomena,MPRStavke.opis1,MPRStavke.opis2,MPRStavke.opis3,MPRStavke.opis4,MPRStavke.opis5, MPRStavke.UkIznos,Artikli.Hrana " & _
+                                 " isnull(sum(MPRStavke.ambalaza*MPRStavke.kolicina)/nullif(sum(MPRStavke.kolicina),0),0) as ambalaza,MPRStavke.popust,MPRStavke.napomena,MPRStavke.opis1,MPRStavke.opis2,MPRStavke.opis3,MPRStavke.opis4,MPRStavke.opis5, MPRStavke.UkIznos,Artikli.Hrana " & _
                                  "    from MPRStavke       " & _
                                  " Left Join   " & _
                                  " (select MPRPorezi.id,MPRPorezi.brstavke, MPRPorezi.porezid as ppid,    " & _
@@ -297,7 +297,7 @@ Partial Module modPOSIspisi
                     ElseIf GetSetting(myEXEname, "Param", "IspisStavkiNaRacunuOrderBy", "1") = "3" Then
                         strSQL = " select MPRStavke.id,MPRStavke.idartikla,MPRStavke.nazivartikla,sum(MPRStavke.kolicina) as kolicina, MPRStavke.MPC,sum(MPRStavke.Iznos) as iznos, pdv.pdvid as PorezID, sum(pdv.pdvosn) as Osnovica, pdv.pdvstopa as Stopa, " & _
                                  " sum(pdv.pdviznosporeza) as IznosPoreza,  pp.ppid,isnull(sum(pp.pposn),0) as pposn ,isnull(pp.ppstopa,0) as ppstopa, isnull(sum(pp.ppiznosporeza),0) as ppiznosporeza, " & _
-                                 " sum(MPRStavke.ambalaza) as ambalaza,MPRStavke.popust,MPRStavke.napomena,MPRStavke.opis1,MPRStavke.opis2,MPRStavke.opis3,MPRStavke.opis4,MPRStavke.opis5, MPRStavke.UkIznos,Artikli.Hrana " & _
+                                 " isnull(sum(MPRStavke.ambalaza*MPRStavke.kolicina)/nullif(sum(MPRStavke.kolicina),0),0) as ambalaza,MPRStavke.popust,MPRStavke.napomena,MPRStavke.opis1,MPRStavke.opis2,MPRStavke.opis3,MPRStavke.opis4,MPRStavke.opis5, MPRStavke.UkIznos,Artikli.Hrana " & _
                                  "    from MPRStavke       " & _
                                  " Left Join   " & _
                                  " (select MPRPorezi.id,MPRPorezi.brstavke, MPRPorezi.porezid as ppid,    " & _
@@ -328,7 +328,7 @@ Partial Module modPOSIspisi
                     ElseIf GetSetting(myEXEname, "Param", "IspisStavkiNaRacunuOrderBy", "1") = "2" Then
                         strSQL = " select MPRStavke.id,MPRStavke.nazivartikla,sum(MPRStavke.kolicina) as kolicina, MPRStavke.MPC,sum(MPRStavke.Iznos) as iznos, pdv.pdvid as PorezID,sum(pdv.pdvosn) as Osnovica, " & _
                                 " MPRStavke.PDVStopa as Stopa, sum(pdv.pdviznosporeza) as IznosPoreza,  pp.ppid,isnull(sum(pp.pposn),0) as pposn ,MPRStavke.PPStopa as ppstopa,  " & _
-                                " isnull(sum(pp.ppiznosporeza),0) as ppiznosporeza, sum(MPRStavke.ambalaza) as ambalaza,MPRStavke.popust, MPRStavke.idartikla,MPRStavke.napomena,MPRStavke.opis1,MPRStavke.opis2,MPRStavke.opis3, MPRStavke.opis4,MPRStavke.opis5,MPRStavke.UkIznos,Artikli.Hrana    from MPRStavke      " & _
+                                " isnull(sum(pp.ppiznosporeza),0) as ppiznosporeza, isnull(sum(MPRStavke.ambalaza*MPRStavke.kolicina)/nullif(sum(MPRStavke.kolicina),0),0) as ambalaza,MPRStavke.popust, MPRStavke.idartikla,MPRStavke.napomena,MPRStavke.opis1,MPRStavke.opis2,MPRStavke.opis3, MPRStavke.opis4,MPRStavke.opis5,MPRStavke.UkIznos,Artikli.Hrana    from MPRStavke      " & _
                                 " Left Join   " & _
                                 " (select MPRPorezi.id,MPRPorezi.brstavke, MPRPorezi.porezid as ppid,    " & _
                                 " MPRPorezi.osnovica as pposn,MPRPorezi.stopa as ppstopa, MPRPorezi.iznosporeza as ppiznosporeza    " & _
@@ -343,7 +343,7 @@ Partial Module modPOSIspisi
                     ElseIf GetSetting(myEXEname, "Param", "IspisStavkiNaRacunuOrderBy", "1") = "3" Then
                         strSQL = " select MPRStavke.id,MPRStavke.nazivartikla,sum(MPRStavke.kolicina) as kolicina, MPRStavke.MPC,sum(MPRStavke.Iznos) as iznos, pdv.pdvid as PorezID,sum(pdv.pdvosn) as Osnovica, " & _
                                 " MPRStavke.PDVStopa as Stopa, sum(pdv.pdviznosporeza) as IznosPoreza,  pp.ppid,isnull(sum(pp.pposn),0) as pposn ,MPRStavke.PPStopa as ppstopa,  " & _
-                                " isnull(sum(pp.ppiznosporeza),0) as ppiznosporeza, sum(MPRStavke.ambalaza) as ambalaza,MPRStavke.popust, MPRStavke.idartikla,MPRStavke.napomena,MPRStavke.opis1,MPRStavke.opis2,MPRStavke.opis3, MPRStavke.opis4,MPRStavke.opis5,MPRStavke.UkIznos,Artikli.Hrana    from MPRStavke      " & _
+                                " isnull(sum(pp.ppiznosporeza),0) as ppiznosporeza, isnull(sum(MPRStavke.ambalaza*MPRStavke.kolicina)/nullif(sum(MPRStavke.kolicina),0),0) as ambalaza,MPRStavke.popust, MPRStavke.idartikla,MPRStavke.napomena,MPRStavke.opis1,MPRStavke.opis2,MPRStavke.opis3, MPRStavke.opis4,MPRStavke.opis5,MPRStavke.UkIznos,Artikli.Hrana    from MPRStavke      " & _
                                 " Left Join   " & _
                                 " (select MPRPorezi.id,MPRPorezi.brstavke, MPRPorezi.porezid as ppid,    " & _
                                 " MPRPorezi.osnovica as pposn,MPRPorezi.stopa as ppstopa, MPRPorezi.iznosporeza as ppiznosporeza    " & _
@@ -373,7 +373,7 @@ Partial Module modPOSIspisi
                     ElseIf GetSetting(myEXEname, "Param", "IspisStavkiNaRacunuOrderBy", "1") = "2" Then
                         strSQL = " select racunis.id,racunis.idartikla,racunis.nazivartikla,sum(racunis.kolicina) as kolicina, racunis.MPC,sum(racunis.Iznos) as iznos, pdv.pdvid as PorezID, sum(pdv.pdvosn) as Osnovica, pdv.pdvstopa as Stopa, " & _
                                  " sum(pdv.pdviznosporeza) as IznosPoreza,  pp.ppid,isnull(sum(pp.pposn),0) as pposn ,isnull(pp.ppstopa,0) as ppstopa, isnull(sum(pp.ppiznosporeza),0) as ppiznosporeza, " & _
-                                 " sum(racunis.ambalaza) as ambalaza,racunis.popust,racunis.napomena,racunis.opis1,racunis.opis2,racunis.opis3,racunis.opis4,racunis.opis5, RacuniS.UkIznos,Artikli.Hrana " & _
+                                 " isnull(sum(racunis.ambalaza*racunis.kolicina)/nullif(sum(racunis.kolicina),0),0) as ambalaza,racunis.popust,racunis.napomena,racunis.opis1,racunis.opis2,racunis.opis3,racunis.opis4,racunis.opis5, RacuniS.UkIznos,Artikli.Hrana " & _
                                  "    from racunis       " & _
                                  " Left Join   " & _
                                  " (select RacuniPorezi.id,RacuniPorezi.brstavke, RacuniPorezi.porezid as ppid,    " & _
@@ -388,7 +388,7 @@ Partial Module modPOSIspisi
                     ElseIf GetSetting(myEXEname, "Param", "IspisStavkiNaRacunuOrderBy", "1") = "3" Then
                         strSQL = " select racunis.id,racunis.idartikla,racunis.nazivartikla,sum(racunis.kolicina) as kolicina, racunis.MPC,sum(racunis.Iznos) as iznos, pdv.pdvid as PorezID, sum(pdv.pdvosn) as Osnovica, pdv.pdvstopa as Stopa, " & _
                                  " sum(pdv.pdviznosporeza) as IznosPoreza,  pp.ppid,isnull(sum(pp.pposn),0) as pposn ,isnull(pp.ppstopa,0) as ppstopa, isnull(sum(pp.ppiznosporeza),0) as ppiznosporeza, " & _
-                                 " sum(racunis.ambalaza) as ambalaza,racunis.popust,racunis.napomena,racunis.opis1,racunis.opis2,racunis.opis3,racunis.opis4,racunis.opis5, RacuniS.UkIznos,Artikli.Hrana " & _
+                                 " isnull(sum(racunis.ambalaza*racunis.kolicina)/nullif(sum(racunis.kolicina),0),0) as ambalaza,racunis.popust,racunis.napomena,racunis.opis1,racunis.opis2,racunis.opis3,racunis.opis4,racunis.opis5, RacuniS.UkIznos,Artikli.Hrana " & _
                                  "    from racunis       " & _
                                  " Left Join   " & _
                                  " (select RacuniPorezi.id,RacuniPorezi.brstavke, RacuniPorezi.porezid as ppid,    " & _
@@ -416,7 +416,7 @@ Partial Module modPOSIspisi
                     ElseIf GetSetting(myEXEname, "Param", "IspisStavkiNaRacunuOrderBy", "1") = "2" Then
                         strSQL = " select racunis.id,racunis.nazivartikla,sum(racunis.kolicina) as kolicina, racunis.MPC,sum(racunis.Iznos) as iznos, pdv.pdvid as PorezID,sum(pdv.pdvosn) as Osnovica, " & _
                                  " racuniS.PDVStopa as Stopa, sum(pdv.pdviznosporeza) as IznosPoreza,  pp.ppid,isnull(sum(pp.pposn),0) as pposn ,racuniS.PPStopa as ppstopa,  " & _
-                                 " isnull(sum(pp.ppiznosporeza),0) as ppiznosporeza, sum(racunis.ambalaza) as ambalaza,racunis.popust, racunis.idartikla,racunis.napomena,racunis.opis1,racunis.opis2,racunis.opis3, " & _
+                                 " isnull(sum(pp.ppiznosporeza),0) as ppiznosporeza, isnull(sum(racunis.ambalaza*racunis.kolicina)/nullif(sum(racunis.kolicina),0),0) as ambalaza,racunis.popust, racunis.idartikla,racunis.napomena,racunis.opis1,racunis.opis2,racunis.opis3, " & _
                                  " racunis.opis4,racunis.opis5,RacuniS.UkIznos,Artikli.Hrana    from racunis      " & _
                                  " Left Join   " & _
                                  " (select RacuniPorezi.id,RacuniPorezi.brstavke, RacuniPorezi.porezid as ppid,    " & _
@@ -432,7 +432,7 @@ Partial Module modPOSIspisi
                     ElseIf GetSetting(myEXEname, "Param", "IspisStavkiNaRacunuOrderBy", "1") = "3" Then
                         strSQL = " select racunis.id,racunis.nazivartikla,sum(racunis.kolicina) as kolicina, racunis.MPC,sum(racunis.Iznos) as iznos, pdv.pdvid as PorezID,sum(pdv.pdvosn) as Osnovica, " & _
                                 " racuniS.PDVStopa as Stopa, sum(pdv.pdviznosporeza) as IznosPoreza,  pp.ppid,isnull(sum(pp.pposn),0) as pposn ,racuniS.PPStopa as ppstopa,  " & _
-                                " isnull(sum(pp.ppiznosporeza),0) as ppiznosporeza, sum(racunis.ambalaza) as ambalaza,racunis.popust, racunis.idartikla,racunis.napomena,racunis.opis1,racunis.opis2,racunis.opis3, " & _
+                                " isnull(sum(pp.ppiznosporeza),0) as ppiznosporeza, isnull(sum(racunis.ambalaza*racunis.kolicina)/nullif(sum(racunis.kolicina),0),0) as ambalaza,racunis.popust, racunis.idartikla,racunis.napomena,racunis.opis1,racunis.opis2,racunis.opis3, " & _
                                 " racunis.opis4,racunis.opis5,RacuniS.UkIznos,Artikli.Hrana    from racunis      " & _
                                 " Left Join   " & _
                                 " (select RacuniPorezi.id,RacuniPorezi.brstavke, RacuniPorezi.porezid as ppid,    " & _
@@ -470,6 +470,7 @@ Partial Module modPOSIspisi
                 End If
             End If
             If rs.Rows.Count = 0 Then
+                poruka_radim(True, String.Empty, String.Empty)
                 Exit Function
             End If
 
@@ -759,6 +760,9 @@ Partial Module modPOSIspisi
             Else
                 crObject.PrintToPrinter(1, False, 0, 0)
             End If
+            frmCR.CrystalReportViewer1.ReportSource = Nothing
+            crObject.Close()
+            crObject.Dispose()
             poruka_radim(True, String.Empty, String.Empty)
         Catch ex As Exception
             poruka_radim(True, String.Empty, String.Empty)
