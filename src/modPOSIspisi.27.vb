@@ -41,6 +41,7 @@ Partial Module modPOSIspisi
                 ' and the field follows straight on.
                 For ii = x To rstr.Rows(j).Item("kolona") - 1
                     stringbuilder.Append(" ")
+                    x += 1
                 Next
 
                 rst = SelectResult("Select BrojR1, Kupac from " & IIf(Zakljuceni, "MprGlava", "RacuniG") & " where id=" & IDRačuna, False, Nothing)
@@ -62,6 +63,7 @@ Partial Module modPOSIspisi
             If rstr.Rows(j).Item("oznaka") = "ADR_KUP" Then
                 For ii = x To rstr.Rows(j).Item("kolona") - 1
                     stringbuilder.Append(" ")
+                    x += 1
                 Next
 
                 rst = SelectResult("Select BrojR1, Kupac from " & IIf(Zakljuceni, "MprGlava", "RacuniG") & " where id=" & IDRačuna, False, Nothing)
@@ -80,6 +82,7 @@ Partial Module modPOSIspisi
             If rstr.Rows(j).Item("oznaka") = "OIB_KUP" Then
                 For ii = x To rstr.Rows(j).Item("kolona") - 1
                     stringbuilder.Append(" ")
+                    x += 1
                 Next
                 rst = SelectResult("Select BrojR1, Kupac from " & IIf(Zakljuceni, "MprGlava", "RacuniG") & " where id=" & IDRačuna, False, Nothing)
                 qKupac = rst.Rows(0).Item("Kupac")
@@ -327,18 +330,18 @@ Partial Module modPOSIspisi
                     End If
 
                     ' Ejects a page whenever the row index isk is a nonzero multiple of
-                    ' broj_redova. For example, with broj_redova 20 the break comes after rows 20,
+                    ' broj_redova within the rows. For example, with broj_redova 20 the break comes after rows 20,
                     ' 40 and so on. The next page starts again at the items row with a fresh
                     ' column header.
-                    If (isk > 0) And (isk / rstr.Rows(j).Item("broj_redova") = isk \ rstr.Rows(j).Item("broj_redova")) Then
+                    If (isk > 0) And (isk < rst.Rows.Count) And (isk / rstr.Rows(j).Item("broj_redova") = isk \ rstr.Rows(j).Item("broj_redova")) Then
                         Dim rst_stavke_nastavak As DataTable = SelectResult("select red,kolona, tekst_ispred from slip_template where oznaka = 'NASTAVAK'", False, Nothing)
                         ' A page break here needs a NASTAVAK row in slip_template. Blank lines are
                         ' added up to that row before its text is printed.
-                        For tmp = redni_broj - 1 To rst_stavke_nastavak.Rows(0).Item("red") - 1
+                        For tmp = redni_broj To rst_stavke_nastavak.Rows(0).Item("red") - 1
                             stringbuilder.Append(vbCrLf)
                             redni_broj += 1
                         Next
-                        For puta = 0 To rst_stavke_nastavak.Rows(0).Item("kolona")
+                        For puta = 1 To rst_stavke_nastavak.Rows(0).Item("kolona") - 1
                             stringbuilder.Append(" ")
                         Next
                         stringbuilder.Append(rst_stavke_nastavak.Rows(0).Item("tekst_ispred"))
