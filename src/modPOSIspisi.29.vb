@@ -39,8 +39,9 @@ Partial Module modPOSIspisi
         End If
 
 
-        ' This writes to the shared myPrinter, so the slip width stays in ZnakovaUredu after this
-        ' call returns.
+        ' This writes to the shared myPrinter. The previous width is put back before this call
+        ' returns.
+        Dim ZnakovaUreduPrije = myPrinter.ZnakovaUredu
         myPrinter.ZnakovaUredu = IIf(SlipPrinter = True, myPrinter.ZnakovaUReduSlip, myPrinter.ZnakovaUredu)
 
         Dim RacRowsPogonskoGorivo, RacRowsLozUlje As DataTable
@@ -113,7 +114,8 @@ Partial Module modPOSIspisi
         ' runs for them, whatever IspisCR returns.
         If Not KontrolnaTraka Then
             If Virman And (read_opt(1, 2) = "1" Or read_opt(1, 3) = "1") Then
-                If IspisCR(IDRačuna, OslobodjenoPoreza, Zakljuceni, Kopija, OZNSOBe) Then Exit Sub
+                If IspisCR(IDRačuna, OslobodjenoPoreza, Zakljuceni, Kopija, OZNSOBe) Then myPrinter.ZnakovaUredu = ZnakovaUreduPrije : Exit Sub
+                myPrinter.ZnakovaUredu = ZnakovaUreduPrije
                 Exit Sub
             End If
         End If
@@ -163,6 +165,7 @@ Partial Module modPOSIspisi
             ' collected in izlaz so far are dropped.
             If RacunRows.Rows.Count = 0 Or PlacanjeRows.Rows.Count = 0 Then
                 RacunRows = Nothing : PlacanjeRows = Nothing
+                myPrinter.ZnakovaUredu = ZnakovaUreduPrije
                 Exit Sub
             End If
 
@@ -381,7 +384,7 @@ Partial Module modPOSIspisi
                     For i = 0 To rows_tmp.Rows.Count - 1
                         If rows_tmp.Rows(i)("Kol") > 0 Then
                             For j = 0 To rows_tmp.Rows(i)("Kol") - 1
-                                izlaz = izlaz & Chr(10) & "T" & "~" & rows_tmp.Rows(i)("TekstIspisBonova")
+                                izlaz = Chr(10) & "T" & "~" & rows_tmp.Rows(i)("TekstIspisBonova")
                                 prtBons.prt(GetSetting(myEXEname, "Param", "POSPrinter"), izlaz)
                             Next
                         End If
@@ -449,6 +452,8 @@ Partial Module modPOSIspisi
             ispis_kamere(IDRačuna, Kopija, Zakljuceni)
 
         End If
+
+        myPrinter.ZnakovaUredu = ZnakovaUreduPrije
 
 
     End Sub
