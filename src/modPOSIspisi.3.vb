@@ -24,6 +24,7 @@ Partial Module modPOSIspisi
                 If Len(Hea4) > 0 Then qw = POS_Sredina(Hea4, BoldHea4, myPrinter.ZnakovaUredu)
                 If (BoldHea5) Then p.FontBold = True : p.FontSize = 14 Else p.FontBold = False : p.FontSize = 10
                 If Len(Hea5) > 0 Then qw = POS_Sredina(Hea5, BoldHea5, myPrinter.ZnakovaUredu)
+                p.FontBold = False : p.FontSize = 10
 
             End If
             POSCrtaWIN(True)
