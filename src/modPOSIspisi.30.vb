@@ -162,7 +162,7 @@ Partial Module modPOSIspisi
                 writetext.Write("========================================" & vbNewLine)
                 For B = 0 To DvPlacanjaR.Rows.Count - 1
                     writetext.Write(DvPlacanjaR.Rows(B)("Naziv").ToString.PadRight(20, " ") & ": " & Format(DvPlacanjaR.Rows(B)("Iznos").ToString.PadLeft(18, " "), ""))
-                    If B = DvPlacanjaR.Rows.Count - 1 Then writetext.Write(vbNewLine)
+                    writetext.Write(vbNewLine)
                 Next
                 writetext.Write(My.Resources._KRAJ_RAČUNA & vbNewLine)
             End Using
