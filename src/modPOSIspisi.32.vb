@@ -119,7 +119,7 @@ Partial Module modPOSIspisi
             zapis = zapis & vbLf
 
             ' The advance is the amount passed in by the caller, not a sum read from the database.
-            zapis = zapis & ESC2String(myPrinter.ESCBold) & "Akontacija " & Format(mUkupnoAkontacija, "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu / 2 - 11) & ESC2String(myPrinter.ESCUnBold)
+            zapis = zapis & ESC2String(myPrinter.ESCBold) & "Akontacija " & Format(mUkupnoAkontacija, "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 11) & ESC2String(myPrinter.ESCUnBold) & vbLf
 
             For i As Integer = 1 To myPrinter.ZnakovaUredu
                 zapis = zapis & "="
@@ -198,8 +198,8 @@ Partial Module modPOSIspisi
             Next i
             zapis = zapis & vbLf
 
-            ' IspisStavkeNarucivanja returns "" on any error. The order then prints without lines
-            ' and no message is shown.
+            ' IspisStavkeNarucivanja returns "" on any error after showing a message. The order
+            ' then prints without lines.
             zapis = zapis & IspisStavkeNarucivanja(IDDok)
 
             If GetSetting(myEXEname, "Param", "Barcode", "0") = "1" Then zapis = zapis & BarcodeMaliRacun(IDDok)
@@ -230,8 +230,8 @@ Partial Module modPOSIspisi
     End Sub
 
     ''' <summary>
-    ''' Builds two lines per order item plus a dash separator. Any error yields an empty string
-    ''' instead of being reported.
+    ''' Builds two lines per order item plus a dash separator. Any error is shown in a message
+    ''' and yields an empty string.
     ''' </summary>
     Public Function IspisStavkeNarucivanja(ByVal IDDok As Long) As String
         Dim Str As String = ""
@@ -264,6 +264,7 @@ Partial Module modPOSIspisi
             Return Str
 
         Catch ex As Exception
+            moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_NARUDŽBE0 & vbCrLf & ex.Message, My.Resources.ISPIS_NARUDŽBE, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
             Return ""
         End Try
     End Function
