@@ -75,9 +75,9 @@ Partial Module modPOSIspisi
                 IDRac = mGlava.Rows(0).Item("ID")
             End If
         Catch ex As Exception
-            ' After a lookup error, the message is shown and printing continues with whatever was
-            ' read.
+            ' After a lookup error, the message is shown and printing stops.
             moj_msgbox(My.Resources.Greška_pri_ispisu_računa & vbCrLf & ex.Message, My.Resources.Ispis_računa0, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Exit Sub
         End Try
 
         Txt = Txt & POSIspis(PodaciRacunaHotel(IDRačuna, IspisStola, Storno, Kopija, Zakljuceni, Dostava, PansionskaPrehrana))
@@ -176,11 +176,10 @@ Partial Module modPOSIspisi
                             p.Print()
                             mNapomena = GetSetting(myEXEname, "Param", "NapomenaR2", My.Resources.Obračun_prema_naplaćenoj_nakna)
                             If Len(mNapomena) > myPrinter.ZnakovaUredu Then
-                                ' Assigning the division to an Integer rounds it. For example, 100
-                                ' characters at 40 per line gives 2.5, which rounds to 2, and the
-                                ' last pass then adds Right(mNapomena, 100 - 80), i.e. 20
-                                ' characters.
-                                iRazmak = Len(mNapomena) / myPrinter.ZnakovaUredu
+                                ' The division is rounded up, so there is one pass per printed
+                                ' line. For example, 100 characters at 40 per line gives 3 passes,
+                                ' the last of which prints the remaining 20 characters.
+                                iRazmak = Ceiling(Len(mNapomena) / myPrinter.ZnakovaUredu)
                                 For i = 0 To iRazmak - 1
                                     If i = 0 Then
                                         p.Print(Mid(mNapomena, 1, myPrinter.ZnakovaUredu))
@@ -311,7 +310,7 @@ Partial Module modPOSIspisi
                             End If
                             mNapomena = GetSetting(myEXEname, "Param", "NapomenaR2", My.Resources.Obračun_prema_naplaćenoj_nakna)
                             If Len(mNapomena) > myPrinter.ZnakovaUredu Then
-                                iRazmak = Len(mNapomena) / myPrinter.ZnakovaUredu
+                                iRazmak = Ceiling(Len(mNapomena) / myPrinter.ZnakovaUredu)
                                 For i = 0 To iRazmak - 1
                                     If i = 0 Then
                                         Tekst = Tekst & POS_Sredina(Mid(mNapomena, 1, myPrinter.ZnakovaUredu), , myPrinter.ZnakovaUredu, 0) & vbLf
