@@ -205,6 +205,8 @@ Partial Module modPOSIspisi
                 ' previous item's rate.
                 Stopa1 = 0
                 Stopa2 = 0
+                StraniNaziv = ""
+                nazivakcije = ""
                 ' The total of the whole receipt picks the layout for every item. A total of
                 ' exactly zero takes this branch; any other total takes the transfer layout below,
                 ' which also skips items whose quantity is zero.
