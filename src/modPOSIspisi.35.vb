@@ -36,6 +36,7 @@ Partial Module modPOSIspisi
         Dim Slog As Integer
         Dim VPC, VPVuk As Decimal
         Dim KatPP As DataTable
+        Dim PoStopi As Boolean = (mSUSPDV <> 0 And BrStavke = 99999 And Not BezPoreza)
 
         ' This fragment is appended to every item WHERE clause and must name the same table as its
         ' query, hence the Zakljuceni switch. It also applies to the total in DT and to
@@ -285,6 +286,8 @@ Partial Module modPOSIspisi
                 ' computed with rate 0 rather than the previous row's rate.
                 StopaPDV = 0
                 StopaPDV2 = 0
+                StraniNaziv = ""
+                NazivAkcije = ""
 
                 ' A bill whose line amounts sum to zero prints every row, including zero-quantity
                 ' ones. Any other total takes the Else branch, which skips rows with Kolicina = 0.
@@ -292,10 +295,10 @@ Partial Module modPOSIspisi
                 If DT.Rows(0).Item("Iznos") = 0 Then
                     KatPP = Nothing
                     ' The first matching row wins. DatV1 has one row per distinct article, tax and
-                    ' rate, with no ORDER BY. An article sold at two VAT rates on one bill
-                    ' therefore gets whichever row the database returns first.
+                    ' rate, with no ORDER BY. When DatT carries the line's VAT rate, the match also
+                    ' requires that rate, so an article sold at two VAT rates gets its own row.
                     For Red As Integer = 0 To DatV1.Rows.Count - 1 Step 1
-                        If DatV1.Rows(Red).Item("IDArtikla") = DatT.Rows(Slog).Item("IDArtikla") Then
+                        If DatV1.Rows(Red).Item("IDArtikla") = DatT.Rows(Slog).Item("IDArtikla") AndAlso (Not PoStopi OrElse DatV1.Rows(Red).Item("Stopa") = DatT.Rows(Slog).Item("Stopa")) Then
                             ' porezipdv gives the VAT category and the note (neopornapomena)
                             ' printed under the item name when non-empty.
                             KatPP = SelectResult("select kategorija,neopornapomena from porezipdv where ID=" & DatV1.Rows(Red).Item("PorezID"), False, Nothing)
@@ -521,7 +524,7 @@ Partial Module modPOSIspisi
                     If DatT.Rows(Slog).Item("Kolicina") <> 0 Then
                         Dim KatPDV As DataTable = Nothing
                         For Red As Integer = 0 To DatV1.Rows.Count - 1 Step 1
-                            If DatV1.Rows(Red).Item("IDArtikla") = DatT.Rows(Slog).Item("IDArtikla") Then
+                            If DatV1.Rows(Red).Item("IDArtikla") = DatT.Rows(Slog).Item("IDArtikla") AndAlso (Not PoStopi OrElse DatV1.Rows(Red).Item("Stopa") = DatT.Rows(Slog).Item("Stopa")) Then
                                 KatPDV = SelectResult("select kategorija,neopornapomena from porezipdv where ID=" & DatV1.Rows(Red).Item("PorezID"), False, Nothing)
                                 StopaPDV = DatV1.Rows(Red).Item("Stopa")
                                 Exit For
