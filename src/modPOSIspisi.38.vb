@@ -680,6 +680,8 @@ Partial Module modPOSIspisi
                     ' One copy, not collated; start and end page 0 print all pages.
                     myDocument.PrintToPrinter(1, False, 0, 0)
                 End If
+                myDocument.Close()
+                myDocument.Dispose()
 
             ElseIf IspisiUgovorniIznos = True Then
 
@@ -854,6 +856,8 @@ Partial Module modPOSIspisi
                 Else
                     myDocument.PrintToPrinter(1, False, 0, 0)
                 End If
+                myDocument.Close()
+                myDocument.Dispose()
 
             End If
 
@@ -861,6 +865,7 @@ Partial Module modPOSIspisi
             poruka_radim(True, "", "")
         Catch ex As Exception
             poruka_radim(True, "", "")
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
         End Try
 
