@@ -53,9 +53,9 @@ Partial Module modPOSIspisi
                     P1NovaUlaz = P1NovaUlaz & Mid(txt, j, 1)
                     j = j + 1
                 Loop
-                ' A word that would pass W starts a new line. A single word wider than W is never
-                ' split.
-                If lref + p.TextWidth(P1NovaUlaz) > W Then
+                ' A word that would pass W starts a new line unless the current line is still empty.
+                ' A single word wider than W is never split.
+                If Trim(iz(len_t)) <> "" AndAlso lref + p.TextWidth(P1NovaUlaz) > W Then
                     len_t = len_t + 1
                     ReDim Preserve iz(len_t)
                     lref = 0
@@ -109,10 +109,10 @@ Partial Module modPOSIspisi
         End If
 
         If dtRcT.Rows.Count > 0 Then
-            Dim HEXdec As String = CStr(dtRcT.Rows(0)("ZKI")) 'naziv atributa u bazi mora biti ZKI
-            Dim DecSTR As String = New BigInteger(HEXdec, 16).ToString
+            Dim HEXdec As String = dtRcT.Rows(0)("ZKI").ToString 'naziv atributa u bazi mora biti ZKI
+            Dim DecSTR As String = If(HEXdec <> "", New BigInteger(HEXdec, 16).ToString, "")
             ' Keeps at most 39 digits on the right and adds up to four leading zeros.
-            ZKI = If(dtRcT.Rows(0)("ZKI") <> "", Right("0000" & DecSTR, 39), "")
+            ZKI = If(HEXdec <> "", Right("0000" & DecSTR, 39), "")
 
             DatRac = Format(dtRcT.Rows(0)("DatRac"), "yyMMddHHmmss")
             ' The code is decimal ZKI, then mOIBKorisnika, then the 12-digit yyMMddHHmmss time,
@@ -196,7 +196,7 @@ Partial Module modPOSIspisi
                 ' In graphic mode rows go straight to p, so the returned string stays empty.
                 p.CurrentX = 0
                 p.Write(Left(dtpromet.Rows(i).Item("naziv").ToString, 20))
-                p.CurrentX = 3200 - (p.TextWidth(Format(dtpromet.Rows(i).Item("Kolicina"), "#,##0.000").ToString))
+                p.CurrentX = 3200 - (p.TextWidth(Format(dtpromet.Rows(i).Item("kolicina"), "###0.00").PadLeft(7, " ")))
                 p.Write(Format(dtpromet.Rows(i).Item("kolicina"), "###0.00").PadLeft(7, " "))
                 POSDesno(Format(dtpromet.Rows(i).Item("iznos"), "#,##0.00"))
             End If
