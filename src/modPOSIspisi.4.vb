@@ -357,18 +357,17 @@ Partial Module modPOSIspisi
                                         End If
                                     Else
                                         ' A grouped (Zbirno) row carries no BrStavke. Every
-                                        ' original item of the article is looked up instead and
-                                        ' printed as a dotted rule, its quantity, then its
+                                        ' original item summed into this row is looked up instead
+                                        ' and printed as a dotted rule, its quantity, then its
                                         ' components.
                                         Dim rstNazivKase1 As DataTable = Nothing
                                         If Zakljuceni Then
-                                            ' This lookup ignores sWhere and the grouping columns.
-                                            ' It lists every item of the article on the bill,
-                                            ' including zero-amount items left out of the grouped
-                                            ' list.
-                                            rstNazivKase1 = SelectResult("Select BrStavke,Kolicina from MPRStavke where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                            ' This lookup applies sWhere, and StavkeZbirnogRetka
+                                            ' keeps only the items whose grouping columns match
+                                            ' this grouped row.
+                                            rstNazivKase1 = StavkeZbirnogRetka(SelectResult("Select * from MPRStavke where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & sWhere & " order by BrStavke", False, Nothing), MyRstStavke.Rows(i))
                                         Else
-                                            rstNazivKase1 = SelectResult("Select BrStavke,Kolicina from RacuniS where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                            rstNazivKase1 = StavkeZbirnogRetka(SelectResult("Select * from RacuniS where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & sWhere & " order by BrStavke", False, Nothing), MyRstStavke.Rows(i))
                                         End If
                                         For k = 0 To rstNazivKase1.Rows.Count - 1
                                             If Zakljuceni Then
@@ -426,9 +425,9 @@ Partial Module modPOSIspisi
                                     Else
                                         Dim rstNazivKase1 As DataTable = Nothing
                                         If Zakljuceni Then
-                                            rstNazivKase1 = SelectResult("Select BrStavke,Kolicina from MPRStavke where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                            rstNazivKase1 = StavkeZbirnogRetka(SelectResult("Select * from MPRStavke where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & sWhere & " order by BrStavke", False, Nothing), MyRstStavke.Rows(i))
                                         Else
-                                            rstNazivKase1 = SelectResult("Select BrStavke,Kolicina from RacuniS where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                            rstNazivKase1 = StavkeZbirnogRetka(SelectResult("Select * from RacuniS where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & sWhere & " order by BrStavke", False, Nothing), MyRstStavke.Rows(i))
                                         End If
                                         For k = 0 To rstNazivKase1.Rows.Count - 1
                                             If Zakljuceni Then
@@ -493,9 +492,9 @@ Partial Module modPOSIspisi
                                 Else
                                     Dim rstNazivKase1 As DataTable = Nothing
                                     If Zakljuceni Then
-                                        rstNazivKase1 = SelectResult("Select BrStavke,Kolicina from MPRStavke where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                        rstNazivKase1 = StavkeZbirnogRetka(SelectResult("Select * from MPRStavke where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & sWhere & " order by BrStavke", False, Nothing), MyRstStavke.Rows(i))
                                     Else
-                                        rstNazivKase1 = SelectResult("Select BrStavke,Kolicina from RacuniS where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                        rstNazivKase1 = StavkeZbirnogRetka(SelectResult("Select * from RacuniS where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & sWhere & " order by BrStavke", False, Nothing), MyRstStavke.Rows(i))
                                     End If
                                     For k = 0 To rstNazivKase1.Rows.Count - 1
                                         If Zakljuceni Then
@@ -518,9 +517,8 @@ Partial Module modPOSIspisi
                             End If
                         End If
                     Else
-                        ' Skipped zero-quantity items still reach the slip paging and item logo
-                        ' steps below. They count toward the page length and can still print a
-                        ' logo.
+                        ' Skipped zero-quantity items still reach the slip paging step below and
+                        ' count toward the page length. They print no item logo.
                         If MyRstStavke.Rows(i)("Kolicina") <> 0 Then
                             Dim rstTarifaPDV As DataTable = Nothing
                             For Each dr As DataRow In myRstPdv.Rows
@@ -687,9 +685,9 @@ Partial Module modPOSIspisi
                                         Else
                                             Dim rstNazivKase1 As DataTable = Nothing
                                             If Zakljuceni Then
-                                                rstNazivKase1 = SelectResult("Select BrStavke,Kolicina from MPRStavke where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                                rstNazivKase1 = StavkeZbirnogRetka(SelectResult("Select * from MPRStavke where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & sWhere & " order by BrStavke", False, Nothing), MyRstStavke.Rows(i))
                                             Else
-                                                rstNazivKase1 = SelectResult("Select BrStavke,Kolicina from RacuniS where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                                rstNazivKase1 = StavkeZbirnogRetka(SelectResult("Select * from RacuniS where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & sWhere & " order by BrStavke", False, Nothing), MyRstStavke.Rows(i))
                                             End If
                                             For k = 0 To rstNazivKase1.Rows.Count - 1
                                                 If Zakljuceni Then
@@ -743,9 +741,9 @@ Partial Module modPOSIspisi
                                         Else
                                             Dim rstNazivKase1 As DataTable = Nothing
                                             If Zakljuceni Then
-                                                rstNazivKase1 = SelectResult("Select BrStavke,Kolicina from MPRStavke where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                                rstNazivKase1 = StavkeZbirnogRetka(SelectResult("Select * from MPRStavke where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & sWhere & " order by BrStavke", False, Nothing), MyRstStavke.Rows(i))
                                             Else
-                                                rstNazivKase1 = SelectResult("Select BrStavke,Kolicina from RacuniS where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                                rstNazivKase1 = StavkeZbirnogRetka(SelectResult("Select * from RacuniS where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & sWhere & " order by BrStavke", False, Nothing), MyRstStavke.Rows(i))
                                             End If
                                             For k = 0 To rstNazivKase1.Rows.Count - 1
                                                 If Zakljuceni Then
@@ -804,9 +802,9 @@ Partial Module modPOSIspisi
                                     Else
                                         Dim rstNazivKase1 As DataTable = Nothing
                                         If Zakljuceni Then
-                                            rstNazivKase1 = SelectResult("Select BrStavke,Kolicina from MPRStavke where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                            rstNazivKase1 = StavkeZbirnogRetka(SelectResult("Select * from MPRStavke where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & sWhere & " order by BrStavke", False, Nothing), MyRstStavke.Rows(i))
                                         Else
-                                            rstNazivKase1 = SelectResult("Select BrStavke,Kolicina from RacuniS where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                            rstNazivKase1 = StavkeZbirnogRetka(SelectResult("Select * from RacuniS where ID=" & IDRačuna & " and IDArtikla=" & MyRstStavke.Rows(i)("IDArtikla") & sWhere & " order by BrStavke", False, Nothing), MyRstStavke.Rows(i))
                                         End If
                                         For k = 0 To rstNazivKase1.Rows.Count - 1
                                             If Zakljuceni Then
@@ -877,7 +875,7 @@ Partial Module modPOSIspisi
                     ' Logos are looked up per printed row with mjesto_primjene = 2 and the article
                     ' ID, and only the first image is used. The logo comes after any page footer
                     ' for this row, so it can land at the top of the next slip page.
-                    If read_opt(1, 236, False) = "1" Then
+                    If read_opt(1, 236, False) = "1" AndAlso (MyRstVrijedNaFC.Rows(0)("Iznos") = 0 OrElse MyRstStavke.Rows(i)("Kolicina") <> 0) Then
                         Dim rst_logo As DataTable = SelectResult("select image from images where mjesto_primjene=2 and id_primjene=" & MyRstStavke.Rows(i).Item("IDArtikla"), False, Nothing)
                         If rst_logo.Rows.Count > 0 Then
                             Dim logo As Image = Nothing
@@ -896,6 +894,22 @@ Partial Module modPOSIspisi
             IspisStavkeRačuna = ""
         End Try
 
+    End Function
+
+    ''' <summary>
+    ''' Keeps only the items of rstStavke whose grouping columns match the grouped row ZbirniRed.
+    ''' </summary>
+    Private Function StavkeZbirnogRetka(rstStavke As DataTable, ZbirniRed As DataRow) As DataTable
+        Dim Kolone() As String = {"Vrsta", "MPC", "NazivArtikla", "Popust", "VrstaCijene", "NazivAkcije", "OpcijaIDGrupe1", "OpcijaID1", "OpcijaIDGrupe2", "OpcijaID2", "OpcijaIDGrupe3", "OpcijaID3", "OpcijaIDGrupe4", "OpcijaID4", "OpcijaIDGrupe5", "OpcijaID5", "Opis1", "Opis2", "Opis3", "Opis4", "Opis5"}
+        For Each Red As DataRow In rstStavke.Select()
+            For Each Kolona As String In Kolone
+                If Not Object.Equals(Red(Kolona), ZbirniRed(Kolona)) Then
+                    rstStavke.Rows.Remove(Red)
+                    Exit For
+                End If
+            Next
+        Next
+        Return rstStavke
     End Function
 
 End Module
