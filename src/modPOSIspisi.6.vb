@@ -139,6 +139,8 @@ Partial Module modPOSIspisi
                 ' over the stored name. Only the other branch checks the tax note for length
                 ' before wrapping it.
                 For i As Integer = 0 To tabStavke.Rows.Count - 1
+                    StraniNazivRacuna = ""
+                    sNazivCijene = ""
 
                     'iznos nil nula
                     If tabZbroj.Rows(0)("Iznos") = 0 Then
@@ -942,7 +944,6 @@ Partial Module modPOSIspisi
                                     End If
                                 Else
                                     'narucni formati
-                                    p.Write(Format(tabStavke.Rows(i)("Kolicina"), "#,##0.000").ToString)
                                     p.CurrentX = 1000 - p.TextWidth(Format(tabStavke.Rows(i)("Kolicina"), "#,##0.000").ToString)
 
                                     p.Write(Format(tabStavke.Rows(i)("Kolicina"), "#,##0.000").ToString)
@@ -1195,14 +1196,16 @@ Partial Module modPOSIspisi
                         ' runs on myConnection within mTransaction.
                         Dim sqlcmd As New SqlClient.SqlCommand("select image from images where mjesto_primjene=2 and id_primjene= @IDArtikla", myConnection, mTransaction)
                         sqlcmd.Parameters.AddWithValue("@IDArtikla", tabStavke.Rows(i)("IDArtikla"))
+                        Dim slikaStream As IO.MemoryStream = Nothing
                         Try
 
                             ' ExecuteScalar returns Nothing when the article has no picture row
-                            ' and DBNull when the column is null. Either makes this line throw, as
+                            ' and DBNull when the column is null. Either makes these lines throw, as
                             ' do bytes Image.FromStream cannot read. The empty Catch turns all of
                             ' these into "no picture", and the item text already printed is
                             ' unaffected.
-                            slika = Image.FromStream(New IO.MemoryStream(CType(sqlcmd.ExecuteScalar, Byte())))
+                            slikaStream = New IO.MemoryStream(CType(sqlcmd.ExecuteScalar, Byte()))
+                            slika = Image.FromStream(slikaStream)
 
                             If Not IsNothing(slika) Then
                                 ' The factor 15 turns pixels into twips at 96 dpi (1440 / 96). The
@@ -1217,6 +1220,10 @@ Partial Module modPOSIspisi
 
                         Catch ex As Exception
 
+                        Finally
+                            If Not IsNothing(slika) Then slika.Dispose()
+                            If Not IsNothing(slikaStream) Then slikaStream.Dispose()
+                            sqlcmd.Dispose()
                         End Try
 
                     End If
