@@ -96,6 +96,9 @@ Partial Module modPOSIspisi
 
                 For i = 0 To dtT.Rows.Count - 1
 
+                    NazivStraniArtikla = ""
+                    NazivAkcije = ""
+
                     ' The bill total chooses the branch. A zero total prints every row, while a
                     ' non-zero total prints only rows whose Kolicina is not zero. The total always
                     ' covers the whole bill, even when BrStavke selects a single item.
