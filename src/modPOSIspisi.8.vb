@@ -85,6 +85,8 @@ Partial Module modPOSIspisi
                 p.Print(DetaljnoStavkeTekst)
             Else
                 For i = 0 To ds.Rows.Count - 1
+                    STamp = ""
+                    NazivAkcije = ""
 
                     If ds1.Rows(0).Item("Iznos") = 0 Then
                         dsPDV = Nothing
