@@ -18,6 +18,7 @@ Module modProtel
             myclientsocket.ReceiveTimeout = 1000 'milisekunda
             myclientsocket.SendTimeout = 1000 'milisekunda
         Catch ex As Exception
+            myclientsocket.Close()
             moj_msgbox(My.Resources.GREŠKA_PRI_KONEKCIJI_NA_PROTEL & vbCrLf & vbCrLf & ex.Message, "SmartPOS", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Return ""
         End Try
@@ -119,7 +120,7 @@ Module modProtel
 
         'sql za total stavke (glava)
         dt = SelectResult(" SELECT SUM(H_Stavke.kolicina*H_Stavke.mpc *(1-H_Stavke.Popust/100) * (1-H_Glava.Popust/100)) as Iznos from H_Stavke inner join H_Glava on H_Stavke.ID = H_Glava.ID where H_Glava.ID=" & IDzaglavlja, False, Nothing)
-        iznos = Math.Round(dt.Rows(0)("Iznos"), 2)
+        If Not IsDBNull(dt.Rows(0)("Iznos")) Then iznos = Math.Round(dt.Rows(0)("Iznos"), 2)
 
 
         ' grupa is (100 + Porez) followed by PP padded to two digits, so Porez 2 and PP 1 give
@@ -150,7 +151,7 @@ Module modProtel
             Body &= "<Item>" & vbCrLf
             Body &= "<TotalAmount>" & Replace(Math.Round(row("iznos"), 2), ",", ".") & "</TotalAmount>" & vbCrLf
             Body &= "<Type>Revenue</Type>" & vbCrLf
-            Body &= "<Text>" & row("NazivArtikla") & "</Text>" & vbCrLf
+            Body &= "<Text>" & System.Security.SecurityElement.Escape(Convert.ToString(row("NazivArtikla"))) & "</Text>" & vbCrLf
             Body &= "<Productgroup>" & row("grupa") & "</Productgroup>" & vbCrLf
             Body &= "<TaxClassification>" & row("grupa") & "</TaxClassification>" & vbCrLf
             Body &= "</Item>" & vbCrLf
