@@ -19,9 +19,9 @@ Module modRawIspis2
                 Dim Pisi As StreamWriter
                 Try
                     MsgBox("IspisFile.tom")
+                    StatusDjela = (Dir("C:\temp\IspisTXT.txt") = "")
                     Pisi = New StreamWriter("C:\Temp\IspisTXT.txt", True)
                     Try
-                        StatusDjela = (Dir("C:\temp\IspisTXT.txt") = "")
                         If StatusDjela = True Then
                             Pisi.Write(TekstIspisa)
                         Else
