@@ -121,7 +121,7 @@ SELECT rg.MT, rg.Kasa, CAST(FLOOR(CAST(rg.Datum AS float)) AS datetime) AS Datum
 FROM dbo.MPRPlacanja INNER JOIN 
 dbo.MPRGlava AS rg ON MPRPlacanja.ID = rg.ID 
 left join  VrstePlacanja_KontaMT on rg.MT =  VrstePlacanja_KontaMT.MT and MPRPlacanja.IDPlacanja =  VrstePlacanja_KontaMT.IDPlacanja 
-WHERE        (MPRPlacanja.IDPlacanja <> 8) 
+WHERE        (MPRPlacanja.IDPlacanja <> 8) AND (rg.Kupac = 0) AND (rg.BrojR1 = 0) 
 GROUP BY rg.MT, rg.Kasa, CAST(FLOOR(CAST(rg.Datum AS float)) AS datetime), MPRPlacanja.IDPlacanja, konto 
 ) AS racp 
 ON racg.MT = racp.MT AND racg.Kasa = racp.Kasa AND racg.DatumPrometa = racp.DatumPrometa 
@@ -164,20 +164,20 @@ GROUP BY ID) AS rs_1 ON rg.ID = rs_1.ID LEFT OUTER JOIN
 (SELECT     ID, SUM(Kolicina * VPC) AS OsnPDV, SUM(PDVIznos) AS IznPDV 
 FROM          dbo.VPRStavke AS rs 
 WHERE      (PDVStopa = 5) 
-GROUP BY ID, PDVID) AS rs5 ON rg.ID = rs5.ID LEFT OUTER JOIN 
+GROUP BY ID) AS rs5 ON rg.ID = rs5.ID LEFT OUTER JOIN 
 (SELECT     ID, SUM(Kolicina * VPC) AS OsnPDV, SUM(PDVIznos) AS IznPDV 
 FROM          dbo.VPRStavke AS rs 
 WHERE      (PDVStopa = 13) 
-GROUP BY ID, PDVID) AS rs13 ON rg.ID = rs13.ID LEFT OUTER JOIN 
+GROUP BY ID) AS rs13 ON rg.ID = rs13.ID LEFT OUTER JOIN 
 (SELECT     ID, SUM(Kolicina * VPC) AS OsnPDV, SUM(PDVIznos) AS IznPDV 
 FROM          dbo.VPRStavke AS rs 
 WHERE      (PDVStopa = 25) 
-GROUP BY ID, PDVID) AS rs25 ON rg.ID = rs25.ID LEFT OUTER JOIN 
+GROUP BY ID) AS rs25 ON rg.ID = rs25.ID LEFT OUTER JOIN 
 (SELECT     rs.ID, SUM(Kolicina * VPC) AS OsnPDV, SUM(PDVIznos) AS IznPDV 
 FROM          dbo.VPRStavke AS rs LEFT OUTER JOIN 
 dbo.VPRGlava AS rg ON rs.ID = rg.ID 
 WHERE      (PDVStopa = 0) AND (rg.PDVOslID =0) 
-GROUP BY rs.ID, PDVID) AS rsNE ON rg.ID = rsNE.ID LEFT OUTER JOIN 
+GROUP BY rs.ID) AS rsNE ON rg.ID = rsNE.ID LEFT OUTER JOIN 
 (SELECT     rs.ID, SUM(rs.Kolicina * rs.VPC) AS OslIznos 
 FROM          dbo.VPRStavke AS rs LEFT OUTER JOIN 
 dbo.VPRGlava AS rg ON rs.ID = rg.ID 
@@ -379,13 +379,16 @@ BEGIN
 -- interfering with SELECT statements. 
 SET NOCOUNT ON; 
 -- Insert statements for procedure here 
+SET XACT_ABORT ON; 
+BEGIN TRANSACTION; 
 INSERT INTO AzbarSZ (MT,Kasa,Port,IDArtikla,Kolicina,azNlu,azSize,Z,DatumFisk,Istoceno) 
 Select @mt as MT,@kasa as Kasa,Port,IDArtikla,count(ID) as Kolicina,azNlu,azSize, 
 (select max(Z) from RacuniG where MT=@mt and Kasa=@kasa) as Z, 
 (select Datum from Z where MT=@mt and Godina=YEAR(GETDATE()) and Otvoreno=1) as DatumFisk,Istoceno 
-from AzbarSN where MT=@mt and Kasa=@kasa 
+from AzbarSN WITH (UPDLOCK, HOLDLOCK) where MT=@mt and Kasa=@kasa 
 group by MT,Kasa,Port,IDArtikla,azNlu,azSize,Istoceno; 
 DELETE FROM AzbarSN where MT=@mt and Kasa=@kasa 
+COMMIT TRANSACTION; 
 end "
         Try
             ExecuteSQLStmt(sSQL)
