@@ -437,7 +437,7 @@ Partial Module modSQLProcedure
                 " select @racID=i.id from inserted i " &
                 "IF UPDATE(kupac) OR UPDATE(BrojR1) OR UPDATE(fakturirano) OR UPDATE(Brojfakture) OR UPDATE(Storno) OR UPDATE(StornoVezaID) OR UPDATE(ZKI) OR UPDATE(JIR) " &
                 vbTab & "BEGIN " &
-                " " & vbTab & vbTab & "UPDATE dbo.MPRGlava SET SmartSRVStatus=0 WHERE id=@racID  " &
+                " " & vbTab & vbTab & "UPDATE dbo.MPRGlava SET SmartSRVStatus=0 WHERE id IN (SELECT i.id FROM inserted i)  " &
                 "  END" &
                 " END"
         ' An error while creating the trigger is discarded. The trigger may have been dropped
