@@ -26,7 +26,7 @@ Partial Module modSQLProcedure
              & " select @racID=i.id from inserted i " _
              & "IF UPDATE(kupac) OR UPDATE(BrojR1) OR UPDATE(fakturirano) OR UPDATE(Brojfakture) OR UPDATE(Storno) OR UPDATE(StornoVezaID) OR UPDATE(ZKI) OR UPDATE(JIR) " _
              & "	BEGIN  " _
-             & "		UPDATE dbo.RacuniG SET SmartSRVStatus=0 WHERE id=@racID  " _
+             & "		UPDATE dbo.RacuniG SET SmartSRVStatus=0 WHERE id IN (SELECT id FROM inserted)  " _
              & "  END " _
              & "END"
         ' CREATE TRIGGER must start its own batch, so it is sent separately from the drop. The
