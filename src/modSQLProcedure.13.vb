@@ -138,6 +138,7 @@ Partial Module modSQLProcedure
 "DELETE FROM dbo.RacuniP WHERE id IN (SELECT id FROM racunig WHERE IDOrg IN (SELECT id FROM dbo.MPRGlava)) " & vbLf & _
 "DELETE FROM dbo.RacuniPorezi WHERE id IN (SELECT id FROM racunig WHERE IDOrg IN (SELECT id FROM dbo.MPRGlava)) " & vbLf & _
 "DELETE FROM dbo.RacuniS WHERE id IN (SELECT id FROM racunig WHERE IDOrg IN (SELECT id FROM dbo.MPRGlava)) " & vbLf & _
+"DELETE FROM dbo.RacuniIdent WHERE id IN (SELECT id FROM racunig WHERE IDOrg IN (SELECT id FROM dbo.MPRGlava)) " & vbLf & _
 "DELETE FROM racunig WHERE IDOrg IN (SELECT id FROM dbo.MPRGlava) " & vbLf & _
 "END "
         ' The Racuni child tables are deleted before racunig because their filter reads ids from
