@@ -134,7 +134,7 @@ Partial Module modSQLProcedure
         & "END " & vbLf _
         & "ELSE " & vbLf _
         & "BEGIN " & vbLf _
-        & "SELECT 0 MT,'' NazivMT,dbo.fn_tjedanUgodini(x.datum) tjedan,DATENAME(dw,x.datum) dan ,convert(VARCHAR(10),x.datum ,104) AS datum,X.jutro,x.jutro_p,x.dan,x.dan_p,x.noc,x.noc_p,x.ukupno " & vbLf _
+        & "SELECT 0 MT,'' NazivMT,dbo.fn_tjedanUgodini(x.datum) tjedan,DATENAME(dw,x.datum) danIme ,convert(VARCHAR(10),x.datum ,104) AS datum,X.jutro,x.jutro_p,x.dan,x.dan_p,x.noc,x.noc_p,x.ukupno " & vbLf _
         & "FROM ( " & vbLf _
         & "SELECT 0 MT,rg.Datum,rs.iznos ukupno ,rsjutro.iznos jutro,ROUND(rsjutro.iznos/rs.iznos,4)*100 jutro_p,rsdan.iznos dan,ROUND(rsdan.iznos/rs.iznos,4)*100 dan_p,rsnoc.iznos noc,ROUND(rsnoc.iznos/rs.iznos,4)*100 noc_p " & vbLf _
         & "FROM (SELECT cast(floor(cast(datum as float)) as datetime) datum FROM mprglava WHERE Datum BETWEEN @datum_od AND @datum_do GROUP BY cast(floor(cast(datum as float)) as datetime)) rg " & vbLf _
@@ -162,7 +162,7 @@ Partial Module modSQLProcedure
         & "END " & vbLf _
         & "ELSE " & vbLf _
         & "BEGIN " & vbLf _
-        & "SELECT 0 MT,'' NazivMT,dbo.fn_tjedanUgodini(x.datum) tjedan,DATENAME(dw,x.datum) dan ,convert(VARCHAR(10),x.datum ,104) AS datum,X.jutro,x.jutro_p,x.dan,x.dan_p,x.noc,x.noc_p,x.ukupno " & vbLf _
+        & "SELECT 0 MT,'' NazivMT,dbo.fn_tjedanUgodini(x.datum) tjedan,DATENAME(dw,x.datum) danIme ,convert(VARCHAR(10),x.datum ,104) AS datum,X.jutro,x.jutro_p,x.dan,x.dan_p,x.noc,x.noc_p,x.ukupno " & vbLf _
         & "FROM ( " & vbLf _
         & "SELECT 0 MT,rg.Datum,rs.iznos ukupno ,rsjutro.iznos jutro,ROUND(rsjutro.iznos/rs.iznos,4)*100 jutro_p,rsdan.iznos dan,ROUND(rsdan.iznos/rs.iznos,4)*100 dan_p,rsnoc.iznos noc,ROUND(rsnoc.iznos/rs.iznos,4)*100 noc_p " & vbLf _
         & "FROM (SELECT cast(floor(cast(datum as float)) as datetime) datum FROM mprglava WHERE id NOT IN (SELECT rp.id FROM dbo.MPRPlacanja rp INNER JOIN dbo.VrstePlacanja vp ON rp.IDPlacanja=vp.ID WHERE vp.Vrsta=2) AND Datum BETWEEN @datum_od AND @datum_do GROUP BY cast(floor(cast(datum as float)) as datetime)) rg " & vbLf _
