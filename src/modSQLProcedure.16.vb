@@ -5,7 +5,8 @@ Partial Module modSQLProcedure
     ''' <summary>
     ''' Installs kreiraj_VI_dok, which copies one source document from the staging database into
     ''' local goods receipt, price calculation or transfer tables and then marks the source as taken
-    ''' over. Each call replaces the procedure already in place.
+    ''' over, all in one transaction; a document kind it has no branch for is left unmarked. Each
+    ''' call replaces the procedure already in place.
     ''' </summary>
     Public Sub prckreirajVIDok()
         Dim Upit As String
@@ -208,6 +209,9 @@ Partial Module modSQLProcedure
                & "left join ean e on isnull(a.id,amoji.id)=e.idartikla and e.GlavniEan=1 " & vbLf _
                & "WHERE vid.kolicina<>0 and vig.DokumentiGlaId='+@id_dok " & vbLf _
                & "end " & vbLf _
+               & "if @upit is null return " & vbLf _
+               & "SET XACT_ABORT ON; " & vbLf _
+               & "BEGIN TRANSACTION " & vbLf _
                & "EXECute sp_executesql  @upit " & vbLf _
                & "EXECute sp_executesql  @upit1 " & vbLf _
                & "if @upit2<>'' " & vbLf _
@@ -219,6 +223,7 @@ Partial Module modSQLProcedure
                & "EXECute sp_executesql  @upit3 " & vbLf _
                & "end " & vbLf _
                & "EXECute sp_executesql  @upit_status " & vbLf _
+               & "COMMIT TRANSACTION " & vbLf _
                & "END "
         ' Inside the procedure every numeric parameter is cast to nvarchar and pasted into the
         ' @upit strings run by sp_executesql. @proxy_baza is pasted in front of .dbo. as the
