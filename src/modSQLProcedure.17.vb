@@ -188,7 +188,7 @@ Partial Module modSQLProcedure
                     "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaS.ID = dbo.OtpremnicaG.ID " & vbLf & _
                     "left join Artikli on Artikli.id=OtpremnicaS.IDArtikla " & vbLf & _
                     "WHERE Artikli.Vrsta in (2,3,93,9,96) and MT= @MT " & vbLf & _
-                    "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                    "and Zakljuceno=1 and Storno=1 " & vbLf & _
                     "and DatumStorno  <= @dateEnd " & vbLf & _
                     "Group By OtpremnicaS.IDArtikla " & vbLf & _
                     "UNION ALL " & vbLf & _
@@ -198,7 +198,7 @@ Partial Module modSQLProcedure
                     "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaN.ID = dbo.OtpremnicaG.ID " & vbLf & _
                     "left join Artikli on Artikli.id=OtpremnicaN.IDSastojka " & vbLf & _
                     "WHERE MT= @MT and Artikli.Vrsta in (2,3,93,9,96) " & vbLf & _
-                    "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                    "and Zakljuceno=1 " & vbLf & _
                     "and DatumZaklj <= @dateEnd " & vbLf & _
                     "Group By OtpremnicaN.IDSastojka,dbo.OtpremnicaG.DatumZaklj " & vbLf & _
                     "UNION ALL " & vbLf & _
@@ -290,7 +290,7 @@ Partial Module modSQLProcedure
                     "Group By inventuraS.IDArtikla " & vbLf & _
                     "UNION ALL " & vbLf & _
                     "-- INVENTURA USKLA?ENEJ STORNO " & vbLf & _
-                    "SELECT IDArtikla, sum(KolicinaPoslije-KolicinaPrije) as Uk " & vbLf & _
+                    "SELECT IDArtikla, -sum(KolicinaPoslije-KolicinaPrije) as Uk " & vbLf & _
                     "from InventuraS " & vbLf & _
                     "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
                     "LEFT JOIN dbo.Artikli ON dbo.InventuraS.IDArtikla =artikli.id " & vbLf & _
@@ -461,7 +461,7 @@ Partial Module modSQLProcedure
                     "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaS.ID = dbo.OtpremnicaG.ID " & vbLf & _
                     "left join Artikli on Artikli.id=OtpremnicaS.IDArtikla " & vbLf & _
                     "WHERE Artikli.Vrsta in (2,3,93,9,96) and MT= @MT " & vbLf & _
-                    "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                    "and Zakljuceno=1 and Storno=1 " & vbLf & _
                     "and DatumStorno  <= @dateEnd and IDArtikla=@idartikla " & vbLf & _
                     "Group By OtpremnicaS.IDArtikla " & vbLf & _
                     "UNION ALL " & vbLf & _
@@ -563,7 +563,7 @@ Partial Module modSQLProcedure
                     "Group By inventuraS.IDArtikla " & vbLf & _
                     "UNION ALL " & vbLf & _
                     "-- INVENTURA USKLA?ENEJ STORNO " & vbLf & _
-                    "SELECT IDArtikla, sum(KolicinaPoslije-KolicinaPrije) as Uk " & vbLf & _
+                    "SELECT IDArtikla, -sum(KolicinaPoslije-KolicinaPrije) as Uk " & vbLf & _
                     "from InventuraS " & vbLf & _
                     "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
                     "LEFT JOIN dbo.Artikli ON dbo.InventuraS.IDArtikla =artikli.id " & vbLf & _
