@@ -189,7 +189,7 @@ Partial Module modSQLProcedure
                 "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaS.ID = dbo.OtpremnicaG.ID " & vbLf & _
                 "left join Artikli on Artikli.id=OtpremnicaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
-                "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                "and Zakljuceno=1 and Storno=1 " & vbLf & _
                 "and DatumStorno  <= @dateEnd " & vbLf & _
                 "Group By OtpremnicaS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
@@ -199,7 +199,7 @@ Partial Module modSQLProcedure
                 "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaN.ID = dbo.OtpremnicaG.ID " & vbLf & _
                 "left join Artikli on Artikli.id=OtpremnicaN.IDSastojka " & vbLf & _
                 "WHERE MT= @MT and Artikli.Vrsta in (3,93) " & vbLf & _
-                "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                "and Zakljuceno=1 " & vbLf & _
                 "and DatumZaklj <= @dateEnd " & vbLf & _
                 "Group By OtpremnicaN.IDSastojka,dbo.OtpremnicaG.DatumZaklj " & vbLf & _
                 "UNION ALL " & vbLf & _
@@ -459,7 +459,7 @@ Partial Module modSQLProcedure
                 "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaS.ID = dbo.OtpremnicaG.ID " & vbLf & _
                 "left join Artikli on Artikli.id=OtpremnicaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
-                "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                "and Zakljuceno=1 and Storno=1 " & vbLf & _
                 "and DatumStorno  <= @dateStart " & vbLf & _
                 "Group By OtpremnicaS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
@@ -469,7 +469,7 @@ Partial Module modSQLProcedure
                 "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaN.ID = dbo.OtpremnicaG.ID " & vbLf & _
                 "left join Artikli on Artikli.id=OtpremnicaN.IDSastojka " & vbLf & _
                 "WHERE MT= @MT and Artikli.Vrsta in (3,93) " & vbLf & _
-                "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                "and Zakljuceno=1 " & vbLf & _
                 "and DatumZaklj <= @dateStart " & vbLf & _
                 "Group By OtpremnicaN.IDSastojka,dbo.OtpremnicaG.DatumZaklj " & vbLf & _
                 "UNION ALL " & vbLf & _
@@ -668,7 +668,7 @@ Partial Module modSQLProcedure
                 "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaS.ID = dbo.OtpremnicaG.ID " & vbLf & _
                 "left join Artikli on Artikli.id=OtpremnicaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
-                "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                "and Zakljuceno=1 and Storno=1 " & vbLf & _
                 "and DatumStorno  between @dateStart and @dateEnd " & vbLf & _
                 "Group By OtpremnicaS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
@@ -678,7 +678,7 @@ Partial Module modSQLProcedure
                 "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaN.ID = dbo.OtpremnicaG.ID " & vbLf & _
                 "left join Artikli on Artikli.id=OtpremnicaN.IDSastojka " & vbLf & _
                 "WHERE MT= @MT and Artikli.Vrsta in (3,93) " & vbLf & _
-                "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                "and Zakljuceno=1 " & vbLf & _
                 "and DatumZaklj between @dateStart and @dateEnd " & vbLf & _
                 "Group By OtpremnicaN.IDSastojka,dbo.OtpremnicaG.DatumZaklj " & vbLf & _
                 "UNION ALL " & vbLf & _
@@ -853,7 +853,7 @@ Partial Module modSQLProcedure
                 "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaS.ID = dbo.OtpremnicaG.ID " & vbLf & _
                 "left join Artikli on Artikli.id=OtpremnicaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
-                "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                "and Zakljuceno=1 and Storno=1 " & vbLf & _
                 "and DatumStorno  <= @dateEnd and IDArtikla=@idartikla " & vbLf & _
                 "Group By OtpremnicaS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
@@ -863,7 +863,7 @@ Partial Module modSQLProcedure
                 "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaN.ID = dbo.OtpremnicaG.ID " & vbLf & _
                 "left join Artikli on Artikli.id=OtpremnicaN.IDSastojka " & vbLf & _
                 "WHERE MT= @MT and Artikli.Vrsta in (3,93) " & vbLf & _
-                "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                "and Zakljuceno=1 " & vbLf & _
                 "and DatumZaklj <= @dateEnd and IDSastojka=@idartikla " & vbLf & _
                 "Group By OtpremnicaN.IDSastojka,dbo.OtpremnicaG.DatumZaklj " & vbLf & _
                 "UNION ALL " & vbLf & _
@@ -1123,7 +1123,7 @@ Partial Module modSQLProcedure
                 "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaS.ID = dbo.OtpremnicaG.ID " & vbLf & _
                 "left join Artikli on Artikli.id=OtpremnicaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
-                "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                "and Zakljuceno=1 and Storno=1 " & vbLf & _
                 "and DatumStorno  <= @dateStart and IDArtikla=@idartikla " & vbLf & _
                 "Group By OtpremnicaS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
@@ -1133,7 +1133,7 @@ Partial Module modSQLProcedure
                 "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaN.ID = dbo.OtpremnicaG.ID " & vbLf & _
                 "left join Artikli on Artikli.id=OtpremnicaN.IDSastojka " & vbLf & _
                 "WHERE MT= @MT and Artikli.Vrsta in (3,93) " & vbLf & _
-                "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                "and Zakljuceno=1 " & vbLf & _
                 "and DatumZaklj <= @dateStart and IDSastojka=@idartikla " & vbLf & _
                 "Group By OtpremnicaN.IDSastojka,dbo.OtpremnicaG.DatumZaklj " & vbLf & _
                 "UNION ALL " & vbLf & _
@@ -1332,7 +1332,7 @@ Partial Module modSQLProcedure
                 "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaS.ID = dbo.OtpremnicaG.ID " & vbLf & _
                 "left join Artikli on Artikli.id=OtpremnicaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
-                "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                "and Zakljuceno=1 and Storno=1 " & vbLf & _
                 "and DatumStorno  between @dateStart and @dateEnd and IDArtikla=@idartikla " & vbLf & _
                 "Group By OtpremnicaS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
@@ -1342,7 +1342,7 @@ Partial Module modSQLProcedure
                 "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaN.ID = dbo.OtpremnicaG.ID " & vbLf & _
                 "left join Artikli on Artikli.id=OtpremnicaN.IDSastojka " & vbLf & _
                 "WHERE MT= @MT and Artikli.Vrsta in (3,93) " & vbLf & _
-                "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                "and Zakljuceno=1 " & vbLf & _
                 "and DatumZaklj between @dateStart and @dateEnd and IDSastojka=@idartikla " & vbLf & _
                 "Group By OtpremnicaN.IDSastojka,dbo.OtpremnicaG.DatumZaklj " & vbLf & _
                 "UNION ALL " & vbLf & _
@@ -1361,7 +1361,7 @@ Partial Module modSQLProcedure
                 "if isnull(@idartikla,0)=0 " & vbLf & _
                 "begin " & vbLf & _
                 "Select @MT as MT,MT.NazivMT,Odjeli.ID as OdjelID,Odjeli.Naziv as OdjelNaziv,x.IDArtikla,Artikli.Naziv as NazivArtikla, " & vbLf & _
-                "x.Proizvedeno,x.StanjeDatumOd,x.MSI,x.VPR,x.StanjeDatumDo,(x.Proizvedeno+x.StanjeDatumOd)-x.MSI-x.VPR-x.StanjeDatumDo as Razlika " & vbLf & _
+                "x.Proizvedeno,x.StanjeDatumOd,x.MSI,x.VPR,x.StanjeDatumDo,(x.Proizvedeno+x.StanjeDatumOd)+x.MSI+x.VPR-x.StanjeDatumDo as Razlika " & vbLf & _
                 "from " & vbLf & _
                 "(select #tempstanje1.IDArtikla,isnull(#proizvedeno.Proizvedeno,0) as Proizvedeno, " & vbLf & _
                 "isnull(#tempstanje.StanjeDatumOd,0) as StanjeDatumOd, isnull(#msi.MSI,0) as MSI, isnull(#vpr.VPR,0) as VPR ,#tempstanje1.StanjeDatumDo from #tempstanje1 " & vbLf & _
