@@ -76,11 +76,9 @@ Partial Module modSQLProcedure
                  "CASE @Sortiranje " & vbLf & _
                  "WHEN '1' THEN Artikli.Naziv " & vbLf & _
                  "WHEN '2' THEN convert(nvarchar(30),Artikli.Odjel) " & vbLf & _
-                 "WHEN '2' THEN Artikli.Naziv " & vbLf & _
                  "WHEN '3' THEN convert(nvarchar(30),Artikli.Hrana) " & vbLf & _
-                 "WHEN '3' THEN Artikli.Naziv " & vbLf & _
                  "ELSE Artikli.Naziv " & vbLf & _
-                 "END " & vbLf & _
+                 "END, Artikli.Naziv " & vbLf & _
                  "end " & vbLf & _
                  "begin " & vbLf & _
                  "DROP TABLE #temp " & vbLf & _
@@ -184,11 +182,7 @@ Partial Module modSQLProcedure
         ' Child tables are deleted before MPRGlava, and MPRGlava is inserted before the child
         ' tables. IDENTITY_INSERT keeps the remote IDs, so child rows still point to their headers
         ' by ID.
-        mySql = "SET ANSI_NULLS ON " & vbLf & _
-                "GO " & vbLf & _
-                "SET QUOTED_IDENTIFIER ON " & vbLf & _
-                "GO " & vbLf & _
-                "CREATE PROCEDURE [dbo].[Sync_MPR] " & vbLf & _
+        mySql = "CREATE PROCEDURE [dbo].[Sync_MPR] " & vbLf & _
                 "@mt BIGINT, " & vbLf & _
                 "@lservername NVARCHAR(100), " & vbLf & _
                 "@baza NVARCHAR(100), " & vbLf & _
@@ -199,6 +193,8 @@ Partial Module modSQLProcedure
                 "-- SET NOCOUNT ON added to prevent extra result sets from " & vbLf & _
                 "-- interfering with SELECT statements. " & vbLf & _
                 "SET NOCOUNT ON; " & vbLf & _
+                "DECLARE @mts NVARCHAR(20) " & vbLf & _
+                "SET @mts = CAST(@mt AS NVARCHAR(20)) " & vbLf & _
                 "---provjeri dal vec postoji linked server i makni ako postoji da se ucita ispocetka " & vbLf & _
                 "IF EXISTS ( SELECT * FROM master.sys.servers WHERE name = @lservername ) " & vbLf & _
                 "BEGIN " & vbLf & _
@@ -220,35 +216,43 @@ Partial Module modSQLProcedure
                 "@rmtuser=@korime, " & vbLf & _
                 "@rmtpassword=@pass ; " & vbLf & _
                 "END " & vbLf & _
+                "BEGIN TRY " & vbLf & _
                 "BEGIN TRAN " & vbLf & _
-                "EXEC ('delete from MPRStavke where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mt+'and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
-                "EXEC ('delete from MPRPorezi where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mt+'and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
-                "EXEC ('delete from MPRPlacanja where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mt+'and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
-                "EXEC ('delete from MPRNorm where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mt+'and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
-                "EXEC ('delete from MPRMenu where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mt+'and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
-                "EXEC ('delete from MPRIdent where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mt+'and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
-                "EXEC ('delete from MPRGlava where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mt+'and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('delete from MPRStavke where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mts+' and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('delete from MPRPorezi where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mts+' and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('delete from MPRPlacanja where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mts+' and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('delete from MPRNorm where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mts+' and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('delete from MPRMenu where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mts+' and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('delete from MPRIdent where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mts+' and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('delete from MPRGlava where ID in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where mt='+@mts+' and BrojR1=0 and smartcommstatus=1)') " & vbLf & _
                 "SET IDENTITY_INSERT dbo.MPRGlava ON " & vbLf & _
                 "EXEC ('insert into dbo.MPRGlava (ID ,Godina ,MT ,Kasa ,Z ,BrRacuna ,Datum ,Sat ,DatumRacuna ,Operater ,Kupac, BrojR1 ,Popust ,Stol ,VrstaReprez ,Loyalty ,Konobar ,VrstaCijene ,ZBO ,ExportZaklj ,Fakturirano ,BrojFakture ,DatumFakture ,UserFakture ,Export ,Napomena ,GodinaFakture ,Tekst ,Dostava ,Dostavljac ,InfokomStatus ,BezPoreza ,Tecaj ,DrugaValuta ,Smjena ,KonobarZakljucen ,Storno ,TipGosta ,Sank ,StornoVezaID ,ZKI ,JIR ,ParagonBrRacun ,SmartCommStatus ,NazivStola ,USusPDV ,IDPoziva ,LoyalityRucnoID ,IDRezervacije ,Predujam ,PDVOslID, Orderman, IDNovcanika,OperaterFakturirao,Kupac2,IDOperStorno,RazlogStorna,PDV2Dostava) " & vbLf & _
                 "select ID ,Godina ,MT ,Kasa ,Z ,BrRacuna ,Datum ,Sat ,DatumRacuna ,Operater ,Kupac, BrojR1 ,Popust ,Stol ,VrstaReprez ,Loyalty ,Konobar ,VrstaCijene ,ZBO ,ExportZaklj ,Fakturirano ,BrojFakture ,DatumFakture ,UserFakture ,Export ,Napomena ,GodinaFakture ,Tekst ,Dostava ,Dostavljac ,InfokomStatus ,BezPoreza ,Tecaj ,DrugaValuta ,Smjena ,KonobarZakljucen ,Storno ,TipGosta ,Sank ,StornoVezaID ,ZKI ,JIR ,ParagonBrRacun ,SmartCommStatus ,NazivStola ,USusPDV ,IDPoziva ,LoyalityRucnoID ,IDRezervacije ,Predujam ,PDVOslID, Orderman, IDNovcanika,OperaterFakturirao,Kupac2,IDOperStorno,RazlogStorna,PDV2Dostava " & vbLf & _
-                "from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and smartcommstatus=1 and mt='+@mt+'') " & vbLf & _
+                "from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and smartcommstatus=1 and mt='+@mts+'') " & vbLf & _
                 "SET IDENTITY_INSERT dbo.MPRGlava OFF " & vbLf & _
-                "EXEC ('insert dbo.MPRStavke select * from ['+@lservername+'].['+@baza+'].dbo.MPRStavke where id in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and mt='+@mt+' and smartcommstatus=1)') " & vbLf & _
-                "EXEC ('insert dbo.MPRPorezi select * from ['+@lservername+'].['+@baza+'].dbo.MPRPorezi where id in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and mt='+@mt+' and smartcommstatus=1)') " & vbLf & _
-                "EXEC ('insert dbo.MPRPlacanja select * from ['+@lservername+'].['+@baza+'].dbo.MPRPlacanja where id in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and mt='+@mt+' and smartcommstatus=1)') " & vbLf & _
-                "EXEC ('insert dbo.MPRNorm select * from ['+@lservername+'].['+@baza+'].dbo.MPRNorm where id in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and mt='+@mt+' and smartcommstatus=1)') " & vbLf & _
-                "EXEC ('insert dbo.MPRMenu select * from ['+@lservername+'].['+@baza+'].dbo.MPRMenu where id in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and mt='+@mt+' and smartcommstatus=1)') " & vbLf & _
-                "EXEC ('insert dbo.MPRIdent select * from ['+@lservername+'].['+@baza+'].dbo.MPRIdent where id in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and mt='+@mt+' and smartcommstatus=1)') " & vbLf & _
-                "EXEC ('update MPRGlava set smartcommstatus=2 where smartcommstatus=1 and BrojR1=0 and mt='+@mt+'') " & vbLf & _
+                "EXEC ('insert dbo.MPRStavke select * from ['+@lservername+'].['+@baza+'].dbo.MPRStavke where id in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and mt='+@mts+' and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('insert dbo.MPRPorezi select * from ['+@lservername+'].['+@baza+'].dbo.MPRPorezi where id in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and mt='+@mts+' and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('insert dbo.MPRPlacanja select * from ['+@lservername+'].['+@baza+'].dbo.MPRPlacanja where id in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and mt='+@mts+' and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('insert dbo.MPRNorm select * from ['+@lservername+'].['+@baza+'].dbo.MPRNorm where id in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and mt='+@mts+' and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('insert dbo.MPRMenu select * from ['+@lservername+'].['+@baza+'].dbo.MPRMenu where id in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and mt='+@mts+' and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('insert dbo.MPRIdent select * from ['+@lservername+'].['+@baza+'].dbo.MPRIdent where id in (select id from ['+@lservername+'].['+@baza+'].dbo.MPRGlava where BrojR1=0 and mt='+@mts+' and smartcommstatus=1)') " & vbLf & _
+                "EXEC ('update MPRGlava set smartcommstatus=2 where smartcommstatus=1 and BrojR1=0 and mt='+@mts+'') " & vbLf & _
                 "IF @@ERROR <> 0 " & vbLf & _
                 "begin " & vbLf & _
                 "ROLLBACK TRAN " & vbLf & _
                 "return " & vbLf & _
                 "end " & vbLf & _
                 "COMMIT TRAN " & vbLf & _
-                "EXEC ('update ['+@lservername+'].['+@baza+'].dbo.MPRGlava set smartcommstatus=2 where smartcommstatus=1 and BrojR1=0 and mt='+@mt+'') " & vbLf & _
+                "END TRY " & vbLf & _
+                "BEGIN CATCH " & vbLf & _
+                "IF @@TRANCOUNT > 0 ROLLBACK TRAN " & vbLf & _
+                "return " & vbLf & _
+                "END CATCH " & vbLf & _
+                "EXEC ('update ['+@lservername+'].['+@baza+'].dbo.MPRGlava set smartcommstatus=2 where smartcommstatus=1 and BrojR1=0 and mt='+@mts+'') " & vbLf & _
                 "IF @@ERROR <> 0 " & vbLf & _
                 "begin " & vbLf & _
+                "EXEC master.dbo.sp_droplinkedsrvlogin @lservername, NULL; " & vbLf & _
+                "EXEC master.dbo.sp_dropserver @lservername; " & vbLf & _
                 "return " & vbLf & _
                 "end " & vbLf & _
                 "--makni linked server nakon koristenja " & vbLf & _
@@ -290,7 +294,7 @@ Partial Module modSQLProcedure
                "SET @danas=GETDATE() " & vbLf & _
                "IF EXISTS (SELECT * FROM dbo.ZadnjaPromjena WHERE MT=@MT) " & vbLf & _
                "BEGIN " & vbLf & _
-               "UPDATE dbo.ZadnjaPromjena SET datum=@datum, datumDo=@datumDo WHERE @datum<datum " & vbLf & _
+               "UPDATE dbo.ZadnjaPromjena SET datum=@datum, datumDo=@datumDo WHERE MT=@MT AND @datum<datum " & vbLf & _
                "UPDATE dbo.ZadnjaPromjena SET datumDo=@datumDo WHERE MT=@MT " & vbLf & _
                "END " & vbLf & _
                "ELSE " & vbLf & _
