@@ -13,7 +13,8 @@ Partial Module modSQLProcedure
         End Try
         ' Rebuilds the recipe history of one article. @mt = -1 covers every location. Each recipe
         ' line gets a key of header id*line number*article, and its ingredients are joined into
-        ' one comma list. Rows are numbered by key then date. Each row is compared with the row
+        ' one comma list. Rows are numbered by header id, line number and article, as numbers,
+        ' then date. Each row is compared with the row
         ' holding the highest number among lower header ids, and only rows whose list differs (or
         ' that have no such row) are kept. The result is one row per distinct recipe, valid from
         ' minDat up to the next change's minDat. The last recipe runs to getdate(). The date
@@ -45,7 +46,7 @@ Partial Module modSQLProcedure
     "--select * from #sve2 order by unid,datum " & vbLf & _
     "if OBJECT_ID('tempdb..#sveTemp') is not null " & vbLf & _
     "drop table #sveTemp " & vbLf & _
-    "select ROW_NUMBER() over (order by unid,datum) as brojac ,* into #sveTemp from #sve2 where Datum>=@od_datuma and Datum<@do_datuma order by datum " & vbLf & _
+    "select ROW_NUMBER() over (order by Id,BrStavke,IDArtikla,datum) as brojac ,* into #sveTemp from #sve2 where Datum>=@od_datuma and Datum<@do_datuma order by datum " & vbLf & _
     "if OBJECT_ID('tempdb..#sve3') is not null " & vbLf & _
     "drop table #sve3 " & vbLf & _
     "select s.*, s2.norm as norm2 into #sve3 from #sveTemp s " & vbLf & _
@@ -289,7 +290,7 @@ Partial Module modSQLProcedure
     "DECLARE @godina AS INT " & vbLf & _
     "DECLARE @BrRacuna AS BIGINT " & vbLf & _
     "DECLARE @idrac AS BIGINT " & vbLf & _
-    "DECLARE @storno_iznos AS DECIMAL " & vbLf & _
+    "DECLARE @storno_iznos AS DECIMAL(18,2) " & vbLf & _
     "SET @novi_id=0 " & vbLf & _
     "SET @novi_idorg=0 " & vbLf & _
     "IF EXISTS (SELECT id FROM dbo.RacuniG WHERE IDOrg=@id) " & vbLf & _
