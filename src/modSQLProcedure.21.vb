@@ -168,7 +168,7 @@ Partial Module modSQLProcedure
 "WHEN '3' THEN convert(nvarchar(30),Artikli.Hrana) " & vbLf & _
 "WHEN '3' THEN Artikli.Naziv " & vbLf & _
 "ELSE Artikli.Naziv " & vbLf & _
-"END " & vbLf & _
+"END, Artikli.Naziv " & vbLf & _
 "end " & vbLf & _
 "if @hranapice=2 " & vbLf & _
 "begin " & vbLf & _
@@ -183,7 +183,7 @@ Partial Module modSQLProcedure
 "WHEN '3' THEN convert(nvarchar(30),Artikli.Hrana) " & vbLf & _
 "WHEN '3' THEN Artikli.Naziv " & vbLf & _
 "ELSE Artikli.Naziv " & vbLf & _
-"END " & vbLf & _
+"END, Artikli.Naziv " & vbLf & _
 "end " & vbLf & _
 "if @hranapice=3 " & vbLf & _
 "begin " & vbLf & _
@@ -198,7 +198,7 @@ Partial Module modSQLProcedure
 "WHEN '3' THEN convert(nvarchar(30),Artikli.Hrana) " & vbLf & _
 "WHEN '3' THEN Artikli.Naziv " & vbLf & _
 "ELSE Artikli.Naziv " & vbLf & _
-"END " & vbLf & _
+"END, Artikli.Naziv " & vbLf & _
 "end " & vbLf & _
 "end " & vbLf & _
 "else " & vbLf & _
@@ -216,7 +216,7 @@ Partial Module modSQLProcedure
 "WHEN '3' THEN convert(nvarchar(30),Artikli.Hrana) " & vbLf & _
 "WHEN '3' THEN Artikli.Naziv " & vbLf & _
 "ELSE Artikli.Naziv " & vbLf & _
-"END " & vbLf & _
+"END, Artikli.Naziv " & vbLf & _
 "end " & vbLf & _
 "if @hranapice=2 " & vbLf & _
 "begin " & vbLf & _
@@ -231,7 +231,7 @@ Partial Module modSQLProcedure
 "WHEN '3' THEN convert(nvarchar(30),Artikli.Hrana) " & vbLf & _
 "WHEN '3' THEN Artikli.Naziv " & vbLf & _
 "ELSE Artikli.Naziv " & vbLf & _
-"END " & vbLf & _
+"END, Artikli.Naziv " & vbLf & _
 "end " & vbLf & _
 "if @hranapice=3 " & vbLf & _
 "begin " & vbLf & _
@@ -246,7 +246,7 @@ Partial Module modSQLProcedure
 "WHEN '3' THEN convert(nvarchar(30),Artikli.Hrana) " & vbLf & _
 "WHEN '3' THEN Artikli.Naziv " & vbLf & _
 "ELSE Artikli.Naziv " & vbLf & _
-"END " & vbLf & _
+"END, Artikli.Naziv " & vbLf & _
 "end " & vbLf & _
 "end " & vbLf & _
 "DROP TABLE #tempstanje1 " & vbLf & _
