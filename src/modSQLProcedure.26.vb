@@ -448,10 +448,10 @@ Partial Module modSQLProcedure
             "SELECT IDSastojka IDArtikla, SUM(Kolicina) as Uk, 0 as UKKol, 0 as UkNC,0 UkUlaz,-SUM(Kolicina) UkIzlaz,0 as NbvUl,-SUM(Kolicina*nc) AS NBVIzl " & vbLf & _
             "from OtpremnicaN " & vbLf & _
             "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaN.ID = dbo.OtpremnicaG.ID " & vbLf & _
-            "LEFT JOIN Artikli on Artikli.ID=OtpremnicaN.IDArtikla " & vbLf & _
+            "LEFT JOIN Artikli on Artikli.ID=OtpremnicaN.IDSastojka " & vbLf & _
             "WHERE Artikli.vrsta not in (1,9,93,96) and mt = @mt " & vbLf & _
             "and Zakljuceno=1 and Storno=1 " & vbLf & _
-            "and DatumStorno  between @DatumInvUX and @dateEnd AND idartikla=@idartiklaX " & vbLf & _
+            "and DatumStorno  between @DatumInvUX and @dateEnd AND idsastojka=@idartiklaX " & vbLf & _
             "Group By OtpremnicaN.IDSastojka " & vbLf & _
             "union all " & vbLf & _
             "SELECT IDSastojka IDArtikla, SUM(Kolicina) as Uk, 0 as UKKol, 0 as UkNC,0 UkUlaz,-SUM(Kolicina) UkIzlaz,0 as NbvUl,-SUM(Kolicina*nc) AS NBVIzl " & vbLf & _
@@ -460,7 +460,7 @@ Partial Module modSQLProcedure
             "LEFT JOIN Artikli on Artikli.ID=OtpremnicaN.IDSastojka " & vbLf & _
             "WHERE Artikli.vrsta in (9,93,96) and mt = @mt " & vbLf & _
             "and Zakljuceno=1 and Storno=1 " & vbLf & _
-            "and DatumStorno BETWEEN @DatumInvTX and @dateEnd  AND idartikla=@idartiklaX " & vbLf & _
+            "and DatumStorno BETWEEN @DatumInvTX and @dateEnd  AND idsastojka=@idartiklaX " & vbLf & _
             "Group By OtpremnicaN.IDSastojka " & vbLf & _
             "UNION ALL " & vbLf & _
             "--IZDATNICE " & vbLf & _
@@ -679,7 +679,7 @@ Partial Module modSQLProcedure
             "LEFT JOIN dbo.IzdatniceG ON dbo.ambalaza_inventar.id_dokumenta = dbo.IzdatniceG.ID " & vbLf & _
             "where MT= @mt and vrsta_dokumenta = 6 " & vbLf & _
             "and Zakljuceno=1 " & vbLf & _
-            "AND DatumZaklj  between @DatumInvT and @dateEnd " & vbLf & _
+            "AND DatumZaklj  between @DatumInvT and @dateEnd AND id_artikla=@idartiklaX " & vbLf & _
             "Group By ambalaza_inventar.id_artikla " & vbLf & _
             "union all " & vbLf & _
             "--ambalaza i sitni inventar po izdatnicama storno " & vbLf & _
@@ -688,7 +688,7 @@ Partial Module modSQLProcedure
             "LEFT JOIN dbo.IzdatniceG ON dbo.ambalaza_inventar.id_dokumenta = dbo.IzdatniceG.ID " & vbLf & _
             "where MT= @mt and vrsta_dokumenta = 6 " & vbLf & _
             "and Zakljuceno=1 and Storno = 1 " & vbLf & _
-            "AND DatumStorno  between @DatumInvT and @dateEnd " & vbLf & _
+            "AND DatumStorno  between @DatumInvT and @dateEnd AND id_artikla=@idartiklaX " & vbLf & _
             "Group By ambalaza_inventar.id_artikla " & vbLf & _
             "union all " & vbLf & _
             "-- ambalaza i sitni inventar po otpremnicama " & vbLf & _
@@ -697,7 +697,7 @@ Partial Module modSQLProcedure
             "LEFT JOIN dbo.OtpremnicaG  ON dbo.ambalaza_inventar.id_dokumenta = dbo.OtpremnicaG.ID " & vbLf & _
             "where MT= @mt and vrsta_dokumenta = 5 " & vbLf & _
             "and Zakljuceno=1 " & vbLf & _
-            "AND DatumZaklj  between @DatumInvT and @dateEnd " & vbLf & _
+            "AND DatumZaklj  between @DatumInvT and @dateEnd AND id_artikla=@idartiklaX " & vbLf & _
             "Group By ambalaza_inventar.id_artikla " & vbLf & _
             "union all " & vbLf & _
             "--ambalaza i sitni inventar po otpremnicama storno " & vbLf & _
@@ -706,7 +706,7 @@ Partial Module modSQLProcedure
             "LEFT JOIN dbo.OtpremnicaG ON dbo.ambalaza_inventar.id_dokumenta = dbo.OtpremnicaG.ID " & vbLf & _
             "where MT= @mt and vrsta_dokumenta = 5 " & vbLf & _
             "and Zakljuceno=1 and Storno = 1 " & vbLf & _
-            "AND DatumStorno  between @DatumInvT and @dateEnd " & vbLf & _
+            "AND DatumStorno  between @DatumInvT and @dateEnd AND id_artikla=@idartiklaX " & vbLf & _
             "Group By ambalaza_inventar.id_artikla " & vbLf & _
             ")x)y " & vbLf & _
             "WHERE #tempstanje.IDArtikla =@idartiklaX " & vbLf & _
@@ -1191,7 +1191,7 @@ Partial Module modSQLProcedure
             "Group By inventuraS.IDArtikla " & vbLf & _
             "UNION all " & vbLf & _
             "-- INVENTURA USKLA?ENEJ STORNO " & vbLf & _
-            "SELECT IDArtikla, sum(KolicinaPoslije-KolicinaPrije) as Uk, sum(KolicinaPoslije-KolicinaPrije) as UkKol, sum((KolicinaPoslije-KolicinaPrije) * NC) as UkNC ,sum(KolicinaPoslije-KolicinaPrije) UkUlaz,0 UkIzlaz,sum((KolicinaPoslije-KolicinaPrije)*nc) as NbvUl,0 AS NBVIzl " & vbLf & _
+            "SELECT IDArtikla, -sum(KolicinaPoslije-KolicinaPrije) as Uk, -sum(KolicinaPoslije-KolicinaPrije) as UkKol, -sum((KolicinaPoslije-KolicinaPrije) * NC) as UkNC ,-sum(KolicinaPoslije-KolicinaPrije) UkUlaz,0 UkIzlaz,-sum((KolicinaPoslije-KolicinaPrije)*nc) as NbvUl,0 AS NBVIzl " & vbLf & _
             "from InventuraS " & vbLf & _
             "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
             "WHERE VrstaSkladista = 'U' and MT= @MT AND VrstaInventure =0 " & vbLf & _
@@ -1199,7 +1199,7 @@ Partial Module modSQLProcedure
             "and DatumStorno between @DatumInvU and @dateEnd " & vbLf & _
             "Group By inventuraS.IDArtikla " & vbLf & _
             "UNION ALL " & vbLf & _
-            "SELECT IDArtikla, sum(KolicinaPoslije-KolicinaPrije) as Uk, sum(KolicinaPoslije-KolicinaPrije) as UkKol, sum((KolicinaPoslije-KolicinaPrije) * NC) as UkNC ,sum(KolicinaPoslije-KolicinaPrije) UkUlaz,0 UkIzlaz,sum((KolicinaPoslije-KolicinaPrije)*nc) as NbvUl,0 AS NBVIzl " & vbLf & _
+            "SELECT IDArtikla, -sum(KolicinaPoslije-KolicinaPrije) as Uk, -sum(KolicinaPoslije-KolicinaPrije) as UkKol, -sum((KolicinaPoslije-KolicinaPrije) * NC) as UkNC ,-sum(KolicinaPoslije-KolicinaPrije) UkUlaz,0 UkIzlaz,-sum((KolicinaPoslije-KolicinaPrije)*nc) as NbvUl,0 AS NBVIzl " & vbLf & _
             "from InventuraS " & vbLf & _
             "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
             "WHERE VrstaSkladista <> 'U' and MT= @MT AND VrstaInventure =0 " & vbLf & _
