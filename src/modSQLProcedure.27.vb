@@ -77,7 +77,7 @@ Partial Module modSQLProcedure
                     "where VrstaSkladista = 'U' and MT= @MT " & vbLf & _
                     "and Zakljuceno=1 " & vbLf & _
                     "AND Datumzaklj between @DatumInvU and @dateEnd " & vbLf & _
-                    "Group By PrimkeS.IDArtikla,cast(floor(cast(primkeg.Datum  as float)) as datetime) " & vbLf & _
+                    "Group By PrimkeS.IDArtikla,cast(floor(cast(primkeg.DatumZaklj  as float)) as datetime) " & vbLf & _
                     "UNION all " & vbLf & _
                     "SELECT 'PRIMKA STORNO' dok,MIN(primkeg.BrojPrimke ) broj,IDArtikla, -SUM(Kolicina) as Uk, -Sum(Kolicina) as UKKol, -Sum(Kolicina*NC) as UkNC,-Sum(Kolicina) as UKUlaz,0 UkIzlaz ,cast(floor(cast(MAX(primkeg.DatumStorno)  as float)) as datetime) datum " & vbLf & _
                     "from PrimkeS " & vbLf & _
@@ -93,7 +93,7 @@ Partial Module modSQLProcedure
                     "where VrstaSkladista <> 'U' and MT= @MT " & vbLf & _
                     "and Zakljuceno=1 " & vbLf & _
                     "AND DatumZaklj between @DatumInvT and @dateEnd " & vbLf & _
-                    "Group By PrimkeS.IDArtikla,cast(floor(cast(primkeg.Datum  as float)) as datetime) " & vbLf & _
+                    "Group By PrimkeS.IDArtikla,cast(floor(cast(primkeg.DatumZaklj  as float)) as datetime) " & vbLf & _
                     "UNION ALL " & vbLf & _
                     "SELECT 'PRIMKA STORNO' dok,MIN(primkeg.BrojPrimke ) broj,IDArtikla, -SUM(Kolicina) as Uk, -Sum(Kolicina) as UKKol, -Sum(Kolicina*NC) as UkNC,-Sum(Kolicina) as UKUlaz,0 UkIzlaz ,cast(floor(cast(MAX(primkeg.DatumStorno)  as float)) as datetime) datum " & vbLf & _
                     "from PrimkeS " & vbLf & _
@@ -308,17 +308,17 @@ Partial Module modSQLProcedure
                     "from OtpremnicaS " & vbLf & _
                     "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaS.ID = dbo.OtpremnicaG.ID " & vbLf & _
                     "WHERE VrstaSkladista = 'U' and MT= @MT " & vbLf & _
-                    "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                    "and Zakljuceno=1 " & vbLf & _
                     "and Datum between @DatumInvU and @dateEnd " & vbLf & _
                     "Group By OtpremnicaS.IDArtikla ,cast(floor(cast(dbo.OtpremnicaG   .Datum  as float)) as datetime) " & vbLf & _
                     "UNION ALL " & vbLf & _
-                    "SELECT 'OTPREMNICA STORNO' dok,MIN(dbo.OtpremnicaG .Broj ) broj,IDArtikla, SUM(Kolicina) as Uk, 0 as UKKol, 0 as UkNC,0 UkUlaz,-SUM(Kolicina) UkIzlaz ,cast(floor(cast(MAX(otpremnicag.DatumZaklj)  as float)) as datetime) datum " & vbLf & _
+                    "SELECT 'OTPREMNICA STORNO' dok,MIN(dbo.OtpremnicaG .Broj ) broj,IDArtikla, SUM(Kolicina) as Uk, 0 as UKKol, 0 as UkNC,0 UkUlaz,-SUM(Kolicina) UkIzlaz ,cast(floor(cast(MAX(otpremnicag.DatumStorno)  as float)) as datetime) datum " & vbLf & _
                     "from OtpremnicaS " & vbLf & _
                     "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaS.ID = dbo.OtpremnicaG.ID " & vbLf & _
                     "WHERE VrstaSkladista = 'U' and MT= @MT " & vbLf & _
-                    "and Zakljuceno=1 " & vbLf & _
-                    "and DatumZaklj between @DatumInvU and @dateEnd " & vbLf & _
-                    "Group By OtpremnicaS.IDArtikla ,cast(floor(cast(dbo.OtpremnicaG   .DatumZaklj  as float)) as datetime) " & vbLf & _
+                    "and Zakljuceno=1 AND storno=1 " & vbLf & _
+                    "and DatumStorno between @DatumInvU and @dateEnd " & vbLf & _
+                    "Group By OtpremnicaS.IDArtikla ,cast(floor(cast(dbo.OtpremnicaG   .DatumStorno  as float)) as datetime) " & vbLf & _
                     "UNION ALL " & vbLf & _
                     "SELECT 'OTPREMNICA' dok,MIN(dbo.OtpremnicaG .Broj ) broj,IDArtikla, -SUM(Kolicina) as Uk, 0 as UKKol, 0 as UkNC,0 UkUlaz,SUM(Kolicina) UkIzlaz,cast(floor(cast(MAX(otpremnicag.DatumZaklj)  as float)) as datetime) datum " & vbLf & _
                     "from OtpremnicaS " & vbLf & _
@@ -461,7 +461,7 @@ Partial Module modSQLProcedure
                     "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
                     "WHERE VrstaSkladista = 'T' and MT= @MT AND VrstaInventure=1 AND inventuras.id<>@IDInventureT " & vbLf & _
                     "and Zakljuceno=1 " & vbLf & _
-                    "and DatumZaklj between @DatumInvU and @dateEnd " & vbLf & _
+                    "and DatumZaklj between @DatumInvT and @dateEnd " & vbLf & _
                     "Group By inventuraS.IDArtikla,cast(floor(cast(dbo.InventuraG  .DatumZaklj  as float)) as datetime) " & vbLf & _
                     "UNION ALL " & vbLf & _
                     "--INVENTURA Uskla?enja " & vbLf & _
@@ -473,7 +473,7 @@ Partial Module modSQLProcedure
                     "and DatumZaklj between @DatumInvU and @dateEnd " & vbLf & _
                     "Group By inventuraS.IDArtikla,cast(floor(cast(dbo.InventuraG  .DatumZaklj  as float)) as datetime) " & vbLf & _
                     "UNION ALL " & vbLf & _
-                    "SELECT 'INVENTURA - USKLA?ENJE STORNO' dok,MIN(dbo.InventuraG.BrInventure ) broj,IDArtikla, sum(KolicinaPoslije-KolicinaPrije) as Uk, sum(KolicinaPoslije-KolicinaPrije) as UkKol, sum((KolicinaPoslije-KolicinaPrije) * NC) as UkNC ,sum(KolicinaPoslije-KolicinaPrije) UkUlaz,0 UkIzlaz,cast(floor(cast(MAX(dbo.InventuraG .DatumStorno)  as float)) as datetime) datum " & vbLf & _
+                    "SELECT 'INVENTURA - USKLA?ENJE STORNO' dok,MIN(dbo.InventuraG.BrInventure ) broj,IDArtikla, -sum(KolicinaPoslije-KolicinaPrije) as Uk, -sum(KolicinaPoslije-KolicinaPrije) as UkKol, -sum((KolicinaPoslije-KolicinaPrije) * NC) as UkNC ,-sum(KolicinaPoslije-KolicinaPrije) UkUlaz,0 UkIzlaz,cast(floor(cast(MAX(dbo.InventuraG .DatumStorno)  as float)) as datetime) datum " & vbLf & _
                     "from InventuraS " & vbLf & _
                     "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
                     "WHERE VrstaSkladista = 'U' and MT= @MT AND VrstaInventure=0 " & vbLf & _
@@ -489,7 +489,7 @@ Partial Module modSQLProcedure
                     "and DatumZaklj between @DatumInvT and @dateEnd " & vbLf & _
                     "Group By inventuraS.IDArtikla,cast(floor(cast(dbo.InventuraG  .DatumZaklj  as float)) as datetime) " & vbLf & _
                     "UNION ALL " & vbLf & _
-                    "SELECT 'INVENTURA - USKLA?ENJE STORNO' dok,MIN(dbo.InventuraG.BrInventure ) broj,IDArtikla, sum(KolicinaPoslije-KolicinaPrije) as Uk, sum(KolicinaPoslije-KolicinaPrije) as UkKol, sum((KolicinaPoslije-KolicinaPrije) * NC) as UkNC ,sum(KolicinaPoslije-KolicinaPrije) UkUlaz,0 UkIzlaz,cast(floor(cast(MAX(dbo.InventuraG .DatumStorno)  as float)) as datetime) datum " & vbLf & _
+                    "SELECT 'INVENTURA - USKLA?ENJE STORNO' dok,MIN(dbo.InventuraG.BrInventure ) broj,IDArtikla, -sum(KolicinaPoslije-KolicinaPrije) as Uk, -sum(KolicinaPoslije-KolicinaPrije) as UkKol, -sum((KolicinaPoslije-KolicinaPrije) * NC) as UkNC ,-sum(KolicinaPoslije-KolicinaPrije) UkUlaz,0 UkIzlaz,cast(floor(cast(MAX(dbo.InventuraG .DatumStorno)  as float)) as datetime) datum " & vbLf & _
                     "from InventuraS " & vbLf & _
                     "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
                     "WHERE VrstaSkladista <> 'U' and MT= @MT AND VrstaInventure=0 " & vbLf & _
