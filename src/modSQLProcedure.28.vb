@@ -59,6 +59,7 @@ Partial Module modSQLProcedure
 "SELECT 12 ident,'ZAPISNIK O PROMJENI CIJENE' vrstadok,ID,BrojZapisnika  brojdok,Datum datumdok FROM dbo.ZapisnikG  WHERE mt=@MT AND datum<=@datum AND Zakljuceno =0 and VrstaSkladista=@VrstaSkladista and Godina=@Godina " + vbLf + _
 "UNION ALL " + vbLf + _
 "SELECT 13 ident,'KALKULACIJA' vrstadok,ID,Broj  brojdok,Datum datumdok FROM dbo.KalkulacijeG  WHERE mt=@MT AND datum<=@datum AND Zakljuceno =0 and Godina=@Godina)X " + vbLf + _
+"ORDER BY ident " + vbLf + _
 "end " + vbLf + _
 "else " + vbLf + _
 "SELECT vrstadok ,brojdok ,ID,datumdok  FROM " + vbLf + _
