@@ -679,10 +679,10 @@ Partial Module modSQLProcedure
             & "datum datum " & vbLf _
             & "from " & vbLf _
             & "MprNorm " & vbLf _
-            & "--INNER JOIN  artikli ON mprnorm.idsastojka=artikli.id " & vbLf _
+            & "INNER JOIN  artikli ON mprnorm.idsastojka=artikli.id " & vbLf _
             & "inner JOIN   (select ID, Datum from dbo.MPRGlava where datum between @DatumInvU and @dateEnd and mt = @mt) mprglava ON dbo.MPRNorm.Id = MPRGlava.ID " & vbLf _
-            & "--WHERE " & vbLf _
-            & "--     Vrsta IN (2,3) --and " & vbLf _
+            & "WHERE " & vbLf _
+            & "     Vrsta IN (2,3) --and " & vbLf _
             & "--(idsastojka =@idartikla)-- OR @idartikla=0) " & vbLf _
             & "Group By MprNorm.IDSastojka,datum " & vbLf _
             & "insert into #tempRezultati " & vbLf _
@@ -795,7 +795,7 @@ Partial Module modSQLProcedure
             & "INNER JOIN  dbo.ProizvodnjaG ON dbo.ProizvodnjaN.ID = dbo.ProizvodnjaG.ID " & vbLf _
             & "WHERE VrstaSkladista <> 'U' and MT= @MT " & vbLf _
             & "and Zakljuceno=1 AND storno=1 " & vbLf _
-            & "and DatumStorno  between @DatumInvU and @dateEnd AND Vrsta IN (9,96,93) --AND(idsastojka =@idartikla) " & vbLf _
+            & "and DatumStorno  between @DatumInvT and @dateEnd AND Vrsta IN (9,96,93) --AND(idsastojka =@idartikla) " & vbLf _
             & "Group By ProizvodnjaN.IDSastojka,dbo.ProizvodnjaG.DatumStorno " & vbLf _
             & "END " & vbLf _
             & "--select getdate() " & vbLf _
