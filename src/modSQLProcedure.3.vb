@@ -390,7 +390,7 @@ Partial Module modSQLProcedure
      "where (mt=@mt or @mt=-1) and zakljuceno=1 and storno=0 and datumZaklj between @datum_od and @datum_do " & vbLf & _
      "group by mt, year(datumZaklj),  month(datumZaklj) " & vbLf & _
      "insert into #rez (rb, mt, godina, mjesec, opis, iznos, redoslijed) " & vbLf & _
-     "select 2, mt, year(datumStorno) godina, month(datumStorno) mjesec,  'Veleprodaja - storno ', isnull(sum(kolicina * vpc),0) nabava,3 " & vbLf & _
+     "select 2, mt, year(datumStorno) godina, month(datumStorno) mjesec,  'Veleprodaja - storno ', isnull(-sum(kolicina * vpc),0) nabava,3 " & vbLf & _
      "from VPRGlava inner join VPRStavke on VPRGlava.id=VPRStavke.ID " & vbLf & _
      "where (mt=@mt or @mt=-1) and zakljuceno=1 and storno=1 and datumStorno between @datum_od and @datum_do " & vbLf & _
      "group by mt, year(datumStorno),  month(datumStorno) " & vbLf & _
