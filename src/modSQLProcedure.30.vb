@@ -522,7 +522,7 @@ Partial Module modSQLProcedure
         vbLf & "INNER JOIN  dbo.ProizvodnjaG ON dbo.ProizvodnjaN.ID = dbo.ProizvodnjaG.ID " & _
         vbLf & "WHERE VrstaSkladista <> 'U' and MT= @MT " & _
         vbLf & "and Zakljuceno=1 AND storno=1 " & _
-        vbLf & "and DatumStorno  between @DatumInvU and @dateEnd AND (idsastojka =@idartikla) " & _
+        vbLf & "and DatumStorno  between @DatumInvT and @dateEnd AND (idsastojka =@idartikla) " & _
         vbLf & "Group By ProizvodnjaN.IDSastojka,dbo.ProizvodnjaG.DatumStorno " & _
         vbLf & "--ambalaža po primkama " & _
         vbLf & "insert into #tempRezultati " & _
