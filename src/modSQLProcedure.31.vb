@@ -46,7 +46,7 @@ Partial Module modSQLProcedure
                "ORDER BY LockDatum DESC " & vbLf &
                "if @zadnji_lock IS NULL " & vbLf &
                "set @DatumLock =@dateStart " & vbLf &
-               "else if @zadnji_lock < @dateStart " & vbLf &
+               "else if @zadnji_lock <= @dateStart " & vbLf &
                "set @DatumLock =@dateStart " & vbLf &
                "else if @zadnji_lock > @dateStart " & vbLf &
                "set @DatumLock = @zadnji_lock " & vbLf &
@@ -216,7 +216,7 @@ Partial Module modSQLProcedure
                "FROM dbo.H_Norm rn " & vbLf &
                "LEFT JOIN dbo.H_glava rg ON rn.id=rg.ID " & vbLf &
                "WHERE rg.Datum BETWEEN @DatumLock AND @DateEnd AND rg.mt=@MT " & vbLf &
-               "UPDATE dbo.H_Stavke SET NC = case when vrsta<>4 then case when vrsta<>9 and vrsta<>96 then ISNULL(x.NormNC,0) else (SELECT TOP 1 ISNULL(NC,0) FROM #tempstanjeX tsx WHERE tsx.idartikla=rs.idartikla and tsx.datum<=rg.datum ORDER BY tsx.Datum DESC ) end else ISNULL(ROUND(x.NormNC /Kolicina,5),0) END " & vbLf &
+               "UPDATE dbo.H_Stavke SET NC = case when vrsta<>4 then case when vrsta<>9 and vrsta<>96 then ISNULL(x.NormNC,0) else isnull((SELECT TOP 1 ISNULL(NC,0) FROM #tempstanjeX tsx WHERE tsx.idartikla=rs.idartikla and tsx.datum<=rg.datum ORDER BY tsx.Datum DESC ),0) end else ISNULL(ROUND(x.NormNC /Kolicina,5),0) END " & vbLf &
                "from H_Stavke rs left join " & vbLf &
                "(Select H_Norm.ID,H_Norm.BrStavke, CASE WHEN MAX(artikli.vrsta)<>4 THEN Sum(ISNULL(Normativ,0)*ISNULL(NC,0)) ELSE Sum(ISNULL(Normativ,0)*ISNULL(NC,0)*ISNULL(kolicina,0)) END as NormNC from dbo.H_Norm LEFT JOIN dbo.Artikli ON dbo.H_Norm .Idartikla = dbo.Artikli.ID " & vbLf &
                "where H_Norm.ID in (Select dbo.H_Glava. ID from H_glava " & vbLf &
@@ -242,7 +242,7 @@ Partial Module modSQLProcedure
                "LEFT JOIN dbo.OtpremnicaG rg ON rn.id=rg.ID " & vbLf &
                "WHERE rg.datumzaklj BETWEEN @DatumLock AND @DateEnd AND rg.mt=@MT " & vbLf &
                "-- UPDATE Otpremnice stavke iz normativa " & vbLf &
-               "UPDATE dbo.OtpremnicaS SET nc=ISNULL(onorm.nbv/rn.Kolicina,rn.nc) " & vbLf &
+               "UPDATE dbo.OtpremnicaS SET nc=ISNULL(onorm.nbv/NULLIF(rn.Kolicina,0),rn.nc) " & vbLf &
                "FROM dbo.OtpremnicaS rn " & vbLf &
                "INNER JOIN (SELECT id,brstavke,MAX(idartikla) idartikla,SUM(kolicina*normativnetto*nc) nbv FROM dbo.OtpremnicaN GROUP BY ID,BrStavke) onorm ON rn.id=onorm.id AND rn.BrStavke=onorm.brstavke " & vbLf &
                "LEFT JOIN dbo.OtpremnicaG rg ON rn.id=rg.ID " & vbLf &
