@@ -684,7 +684,7 @@ Partial Public Class frmKasaUgo_1024
         lblTime.Text = "s: " & ts.Seconds & " m: " & ts.Milliseconds
     End Sub
 
-    Private Sub gantner_zatvori_klijent(ByVal klijent As System.ServiceModel.ICommunicationObject)
+    Friend Shared Sub gantner_zatvori_klijent(ByVal klijent As System.ServiceModel.ICommunicationObject)
         If klijent Is Nothing Then Return
         Try
             If klijent.State = System.ServiceModel.CommunicationState.Faulted Then

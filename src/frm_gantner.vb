@@ -9,7 +9,7 @@ Public Class frm_gantner
 
         lbl_gantner_ver.Text = ws_tmp.ServiceInfo().ToString
 
-        ZatvoriKlijent(ws_tmp)
+        frmKasaUgo_1024.gantner_zatvori_klijent(ws_tmp)
         ws_tmp = Nothing
 
 
@@ -86,12 +86,12 @@ Public Class frm_gantner
                 ' setting.
                 moj_msgbox(ex.Message & vbLf & iow.Endpoint.Address.ToString & vbLf & ws.Endpoint.Address.ToString, "GANTNER", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Finally
-                ZatvoriKlijent(ws)
-                ZatvoriKlijent(iow)
+                frmKasaUgo_1024.gantner_zatvori_klijent(ws)
+                frmKasaUgo_1024.gantner_zatvori_klijent(iow)
             End Try
         Else
-            ZatvoriKlijent(ws)
-            ZatvoriKlijent(iow)
+            frmKasaUgo_1024.gantner_zatvori_klijent(ws)
+            frmKasaUgo_1024.gantner_zatvori_klijent(iow)
             gantner_registracija_medija = Nothing
             Exit Function
         End If
@@ -106,7 +106,7 @@ Public Class frm_gantner
         Dim ws_tmp As New SmartNET_web_service.SNACFacadeServiceClient
         ws_tmp.Endpoint.Address = New System.ServiceModel.EndpointAddress(GetSetting(myEXEname, "Param", "SNACFacadeServiceClient", ""))
         Dim resp = ws_tmp.SaleDelete(id_transakcije)
-        ZatvoriKlijent(ws_tmp)
+        frmKasaUgo_1024.gantner_zatvori_klijent(ws_tmp)
 
         ' Response code 3 counts as deleted, as does the IsDeleted flag.
         If resp.ResponseCode = 3 Then
@@ -145,7 +145,7 @@ Public Class frm_gantner
                 Dim info = ws.MediumInfo(mediud_id.MediumNumber)
 
                 ws.Close()
-                ZatvoriKlijent(iow)
+                frmKasaUgo_1024.gantner_zatvori_klijent(iow)
 
                 Return info
             Catch ex As Exception
@@ -170,17 +170,5 @@ Public Class frm_gantner
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs)
 
-    End Sub
-
-    Private Sub ZatvoriKlijent(ByVal klijent As ICommunicationObject)
-        Try
-            If klijent.State = CommunicationState.Faulted Then
-                klijent.Abort()
-            Else
-                klijent.Close()
-            End If
-        Catch
-            klijent.Abort()
-        End Try
     End Sub
 End Class
