@@ -248,7 +248,10 @@ Partial Module modPOSIspisi
 
                 ' The second line gives quantities in the secondary unit by dividing by
                 ' KoefJMJDodatno. For example, 12 pieces with a coefficient of 6 print as 2.000.
-                s = s & "(" & Mid(Tablica.Rows(i)("NazivJMJ"), 1, 8).ToString.PadRight(8, " ") & " " & Format(Tablica.Rows(i)("KoefJMJDodatno"), "#,##0.000000").ToString.PadLeft(9) & ") " & Format((Tablica.Rows(i)("Kolicina") / Tablica.Rows(i)("KoefJMJDodatno")), "#,##0.000").ToString.PadLeft(7) & " " & Format((Tablica.Rows(i)("KolicinaNesukladno") / Tablica.Rows(i)("KoefJMJDodatno")), "#,##0.000").ToString.PadLeft(6) & " " & Format((Tablica.Rows(i)("MPC")), "#,##0.00").ToString.PadLeft(6) & vbLf
+                ' An article with no coefficient (NULL or 0) gets no second line.
+                If Not IsDBNull(Tablica.Rows(i)("KoefJMJDodatno")) AndAlso Tablica.Rows(i)("KoefJMJDodatno") <> 0 Then
+                    s = s & "(" & Mid(Tablica.Rows(i)("NazivJMJ"), 1, 8).ToString.PadRight(8, " ") & " " & Format(Tablica.Rows(i)("KoefJMJDodatno"), "#,##0.000000").ToString.PadLeft(9) & ") " & Format((Tablica.Rows(i)("Kolicina") / Tablica.Rows(i)("KoefJMJDodatno")), "#,##0.000").ToString.PadLeft(7) & " " & Format((Tablica.Rows(i)("KolicinaNesukladno") / Tablica.Rows(i)("KoefJMJDodatno")), "#,##0.000").ToString.PadLeft(6) & " " & Format((Tablica.Rows(i)("MPC")), "#,##0.00").ToString.PadLeft(6) & vbLf
+                End If
 
                 For j = 1 To myPrinter.ZnakovaUredu
                     s = s & "-"
