@@ -323,8 +323,11 @@ Partial Module modPOSIspisi
 
                 zapis = zapis & Mid(NazivArtikla, 1, 27).ToString.PadRight(27, " ") & " " & Format(DT.Rows(i)("Kolicina"), "#,##0.000").ToString.PadLeft(14) & vbLf
                 ' Shows the quantity converted by the extra-unit coefficient, so 12 counted with
-                ' coefficient 6 prints 2.000.
-                zapis = zapis & "( " & Mid(DTartikli.Rows(0)("NazivJMJ"), 1, 11).ToString.PadRight(11, " ") & " " & Format(DTartikli.Rows(0)("KoefJMJDodatno"), "#,##0.000000").ToString.PadLeft(10) & " )  " & Format(DT.Rows(i)("Kolicina") / DTartikli.Rows(0)("KoefJMJDodatno"), "#,##0.000").ToString.PadLeft(14) & vbLf
+                ' coefficient 6 prints 2.000. An article with no coefficient (NULL or 0) gets no
+                ' such line.
+                If Not IsDBNull(DTartikli.Rows(0)("KoefJMJDodatno")) AndAlso DTartikli.Rows(0)("KoefJMJDodatno") <> 0 Then
+                    zapis = zapis & "( " & Mid(DTartikli.Rows(0)("NazivJMJ"), 1, 11).ToString.PadRight(11, " ") & " " & Format(DTartikli.Rows(0)("KoefJMJDodatno"), "#,##0.000000").ToString.PadLeft(10) & " )  " & Format(DT.Rows(i)("Kolicina") / DTartikli.Rows(0)("KoefJMJDodatno"), "#,##0.000").ToString.PadLeft(14) & vbLf
+                End If
                 For j As Integer = 1 To myPrinter.ZnakovaUredu
                     zapis = zapis & "-"
                 Next
