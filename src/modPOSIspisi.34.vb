@@ -29,6 +29,7 @@ Partial Module modPOSIspisi
         Dim PDV13legal As System.Data.DataTable
         Dim PDV08legal As System.Data.DataTable
         Dim Stopa1, Stopa2 As Decimal
+        Dim PoStopi As Boolean = (mSUSPDV <> 0 And BrStavke = 99999 And Not BezPoreza)
         Dim kategorijap As String
         Dim Komadi As System.Data.DataTable
         Dim KomadiTemp As System.Data.DataTable
@@ -213,11 +214,11 @@ Partial Module modPOSIspisi
                 If DataUkupno.Rows(0).Item("Iznos") = 0 Then
                     Dim poreziPDV As System.Data.DataTable
                     poreziPDV = Nothing
-                    ' Only the first matching row per article is used. If one article appears on
-                    ' the receipt with two tax ids or rates, the later ones are ignored for every
-                    ' line of that article.
+                    ' The first matching row per article is used. When Stavke carries the line's VAT
+                    ' rate, the match also requires that rate, so an article sold at two VAT rates
+                    ' gets its own row.
                     For b = 0 To PDV13legal.Rows.Count - 1
-                        If PDV13legal.Rows(b).Item("IDArtikla") = Stavke.Rows(i).Item("IDArtikla") Then
+                        If PDV13legal.Rows(b).Item("IDArtikla") = Stavke.Rows(i).Item("IDArtikla") AndAlso (Not PoStopi OrElse PDV13legal.Rows(b).Item("Stopa") = Stavke.Rows(i).Item("Stopa")) Then
                             poreziPDV = SelectResult("select kategorija,neopornapomena from porezipdv where ID=" & PDV13legal.Rows(b).Item("PorezID"))
                             Stopa1 = PDV13legal.Rows(b).Item("Stopa")
 
@@ -497,7 +498,7 @@ Partial Module modPOSIspisi
                         ' with a non-zero quantity.
                         Dim PDV As System.Data.DataTable = Nothing
                         For b = 0 To PDV13legal.Rows.Count - 1
-                            If PDV13legal.Rows(b).Item("IDArtikla") = Stavke.Rows(i).Item("IDArtikla") Then
+                            If PDV13legal.Rows(b).Item("IDArtikla") = Stavke.Rows(i).Item("IDArtikla") AndAlso (Not PoStopi OrElse PDV13legal.Rows(b).Item("Stopa") = Stavke.Rows(i).Item("Stopa")) Then
                                 PDV = SelectResult("select kategorija,neopornapomena from porezipdv where ID=" & PDV13legal.Rows(b).Item("PorezID"))
                                 Stopa1 = PDV13legal.Rows(b).Item("Stopa")
 
