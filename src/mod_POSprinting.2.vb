@@ -121,6 +121,8 @@ Partial Module mod_POSprinting
                 End If
 
                 For i = 0 To ds.Rows.Count - 1
+                    sStraniArtikalNaziv = ""
+                    sAkcija = ""
 
                     ' The filtered receipt total selects one of two layouts. At 0, every row is
                     ' printed, zero quantities included, and the name prefers Artikli.NazivKasa.
