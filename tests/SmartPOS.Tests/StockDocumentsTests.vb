@@ -490,6 +490,24 @@ Public Class StockDocumentsTests
     End Sub
 
     <Fact>
+    Public Sub Return_slip_prints_the_line_and_totals_of_an_article_without_a_unit_coefficient()
+        ' An article whose secondary-unit coefficient is empty (NULL), as the head office's data can give it.
+        Dim kava = Artikl("JM Kava 250g", 9, "3850000062091")
+        db.Exec("UPDATE Artikli SET KoefJMJDodatno=NULL WHERE ID=@p0", kava)
+        db.Exec("INSERT INTO PovratG (MT,Godina,BrojPovrata,Datum,Zakljuceno,VrstaSkladista,Napomena) VALUES (1,@p0,6291,@p1,1,'T','JM 6291')", Date.Today.Year, Date.Today)
+        Dim dok = CLng(db.Exec("SELECT MAX(ID) FROM PovratG WHERE BrojPovrata=6291"))
+        db.Exec("INSERT INTO PovratS (IDGlave,IDArtikla,BrStavke,Kolicina,KolicinaNesukladno,MPC) VALUES (@p0,@p1,1,4,1,3.5)", dok, kava)
+        Using p1 As New Postavka("POSPrinter", "JM SANK"), p2 As New Postavka("BrKase", "62"), d As New Dialogs(DialogResult.Yes), c = Kultura()
+            Sank()
+            modPOSIspisi.IspisPovrata(dok)
+        End Using
+        Dim ispis = IO.Directory.GetFiles(db.Spool, "*", IO.SearchOption.AllDirectories).Select(Function(x) IO.File.ReadAllText(x)).LastOrDefault(Function(x) x.Contains("JM Kava 250g"))
+        Assert.NotNull(ispis)
+        ' 4 x 3,50 returned, 1 of them non-conforming.
+        Assert.Contains(Global.SmartPOS.My.Resources.UKUPNI_IZNOS0 & "14,00".PadLeft(10), ispis)
+    End Sub
+
+    <Fact>
     Public Sub Stock_count_for_head_office_is_entered_by_department_corrected_and_printed()
         Dim sol = Artikl("JM Sol 1kg", 9, "3850000062071")
         Dim secer = Artikl("JM Secer 1kg", 9, "3850000062072")
