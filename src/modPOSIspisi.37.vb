@@ -13,7 +13,7 @@ Partial Module modPOSIspisi
     Public Sub IspisObracunaA4(ByVal mMT As Long, ByVal mBrKase As Integer, ByVal mVrstaObracuna As Integer, ByVal mDatumOd As Date, ByVal mDatumDo As Date)
         Dim mDTPlac, mDTPovNak, mDTAmbalaza, mDTPorezi, mDTPlacVir, mDtVirPorezi, mDTAmbAVir As DataTable
         Dim mDTNazivMT As DataTable
-        Dim rptPregFin As rptPregledFin
+        Dim rptPregFin As rptPregledFin = Nothing
         Dim mSQLWhere As String
         Dim mDTArtikli As DataTable
         Dim mPovNak, mPovNakVir As Decimal
@@ -282,13 +282,17 @@ Partial Module modPOSIspisi
             End If
             'sam izostavio prodane artikle
             If Not mIspisPLU = 0 Then
+                ' Periodic and final reports read the sold items from the MPR tables, like their
+                ' totals; every report takes only the receipts of its date range.
+                Dim mTabS As String = "RacuniS", mTabG As String = "RacuniG"
+                If mVrstaObracuna = 2 Or mVrstaObracuna = 3 Then mTabS = "MPRStavke" : mTabG = "MPRGlava"
                 ' Items are grouped by Popust as well. The same article sold with two different
                 ' discounts therefore gives two rows with the same IDArtikla.
                 mSQLWhere = " SELECT y.IDArtikla,y.Naziv,y.NazivArtikla,y.Odjel,y.Hrana,y.kol,y.Izn, x.EAN " & _
                                 "from (Select  RacuniS.idartikla," & mWrite2 & ",Artikli.Odjel, Artikli.Hrana," & _
                                 "sum(RacuniS.kolicina) as kol, sum(RacuniS.Iznos) as Izn " & _
-                                " from  RacuniS inner join Artikli on RacuniS.IDArtikla=Artikli.ID  " & _
-                                " where RacuniS.ID IN (Select ID from RacuniG where MT=" & mMT & " AND Kasa=" & mBrKase & ") " & _
+                                " from  " & mTabS & " RacuniS inner join Artikli on RacuniS.IDArtikla=Artikli.ID  " & _
+                                " where RacuniS.ID IN (Select ID from " & mTabG & " where MT=" & mMT & " AND Kasa=" & mBrKase & " and Datum between '" & Format(mDatumOd, "yyyy-MM-dd 00:00:00") & "' and '" & Format(mDatumDo, "yyyy-MM-dd 23:59:59") & "') " & _
                                 " group by RacuniS.IDArtikla,RacuniS.Popust," & mWrite3 & ",Artikli.Odjel,Artikli.Hrana)y LEFT JOIN " & _
                                 " (SELECT EAN.IDArtikla, MIN(EAN.EAN) AS EAN FROM dbo.EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) > 1) GROUP BY EAN.IDArtikla UNION ALL SELECT EAN.IDArtikla, EAN.EAN FROM dbo.EAN WHERE ean.IDArtikla IN  (SELECT idartikla FROM ean GROUP BY idartikla HAVING COUNT(*) = 1))x ON x.IDArtikla = y.IDArtikla ORDER" & _
                                 " BY " & mWrite4
@@ -396,6 +400,12 @@ Partial Module modPOSIspisi
             ' A failed query, a missing location row, a bad setting value or a printer error all
             ' end here. In every case nothing is printed and only the error message is shown.
             moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_OBRAČUNA & vbCrLf & vbCrLf & ex.Message, My.Resources.OBRAČUN_BLAGAJNE, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If rptPregFin IsNot Nothing Then
+                frmCR.CrystalReportViewer1.ReportSource = Nothing
+                rptPregFin.Close()
+                rptPregFin.Dispose()
+            End If
         End Try
     End Sub
 
