@@ -899,7 +899,7 @@ Partial Module modPOSIspisi
     ''' <summary>
     ''' Keeps only the items of rstStavke whose grouping columns match the grouped row ZbirniRed.
     ''' </summary>
-    Private Function StavkeZbirnogRetka(rstStavke As DataTable, ZbirniRed As DataRow) As DataTable
+    Friend Function StavkeZbirnogRetka(rstStavke As DataTable, ZbirniRed As DataRow) As DataTable
         Dim Kolone() As String = {"Vrsta", "MPC", "NazivArtikla", "Popust", "VrstaCijene", "NazivAkcije", "OpcijaIDGrupe1", "OpcijaID1", "OpcijaIDGrupe2", "OpcijaID2", "OpcijaIDGrupe3", "OpcijaID3", "OpcijaIDGrupe4", "OpcijaID4", "OpcijaIDGrupe5", "OpcijaID5", "Opis1", "Opis2", "Opis3", "Opis4", "Opis5"}
         For Each Red As DataRow In rstStavke.Select()
             For Each Kolona As String In Kolone

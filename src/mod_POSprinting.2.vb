@@ -364,16 +364,16 @@ Partial Module mod_POSprinting
                                             POSCrtaWIN(False)
                                         End If
                                     Else
-                                        ' The grouped row has no BrStavke. Every line of this
-                                        ' article on the receipt is therefore read again in
-                                        ' BrStavke order, and each line's quantity is drawn before
+                                        ' The grouped row has no BrStavke. The lines summed into
+                                        ' this row (same grouping columns) are therefore read again
+                                        ' in BrStavke order, and each line's quantity is drawn before
                                         ' its own components.
                                         Dim dsMpr As DataTable = Nothing
 
                                         If _rn_zakljuceni Then
-                                            dsMpr = SelectResult("Select BrStavke,Kolicina from MPRStavke where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                            dsMpr = modPOSIspisi.StavkeZbirnogRetka(SelectResult("Select * from MPRStavke where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & uslov & " order by BrStavke", False, Nothing), ds.Rows(i))
                                         Else
-                                            dsMpr = SelectResult("Select BrStavke,Kolicina from RacuniS where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                            dsMpr = modPOSIspisi.StavkeZbirnogRetka(SelectResult("Select * from RacuniS where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & uslov & " order by BrStavke", False, Nothing), ds.Rows(i))
                                         End If
 
                                         For x As Integer = 0 To dsMpr.Rows.Count - 1
@@ -451,9 +451,9 @@ Partial Module mod_POSprinting
                                         Dim dsMpr As DataTable = Nothing
 
                                         If _rn_zakljuceni Then
-                                            dsMpr = SelectResult("Select BrStavke,Kolicina from MPRStavke where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                            dsMpr = modPOSIspisi.StavkeZbirnogRetka(SelectResult("Select * from MPRStavke where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & uslov & " order by BrStavke", False, Nothing), ds.Rows(i))
                                         Else
-                                            dsMpr = SelectResult("Select BrStavke,Kolicina from RacuniS where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                            dsMpr = modPOSIspisi.StavkeZbirnogRetka(SelectResult("Select * from RacuniS where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & uslov & " order by BrStavke", False, Nothing), ds.Rows(i))
                                         End If
 
                                         For x As Integer = 0 To dsMpr.Rows.Count - 1
@@ -556,9 +556,9 @@ Partial Module mod_POSprinting
                                     Dim dsMpr As DataTable = Nothing
 
                                     If _rn_zakljuceni Then
-                                        dsMpr = SelectResult("Select BrStavke,Kolicina from MPRStavke where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                        dsMpr = modPOSIspisi.StavkeZbirnogRetka(SelectResult("Select * from MPRStavke where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & uslov & " order by BrStavke", False, Nothing), ds.Rows(i))
                                     Else
-                                        dsMpr = SelectResult("Select BrStavke,Kolicina from RacuniS where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                        dsMpr = modPOSIspisi.StavkeZbirnogRetka(SelectResult("Select * from RacuniS where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & uslov & " order by BrStavke", False, Nothing), ds.Rows(i))
                                     End If
 
                                     For x As Integer = 0 To dsMpr.Rows.Count - 1
@@ -773,9 +773,9 @@ Partial Module mod_POSprinting
                                             Dim dsMpr As DataTable = Nothing
 
                                             If _rn_zakljuceni Then
-                                                dsMpr = SelectResult("Select BrStavke,Kolicina from MPRStavke where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                                dsMpr = modPOSIspisi.StavkeZbirnogRetka(SelectResult("Select * from MPRStavke where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & uslov & " order by BrStavke", False, Nothing), ds.Rows(i))
                                             Else
-                                                dsMpr = SelectResult("Select BrStavke,Kolicina from RacuniS where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                                dsMpr = modPOSIspisi.StavkeZbirnogRetka(SelectResult("Select * from RacuniS where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & uslov & " order by BrStavke", False, Nothing), ds.Rows(i))
                                             End If
 
                                             For x As Integer = 0 To dsMpr.Rows.Count - 1
@@ -851,9 +851,9 @@ Partial Module mod_POSprinting
                                             Dim dsMpr As DataTable = Nothing
 
                                             If _rn_zakljuceni Then
-                                                dsMpr = SelectResult("Select BrStavke,Kolicina from MPRStavke where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                                dsMpr = modPOSIspisi.StavkeZbirnogRetka(SelectResult("Select * from MPRStavke where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & uslov & " order by BrStavke", False, Nothing), ds.Rows(i))
                                             Else
-                                                dsMpr = SelectResult("Select BrStavke,Kolicina from RacuniS where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                                dsMpr = modPOSIspisi.StavkeZbirnogRetka(SelectResult("Select * from RacuniS where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & uslov & " order by BrStavke", False, Nothing), ds.Rows(i))
                                             End If
 
                                             For x As Integer = 0 To dsMpr.Rows.Count - 1
@@ -954,9 +954,9 @@ Partial Module mod_POSprinting
                                         Dim dsMpr As DataTable = Nothing
 
                                         If _rn_zakljuceni Then
-                                            dsMpr = SelectResult("Select BrStavke,Kolicina from MPRStavke where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                            dsMpr = modPOSIspisi.StavkeZbirnogRetka(SelectResult("Select * from MPRStavke where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & uslov & " order by BrStavke", False, Nothing), ds.Rows(i))
                                         Else
-                                            dsMpr = SelectResult("Select BrStavke,Kolicina from RacuniS where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & " order by BrStavke", False, Nothing)
+                                            dsMpr = modPOSIspisi.StavkeZbirnogRetka(SelectResult("Select * from RacuniS where ID=" & _rn_id & " and IDArtikla=" & ds.Rows(i)("IDArtikla") & uslov & " order by BrStavke", False, Nothing), ds.Rows(i))
                                         End If
 
                                         For x As Integer = 0 To dsMpr.Rows.Count - 1
