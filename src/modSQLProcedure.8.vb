@@ -180,9 +180,9 @@ Partial Module modSQLProcedure
         Catch ex As Exception
 
         End Try
-        ' Child rows in RacuniMenu, RacuniN, RacuniP, RacuniPorezi and RacuniS are deleted first
-        ' because they are found through racunig ids. Deleting racunig first would leave them
-        ' unreachable.
+        ' Child rows in RacuniMenu, RacuniN, RacuniP, RacuniPorezi, RacuniS and RacuniIdent are
+        ' deleted first because they are found through racunig ids. Deleting racunig first would
+        ' leave them unreachable.
         sSQL = "CREATE PROCEDURE SmartCommSRVCleanNezak " & vbLf & _
     "AS " & vbLf & _
     "BEGIN " & vbLf & _
@@ -192,6 +192,7 @@ Partial Module modSQLProcedure
     "DELETE FROM dbo.RacuniP WHERE id IN (SELECT id FROM racunig WHERE IDOrg IN (SELECT id FROM dbo.MPRGlava)) " & vbLf & _
     "DELETE FROM dbo.RacuniPorezi WHERE id IN (SELECT id FROM racunig WHERE IDOrg IN (SELECT id FROM dbo.MPRGlava)) " & vbLf & _
     "DELETE FROM dbo.RacuniS WHERE id IN (SELECT id FROM racunig WHERE IDOrg IN (SELECT id FROM dbo.MPRGlava)) " & vbLf & _
+    "DELETE FROM dbo.RacuniIdent WHERE id IN (SELECT id FROM racunig WHERE IDOrg IN (SELECT id FROM dbo.MPRGlava)) " & vbLf & _
     "DELETE FROM racunig WHERE IDOrg IN (SELECT id FROM dbo.MPRGlava) " & vbLf & _
     "END "
         Try
