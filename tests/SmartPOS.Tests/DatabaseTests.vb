@@ -228,4 +228,44 @@ Public Class DatabaseTests
         Assert.Equal(18D, CDec(red("Primljeno")))
         Assert.Equal(23D, CDec(red("Ostatak")))
     End Sub
+
+    <Fact>
+    Public Sub Sync_triggers_reset_the_status_of_every_row_one_update_changes()
+        ' two closed and two open receipts of till 1141, all sent (SmartSRVStatus 1)
+        For i = 1 To 2
+            db.Exec("INSERT INTO MPRGlava (MT, Kasa, Godina, Datum, BrRacuna, SmartSRVStatus) VALUES (1141, 1141, 2031, '2031-03-04 12:00', @p0, 1)", i)
+            db.Exec("INSERT INTO RacuniG (MT, Kasa, Godina, Z, Datum, Sat, DatumRacuna, Operater, Popust, BrRacuna, SmartSRVStatus) VALUES (1141, 1141, 2031, 1, '2031-03-04', '12:00:00', '2031-03-04', 1, 0, @p0, 1)", i)
+        Next
+        ' one invoicing update of both: TrgUPDMPR and TrgUPDRac mark each of them for sending again
+        db.Exec("UPDATE MPRGlava SET BrojFakture=1141 WHERE MT=1141 AND Kasa=1141")
+        db.Exec("UPDATE RacuniG SET BrojFakture=1141 WHERE MT=1141 AND Kasa=1141")
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM MPRGlava WHERE MT=1141 AND SmartSRVStatus<>0")))
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=1141 AND SmartSRVStatus<>0")))
+    End Sub
+
+    <Fact>
+    Public Sub Thor_invoice_view_gives_one_row_per_invoice_with_lines_of_one_rate_under_two_tax_ids()
+        db.Exec("INSERT INTO VPRGlava (MT, Datum, Godina, Broj, PartnerID) VALUES (1142, '2031-03-05', 2031, 1142, 0)")
+        Dim id = CLng(db.Exec("SELECT MAX(ID) FROM VPRGlava WHERE MT=1142"))
+        db.Exec("INSERT INTO VPRStavke (ID, BrStavke, kolicina, VPC, NC, MPC, PDVID, PDVStopa, PDVIznos) VALUES (@p0, 1, 2, 10, 5, 12.5, 1, 25, 5)", id)
+        db.Exec("INSERT INTO VPRStavke (ID, BrStavke, kolicina, VPC, NC, MPC, PDVID, PDVStopa, PDVIznos) VALUES (@p0, 2, 1, 40, 20, 50, 7, 25, 10)", id)
+        Dim t = modPCKasa.SelectResult("SELECT btto, OsnovicaPDV25, IznosPDV25 FROM THOR_v_VPracuni WHERE Broj=1142", False, Nothing)
+        Assert.Equal(1, t.Rows.Count)
+        Assert.Equal(75D, CDec(t.Rows(0)("btto")))
+        Assert.Equal(60D, CDec(t.Rows(0)("OsnovicaPDV25")))
+        Assert.Equal(15D, CDec(t.Rows(0)("IznosPDV25")))
+    End Sub
+
+    <Fact>
+    Public Sub Thor_payment_view_takes_only_the_cash_sales_of_the_day()
+        db.Exec("INSERT INTO MT (MT, NazivMT, MTFiskalnaOznaka) VALUES (1143, 'MT 1143', 'PP1143')")
+        ' a cash sale of 20 and an R1 invoice of 100 of the same till and day, both paid by payment type 1
+        db.Exec("INSERT INTO MPRGlava (MT, Kasa, Godina, Datum, BrRacuna, Kupac, BrojR1) VALUES (1143, 1143, 2031, '2031-03-06 10:00', 1, 0, 0)")
+        db.Exec("INSERT INTO MPRPlacanja (ID, IDPlacanja, Iznos) VALUES (@p0, 1, 20)", CLng(db.Exec("SELECT MAX(ID) FROM MPRGlava WHERE MT=1143")))
+        db.Exec("INSERT INTO MPRGlava (MT, Kasa, Godina, Datum, BrRacuna, Kupac, BrojR1) VALUES (1143, 1143, 2031, '2031-03-06 11:00', 2, 5, 1)")
+        db.Exec("INSERT INTO MPRPlacanja (ID, IDPlacanja, Iznos) VALUES (@p0, 1, 100)", CLng(db.Exec("SELECT MAX(ID) FROM MPRGlava WHERE MT=1143")))
+        Dim t = modPCKasa.SelectResult("SELECT btto FROM THOR_v_promet_kase_vrplacanja WHERE mt='PP1143'", False, Nothing)
+        Assert.Equal(1, t.Rows.Count)
+        Assert.Equal(20D, CDec(t.Rows(0)("btto")))
+    End Sub
 End Class
