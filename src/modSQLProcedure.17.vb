@@ -471,7 +471,7 @@ Partial Module modSQLProcedure
                     "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaN.ID = dbo.OtpremnicaG.ID " & vbLf & _
                     "left join Artikli on Artikli.id=OtpremnicaN.IDSastojka " & vbLf & _
                     "WHERE MT= @MT and Artikli.Vrsta in (2,3,93,9,96) " & vbLf & _
-                    "and Zakljuceno=1 and Storno=0 " & vbLf & _
+                    "and Zakljuceno=1 " & vbLf & _
                     "and DatumZaklj <= @dateEnd and IDSastojka=@idartikla " & vbLf & _
                     "Group By OtpremnicaN.IDSastojka,dbo.OtpremnicaG.DatumZaklj " & vbLf & _
                     "UNION ALL " & vbLf & _
