@@ -291,7 +291,7 @@ Partial Module modSQLProcedure
                 "Group By inventuraS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "-- INVENTURA USKLA?ENEJ STORNO " & vbLf & _
-                "SELECT IDArtikla, sum(KolicinaPoslije-KolicinaPrije) as Uk " & vbLf & _
+                "SELECT IDArtikla, -sum(KolicinaPoslije-KolicinaPrije) as Uk " & vbLf & _
                 "from InventuraS " & vbLf & _
                 "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
                 "LEFT JOIN dbo.Artikli ON dbo.InventuraS.IDArtikla =artikli.id " & vbLf & _
@@ -561,7 +561,7 @@ Partial Module modSQLProcedure
                 "Group By inventuraS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "-- INVENTURA USKLA?ENEJ STORNO " & vbLf & _
-                "SELECT IDArtikla, sum(KolicinaPoslije-KolicinaPrije) as Uk " & vbLf & _
+                "SELECT IDArtikla, -sum(KolicinaPoslije-KolicinaPrije) as Uk " & vbLf & _
                 "from InventuraS " & vbLf & _
                 "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
                 "LEFT JOIN dbo.Artikli ON dbo.InventuraS.IDArtikla =artikli.id " & vbLf & _
@@ -955,7 +955,7 @@ Partial Module modSQLProcedure
                 "Group By inventuraS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "-- INVENTURA USKLA?ENEJ STORNO " & vbLf & _
-                "SELECT IDArtikla, sum(KolicinaPoslije-KolicinaPrije) as Uk " & vbLf & _
+                "SELECT IDArtikla, -sum(KolicinaPoslije-KolicinaPrije) as Uk " & vbLf & _
                 "from InventuraS " & vbLf & _
                 "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
                 "LEFT JOIN dbo.Artikli ON dbo.InventuraS.IDArtikla =artikli.id " & vbLf & _
@@ -1225,7 +1225,7 @@ Partial Module modSQLProcedure
                 "Group By inventuraS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "-- INVENTURA USKLA?ENEJ STORNO " & vbLf & _
-                "SELECT IDArtikla, sum(KolicinaPoslije-KolicinaPrije) as Uk " & vbLf & _
+                "SELECT IDArtikla, -sum(KolicinaPoslije-KolicinaPrije) as Uk " & vbLf & _
                 "from InventuraS " & vbLf & _
                 "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
                 "LEFT JOIN dbo.Artikli ON dbo.InventuraS.IDArtikla =artikli.id " & vbLf & _
