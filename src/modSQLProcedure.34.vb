@@ -368,7 +368,7 @@ Partial Module modSQLProcedure
             "from OtpremnicaS " & vbLf & _
             "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaS.ID = dbo.OtpremnicaG.ID " & vbLf & _
             "WHERE VrstaSkladista = 'U' and MT= @MT " & vbLf & _
-            "and Zakljuceno=1 and Storno=0 " & vbLf & _
+            "and Zakljuceno=1 and Storno=1 " & vbLf & _
             "and DatumStorno  between @DatumInvUX and @dateEnd AND idartikla=@idartiklaX " & vbLf & _
             "Group By OtpremnicaS.IDArtikla " & vbLf & _
             "union all " & vbLf & _
@@ -444,7 +444,7 @@ Partial Module modSQLProcedure
             "from ProizvodnjaN " & vbLf & _
             "LEFT JOIN dbo.ProizvodnjaG ON dbo.ProizvodnjaN.Id = dbo.ProizvodnjaG.ID " & vbLf & _
             "WHERE VrstaSkladista <> 'U' and MT= @MT " & vbLf & _
-            "and Zakljuceno=1 and Storno=0 " & vbLf & _
+            "and Zakljuceno=1 and Storno=1 " & vbLf & _
             "and DatumStorno  between @DatumInvTX and @dateEnd  AND IDSastojka =@idartiklaX " & vbLf & _
             "Group By ProizvodnjaN.IDSastojka " & vbLf & _
             "UNION ALL " & vbLf & _
@@ -756,7 +756,7 @@ Partial Module modSQLProcedure
             "from OtpremnicaS " & vbLf & _
             "LEFT JOIN dbo.OtpremnicaG ON dbo.OtpremnicaS.ID = dbo.OtpremnicaG.ID " & vbLf & _
             "WHERE VrstaSkladista = 'U' and MT= @MT " & vbLf & _
-            "and Zakljuceno=1 and Storno=0 " & vbLf & _
+            "and Zakljuceno=1 and Storno=1 " & vbLf & _
             "and DatumStorno  between @DatumInvU and @dateEnd " & vbLf & _
             "Group By OtpremnicaS.IDArtikla " & vbLf & _
             "union all " & vbLf & _
@@ -832,7 +832,7 @@ Partial Module modSQLProcedure
             "from ProizvodnjaN " & vbLf & _
             "LEFT JOIN dbo.ProizvodnjaG ON dbo.ProizvodnjaN.Id = dbo.ProizvodnjaG.ID " & vbLf & _
             "WHERE VrstaSkladista <> 'U' and MT= @MT " & vbLf & _
-            "and Zakljuceno=1 and Storno=0 " & vbLf & _
+            "and Zakljuceno=1 and Storno=1 " & vbLf & _
             "and DatumStorno  between @DatumInvT and @dateEnd " & vbLf & _
             "Group By ProizvodnjaN.IDSastojka " & vbLf & _
             "UNION ALL " & vbLf & _
@@ -897,7 +897,7 @@ Partial Module modSQLProcedure
             "Group By inventuraS.IDArtikla " & vbLf & _
             "UNION all " & vbLf & _
             "-- INVENTURA USKLAÐENEJ STORNO " & vbLf & _
-            "SELECT IDArtikla, sum(KolicinaPoslije-KolicinaPrije) as Uk, sum(KolicinaPoslije-KolicinaPrije) as UkKol, sum((KolicinaPoslije-KolicinaPrije) * NC) as UkNC ,sum(KolicinaPoslije-KolicinaPrije) UkUlaz,0 UkIzlaz,sum((KolicinaPoslije-KolicinaPrije)*nc) as NbvUl,0 AS NBVIzl " & vbLf & _
+            "SELECT IDArtikla, -sum(KolicinaPoslije-KolicinaPrije) as Uk, -sum(KolicinaPoslije-KolicinaPrije) as UkKol, -sum((KolicinaPoslije-KolicinaPrije) * NC) as UkNC ,-sum(KolicinaPoslije-KolicinaPrije) UkUlaz,0 UkIzlaz,-sum((KolicinaPoslije-KolicinaPrije)*nc) as NbvUl,0 AS NBVIzl " & vbLf & _
             "from InventuraS " & vbLf & _
             "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
             "WHERE VrstaSkladista = 'U' and MT= @MT AND VrstaInventure =0 " & vbLf & _
@@ -905,7 +905,7 @@ Partial Module modSQLProcedure
             "and DatumStorno between @DatumInvU and @dateEnd " & vbLf & _
             "Group By inventuraS.IDArtikla " & vbLf & _
             "UNION ALL " & vbLf & _
-            "SELECT IDArtikla, sum(KolicinaPoslije-KolicinaPrije) as Uk, sum(KolicinaPoslije-KolicinaPrije) as UkKol, sum((KolicinaPoslije-KolicinaPrije) * NC) as UkNC ,sum(KolicinaPoslije-KolicinaPrije) UkUlaz,0 UkIzlaz,sum((KolicinaPoslije-KolicinaPrije)*nc) as NbvUl,0 AS NBVIzl " & vbLf & _
+            "SELECT IDArtikla, -sum(KolicinaPoslije-KolicinaPrije) as Uk, -sum(KolicinaPoslije-KolicinaPrije) as UkKol, -sum((KolicinaPoslije-KolicinaPrije) * NC) as UkNC ,-sum(KolicinaPoslije-KolicinaPrije) UkUlaz,0 UkIzlaz,-sum((KolicinaPoslije-KolicinaPrije)*nc) as NbvUl,0 AS NBVIzl " & vbLf & _
             "from InventuraS " & vbLf & _
             "LEFT JOIN dbo.InventuraG ON dbo.InventuraS.ID = dbo.InventuraG.ID " & vbLf & _
             "WHERE VrstaSkladista <> 'U' and MT= @MT AND VrstaInventure =0 " & vbLf & _
