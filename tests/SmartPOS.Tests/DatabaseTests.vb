@@ -268,4 +268,60 @@ Public Class DatabaseTests
         Assert.Equal(1, t.Rows.Count)
         Assert.Equal(20D, CDec(t.Rows(0)("btto")))
     End Sub
+    ''' <summary>MT 1156's own goods article, department and documents: a receipt of 20 on 2030-02-01.</summary>
+    Private Function Artikl1156(sifra As String) As Long
+        If CInt(db.Exec("SELECT COUNT(*) FROM MT WHERE MT=1156")) = 0 Then
+            db.Exec("INSERT INTO MT (MT, NazivMT, Aktivan) VALUES (1156, 'G6 Skladište', 1)")
+            db.Exec("INSERT INTO Odjeli (ID, Naziv, StraniNaziv, Sort) VALUES (1156, 'G6 Odjel', '', 0)")
+        End If
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan, Ambalaza, JMJ) VALUES (@p0, @p0, @p0, 3, 1156, 1, 1, 0, 1)", sifra)
+        Dim art = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Sifra=@p0", sifra))
+        db.Exec("INSERT INTO PrimkeG (MT, Godina, BrojPrimke, Datum, Zakljuceno, Storno, VrstaSkladista, DatumZaklj, RealDatumZaklj) VALUES (1156, 2030, 1, '2030-02-01', 1, 0, 'U', '2030-02-01', '2030-02-01 10:00')")
+        db.Exec("INSERT INTO PrimkeS (IDGlave, BrStavke, IDArtikla, Kolicina, NC) SELECT MAX(ID), 1, @p0, 20, 3 FROM PrimkeG WHERE MT=1156", art)
+        Return art
+    End Function
+
+    ''' <summary>A closed delivery note of MT 1156, reversed on storno when given.</summary>
+    Private Sub Otpremnica1156(art As Long, kolicina As Decimal, datum As String, Optional storno As String = Nothing)
+        db.Exec("INSERT INTO OtpremnicaG (MT, Godina, Broj, Datum, DatumZaklj, Zakljuceno, Storno, DatumStorno, VrstaSkladista) VALUES (1156, 2030, 1, @p0, @p0, 1, @p1, @p2, 'U')", datum, If(storno Is Nothing, 0, 1), If(storno Is Nothing, CObj(DBNull.Value), storno))
+        db.Exec("INSERT INTO OtpremnicaS (ID, BrStavke, IDArtikla, Kolicina, NC) SELECT MAX(ID), 1, @p0, @p1, 3 FROM OtpremnicaG WHERE MT=1156", art, kolicina)
+    End Sub
+
+    <Fact>
+    Public Sub Minimum_stock_list_takes_back_a_reversed_delivery_note_and_a_reversed_adjustment()
+        ' PregledMinKolicine: 20 received, a delivery note of 6 and an adjustment of +2, both
+        ' reversed before the day asked for, leave the 20
+        Dim art = Artikl1156("G6 Sok")
+        Otpremnica1156(art, 6D, "2030-02-05", "2030-02-06")
+        db.Exec("INSERT INTO InventuraG (ID, Godina, MT, BrInventure, VrstaInventure, Datum, Zakljuceno, Storno, DatumStorno, VrstaSkladista) VALUES (11560000000001, 2030, 1156, 1, 0, '2030-02-07', 1, 1, '2030-02-08', 'U')")
+        db.Exec("INSERT INTO InventuraS (ID, BrStavke, IDArtikla, KolicinaPrije, KolicinaPoslije, NC) VALUES (11560000000001, 1, @p0, 20, 22, 3)", art)
+        Dim p = {New SqlParameter("@MT", 1156), New SqlParameter("@dateEnd", New DateTime(2030, 3, 1, 23, 59, 59)), New SqlParameter("@idartikla", 0L), New SqlParameter("@status", 1)}
+        Dim t = modPCKasa.SelectFromSP("PregledMinKolicine", p, Nothing, False)
+        Dim red = t.Rows.Cast(Of DataRow).Single(Function(r) CLng(r("IDArtikla")) = art)
+        Assert.Equal(20D, CDec(red("Stanje")))
+    End Sub
+
+    <Fact>
+    Public Sub Production_overview_difference_takes_the_period_deliveries_out()
+        ' PregledProizvodnje_MSI_VPR for all articles: 20 at the start, 4 delivered in the period
+        ' and 16 at its end leave no difference
+        Dim art = Artikl1156("G6 Kolač")
+        Otpremnica1156(art, 4D, "2030-03-05")
+        Dim p = {New SqlParameter("@MT", 1156), New SqlParameter("@dateStart", New DateTime(2030, 3, 1)), New SqlParameter("@dateEnd", New DateTime(2030, 3, 31, 23, 59, 59)), New SqlParameter("@idartikla", 0L)}
+        Dim t = modPCKasa.SelectFromSP("PregledProizvodnje_MSI_VPR", p, Nothing, False)
+        Dim red = t.Rows.Cast(Of DataRow).Single(Function(r) CLng(r("IDArtikla")) = art)
+        Assert.Equal(-4D, CDec(red("VPR")))
+        Assert.Equal(16D, CDec(red("StanjeDatumDo")))
+        Assert.Equal(0D, CDec(red("Razlika")))
+    End Sub
+
+    <Fact>
+    Public Sub Last_change_of_one_location_leaves_the_other_locations_dates()
+        db.Exec("INSERT INTO ZadnjaPromjena (MT, datum, datumDo) VALUES (1156, '2030-05-10', '2030-05-10')")
+        db.Exec("INSERT INTO ZadnjaPromjena (MT, datum, datumDo) VALUES (1157, '2030-05-10', '2030-05-10')")
+        db.Exec("EXEC ZadnjaPromjenaMT @p0, @p1, @p2", 1156L, New DateTime(2030, 5, 1), New DateTime(2030, 5, 12))
+        Assert.Equal(New DateTime(2030, 5, 1), CDate(db.Exec("SELECT datum FROM ZadnjaPromjena WHERE MT=1156")))
+        Assert.Equal(New DateTime(2030, 5, 10), CDate(db.Exec("SELECT datum FROM ZadnjaPromjena WHERE MT=1157")))
+        Assert.Equal(New DateTime(2030, 5, 10), CDate(db.Exec("SELECT datumDo FROM ZadnjaPromjena WHERE MT=1157")))
+    End Sub
 End Class
