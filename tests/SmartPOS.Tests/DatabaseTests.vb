@@ -324,4 +324,26 @@ Public Class DatabaseTests
         Assert.Equal(New DateTime(2030, 5, 10), CDate(db.Exec("SELECT datum FROM ZadnjaPromjena WHERE MT=1157")))
         Assert.Equal(New DateTime(2030, 5, 10), CDate(db.Exec("SELECT datumDo FROM ZadnjaPromjena WHERE MT=1157")))
     End Sub
+
+    <Fact>
+    Public Sub Stock_takes_back_a_cancelled_delivery_note_and_a_cancelled_adjustment()
+        Dim art = Artikl13("DB1160 Sok")
+        db.Exec("INSERT INTO InventuraG (ID, Godina, MT, BrInventure, VrstaInventure, Datum, Zakljuceno, Storno, VrstaSkladista) VALUES (11603000000000, 2030, 1160, 0, 1, '2030-01-01', 1, 0, 'U')")
+        db.Exec("INSERT INTO InventuraS (ID, BrStavke, IDArtikla, KolicinaPrije, KolicinaPoslije, NC) VALUES (11603000000000, 1, @p0, 5, 5, 2)", art)
+        ' a delivery note of 2, closed and then cancelled
+        db.Exec("INSERT INTO OtpremnicaG (MT, Godina, Broj, Datum, Zakljuceno, DatumZaklj, Storno, DatumStorno, VrstaSkladista) VALUES (1160, 2030, 1, '2030-02-01', 1, '2030-02-01', 1, '2030-02-05', 'U')")
+        db.Exec("INSERT INTO OtpremnicaS (ID, BrStavke, IDArtikla, Kolicina, NC) SELECT MAX(ID), 1, @p0, 2, 2 FROM OtpremnicaG WHERE MT=1160", art)
+        ' an adjustment from 5 to 8, closed and then cancelled
+        db.Exec("INSERT INTO InventuraG (ID, Godina, MT, BrInventure, VrstaInventure, Datum, Zakljuceno, Storno, DatumStorno, VrstaSkladista) VALUES (11603000000001, 2030, 1160, 1, 0, '2030-02-10', 1, 1, '2030-02-12', 'U')")
+        db.Exec("INSERT INTO InventuraS (ID, BrStavke, IDArtikla, KolicinaPrije, KolicinaPoslije, NC) VALUES (11603000000001, 1, @p0, 5, 8, 2)", art)
+
+        modPCKasa.mStanjeArtikala = CInt(db.Exec("SELECT StanjeArtikala FROM Config"))
+        ' StanjeNaDanNew, as the till reads one article's stock
+        Assert.Equal(5D, CDec(modPCKasa.ZalihaArtikla(1160, New DateTime(2030, 3, 1, 23, 59, 59), art)))
+        ' StanjeBezNC, as the stock list reads every article's
+        modPCKasa.ZalihaNCSviArtikli(1160, New DateTime(2030, 3, 1, 23, 59, 59))
+        Dim s = modPCKasa.SelectResult("SELECT Saldo FROM #TempStanjeSVIArtikli WHERE IDArtikla=" & art, False, Nothing)
+        modPCKasa.SelectResult("DROP TABLE #tempstanjesviartikli", False, Nothing)
+        Assert.Equal(5D, CDec(s.Rows(0)("Saldo")))
+    End Sub
 End Class
