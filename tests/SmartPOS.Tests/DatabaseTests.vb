@@ -346,4 +346,22 @@ Public Class DatabaseTests
         modPCKasa.SelectResult("DROP TABLE #tempstanjesviartikli", False, Nothing)
         Assert.Equal(5D, CDec(s.Rows(0)("Saldo")))
     End Sub
+
+    <Fact>
+    Public Sub Stock_book_sorted_by_department_lists_each_department_by_name()
+        Dim zeta = Artikl13("DB1161 Zeta")
+        Dim alfa = Artikl13("DB1161 Alfa")
+        db.Exec("INSERT INTO InventuraG (ID, Godina, MT, BrInventure, VrstaInventure, Datum, Zakljuceno, Storno, VrstaSkladista) VALUES (11613000000000, 2030, 1161, 0, 1, '2030-01-01', 1, 0, 'U')")
+        db.Exec("INSERT INTO InventuraS (ID, BrStavke, IDArtikla, KolicinaPrije, KolicinaPoslije, NC) VALUES (11613000000000, 1, @p0, 4, 4, 2)", zeta)
+        ' Alfa is kept in the T warehouse (Vrsta 9), whose rows the book adds after the U warehouse's
+        db.Exec("UPDATE Artikli SET Vrsta=9 WHERE ID=@p0", alfa)
+        db.Exec("INSERT INTO InventuraG (ID, Godina, MT, BrInventure, VrstaInventure, Datum, Zakljuceno, Storno, VrstaSkladista) VALUES (11613000000001, 2030, 1161, 0, 1, '2030-01-01', 1, 0, 'T')")
+        db.Exec("INSERT INTO InventuraS (ID, BrStavke, IDArtikla, KolicinaPrije, KolicinaPoslije, NC) VALUES (11613000000001, 1, @p0, 3, 3, 2)", alfa)
+
+        ' frmKnjigaPrometa_ZakljucnoStanje's sort 2: department, then name
+        modPCKasa.mStanjeArtikala = CInt(db.Exec("SELECT StanjeArtikala FROM Config"))
+        Dim t = modPCKasa.KnjigaPrometaIZakljStanje(1161, New Date(2030, 2, 1), New Date(2030, 2, 9, 23, 59, 59), "0", 3, modPCKasa.mStanjeArtikala, 2)
+        Dim ids = t.Rows.Cast(Of DataRow).Select(Function(r) CLng(r("IDArtikla"))).Where(Function(i) i = zeta OrElse i = alfa).ToList()
+        Assert.Equal({alfa, zeta}, ids)
+    End Sub
 End Class
