@@ -364,4 +364,19 @@ Public Class DatabaseTests
         Dim ids = t.Rows.Cast(Of DataRow).Select(Function(r) CLng(r("IDArtikla"))).Where(Function(i) i = zeta OrElse i = alfa).ToList()
         Assert.Equal({alfa, zeta}, ids)
     End Sub
+
+    <Fact>
+    Public Sub Cancelling_a_receipt_stores_its_total_with_the_cents()
+        db.Exec("INSERT INTO RacuniG (Godina, MT, Kasa, Z, ZBO, BrRacuna, Datum, Sat, DatumRacuna, Operater, Popust, IDOrg) VALUES (2030, 1162, 1, 1, 1, 1, '2030-05-02', '10:15:00', '2030-05-02', 1, 0, 11620301000000001)")
+        Dim idRac = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=1162"))
+        db.Exec("INSERT INTO RacuniS (ID, BrStavke, IDArtikla, NazivArtikla, Kolicina, MPC, Popust) VALUES (@p0, 1, 1, 'Kava', 2, 13.75, 0)", idRac)
+
+        ' KreirajStornoRacun as the program creates it (prcKreirajStornoRac)
+        Dim c As New SqlCommand("KreirajStornoRacun", modPCKasa.myConnection) With {.CommandType = CommandType.StoredProcedure}
+        c.Parameters.AddWithValue("@id", 11620301000000001L)
+        c.Parameters.Add(New SqlParameter("@novi_id", SqlDbType.BigInt) With {.Direction = ParameterDirection.Output})
+        c.ExecuteNonQuery()
+        Assert.NotEqual(0L, CLng(c.Parameters("@novi_id").Value))
+        Assert.Equal(27.5D, CDec(db.Exec("SELECT Storno FROM RacuniG WHERE ID=@p0", idRac)))
+    End Sub
 End Class
