@@ -172,6 +172,21 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub Stock_procedure_takes_a_reversed_count_adjustment_back_out()
+        Dim art = Artikl13("G8 Sok")
+        db.Exec("INSERT INTO InventuraG (ID, Godina, MT, BrInventure, VrstaInventure, Datum, Zakljuceno, Storno, VrstaSkladista) VALUES (11710000000000, 2030, 1171, 0, 1, '2030-01-01', 1, 0, 'U')")
+        db.Exec("INSERT INTO InventuraS (ID, BrStavke, IDArtikla, KolicinaPrije, KolicinaPoslije, NC) VALUES (11710000000000, 1, @p0, 5, 5, 2)", art)
+        ' a count adjustment of +3, closed and then reversed
+        db.Exec("INSERT INTO InventuraG (ID, Godina, MT, BrInventure, VrstaInventure, Datum, Zakljuceno, Storno, DatumStorno, VrstaSkladista) VALUES (11710000000001, 2030, 1171, 1, 0, '2030-01-15', 1, 1, '2030-01-20', 'U')")
+        db.Exec("INSERT INTO InventuraS (ID, BrStavke, IDArtikla, KolicinaPrije, KolicinaPoslije, NC) VALUES (11710000000001, 1, @p0, 5, 8, 2)", art)
+
+        Dim p = {New SqlParameter("@MT", 1171), New SqlParameter("@dateEnd", "2030-03-01 23:59:59"), New SqlParameter("@VrstaSkladista", "U"),
+                 New SqlParameter("@IDArtikla", art), New SqlParameter("@odjel", 0L), New SqlParameter("@tip", 2), New SqlParameter("@tip_nc", 0)}
+        Dim t = modPCKasa.SelectFromSP("StanjeiNCnaDanNew", p, Nothing, False)
+        Assert.Equal(5D, CDec(t.Select("IDArtikla=" & art)(0)("Saldo")))
+    End Sub
+
+    <Fact>
     Public Sub Temp_table_names_compare_without_case_and_a_date_column_refuses_other_text()
         ' the pre-bill's temp table: created as #tempPon, filled and dropped as #TempPon
         Dim c As New SqlCommand("CREATE TABLE #tempPon (Kolicina DECIMAL (18,5), Naziv nvarchar (50))", modPCKasa.myConnection)
