@@ -394,4 +394,20 @@ Public Class DatabaseTests
         Assert.NotEqual(0L, CLng(c.Parameters("@novi_id").Value))
         Assert.Equal(27.5D, CDec(db.Exec("SELECT Storno FROM RacuniG WHERE ID=@p0", idRac)))
     End Sub
+
+    <Fact>
+    Public Sub Purchase_prices_are_updated_when_the_last_lock_falls_on_the_first_day()
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan, Ambalaza, JMJ) VALUES ('G8 Kava lock', 'G8 Kava lock', 'G8 Kava lock', 9, 6200, 1, 1, 0, 1)")
+        Dim kava = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Naziv='G8 Kava lock'"))
+        ' location 1172's posted receipt of the day before: 10 at 3.00
+        db.Exec("INSERT INTO PrimkeG (MT,Godina,BrojPrimke,Datum,DatumZaklj,Zakljuceno,VrstaSkladista,PartnerID,Storno) VALUES (1172,2031,1172,@p0,@p0,1,'T',6201,0)", New Date(2031, 3, 9, 9, 0, 0))
+        db.Exec("INSERT INTO PrimkeS (IDGlave,BrStavke,IDArtikla,Kolicina,NC) SELECT MAX(ID),1,@p0,10,3 FROM PrimkeG WHERE MT=1172", kava)
+        ' its books are locked up to the first day of the recalculation
+        db.Exec("INSERT INTO Lock (LockDatum, MT, RB) VALUES ('2031-03-10 00:00:00', 1172, 1)")
+        db.Exec("INSERT INTO RacuniG (ID, MT, Kasa, Datum, BrRacuna) VALUES (1172001, 1172, 1, @p0, 1172)", New Date(2031, 3, 10, 8, 0, 0))
+        db.Exec("INSERT INTO RacuniS (ID, BrStavke, IDArtikla, Kolicina, MPC, Vrsta, NC) VALUES (1172001, 1, @p0, 2, 9, 9, 0)", kava)
+        modPCKasa.mVrstaNC = 1
+        modPCKasa.AzurirajNCNew(1172, New Date(2031, 3, 10), New Date(2031, 3, 10), True)
+        Assert.Equal(3D, Math.Round(CDec(db.Exec("SELECT NC FROM RacuniS WHERE ID=1172001")), 2))
+    End Sub
 End Class
