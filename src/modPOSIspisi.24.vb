@@ -646,9 +646,9 @@ Partial Module modPOSIspisi
                 p.CurrentX = 3200 - p.TextWidth(Format(dt.Rows(i).Item("Kol"), "#,##0.000").ToString)
                 p.Write(Format(dt.Rows(i).Item("Kol"), "#,##0.000").ToString)
                 POSDesno(Format(dt.Rows(i).Item("Izn"), "#,##0.00").ToString)
-                ' Under Sort 4 a barcode longer than four characters is printed neither before the
-                ' name nor on its own line.
-                If IspisiEAN And Not Sort = 4 Then
+                ' A barcode longer than four characters is printed on its own line after the
+                ' amounts.
+                If IspisiEAN Then
                     If Len(EAN) > 4 Then
                         p.Print(EAN)
                     End If
