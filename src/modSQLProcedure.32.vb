@@ -92,7 +92,7 @@ Partial Module modSQLProcedure
                     "WHERE dg.Otpremno  =@mt AND dg.DatumZaklj >=@dateStart AND dg.DatumZaklj  <=@dateEnd AND dg.Zakljuceno=1 AND a.Vrsta IN (9,96,22) AND dg.ulaz=0 AND dg.VrstaSkladista='T' " & vbLf &
                     "GROUP BY dg.DatumZaklj,ds.IDArtikla ,ds.mpc " & vbLf &
                     "UNION all " & vbLf &
-                    "SELECT dg.DatumStorno datum,ds.IDArtikla idartikla,0 kolicina_ulaz,SUM(ds.Kolicina) kolicina_izlaz, ds.mpc ,'MSU' izvor " & vbLf &
+                    "SELECT dg.DatumStorno datum,ds.IDArtikla idartikla,0 kolicina_ulaz,SUM(ds.Kolicina) kolicina_izlaz, ds.mpc ,'MSI' izvor " & vbLf &
                     "FROM dbo.MedjusklG  dg " & vbLf &
                     "LEFT JOIN dbo.MedjusklS ds ON dg.ID =ds.IDGlave " & vbLf &
                     "LEFT JOIN dbo.Artikli a ON ds.IDArtikla =a.id " & vbLf &
@@ -215,7 +215,7 @@ Partial Module modSQLProcedure
                     "from zapisniks ds " & vbLf &
                     "inner JOIN dbo.ZapisnikG dg ON ds.IDZapisnika =dg.id " & vbLf &
                     "left JOIN #tmprpomet tp ON dg.RealDatumZaklj=tp.datum AND tp.izvor='ZAP' AND tp.idartikla=ds.IDArtikla AND tp.datum=dg.RealDatumZaklj " & vbLf &
-                    "WHERE dg.mt=@mt  AND dg.Zakljuceno=1 AND dg.SmartCommStatus=2 AND dg.RucnoKreiran=1 " & vbLf &
+                    "WHERE dg.mt=@mt  AND dg.Zakljuceno=1 AND dg.SmartCommStatus=2 AND dg.RucnoKreiran=1 AND dg.RealDatumZaklj >=@dateStart AND dg.RealDatumZaklj <=@dateEnd " & vbLf &
                     "DROP TABLE #tempmpc " & vbLf &
                     "DROP TABLE #tempstanje " & vbLf &
                     "SELECT * FROM #tmprpomet WHERE mpc<>mpc_na_dan  AND (kolicina_ulaz<>0 OR kolicina_izlaz<>0) " & vbLf &
@@ -250,30 +250,30 @@ Partial Module modSQLProcedure
                                     "SET NOCOUNT ON; " & vbLf &
                                     "-- Insert statements for procedure here " & vbLf &
                                     "SELECT * FROM ( " & vbLf &
-                                    "SELECT TOP 100 PERCENT 'K1' izvor, CASE WHEN KG.RealDatumZaklj > kg.VrijediOd THEN kg.RealDatumZaklj ELSE kg.VrijediOd END RealDatumZaklj  ,ks.mpc,ks.NC ,ks.IDArtikla,kg.id " & vbLf &
+                                    "SELECT * FROM (SELECT TOP 100 PERCENT 'K1' izvor, CASE WHEN KG.RealDatumZaklj > kg.VrijediOd THEN kg.RealDatumZaklj ELSE kg.VrijediOd END RealDatumZaklj  ,ks.mpc,ks.NC ,ks.IDArtikla,kg.id " & vbLf &
                                     "FROM dbo.Kalkulacijes ks " & vbLf &
                                     "LEFT JOIN dbo.KalkulacijeG kg ON ks.ID =kg.ID " & vbLf &
                                     "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt AND kg.RealDatumZaklj <=@dateEnd " & vbLf &
-                                    "ORDER BY kg.RealDatumZaklj   DESC " & vbLf &
+                                    "ORDER BY kg.RealDatumZaklj   DESC ) k1 " & vbLf &
                                     "UNION ALL " & vbLf &
-                                    "SELECT TOP 100 PERCENT  'P1' izvor, KG.RealDatumZaklj  RealDatumZaklj  ,ks.mpc,ks.NC ,ks.IDArtikla,kg.id " & vbLf &
+                                    "SELECT * FROM (SELECT TOP 100 PERCENT  'P1' izvor, KG.RealDatumZaklj  RealDatumZaklj  ,ks.mpc,ks.NC ,ks.IDArtikla,kg.id " & vbLf &
                                     "FROM dbo.KalkulacijeProizvS  ks " & vbLf &
                                     "LEFT JOIN dbo.KalkulacijeProizvG  kg ON ks.ID =kg.ID " & vbLf &
                                     "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt AND kg.RealDatumZaklj <=@dateEnd " & vbLf &
-                                    "ORDER BY kg.RealDatumZaklj   DESC " & vbLf &
+                                    "ORDER BY kg.RealDatumZaklj   DESC ) p1 " & vbLf &
                                     "UNION ALL " & vbLf &
-                                    "SELECT TOP 100 PERCENT 'Z1' izvor, kg.DatumZaklj  RealDatumZaklj  ,ks.NovaMPC,ks.NC  ,ks.IDArtikla,kg.id " & vbLf &
+                                    "SELECT * FROM (SELECT TOP 100 PERCENT 'Z1' izvor, kg.DatumZaklj  RealDatumZaklj  ,ks.NovaMPC,ks.NC  ,ks.IDArtikla,kg.id " & vbLf &
                                     "FROM dbo.zapisniks ks " & vbLf &
                                     "LEFT JOIN dbo.zapisnikg kg ON ks.IDZapisnika  =kg.ID " & vbLf &
                                     "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt and ISNULL(kg.RucnoKreiran,0) =1 AND kg.DatumZaklj <=@dateEnd " & vbLf &
-                                    "ORDER BY kg.DatumZaklj   DESC " & vbLf &
+                                    "ORDER BY kg.DatumZaklj   DESC ) z1 " & vbLf &
                                     "UNION ALL " & vbLf &
-                                    "SELECT TOP 100 PERCENT 'PS' izvor, kg.DatumZaklj  RealDatumZaklj  ,ks.MPC ,ks.NC  ,ks.IDArtikla,kg.id " & vbLf &
+                                    "SELECT * FROM (SELECT TOP 100 PERCENT 'PS' izvor, kg.DatumZaklj  RealDatumZaklj  ,ks.MPC ,ks.NC  ,ks.IDArtikla,kg.id " & vbLf &
                                     "FROM dbo.inventuras ks " & vbLf &
                                     "LEFT JOIN dbo.inventurag kg ON ks.ID   =kg.ID " & vbLf &
                                     "LEFT JOIN dbo.Artikli a ON ks.IDArtikla =a.ID " & vbLf &
                                     "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt and kg.VrstaInventure=1 AND kg.BrInventure =0 AND kg.DatumZaklj <=@dateEnd AND a.Vrsta IN (9,93,96) " & vbLf &
-                                    "ORDER BY kg.DatumZaklj   DESC )xx " & vbLf &
+                                    "ORDER BY kg.DatumZaklj   DESC ) ps )xx " & vbLf &
                                     "ORDER BY xx.idartikla,xx.RealDatumZaklj desc " & vbLf &
                                     "END "
         ' An error here is ignored. A failed create after a successful drop leaves DajMPCpoDanima
