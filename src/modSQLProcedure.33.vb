@@ -192,7 +192,7 @@ Partial Module modSQLProcedure
 		End Try
 		
 		' The procedure combines three blocks with UNION ALL. The first holds receipts without an
-		' R1 number or customer, one row per location and month; its id is the month, and its
+		' R1 number or customer, one row per location, year and month; its id is the month, and its
 		' number is the lowest-to-highest receipt range, such as 120-480. The OIB comes from
 		' config.
 		strSql = "CREATE  PROCEDURE RacuniExport " & vbLf & _
@@ -220,29 +220,29 @@ Partial Module modSQLProcedure
 			"SELECT * " & vbLf & _
 			"FROM " & vbLf & _
 			"( " & vbLf & _
-			"SELECT rs.mt,rs.mjesec,config.pb  oib,'' sifra,rgbroj.brojracuna , rs.iznos,datumrac, " & vbLf & _
+			"SELECT rs.mt,rs.godina,rs.mjesec,config.pb  oib,'' sifra,rgbroj.brojracuna , rs.iznos,datumrac, " & vbLf & _
 			vbTab & "rporpdv.osn_pdv,rporpdv.Iznos_pdv,rporpdv.PorezID,ppdv.pdvo,ppdv.pdvi ,rporppt.Iznos_ppot,rporppt.stopa PPT_Stopa " & vbLf & _
 			"FROM  " & vbLf & _
-			"(SELECT mt,MONTH(dbo.MPRGlava.datum) mjesec,SUM((kolicina*mpc*(1-(mprstavke.popust/100)))*(1-(mprglava.popust/100))) iznos ,MAX(Datum) DatumRac " & vbLf & _
+			"(SELECT mt,YEAR(dbo.MPRGlava.datum) godina,MONTH(dbo.MPRGlava.datum) mjesec,SUM((kolicina*mpc*(1-(mprstavke.popust/100)))*(1-(mprglava.popust/100))) iznos ,MAX(Datum) DatumRac " & vbLf & _
 			" FROM mprstavke  " & vbLf & _
 			" LEFT JOIN dbo.MPRGlava ON dbo.MPRStavke.ID = dbo.MPRGlava.ID  " & vbLf & _
 			" WHERE mprglava.BrojR1=0 AND Kupac=0 AND mprglava.datum BETWEEN @datum_od AND @datum_do  " & vbLf & _
-			" GROUP BY mprglava.mt,MONTH(dbo.MPRGlava.datum) ) rs  " & vbLf & _
-			"LEFT JOIN (SELECT mt,MONTH(datum) mjesec,CAST(MIN(brracuna) AS VARCHAR(20))+'-'+CAST(MAX(brracuna) AS VARCHAR(20)) AS brojracuna  " & vbLf & _
+			" GROUP BY mprglava.mt,YEAR(dbo.MPRGlava.datum),MONTH(dbo.MPRGlava.datum) ) rs  " & vbLf & _
+			"LEFT JOIN (SELECT mt,YEAR(datum) godina,MONTH(datum) mjesec,CAST(MIN(brracuna) AS VARCHAR(20))+'-'+CAST(MAX(brracuna) AS VARCHAR(20)) AS brojracuna  " & vbLf & _
 			vbTab & vbTab & vbTab & "FROM mprglava  " & vbLf & _
 			vbTab & vbTab & vbTab & "WHERE datum BETWEEN @datum_od AND @datum_do  " & vbLf & _
-			vbTab & vbTab & vbTab & "GROUP BY mt,MONTH(Datum)) rgbroj ON rs.mjesec=rgbroj.mjesec AND rs.mt=rgbroj.mt " & vbLf & _
+			vbTab & vbTab & vbTab & "GROUP BY mt,YEAR(Datum),MONTH(Datum)) rgbroj ON rs.godina=rgbroj.godina AND rs.mjesec=rgbroj.mjesec AND rs.mt=rgbroj.mt " & vbLf & _
 			"LEFT JOIN config ON 1=1 " & vbLf & _
-			"LEFT JOIN (SELECT mt,MONTH(dbo.MPRGlava.datum) mjesec,PorezID,SUM(Osnovica) osn_pdv,SUM(IznosPoreza) Iznos_pdv  " & vbLf & _
+			"LEFT JOIN (SELECT mt,YEAR(dbo.MPRGlava.datum) godina,MONTH(dbo.MPRGlava.datum) mjesec,PorezID,SUM(Osnovica) osn_pdv,SUM(IznosPoreza) Iznos_pdv  " & vbLf & _
 			vbTab & vbTab & vbTab & "FROM dbo.MPRPorezi  " & vbLf & _
 			vbTab & vbTab & vbTab & "LEFT JOIN dbo.MPRGlava ON dbo.mprporezi.ID = dbo.MPRGlava.ID  " & vbLf & _
 			vbTab & vbTab & vbTab & "WHERE mprglava.BrojR1=0 AND Kupac=0 AND mprporezi.VrstaPoreza=0 AND mprglava.datum BETWEEN @datum_od AND @datum_do " & vbLf & _
-			vbTab & vbTab & vbTab & "GROUP BY mt,MONTH(dbo.MPRGlava.datum),mprporezi.PorezID ) rporpdv ON rs.mjesec=rporpdv.mjesec AND rs.mt=rporpdv.mt " & vbLf & _
-			"LEFT JOIN (SELECT mt,MONTH(dbo.MPRGlava.datum) mjesec,stopa,SUM(IznosPoreza) Iznos_ppot " & vbLf & _
+			vbTab & vbTab & vbTab & "GROUP BY mt,YEAR(dbo.MPRGlava.datum),MONTH(dbo.MPRGlava.datum),mprporezi.PorezID ) rporpdv ON rs.godina=rporpdv.godina AND rs.mjesec=rporpdv.mjesec AND rs.mt=rporpdv.mt " & vbLf & _
+			"LEFT JOIN (SELECT mt,YEAR(dbo.MPRGlava.datum) godina,MONTH(dbo.MPRGlava.datum) mjesec,MAX(stopa) stopa,SUM(IznosPoreza) Iznos_ppot " & vbLf & _
 			vbTab & vbTab & vbTab & "FROM dbo.MPRPorezi  " & vbLf & _
 			vbTab & vbTab & vbTab & "LEFT JOIN dbo.MPRGlava ON dbo.mprporezi.ID = dbo.MPRGlava.ID  " & vbLf & _
 			vbTab & vbTab & vbTab & "WHERE mprglava.BrojR1=0 AND Kupac=0 AND mprporezi.VrstaPoreza=1 AND mprglava.datum BETWEEN @datum_od AND @datum_do  " & vbLf & _
-			vbTab & vbTab & vbTab & "GROUP BY mt,MONTH(dbo.MPRGlava.datum),mprporezi.Stopa ) rporppt ON rs.mjesec=rporppt.mjesec AND rs.mt=rporppt.mt " & vbLf & _
+			vbTab & vbTab & vbTab & "GROUP BY mt,YEAR(dbo.MPRGlava.datum),MONTH(dbo.MPRGlava.datum) ) rporppt ON rs.godina=rporppt.godina AND rs.mjesec=rporppt.mjesec AND rs.mt=rporppt.mt " & vbLf & _
 			"LEFT JOIN (SELECT id,'PdvO_'+ LTRIM(CAST(CONVERT(INT, stopa) AS VARCHAR(5))) PdvO,'PdvI_'+ LTRIM(CAST(CONVERT(INT, stopa) AS VARCHAR(5))) PdvI FROM dbo.PoreziPDV ) ppdv ON rporpdv.PorezID=ppdv.ID " & vbLf & _
 			") promet " & vbLf & _
 			"PIVOT  " & vbLf & _
@@ -251,7 +251,7 @@ Partial Module modSQLProcedure
 			"PIVOT  " & vbLf & _
 			vbTab & vbTab & vbTab & "( SUM (Iznos_pdv) " & vbLf & _
 			vbTab & vbTab & vbTab & vbTab & "FOR pdvi  IN ([PdvI_5],[PdvI_10],[PdvI_13],[PdvI_22],[PdvI_23],[PdvI_25] )) AS pvt2 )xx " & vbLf & _
-			"GROUP BY xx.mt,xx.mjesec " & vbLf & _
+			"GROUP BY xx.mt,xx.godina,xx.mjesec " & vbLf & _
 			"UNION ALL  " & vbLf & _
 			"SELECT mt,brojr1,MAX(oib) oib,CAST(MAX(brojracuna) AS VARCHAR(20)) brojracuna,MAX(iznos) iznos,MAX(ISNULL(Iznos_ppot,0)) ppot, " & vbLf & _
 			vbTab & vbTab & "SUM(ISNULL(PdvO_5,0)) osn_5,SUM(ISNULL(PdvI_5,0)) pdv_5, " & vbLf & _
