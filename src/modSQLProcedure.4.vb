@@ -72,7 +72,7 @@ Module modSQLProcedure
             & "from #tmp where hrana=1 and datum between @datum_od and @datum_do " & vbLf _
             & "group by mt, year(datum),  month(datum) " & vbLf _
             & "insert into #rez (rb, mt, godina, mjesec, opis, iznos) " & vbLf _
-            & "select 9, mt, year(datum), month(datum), 'Udio nabave- PIĆE', 100*sum(kolicina * nc) / isnull(sum(kolicina * (mpc / (1+((isnull(pdv,0)+isnull(pp,0))/100)))) ,0) " & vbLf _
+            & "select 9, mt, year(datum), month(datum), 'Udio nabave- PIĆE', isnull(100*sum(kolicina * nc) / nullif(sum(kolicina * (mpc / (1+((isnull(pdv,0)+isnull(pp,0))/100)))) ,0) ,0) " & vbLf _
             & "from #tmp where hrana=0 and datum between @datum_od and @datum_do " & vbLf _
             & "group by mt, year(datum),  month(datum) " & vbLf _
             & "--insert into #rez (rb, mt, godina, mjesec, opis, iznos) " & vbLf _
@@ -189,7 +189,6 @@ Module modSQLProcedure
             & "if @id_kalkulacije <> -1	-- zaključenje/aktivacija kalkulacije mora maloprodajnu cijenu staviti u cjenik ako se to radi na samostalnoj bazi ili back officeu " & vbLf _
             & "-- dodatno, ako se radi na udaljenoj konekciji onda treba i ucentrali napraviti update realdatumzaklj " & vbLf _
             & "begin " & vbLf _
-            & "if @centralna_baza = 0 " & vbLf _
             & "delete from cjenik where mt=@mt and kasa=@kasa and idartikla in " & vbLf _
             & "( " & vbLf _
             & "select idartikla from kalkulacijeS where ID=@id_kalkulacije " & vbLf _
