@@ -52,13 +52,13 @@ Partial Module modSQLProcedure
         "(select mprstavke.id, mprstavke.BrStavke, mprstavke.idartikla, mprstavke.nc, mprstavke.kolicina, mprstavke.Ambalaza,  mprstavke.mpc, mprstavke.popust pop_s, " & vbLf &
         "mprporezi.stopa pdv, null pp " & vbLf &
         "from mprstavke left join mprporezi on mprstavke.id=mprporezi.id and mprstavke.BrStavke = mprporezi.BrStavke " & vbLf &
-        "where  mprporezi.VrstaPoreza =0 " & vbLf &
+        "where  mprporezi.VrstaPoreza =0 or mprporezi.vrstaporeza is null " & vbLf &
         "union all " & vbLf &
         "select mprglava.id, mprstavke.BrStavke, idartikla, nc, kolicina, mprstavke.ambalaza, mpc, mprstavke.popust pop_s, " & vbLf &
         "null pdv, mprporezi.stopa pp " & vbLf &
         "from mprglava inner join mprstavke on mprglava.id=mprstavke.id " & vbLf &
         "left join mprporezi on mprstavke.id=mprporezi.id and mprstavke.BrStavke = mprporezi.BrStavke " & vbLf &
-        "where  mprporezi.VrstaPoreza =1 ) podaci " & vbLf &
+        "where  mprporezi.VrstaPoreza =1 or mprporezi.vrstaporeza is null ) podaci " & vbLf &
         "group by id,brstavke ) stavke " & vbLf &
         "left join " & vbLf &
         "--placanja ok " & vbLf &
@@ -107,13 +107,13 @@ Partial Module modSQLProcedure
         "(select racunis.id, racunis.BrStavke, racunis.idartikla, racunis.nc, racunis.kolicina, racunis.Ambalaza,  racunis.mpc, racunis.popust pop_s, " & vbLf &
         "racuniporezi.stopa pdv, null pp " & vbLf &
         "from racunis left join racuniporezi on racunis.id=racuniporezi.id and racunis.BrStavke = racuniporezi.BrStavke " & vbLf &
-        "where  racuniporezi.VrstaPoreza =0 " & vbLf &
+        "where  racuniporezi.VrstaPoreza =0 or racuniporezi.vrstaporeza is null " & vbLf &
         "union all " & vbLf &
         "select racunig.id, racunis.BrStavke, idartikla, nc, kolicina, racunis.ambalaza, mpc, racunis.popust pop_s, " & vbLf &
         "null pdv, racuniporezi.stopa pp " & vbLf &
         "from racunig inner join racunis on racunig.id=racunis.id " & vbLf &
         "left join racuniporezi on racunis.id=racuniporezi.id and racunis.BrStavke = racuniporezi.BrStavke " & vbLf &
-        "where  racuniporezi.VrstaPoreza =1 ) podaci " & vbLf &
+        "where  racuniporezi.VrstaPoreza =1 or racuniporezi.vrstaporeza is null ) podaci " & vbLf &
         "group by id,brstavke ) stavke " & vbLf &
         "left join " & vbLf &
         "--placanja ok " & vbLf &
