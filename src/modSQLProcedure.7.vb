@@ -59,8 +59,8 @@ Partial Module modSQLProcedure
  "and primkeg.Zakljuceno = 1 and PrimkeG.Storno =1 " & vbLf &
  "group by primkes.idartikla, primkes.PDVStopa, primkes.nc " & vbLf &
  "union all " & vbLf &
- "select povrats.idartikla, sum(povrats.kolicina) kolicina, sum(povrats.kolicina*povrats.nc) nc, povrats.PDVStopa pdv_stopa, " & vbLf &
-  "sum(povrats.kolicina*povrats.ambalaza) ambalaza, sum(((povrats.mpc-povrats.Ambalaza)*kolicina) * (pdvstopa/(100+pdvstopa))) pdv_iznos, sum(kolicina*povrats.mpc) mpv " & vbLf &
+ "select povrats.idartikla, -sum(povrats.kolicina) kolicina, -sum(povrats.kolicina*povrats.nc) nc, povrats.PDVStopa pdv_stopa, " & vbLf &
+  "-sum(povrats.kolicina*povrats.ambalaza) ambalaza, -sum(((povrats.mpc-povrats.Ambalaza)*kolicina) * (pdvstopa/(100+pdvstopa))) pdv_iznos, -sum(kolicina*povrats.mpc) mpv " & vbLf &
   "from povratg inner join povrats " & vbLf &
  "on povratg.id=povrats.IDGlave " & vbLf &
  "where (povratg.mt= @mt or @mt=0) and povratg.datum between @datum_od and @datum_do " & vbLf &
@@ -69,8 +69,8 @@ Partial Module modSQLProcedure
  "and povratg.Zakljuceno = 1 " & vbLf &
  "group by povrats.idartikla, povrats.PDVStopa, povrats.nc " & vbLf &
  "union all " & vbLf &
- "select povrats.idartikla, -sum(povrats.kolicina) kolicina, -sum(povrats.kolicina*povrats.nc) nc, povrats.PDVStopa pdv_stopa, " & vbLf &
- "-sum(povrats.kolicina*povrats.ambalaza) ambalaza, -sum(((povrats.mpc-povrats.Ambalaza)*kolicina) * (pdvstopa/(100+pdvstopa))) pdv_iznos, -sum(kolicina*povrats.mpc) mpv " & vbLf &
+ "select povrats.idartikla, sum(povrats.kolicina) kolicina, sum(povrats.kolicina*povrats.nc) nc, povrats.PDVStopa pdv_stopa, " & vbLf &
+ "sum(povrats.kolicina*povrats.ambalaza) ambalaza, sum(((povrats.mpc-povrats.Ambalaza)*kolicina) * (pdvstopa/(100+pdvstopa))) pdv_iznos, sum(kolicina*povrats.mpc) mpv " & vbLf &
  "from povratg inner join povrats " & vbLf &
  "on povratg.id=povrats.IDGlave " & vbLf &
  "where (povratg.mt= @mt or @mt=0) and povratg.DatumStorno between @datum_od and @datum_do " & vbLf &
@@ -352,7 +352,7 @@ Partial Module modSQLProcedure
             "where mprporezi.VrstaPoreza =1 and  mprstavke.id in (select id from mprglava where mt=@mt and datum between @period_od  and @period_do ) " & vbLf &
             "group by mprstavke.id,mprstavke.brstavke, vrstaporeza, porezid, stopa) stavkern " & vbLf &
             "inner join " & vbLf &
-            "(select mprplacanja.ID from mprglava inner join mprplacanja on mprglava.id=MPRPlacanja.id " & vbLf &
+            "(select distinct mprplacanja.ID from mprglava inner join mprplacanja on mprglava.id=MPRPlacanja.id " & vbLf &
             "inner join vrsteplacanja on mprplacanja.IDPlacanja = VrstePlacanja.ID " & vbLf &
             "where mprglava.mt= @mt and mprglava.datum between @period_od  and @period_do " & vbLf &
             "and vrsteplacanja.Vrsta <> 3) id_bez_virmana " & vbLf &
