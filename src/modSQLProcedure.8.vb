@@ -388,7 +388,7 @@ Partial Module modSQLProcedure
     "FROM dbo.MPRPorezi rpo " & vbLf & _
     "WHERE VrstaPoreza=1 " & vbLf & _
     "GROUP BY id) ppt ON rg.id=ppt.id " & vbLf & _
-    "WHERE rg.mt=@mt " & vbLf & _
+    "WHERE rg.mt=@mt AND cast(floor(cast(rg.Datum  as float)) as datetime) BETWEEN cast(floor(cast(@period_od  as float)) as datetime) AND cast(floor(cast(@period_do  as float)) as datetime) " & vbLf & _
     "GROUP BY rg.mt,cast(floor(cast(rg.Datum  as float)) as datetime) " & vbLf & _
     "ORDER BY cast(floor(cast(rg.Datum  as float)) as datetime) " & vbLf & _
     "END "
