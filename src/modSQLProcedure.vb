@@ -195,11 +195,12 @@ Partial Module modSQLProcedure
 "as " & vbLf & _
 "BEGIN " & vbLf & _
 "select mt.MTFiskalnaOznaka , mprglava.kasa, cast(CONVERT(varchar,mprglava.datum,101)as DateTime) datum, grupe_konta.konto_mp, " & vbLf & _
-"SUM(MPRPorezi.Osnovica) netto_promet " & vbLf & _
+"SUM(MPRPorezi.Osnovica * case when uk.uk_racun=0 then 1.0/uk.br else mprplacanja.iznos/uk.uk_racun end) netto_promet " & vbLf & _
 "from mprglava " & vbLf & _
 "inner join mprstavke on mprglava.id = mprstavke.id " & vbLf & _
 "inner join mprporezi on mprstavke.id=mprporezi.id and mprstavke.BrStavke = mprporezi.BrStavke " & vbLf & _
 "inner join mprplacanja on mprglava.id=mprplacanja.id " & vbLf & _
+"inner join (select id, sum(iznos) uk_racun, count(*) br from mprplacanja group by id) uk on mprplacanja.id = uk.id " & vbLf & _
 "inner join artikli_dodatno on mprstavke.IDArtikla = Artikli_Dodatno.IDArtikla " & vbLf & _
 "left join grupe_konta on artikli_dodatno.thorfin_grupa = grupe_konta.id " & vbLf & _
 "inner join vrsteplacanja on mprplacanja.idplacanja= vrsteplacanja.id " & vbLf & _
@@ -226,11 +227,12 @@ Partial Module modSQLProcedure
 "as " & vbLf & _
 "BEGIN " & vbLf & _
 "select mt.MTFiskalnaOznaka ,kasa, cast(CONVERT(varchar,mprglava.datum,101)as DateTime) datum, grupe_konta.konto_mp, " & vbLf & _
-"SUM(MPRPorezi.Osnovica) netto_promet " & vbLf & _
+"SUM(MPRPorezi.Osnovica * case when uk.uk_racun=0 then 1.0/uk.br else mprplacanja.iznos/uk.uk_racun end) netto_promet " & vbLf & _
 "from mprglava " & vbLf & _
 "inner join mprstavke on mprglava.id = mprstavke.id " & vbLf & _
 "inner join mprporezi on mprstavke.id=mprporezi.id and mprstavke.BrStavke = mprporezi.BrStavke " & vbLf & _
 "inner join mprplacanja on mprglava.id=mprplacanja.id " & vbLf & _
+"inner join (select id, sum(iznos) uk_racun, count(*) br from mprplacanja group by id) uk on mprplacanja.id = uk.id " & vbLf & _
 "inner join artikli_dodatno on mprstavke.IDArtikla = Artikli_Dodatno.IDArtikla " & vbLf & _
 "left join grupe_konta on artikli_dodatno.thorfin_grupa = grupe_konta.id " & vbLf & _
 "inner join vrsteplacanja on mprplacanja.idplacanja= vrsteplacanja.id " & vbLf & _
@@ -365,7 +367,7 @@ Partial Module modSQLProcedure
 "isnull(sum(kolicina * (#temp.mpc-#temp.ambalaza) * (1-pop_g/100) * (1-pop_s/100) / (1+(pdv+isnull(#temp.pp,0))/100) * isnull(#temp.pp,0) / 100),0)  pp, " & vbLf & _
 "sum(kolicina*#temp.ambalaza) ambalaza, " & vbLf & _
 "isnull(sum(kolicina * nc),0)  nc, " & vbLf & _
-"isnull(sum(kolicina * (#temp.mpc-#temp.ambalaza) * (1-pop_g/100) * (1-pop_s/100) / (1+(pdv+isnull(#temp.pp,0))/100) - nc),0) ruc " & vbLf & _
+"isnull(sum(kolicina * (#temp.mpc-#temp.ambalaza) * (1-pop_g/100) * (1-pop_s/100) / (1+(pdv+isnull(#temp.pp,0))/100) - kolicina * nc),0) ruc " & vbLf & _
 "from #temp inner join artikli on #temp.idartikla=artikli.id " & vbLf & _
 "inner join odjeli on artikli.odjel=odjeli.ID " & vbLf & _
 "where (artikli.odjel in (SELECT * FROM dbo.CSVToTable(@odjeli)) or @odjeli='-1') " & vbLf & _
@@ -381,7 +383,7 @@ Partial Module modSQLProcedure
 "isnull(sum(kolicina * (#temp.mpc-#temp.ambalaza) * (1-pop_g/100) * (1-pop_s/100) / (1+(pdv+isnull(#temp.pp,0))/100) * isnull(#temp.pp,0) / 100),0)  pp, " & vbLf & _
 "sum(kolicina*#temp.ambalaza) ambalaza, " & vbLf & _
 "isnull(sum(kolicina * nc),0)  nc, " & vbLf & _
-"isnull(sum(kolicina * (#temp.mpc-#temp.ambalaza) * (1-pop_g/100) * (1-pop_s/100) / (1+(pdv+isnull(#temp.pp,0))/100) - nc),0) ruc " & vbLf & _
+"isnull(sum(kolicina * (#temp.mpc-#temp.ambalaza) * (1-pop_g/100) * (1-pop_s/100) / (1+(pdv+isnull(#temp.pp,0))/100) - kolicina * nc),0) ruc " & vbLf & _
 "from #temp inner join artikli on #temp.idartikla=artikli.id " & vbLf & _
 "inner join odjeli on artikli.odjel=odjeli.ID " & vbLf & _
 "where (artikli.odjel in (SELECT * FROM dbo.CSVToTable(@odjeli)) or @odjeli='-1') " & vbLf & _
@@ -477,7 +479,7 @@ Partial Module modSQLProcedure
 "and (mprglava.Kasa = @kasa or @kasa=-1) " & vbLf & _
 "and (mprglava.sank = @sank or @sank=-1) " & vbLf & _
 "and (vrsta_placanja <> 2 or @bez_repke = 0) " & vbLf & _
-"and (@z=-1 and mprglava.datum between @datum_od and @datum_do) or (z=@z and godina= DATEPART(yyyy,@datum_od)) " & vbLf & _
+"and ((@z=-1 and mprglava.datum between @datum_od and @datum_do) or (z=@z and godina= DATEPART(yyyy,@datum_od))) " & vbLf & _
 "order by id , brstavke " & vbLf & _
 "end " & vbLf & _
 "else " & vbLf & _
@@ -537,14 +539,14 @@ Partial Module modSQLProcedure
 "select idartikla, max(artikli.naziv) naziv, sum(kolicina) kolicina, sum(kolicina*mpc*(1-pop_g/100)*(1-pop_s/100)) iznos, VrstePlacanja.Naziv placanje " & vbLf & _
 "from #tmp " & vbLf & _
 "left join artikli on #tmp.idartikla = Artikli.ID " & vbLf & _
-"left join VrstePlacanja on #tmp.vrsta_placanja = VrstePlacanja.ID " & vbLf & _
+"left join VrstePlacanja on #tmp.id_placanja = VrstePlacanja.ID " & vbLf & _
 "group by idartikla, VrstePlacanja.Naziv " & vbLf & _
 "order by placanje, naziv " & vbLf & _
 "else if OBJECT_ID('tempdb..#tmp1') is not null " & vbLf & _
 "select idartikla, max(artikli.naziv) naziv, sum(kolicina) kolicina, sum(kolicina*mpc*(1-pop_g/100)*(1-pop_s/100)) iznos , VrstePlacanja.Naziv placanje " & vbLf & _
 "from #tmp1 " & vbLf & _
 "left join artikli on #tmp1.idartikla = Artikli.ID " & vbLf & _
-"left join VrstePlacanja on #tmp1.vrsta_placanja = VrstePlacanja.ID " & vbLf & _
+"left join VrstePlacanja on #tmp1.id_placanja = VrstePlacanja.ID " & vbLf & _
 "group by idartikla, VrstePlacanja.Naziv " & vbLf & _
 "order by placanje ,naziv " & vbLf & _
 "END "
