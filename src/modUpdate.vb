@@ -20,6 +20,7 @@ Module modUpdate
 
         If RazlicitaVerzijaNaIstojBazi = False Then
             If mNakonRacuna = True Then
+                NarezMinuta = CInt(Val(GetSetting(myEXEname, "Param", "TimeOutProvjere", "0")))
                 If GetSetting(myEXEname, "Param", "ZadnjaUpgradeProvjera", "") = "" Then
                     ZadnjaProvjera = CDate(DateSerial(1900, 1, 1) & " " & TimeSerial(0, 0, 0))
                 Else
@@ -119,6 +120,7 @@ Module modUpdate
 
             Else
                 Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Vdo", NazivApp + "Ver", "")
+                If DBConnEx.State = ConnectionState.Open Then DBConnEx.Close()
                 Exit Sub
             End If
             For i = 0 To dtNoveAplikacije.Rows.Count - 1
