@@ -55,8 +55,8 @@ Partial Module modUpdateBaze
             myCommand.ExecuteNonQuery()
 
             ' These ALTER statements have no existence check, so they only work while the named
-            ' constraints are absent. An exception here ends this Try block, so the NarStavke
-            ' steps below are reached only in a call where this batch succeeds. A datetime default
+            ' constraints are absent. The NarStavke steps below have their own Try block, so they
+            ' are still attempted when this batch throws. A datetime default
             ' of 0 converts to 1900-01-01 00:00:00, which is what rows inserted without Datum,
             ' DatumIsporuke, DatumOrg, DatumLast, DatumZaklj or DatumStorno will hold.
             SqlQery = " ALTER TABLE [dbo].[NarGlava] ADD  CONSTRAINT [DF_NarGlava_Godina]  DEFAULT ((0)) FOR [Godina];" & _
@@ -82,7 +82,11 @@ Partial Module modUpdateBaze
 
             myCommand.CommandText = SqlQery
             myCommand.ExecuteNonQuery()
+        Catch ex As Exception
 
+        End Try
+
+        Try
             ' The primary key is (ID, BrStavke), so each line number is unique within one ID.
             ' Kolicina and kolicina_DOB are numeric(18,3): a value of 1.2345 is stored as 1.235.
             ' UdioJMJ and UdioJMJ_DOB keep five decimals.
