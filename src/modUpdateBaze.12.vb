@@ -35,8 +35,15 @@ Partial Module modUpdateBaze
                          & " ALTER TABLE Narudzbe ALTER COLUMN Popust numeric(18,8) NOT NULL "
             SQLcommand.CommandText = TekstUpita
             SQLcommand.ExecuteNonQuery()
-            ' This runs only if the alter batch succeeded, because an exception jumps straight to
-            ' the Catch. The first batch drops whatever default is present, so a re-run does not
+        Catch ex As Exception
+            XtraMessageBox.Show("GREŠKA PRI PROMJENI TIPA PODATKA NA KOLONI Popust - TABLICA Narudzbe" & vbCrLf _
+                & vbCrLf & "ZOVITE SERVIS !!!" & vbCrLf & vbCrLf & ex.Message,
+                "UPDATE DB", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+        Try
+            ' This has its own Try, so the default dropped above is put back even when the alter
+            ' failed. The first batch drops whatever default is present, so a re-run does not
             ' collide with this constraint name.
             TekstUpita = " IF EXISTS (SELECT * FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'Narudzbe' AND COLUMN_NAME = 'Popust') " & _
                        "BEGIN " & _
@@ -45,9 +52,6 @@ Partial Module modUpdateBaze
             SQLcommand.CommandText = TekstUpita
             SQLcommand.ExecuteNonQuery()
         Catch ex As Exception
-            XtraMessageBox.Show("GREŠKA PRI PROMJENI TIPA PODATKA NA KOLONI Popust - TABLICA Narudzbe" & vbCrLf _
-                & vbCrLf & "ZOVITE SERVIS !!!" & vbCrLf & vbCrLf & ex.Message,
-                "UPDATE DB", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Try
@@ -63,6 +67,13 @@ Partial Module modUpdateBaze
                          & " ALTER TABLE RacuniS ALTER COLUMN Popust numeric(18,8) NOT NULL "
             SQLcommand.CommandText = TekstUpita
             SQLcommand.ExecuteNonQuery()
+        Catch ex As Exception
+            XtraMessageBox.Show("GREŠKA PRI PROMJENI TIPA PODATKA NA KOLONI Popust - TABLICA RacuniS" & vbCrLf _
+                & vbCrLf & "ZOVITE SERVIS !!!" & vbCrLf & vbCrLf & ex.Message,
+                "UPDATE DB", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+        Try
             TekstUpita = " IF EXISTS (SELECT * FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'RacuniS' AND COLUMN_NAME = 'Popust') " & _
                        "BEGIN " & _
                        "ALTER TABLE RacuniS ADD  CONSTRAINT [DF_RacuniS_Popust]  DEFAULT (0) FOR [Popust] " & _
@@ -70,9 +81,6 @@ Partial Module modUpdateBaze
             SQLcommand.CommandText = TekstUpita
             SQLcommand.ExecuteNonQuery()
         Catch ex As Exception
-            XtraMessageBox.Show("GREŠKA PRI PROMJENI TIPA PODATKA NA KOLONI Popust - TABLICA RacuniS" & vbCrLf _
-                & vbCrLf & "ZOVITE SERVIS !!!" & vbCrLf & vbCrLf & ex.Message,
-                "UPDATE DB", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Try
