@@ -295,7 +295,7 @@ Partial Module modUpdateBaze
         Dim oCmd As SqlCommand = New SqlCommand("", myConnection, mTransaction)
         oCmd.CommandTimeout = 0
 
-        ' UskladjenjeSankaG and UskladjenjeSankaS are created inside one Try, in that order.
+        ' UskladjenjeSankaG and UskladjenjeSankaS are created in separate Try blocks, in that order.
         Try
             ' ID has no IDENTITY, so callers assign it.
             SQL = " IF NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = 'UskladjenjeSankaG' )  " _
@@ -314,8 +314,8 @@ Partial Module modUpdateBaze
             oCmd.CommandText = SQL
             oCmd.ExecuteNonQuery()
 
-            ' On reruns these adds throw because the defaults already exist. The creation of
-            ' UskladjenjeSankaS below is then skipped for that run.
+            ' On reruns these adds throw because the defaults already exist, and the error is
+            ' ignored.
             SQL = " ALTER TABLE [dbo].[UskladjenjeSankaG] ADD  CONSTRAINT [DF_UskladjenjeSankaG_ID]  DEFAULT ((0)) FOR [ID];" _
             + " ALTER TABLE [dbo].[UskladjenjeSankaG] ADD  CONSTRAINT [DF_UskladjenjeSankaG_MT]  DEFAULT ((0)) FOR [MT];" _
             + " ALTER TABLE [dbo].[UskladjenjeSankaG] ADD  CONSTRAINT [DF_UskladjenjeSankaG_Broj]  DEFAULT ((0)) FOR [Broj];" _
@@ -325,6 +325,10 @@ Partial Module modUpdateBaze
             oCmd.CommandText = SQL
             oCmd.ExecuteNonQuery()
 
+        Catch ex As Exception
+        End Try
+
+        Try
             ' This table has no primary key, so duplicate rows are accepted.
             SQL = " IF NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = 'UskladjenjeSankaS' )  " _
             + "CREATE TABLE [dbo].[UskladjenjeSankaS]( " _
