@@ -89,13 +89,16 @@ Partial Module modUpdateBaze
 
         Try
             ' Existing rows get POSRAW = 1 from the default. The unnamed default constraint
-            ' receives a system-generated name. Errors are swallowed silently.
+            ' receives a system-generated name. Errors are shown in a message.
             s = "IF  NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'Orderman' AND COLUMN_NAME = 'POSRAW') " & _
                 "ALTER TABLE Orderman ADD POSRAW bit NOT NULL DEFAULT ((1))"
             cmd.CommandText = s
             cmd.ExecuteNonQuery()
 
         Catch ex As Exception
+            XtraMessageBox.Show("GREŠKA PRI AŽURIRANJU BAZE." & vbCrLf & _
+                                "Dodavanje novog polja ( POSRAW ) u tablicu Orderman" & vbCrLf & _
+                                ex.Message, "UPDATE BAZE", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -358,6 +361,9 @@ Partial Module modUpdateBaze
 
 
         Catch ex As Exception
+            XtraMessageBox.Show("GREŠKA PRI AŽURIRANJU BAZE." & vbCrLf & _
+                                "Tablica PrimkePretPorez / polja BruttoIznos, NettoIznos u tablici PrimkeG" & vbCrLf & _
+                                ex.Message, "UPDATE BAZE", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
