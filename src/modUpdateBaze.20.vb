@@ -294,9 +294,9 @@ Partial Module modUpdateBaze
         myCommand.CommandTimeout = 0
 
         Try
-            ' If InventuraSankG already exists, this CREATE fails. The jump to Catch then also
-            ' skips creating InventuraSankS and every default below it. So a database that has
-            ' InventuraSankG but lacks InventuraSankS never gets InventuraSankS from this step.
+            ' If InventuraSankG already exists, this CREATE fails and the jump to Catch skips its
+            ' defaults below. InventuraSankS is created in its own Try, so a database that has
+            ' InventuraSankG but lacks InventuraSankS still gets InventuraSankS from this step.
             SQLCount = " CREATE TABLE [dbo].[InventuraSankG](" & _
                        " 	[ID] [bigint] NOT NULL," & _
                        " 	[MT] [int] NOT NULL," & _
@@ -328,7 +328,11 @@ Partial Module modUpdateBaze
                             " ALTER TABLE [dbo].[InventuraSankG] ADD  CONSTRAINT [DF_InventuraSankG_Napomena]  DEFAULT ('') FOR [Napomena]"
             myCommand.CommandText = SQLCount
             myCommand.ExecuteNonQuery()
+        Catch ex As Exception
 
+        End Try
+
+        Try
             SQLCount = " CREATE TABLE [dbo].[InventuraSankS](" & _
                       " 	[ID] [bigint] NOT NULL," & _
                       " 	[BrStavke] [int] NOT NULL," & _
