@@ -12,9 +12,8 @@ Partial Module modUpdateBaze
         ' A timeout of 0 lets schema changes on large tables run without a time limit.
         SQLcmd.CommandTimeout = 0
 
-        ' Every step is in one Try, so once CREATE TABLE fails, for example because the table
-        ' already exists, the defaults, the index and the whole item table are skipped. A second
-        ' run therefore changes nothing.
+        ' Each step has its own Try, so when one step fails, for example because the table
+        ' already exists, the steps after it are still attempted.
         Try
 
 
@@ -46,6 +45,12 @@ Partial Module modUpdateBaze
             SQLcmd.ExecuteNonQuery()
 
 
+        Catch ex As Exception
+
+        End Try
+
+        Try
+
             ' A datetime default of 0 converts to 1900-01-01 in SQL Server. Rows inserted without
             ' dates get that value, not NULL.
             strSQL = " ALTER TABLE [dbo].[ZaduzenjeSankaG] ADD  CONSTRAINT [DF_ZaduzenjeSankaG_MT]  DEFAULT ((0)) FOR [MT];" &
@@ -69,6 +74,12 @@ Partial Module modUpdateBaze
             SQLcmd.ExecuteNonQuery()
 
 
+        Catch ex As Exception
+
+        End Try
+
+        Try
+
             ' This index is not unique, so several headers may share the same MT, Otpremno,
             ' Dopremno, Godina and Broj.
             strSQL = " CREATE NONCLUSTERED INDEX [IX_ZaduzenjeSankaG] ON [dbo].[ZaduzenjeSankaG]" &
@@ -82,6 +93,12 @@ Partial Module modUpdateBaze
             SQLcmd.CommandText = strSQL
             SQLcmd.ExecuteNonQuery()
 
+
+        Catch ex As Exception
+
+        End Try
+
+        Try
 
             ' ID here is not IDENTITY and has no default, so every insert must supply ID and
             ' BrStavke. The key allows one row per item number per ID.
@@ -104,6 +121,12 @@ Partial Module modUpdateBaze
             SQLcmd.CommandText = strSQL
             SQLcmd.ExecuteNonQuery()
 
+
+        Catch ex As Exception
+
+        End Try
+
+        Try
 
             ' ID and BrStavke have no defaults because they form the primary key and must always
             ' be supplied.
@@ -428,7 +451,7 @@ Partial Module modUpdateBaze
 
             ' The drop has its own Try so that a failed drop, for example when InventuraG is
             ' absent, does not stop the create below from being attempted.
-            strSQL = " IF  EXISTS (SELECT * FROM sys.indexes WHERE object_id = OBJECT_ID(N'[dbo].[InventuraG]') AND name = N'IX_InventuraG') DROP INDEX [IX_InventuraG] ON [dbo].[InventuraG] WITH ( ONLINE = OFF )"
+            strSQL = " IF  EXISTS (SELECT * FROM sys.indexes WHERE object_id = OBJECT_ID(N'[dbo].[InventuraG]') AND name = N'IX_InventuraG') AND NOT EXISTS (SELECT [MT] FROM [dbo].[InventuraG] GROUP BY [MT], [Godina], [BrInventure], [VrstaSkladista], [VrstaInventure] HAVING COUNT(*) > 1) DROP INDEX [IX_InventuraG] ON [dbo].[InventuraG] WITH ( ONLINE = OFF )"
             SQLcmd.CommandText = strSQL
             SQLcmd.ExecuteNonQuery()
 
@@ -437,8 +460,8 @@ Partial Module modUpdateBaze
         End Try
 
         ' The index is rebuilt as UNIQUE over all five columns. If existing rows repeat the same
-        ' MT, Godina, BrInventure, VrstaSkladista and VrstaInventure, the create fails, the error
-        ' is swallowed, and InventuraG is left with no IX_InventuraG.
+        ' MT, Godina, BrInventure, VrstaSkladista and VrstaInventure, the old index is not dropped,
+        ' the create fails, the error is swallowed, and the old IX_InventuraG stays as it is.
         Try
 
             strSQL = " CREATE UNIQUE NONCLUSTERED INDEX [IX_InventuraG] ON [dbo].[InventuraG] " &
