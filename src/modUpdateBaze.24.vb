@@ -62,10 +62,9 @@ Partial Module modUpdateBaze
             ' bound and counter works.
             For kraj1 = brojacslova To kraj1
                 If Mid(GetSetting(myEXEname, "Temp", "LastVer" & (mServerDB & mBazaDB).ToString, ""), kraj1, 1) = "." Then
-                    kraj2 = Len(GetSetting(myEXEname, "Temp", "LastVer" & (mServerDB & mBazaDB).ToString, "")) - kraj1
-                    ' The upper bound is the length minus the position of the first '.', read
-                    ' once. For "1.04.14" that is 7 - 2 = 5, so positions 3 to 5 are read, and the
-                    ' '.' at 5 ends the loop.
+                    kraj2 = Len(GetSetting(myEXEname, "Temp", "LastVer" & (mServerDB & mBazaDB).ToString, ""))
+                    ' The upper bound is the length of the value, read once. For "1.04.14" that is
+                    ' 7, so positions from 3 are read, and the '.' at 5 ends the loop.
                     For kraj2 = kraj1 + 1 To kraj2
                         If Mid(GetSetting(myEXEname, "Temp", "LastVer" & (mServerDB & mBazaDB).ToString, ""), kraj2, 1) = "." Then
                             Exit For
@@ -103,9 +102,10 @@ Partial Module modUpdateBaze
         End Try
 
         Dim mSQL As String = ""
+        Dim mGreska As Boolean = False
 
         ' Every statement runs on myConnection. With its default Nothing, each ExecuteNonQuery
-        ' throws, every region only reports its error, and the flag is still written at the end.
+        ' throws, every region reports its error, and the flag is not written at the end.
         MyCommand = New SqlCommand("", myConnection, mTransaction)
         ' 0 removes the timeout, since each statement rewrites a whole table.
         MyCommand.CommandTimeout = 0
@@ -249,6 +249,7 @@ Partial Module modUpdateBaze
         Catch ex As Exception
             ' Each region catches its own error and the next region still runs. Only the remaining
             ' steps of the failed region are skipped.
+            mGreska = True
             XtraMessageBox.Show("GREŠKA PRI UPDATE ID PRIMKE" + vbCrLf + ex.Message, "UPDATE ID", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 #End Region
@@ -361,6 +362,7 @@ Partial Module modUpdateBaze
             MyCommand.ExecuteNonQuery()
 
         Catch ex As Exception
+            mGreska = True
             XtraMessageBox.Show("GREŠKA PRI UPDATE ID MEDJUSKLG" + vbCrLf + ex.Message, "UPDATE ID", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 #End Region
@@ -472,6 +474,7 @@ Partial Module modUpdateBaze
 
 
         Catch ex As Exception
+            mGreska = True
             XtraMessageBox.Show("GREŠKA PRI UPDATE ID POVRAT" + vbCrLf + ex.Message, "UPDATE ID", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 #End Region
@@ -577,6 +580,7 @@ Partial Module modUpdateBaze
 
 
         Catch ex As Exception
+            mGreska = True
             XtraMessageBox.Show("GREŠKA PRI UPDATE ID OTPIS" + vbCrLf + ex.Message, "UPDATE ID", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 #End Region
@@ -678,6 +682,7 @@ Partial Module modUpdateBaze
             MyCommand.ExecuteNonQuery()
 
         Catch ex As Exception
+            mGreska = True
             XtraMessageBox.Show("GREŠKA PRI UPDATE ID ZAPISNIK" + vbCrLf + ex.Message, "UPDATE ID", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 #End Region
@@ -830,6 +835,7 @@ Partial Module modUpdateBaze
             MyCommand.ExecuteNonQuery()
 
         Catch ex As Exception
+            mGreska = True
             XtraMessageBox.Show("GREŠKA PRI UPDATE ID VPR" + vbCrLf + ex.Message, "UPDATE ID", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 #End Region
@@ -936,6 +942,7 @@ Partial Module modUpdateBaze
             MyCommand.ExecuteNonQuery()
 
         Catch ex As Exception
+            mGreska = True
             XtraMessageBox.Show("GREŠKA PRI UPDATE ID OTPREMNICA" + vbCrLf + ex.Message, "UPDATE ID", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 #End Region
@@ -1062,6 +1069,7 @@ Partial Module modUpdateBaze
             MyCommand.ExecuteNonQuery()
 
         Catch ex As Exception
+            mGreska = True
             XtraMessageBox.Show("GREŠKA PRI UPDATE ID INVENTURA" + vbCrLf + ex.Message, "UPDATE ID", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 #End Region
@@ -1178,6 +1186,7 @@ Partial Module modUpdateBaze
 
 
         Catch ex As Exception
+            mGreska = True
             XtraMessageBox.Show("GREŠKA PRI UPDATE ID PONUDA" + vbCrLf + ex.Message, "UPDATE ID", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 #End Region
@@ -1349,15 +1358,16 @@ Partial Module modUpdateBaze
             MyCommand.ExecuteNonQuery()
 
         Catch ex As Exception
+            mGreska = True
             XtraMessageBox.Show("GREŠKA PRI UPDATE ID KALKULACIJA" + vbCrLf + ex.Message, "UPDATE ID", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 #End Region
 
-        ' This is written after all regions whether they succeeded or not, because each region
-        ' catches its own error. From then on the check at the top skips the whole routine. The
+        ' This is written after all regions, and only when no region reported an error. From
+        ' then on the check at the top skips the whole routine. The
         ' key holds no server or database name, unlike LastVer, so it covers every database used
         ' under this Windows user.
-        SaveSetting("Bratenex", "UpdateID", "UpdateID", "1")
+        If Not mGreska Then SaveSetting("Bratenex", "UpdateID", "UpdateID", "1")
 
     End Sub
 #End Region
