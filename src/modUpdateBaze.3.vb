@@ -24,7 +24,7 @@ Partial Module modUpdateBaze
             ' TABLE_NAME alone tests whether the table exists. The name match ignores the schema.
             ' The seed holds eleven fields, all at red 1, kolona 60, broj_redova 1 and bold 0.
             ' Only TOTAL and NASTAVAK carry tekst_ispred.
-            strSQL = "IF  NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'slip_template' ) CREATE TABLE [dbo].[slip_template]( " & vbLf & _
+            strSQL = "IF  NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'slip_template' ) BEGIN CREATE TABLE [dbo].[slip_template]( " & vbLf & _
             "[id] [int] IDENTITY(1,1) NOT NULL, " & vbLf & _
             "[oznaka] [nvarchar](50) NOT NULL, " & vbLf & _
             "[opis] [nvarchar](50) NOT NULL, " & vbLf & _
@@ -59,7 +59,7 @@ Partial Module modUpdateBaze
             "UNION ALL " &
             "select 'STAVKE', 'Početak stavaka',1,60,'',1,0 " &
             "UNION ALL " &
-            "select 'NASTAVAK', 'Tekst nastavka',1,60,'--Nastavak na slijedećoj stranici--',1,0 "
+            "select 'NASTAVAK', 'Tekst nastavka',1,60,'--Nastavak na slijedećoj stranici--',1,0 END "
 
             MycomSif.CommandText = strSQL
             ' Any failure is swallowed and the schema stays as it was. Each step tests for its
@@ -115,13 +115,14 @@ Partial Module modUpdateBaze
         Dim strSQL As String = ""
         Dim dtTmp As DataTable = Nothing
 
-        ' One Try covers the whole loop, so an exception on one table skips every later table
-        ' until the next run.
+        ' Each table has its own Try, so an exception on one table does not stop the later
+        ' tables.
         Try
             ' The TABLE_TYPE filter leaves out views, which cannot take ALTER TABLE ADD.
             strSQL = "SELECT tbl.TABLE_NAME FROM INFORMATION_SCHEMA.TABLES tbl where tbl.TABLE_TYPE = 'BASE TABLE' "
             dtTmp = SelectResult(strSQL, False, Nothing)
             For i As Integer = 0 To dtTmp.Rows.Count - 1
+                Try
                 ' DDL identifiers cannot be parameters, so the name is concatenated inside
                 ' brackets with each "]" doubled; a table named a]b becomes [a]]b]. @table_name is
                 ' used only in the existence test. NEWSEQUENTIALID is allowed only as a column
@@ -138,6 +139,9 @@ Partial Module modUpdateBaze
                 strSQL = "if not exists (select column_name from INFORMATION_SCHEMA.columns where TABLE_NAME = @table_name AND COLUMN_NAME = 'gg_status' ) " & " ALTER TABLE [" & dtTmp.Rows(i)("TABLE_NAME").ToString().Replace("]", "]]") & "] add gg_status int not null DEFAULT 0"
                 MycomSif.CommandText = strSQL
                 MycomSif.ExecuteNonQuery()
+                Catch ex As Exception
+
+                End Try
             Next
         Catch ex As Exception
 

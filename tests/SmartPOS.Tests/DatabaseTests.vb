@@ -39,8 +39,7 @@ Public Class DatabaseTests
             Assert.Equal(before, Snapshot())
             ' the full upgrade set, as a start after a version change runs it: its step that adds
             ' gg_uid to the tables that exist runs before later steps create theirs, so the
-            ' tables and columns settle on its second pass (its slip_template step adds its
-            ' eleven rows on every pass, so rows are not compared here)
+            ' tables and columns settle on its second pass (rows are not compared here)
             modUpdateBaze.UpdateBaze(True)
             Dim settled = Snapshot(False)
             modUpdateBaze.UpdateBaze(True)
