@@ -293,10 +293,10 @@ Partial Module modUpdateBaze
             ' The default constraint on gantner_mpc_prekoracenja has no fixed name in this code,
             ' so it is read from the catalog. SQL Server refuses DROP COLUMN while a default
             ' constraint is still bound to the column.
-            Dim table_mpc As DataTable = SelectResult("SELECT df.name naziv_const, t.name naziv_tbl, c.NAME naziv_col FROM sys.default_constraints df INNER JOIN sys.tables t ON df.parent_object_id = t.object_id INNER JOIN sys.columns c ON df.parent_object_id = c.object_id AND df.parent_column_id = c.column_id where t.name = 'Artikli_Dodatno' and df.name like '%mpc_prekorac%' ", False, Nothing)
+            Dim table_mpc As DataTable = SelectResult("SELECT df.name naziv_const, t.name naziv_tbl, c.NAME naziv_col FROM sys.default_constraints df INNER JOIN sys.tables t ON df.parent_object_id = t.object_id INNER JOIN sys.columns c ON df.parent_object_id = c.object_id AND df.parent_column_id = c.column_id where t.name = 'Artikli_Dodatno' and c.name = 'gantner_mpc_prekoracenja' ", False, Nothing)
 
-            ' The match is on the constraint name, not the column, so every default on
-            ' Artikli_Dodatno whose name contains the text is dropped. With no match the loop does
+            ' The match is on the column, not the constraint name, so only the default bound to
+            ' gantner_mpc_prekoracenja is dropped. With no match the loop does
             ' nothing and the column drop below still runs.
             For i As Integer = 0 To table_mpc.Rows.Count - 1
                 sSQL = " ALTER TABLE Artikli_Dodatno DROP CONSTRAINT " & table_mpc.Rows(i)("naziv_const")
@@ -525,7 +525,7 @@ Partial Module modUpdateBaze
                 & "INSERT INTO dbo.NormS( idNorm ,idsastojka ,NormativNeto ,NormativBruto) " & vbLf _
                 & "SELECT ng.idNorm,n.IDSastojka,n.NormativNeto,n.NormativBruto " & vbLf _
                 & "FROM dbo.NormativiS n " & vbLf _
-                & "LEFT JOIN dbo.NormG ng ON n.IDArtikla=ng.idartikla " & vbLf _
+                & "LEFT JOIN dbo.NormG ng ON n.IDArtikla=ng.idartikla AND ng.vrsta='P' " & vbLf _
                 & "END "
 
             ' Each group of headers is inserted before its NormS rows because NormS takes idNorm
