@@ -132,7 +132,7 @@ Partial Module modUpdateBaze
             cmd.CommandText = sSQL
             cmd.ExecuteNonQuery()
 
-            sSQL = " ALTER TABLE RacuniS ALTER COLUMN gantner_id int NOT NULL DEFAULT 0 "
+            sSQL = " ALTER TABLE RacuniS ALTER COLUMN gantner_id int NOT NULL "
             cmd.CommandText = sSQL
             cmd.ExecuteNonQuery()
         Catch ex As Exception
@@ -146,7 +146,7 @@ Partial Module modUpdateBaze
             cmd.CommandText = sSQL
             cmd.ExecuteNonQuery()
 
-            sSQL = " ALTER TABLE RacuniS ALTER COLUMN gantner_id int NOT NULL DEFAULT 0 "
+            sSQL = " ALTER TABLE MprStavke ALTER COLUMN gantner_id int NOT NULL "
             cmd.CommandText = sSQL
             cmd.ExecuteNonQuery()
         Catch ex As Exception
