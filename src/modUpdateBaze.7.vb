@@ -142,8 +142,8 @@ Partial Module modUpdateBaze
             ' OIBKorisnika, NazivKorisnika and Aktivan. Other fields take the group MAX, so two
             ' cards of one person with cities 'Alpha' and 'Beta' give an owner in 'Beta'. PTT is
             ' cast to text because the owner column is nvarchar(50). The UPDATE is not guarded and
-            ' relinks every card to its owner on each call, matching on the same three fields.
-            mySQL = "if not exists (Select * from LoyalityCardOwner) INSERT INTO dbo.LoyalityCardOwner( NazivLoyKorisnik ,PTT ,Grad ,Adresakorisnika ,EmailKorisnika ,OIBKorisnika ,Aktivan ,RazlogNeaktivnosti ,Napomena ,VlasnikID) SELECT NazivKorisnika,CAST(MAX(ptt) AS VARCHAR(50)) ptt,MAX(grad) grad,MAX(AdresaKorisnika) AdresaKorisnika,MAX(EmailKorisnika)EmailKorisnika,OIBKorisnika,aktivan,MAX(RazlogNeaktivnosti),MAX(Napomena),0 FROM dbo.LoyalityCard GROUP BY OIBKorisnika,NazivKorisnika,Aktivan ; UPDATE dbo.LoyalityCard SET KorisnikID=lco.LoyKorisnikID FROM dbo.LoyalityCard lc LEFT JOIN dbo.LoyalityCardOwner lco ON lc.OIBKorisnika=lco.OIBKorisnika AND lc.NazivKorisnika=lco.NazivLoyKorisnik AND lc.Aktivan=lco.Aktivan "
+            ' relinks every card that has an owner on each call, matching on the same three fields.
+            mySQL = "if not exists (Select * from LoyalityCardOwner) INSERT INTO dbo.LoyalityCardOwner( NazivLoyKorisnik ,PTT ,Grad ,Adresakorisnika ,EmailKorisnika ,OIBKorisnika ,Aktivan ,RazlogNeaktivnosti ,Napomena ,VlasnikID) SELECT NazivKorisnika,CAST(MAX(ptt) AS VARCHAR(50)) ptt,MAX(grad) grad,MAX(AdresaKorisnika) AdresaKorisnika,MAX(EmailKorisnika)EmailKorisnika,OIBKorisnika,aktivan,MAX(RazlogNeaktivnosti),MAX(Napomena),0 FROM dbo.LoyalityCard GROUP BY OIBKorisnika,NazivKorisnika,Aktivan ; UPDATE dbo.LoyalityCard SET KorisnikID=lco.LoyKorisnikID FROM dbo.LoyalityCard lc INNER JOIN dbo.LoyalityCardOwner lco ON lc.OIBKorisnika=lco.OIBKorisnika AND lc.NazivKorisnika=lco.NazivLoyKorisnik AND lc.Aktivan=lco.Aktivan "
 
             cmd.CommandText = mySQL
             cmd.ExecuteNonQuery()
