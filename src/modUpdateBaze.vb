@@ -19,11 +19,12 @@ Partial Module modUpdateBaze
 
 
         Dim da_li_pokreni_sve As Boolean
-        ' Shows the busy message for the whole update. It is cleared by the call near the end that
-        ' passes True, which is only reached if nothing here throws.
+        ' Shows the busy message for the whole update. It is cleared by the call in the Finally
+        ' block at the end that passes True, even if something here throws.
         modPCKasa.poruka_radim(False, "AŽURIRAM BAZU", "pričekajte...")
-        ' Nothing between here and the upgrade block is inside a Try. If SmartVerzije has no rows,
-        ' Rows(0) throws and the exception reaches the caller with the busy message still shown.
+        Try
+        ' If SmartVerzije has no rows, Rows(0) throws and the exception reaches the caller after
+        ' the busy message is cleared.
         Dim podaci = modPCKasa.SelectResult("select * from SmartVerzije", False)
 
 
@@ -31,16 +32,16 @@ Partial Module modUpdateBaze
         ' Only the first eight characters of the upper-cased exe name are compared. Any other name
         ' skips both checks and leaves pokreni_sve as passed in.
         If Mid(modPCKasa.myEXEname.ToUpper, 1, 8) = "SMARTPOS" Then
-            ' Only the first character of SP is converted. For example, "9…" gives 9, which is
-            ' below 11, so the full set runs. CInt throws if that character is not a digit.
-            da_li_pokreni_sve = (CInt(Mid(podaci.Rows(0).Item("SP"), 1, 1)) < 11) Or pokreni_sve
+            ' The leading number of SP is converted. For example, "9…" gives 9, which is
+            ' below 11, so the full set runs.
+            da_li_pokreni_sve = (Val(podaci.Rows(0).Item("SP")) < 11) Or pokreni_sve
             ' pokreni_sve, not da_li_pokreni_sve, drives the upgrade block and is also passed to
             ' the procedure rebuild. The result has to be copied back into it.
             If da_li_pokreni_sve Then pokreni_sve = True
 
         ElseIf Mid(modPCKasa.myEXEname.ToUpper, 1, 8) = "SMARTOFF" Then
             ' Same rule as for SMARTPOS, but on the SO column with a threshold of 8.
-            da_li_pokreni_sve = (CInt(Mid(podaci.Rows(0).Item("SO"), 1, 1)) < 8) Or pokreni_sve
+            da_li_pokreni_sve = (Val(podaci.Rows(0).Item("SO")) < 8) Or pokreni_sve
 
             If da_li_pokreni_sve Then pokreni_sve = True
 
@@ -415,10 +416,12 @@ Partial Module modUpdateBaze
 
         Catch ex As Exception : End Try
 
+        Finally
         ' Clears the busy message shown at the start. DoEvents lets the form repaint before
         ' control returns.
         modPCKasa.poruka_radim(True, "", "")
         Application.DoEvents()
+        End Try
     End Sub
 
     ''' <summary>
