@@ -20,6 +20,7 @@ Module modUpdate_opcijeSOSP
         ' A passed connection replaces the shared myConnection. That variable is declared outside
         ' this Sub, so the new value stays in effect after this call returns.
         If Not IsNothing(mConnection) Then myConnection = mConnection
+        cmdCommand.Connection = myConnection
         cmdCommand.CommandTimeout = 0
 
         ' ReadCommitted keeps other sessions from reading the emptied or half-filled tables until
