@@ -39,15 +39,19 @@ Module mod_Gantner
         Dim SNACFacadeService As SNACFacadeServiceClient = New SNACFacadeServiceClient(basicBindingSNACFacadeService, endpointAddressBasic)
         SNACFacadeService.Endpoint.Address = New EndpointAddress(GetSetting(myEXEname, "Param", "SNACFacadeServiceClient", ""))
 
-        Dim gres As SaleDeleteDTO = SNACFacadeService.SaleDelete(id_transakcije)
-        ' Response code 3 counts as success even when IsDeleted is False.
-        If gres.ResponseCode = 3 Then
-            Return True
-        End If
-        If gres.IsDeleted = True Then
-            Return True
-        End If
-        Return False
+        Try
+            Dim gres As SaleDeleteDTO = SNACFacadeService.SaleDelete(id_transakcije)
+            ' Response code 3 counts as success even when IsDeleted is False.
+            If gres.ResponseCode = 3 Then
+                Return True
+            End If
+            If gres.IsDeleted = True Then
+                Return True
+            End If
+            Return False
+        Finally
+            frmKasaUgo_1024.gantner_zatvori_klijent(SNACFacadeService)
+        End Try
     End Function
     ''' <summary>
     ''' Returns the SaleId of the first item on the medium whose ProductId matches, or 0 when none
@@ -63,21 +67,26 @@ Module mod_Gantner
 
         Dim SNACFacadeService As SNACFacadeServiceClient = New SNACFacadeServiceClient(basicBindingSNACFacadeService, endpointAddressBasic)
 
-        Dim gres As MediumInfoDTO = SNACFacadeService.MediumInfo(medij)
-        Dim i As Integer
-        For i = 0 To gres.Items.Count - 1
-            If gres.Items(i).ProductId = gantner_id_usluge Then
-                Return gres.Items(i).SaleId
-            End If
-        Next
+        Try
+            Dim gres As MediumInfoDTO = SNACFacadeService.MediumInfo(medij)
+            Dim i As Integer
+            For i = 0 To gres.Items.Count - 1
+                If gres.Items(i).ProductId = gantner_id_usluge Then
+                    Return gres.Items(i).SaleId
+                End If
+            Next
 
-        Return 0
+            Return 0
+        Finally
+            frmKasaUgo_1024.gantner_zatvori_klijent(SNACFacadeService)
+        End Try
     End Function
     ''' <summary>
     ''' For each ticketing line of the receipt, postpaid lines settle sales already on the medium;
     ''' other lines create one new sale.
     ''' </summary>
     Sub sredi_gantner_narudzbe(idRacuna As BigInteger)
+        Dim SNACFacadeService As SNACFacadeServiceClient = Nothing
         Try
             Dim basicBindingSNACFacadeService As BasicHttpBinding
             Dim endpointAddressBasic As EndpointAddress
@@ -85,7 +94,7 @@ Module mod_Gantner
 
             endpointAddressBasic = New EndpointAddress(GetSetting(myEXEname, "Param", "SNACFacadeServiceClient", ""))
 
-            Dim SNACFacadeService As SNACFacadeServiceClient = New SNACFacadeServiceClient(basicBindingSNACFacadeService, endpointAddressBasic)
+            SNACFacadeService = New SNACFacadeServiceClient(basicBindingSNACFacadeService, endpointAddressBasic)
 
             Dim dt_tmp As DataTable = SelectResult("select * from racuni_gantner where id_racuna=" + idRacuna.ToString, False, Nothing)
 
@@ -105,10 +114,9 @@ Module mod_Gantner
                         For c = 0 To gres_provjera.Items.Count - 1
 
 
-                            ' The sale id is looked up again through gantner_find_sale_id, which
-                            ' takes the first item with this product, not necessarily item c.
+                            ' Each item with this product settles its own SaleId (item c).
                             If gres_provjera.Items(c).ProductId = gantner_find_gantner_id_usluge(dt_tmp.Rows(i).Item("ID_Artikla")) Then
-                                gres = SNACFacadeService.SaleSettle(dt_tmp.Rows(i).Item("gantner_medij"), gantner_find_sale_id(gantner_find_gantner_id_usluge(dt_tmp.Rows(i).Item("id_artikla")), dt_tmp.Rows(i).Item("gantner_medij")))
+                                gres = SNACFacadeService.SaleSettle(dt_tmp.Rows(i).Item("gantner_medij"), gres_provjera.Items(c).SaleId)
 
                             ElseIf is_prekoracenje(gres_provjera.Items(c).ProductId, dt_tmp.Rows(i).Item("ID_Artikla")) Then
 
@@ -133,6 +141,7 @@ Module mod_Gantner
 
 
         Catch ex As Exception
+            If SNACFacadeService IsNot Nothing Then SNACFacadeService.Abort()
 
 
             moj_msgbox(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
