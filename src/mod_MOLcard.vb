@@ -48,8 +48,8 @@ Module mod_MOLcard
             NoviArtikl.articleDiscountValue = tablica.Rows(ik)("Popust")
             NoviArtikl.articleTax = tablica.Rows(ik)("PoreznaStopa")
             NoviArtikl.articleTaxValue = tablica.Rows(ik)("IznosPoreza")
-            ' This is the unit price again, not price times quantity.
-            NoviArtikl.articleValue = tablica.Rows(ik)("Cijena")
+            ' This is the line value, price times quantity.
+            NoviArtikl.articleValue = tablica.Rows(ik)("Cijena") * tablica.Rows(ik)("Kolicina")
 
             Mol_Dll.transaction_request.transactionItems(ik) = NoviArtikl
             ' Totals are per unit times quantity. For example, price 12.50 and quantity 2 add
@@ -210,8 +210,8 @@ Module mod_MOLcard
         Return SelectResult("Select Narudzbe.IDArtikla AS IDArtikla, Narudzbe.Naziv AS Naziv,JMJ.NazivJMJ as NazivJMJ , Narudzbe.Cijena AS Cijena , sum(Narudzbe.Kolicina) as Kolicina, (sum(Narudzbe.Kolicina) * CONVERT(NUMERIC(18,3),Narudzbe.Ambalaza) ) AS PovratnaNaknada ,CONVERT(DECIMAL(18,2),Narudzbe.Popust) As Popust , Artikli.IDOdjelVanjski as IDOdjelVanjski, (PoreziPDV.Stopa + MTPP.Stopa) AS PoreznaStopa , ((Narudzbe.Cijena/100)*(PoreziPDV.Stopa + MTPP.Stopa)) AS IznosPoreza  from Narudzbe JOIN Artikli on Artikli.ID = Narudzbe.IDArtikla JOIN JMJ on JMJ.IDJMJ = Artikli.JMJ JOIN MTPP on MTPP.PPID = Artikli.PP Join PoreziPDV ON PoreziPDV.ID = Artikli.Porez  where Narudzbe.MT = " & myMT & " and Narudzbe.Kasa=" & myKasa & " and Narudzbe.Stol = " & Br_Stola & " and MTPP.MT = " & myMT & " group by Narudzbe.Naziv,Narudzbe.IDArtikla,JMJ.NazivJMJ,Narudzbe.Cijena,Narudzbe.Ambalaza,Narudzbe.Popust,Artikli.IDOdjelVanjski,PoreziPDV.Stopa,MTPP.Stopa", False, Nothing)
     End Function
     ''' <summary>
-    ''' Runs inside the current mTransaction. Any exception is discarded, so the caller cannot tell
-    ''' whether the row was stored.
+    ''' Runs inside the current mTransaction. An error is shown to the operator with the numbers
+    ''' that were not stored; the caller goes on.
     ''' </summary>
     Public Sub Spremi_Neuspjesno_Poslan_MOL_Br_RN(ByVal MOL_broj_transakcije As Integer, ByVal MOL_BrRN As Integer)
         Dim x As String = ""
@@ -224,6 +224,7 @@ Module mod_MOLcard
             myCommand.CommandText = x
             myCommand.ExecuteNonQuery()
         Catch ex As Exception
+            moj_msgbox("MOL transakcija " & MOL_broj_transakcije & ", račun " & MOL_BrRN & vbLf & ex.Message, "MOL", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -257,7 +258,7 @@ Module mod_MOLcard
         Next
     End Sub
     ''' <summary>
-    ''' Runs inside the current mTransaction, and errors are discarded.
+    ''' Runs inside the current mTransaction. An error is shown to the operator; the caller goes on.
     ''' </summary>
     Public Sub Zapisi_Br_Transakcije_u_RacuniG(ByVal Br_Transakcije As Integer, ByVal IDOrg As Long)
         Dim x As String = ""
@@ -270,6 +271,7 @@ Module mod_MOLcard
             myCommand.CommandText = x
             myCommand.ExecuteNonQuery()
         Catch ex As Exception
+            moj_msgbox("MOL transakcija " & Br_Transakcije & vbLf & ex.Message, "MOL", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Module
