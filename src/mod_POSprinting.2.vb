@@ -804,7 +804,6 @@ Partial Module mod_POSprinting
                                         End If
                                     End If
                                 Else
-                                    crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, args, 0, True, 10, FontStyle.Regular)
                                     crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
                                     crtaj(" x ", args, 1200, False, 10, FontStyle.Regular)
                                     crtaj(Format(ds.Rows(i)("MPC"), "#,##0.00").ToString, args, 2500 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("MPC"), "#,##0.00").ToString, _font), False, 10, FontStyle.Regular)
@@ -970,7 +969,7 @@ Partial Module mod_POSprinting
                                             If dsMenu.Rows.Count > 0 Then
                                                 POSCrtaWIN(False)
                                                 crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
-                                                crtaj(" x ", args, 1000, False, 10, FontStyle.Regular)
+                                                crtaj(" x ", args, 1200, False, 10, FontStyle.Regular)
                                             End If
 
 
