@@ -12,6 +12,7 @@ Partial Module mod_POSprinting
         Private Sub _Header(ByVal sender As Object, ByVal args As System.Drawing.Printing.PrintPageEventArgs)
 
             ' font
+            If _font IsNot Nothing Then _font.Dispose()
             If BoldHea1 Then
                 ' The font must be set before the crtaj call for this line. A true BoldHea1 gives
                 ' 14-point bold. Otherwise the line gets 10-point regular.
@@ -24,6 +25,7 @@ Partial Module mod_POSprinting
 
 
             ' font
+            If _font IsNot Nothing Then _font.Dispose()
             If BoldHea2 Then
                 _font = New Font("Arial Narrow", 14, FontStyle.Bold)
             Else
@@ -33,6 +35,7 @@ Partial Module mod_POSprinting
             crtaj(Hea2, args, -888888D, True, 10, FontStyle.Regular)
 
             ' font
+            If _font IsNot Nothing Then _font.Dispose()
             If BoldHea3 Then
                 _font = New Font("Arial Narrow", 14, FontStyle.Bold)
             Else
@@ -42,6 +45,7 @@ Partial Module mod_POSprinting
             crtaj(Hea3, args, -888888D, True, 10, FontStyle.Regular)
 
             ' font
+            If _font IsNot Nothing Then _font.Dispose()
             If BoldHea4 Then
                 _font = New Font("Arial Narrow", 14, FontStyle.Bold)
             Else
@@ -51,6 +55,7 @@ Partial Module mod_POSprinting
             crtaj(Hea4, args, -888888D, True, 10, FontStyle.Regular)
 
             ' font
+            If _font IsNot Nothing Then _font.Dispose()
             If BoldHea5 Then
                 ' Same pattern for the fifth line, which is the last configurable one.
                 _font = New Font("Arial Narrow", 14, FontStyle.Bold)
@@ -62,6 +67,7 @@ Partial Module mod_POSprinting
             crtaj(Hea5, args, -888888D, True, 10, FontStyle.Regular)
 
             ' font
+            If _font IsNot Nothing Then _font.Dispose()
             _font = New Font("Arial Narrow", 10, FontStyle.Regular)
 
             ' crta
