@@ -13,7 +13,7 @@ Partial Module mod_POSprinting
             ' Closed receipts live in mprGlava and open ones in RacuniG. Every receipt query below
             ' follows _rn_zakljuceni the same way, except the RepkaKartice lookup.
             Dim _gdje As String = IIf(_rn_zakljuceni, "mprGlava", "RacuniG")
-            Dim Racun As DataTable = SelectResult("select " & _gdje & ".id," + _gdje + ".mt,kasa,sat,brracuna,datumracuna,operater, StornoVezaID, " & _gdje & ".kupac, BrojR1 , adresar.NazivTvrtke, adresar.PTT, Operateri.ImeOperatera, Stol, NazivStola, isnull(adresar.Grad,'') Grad, adresar.Adresa , adresar.PB oib , isnull(adresar.Odgoda,0) Odgoda , mt.PTT mojptt, MT.Grad mojgrad, brojFakture from " & _gdje & " inner join mt on " & _gdje & ".mt=mt.mt left join Adresar on " & _gdje & ".kupac=Adresar.ID left join operateri on " & _gdje & ".Operater = Operateri.ID where " & _gdje & ".id = " & _rn_id, False, Nothing)
+            Dim Racun As DataTable = SelectResult("select " & _gdje & ".id," + _gdje + ".mt,kasa,sat,brracuna,datumracuna,operater, StornoVezaID, " & _gdje & ".kupac, BrojR1 , adresar.NazivTvrtke, adresar.PTT, Operateri.ImeOperatera, Stol, NazivStola, isnull(adresar.Grad,'') Grad, adresar.Adresa , adresar.PB oib , isnull(adresar.Odgoda,0) Odgoda , mt.PTT mojptt, MT.Grad mojgrad, brojFakture, GodinaFakture from " & _gdje & " inner join mt on " & _gdje & ".mt=mt.mt left join Adresar on " & _gdje & ".kupac=Adresar.ID left join operateri on " & _gdje & ".Operater = Operateri.ID where " & _gdje & ".id = " & _rn_id, False, Nothing)
             Dim Stolovi As DataTable
             Dim dod As DataTable
             Dim Blagajnik As DataTable
