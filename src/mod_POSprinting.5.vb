@@ -118,11 +118,11 @@ Partial Module mod_POSprinting
 
                             Else
 
-                                If GetSetting(myEXEname, "Param", "LoyQRSize", "0") = "0" Then
+                                If GetSetting(myEXEname, "Param", "LoyQRSize", "2") = "0" Then
                                     ' Larger codes start further left: 1600, 1400, 1150 and 800
                                     ' twips for sizes 0 to 3.
                                     p.PaintPicture(code, 1600, p.CurrentY)
-                                ElseIf GetSetting(myEXEname, "Param", "LoyQRSize", "1") = "1" Then
+                                ElseIf GetSetting(myEXEname, "Param", "LoyQRSize", "2") = "1" Then
                                     p.PaintPicture(code, 1400, p.CurrentY)
                                 ElseIf GetSetting(myEXEname, "Param", "LoyQRSize", "2") = "2" Then
                                     p.PaintPicture(code, 1150, p.CurrentY)
@@ -134,7 +134,7 @@ Partial Module mod_POSprinting
                             End If
 
 
-                            If GetSetting(myEXEname, "Param", "LoyQRSize", "0") = "0" Then
+                            If GetSetting(myEXEname, "Param", "LoyQRSize", "2") = "0" Then
                                 If isLetPri = False Then
                                     ' The picture is drawn at CurrentY, so the cursor is moved
                                     ' past it by its height in twips plus a gap, e.g. 100 px at 15
@@ -142,7 +142,7 @@ Partial Module mod_POSprinting
                                     p.CurrentY = p.CurrentY + code.Size.Height * p.TwipsPerPixelY + 100
                                     p.Print()
                                 End If
-                            ElseIf GetSetting(myEXEname, "Param", "LoyQRSize", "1") = "1" Then
+                            ElseIf GetSetting(myEXEname, "Param", "LoyQRSize", "2") = "1" Then
                                 If isLetPri = False Then
                                     p.CurrentY = p.CurrentY + code.Size.Height * p.TwipsPerPixelY + 200
                                     p.Print()
