@@ -90,6 +90,7 @@ Partial Module mod_POSprinting
             ' of the page stays until some call with another size or style resets it to 10
             ' regular.
             If _FontSize <> 10 Or _fontStyle <> FontStyle.Regular Then
+                If _font IsNot Nothing Then _font.Dispose()
                 _font = New Font("Arial Narrow", _FontSize, _fontStyle)
             End If
 
@@ -109,6 +110,7 @@ Partial Module mod_POSprinting
             args.Graphics.DrawString(Str, _font, Brushes.Black, System.Convert.ToSingle(poz_desno), CSng(_currentY))
 
             If _FontSize <> 10 Or _fontStyle <> FontStyle.Regular Then
+                If _font IsNot Nothing Then _font.Dispose()
                 _font = New Font("Arial Narrow", 10, FontStyle.Regular)
             End If
 
@@ -152,6 +154,7 @@ Partial Module mod_POSprinting
 
             ' The page starts in bold 10 before the sections draw in order, each moving _currentY
             ' down.
+            If _font IsNot Nothing Then _font.Dispose()
             _font = New Font("Arial Narrow", 10, FontStyle.Bold)
 
             _Header(sender, args)
