@@ -75,6 +75,13 @@ Module mod_database
             Next
             'delete tmp folder
         Catch ex As Exception
+            Try
+                For Each file In Directory.GetFiles(backup_folder)
+                    System.IO.File.Delete(file)
+                Next
+            Catch
+            End Try
+            MsgBox("BACKUP NIJE POSLAN: " & ex.Message, MsgBoxStyle.Critical)
         End Try
 
 
