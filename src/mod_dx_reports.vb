@@ -678,10 +678,10 @@ Module mod_dx_reports
                     Console.WriteLine(String.Join(Environment.NewLine, warnings))
                 Else
                     xrep.ExportToPdf(attachment, ops)
-                End If
 
-                'salje se mail s PDFom
-                SendMail(body, email_to, "SmartPOS mail (" & mNazivKorisnika & ")", attachment)
+                    'salje se mail s PDFom
+                    SendMail(body, email_to, "SmartPOS mail (" & mNazivKorisnika & ")", attachment)
+                End If
 
             End If
         Catch ex As Exception
