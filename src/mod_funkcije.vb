@@ -49,6 +49,7 @@ Module mod_funkcije
 
         Dim myCmd As New SqlCommand(sql_naredba, myConnection, mTransaction)
         Dim Z As Integer = 0
+        Dim danOtvoren As Boolean = False
         Try
 
 
@@ -69,8 +70,8 @@ Module mod_funkcije
             ' the year. The new day gets Z + 1; for example, a max of 57 gives day 58.
             Z_table = SelectResult("Select max(Z) as Z from Z where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Godina = " & fiskalni_datum.Year)
             If IsDBNull(Z_table.Rows(0).Item("Z")) Then Z = 0 Else Z = Z_table.Rows(0).Item("Z")
-            ' Year-start work runs only on the first opening of a year. Its errors are swallowed
-            ' by the empty Catch, so the opening still goes on if this block fails.
+            ' Year-start work runs only on the first opening of a year. Its errors are reported
+            ' and logged, so the opening still goes on if this block fails.
             If Z = 0 Then
 
                 Try
@@ -84,8 +85,8 @@ Module mod_funkcije
 
                     Dim servername As String = TryCast(builder("Data Source"), String)
                     Dim dbName As String = TryCast(builder("Initial Catalog"), String)
-                    Dim uname As String = TryCast(builder("User ID"), String)
-                    Dim upass As String = TryCast(builder("Password"), String)
+                    Dim uname As String = If(builder.ContainsKey("User ID"), TryCast(builder("User ID"), String), "")
+                    Dim upass As String = If(builder.ContainsKey("Password"), TryCast(builder("Password"), String), "")
 
                     Dim tablica As DataTable
 
@@ -102,7 +103,7 @@ Module mod_funkcije
                         ' False overwrites the file rather than appending. The path is relative to
                         ' the working directory.
                         Using writer As StreamWriter = New StreamWriter("SmartPOS.tom", False)
-                            writer.WriteLine(servername & "@" & dbName & "_2017@" & uname & "@" & upass)
+                            writer.WriteLine(servername & "@" & dbName & "_" & fiskalni_datum.Year.ToString() & "@" & uname & "@" & upass)
                             writer.Close()
                         End Using
 
@@ -150,7 +151,9 @@ Module mod_funkcije
                     End If
 
                 Catch ex As Exception
-
+                    If Application.OpenForms.OfType(Of pnl_radim).Any Then poruka_radim()
+                    If Not tihi_obracun Then moj_msgbox(My.Resources.KREIRAM_POČETNO_STANJE_ZA & fiskalni_datum.Year & vbCrLf & vbCrLf & ex.Message, My.Resources.OTVARANJE_DANA, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    LOG(GetSetting(myEXEname, "Param", "MT", "0"), GetSetting(myEXEname, "Param", "BrKase", "0"), My.Resources.KREIRAM_POČETNO_STANJE_ZA & fiskalni_datum.Year & " - " & ex.Message)
                 End Try
 
                 '------------------------------------------------------------------------------------------
@@ -224,6 +227,7 @@ Module mod_funkcije
             End If
 
             myCmd.Transaction.Commit()
+            danOtvoren = True
             If Not tihi_obracun Then poruka_radim()
             If GetSetting(myEXEname, "Param", "NacinRada", "1") <> "0" Then
                 If aktivacija_podataka(myMT, myKasa, Date.Now, myUserName) = 0 Then
@@ -258,6 +262,7 @@ Module mod_funkcije
             Return True
 
         Catch ex As Exception
+            If danOtvoren Then Return True
             Try
                 mTransaction.Rollback()
                 mTransaction = Nothing
@@ -346,8 +351,8 @@ Module mod_funkcije
 
             '******************* KONTROLA - JESU LI SVA FIN ZATVORENA****************************
             Dim tblKontrola As DataTable
-            ' The year checked is the system clock's year, not the year of fiskalni_datum.
-            tblKontrola = SelectResult("Select * from InventuraG where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and godina=" & Year(Date.Now) & " and VrstaInventure=1 and Zakljuceno=0")
+            ' The year checked is the year of fiskalni_datum.
+            tblKontrola = SelectResult("Select * from InventuraG where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and godina=" & fiskalni_datum.Year & " and VrstaInventure=1 and Zakljuceno=0")
             If tblKontrola.Rows.Count > 0 Then
                 tblKontrola = Nothing
                 If Not tihi_obracun Then moj_msgbox(My.Resources.Nisu_svi_dokumenti_inventure_z, My.Resources.Zatvaranje_dana, MessageBoxButtons.OK, MessageBoxIcon.Error)
