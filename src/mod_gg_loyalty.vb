@@ -87,6 +87,7 @@ Module mod_gg_loyalty
         dtUplata.Columns.Add(CardMonthBeforeSum)
         dtUplata.Columns.Add(OIB)
         dtUplata.Columns.Add(CardMonthSumFuture)
+        Dim PREPAIDClient As Service1Client = Nothing
         Try
             Dim PrepaidTerminalID As String = GetSetting(myEXEname, "Param", "PrepaidTerminalID", "")
             If Len(PrepaidTerminalID) = 0 Then
@@ -96,7 +97,7 @@ Module mod_gg_loyalty
             Dim PREPAIDService As New BasicHttpBinding(BasicHttpSecurityMode.None)
             Dim PREPAIDAddress As New EndpointAddress("http://loyalty.example:12312/Service1.svc")
 
-            Dim PREPAIDClient As New Service1Client(PREPAIDService, PREPAIDAddress)
+            PREPAIDClient = New Service1Client(PREPAIDService, PREPAIDAddress)
             If VrstaPoruke = 0 Or VrstaPoruke = 1 Then 'uplata / isplata
                 Dim CardTransac As New CardTransReq
                 CardTransac.CardUID = BrojKartice
@@ -232,6 +233,8 @@ Module mod_gg_loyalty
         Catch ex As Exception
             poruka_radim(True, "", "")
             Return Nothing
+        Finally
+            ZatvoriKlijent(PREPAIDClient)
         End Try
     End Function
 
@@ -241,6 +244,7 @@ Module mod_gg_loyalty
         Dim PREPAIDService As New BasicHttpBinding(BasicHttpSecurityMode.None)
         Dim PREPAIDAddress As New EndpointAddress("http://loyalty.example:12312/Service1.svc")
         Dim PREPAIDClient As New Service1Client(PREPAIDService, PREPAIDAddress)
+        Try
 
         PrepaidGGGrupaPotvrda = Nothing
         Dim PrepaidTerminalID As String = GetSetting(myEXEname, "Param", "PrepaidTerminalID", "")
@@ -281,5 +285,21 @@ Module mod_gg_loyalty
             PrepaidGGGrupaPotvrda = SelectResult("Select 'NOK - " & Replace(My.Resources.Nema_autorizacijskog_koda, "'", "''") & "' rez", False, Nothing)
         End If
 
+        Finally
+            ZatvoriKlijent(PREPAIDClient)
+        End Try
     End Function
+
+    Private Sub ZatvoriKlijent(ByVal klijent As Service1Client)
+        If klijent Is Nothing Then Return
+        Try
+            If klijent.State = CommunicationState.Faulted Then
+                klijent.Abort()
+            Else
+                klijent.Close()
+            End If
+        Catch
+            klijent.Abort()
+        End Try
+    End Sub
 End Module
