@@ -9,6 +9,7 @@ Module mod_gg_statistika
 
         spremam_statistiku = True
 
+        Try
 
         If GetSetting(myEXEname, "Param", "Statistika", True) Then
             Dim sqlS As New SqlClient.SqlCommand("Update MprGlava set statistika=1 where datum < '2017-05-01'", myConnection)
@@ -94,7 +95,7 @@ Module mod_gg_statistika
 
             For i As Integer = 0 To dt.Rows.Count - 1
 
-                Dim myComm As New SqlClient.SqlCommand("", myConnection)
+                Dim myComm As New SqlClient.SqlCommand("", If(Use_New_Connection, mySql, myConnection))
 
                 Dim str As String
                 str = "UPDATE MPRGlava SET Statistika = 1 WHERE ID = @ID"
@@ -105,13 +106,19 @@ Module mod_gg_statistika
 
             Next
 
+            cls.Close()
+
         Catch ex As Exception
+
+            cls.Abort()
 
         End Try
 
         mySql.Close()
 
-        spremam_statistiku = False
+        Finally
+            spremam_statistiku = False
+        End Try
 
     End Sub
 
