@@ -114,7 +114,6 @@ Module mod_import_from_cloud
         Dim sql As String = "delete from " & tablica
         Dim cmd As New SqlClient.SqlCommand(sql, myConnection, mTransaction)
         Try
-            cmd.ExecuteNonQuery()
             Dim dtIden As DataTable = SelectResult("select COLUMN_NAME, TABLE_NAME from INFORMATION_SCHEMA.COLUMNS where TABLE_NAME='" & tablica & "' and TABLE_SCHEMA = 'dbo' and COLUMNPROPERTY(object_id(TABLE_NAME), COLUMN_NAME, 'IsIdentity') = 1", False, Nothing)
 
             If GetSetting(myEXEname, "Param", "Drzava", "0") <> "0" Then
@@ -137,6 +136,7 @@ Module mod_import_from_cloud
                 End If
             End If
 
+            cmd.ExecuteNonQuery()
             Using bulkCopy As New SqlClient.SqlBulkCopy(myConnection.ConnectionString, IIf(dtIden.Rows.Count = 0, SqlClient.SqlBulkCopyOptions.Default, SqlClient.SqlBulkCopyOptions.KeepIdentity))
                 bulkCopy.DestinationTableName = tablica
                 bulkCopy.ColumnMappings.Clear()
@@ -147,7 +147,7 @@ Module mod_import_from_cloud
             End Using
 
         Catch ex As Exception
-
+            moj_msgbox(tablica & ": " & ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
 
     End Sub
