@@ -42,7 +42,7 @@ Partial Module mod_naplata
                 ' ID) may charge it. If no row is found, the check is skipped. The BrojNarudzbe
                 ' filter sits outside the subquery, so it narrows the found row, not which ID is
                 ' lowest.
-                Table_Prijavljeni_Operater = modPCKasa.SelectResult(" Select Operater from Narudzbe where ID in (Select isnull(MIN(ID),-1) as ID from Narudzbe where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & kasa & " and Stol=" & stol & ")" & " " & IIf(BrojNarudzbe = -1, "", " and BrojNarudzbe = " & BrojNarudzbe), Use_New_Connection, Nothing)
+                Table_Prijavljeni_Operater = modPCKasa.SelectResult(" Select Operater from Narudzbe where ID in (Select isnull(MIN(ID),-1) as ID from Narudzbe where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & IIf(kasa = -1, myKasa, kasa) & " and Stol=" & stol & ")" & " " & IIf(BrojNarudzbe = -1, "", " and BrojNarudzbe = " & BrojNarudzbe), Use_New_Connection, Nothing)
                 If Table_Prijavljeni_Operater.Rows.Count > 0 Then
                     If Table_Prijavljeni_Operater.Rows(0)("Operater") <> myID Then
                         Throw New Exception(My.Resources.NEMATE_OVLASTI_NAPLATITI_NA_TU)
@@ -69,7 +69,7 @@ Partial Module mod_naplata
             ' anything is written.
             If GetSetting(myEXEname, "Param", "FiskalnaBlagajna", "0") = "1" And KasaPrebacena = False Then
                 Dim mNar As DataTable
-                mNar = modPCKasa.SelectResult("Select IDArtikla,Naziv,sum(za_naplatu) as Kolicina from Narudzbe where MT=" & mt & " and Kasa=" & kasa & " and Stol=" & stol & " " & IIf(BrojNarudzbe = -1, "", " and BrojNarudzbe = " & BrojNarudzbe) & " group by IDArtikla,naziv", Use_New_Connection, Nothing)
+                mNar = modPCKasa.SelectResult("Select IDArtikla,Naziv,sum(za_naplatu) as Kolicina from Narudzbe where MT=" & IIf(mt = -1, myMT, mt) & " and Kasa=" & IIf(kasa = -1, myKasa, kasa) & " and Stol=" & stol & " " & IIf(BrojNarudzbe = -1, "", " and BrojNarudzbe = " & BrojNarudzbe) & " group by IDArtikla,naziv", Use_New_Connection, Nothing)
                 If mNar.Rows.Count > 0 Then
                     For n As Integer = 0 To mNar.Rows.Count - 1
                         If mNar.Rows(n)("Kolicina") < 0 Then
@@ -211,12 +211,12 @@ Partial Module mod_naplata
                         ' This UPDATE runs before the bill transaction below is started. A later
                         ' rollback of the bill therefore leaves the new Popust on the table's
                         ' lines. Only lines with ArtikliBON = 0 get the band discount, but the
-                        ' total re-read below sums every line of the table.
-                        Dim dssds As String = "UPDATE Narudzbe SET Popust=" & Replace(Vrijednost_popusta, ",", ".") & " Where Narudzbe.MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Narudzbe.Kasa=" & kasa & " and Narudzbe.Stol = " & stol & " and Narudzbe.ArtikliBON=0"
+                        ' total re-read below sums every line being billed.
+                        Dim dssds As String = "UPDATE Narudzbe SET Popust=" & Replace(Vrijednost_popusta, ",", ".") & " Where Narudzbe.MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Narudzbe.Kasa=" & kasa & " and Narudzbe.Stol = " & stol & IIf(podstol = -1, "", " and Narudzbe.podstol =" & podstol) & IIf(BrojNarudzbe = -1, "", " and Narudzbe.BrojNarudzbe = " & BrojNarudzbe) & " and Narudzbe.ArtikliBON=0"
                         CMDUpisTemp.CommandText = dssds
                         CMDUpisTemp.ExecuteNonQuery()
                         Dim TableTempPopust As DataTable
-                        TableTempPopust = modPCKasa.SelectResult("Select isnull(sum(round((za_naplatu*cijena*(1-popust/100),2)),0) as Izn from Narudzbe where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & kasa & " and Stol=" & stol & " " & IIf(BrojNarudzbe = -1, "", " and BrojNarudzbe = " & BrojNarudzbe), Use_New_Connection, Nothing)
+                        TableTempPopust = modPCKasa.SelectResult("Select isnull(sum(round((za_naplatu * cijena), 2) - round(za_naplatu*cijena*popust/100,2) - round((round(za_naplatu*cijena,2) - round(za_naplatu*cijena*popust/100,2)) * " & popust_glave.ToString.Replace(",", ".") & "/100,2)),0) as Izn from Narudzbe where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & kasa & " and Stol=" & stol & IIf(podstol = -1, "", " and podstol =" & podstol) & " " & IIf(BrojNarudzbe = -1, "", " and BrojNarudzbe = " & BrojNarudzbe), Use_New_Connection, Nothing)
                         ' Passing through a two-decimal format string rounds iznos to cents.
                         iznos = Format(TableTempPopust.Rows(0)("Izn"), "#,##0.00")
                     End If
@@ -678,9 +678,8 @@ Partial Module mod_naplata
             End Try
 
 
-            ' The bill is committed before the Gantner call. If that call throws, the catch below
-            ' finds mTransaction already Nothing, so its rollback fails silently and a message is
-            ' shown. The committed bill then stays, but no copy is printed.
+            ' The bill is committed before the Gantner call. If that call throws, its message is
+            ' shown and the committed bill is still printed.
             modPCKasa.mTransaction.Commit()
 
             modPCKasa.mTransaction = Nothing
@@ -689,7 +688,11 @@ Partial Module mod_naplata
             If GetSetting(myEXEname, "Param", "snac_gantner", "0") = "1" Then
                 'gantner integracija
 
-                mod_Gantner.sredi_gantner_narudzbe(Id_PrimaM)
+                Try
+                    mod_Gantner.sredi_gantner_narudzbe(Id_PrimaM)
+                Catch exgantner As Exception
+                    moj_msgbox(exgantner.Message, My.Resources.Greška, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                End Try
 
             End If
 
