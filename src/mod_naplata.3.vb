@@ -88,6 +88,8 @@ Partial Module mod_naplata
         brojReklamiranogRacuna = -1
         _dt = Nothing
         IDplacanjaOrg = IDplacanja
+        If mt = -1 Then mt = myMT
+        If kasa = -1 Then kasa = myKasa
 
         ' When a newer version exists, the application exits and nothing is billed.
         If PostojiNovaVerzija() Then
@@ -164,14 +166,6 @@ Partial Module mod_naplata
                     End If
                 End If
 
-                If GetSetting(myEXEname, "Param", "Drzava", "0") = "0" Then
-                    If mR1Gotovinski And ukIznos > 4999 Then
-                        If moj_msgbox("Maksimalni gotovinski račun prema pravnim osobama " & vbLf & " je 5.000,00 kn. " & vbLf & vbLf & "Želite li svejedno izdati takav račun ?", "OPREZ !!!", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = MsgBoxResult.No Then Exit Sub
-                    ElseIf ukIznos > 104999 Then
-                        If moj_msgbox("Prema Zakonu o spriječavanju pranja novca i financiranja terorizma" & vbLf & "gotovinski računi iznad 105.000,00 kn podliježu " & vbLf & "posebnim provjerama." & vbLf & vbLf & "Želite li svejedno izdati takav račun ?", "OPREZ !!!", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = MsgBoxResult.No Then Exit Sub
-                    End If
-                End If
-
                 If GetSetting(myEXEname, "Param", "Drzava", "0") = "0" Or GetSetting(myEXEname, "Param", "Drzava", "0") = "2" Then
                     If Not myFiskalizirano Then
                         ' The default button is No, so Enter does not issue an unfiscalised
@@ -232,6 +226,14 @@ Partial Module mod_naplata
                                 & IIf(BrojNarudzbe = -1, "", " and BrojNarudzbe = " & BrojNarudzbe), Use_New_Connection, Nothing)
 
                 ukIznos = CDec(_dt.Rows(0)("izn"))
+
+                If GetSetting(myEXEname, "Param", "Drzava", "0") = "0" Then
+                    If mR1Gotovinski And ukIznos > 4999 Then
+                        If moj_msgbox("Maksimalni gotovinski račun prema pravnim osobama " & vbLf & " je 5.000,00 kn. " & vbLf & vbLf & "Želite li svejedno izdati takav račun ?", "OPREZ !!!", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = MsgBoxResult.No Then Exit Sub
+                    ElseIf ukIznos > 104999 Then
+                        If moj_msgbox("Prema Zakonu o spriječavanju pranja novca i financiranja terorizma" & vbLf & "gotovinski računi iznad 105.000,00 kn podliježu " & vbLf & "posebnim provjerama." & vbLf & vbLf & "Želite li svejedno izdati takav račun ?", "OPREZ !!!", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = MsgBoxResult.No Then Exit Sub
+                    End If
+                End If
 
             Catch ex As Exception
                 moj_msgbox(ex.Message, "Uuuups", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -326,6 +328,7 @@ Partial Module mod_naplata
                                                     & " Where Narudzbe.MT=" & GetSetting(myEXEname, "Param", "MT", "0") _
                                                     & " and Narudzbe.Kasa=" & kasa _
                                                     & " and Narudzbe.Stol = " & stol _
+                                                    & IIf(podstol = -1, "", " and Narudzbe.podstol =" & podstol) _
                                                     & " and Narudzbe.ArtikliBON=0"
 
                             obj.CommandText = narudzbaSQLT
@@ -335,6 +338,7 @@ Partial Module mod_naplata
                                   & " where MT=" & GetSetting(myEXEname, "Param", "MT", "0") _
                                   & " and Kasa=" & kasa _
                                   & " and Stol=" & stol _
+                                  & IIf(podstol = -1, "", " and podstol =" & podstol) _
                                   & " " _
                                   & IIf(BrojNarudzbe = -1, "", " and BrojNarudzbe = " & BrojNarudzbe), Use_New_Connection, Nothing)
                             ukIznos = CDec(Format(tIznos.Rows(0)("Izn"), "#,##0.00"))
@@ -945,7 +949,7 @@ Partial Module mod_naplata
                                         For k As Integer = 0 To tmnu.Rows.Count - 1
                                             ' A menu component's quantity is the first
                                             ' NarudzbeMenu row with the same article. In RacuniN
-                                            ' it is multiplied by the line's Kolicina. Plain lines
+                                            ' it is multiplied by the line's za_naplatu. Plain lines
                                             ' use za_naplatu.
                                             If FD.Rows(j)("IDArtikla") = tmnu.Rows(k)("IDArtikla") Then
                                                 Kolicina = tmnu.Rows(k)("Kolicina")
@@ -956,7 +960,7 @@ Partial Module mod_naplata
                                     If Not IsDBNull(FD.Rows(j)("NormativNeto")) Then
                                         narudzbaSQLT = "INSERT Into RacuniN (ID,Brstavke,Kolicina,IDArtikla,IDSastojka,Normativ,NC) " _
                                                           & "VALUES (" & ig & "," & i + 1 & "," _
-                                                          & Replace(IIf(IsNothing(tmnu), (0 + DT_Racun.Rows(0)("za_naplatu")), (Kolicina * DT_Racun.Rows(0)("Kolicina"))), ",", ".") & "," _
+                                                          & Replace(IIf(IsNothing(tmnu), (0 + DT_Racun.Rows(0)("za_naplatu")), (Kolicina * DT_Racun.Rows(0)("za_naplatu"))), ",", ".") & "," _
                                                           & DT_Racun.Rows(0)("IDArtikla") & "," _
                                                           & FD.Rows(j)("IDSastojka") & "," _
                                                           & Replace(0 + FD.Rows(j)("NormativNeto"), ",", ".") _
@@ -1214,13 +1218,13 @@ Partial Module mod_naplata
                 mTransaction.Commit()
                 mTransaction = Nothing
 
+                DokumentOK = True
+
                 If GetSetting(myEXEname, "Param", "snac_gantner", "0") = "1" Then
                     Call sredi_gantner_narudzbe(ig)
                 End If
 
                 broj_osoba_zavrsi(GetSetting(myEXEname, "Param", "MT", "0"), kasa, stol)
-
-                DokumentOK = True
 
 
             Catch ex As Exception
@@ -1233,7 +1237,7 @@ Partial Module mod_naplata
                 End Try
 
                 moj_msgbox(ex.Message, My.Resources.Greška, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-                Exit Sub
+                If Not DokumentOK Then Exit Sub
             End Try
 
             If Not DokumentOK Then Exit Sub
