@@ -55,7 +55,7 @@ Partial Module mod_naplata
 
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
