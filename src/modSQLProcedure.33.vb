@@ -279,11 +279,11 @@ Partial Module modSQLProcedure
 			vbTab & vbTab & vbTab & "LEFT JOIN dbo.MPRGlava ON dbo.mprporezi.ID = dbo.MPRGlava.ID  " & vbLf & _
 			vbTab & vbTab & vbTab & "WHERE mprglava.BrojR1<>0 AND Kupac<>0 AND mprporezi.VrstaPoreza=0 AND mprglava.DatumFakture BETWEEN @datum_od AND @datum_do " & vbLf & _
 			vbTab & vbTab & vbTab & "GROUP BY mprglava.brojr1,mprporezi.PorezID ) rporpdv ON rs.brojr1=rporpdv.brojr1  " & vbLf & _
-			"LEFT JOIN (SELECT mprglava.brojr1,stopa,SUM(IznosPoreza) Iznos_ppot " & vbLf & _
+			"LEFT JOIN (SELECT mprglava.brojr1,MAX(stopa) stopa,SUM(IznosPoreza) Iznos_ppot " & vbLf & _
 			vbTab & vbTab & vbTab & "FROM dbo.MPRPorezi  " & vbLf & _
 			vbTab & vbTab & vbTab & "LEFT JOIN dbo.MPRGlava ON dbo.mprporezi.ID = dbo.MPRGlava.ID  " & vbLf & _
 			vbTab & vbTab & vbTab & "WHERE mprglava.BrojR1<>0 AND Kupac<>0 AND mprporezi.VrstaPoreza=1 AND mprglava.DatumFakture BETWEEN @datum_od AND @datum_do  " & vbLf & _
-			vbTab & vbTab & vbTab & "GROUP BY mprglava.brojr1,mprporezi.Stopa ) rporppt ON rs.brojr1=rporppt.brojr1  " & vbLf & _
+			vbTab & vbTab & vbTab & "GROUP BY mprglava.brojr1 ) rporppt ON rs.brojr1=rporppt.brojr1  " & vbLf & _
 			"LEFT JOIN (SELECT id,'PdvO_'+ LTRIM(CAST(CONVERT(INT, stopa) AS VARCHAR(5))) PdvO,'PdvI_'+ LTRIM(CAST(CONVERT(INT, stopa) AS VARCHAR(5))) PdvI FROM dbo.PoreziPDV ) ppdv ON rporpdv.PorezID=ppdv.ID " & vbLf & _
 			"LEFT JOIN adresar a ON rs.kupac=a.ID " & vbLf & _
 			") promet " & vbLf & _
