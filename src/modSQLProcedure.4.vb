@@ -202,7 +202,6 @@ Module modSQLProcedure
             & "if @id_zapisnika <> -1  -- zaključenje/aktivacija zapisnika o promjeni cijene mora cijenu staviti u cjenik ako seri o samostalnom ili o backoffice-u " & vbLf _
             & "-- dodatno, ako se radi na udaljenoj konekciji onda treba i ucentrali napraviti update realdatumzaklj " & vbLf _
             & "begin " & vbLf _
-            & "if @centralna_baza = 0 " & vbLf _
             & "delete from cjenik where mt=@mt and kasa=@kasa and idartikla in " & vbLf _
             & "( " & vbLf _
             & "select idartikla from ZapisnikS where IDZapisnika =@id_zapisnika " & vbLf _
