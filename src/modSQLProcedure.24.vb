@@ -125,7 +125,7 @@ Partial Module modSQLProcedure
         End Try
 
         ' The "--AND ..." inside the SQL is a line comment that runs to the next vbLf. Without
-        ' that vbLf, the ORDER BY and everything after it would be commented out. The effective
+        ' that vbLf, the UNION ALL and everything after it would be commented out. The effective
         ' date of a price calculation is the later of RealDatumZaklj and VrijediOd. For example, a
         ' document closed on the 3rd and valid from the 10th counts as the 10th, so it is skipped
         ' when @dateEnd is the 5th. The kalk rows are matched to the per-item MAX date by the
@@ -142,26 +142,22 @@ Partial Module modSQLProcedure
          "FROM dbo.Kalkulacijes ks " & vbLf &
          "LEFT JOIN dbo.KalkulacijeG kg ON ks.ID =kg.ID " & vbLf &
          "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt AND kg.RealDatumZaklj <=@dateEnd " & vbLf &
-         "ORDER BY kg.RealDatumZaklj   DESC " & vbLf &
          "UNION ALL " & vbLf &
          "SELECT TOP 100 PERCENT  'P1' izvor, KG.RealDatumZaklj  RealDatumZaklj  ,ks.mpc,ks.NC ,ks.IDArtikla,kg.id " & vbLf &
          "FROM dbo.KalkulacijeProizvS  ks " & vbLf &
          "LEFT JOIN dbo.KalkulacijeProizvG  kg ON ks.ID =kg.ID " & vbLf &
          "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt AND kg.RealDatumZaklj <=@dateEnd " & vbLf &
-         "ORDER BY kg.RealDatumZaklj   DESC " & vbLf &
          "UNION ALL " & vbLf &
          "SELECT TOP 100 PERCENT 'Z1' izvor, kg.DatumZaklj  RealDatumZaklj  ,ks.NovaMPC,ks.NC  ,ks.IDArtikla,kg.id " & vbLf &
          "FROM dbo.zapisniks ks " & vbLf &
          "LEFT JOIN dbo.zapisnikg kg ON ks.IDZapisnika  =kg.ID " & vbLf &
          "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt and ISNULL(kg.RucnoKreiran,0) =1 AND kg.DatumZaklj <=@dateEnd " & vbLf &
-         "ORDER BY kg.DatumZaklj   DESC " & vbLf &
          "UNION ALL " & vbLf &
          "SELECT TOP 100 PERCENT 'PS' izvor, kg.DatumZaklj  RealDatumZaklj  ,ks.MPC ,ks.NC  ,ks.IDArtikla,kg.id " & vbLf &
          "FROM dbo.inventuras ks " & vbLf &
          "LEFT JOIN dbo.inventurag kg ON ks.ID   =kg.ID " & vbLf &
          "LEFT JOIN dbo.Artikli a ON ks.IDArtikla =a.ID " & vbLf &
          "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt and kg.VrstaInventure=1 AND kg.BrInventure =0 AND kg.DatumZaklj <=@dateEnd AND a.Vrsta IN (9,93,96) " & vbLf &
-         "ORDER BY kg.DatumZaklj   DESC " & vbLf &
          ") kalk ON a.ID =kalk.IDArtikla " & vbLf &
          "INNER  JOIN ( " & vbLf &
          "SELECT datumi.IDArtikla ,MAX(RealDatumZaklj ) datum " & vbLf &
@@ -170,26 +166,23 @@ Partial Module modSQLProcedure
          "FROM dbo.Kalkulacijes ks " & vbLf &
          "LEFT JOIN dbo.KalkulacijeG kg ON ks.ID =kg.ID " & vbLf &
          "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt AND @dateEnd >=CASE WHEN KG.RealDatumZaklj > kg.VrijediOd THEN kg.RealDatumZaklj ELSE kg.VrijediOd END--AND kg.RealDatumZaklj <=@dateEnd " & vbLf &
-         "ORDER BY kg.RealDatumZaklj   DESC " & vbLf &
          "UNION ALL " & vbLf &
          "SELECT TOP 100 PERCENT KG.RealDatumZaklj  RealDatumZaklj  ,kg.id,ks.IDArtikla " & vbLf &
          "FROM dbo.KalkulacijeProizvS ks " & vbLf &
          "LEFT JOIN dbo.KalkulacijeProizvG kg ON ks.ID =kg.ID " & vbLf &
          "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt AND kg.RealDatumZaklj <=@dateEnd " & vbLf &
-         "ORDER BY kg.RealDatumZaklj   DESC " & vbLf &
          "UNION ALL " & vbLf &
          "SELECT TOP 100 PERCENT kg.DatumZaklj RealDatumZaklj ,kg.id,ks.IDArtikla " & vbLf &
          "FROM dbo.zapisniks ks " & vbLf &
          "LEFT JOIN dbo.zapisnikg kg ON ks.IDZapisnika  =kg.ID " & vbLf &
          "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt and ISNULL(kg.RucnoKreiran,0) =1 AND kg.DatumZaklj <=@dateEnd " & vbLf &
-         "ORDER BY kg.DatumZaklj DESC " & vbLf &
          "UNION ALL " & vbLf &
          "SELECT TOP 100 PERCENT kg.DatumZaklj RealDatumZaklj ,kg.id,ks.IDArtikla " & vbLf &
          "FROM dbo.InventuraS  ks " & vbLf &
          "LEFT JOIN dbo.InventuraG  kg ON ks.ID  =kg.ID " & vbLf &
          "LEFT JOIN dbo.Artikli a ON ks.IDArtikla =a.ID " & vbLf &
          "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt and kg.VrstaInventure=1 AND kg.BrInventure =0 AND kg.DatumZaklj <=@dateEnd AND a.Vrsta IN (9,93,96) " & vbLf &
-         "ORDER BY kg.DatumZaklj DESC) datumi " & vbLf &
+         ") datumi " & vbLf &
          "GROUP BY datumi.IDArtikla " & vbLf &
         ") datum ON kalk.IDArtikla = datum.IDArtikla AND kalk.RealDatumZaklj =datum.datum " & vbLf &
          "LEFT JOIN (SELECT idartikla, min(ean) ean FROM dbo.EAN WHERE GlavniEAN =1 GROUP BY idartikla) ean ON a.ID =ean.IDArtikla " & vbLf &
@@ -236,26 +229,22 @@ Partial Module modSQLProcedure
         "FROM dbo.Kalkulacijes ks " & vbLf &
         "LEFT JOIN dbo.KalkulacijeG kg ON ks.ID =kg.ID " & vbLf &
         "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt AND kg.RealDatumZaklj <=@dateEnd " & vbLf &
-        "ORDER BY kg.RealDatumZaklj   DESC " & vbLf &
         "UNION ALL " & vbLf &
         "SELECT TOP 100 PERCENT  'P' izvor, KG.RealDatumZaklj  RealDatumZaklj  ,ks.mpc,ks.NC ,ks.IDArtikla,kg.id,Broj,Godina,'Kalk' as VrstaDok " & vbLf &
         "FROM dbo.KalkulacijeProizvS  ks " & vbLf &
         "LEFT JOIN dbo.KalkulacijeProizvG  kg ON ks.ID =kg.ID " & vbLf &
         "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt AND kg.RealDatumZaklj <=@dateEnd " & vbLf &
-        "ORDER BY kg.RealDatumZaklj   DESC " & vbLf &
         "UNION ALL " & vbLf &
         "SELECT TOP 100 PERCENT 'Z' izvor, kg.DatumZaklj RealDatumZaklj    ,ks.NovaMPC,ks.NC  ,ks.IDArtikla,kg.id,kg.BrojZapisnika as Broj,kg.Godina,'Zapi' as VrstaDok " & vbLf &
         "FROM dbo.zapisniks ks " & vbLf &
         "LEFT JOIN dbo.zapisnikg kg ON ks.IDZapisnika  =kg.ID " & vbLf &
         "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt and ISNULL(kg.RucnoKreiran,0) =1 AND kg.DatumZaklj <=@dateEnd " & vbLf &
-        "ORDER BY kg.DatumZaklj   DESC " & vbLf &
         "UNION ALL " & vbLf &
         "SELECT TOP 100 PERCENT 'PS' izvor, kg.DatumZaklj  RealDatumZaklj  ,ks.MPC ,ks.NC  ,ks.IDArtikla,kg.id,0 broj,kg.godina,'PS' AS VrstaDok " & vbLf &
         "FROM dbo.inventuras ks " & vbLf &
         "LEFT JOIN dbo.inventurag kg ON ks.ID   =kg.ID " & vbLf &
         "LEFT JOIN dbo.Artikli a ON ks.IDArtikla =a.id " & vbLf &
         "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt and kg.VrstaInventure=1 AND kg.BrInventure =0 AND kg.DatumZaklj <=@dateEnd AND a.Vrsta IN (9,93,96) " & vbLf &
-        "ORDER BY kg.DatumZaklj   DESC " & vbLf &
         ") kalk ON a.ID =kalk.IDArtikla " & vbLf &
         "INNER  JOIN ( " & vbLf &
         "SELECT datumi.IDArtikla ,MAX(RealDatumZaklj ) datum " & vbLf &
@@ -265,26 +254,23 @@ Partial Module modSQLProcedure
         "FROM dbo.Kalkulacijes ks " & vbLf &
         "LEFT JOIN dbo.KalkulacijeG kg ON ks.ID =kg.ID " & vbLf &
         "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt AND @dateEnd >=CASE WHEN KG.RealDatumZaklj > kg.VrijediOd THEN kg.RealDatumZaklj ELSE kg.VrijediOd END--AND kg.RealDatumZaklj <=@dateEnd " & vbLf &
-        "ORDER BY kg.RealDatumZaklj   DESC " & vbLf &
         "UNION ALL " & vbLf &
         "SELECT TOP 100 PERCENT KG.RealDatumZaklj  RealDatumZaklj  ,kg.id,ks.IDArtikla,Broj,Godina,'Kalk' as VrstaDok " & vbLf &
         "FROM dbo.KalkulacijeProizvS ks " & vbLf &
         "LEFT JOIN dbo.KalkulacijeProizvG kg ON ks.ID =kg.ID " & vbLf &
         "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt AND kg.RealDatumZaklj <=@dateEnd " & vbLf &
-        "ORDER BY kg.RealDatumZaklj   DESC " & vbLf &
         "UNION ALL " & vbLf &
         "SELECT TOP 100 PERCENT kg.DatumZaklj RealDatumZaklj ,kg.id,ks.IDArtikla,kg.BrojZapisnika as Broj,kg.Godina,'Zapi' as VrstaDok " & vbLf &
         "FROM dbo.zapisniks ks " & vbLf &
         "LEFT JOIN dbo.zapisnikg kg ON ks.IDZapisnika  =kg.ID " & vbLf &
         "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt and ISNULL(kg.RucnoKreiran,0) =1 AND kg.DatumZaklj <=@dateEnd " & vbLf &
-        "ORDER BY kg.DatumZaklj   DESC " & vbLf &
         "UNION ALL " & vbLf &
         "SELECT TOP 100 PERCENT kg.DatumZaklj RealDatumZaklj ,kg.id,ks.IDArtikla,0 broj,kg.godina,'PS' AS VrstaDok " & vbLf &
         "FROM dbo.InventuraS  ks " & vbLf &
         "LEFT JOIN dbo.InventuraG  kg ON ks.ID  =kg.ID " & vbLf &
         "LEFT JOIN dbo.Artikli a ON ks.IDArtikla =a.id " & vbLf &
         "WHERE kg.Zakljuceno =1 AND kg.Storno =0 AND kg.SmartCommStatus =2 AND kg.mt=@mt and kg.VrstaInventure=1 AND kg.BrInventure =0 AND kg.DatumZaklj <=@dateEnd AND a.Vrsta IN (9,93,96) " & vbLf &
-        "ORDER BY kg.DatumZaklj DESC) datumi " & vbLf &
+        ") datumi " & vbLf &
         "GROUP BY datumi.IDArtikla " & vbLf &
         ") datum ON kalk.IDArtikla = datum.IDArtikla AND kalk.RealDatumZaklj =datum.datum " & vbLf &
         "LEFT JOIN (SELECT idartikla, min(ean) ean FROM dbo.EAN WHERE GlavniEAN =1 GROUP BY idartikla) ean ON a.ID =ean.IDArtikla " & vbLf &

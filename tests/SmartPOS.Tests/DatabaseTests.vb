@@ -122,8 +122,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub Price_lookup_takes_the_latest_closed_document_up_to_the_day()
-        ' ZadnjeKalkulacijeTRGJedanArtiklNew, the scan's price lookup: its union parts are
-        ' TOP 100 PERCENT … ORDER BY (each part keeps its own order, the union has none)
+        ' ZadnjeKalkulacijeTRGJedanArtiklNew, the scan's price lookup: a union of the closed documents' prices
         Dim art = Artikl13("DB Kalk")
         Dim kalk = Sub(broj As Integer, datum As String, mpc As Decimal, zaklj As Integer)
                        db.Exec("INSERT INTO KalkulacijeG (MT, Godina, Broj, Zakljuceno, Storno, SmartCommStatus, RealDatumZaklj, VrijediOd) VALUES (13, 2030, @p0, @p1, 0, 2, @p2, @p2)", broj, zaklj, datum)
