@@ -508,12 +508,10 @@ Partial Module modSQLProcedure
                     "SELECT TOP 100 PERCENT idartikla,nazivartikla,datum datum_prvi_minus,saldo prvi_minus,'' datum_max_minus,0 max_minus,dok,broj " & vbLf & _
                     "FROM #tempstanje " & vbLf & _
                     "WHERE saldo<0 " & vbLf & _
-                    "ORDER BY datum " & vbLf & _
                     "UNION ALL " & vbLf & _
                     "SELECT TOP 100 PERCENT  idartikla,nazivartikla,@dateEnd datum_prvi_minus,0 prvi_minus,datum datum_max_minus,saldo max_minus,'' dok,broj " & vbLf & _
                     "FROM #tempstanje " & vbLf & _
                     "WHERE saldo<0 " & vbLf & _
-                    "ORDER BY saldo desc " & vbLf & _
                     ")x " & vbLf & _
                     "GROUP BY idartikla)y " & vbLf & _
                     "LEFT JOIN dbo.Artikli a ON y.idartikla=a.id " & vbLf & _
