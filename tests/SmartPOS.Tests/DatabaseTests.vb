@@ -408,4 +408,19 @@ Public Class DatabaseTests
         modPCKasa.AzurirajNCNew(1172, New Date(2031, 3, 10), New Date(2031, 3, 10), True)
         Assert.Equal(3D, Math.Round(CDec(db.Exec("SELECT NC FROM RacuniS WHERE ID=1172001")), 2))
     End Sub
+
+    <Fact>
+    Public Sub Price_change_report_leaves_the_stock_of_manual_records_outside_its_period()
+        ' DajArtikleZPC for March: a manual price-change record closed in January keeps the stock
+        ' and the old price it was stored with
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan, Ambalaza, JMJ) VALUES ('I36G1 Vino', 'I36G1 Vino', 'I36G1 Vino', 9, 0, 1, 1, 0, 1)")
+        Dim art = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Sifra='I36G1 Vino'"))
+        db.Exec("INSERT INTO ZapisnikG (MT, Godina, BrojZapisnika, Datum, Zakljuceno, Storno, VrstaSkladista, DatumZaklj, RealDatumZaklj, SmartCommStatus, RucnoKreiran) VALUES (1300, 2030, 1, '2030-01-10', 1, 0, 'T', '2030-01-10 08:00', '2030-01-10 08:00', 2, 1)")
+        db.Exec("INSERT INTO ZapisnikS (IDZapisnika, BrStavke, IDArtikla, Zaliha, StaraMPC, NovaMPC) SELECT MAX(ID), 1, @p0, 7, 10, 12 FROM ZapisnikG WHERE MT=1300", art)
+        Dim p = {New SqlParameter("@mt", 1300L), New SqlParameter("@dateStart", New DateTime(2030, 3, 1)), New SqlParameter("@dateEnd", New DateTime(2030, 3, 31, 23, 59, 59)), New SqlParameter("@tip", 2)}
+        Assert.NotNull(modPCKasa.SelectFromSP("DajArtikleZPC", p, Nothing, False))
+        Assert.Equal(7D, CDec(db.Exec("SELECT Zaliha FROM ZapisnikS WHERE IDArtikla=@p0", art)))
+        Assert.Equal(10D, CDec(db.Exec("SELECT StaraMPC FROM ZapisnikS WHERE IDArtikla=@p0", art)))
+    End Sub
+
 End Class
