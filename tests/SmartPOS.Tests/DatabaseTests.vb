@@ -423,4 +423,35 @@ Public Class DatabaseTests
         Assert.Equal(10D, CDec(db.Exec("SELECT StaraMPC FROM ZapisnikS WHERE IDArtikla=@p0", art)))
     End Sub
 
+    <Fact>
+    Public Sub Closing_documents_at_head_office_keeps_one_price_per_article()
+        ' aktivacija_dokumenta as aktivacija_podataka calls it on the head office's database
+        ' (@centralna_baza 1): each document's price replaces the article's row in the price list
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan, Ambalaza, JMJ) VALUES ('I36G1 Sok', 'I36G1 Sok', 'I36G1 Sok', 3, 0, 1, 1, 0, 1)")
+        Dim art = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Sifra='I36G1 Sok'"))
+        db.Exec("INSERT INTO Cjenik (MT, Kasa, IDArtikla, MPC1, Aktivan) VALUES (1301, 1, @p0, 9, 1)", art)
+        db.Exec("INSERT INTO KalkulacijeG (MT, Godina, Broj, Zakljuceno, Storno, SmartCommStatus, DatumOrg) VALUES (1301, 2030, 1, 1, 0, 1, '2030-01-10')")
+        Dim kalk = CLng(db.Exec("SELECT MAX(ID) FROM KalkulacijeG WHERE MT=1301"))
+        db.Exec("INSERT INTO KalkulacijeS (ID, IDArtikla, NC, MPC) VALUES (@p0, @p1, 5, 12)", kalk, art)
+        db.Exec("INSERT INTO ZapisnikG (MT, Godina, BrojZapisnika, Datum, Zakljuceno, Storno, VrstaSkladista, DatumOrg) VALUES (1301, 2030, 1, '2030-01-11', 1, 0, 'T', '2030-01-11')")
+        Dim zap = CLng(db.Exec("SELECT MAX(ID) FROM ZapisnikG WHERE MT=1301"))
+        db.Exec("INSERT INTO ZapisnikS (IDZapisnika, BrStavke, IDArtikla, NovaMPC) VALUES (@p0, 1, @p1, 14)", zap, art)
+
+        Dim aktiviraj = Function(idKalk As Long, idZap As Long)
+                            Dim p = {New SqlParameter("@MT", SqlDbType.Int) With {.Value = 1301}, New SqlParameter("@kasa", SqlDbType.Int) With {.Value = 1},
+                                     New SqlParameter("@datum_aktivacije", SqlDbType.DateTime) With {.Value = New DateTime(2030, 1, 12)}, New SqlParameter("@user_aktivacije", SqlDbType.NVarChar) With {.Value = "I36G1"},
+                                     New SqlParameter("@aktivacija_cjenika", SqlDbType.Bit) With {.Value = 0}, New SqlParameter("@aktivacija_menu_designera", SqlDbType.Bit) With {.Value = 0},
+                                     New SqlParameter("@id_kalkulacije", SqlDbType.BigInt) With {.Value = idKalk}, New SqlParameter("@id_zapisnika", SqlDbType.BigInt) With {.Value = idZap},
+                                     New SqlParameter("@id_proizvodne_kalkulacije", SqlDbType.BigInt) With {.Value = -1L}, New SqlParameter("@centralna_baza", SqlDbType.Int) With {.Value = 1}}
+                            Return modPCKasa.SelectFromSP("aktivacija_dokumenta", p, Nothing, False).Rows(0)("result")
+                        End Function
+        Assert.Equal("OK", aktiviraj(kalk, -1L))
+        Assert.Equal(2, CInt(db.Exec("SELECT SmartCommStatus FROM KalkulacijeG WHERE ID=@p0", kalk)))
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Cjenik WHERE MT=1301")))
+        Assert.Equal(12D, CDec(db.Exec("SELECT MPC1 FROM Cjenik WHERE MT=1301")))
+        Assert.Equal("OK", aktiviraj(-1L, zap))
+        Assert.Equal(2, CInt(db.Exec("SELECT SmartCommStatus FROM ZapisnikG WHERE ID=@p0", zap)))
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Cjenik WHERE MT=1301")))
+        Assert.Equal(14D, CDec(db.Exec("SELECT MPC1 FROM Cjenik WHERE MT=1301")))
+    End Sub
 End Class
