@@ -453,5 +453,68 @@ Public Class DatabaseTests
         Assert.Equal(2, CInt(db.Exec("SELECT SmartCommStatus FROM ZapisnikG WHERE ID=@p0", zap)))
         Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Cjenik WHERE MT=1301")))
         Assert.Equal(14D, CDec(db.Exec("SELECT MPC1 FROM Cjenik WHERE MT=1301")))
+
+    Public Sub Turnover_book_without_transfers_counts_a_receipt_paid_twice_once()
+        db.Exec("INSERT INTO VrstePlacanja (ID, Naziv, Vrsta) VALUES (1310, 'I36G2 Gotovina', 0)")
+        db.Exec("INSERT INTO VrstePlacanja (ID, Naziv, Vrsta) VALUES (1311, 'I36G2 Kartica', 1)")
+        ' a receipt of location 1310: 2 x 10 with 25 % VAT, paid 5 in cash and 15 by card
+        db.Exec("INSERT INTO MPRGlava (MT, Kasa, Godina, Datum, BrRacuna) VALUES (1310, 1, 2030, '2030-06-10 12:00', 1)")
+        Dim rac = CLng(db.Exec("SELECT MAX(ID) FROM MPRGlava WHERE MT=1310"))
+        db.Exec("INSERT INTO MPRStavke (ID, BrStavke, IDArtikla, Kolicina, MPC, Iznos, Ambalaza) VALUES (@p0, 1, 0, 2, 10, 20, 0)", rac)
+        db.Exec("INSERT INTO MPRPorezi (ID, BrStavke, VrstaPoreza, PorezID, Osnovica, Stopa, IznosPoreza) VALUES (@p0, 1, 0, 1, 16, 25, 4)", rac)
+        db.Exec("INSERT INTO MPRPlacanja (ID, IDPlacanja, Iznos) VALUES (@p0, 1310, 5)", rac)
+        db.Exec("INSERT INTO MPRPlacanja (ID, IDPlacanja, Iznos) VALUES (@p0, 1311, 15)", rac)
+
+        ' knjiga_prometa as frm_knjiga_prometa calls it with "bez virmana" ticked
+        Dim p = {New SqlParameter("@MT", 1310L), New SqlParameter("@period_od", "2030-06-01 00:00:00"), New SqlParameter("@period_do", "2030-06-30 23:59:59"), New SqlParameter("@bez_virmana", 1)}
+        Dim ds = modPCKasa.SelectDSFromSP("knjiga_prometa", p, {"tblA", "tblB"}, Nothing, False)
+        Dim porez = ds.Tables(1).Rows.Cast(Of DataRow).Single()
+        Assert.Equal(25D, CDec(porez("pdvstopa")))
+        Assert.Equal(20D, CDec(porez("brutto")))
+        Assert.Equal(16D, Math.Round(CDec(porez("osnovica")), 2))
+    End Sub
+
+    <Fact>
+    Public Sub Items_by_payment_of_a_Z_take_only_its_location_under_the_payments_name()
+        db.Exec("INSERT INTO VrstePlacanja (ID, Naziv, Vrsta) VALUES (1312, 'I36G2 Kartica Z', 1)")
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan, Ambalaza, JMJ) VALUES ('I36G2 Sok', 'I36G2 Sok', 'I36G2 Sok', 3, 0, 1, 1, 0, 1)")
+        Dim sok = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Sifra='I36G2 Sok'"))
+        ' Z 7 of location 1311 and Z 7 of location 1312: one receipt each, 2 x 10 paid by card
+        For Each mt In {1311, 1312}
+            db.Exec("INSERT INTO MPRGlava (MT, Kasa, Godina, Z, Datum, BrRacuna, Popust, Sank) VALUES (@p0, 1, 2030, 7, '2030-06-11 12:00', 1, 0, 0)", mt)
+            Dim rac = CLng(db.Exec("SELECT MAX(ID) FROM MPRGlava WHERE MT=@p0", mt))
+            db.Exec("INSERT INTO MPRStavke (ID, BrStavke, IDArtikla, Kolicina, MPC, Iznos, Ambalaza, Popust) VALUES (@p0, 1, @p1, 2, 10, 20, 0, 0)", rac, sok)
+            db.Exec("INSERT INTO MPRPorezi (ID, BrStavke, VrstaPoreza, PorezID, Osnovica, Stopa, IznosPoreza) VALUES (@p0, 1, 0, 1, 16, 25, 4)", rac)
+            db.Exec("INSERT INTO MPRPlacanja (ID, IDPlacanja, Iznos) VALUES (@p0, 1312, 20)", rac)
+        Next
+
+        ' the parameters as artikli_po_placanjima passes them for Z 7 of location 1311
+        Dim p = {New SqlParameter("@MT", 1311), New SqlParameter("@datum_od", New DateTime(2030, 6, 11)), New SqlParameter("@datum_do", New DateTime(2030, 6, 11)),
+                 New SqlParameter("@kasa", 1), New SqlParameter("@sank", -1), New SqlParameter("@bez_repke", 0), New SqlParameter("@z", 7), New SqlParameter("@nezakljuceni", 0)}
+        Dim t = modPCKasa.SelectFromSP("promet_artikli_placanja", p, Nothing, False)
+        Assert.Equal(1, t.Rows.Count)
+        Assert.Equal(2D, CDec(t.Rows(0)("kolicina")))
+        Assert.Equal("I36G2 Kartica Z", t.Rows(0)("placanje").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub Thor_account_turnover_shares_a_receipt_between_cash_and_transfer()
+        db.Exec("INSERT INTO MT (MT, NazivMT, MTFiskalnaOznaka) VALUES (1313, 'MT 1313', 'PP1313')")
+        db.Exec("INSERT INTO VrstePlacanja (ID, Naziv, Vrsta) VALUES (1313, 'I36G2 Gotovina T', 0)")
+        db.Exec("INSERT INTO VrstePlacanja (ID, Naziv, Vrsta) VALUES (1314, 'I36G2 Virman T', 3)")
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan, Ambalaza, JMJ) VALUES ('I36G2 Pivo', 'I36G2 Pivo', 'I36G2 Pivo', 3, 0, 1, 1, 0, 1)")
+        Dim pivo = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Sifra='I36G2 Pivo'"))
+        db.Exec("INSERT INTO Artikli_Dodatno (IDArtikla, thorfin_grupa) VALUES (@p0, 1)", pivo)
+        ' a receipt with a net amount of 16 (20 gross), paid 5 in cash and 15 by transfer
+        db.Exec("INSERT INTO MPRGlava (MT, Kasa, Godina, Datum, BrRacuna) VALUES (1313, 1, 2030, '2030-06-12 10:00', 1)")
+        Dim rac = CLng(db.Exec("SELECT MAX(ID) FROM MPRGlava WHERE MT=1313"))
+        db.Exec("INSERT INTO MPRStavke (ID, BrStavke, IDArtikla, Kolicina, MPC, Iznos, Ambalaza) VALUES (@p0, 1, @p1, 2, 10, 20, 0)", rac, pivo)
+        db.Exec("INSERT INTO MPRPorezi (ID, BrStavke, VrstaPoreza, PorezID, Osnovica, Stopa, IznosPoreza) VALUES (@p0, 1, 0, 1, 16, 25, 4)", rac)
+        db.Exec("INSERT INTO MPRPlacanja (ID, IDPlacanja, Iznos) VALUES (@p0, 1313, 5)", rac)
+        db.Exec("INSERT INTO MPRPlacanja (ID, IDPlacanja, Iznos) VALUES (@p0, 1314, 15)", rac)
+
+        Dim dan = Function(procedura As String) modPCKasa.SelectFromSP(procedura, {New SqlParameter("@datum", New DateTime(2030, 6, 12))}, Nothing, False).Select("MTFiskalnaOznaka='PP1313'")
+        Assert.Equal(4D, Math.Round(CDec(dan("THOR_V_PROMET_KASE_KONTO").Single()("netto_promet")), 2))
+        Assert.Equal(12D, Math.Round(CDec(dan("THOR_V_PROMET_KASE_VIRMAN_KONTO").Single()("netto_promet")), 2))
     End Sub
 End Class
