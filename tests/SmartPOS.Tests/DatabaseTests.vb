@@ -516,5 +516,30 @@ Public Class DatabaseTests
         Dim dan = Function(procedura As String) modPCKasa.SelectFromSP(procedura, {New SqlParameter("@datum", New DateTime(2030, 6, 12))}, Nothing, False).Select("MTFiskalnaOznaka='PP1313'")
         Assert.Equal(4D, Math.Round(CDec(dan("THOR_V_PROMET_KASE_KONTO").Single()("netto_promet")), 2))
         Assert.Equal(12D, Math.Round(CDec(dan("THOR_V_PROMET_KASE_VIRMAN_KONTO").Single()("netto_promet")), 2))
+
+    Public Sub Discount_upgrade_keeps_the_default_of_an_order_line_when_an_old_line_has_none()
+        ' a database from before the upgrade: Narudzbe.Popust may be NULL, and an order line of
+        ' table 1320 has no discount
+        db.Exec("ALTER TABLE Narudzbe DROP CONSTRAINT DF_Narudzbe_Popust")
+        db.Exec("ALTER TABLE Narudzbe ALTER COLUMN Popust numeric(18,8) NULL")
+        db.Exec("ALTER TABLE Narudzbe ADD CONSTRAINT DF_Narudzbe_Popust DEFAULT (0) FOR Popust")
+        db.Exec("INSERT INTO Narudzbe (Stol, MT, Kasa, Naziv, Popust) VALUES (1320, 1, 1, 'I36G3 Kava', NULL)")
+        Dim popustKorak = Sub()
+                              Using d As New Dialogs()
+                                  GetType(modUpdateBaze).GetMethod("Popust", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, {modPCKasa.myConnection})
+                              End Using
+                          End Sub
+        Try
+            popustKorak()
+            ' a line ordered after the upgrade gets no discount, not NULL
+            db.Exec("INSERT INTO Narudzbe (Stol, MT, Kasa, Naziv) VALUES (1320, 1, 1, 'I36G3 Sok')")
+            Dim popust = db.Exec("SELECT Popust FROM Narudzbe WHERE Stol=1320 AND Naziv='I36G3 Sok'")
+            Assert.False(IsDBNull(popust))
+            Assert.Equal(0D, CDec(popust))
+        Finally
+            ' without the lines the step ends as the start's upgrade left it
+            db.Exec("DELETE FROM Narudzbe WHERE Stol=1320")
+            popustKorak()
+        End Try
     End Sub
 End Class
