@@ -96,6 +96,13 @@ Partial Module modUpdateBaze
                          & " ALTER TABLE MPRStavke ALTER COLUMN Popust numeric(18,8) NOT NULL "
             SQLcommand.CommandText = TekstUpita
             SQLcommand.ExecuteNonQuery()
+        Catch ex As Exception
+            XtraMessageBox.Show("GREŠKA PRI PROMJENI TIPA PODATKA NA KOLONI Popust - TABLICA MPRStavke" & vbCrLf _
+                & vbCrLf & "ZOVITE SERVIS !!!" & vbCrLf & vbCrLf & ex.Message,
+                "UPDATE DB", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+
+        Try
             TekstUpita = " IF EXISTS (SELECT * FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'MPRStavke' AND COLUMN_NAME = 'Popust') " & _
                       "BEGIN " & _
                       "ALTER TABLE MPRStavke ADD  CONSTRAINT [DF_MPRStavke_Popust]  DEFAULT (0) FOR [Popust] " & _
@@ -103,9 +110,6 @@ Partial Module modUpdateBaze
             SQLcommand.CommandText = TekstUpita
             SQLcommand.ExecuteNonQuery()
         Catch ex As Exception
-            XtraMessageBox.Show("GREŠKA PRI PROMJENI TIPA PODATKA NA KOLONI Popust - TABLICA MPRStavke" & vbCrLf _
-                & vbCrLf & "ZOVITE SERVIS !!!" & vbCrLf & vbCrLf & ex.Message,
-                "UPDATE DB", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Try
@@ -121,7 +125,13 @@ Partial Module modUpdateBaze
                          & " ALTER TABLE H_Stavke ALTER COLUMN Popust numeric(18,8) NOT NULL "
             SQLcommand.CommandText = TekstUpita
             SQLcommand.ExecuteNonQuery()
+        Catch ex As Exception
+            XtraMessageBox.Show("GREŠKA PRI PROMJENI TIPA PODATKA NA KOLONI Popust - TABLICA H_Stavke" & vbCrLf _
+                & vbCrLf & "ZOVITE SERVIS !!!" & vbCrLf & vbCrLf & ex.Message,
+                "UPDATE DB", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
 
+        Try
             TekstUpita = " IF EXISTS (SELECT * FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'H_Stavke' AND COLUMN_NAME = 'Popust') " & _
                          "BEGIN " & _
                          "ALTER TABLE H_Stavke ADD  CONSTRAINT [DF_H_Stavke_Popust]  DEFAULT (0) FOR [Popust] " & _
@@ -129,9 +139,6 @@ Partial Module modUpdateBaze
             SQLcommand.CommandText = TekstUpita
             SQLcommand.ExecuteNonQuery()
         Catch ex As Exception
-            XtraMessageBox.Show("GREŠKA PRI PROMJENI TIPA PODATKA NA KOLONI Popust - TABLICA H_Stavke" & vbCrLf _
-                & vbCrLf & "ZOVITE SERVIS !!!" & vbCrLf & vbCrLf & ex.Message,
-                "UPDATE DB", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Try
@@ -147,7 +154,13 @@ Partial Module modUpdateBaze
                          & " ALTER TABLE RacuniG ALTER COLUMN Popust numeric(18,8) NOT NULL "
             SQLcommand.CommandText = TekstUpita
             SQLcommand.ExecuteNonQuery()
+        Catch ex As Exception
+            XtraMessageBox.Show("GREŠKA PRI PROMJENI TIPA PODATKA NA KOLONI Popust - TABLICA RacuniG" & vbCrLf _
+                & vbCrLf & "ZOVITE SERVIS !!!" & vbCrLf & vbCrLf & ex.Message,
+                "UPDATE DB", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
 
+        Try
             TekstUpita = " IF EXISTS (SELECT * FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'RacuniG' AND COLUMN_NAME = 'Popust') " & _
                          "BEGIN " & _
                          "ALTER TABLE RacuniG ADD  CONSTRAINT [DF_RacuniG_Popust]  DEFAULT (0) FOR [Popust] " & _
@@ -155,9 +168,6 @@ Partial Module modUpdateBaze
             SQLcommand.CommandText = TekstUpita
             SQLcommand.ExecuteNonQuery()
         Catch ex As Exception
-            XtraMessageBox.Show("GREŠKA PRI PROMJENI TIPA PODATKA NA KOLONI Popust - TABLICA RacuniG" & vbCrLf _
-                & vbCrLf & "ZOVITE SERVIS !!!" & vbCrLf & vbCrLf & ex.Message,
-                "UPDATE DB", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Try
@@ -177,7 +187,13 @@ Partial Module modUpdateBaze
                          & " ALTER TABLE MPRGlava ALTER COLUMN Popust numeric(18,8) NOT NULL "
             SQLcommand.CommandText = TekstUpita
             SQLcommand.ExecuteNonQuery()
+        Catch ex As Exception
+            XtraMessageBox.Show("GREŠKA PRI PROMJENI TIPA PODATKA NA KOLONI Popust - TABLICA MPRGlava" & vbCrLf _
+                & vbCrLf & "ZOVITE SERVIS !!!" & vbCrLf & vbCrLf & ex.Message,
+                "UPDATE DB", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
 
+        Try
             TekstUpita = " IF EXISTS (SELECT * FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'MPRGlava' AND COLUMN_NAME = 'Popust') " & _
                          "BEGIN " & _
                          "ALTER TABLE MPRGlava ADD  CONSTRAINT [DF_MPRGlava_Popust]  DEFAULT (0) FOR [Popust] " & _
@@ -185,9 +201,6 @@ Partial Module modUpdateBaze
             SQLcommand.CommandText = TekstUpita
             SQLcommand.ExecuteNonQuery()
         Catch ex As Exception
-            XtraMessageBox.Show("GREŠKA PRI PROMJENI TIPA PODATKA NA KOLONI Popust - TABLICA MPRGlava" & vbCrLf _
-                & vbCrLf & "ZOVITE SERVIS !!!" & vbCrLf & vbCrLf & ex.Message,
-                "UPDATE DB", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
