@@ -64,7 +64,7 @@ Partial Module modUpdateBaze
 
     ''' <summary>
     ''' Creates the AmbalazaG header table and the AmbalazaS item table, each with named default
-    ''' constraints. Every statement shares one Try, so the first error ends the method.
+    ''' constraints. Each table has its own Try, so the first error ends the steps of that table.
     ''' </summary>
     Private Sub Gajbe(Optional ByVal myConnection As SqlConnection = Nothing)
         Dim myCommand As SqlCommand
@@ -102,9 +102,9 @@ Partial Module modUpdateBaze
             myCommand.ExecuteNonQuery()
 
             ' This batch has no existence check. It succeeds only while the named constraints do
-            ' not yet exist. On a later run it raises an error, and the Catch then skips the
-            ' AmbalazaS steps below. On datetime columns, DEFAULT 0 stores SQL Server's base
-            ' datetime value, not the current time.
+            ' not yet exist. On a later run it raises an error, which the Catch ignores; the
+            ' AmbalazaS steps below have their own Try. On datetime columns, DEFAULT 0 stores SQL
+            ' Server's base datetime value, not the current time.
             sSQL = " ALTER TABLE [dbo].[AmbalazaG] ADD  CONSTRAINT [DF_AmbalazaG_MT]  DEFAULT ((0)) FOR [MT];" _
                 & " ALTER TABLE [dbo].[AmbalazaG] ADD  CONSTRAINT [DF_AmbalazaG_Godina]  DEFAULT ((0)) FOR [Godina];" _
                 & " ALTER TABLE [dbo].[AmbalazaG] ADD  CONSTRAINT [DF_AmbalazaG_Broj]  DEFAULT ((0)) FOR [Broj];" _
@@ -122,7 +122,11 @@ Partial Module modUpdateBaze
                 & " ALTER TABLE [dbo].[AmbalazaG] ADD  CONSTRAINT [DF_AmbalazaG_SmartCommStatus]  DEFAULT ((0)) FOR [SmartCommStatus]"
             myCommand.CommandText = sSQL
             myCommand.ExecuteNonQuery()
+        Catch ex As Exception
 
+        End Try
+
+        Try
             ' The primary key is (ID, BrStavke), so each header ID can have only one row per item
             ' number. SQL Server rounds values to each column's scale. For example, KolicinaUlaz
             ' numeric(18,3) stores 1.2345 as 1.235, and MPC numeric(18,2) stores 9.995 as 10.00.
@@ -402,8 +406,8 @@ Partial Module modUpdateBaze
             myCommand.CommandText = sSQL
             myCommand.ExecuteNonQuery()
 
-            ' This batch is unguarded, so after the first run it throws and the NovcanikS steps
-            ' below are skipped. SmartCommStatus defaults to 1 here, unlike the 0 used for
+            ' This batch is unguarded, so after the first run it throws; the NovcanikS steps
+            ' below have their own Try. SmartCommStatus defaults to 1 here, unlike the 0 used for
             ' AmbalazaG.
             sSQL = " ALTER TABLE [dbo].[NovcanikG] ADD  CONSTRAINT [DF_NovcanikG_ID]  DEFAULT ((0)) FOR [ID];" _
                 & " ALTER TABLE [dbo].[NovcanikG] ADD  CONSTRAINT [DF_NovcanikG_MT]  DEFAULT ((0)) FOR [MT];" _
@@ -417,7 +421,11 @@ Partial Module modUpdateBaze
                 & " ALTER TABLE [dbo].[NovcanikG] ADD  CONSTRAINT [DF_NovcanikG_Operater]  DEFAULT ((0)) FOR [Operater]"
             myCommand.CommandText = sSQL
             myCommand.ExecuteNonQuery()
+        Catch ex As Exception
 
+        End Try
+
+        Try
             ' The primary key (ID, IDPlacanja) allows one Iznos row per IDPlacanja under each ID.
             ' A second row with the same pair is rejected.
             sSQL = " IF NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = 'NovcanikS' ) " _
