@@ -217,7 +217,10 @@ Partial Module modUpdateBaze
             SQL = " ALTER TABLE [dbo].[InventuraSankSKaseG] ADD  CONSTRAINT [DF_InventuraSankSKaseG_Napomena]  DEFAULT ('') FOR [Napomena]; ALTER TABLE [dbo].[InventuraSankSKaseG] ADD  CONSTRAINT [DF_InventuraSankSKaseG_Zakljuceno]  DEFAULT ((0)) FOR [Zakljuceno]; ALTER TABLE [dbo].[InventuraSankSKaseG] ADD  CONSTRAINT [DF_InventuraSankSKaseG_DatumZaklj]  DEFAULT ((0)) FOR [DatumZaklj]; ALTER TABLE [dbo].[InventuraSankSKaseG] ADD  CONSTRAINT [DF_InventuraSankSKaseG_UserZaklj]  DEFAULT ('') FOR [UserZaklj]; ALTER TABLE [dbo].[InventuraSankSKaseG] ADD  CONSTRAINT [DF_InventuraSankSKaseG_DatumOperatera]  DEFAULT ((0)) FOR [DatumOperatera]; ALTER TABLE [dbo].[InventuraSankSKaseG] ADD  CONSTRAINT [DF_InventuraSankSKaseG_DatumPrveStavke]  DEFAULT ((0)) FOR [DatumPrveStavke]; ALTER TABLE [dbo].[InventuraSankSKaseG] ADD  CONSTRAINT [DF_InventuraSankSKaseG_DatumZadnjeStavke]  DEFAULT ((0)) FOR [DatumZadnjeStavke]"
             myCommand.CommandText = SQL
             myCommand.ExecuteNonQuery()
+        Catch ex As Exception
+        End Try
 
+        Try
             ' Item rows are keyed by ID and IDArtikla, so each article appears once per count. A
             ' second insert of the same pair fails.
             SQL = " IF NOT EXISTS (SELECT * FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = 'InventuraSankSKaseS' )  CREATE TABLE [dbo].[InventuraSankSKaseS]( " & vbTab & "[ID] [bigint] NOT NULL, " & vbTab & "[IDArtikla] [bigint] NOT NULL, " & vbTab & "[Popis] [numeric](18, 3) NOT NULL,  CONSTRAINT [PK_InventuraSankSKaseS] PRIMARY KEY CLUSTERED  ( " & vbTab & "[ID] ASC, " & vbTab & "[IDArtikla] ASC )WITH (PAD_INDEX  = OFF, STATISTICS_NORECOMPUTE  = OFF, IGNORE_DUP_KEY = OFF, ALLOW_ROW_LOCKS  = ON, ALLOW_PAGE_LOCKS  = ON) ON [PRIMARY] ) ON [PRIMARY]"
