@@ -455,9 +455,8 @@ Partial Module modUpdateBaze
         End Try
 
         ' This is a separate Try so that an existing Pregledi does not stop the group tables.
-        ' Inside this block the three tables are created in order, and the first failure skips the
-        ' rest. If PreglediGrupe already exists, PreglediOper and PreglediGrupePregledi are not
-        ' created on this run.
+        ' Each of the three tables has its own Try, so an existing PreglediGrupe does not stop
+        ' PreglediOper and PreglediGrupePregledi.
         Try
 
             strSql = " CREATE TABLE [dbo].[PreglediGrupe]( " & _
@@ -474,7 +473,10 @@ Partial Module modUpdateBaze
             strSql = " ALTER TABLE [dbo].[PreglediGrupe] ADD  CONSTRAINT [DF_PreglediGrupe_NazivGrupe]  DEFAULT ('') FOR [NazivGrupe]"
             myCommand.CommandText = strSql
             myCommand.ExecuteNonQuery()
+        Catch ex As Exception
+        End Try
 
+        Try
 
             ' The composite key allows each (IDGrupe, IDOper) pair only once. IDOper is bigint
             ' while IDGrupe is int. No foreign key ties either column to PreglediGrupe.
@@ -489,8 +491,10 @@ Partial Module modUpdateBaze
                      ") ON [PRIMARY]"
             myCommand.CommandText = strSql
             myCommand.ExecuteNonQuery()
+        Catch ex As Exception
+        End Try
 
-
+        Try
             ' This follows the same pattern: one row per (IDGrupe, IDPregleda) pair, with no
             ' foreign key to Pregledi or PreglediGrupe.
             strSql = " CREATE TABLE [dbo].[PreglediGrupePregledi]( " & _
