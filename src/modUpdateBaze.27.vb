@@ -340,11 +340,13 @@ Partial Module modUpdateBaze
                    " ) ON [PRIMARY]"
             cmdInsert.CommandText = sSQL
             cmdInsert.ExecuteNonQuery()
+        Catch ex As Exception
 
+        End Try
 
-            ' This shares the Try with the CREATE for LoyalityPrometG. Once that table exists, its
-            ' CREATE throws and this statement is not reached, so LoyalityPrometS is created only
-            ' in a run that also creates LoyalityPrometG.
+        Try
+            ' This has its own Try, so LoyalityPrometS is created even when LoyalityPrometG
+            ' already exists and its CREATE throws.
             sSQL = " CREATE TABLE [dbo].[LoyalityPrometS](" & _
                    " [ID] [bigint] NOT NULL," & _
                    " [IDArtikla] [bigint] NOT NULL," & _
