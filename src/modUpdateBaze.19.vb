@@ -232,7 +232,7 @@ Partial Module modUpdateBaze
 
         Try
             ' If this CREATE fails, for example because the table already exists,
-            ' AdresarDostavaDodatno is not created either, since both share one Try.
+            ' AdresarDostavaDodatno is still created, since it has its own Try.
             s = " CREATE TABLE [dbo].[AdresarDostava]( " & _
                 "	[ID] [bigint] IDENTITY(1,1) NOT NULL, " & _
                 "	[MT] [int] NOT NULL, " & _
@@ -248,7 +248,10 @@ Partial Module modUpdateBaze
                 ") ON [PRIMARY]"
             cmd.CommandText = s
             cmd.ExecuteNonQuery()
+        Catch ex As Exception
+        End Try
 
+        Try
             ' The key (ID, ID2, MT, Kasa) allows several extra-detail rows per ID.
             s = " CREATE TABLE [dbo].[AdresarDostavaDodatno]( " & _
             "	[ID] [bigint] NOT NULL, " & _
