@@ -541,5 +541,12 @@ Public Class DatabaseTests
             db.Exec("DELETE FROM Narudzbe WHERE Stol=1320")
             popustKorak()
         End Try
+
+    Public Sub Upgrade_run_again_keeps_one_receipt_slip_layout()
+        ' the start's upgrade runs its slip_template step on every start
+        Using d As New Dialogs()
+            modUpdateBaze.UpdateBaze(False)
+        End Using
+        Assert.Equal(1, Count("SELECT COUNT(*) FROM slip_template WHERE oznaka = 'NAZ_KUP'"))
     End Sub
 End Class
