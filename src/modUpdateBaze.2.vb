@@ -54,14 +54,17 @@ Partial Module modUpdateBaze
         myCommand.CommandTimeout = 0
 
         Try
-            ' All DROPs are in one Try, so the first DROP that fails ends the loop, and the
-            ' remaining tables stay.
+            ' Each DROP has its own Try, so a DROP that fails does not stop the later tables.
             Dim dt As DataTable = SelectResult("SELECT * FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_TYPE='BASE TABLE' and TABLE_NAME like 'HOT_%' order by TABLE_NAME ", False, Nothing)
             For i As Integer = 0 To dt.Rows.Count - 1
+                Try
                 ' Doubling "]" keeps a name that contains "]" inside the bracket quoting.
                 cmdSQL = "DROP TABLE [" & dt.Rows(i)("TABLE_NAME").ToString().Replace("]", "]]") & "]"
                 myCommand.CommandText = cmdSQL
                 myCommand.ExecuteNonQuery()
+                Catch ex As Exception
+
+                End Try
             Next
 
         Catch ex As Exception
