@@ -548,5 +548,19 @@ Public Class DatabaseTests
             modUpdateBaze.UpdateBaze(False)
         End Using
         Assert.Equal(1, Count("SELECT COUNT(*) FROM slip_template WHERE oznaka = 'NAZ_KUP'"))
+
+    Public Sub Upgrade_copies_each_old_recipe_under_its_own_header()
+        ' an article with a sales recipe of two ingredients (Normativi) and a production recipe of
+        ' one (NormativiS), from before the recipes moved to NormG/NormS
+        db.Exec("INSERT INTO Normativi (IDArtikla, IDSastojka, NormativNeto, NormativBruto) VALUES (1340901, 1340902, 0.03, 0.03)")
+        db.Exec("INSERT INTO Normativi (IDArtikla, IDSastojka, NormativNeto, NormativBruto) VALUES (1340901, 1340903, 0.1, 0.1)")
+        db.Exec("INSERT INTO NormativiS (IDArtikla, IDSastojka, NormativNeto, NormativBruto) VALUES (1340901, 1340904, 0.2, 0.2)")
+        Using d As New Dialogs()
+            modUpdateBaze.UpdateBaze(True)
+        End Using
+        Dim u = CLng(db.Exec("SELECT idNorm FROM NormG WHERE idartikla=1340901 AND MT=-1 AND vrsta='U'"))
+        Dim p = CLng(db.Exec("SELECT idNorm FROM NormG WHERE idartikla=1340901 AND MT=-1 AND vrsta='P'"))
+        Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM NormS WHERE idNorm=@p0", u)))
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM NormS WHERE idNorm=@p0", p)))
     End Sub
 End Class
