@@ -246,7 +246,7 @@ Partial Module modPCKasa
                     If result.Items.Count > 0 Then
                         For j = 0 To result.Items.Count - 1
                             If result.Items(j).ProductId = mod_Gantner.gantner_find_gantner_id_usluge(mGantnerTable.Rows(i).Item("ID_Artikla")) Then
-                                Dim resultBrisanje = _snacClientGantner.SaleDelete(mod_Gantner.gantner_find_sale_id(mod_Gantner.gantner_find_gantner_id_usluge(mGantnerTable.Rows(i).Item("id_artikla")), mGantnerTable.Rows(i).Item("gantner_medij")))
+                                Dim resultBrisanje = _snacClientGantner.SaleDelete(result.Items(j).SaleId)
                             End If
                         Next
                     End If
