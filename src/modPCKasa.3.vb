@@ -241,17 +241,20 @@ Partial Module modPCKasa
                 _snacClientGantner.Endpoint.Address = New System.ServiceModel.EndpointAddress(GetSetting(myEXEname, "Param", "SNACFacadeServiceClient", ""))
                 ' For each stored medium, this deletes the access-control sale whose product
                 ' matches the article's service on that medium.
-                For i = 0 To mGantnerTable.Rows.Count - 1
-                    Dim result = _snacClientGantner.MediumInfo(mGantnerTable.Rows(i).Item("gantner_medij"))
-                    If result.Items.Count > 0 Then
-                        For j = 0 To result.Items.Count - 1
-                            If result.Items(j).ProductId = mod_Gantner.gantner_find_gantner_id_usluge(mGantnerTable.Rows(i).Item("ID_Artikla")) Then
-                                Dim resultBrisanje = _snacClientGantner.SaleDelete(result.Items(j).SaleId)
-                            End If
-                        Next
-                    End If
-                Next
-                _snacClientGantner.Close()
+                Try
+                    For i = 0 To mGantnerTable.Rows.Count - 1
+                        Dim result = _snacClientGantner.MediumInfo(mGantnerTable.Rows(i).Item("gantner_medij"))
+                        If result.Items.Count > 0 Then
+                            For j = 0 To result.Items.Count - 1
+                                If result.Items(j).ProductId = mod_Gantner.gantner_find_gantner_id_usluge(mGantnerTable.Rows(i).Item("ID_Artikla")) Then
+                                    Dim resultBrisanje = _snacClientGantner.SaleDelete(result.Items(j).SaleId)
+                                End If
+                            Next
+                        End If
+                    Next
+                Finally
+                    frmKasaUgo_1024.gantner_zatvori_klijent(_snacClientGantner)
+                End Try
             End If
 
             'ispis
