@@ -130,27 +130,29 @@ Public Class frm_gantner
         ShowDialog()
 
         If Not mbCancel Then
+            Dim ws As SmartNET_web_service.SNACFacadeServiceClient = Nothing
+            Dim iow As SmartNETGAT.IOWriterServiceClient = Nothing
 
             Try
                 Dim myBasicBinding As New ServiceModel.BasicHttpBinding(ServiceModel.BasicHttpSecurityMode.None)
 
                 Dim myDefAdr As New ServiceModel.EndpointAddress(GetSetting(myEXEname, "Param", "SNACFacadeServiceClient", ""))
-                Dim ws As New SmartNET_web_service.SNACFacadeServiceClient(myBasicBinding, myDefAdr)
+                ws = New SmartNET_web_service.SNACFacadeServiceClient(myBasicBinding, myDefAdr)
 
                 Dim myIOWAddr = New ServiceModel.EndpointAddress(GetSetting(myEXEname, "Param", "IOWriterServiceClient", ""))
 
-                Dim iow As New SmartNETGAT.IOWriterServiceClient(myBasicBinding, myIOWAddr)
+                iow = New SmartNETGAT.IOWriterServiceClient(myBasicBinding, myIOWAddr)
 
                 Dim mediud_id = iow.WaitForMedium(10000)
                 Dim info = ws.MediumInfo(mediud_id.MediumNumber)
-
-                ws.Close()
-                frmKasaUgo_1024.gantner_zatvori_klijent(iow)
 
                 Return info
             Catch ex As Exception
                 moj_msgbox(ex.Message, My.Resources.GANTNER, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 Return Nothing
+            Finally
+                frmKasaUgo_1024.gantner_zatvori_klijent(ws)
+                frmKasaUgo_1024.gantner_zatvori_klijent(iow)
             End Try
         Else
             Return Nothing
