@@ -17,10 +17,11 @@ Public Class frm_gantner_PLU
         dt.Columns.Add("ProductCode", GetType(String))
         dt.Columns.Add("ProductName", GetType(String))
         dt.Columns.Add("Postpaid", GetType(Boolean))
+        Dim ws As SmartNET_web_service.SNACFacadeServiceClient = Nothing
         Try
             Dim myBasicBinding As New ServiceModel.BasicHttpBinding(ServiceModel.BasicHttpSecurityMode.None)
             Dim myDefAdr As New ServiceModel.EndpointAddress(GetSetting(myEXEname, "Param", "SNACFacadeServiceClient", ""))
-            Dim ws As New SmartNET_web_service.SNACFacadeServiceClient(myBasicBinding, myDefAdr)
+            ws = New SmartNET_web_service.SNACFacadeServiceClient(myBasicBinding, myDefAdr)
             Dim proizvodi = ws.ProductGetAll()
             ws.Close()
             If proizvodi IsNot Nothing AndAlso proizvodi.ProductRows IsNot Nothing Then
@@ -29,6 +30,7 @@ Public Class frm_gantner_PLU
                 Next
             End If
         Catch ex As Exception
+            frmKasaUgo_1024.gantner_zatvori_klijent(ws)
             moj_msgbox(ex.Message, My.Resources.GANTNER, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Return ""
         End Try
