@@ -559,6 +559,24 @@ Public Class CentralTests
             Assert.Equal(1, CInt(db.Exec("SELECT thorfin_blagajna_poslano FROM Z WHERE MT=9409 AND Z=(SELECT MAX(Z) FROM Z WHERE MT=9409)")))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Issue 36: the head office's article list still carrying the 13 % rate is refused on a till
+    ''' of another country (Drzava 1), and the till's own articles stay as they were.
+    ''' </summary>
+    <Fact>
+    Public Sub Articles_refused_for_the_old_tax_rate_leave_the_tills_articles_in_place()
+        db.Exec("INSERT INTO Artikli (Naziv,NazivKasa,Sifra,Vrsta,Aktivan) VALUES ('I36G6 Kava','I36G6 Kava','I36G61',0,1)")
+        Dim centrala As New DataTable("Artikli")
+        centrala.Columns.Add("porez", GetType(Integer))
+        centrala.Columns.Add("vrsta", GetType(Integer))
+        centrala.Rows.Add(CInt(db.Exec("Select ID from poreziPDV where Stopa=13")), 0)
+        Using p As New Postavka("Drzava", "1"), d As New Dialogs()
+            GetType(mod_import_from_cloud).GetMethod("import_tbl", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, {centrala, "Artikli", True})
+            Assert.Contains("U centralnoj bazi nisu promijenjene porezne stope !!!", d.Messages)
+        End Using
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Artikli WHERE Sifra='I36G61'")))
+    End Sub
 End Class
 
 ''' <summary>
