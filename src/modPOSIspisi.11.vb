@@ -146,14 +146,12 @@ Partial Module modPOSIspisi
                                     POSDesno(Loy4)
                                     POSDesno(Loy5)
                                 Else
-                                    ' When LoyQRSize is unset, this chain takes the "0" branch,
-                                    ' while the scale set above falls back to 2. When it is set,
-                                    ' the differing defaults do not matter and the first matching
-                                    ' value wins. Values other than 0 to 3 paint nothing here and
-                                    ' add no spacing below.
-                                    If GetSetting(myEXEname, "Param", "LoyQRSize", "0") = "0" Then
+                                    ' When LoyQRSize is unset, this chain takes the "2" branch,
+                                    ' as the scale set above does. Values other than 0 to 3 paint
+                                    ' nothing here and add no spacing below.
+                                    If GetSetting(myEXEname, "Param", "LoyQRSize", "2") = "0" Then
                                         p.PaintPicture(bmp, 1600, p.CurrentY)
-                                    ElseIf GetSetting(myEXEname, "Param", "LoyQRSize", "1") = "1" Then
+                                    ElseIf GetSetting(myEXEname, "Param", "LoyQRSize", "2") = "1" Then
                                         p.PaintPicture(bmp, 1400, p.CurrentY)
                                     ElseIf GetSetting(myEXEname, "Param", "LoyQRSize", "2") = "2" Then
                                         p.PaintPicture(bmp, 1150, p.CurrentY)
@@ -166,12 +164,12 @@ Partial Module modPOSIspisi
                                 ' them, the bitmap height in pixels is converted with
                                 ' TwipsPerPixelY and a margin is added. The blank lines after each
                                 ' size are printed in both cases.
-                                If GetSetting(myEXEname, "Param", "LoyQRSize", "0") = "0" Then
+                                If GetSetting(myEXEname, "Param", "LoyQRSize", "2") = "0" Then
                                     If ImaLoy = False Then
                                         p.CurrentY = p.CurrentY + bmp.Size.Height * p.TwipsPerPixelY + 100
                                         p.Print()
                                     End If
-                                ElseIf GetSetting(myEXEname, "Param", "LoyQRSize", "1") = "1" Then
+                                ElseIf GetSetting(myEXEname, "Param", "LoyQRSize", "2") = "1" Then
                                     If ImaLoy = False Then
                                         p.CurrentY = p.CurrentY + bmp.Size.Height * p.TwipsPerPixelY + 200
                                         p.Print()
