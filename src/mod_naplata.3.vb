@@ -322,19 +322,20 @@ Partial Module mod_naplata
 
                         If PostojiP Then
                             ' Ranges are checked against the total. When several active ranges
-                            ' contain it, the last matching row wins. The recomputed total ignores
-                            ' the header discount and is rounded to 2 decimals by the format.
+                            ' contain it, the last matching row wins. The recomputed total takes
+                            ' the header discount as above and is rounded to 2 decimals by the format.
                             narudzbaSQLT = "UPDATE Narudzbe SET Popust=" & Replace(popustPPMP, ",", ".") _
                                                     & " Where Narudzbe.MT=" & GetSetting(myEXEname, "Param", "MT", "0") _
                                                     & " and Narudzbe.Kasa=" & kasa _
                                                     & " and Narudzbe.Stol = " & stol _
                                                     & IIf(podstol = -1, "", " and Narudzbe.podstol =" & podstol) _
+                                                    & IIf(BrojNarudzbe = -1, "", " and Narudzbe.BrojNarudzbe = " & BrojNarudzbe) _
                                                     & " and Narudzbe.ArtikliBON=0"
 
                             obj.CommandText = narudzbaSQLT
                             obj.ExecuteNonQuery()
 
-                            Dim tIznos As DataTable = SelectResult("Select isnull(sum(round((za_naplatu*cijena*(1-popust/100),2)),0) as Izn from Narudzbe" _
+                            Dim tIznos As DataTable = SelectResult("Select isnull(sum(round( (za_naplatu * cijena), 2) - round( Cast( za_naplatu*cijena*popust as decimal )/100,2) - round((round( za_naplatu*cijena,2) - round(cast( za_naplatu*cijena*popust as decimal )/100,2)) * " + popust_glave.ToString.Replace(",", ".") + "/100,2)),0) as Izn from Narudzbe" _
                                   & " where MT=" & GetSetting(myEXEname, "Param", "MT", "0") _
                                   & " and Kasa=" & kasa _
                                   & " and Stol=" & stol _
