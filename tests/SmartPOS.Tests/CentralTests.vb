@@ -576,6 +576,36 @@ Public Class CentralTests
             Assert.Contains("U centralnoj bazi nisu promijenjene porezne stope !!!", d.Messages)
         End Using
         Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Artikli WHERE Sifra='I36G61'")))
+
+    ''' <summary>A statistics run that failed on a receipt does not stop the runs after it.</summary>
+    <Fact>
+    Public Sub Statistics_run_after_a_failed_run_still_sends_the_receipts()
+        MTRed(1373, "I36G8 Statistika")
+        db.Exec("UPDATE MT SET MTFiskalnaOznaka='I36G8' WHERE MT=1373")
+        db.Exec("INSERT INTO JMJ (NazivJMJ) VALUES ('kom')")
+        ' An article saved without a code: its receipt can't be put into an item.
+        db.Exec("INSERT INTO Artikli (Naziv,Sifra,JMJ) VALUES ('I36G8 Kruh',NULL,(SELECT MAX(IDJMJ) FROM JMJ WHERE NazivJMJ='kom'))")
+        db.Exec("INSERT INTO MPRGlava (ID,MT,Kasa,BrRacuna,Datum,Statistika) VALUES (13730001,1373,7,1,'2026-01-02',0)")
+        db.Exec("INSERT INTO MprStavke (ID,BrStavke,IDArtikla,Kolicina,MPC) SELECT 13730001,1,MAX(ID),2,1.5 FROM Artikli WHERE Naziv='I36G8 Kruh'")
+        Using stat As New Usluga("StatistikaService")
+            SaveSetting(modPCKasa.myEXEname, "Param", "StatistikaServer", "127.0.0.1:" & stat.Port)
+            modRegistracija._statistika_aktivna = 1
+            Try
+                ' The run ends in an error, which the timer's tick (cls_timer) swallows.
+                Try
+                    mod_gg_statistika.Spremi_Statistiku(True)
+                Catch ex As InvalidCastException
+                End Try
+                Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM MPRGlava WHERE MT=1373 AND Statistika=0")))
+                ' The article gets its code; the next run sends the receipt.
+                db.Exec("UPDATE Artikli SET Sifra='I36G8K' WHERE Naziv='I36G8 Kruh'")
+                mod_gg_statistika.Spremi_Statistiku(True)
+            Finally
+                modRegistracija._statistika_aktivna = 0
+                DeleteSetting(modPCKasa.myEXEname, "Param", "StatistikaServer")
+            End Try
+        End Using
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM MPRGlava WHERE MT=1373 AND Statistika=0")))
     End Sub
 End Class
 
