@@ -576,6 +576,7 @@ Public Class CentralTests
             Assert.Contains("U centralnoj bazi nisu promijenjene porezne stope !!!", d.Messages)
         End Using
         Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Artikli WHERE Sifra='I36G61'")))
+    End Sub
 
     ''' <summary>A statistics run that failed on a receipt does not stop the runs after it.</summary>
     <Fact>

@@ -453,7 +453,9 @@ Public Class DatabaseTests
         Assert.Equal(2, CInt(db.Exec("SELECT SmartCommStatus FROM ZapisnikG WHERE ID=@p0", zap)))
         Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Cjenik WHERE MT=1301")))
         Assert.Equal(14D, CDec(db.Exec("SELECT MPC1 FROM Cjenik WHERE MT=1301")))
+    End Sub
 
+    <Fact>
     Public Sub Turnover_book_without_transfers_counts_a_receipt_paid_twice_once()
         db.Exec("INSERT INTO VrstePlacanja (ID, Naziv, Vrsta) VALUES (1310, 'I36G2 Gotovina', 0)")
         db.Exec("INSERT INTO VrstePlacanja (ID, Naziv, Vrsta) VALUES (1311, 'I36G2 Kartica', 1)")
@@ -516,7 +518,9 @@ Public Class DatabaseTests
         Dim dan = Function(procedura As String) modPCKasa.SelectFromSP(procedura, {New SqlParameter("@datum", New DateTime(2030, 6, 12))}, Nothing, False).Select("MTFiskalnaOznaka='PP1313'")
         Assert.Equal(4D, Math.Round(CDec(dan("THOR_V_PROMET_KASE_KONTO").Single()("netto_promet")), 2))
         Assert.Equal(12D, Math.Round(CDec(dan("THOR_V_PROMET_KASE_VIRMAN_KONTO").Single()("netto_promet")), 2))
+    End Sub
 
+    <Fact>
     Public Sub Discount_upgrade_keeps_the_default_of_an_order_line_when_an_old_line_has_none()
         ' a database from before the upgrade: Narudzbe.Popust may be NULL, and an order line of
         ' table 1320 has no discount
@@ -541,14 +545,18 @@ Public Class DatabaseTests
             db.Exec("DELETE FROM Narudzbe WHERE Stol=1320")
             popustKorak()
         End Try
+    End Sub
 
+    <Fact>
     Public Sub Upgrade_run_again_keeps_one_receipt_slip_layout()
         ' the start's upgrade runs its slip_template step on every start
         Using d As New Dialogs()
             modUpdateBaze.UpdateBaze(False)
         End Using
         Assert.Equal(1, Count("SELECT COUNT(*) FROM slip_template WHERE oznaka = 'NAZ_KUP'"))
+    End Sub
 
+    <Fact>
     Public Sub Upgrade_copies_each_old_recipe_under_its_own_header()
         ' an article with a sales recipe of two ingredients (Normativi) and a production recipe of
         ' one (NormativiS), from before the recipes moved to NormG/NormS
