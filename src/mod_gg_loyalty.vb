@@ -234,7 +234,7 @@ Module mod_gg_loyalty
             poruka_radim(True, "", "")
             Return Nothing
         Finally
-            ZatvoriKlijent(PREPAIDClient)
+            frmKasaUgo_1024.gantner_zatvori_klijent(PREPAIDClient)
         End Try
     End Function
 
@@ -286,20 +286,7 @@ Module mod_gg_loyalty
         End If
 
         Finally
-            ZatvoriKlijent(PREPAIDClient)
+            frmKasaUgo_1024.gantner_zatvori_klijent(PREPAIDClient)
         End Try
     End Function
-
-    Private Sub ZatvoriKlijent(ByVal klijent As Service1Client)
-        If klijent Is Nothing Then Return
-        Try
-            If klijent.State = CommunicationState.Faulted Then
-                klijent.Abort()
-            Else
-                klijent.Close()
-            End If
-        Catch
-            klijent.Abort()
-        End Try
-    End Sub
 End Module
