@@ -561,7 +561,7 @@ Public Class CentralTests
     End Sub
 
     ''' <summary>
-    ''' Issue 36: the head office's article list still carrying the 13 % rate is refused on a till
+    ''' The head office's article list still carrying the 13 % rate is refused on a till
     ''' of another country (Drzava 1), and the till's own articles stay as they were.
     ''' </summary>
     <Fact>

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports SmartPOS
 
 ''' <summary>
-''' Every form of the program opens under Mono (issues 4 and 6): created, shown and given its
+''' Every form of the program opens under Mono: created, shown and given its
 ''' Load/Shown, it throws no resource error and shows its controls. What a form finds missing in
 ''' the test database (its messages, its data errors) is written out, not failed.
 ''' </summary>

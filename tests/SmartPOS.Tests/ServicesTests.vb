@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports SmartPOS
 
 ''' <summary>
-''' Outside services (issue 19): IN2, the MOL fuel card, the Gantner wristbands, the lunch orders'
+''' Outside services: IN2, the MOL fuel card, the Gantner wristbands, the lunch orders'
 ''' service and the adverts, each against its stand-in in stubs/, through the program's own forms
 ''' and keys. Own numbers: MT 9501-9509, articles 95xx.
 ''' </summary>
