@@ -2,12 +2,12 @@ Partial Module modSQLProcedure
     Public Sub prcDajNezakljDokNew()
 
 
-        Dim T As String
-        T = "DROP PROCEDURE [dbo].[DajNezakljDokNew]"
+        Dim sSQL As String
+        sSQL = "DROP PROCEDURE [dbo].[DajNezakljDokNew]"
         ' The DROP fails when the procedure does not exist yet, for example on a first install.
         ' The error is discarded so that the CREATE below still runs.
         Try
-            ExecuteSQLStmt(T)
+            ExecuteSQLStmt(sSQL)
         Catch ex As Exception
 
         End Try
@@ -17,7 +17,7 @@ Partial Module modSQLProcedure
         ' without the line break they would comment out everything that follows. CREATE PROCEDURE
         ' has to start its own batch, which is why it runs as a separate ExecuteSQLStmt after the
         ' DROP.
-        T = "CREATE PROCEDURE [dbo].[DajNezakljDokNew] " + vbLf + _
+        sSQL = "CREATE PROCEDURE [dbo].[DajNezakljDokNew] " + vbLf + _
 "-- Add the parameters for the stored procedure here " + vbLf + _
 "@MT bigint, " + vbLf + _
 "@datum datetime, " + vbLf + _
@@ -93,7 +93,7 @@ Partial Module modSQLProcedure
         ' Any error from CREATE is discarded too, so this sub returns normally whether or not the
         ' procedure was installed. Between the DROP and this call the procedure does not exist.
         Try
-            ExecuteSQLStmt(T)
+            ExecuteSQLStmt(sSQL)
         Catch ex As Exception
 
         End Try
@@ -107,10 +107,10 @@ Partial Module modSQLProcedure
     Public Sub prcDajNezakljDok()
 
 
-        Dim T As String
-        T = "DROP PROCEDURE [dbo].[DajNezakljDok]"
+        Dim sSQL As String
+        sSQL = "DROP PROCEDURE [dbo].[DajNezakljDok]"
         Try
-            ExecuteSQLStmt(T)
+            ExecuteSQLStmt(sSQL)
         Catch ex As Exception
 
         End Try
@@ -121,7 +121,7 @@ Partial Module modSQLProcedure
         ' The RacuniG rows filter on DatumRacuna and have no Zakljuceno condition, so every
         ' receipt up to @datum is listed. Inventory and processing rows are split into 'U' and 'T'
         ' by a fixed VrstaSkladista. There is no year filter here.
-        T = "CREATE PROCEDURE [dbo].[DajNezakljDok] " + vbLf + _
+        sSQL = "CREATE PROCEDURE [dbo].[DajNezakljDok] " + vbLf + _
 "-- Add the parameters for the stored procedure here " + vbLf + _
 "@MT bigint, " + vbLf + _
 "@datum datetime " + vbLf + _
@@ -166,7 +166,7 @@ Partial Module modSQLProcedure
 
 
         Try
-            ExecuteSQLStmt(T)
+            ExecuteSQLStmt(sSQL)
         Catch ex As Exception
 
         End Try
@@ -175,11 +175,11 @@ Partial Module modSQLProcedure
 
     Public Sub prcDajNCPoDanima()
 
-        Dim T As String
+        Dim sSQL As String
         ' As above, a missing procedure makes the DROP fail, and that error is ignored.
-        T = "DROP PROCEDURE [dbo].[DajNCpoDanima]"
+        sSQL = "DROP PROCEDURE [dbo].[DajNCpoDanima]"
         Try
-            ExecuteSQLStmt(T)
+            ExecuteSQLStmt(sSQL)
         Catch ex As Exception
 
         End Try
@@ -189,7 +189,7 @@ Partial Module modSQLProcedure
         ' them in this same order: MT, dateStart, dateEnd, idartikla, vrstaArtikla, tip_nc. Two
         ' separate IFs are used, and when @idartikla is NULL both conditions are unknown. In that
         ' case neither procedure runs and nothing is returned.
-        T = "CREATE procedure [dbo].[DajNCpoDanima] " + vbLf + _
+        sSQL = "CREATE procedure [dbo].[DajNCpoDanima] " + vbLf + _
 "@MT INT, " + vbLf + _
 "@dateStart DATETIME, " + vbLf + _
 "@dateEnd DATETIME, " + vbLf + _
@@ -222,7 +222,7 @@ Partial Module modSQLProcedure
         ' A failed CREATE leaves no DajNCpoDanima in place, because the old one was already
         ' dropped.
         Try
-            ExecuteSQLStmt(T)
+            ExecuteSQLStmt(sSQL)
         Catch ex As Exception
 
         End Try
