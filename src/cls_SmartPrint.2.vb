@@ -14,7 +14,7 @@ Partial Public Class cls_SmartPrint
         Dim PovratakString As String
         Dim temp_Str As String
         Dim dtNar, dtNarMenu, dtSlijedIspisa, dtTanjur As DataTable
-        Dim strFox As String = ""
+        Dim strTekstStavke As String = ""
         Dim CountRows As Integer = 1
         ' Every command uses the application connection and mTransaction, so the updates here
         ' belong to that transaction when one is open. CommandTimeout 0 means the command waits
@@ -30,7 +30,7 @@ Partial Public Class cls_SmartPrint
         Dim Red_u_nar As Integer = GetSetting(myEXEname, "Param", "PrazniRedoviNar", "0")
         Dim dtRBNar As DataTable
         Dim RBNar As Long
-        Dim strOmanFax As String
+        Dim strCijenaSPopustom As String
 
         Try
             If stol <> 0 Then
@@ -700,7 +700,7 @@ Partial Public Class cls_SmartPrint
                                 args.Graphics.DrawString(" x ", myFont, Brushes.Black, 40, yPos)
 
                             End If
-                            strFox = dtNar.Rows(I)("Naziv")
+                            strTekstStavke = dtNar.Rows(I)("Naziv")
                             If GetSetting(myEXEname, "Param", "NazivKasaNaNarudzbama", "0") = "1" Then
                                 Dim dtNazivKasa As DataTable
                                 ' NazivKasa replaces Naziv when it is not empty. Rows(0) is read
@@ -708,25 +708,25 @@ Partial Public Class cls_SmartPrint
                                 ' the Catch.
                                 dtNazivKasa = modPCKasa.SelectResult("Select NazivKasa from Artikli where ID=" & dtNar.Rows(I)("IDArtikla"), False, Nothing)
                                 If Len(dtNazivKasa.Rows(0)("NazivKasa")) > 0 Then
-                                    strFox = dtNazivKasa.Rows(0)("NazivKasa")
+                                    strTekstStavke = dtNazivKasa.Rows(0)("NazivKasa")
                                 End If
                             End If
 
                             ' Names longer than 21 characters take two lines of 21 characters, and
                             ' characters after the 42nd are not drawn. A 30-character name prints
                             ' characters 1 to 21, then 22 to 30.
-                            If Len(strFox) > 21 Then
-                                args.Graphics.DrawString(Mid(strFox, 1, 21), myFont, Brushes.Black, 60, yPos)
-                                yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 1, 21), myFont).Height
-                                args.Graphics.DrawString(Mid(strFox, 22, 21), myFont, Brushes.Black, 60, yPos)
-                                yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 1, 21), myFont).Height
+                            If Len(strTekstStavke) > 21 Then
+                                args.Graphics.DrawString(Mid(strTekstStavke, 1, 21), myFont, Brushes.Black, 60, yPos)
+                                yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 1, 21), myFont).Height
+                                args.Graphics.DrawString(Mid(strTekstStavke, 22, 21), myFont, Brushes.Black, 60, yPos)
+                                yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 1, 21), myFont).Height
                             Else
-                                If Len(strFox) > 42 Then
-                                    args.Graphics.DrawString(Mid(strFox, 43, 21), myFont, Brushes.Black, 60, yPos)
-                                    yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 43, 21), myFont).Height
+                                If Len(strTekstStavke) > 42 Then
+                                    args.Graphics.DrawString(Mid(strTekstStavke, 43, 21), myFont, Brushes.Black, 60, yPos)
+                                    yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 43, 21), myFont).Height
                                 Else
-                                    args.Graphics.DrawString(Mid(strFox, 1, 21), myFont, Brushes.Black, 60, yPos)
-                                    yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 1, 21), myFont).Height
+                                    args.Graphics.DrawString(Mid(strTekstStavke, 1, 21), myFont, Brushes.Black, 60, yPos)
+                                    yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 1, 21), myFont).Height
                                 End If
 
                             End If
@@ -738,26 +738,26 @@ Partial Public Class cls_SmartPrint
                                 args.Graphics.DrawString(IspisKolicineDecimale(dtNar.Rows(I)("kolicina")), myFont, Brushes.Black, 0, yPos)
                                 args.Graphics.DrawString(" x ", myFont, Brushes.Black, 40, yPos)
                             End If
-                            strFox = dtNar.Rows(I)("Naziv")
+                            strTekstStavke = dtNar.Rows(I)("Naziv")
                             If GetSetting(myEXEname, "Param", "NazivKasaNaNarudzbama", "0") = "1" Then
                                 Dim dtNazivKasa As DataTable
                                 dtNazivKasa = modPCKasa.SelectResult("Select NazivKasa from Artikli where ID=" & dtNar.Rows(I)("IDArtikla"), False, Nothing)
                                 If Len(dtNazivKasa.Rows(0)("NazivKasa")) > 0 Then
-                                    strFox = dtNazivKasa.Rows(0)("NazivKasa")
+                                    strTekstStavke = dtNazivKasa.Rows(0)("NazivKasa")
                                 End If
                             End If
-                            If Len(strFox) > 21 Then
-                                args.Graphics.DrawString(Mid(strFox, 1, 21), myFont, Brushes.Black, 60, yPos)
-                                yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 1, 21), myFont).Height
-                                args.Graphics.DrawString(Mid(strFox, 22, 21), myFont, Brushes.Black, 60, yPos)
-                                yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 22, 21), myFont).Height
+                            If Len(strTekstStavke) > 21 Then
+                                args.Graphics.DrawString(Mid(strTekstStavke, 1, 21), myFont, Brushes.Black, 60, yPos)
+                                yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 1, 21), myFont).Height
+                                args.Graphics.DrawString(Mid(strTekstStavke, 22, 21), myFont, Brushes.Black, 60, yPos)
+                                yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 22, 21), myFont).Height
                             Else
-                                If Len(strFox) > 42 Then
-                                    args.Graphics.DrawString(Mid(strFox, 43, 21), myFont, Brushes.Black, 60, yPos)
-                                    yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 43, 21), myFont).Height
+                                If Len(strTekstStavke) > 42 Then
+                                    args.Graphics.DrawString(Mid(strTekstStavke, 43, 21), myFont, Brushes.Black, 60, yPos)
+                                    yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 43, 21), myFont).Height
                                 Else
-                                    args.Graphics.DrawString(Mid(strFox, 1, 21), myFont, Brushes.Black, 60, yPos)
-                                    yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 1, 21), myFont).Height
+                                    args.Graphics.DrawString(Mid(strTekstStavke, 1, 21), myFont, Brushes.Black, 60, yPos)
+                                    yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 1, 21), myFont).Height
                                 End If
 
                             End If
@@ -775,26 +775,26 @@ Partial Public Class cls_SmartPrint
                                 args.Graphics.DrawString(IspisKolicineDecimale(dtNar.Rows(I)("kolicina")), myFont, Brushes.Black, 0, yPos)
                                 args.Graphics.DrawString(" x ", myFont, Brushes.Black, 40, yPos)
                             End If
-                            strFox = dtNar.Rows(I)("Naziv")
+                            strTekstStavke = dtNar.Rows(I)("Naziv")
                             If GetSetting(myEXEname, "Param", "NazivKasaNaNarudzbama", "0") = "1" Then
                                 Dim dtNazivKasa As DataTable
                                 dtNazivKasa = modPCKasa.SelectResult("Select NazivKasa from Artikli where ID=" & dtNar.Rows(I)("IDArtikla"), False, Nothing)
                                 If Len(dtNazivKasa.Rows(0)("NazivKasa")) > 0 Then
-                                    strFox = dtNazivKasa.Rows(0)("NazivKasa")
+                                    strTekstStavke = dtNazivKasa.Rows(0)("NazivKasa")
                                 End If
                             End If
-                            If Len(strFox) > 21 Then
-                                args.Graphics.DrawString(Mid(strFox, 1, 21), myFont, Brushes.Black, 60, yPos)
-                                yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 1, 21), myFont).Height
-                                args.Graphics.DrawString(Mid(strFox, 22, 21), myFont, Brushes.Black, 60, yPos)
-                                yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 22, 21), myFont).Height
+                            If Len(strTekstStavke) > 21 Then
+                                args.Graphics.DrawString(Mid(strTekstStavke, 1, 21), myFont, Brushes.Black, 60, yPos)
+                                yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 1, 21), myFont).Height
+                                args.Graphics.DrawString(Mid(strTekstStavke, 22, 21), myFont, Brushes.Black, 60, yPos)
+                                yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 22, 21), myFont).Height
                             Else
-                                If Len(strFox) > 42 Then
-                                    args.Graphics.DrawString(Mid(strFox, 43, 21), myFont, Brushes.Black, 60, yPos)
-                                    yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 43, 21), myFont).Height
+                                If Len(strTekstStavke) > 42 Then
+                                    args.Graphics.DrawString(Mid(strTekstStavke, 43, 21), myFont, Brushes.Black, 60, yPos)
+                                    yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 43, 21), myFont).Height
                                 Else
-                                    args.Graphics.DrawString(Mid(strFox, 1, 21), myFont, Brushes.Black, 60, yPos)
-                                    yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 1, 21), myFont).Height
+                                    args.Graphics.DrawString(Mid(strTekstStavke, 1, 21), myFont, Brushes.Black, 60, yPos)
+                                    yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 1, 21), myFont).Height
                                 End If
 
                             End If
@@ -807,26 +807,26 @@ Partial Public Class cls_SmartPrint
                                 args.Graphics.DrawString(IspisKolicineDecimale(dtNar.Rows(I)("kolicina")), myFont, Brushes.Black, 0, yPos)
                                 args.Graphics.DrawString(" x ", myFont, Brushes.Black, 40, yPos)
                             End If
-                            strFox = dtNar.Rows(I)("Naziv")
+                            strTekstStavke = dtNar.Rows(I)("Naziv")
                             If GetSetting(myEXEname, "Param", "NazivKasaNaNarudzbama", "0") = "1" Then
                                 Dim dtNazivKasa As DataTable = modPCKasa.SelectResult("Select NazivKasa from Artikli where ID=" & dtNar.Rows(I)("IDArtikla"), False, Nothing)
                                 If Len(dtNazivKasa.Rows(0)("NazivKasa")) > 0 Then
-                                    strFox = dtNazivKasa.Rows(0)("NazivKasa")
+                                    strTekstStavke = dtNazivKasa.Rows(0)("NazivKasa")
                                 End If
                             End If
 
-                            If Len(strFox) > 21 Then
-                                args.Graphics.DrawString(Mid(strFox, 1, 21), myFont, Brushes.Black, 60, yPos)
-                                yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 1, 21), myFont).Height
-                                args.Graphics.DrawString(Mid(strFox, 22, 21), myFont, Brushes.Black, 60, yPos)
-                                yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 22, 21), myFont).Height
+                            If Len(strTekstStavke) > 21 Then
+                                args.Graphics.DrawString(Mid(strTekstStavke, 1, 21), myFont, Brushes.Black, 60, yPos)
+                                yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 1, 21), myFont).Height
+                                args.Graphics.DrawString(Mid(strTekstStavke, 22, 21), myFont, Brushes.Black, 60, yPos)
+                                yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 22, 21), myFont).Height
                             Else
-                                If Len(strFox) > 42 Then
-                                    args.Graphics.DrawString(Mid(strFox, 43, 21), myFont, Brushes.Black, 60, yPos)
-                                    yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 43, 21), myFont).Height
+                                If Len(strTekstStavke) > 42 Then
+                                    args.Graphics.DrawString(Mid(strTekstStavke, 43, 21), myFont, Brushes.Black, 60, yPos)
+                                    yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 43, 21), myFont).Height
                                 Else
-                                    args.Graphics.DrawString(Mid(strFox, 1, 21), myFont, Brushes.Black, 60, yPos)
-                                    yPos = yPos + args.Graphics.MeasureString(Mid(strFox, 1, 21), myFont).Height
+                                    args.Graphics.DrawString(Mid(strTekstStavke, 1, 21), myFont, Brushes.Black, 60, yPos)
+                                    yPos = yPos + args.Graphics.MeasureString(Mid(strTekstStavke, 1, 21), myFont).Height
                                 End If
                             End If
                         End If
@@ -843,8 +843,8 @@ Partial Public Class cls_SmartPrint
                             yPos = yPos + args.Graphics.MeasureString(" x ", myFont).Height
                             ' Unit price after discount: Cijena 12.50 with Popust 20 gives 12.50 -
                             ' 2.50 = 10.00.
-                            strFox = Format(dtNar.Rows(I)("Cijena") - ((dtNar.Rows(I)("Cijena") * dtNar.Rows(I)("Popust")) / 100), "#,##0.00").ToString
-                            args.Graphics.DrawString(strFox, myFont, Brushes.Black, 60, yPos)
+                            strTekstStavke = Format(dtNar.Rows(I)("Cijena") - ((dtNar.Rows(I)("Cijena") * dtNar.Rows(I)("Popust")) / 100), "#,##0.00").ToString
+                            args.Graphics.DrawString(strTekstStavke, myFont, Brushes.Black, 60, yPos)
 
                             ' Line total is quantity × price × (1 - discount / 100), so 3 × 12.50
                             ' × 0.8 = 30.00.
@@ -877,8 +877,8 @@ Partial Public Class cls_SmartPrint
                             args.Graphics.DrawString(IspisKolicineDecimale(dtNar.Rows(I)("kolicina")), myFont, Brushes.Black, 0, yPos)
                             myFont = New System.Drawing.Font("Arial Narrow", 12 + FontNar, System.Drawing.FontStyle.Bold)
                             args.Graphics.DrawString(" x ", myFont, Brushes.Black, 40, yPos)
-                            strOmanFax = Format(dtNar.Rows(I)("Cijena") - ((dtNar.Rows(I)("Cijena") * dtNar.Rows(I)("Popust")) / 100), "#,##0.00").ToString
-                            args.Graphics.DrawString(strOmanFax, myFont, Brushes.Black, 60, yPos)
+                            strCijenaSPopustom = Format(dtNar.Rows(I)("Cijena") - ((dtNar.Rows(I)("Cijena") * dtNar.Rows(I)("Popust")) / 100), "#,##0.00").ToString
+                            args.Graphics.DrawString(strCijenaSPopustom, myFont, Brushes.Black, 60, yPos)
 
                             mStr = Format(dtNar.Rows(I)("kolicina") * dtNar.Rows(I)("Cijena") * (1 - dtNar.Rows(I)("Popust") / 100), "#,##0.00")
 
