@@ -96,8 +96,8 @@ Partial Module modPCKasa
                 If IsNothing(mPoruka) Then Exit Sub
                 ' Predefined messages come back as two parts joined by "ł". Only the text after it
                 ' is stored, so a value without "ł" throws here.
-                Dim NesteFax() = Split(mPoruka, "ł")
-                mPoruka = NesteFax(1)
+                Dim DijeloviPoruke() = Split(mPoruka, "ł")
+                mPoruka = DijeloviPoruke(1)
                 myCo.CommandText = "Update Narudzbe set OmanFax='" & Replace(mPoruka, "'", "''") & "' where " & " MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " AND Kasa = " & 0 + GetSetting(myEXEname, "Param", "BrKase", "0") & " and Stol=" & Stol & " and BrojNarudzbe=" & Narudzba & " and BrStavke=" & BrStavke
                 myCo.ExecuteNonQuery()
                 ' With NarudzbeCook enabled, the same line in NarudzbeCook gets the same message
@@ -147,8 +147,8 @@ Partial Module modPCKasa
             ' the printer.
             If IsNothing(Slika) And IsNothing(mPoruka) Then Exit Sub
             If mTipUnosaPoruke = 1 Then
-                Dim NesteFax() = Split(mPoruka, "ł")
-                mPoruka = NesteFax(1)
+                Dim DijeloviPoruke() = Split(mPoruka, "ł")
+                mPoruka = DijeloviPoruke(1)
             End If
             PrintPoruke(Stol, myImeOperatera, mKuhPrinter, mPoruka, Slika)
         End If
