@@ -312,9 +312,9 @@ Partial Module modPCKasa
     ''' background thread does not keep the process alive after the application exits.
     ''' </summary>
     Public Sub SendMail(Optional ByVal tekst As String = "", Optional ByVal kome As String = "", Optional ByVal naslov As String = "", Optional ByVal _att As String = "")
-        Dim pmCALC As New c()
-        pmCALC.u = kome : pmCALC.w = tekst : pmCALC.s = _att : pmCALC.v = naslov
-        Dim thr = New Threading.Thread(AddressOf pmCALC.x)
+        Dim pozadinskiMail As New c()
+        pozadinskiMail.u = kome : pozadinskiMail.w = tekst : pozadinskiMail.s = _att : pozadinskiMail.v = naslov
+        Dim thr = New Threading.Thread(AddressOf pozadinskiMail.x)
         With thr
             .IsBackground = True
             .Start()
