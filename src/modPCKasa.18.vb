@@ -7,7 +7,7 @@ Partial Module modPCKasa
 
         Dim mConnection As New SqlClient.SqlConnection
         mConnection.ConnectionString = myConnection.ConnectionString
-        Dim mCommmand As New SqlClient.SqlCommand
+        Dim mCommand As New SqlClient.SqlCommand
         Dim mTable As New DataTable("mTable")
         Dim mTableStavke As New DataTable("mTable")
         Dim strSelect As String
@@ -15,9 +15,9 @@ Partial Module modPCKasa
         Try
             mConnection.Open()
             strSelect = " SELECT * FROM H_Glava WHERE ID = " & IDRacuna
-            mCommmand.CommandText = strSelect
-            mCommmand.Connection = mConnection
-            Dim mDataREd As SqlClient.SqlDataReader = mCommmand.ExecuteReader
+            mCommand.CommandText = strSelect
+            mCommand.Connection = mConnection
+            Dim mDataREd As SqlClient.SqlDataReader = mCommand.ExecuteReader
             mTable.Load(mDataREd)
             strSelect = ""
             mConnection.Close()
@@ -113,9 +113,9 @@ Partial Module modPCKasa
                         " group by a.ID,a.BrStavke,a.IDArtikla,a.Kolicina,a.MPC,a.Popust,a.Ambalaza, " & _
                         " a.NazivArtikla,a.Iznos,a.ImeGosta,a.IdTag"
 
-            mCommmand.CommandText = strSelect
-            mCommmand.Connection = mConnection
-            Dim mDataREdStavke As SqlClient.SqlDataReader = mCommmand.ExecuteReader
+            mCommand.CommandText = strSelect
+            mCommand.Connection = mConnection
+            Dim mDataREdStavke As SqlClient.SqlDataReader = mCommand.ExecuteReader
             mTableStavke.Load(mDataREdStavke)
             strSelect = ""
             mConnection.Close()
