@@ -12,10 +12,10 @@ Partial Module modPCKasa
         Dim mSQL As String
         Dim mIDZapisnikG As Long
         Dim mDatumZaklj As Date
-        Dim mAnal As DataTable
+        Dim dtZadnjaMpc As DataTable
         Dim mIznos As Decimal
         Dim mIznosVPC As Decimal
-        Dim mJediStoga As Long
+        Dim mIDZapisnika As Long
         Dim mZadnjiRB As Long
         Dim mZapis As Long
         Dim mOtp As Long
@@ -42,9 +42,9 @@ Partial Module modPCKasa
         mIznos = 0
         mIznosVPC = 0
         mZadnjiRBZapis = 0
-        mJediStoga = 0
+        mIDZapisnika = 0
         mZadnjiRB = 1
-        mAnal = Nothing
+        dtZadnjaMpc = Nothing
 
         Try
             mDataTable = SelectResult("Select Otpremno,Dopremno,Ulaz,RbMedjuskl,Datum,VrstaSkladista from MedjuSklG where ID=" & mIDMedjuskl, False, Nothing)
@@ -128,9 +128,9 @@ Partial Module modPCKasa
                             ' closing anything.
                             For x = 0 To mDataTable.Rows.Count - 1
 
-                                mAnal = ZadnjaMpcTRG(mDop, mDatumZaklj, mDataTable.Rows(x).Item("IDArtikla"), Nothing)
+                                dtZadnjaMpc = ZadnjaMpcTRG(mDop, mDatumZaklj, mDataTable.Rows(x).Item("IDArtikla"), Nothing)
 
-                                If mAnal.Rows.Count = 0 Then
+                                If dtZadnjaMpc.Rows.Count = 0 Then
                                     With dt
                                         Dim row0 As DataRow
                                         row0 = dt.NewRow
@@ -141,7 +141,7 @@ Partial Module modPCKasa
                                         i1 = i1 + 1
                                     End With
                                 Else
-                                    If Not IsDBNull(mAnal.Rows(0).Item("MPC")) Then
+                                    If Not IsDBNull(dtZadnjaMpc.Rows(0).Item("MPC")) Then
                                     Else
                                         With dt
                                             Dim row0 As DataRow
@@ -190,25 +190,25 @@ Partial Module modPCKasa
                         mMPCKalkulacije = 0
                         mMPCNaceni = 0
                         mNCKalkulacije = 0
-                        mAnal = ZadnjaMpcTRG(mDop, mDatumZaklj, mDataTable.Rows(x).Item("IDArtikla"), Nothing)
+                        dtZadnjaMpc = ZadnjaMpcTRG(mDop, mDatumZaklj, mDataTable.Rows(x).Item("IDArtikla"), Nothing)
                         mMPCKalkulacije = mDataTable.Rows(x).Item("MPC")
                         mNCKalkulacije = mDataTable.Rows(x).Item("NC")
 
                         ' This pass has a row for every article, because the first pass returns
                         ' whenever any article lacks a row or a price.
-                        If IsDBNull(mAnal.Rows(0).Item("MPC")) Then
+                        If IsDBNull(dtZadnjaMpc.Rows(0).Item("MPC")) Then
                             mMPCNaceni = 0
                         Else
-                            mMPCNaceni = mAnal.Rows(0).Item("MPC")
+                            mMPCNaceni = dtZadnjaMpc.Rows(0).Item("MPC")
                         End If
 
 
-                        If IsDBNull(mAnal.Rows(0).Item("NC")) Then
+                        If IsDBNull(dtZadnjaMpc.Rows(0).Item("NC")) Then
                             mIznosVPC = 0
                         Else
                             ' The current NC goes into the NC column. The transfer's own NC is
                             ' kept in StaraNC.
-                            mIznosVPC = mAnal.Rows(0).Item("NC")
+                            mIznosVPC = dtZadnjaMpc.Rows(0).Item("NC")
                         End If
 
                         If mMPCKalkulacije <> mMPCNaceni Then
@@ -216,7 +216,7 @@ Partial Module modPCKasa
                             ' At most one price-change record is created per call. Its ID is
                             ' reused for every line, drives the ledger posting below, and picks
                             ' the success message.
-                            If mJediStoga = 0 Then
+                            If mIDZapisnika = 0 Then
                                 Dim mGodinaIzDatZak As Integer
                                 Dim mZakljBrojZap As Long
 
@@ -250,7 +250,7 @@ Partial Module modPCKasa
                                 myComm.Parameters.Clear()
                                 myComm.Parameters.AddWithValue("@UserOrg", myUserName & "")
                                 myComm.ExecuteNonQuery()
-                                mJediStoga = mZakljBrojZap
+                                mIDZapisnika = mZakljBrojZap
                             End If
 
                             ' Line numbers start at 1 and grow only when a line is written.
@@ -259,7 +259,7 @@ Partial Module modPCKasa
                             ' comma culture.
                             myComm.CommandText = "INSERT INTO ZapisnikS (IDZapisnika,BrStavke,IDArtikla,Zaliha,NC,FakturnaCijena,Rabat,RabatIznos," & _
                                                 "PDVID,PDVStopa,PDVIznos,Ambalaza,NovaMPC,StaraMPC,EAN,StaraNC)" & _
-                                " VALUES (" & mJediStoga & "," & _
+                                " VALUES (" & mIDZapisnika & "," & _
                                             mZadnjiRB & "," & _
                                             mDataTable.Rows(x).Item("IDArtikla") & "," & _
                                             Replace(mDataTable.Rows(x).Item("Kolicina"), ",", ".") & "," & _
@@ -320,16 +320,16 @@ Partial Module modPCKasa
 
             'Sredi KP za zapisnik VPC i MPC
             If TrgDok Then
-                If mUlaz And mJediStoga <> 0 Then
+                If mUlaz And mIDZapisnika <> 0 Then
                     ' The price-change amount is quantity times (current minus transfer price). 10
                     ' × (12.50 − 12.00) gives 5.00.
-                    dt = SelectResult("Select sum(Zaliha*(NovaMPC-StaraMPC)) as Iznos from ZapisnikS where IDZapisnika=" & mJediStoga, False, Nothing)
+                    dt = SelectResult("Select sum(Zaliha*(NovaMPC-StaraMPC)) as Iznos from ZapisnikS where IDZapisnika=" & mIDZapisnika, False, Nothing)
                     If dt.Rows.Count = 0 Then
                         Exit Function
                     End If
                     mIznos = dt.Rows(0).Item("Iznos")
                     dt = Nothing
-                    dt = SelectResult("Select * from ZapisnikG where id=" & mJediStoga, False, Nothing)
+                    dt = SelectResult("Select * from ZapisnikG where id=" & mIDZapisnika, False, Nothing)
                     Dim mGodinaZap As Integer
                     Dim mDatPrimKalkul As Date
                     Dim mBrPrimKalkul As Long
@@ -339,14 +339,14 @@ Partial Module modPCKasa
                         mBrPrimKalkul = dt.Rows(0).Item("BrojZapisnika")
                         ' The posting uses the year, closing date and record number read back from
                         ' the stored header, not the local values.
-                        SrediKP(mDop, mGodinaZap, mDatPrimKalkul, mBrPrimKalkul, 9, mJediStoga, mIznos, 0)
+                        SrediKP(mDop, mGodinaZap, mDatPrimKalkul, mBrPrimKalkul, 9, mIDZapisnika, mIznos, 0)
                     End If
                     dt = Nothing
                 End If
             End If
 
             If Not Storno Then
-                If mJediStoga <> 0 Then
+                If mIDZapisnika <> 0 Then
                     ' The message differs depending on whether a price-change record was created.
                     Poruka(My.Resources.MEĐUSKLADIŠNICA_USPJEŠNO_ZAKLJ)
                 Else
@@ -355,7 +355,7 @@ Partial Module modPCKasa
 
                 My.Application.DoEvents()
             Else
-                If mJediStoga <> 0 Then
+                If mIDZapisnika <> 0 Then
                     Poruka(My.Resources.MEĐUSKLADIŠNICA_USPJEŠNO_STORN)
                 Else
                     Poruka(My.Resources.MEĐUSKLADIŠNICA_USPJEŠNO_STORN0)
