@@ -204,7 +204,7 @@ Partial Module modPCKasa
             ' The column list must match the procedure's result set in count and order, or the
             ' INSERT…EXEC fails.
             SqlSelect = "CREATE TABLE #TempStanje1 ( IDArtikla bigint,  Saldo decimal(18,3), NC decimal(18,5), UkUlaz decimal(18,3),  UkIzlaz decimal(18,3), id_inv_U bigint, datum_inv_U datetime,  id_inv_T bigint, datum_inv_T datetime,  NazivArtikla nvarchar(200),  Vrsta int, ProsUlNC decimal(18,5)) " &
-                "INSERT INTO #TempStanje1 (IDArtikla, Saldo,NC,UkUlaz,UkIzlaz,id_inv_U,datum_inv_U,id_inv_T,datum_inv_T,NazivArtikla,Vrsta,ProsUlNC) EXEC dbo.StanjeNaDanNew " & mMT & ", '" & Format(CDate(mDatumDo), "yyyy-MM-dd HH:mm:ss") & "','" & mt & "'," & mIDArtikla & ",0," & mStanjeArtikala
+                "INSERT INTO #TempStanje1 (IDArtikla, Saldo,NC,UkUlaz,UkIzlaz,id_inv_U,datum_inv_U,id_inv_T,datum_inv_T,NazivArtikla,Vrsta,ProsUlNC) EXEC dbo.StanjeNaDanNew " & mMT & ", '" & Format(mDatumDo, "yyyy-MM-dd HH:mm:ss") & "','" & mt & "'," & mIDArtikla & ",0," & mStanjeArtikala
             sqlcommand.CommandText = SqlSelect
             sqlcommand.ExecuteNonQuery()
             ' A local temp table is visible only to the session that created it, so this SELECT
@@ -239,12 +239,12 @@ Partial Module modPCKasa
         Try
 
             SqlSelect = "CREATE TABLE #TempStanjeTRG ( IDArtikla bigint,  Saldo decimal(18,3), UkUlaz decimal(18,3),  UkIzlaz decimal(18,3), id_inv_U bigint, datum_inv_U datetime,  id_inv_T bigint, datum_inv_T datetime,  NazivArtikla nvarchar(200),  Vrsta int, Odjel int,OdjelNaziv nvarchar(100)) " &
-            "INSERT INTO #TempStanjeTRG (IDArtikla, Saldo,UkUlaz,UkIzlaz,id_inv_U,datum_inv_U,id_inv_T,datum_inv_T,NazivArtikla,Vrsta,Odjel,OdjelNaziv) EXEC dbo.StanjeBezNC " & mMT & ", '" & Format(CDate(mDatumDo), "yyyy-MM-dd HH:mm:ss") & "','T',0,0," & mStanjeArtikala & ",3"
+            "INSERT INTO #TempStanjeTRG (IDArtikla, Saldo,UkUlaz,UkIzlaz,id_inv_U,datum_inv_U,id_inv_T,datum_inv_T,NazivArtikla,Vrsta,Odjel,OdjelNaziv) EXEC dbo.StanjeBezNC " & mMT & ", '" & Format(mDatumDo, "yyyy-MM-dd HH:mm:ss") & "','T',0,0," & mStanjeArtikala & ",3"
             sqlcommand.CommandText = SqlSelect
             sqlcommand.ExecuteNonQuery()
 
             SqlSelect = "CREATE TABLE #TempStanjeUGO ( IDArtikla bigint,  Saldo decimal(18,3), UkUlaz decimal(18,3),  UkIzlaz decimal(18,3), id_inv_U bigint, datum_inv_U datetime,  id_inv_T bigint, datum_inv_T datetime,  NazivArtikla nvarchar(200),  Vrsta int, Odjel int,OdjelNaziv nvarchar(100)) " &
-            "INSERT INTO #TempStanjeUGO (IDArtikla, Saldo,UkUlaz,UkIzlaz,id_inv_U,datum_inv_U,id_inv_T,datum_inv_T,NazivArtikla,Vrsta,Odjel,OdjelNaziv) EXEC dbo.StanjeBezNC " & mMT & ", '" & Format(CDate(mDatumDo), "yyyy-MM-dd HH:mm:ss") & "','U',0,0," & mStanjeArtikala & ",3"
+            "INSERT INTO #TempStanjeUGO (IDArtikla, Saldo,UkUlaz,UkIzlaz,id_inv_U,datum_inv_U,id_inv_T,datum_inv_T,NazivArtikla,Vrsta,Odjel,OdjelNaziv) EXEC dbo.StanjeBezNC " & mMT & ", '" & Format(mDatumDo, "yyyy-MM-dd HH:mm:ss") & "','U',0,0," & mStanjeArtikala & ",3"
             sqlcommand.CommandText = SqlSelect
             sqlcommand.ExecuteNonQuery()
 
@@ -286,7 +286,7 @@ Partial Module modPCKasa
             cmdparams(0) = New SqlParameter("@MT", SqlDbType.Int)
             cmdparams(0).Value = mMT
             cmdparams(1) = New SqlParameter("@dateEnd", SqlDbType.DateTime)
-            cmdparams(1).Value = Format(CDate(mDatumDo), "yyyy-MM-dd HH:mm:ss")
+            cmdparams(1).Value = Format(mDatumDo, "yyyy-MM-dd HH:mm:ss")
             cmdparams(2) = New SqlParameter("@VrstaSkladista", SqlDbType.NVarChar)
             cmdparams(2).Value = "U"
             cmdparams(3) = New SqlParameter("@IDArtikla", SqlDbType.BigInt)
@@ -306,7 +306,7 @@ Partial Module modPCKasa
             field(0) = New SqlParameter("@MT", SqlDbType.Int)
             field(0).Value = mMT
             field(1) = New SqlParameter("@dateEnd", SqlDbType.DateTime)
-            field(1).Value = Format(CDate(mDatumDo), "yyyy-MM-dd HH:mm:ss")
+            field(1).Value = Format(mDatumDo, "yyyy-MM-dd HH:mm:ss")
             field(2) = New SqlParameter("@VrstaSkladista", SqlDbType.NVarChar)
             field(2).Value = "T"
             field(3) = New SqlParameter("@IDArtikla", SqlDbType.BigInt)
