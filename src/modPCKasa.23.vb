@@ -83,8 +83,8 @@ Partial Module modPCKasa
         Dim query As String = ""
         ' Temp tables are created on myConnection inside any open mTransaction. SelectResult then
         ' reads #CjenikTRG from that session.
-        Dim cmkk As New SqlClient.SqlCommand("", myConnection, mTransaction)
-        cmkk.CommandTimeout = 0
+        Dim cmdCjenik As New SqlClient.SqlCommand("", myConnection, mTransaction)
+        cmdCjenik.CommandTimeout = 0
         Dim DTSel As DataTable = Nothing
         Try
             query = "CREATE TABLE #CjenikTRGArtikli ( IDArtikla bigint, " & _
@@ -95,8 +95,8 @@ Partial Module modPCKasa
     " NC decimal (18,3) ," & _
     " MPC decimal (18,3)," & _
     " Vrsta int ) INSERT INTO #CjenikTRGArtikli EXEC dbo.ZadnjeKalkulacijeTRGNew " & mMT & ", '" & Format(mDatumDo, "yyyy-MM-dd HH:mm:ss") & "'"
-            cmkk.CommandText = query
-            cmkk.ExecuteNonQuery()
+            cmdCjenik.CommandText = query
+            cmdCjenik.ExecuteNonQuery()
             Dim mWhere2 As String = ""
             ' Odjel 0 lists every department; any other value limits the list to that one
             ' department.
@@ -118,27 +118,27 @@ Partial Module modPCKasa
 " EAN nvarchar(80)," & _
 " NazivArtikla nvarchar(50)," & _
 " MPC decimal (18,3) ) INSERT INTO #CjenikTRG " & mWhere2
-            cmkk.CommandText = query
-            cmkk.ExecuteNonQuery()
+            cmdCjenik.CommandText = query
+            cmdCjenik.ExecuteNonQuery()
             DTSel = SelectResult("Select * from #CjenikTRG", False, Nothing)
             ' Both temp tables are dropped before returning. Otherwise the next call on the same
             ' connection could not create tables with the same names.
             query = "DROP Table #CjenikTRGArtikli"
-            cmkk.CommandText = query
-            cmkk.ExecuteNonQuery()
+            cmdCjenik.CommandText = query
+            cmdCjenik.ExecuteNonQuery()
             query = "DROP Table #CjenikTRG"
-            cmkk.CommandText = query
-            cmkk.ExecuteNonQuery()
+            cmdCjenik.CommandText = query
+            cmdCjenik.ExecuteNonQuery()
             Return DTSel
         Catch ex As Exception
             ' The same cleanup runs on failure, so a retry on this connection can recreate the
             ' tables.
             query = "IF OBJECT_ID('tempdb..#CjenikTRGArtikli') IS NOT NULL DROP Table #CjenikTRGArtikli"
-            cmkk.CommandText = query
-            cmkk.ExecuteNonQuery()
+            cmdCjenik.CommandText = query
+            cmdCjenik.ExecuteNonQuery()
             query = "IF OBJECT_ID('tempdb..#CjenikTRG') IS NOT NULL DROP Table #CjenikTRG"
-            cmkk.CommandText = query
-            cmkk.ExecuteNonQuery()
+            cmdCjenik.CommandText = query
+            cmdCjenik.ExecuteNonQuery()
             Return Nothing
         End Try
     End Function
