@@ -68,7 +68,7 @@ Partial Module modPCKasa
                         myDataTable = Nothing
                         Return True
                     End If
-                    Dim mI5 As Integer = 0
+                    Dim mBrojBezCijene As Integer = 0
                     If myDataTable.Rows.Count > 0 Then
                         For i As Integer = 0 To myDataTable.Rows.Count - 1
                             ' Each article needs a retail price valid at mDatum in this outlet. No
@@ -80,7 +80,7 @@ Partial Module modPCKasa
                                 DR("Naziv") = myDataTable.Rows(i)("Naziv")
                                 DR("IDArtikla") = myDataTable.Rows(i)("IDArtikla")
                                 dt2.Rows.Add(DR)
-                                mI5 = mI5 + 1
+                                mBrojBezCijene = mBrojBezCijene + 1
                             Else
                                 If IsDBNull(dt.Rows(0)("MPC")) = True Then
                                     Dim DR As DataRow = dt2.NewRow
@@ -88,14 +88,14 @@ Partial Module modPCKasa
                                     DR("Naziv") = myDataTable.Rows(i)("Naziv")
                                     DR("IDArtikla") = myDataTable.Rows(i)("IDArtikla")
                                     dt2.Rows.Add(DR)
-                                    mI5 = mI5 + 1
+                                    mBrojBezCijene = mBrojBezCijene + 1
                                 End If
                             End If
                         Next
                     End If
                     ' If even one article lacks a price, the list is shown and the function
                     ' returns True. The header stays unchanged and no correction is booked.
-                    If mI5 > 0 Then
+                    If mBrojBezCijene > 0 Then
                         poruka_radim(True, "", "")
                         My.Application.DoEvents()
                         With frmArtikliBezKalkulacije
@@ -250,7 +250,7 @@ Partial Module modPCKasa
                         myDataTable = Nothing
                         Return True
                     End If
-                    Dim mI5 As Integer = 0
+                    Dim mBrojBezCijene As Integer = 0
                     If myDataTable.Rows.Count > 0 Then
                         For i As Integer = 0 To myDataTable.Rows.Count - 1
                             dt = ZadnjaMpcTRG(mMT, mDatum, myDataTable.Rows(i)("IDArtikla"), Nothing)
@@ -260,7 +260,7 @@ Partial Module modPCKasa
                                 DR("Naziv") = myDataTable.Rows(i)("Naziv")
                                 DR("IDArtikla") = myDataTable.Rows(i)("IDArtikla")
                                 dt2.Rows.Add(DR)
-                                mI5 = mI5 + 1
+                                mBrojBezCijene = mBrojBezCijene + 1
                             Else
                                 If IsDBNull(dt.Rows(0)("MPC")) = True Then
                                     Dim DR As DataRow = dt2.NewRow
@@ -268,14 +268,14 @@ Partial Module modPCKasa
                                     DR("Naziv") = myDataTable.Rows(i)("Naziv")
                                     DR("IDArtikla") = myDataTable.Rows(i)("IDArtikla")
                                     dt2.Rows.Add(DR)
-                                    mI5 = mI5 + 1
+                                    mBrojBezCijene = mBrojBezCijene + 1
                                 End If
                             End If
                         Next
                     End If
                     ' As with returns, any article without a price leaves the write-off unchanged
                     ' while still returning True.
-                    If mI5 > 0 Then
+                    If mBrojBezCijene > 0 Then
                         poruka_radim(True, "", "")
                         My.Application.DoEvents()
                         With frmArtikliBezKalkulacije
