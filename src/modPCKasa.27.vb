@@ -445,14 +445,12 @@ Partial Module modPCKasa
 
     Public Function PreracunajStopu(ByVal Stopa As Decimal) As Decimal
 
-        Dim PretvorenaStopa As Decimal
         Dim Pom As Decimal
         Pom = (Stopa * 100)
         ' This turns a rate added on top of the net price into the share of the gross price. For
         ' 25, 2500 / 125 = 20, so 20% of a gross amount is tax. A rate of 0 gives 0, and a rate of
         ' -100 divides by zero and throws.
-        PretvorenaStopa = (Pom / (Stopa + 100))
-        Return PretvorenaStopa
+        Return (Pom / (Stopa + 100))
 
     End Function
 
