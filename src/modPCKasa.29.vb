@@ -67,14 +67,14 @@ Partial Module modPCKasa
                         cmd.CommandText = tmpSQL
                         cmd.ExecuteNonQuery()
                     End If
-                    Dim BrIdzem As Long = 1
+                    Dim BrojInventure As Long = 1
                     ' Numbering runs per MT, year and warehouse type. With no earlier count, Max
                     ' returns NULL and numbering starts at 1.
                     RedTer = SelectResult("Select Max(BrInventure) as Broj from InventuraG where MT=" & MT & " and Godina=" & (Godina - 1) & " and VrstaSkladista = '" & VrstaSklad & "' and VrstaInventure=1", False, Nothing)
                     If IsDBNull(RedTer.Rows(0).Item("Broj")) Then
-                        BrIdzem = 1
+                        BrojInventure = 1
                     Else
-                        BrIdzem = RedTer.Rows(0).Item("Broj") + 1
+                        BrojInventure = RedTer.Rows(0).Item("Broj") + 1
                     End If
                     RedTer = Nothing
                     Dim TT As Integer
@@ -87,11 +87,11 @@ Partial Module modPCKasa
                     ' previous year, the TT digit, a literal 1, and the count number padded to 9
                     ' digits. For MT 12, a previous year ending in 24, TT 1 and number 3, that
                     ' gives 122411000000003.
-                    IDInv = CLng(MT.ToString.PadLeft(5, "0") & Mid(Godina - 1, 3, 2).PadLeft(2, "0") & TT & "1" & BrIdzem.ToString.PadLeft(9, "0"))
+                    IDInv = CLng(MT.ToString.PadLeft(5, "0") & Mid(Godina - 1, 3, 2).PadLeft(2, "0") & TT & "1" & BrojInventure.ToString.PadLeft(9, "0"))
                     ' IDENTITY_INSERT is needed because the ID is computed here. It is switched
                     ' off in the same batch because SQL Server allows it on for only one table per
                     ' session.
-                    tmpSQL = "SET IDENTITY_INSERT InventuraG ON; INSERT INTO InventuraG (ID,Godina, MT, BrInventure, VrstaInventure, Datum,DatumZaklj, Napomena, IznosPrije, IznosPoslije, Zakljuceno, Storno, VrstaSkladista, UserOrg, DatumOrg, ExportZaklj,ExportStorno, Z,UserZaklj,RealDatumZaklj) VALUES (" & IDInv & "," & Godina - 1 & "," & MT & "," & BrIdzem & ",1,'" & DatumPS & "','" & DatumPS & "','ZAKLJUČNA INVENTURA',0,0,0,0,@VrstaSkladista,@Korisnik,'" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "',0,0," & 0 & ",@Korisnik,'" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "'); SET IDENTITY_INSERT InventuraG OFF "
+                    tmpSQL = "SET IDENTITY_INSERT InventuraG ON; INSERT INTO InventuraG (ID,Godina, MT, BrInventure, VrstaInventure, Datum,DatumZaklj, Napomena, IznosPrije, IznosPoslije, Zakljuceno, Storno, VrstaSkladista, UserOrg, DatumOrg, ExportZaklj,ExportStorno, Z,UserZaklj,RealDatumZaklj) VALUES (" & IDInv & "," & Godina - 1 & "," & MT & "," & BrojInventure & ",1,'" & DatumPS & "','" & DatumPS & "','ZAKLJUČNA INVENTURA',0,0,0,0,@VrstaSkladista,@Korisnik,'" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "',0,0," & 0 & ",@Korisnik,'" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "'); SET IDENTITY_INSERT InventuraG OFF "
                     cmd.CommandText = tmpSQL
                     cmd.ExecuteNonQuery()
                     ' Item numbers follow the stored procedure's row order, starting at 1.
@@ -267,14 +267,14 @@ Partial Module modPCKasa
             ' The flag is 0 when the BezStolova setting is "1" and 1 otherwise, including when the
             ' setting is absent.
             SQLParam1(6).Value = IIf(GetSetting(myEXEname, "Param", "BezStolova", "0") = "1", 0, 1)
-            Dim RedVrativrilo As DataTable = Nothing
-            RedVrativrilo = SelectFromSP("PocetnoStanje", SQLParam1, , False)
+            Dim dtPocetnoStanje As DataTable = Nothing
+            dtPocetnoStanje = SelectFromSP("PocetnoStanje", SQLParam1, , False)
             ' Returns Nothing both for no rows and for any error, so callers cannot tell the two
             ' apart.
-            If RedVrativrilo.Rows.Count = 0 Then
+            If dtPocetnoStanje.Rows.Count = 0 Then
                 RedVrati = Nothing
             Else
-                RedVrati = RedVrativrilo
+                RedVrati = dtPocetnoStanje
             End If
         Catch ex As Exception
             RedVrati = Nothing
