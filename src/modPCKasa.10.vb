@@ -152,7 +152,7 @@ Partial Module modPCKasa
         ' reports, and only if DozvolaOK passes for the current user.
         If TipObr = 0 Or TipObr = 1 Or TipObr = 2 Then
             If GetSetting(modPCKasa.myEXEname, "Param", "Azbar", "0") <> "0" Then
-                If DozvolaOK(383, modPCKasa.myID, False) = True Then
+                If DozvolaOK(Dozvole.Azbar_Promet, modPCKasa.myID, False) = True Then
                     rez = rez & POSIspis(AzbarPromet(MT, Kasa, Z, DatumOD, DatumDo, False, CInt(GetSetting(modPCKasa.myEXEname, "Param", "IspisPLU", "0")), Godina), True, PrinterObracun)
                 End If
             End If
