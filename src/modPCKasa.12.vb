@@ -188,7 +188,7 @@ Partial Module modPCKasa
             If GetSetting(myEXEname, "Param", "Azbar", "0") <> "0" Then
                 ' The Azbar closing needs permission 383. It runs before the transaction, so a
                 ' later failure does not undo it.
-                If DozvolaOK(383, myID) Then
+                If DozvolaOK(Dozvole.Azbar_Promet, myID) Then
                     ZakljuciAzbarPromet(GetSetting(myEXEname, "Param", "MT", "0"), GetSetting(myEXEname, "Param", "BrKase", "0"))
                 End If
             End If
