@@ -273,9 +273,7 @@ Partial Module modPCKasa
     End Function
 
     Public Function Config() As Data.DataTable
-        Dim tmpDataTable As Data.DataTable = (SelectResult("Select * from Config", False, Nothing))
-        Config = tmpDataTable
-        tmpDataTable = Nothing
+        Config = SelectResult("Select * from Config", False, Nothing)
     End Function
 
 
