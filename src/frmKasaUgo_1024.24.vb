@@ -156,7 +156,6 @@ Partial Public Class frmKasaUgo_1024
         Try
             LogoutTimer()
 
-            'korak.2
             'odaberi ćeliju koja se želi prikazati (to je redni broj u kontroli koji treba biti vidljiv)
             Me.dgvKasaUgo.FirstDisplayedScrollingRowIndex = Me.dgvKasaUgo.FirstDisplayedScrollingRowIndex - 1
         Catch ex As Exception
