@@ -95,7 +95,7 @@ Partial Public Class frmKasaUgo_1024
 
 
         'provjera JMBG
-        If DozvolaOK(233, myID) = False Then
+        If DozvolaOK(Dozvole.Moji_racuni, myID) = False Then
             Exit Sub
         End If
 
@@ -110,7 +110,7 @@ Partial Public Class frmKasaUgo_1024
 
 
         'provjera JMBG
-        If DozvolaOK(293, myID) = False Then
+        If DozvolaOK(Dozvole.Zakljuceni_racuni, myID) = False Then
             Exit Sub
         End If
 
