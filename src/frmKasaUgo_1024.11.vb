@@ -353,9 +353,7 @@ Partial Public Class frmKasaUgo_1024
             End If
 
 
-            Dim Iznos As String
-            Iznos = lblIznos.Text
-            PosDisp("", Iznos, "", "", My.Resources.GOTOVINA0)
+            PosDisp("", lblIznos.Text, "", "", My.Resources.GOTOVINA0)
 
             'provjera postoji li prijava blagajnika sa svaki racun ili stol
             If GetSetting(myEXEname, "Param", "PrijavaSvakiRacun", "0") = "1" Then
@@ -424,7 +422,6 @@ Partial Public Class frmKasaUgo_1024
         Dim IdKupca As Long
         Dim cmd1 As SqlClient.SqlCommand
         Dim AkontacijaIznos As Decimal
-        Dim iznosstring As String
         Dim ry As String = ""
 
         If moj_msgbox(My.Resources.JESTE_LI_SIGURNI0, My.Resources.AKONTACIJA, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = MsgBoxResult.No Then
@@ -462,8 +459,7 @@ Partial Public Class frmKasaUgo_1024
             IspisAkontacije(IdKupca, AkontacijaIznos)
         Next a
 
-        iznosstring = Format(AkontacijaIznos, "#,##0.00")
-        PosDisp("", iznosstring, "", "", My.Resources.AKONTACIJA0)
+        PosDisp("", Format(AkontacijaIznos, "#,##0.00"), "", "", My.Resources.AKONTACIJA0)
 
         'brišem stavke
         cmd1.Parameters.AddWithValue("@MT", GetSetting(myEXEname, "Param", "MT", "0"))
