@@ -38,7 +38,7 @@ Partial Public Class frmKasaUgo_1024
         Dim rst_Narudzbe As DataTable = Nothing
         Dim myUpit As String
         ' Every statement below runs on the shared connection inside mTransaction.
-        Dim welrelorUpit As New SqlClient.SqlCommand("", myConnection, mTransaction)
+        Dim cmdBrisi As New SqlClient.SqlCommand("", myConnection, mTransaction)
         Dim rst As DataTable = Nothing
         Dim ID As Long = 0
         Dim obrisane_stavke As String = ""
@@ -61,8 +61,8 @@ Partial Public Class frmKasaUgo_1024
 
 
                     myUpit = "Update NarudzbeCook SET Status = 99, VrijemeBrisanja='" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "', user_brisanja =" & myID & " where ID=" & ID
-                    welrelorUpit.CommandText = myUpit
-                    welrelorUpit.ExecuteNonQuery()
+                    cmdBrisi.CommandText = myUpit
+                    cmdBrisi.ExecuteNonQuery()
 
                 End If
 
@@ -74,29 +74,29 @@ Partial Public Class frmKasaUgo_1024
 
                 ' The one command is reused for every statement in the loop. Its parameters are
                 ' cleared each pass so that adding the same names again does not leave duplicates.
-                welrelorUpit.Parameters.Clear()
-                welrelorUpit.Parameters.AddWithValue("@MT", GetSetting(myEXEname, "Param", "MT", "0"))
-                welrelorUpit.Parameters.AddWithValue("@Kasa", GetSetting(myEXEname, "Param", "BrKase", "0"))
-                welrelorUpit.Parameters.AddWithValue("@Stol", lblStol.Text)
-                welrelorUpit.Parameters.AddWithValue("@BrojNarudzbe", dgvKasaUgo.Rows(indeksStavke).Cells("BrojNarudzbe").Value)
-                welrelorUpit.Parameters.AddWithValue("@BrStavke", dgvKasaUgo.Rows(indeksStavke).Cells("BrStavke").Value)
+                cmdBrisi.Parameters.Clear()
+                cmdBrisi.Parameters.AddWithValue("@MT", GetSetting(myEXEname, "Param", "MT", "0"))
+                cmdBrisi.Parameters.AddWithValue("@Kasa", GetSetting(myEXEname, "Param", "BrKase", "0"))
+                cmdBrisi.Parameters.AddWithValue("@Stol", lblStol.Text)
+                cmdBrisi.Parameters.AddWithValue("@BrojNarudzbe", dgvKasaUgo.Rows(indeksStavke).Cells("BrojNarudzbe").Value)
+                cmdBrisi.Parameters.AddWithValue("@BrStavke", dgvKasaUgo.Rows(indeksStavke).Cells("BrStavke").Value)
 
                 ' NarudzbeMenu rows must be deleted before Narudzbe, because this subquery finds
                 ' their IDs through Narudzbe. In the reverse order the subquery would match
                 ' nothing and the menu rows would stay.
                 myUpit = "Delete From NarudzbeMenu where id in(Select ID from Narudzbe where MT=@MT AND Kasa=@Kasa" _
                         & " AND Stol=@Stol and BrojNarudzbe=@BrojNarudzbe and BrStavke=@BrStavke)"
-                welrelorUpit.CommandText = myUpit
-                welrelorUpit.ExecuteNonQuery()
+                cmdBrisi.CommandText = myUpit
+                cmdBrisi.ExecuteNonQuery()
 
                 myUpit = "Delete From Narudzbe where MT=@MT AND Kasa=@Kasa" _
                         & " AND Stol=@Stol and BrojNarudzbe=@BrojNarudzbe and BrStavke=@BrStavke"
-                welrelorUpit.CommandText = myUpit
-                welrelorUpit.ExecuteNonQuery()
+                cmdBrisi.CommandText = myUpit
+                cmdBrisi.ExecuteNonQuery()
 
                 If GetSetting(myEXEname, "Param", "snac_gantner", "0") = "1" Then
-                    welrelorUpit.CommandText = "Delete from gantner_narudzbe where IDnarudzbe = " & ID
-                    welrelorUpit.ExecuteNonQuery()
+                    cmdBrisi.CommandText = "Delete from gantner_narudzbe where IDnarudzbe = " & ID
+                    cmdBrisi.ExecuteNonQuery()
                 End If
 
                 If dgvKasaUgo.Rows(indeksStavke).Cells("BrojNarudzbe").Value <> lblNarudzba.Text Then
@@ -113,12 +113,12 @@ Partial Public Class frmKasaUgo_1024
                 ' A failure removing the table name is ignored, so the screen refresh and log
                 ' entry still happen.
                 myUpit = "Delete from StoloviNaziv WHERE MT=@MT and Kasa=@Kasa and Stol = @Stol"
-                welrelorUpit.CommandText = myUpit
-                welrelorUpit.Parameters.Clear()
-                welrelorUpit.Parameters.AddWithValue("@MT", GetSetting(myEXEname, "Param", "MT", "0"))
-                welrelorUpit.Parameters.AddWithValue("@Kasa", GetSetting(myEXEname, "Param", "BrKase", "0"))
-                welrelorUpit.Parameters.AddWithValue("@Stol", lblStol.Text)
-                welrelorUpit.ExecuteNonQuery()
+                cmdBrisi.CommandText = myUpit
+                cmdBrisi.Parameters.Clear()
+                cmdBrisi.Parameters.AddWithValue("@MT", GetSetting(myEXEname, "Param", "MT", "0"))
+                cmdBrisi.Parameters.AddWithValue("@Kasa", GetSetting(myEXEname, "Param", "BrKase", "0"))
+                cmdBrisi.Parameters.AddWithValue("@Stol", lblStol.Text)
+                cmdBrisi.ExecuteNonQuery()
             Catch myEr As Exception
             End Try
 
@@ -230,11 +230,11 @@ Partial Public Class frmKasaUgo_1024
                 If dgvKasaUgo.RowCount = 0 Then
 
                     myUpit = "delete from broj_osoba where year(prva_narudzba) = " & ZBO_Datum(CInt(myMT)).Year & " and z=" & CInt(ZBO_Z(CInt(GetSetting(myEXEname, "Param", "MT", "0")))) & " and mt=@MT and brkase=@BrKase and stol = @Stol and zavrseno=0"
-                    Dim welrelorUpit = New SqlClient.SqlCommand(myUpit, myConnection, mTransaction)
-                    welrelorUpit.Parameters.AddWithValue("@MT", GetSetting(myEXEname, "Param", "MT", "0"))
-                    welrelorUpit.Parameters.AddWithValue("@BrKase", GetSetting(myEXEname, "Param", "BrKase", "0"))
-                    welrelorUpit.Parameters.AddWithValue("@Stol", CInt(lblStol.Text))
-                    welrelorUpit.ExecuteNonQuery()
+                    Dim cmdBrisi = New SqlClient.SqlCommand(myUpit, myConnection, mTransaction)
+                    cmdBrisi.Parameters.AddWithValue("@MT", GetSetting(myEXEname, "Param", "MT", "0"))
+                    cmdBrisi.Parameters.AddWithValue("@BrKase", GetSetting(myEXEname, "Param", "BrKase", "0"))
+                    cmdBrisi.Parameters.AddWithValue("@Stol", CInt(lblStol.Text))
+                    cmdBrisi.ExecuteNonQuery()
                 End If
             End If
 
