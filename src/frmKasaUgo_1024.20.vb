@@ -158,13 +158,13 @@ Partial Public Class frmKasaUgo_1024
             ' Rows fill whole multiples of 28 px and the header takes the remainder.
             ' Convert.ToInt32 rounds, with halves going to even. For a height of 300, 300/28 =
             ' 10.71 rounds to 11, rows get 280 and the header gets 20.
-            myVisinaReda = CInt(Convert.ToInt32(Me.dgvKasaUgo.Height / 28) - 1) * 28
+            myVisinaReda = (Convert.ToInt32(Me.dgvKasaUgo.Height / 28) - 1) * 28
             myHeaderVisina = Me.dgvKasaUgo.Height - myVisinaReda
 
             ' For a height of 295, the first pass gives a 15 px header. One row is dropped, giving
             ' (11-2)*28 = 252 for rows and 43 for the header.
             If myHeaderVisina < 20 Then
-                myVisinaReda = CInt(Convert.ToInt32(Me.dgvKasaUgo.Height / 28) - 2) * 28
+                myVisinaReda = (Convert.ToInt32(Me.dgvKasaUgo.Height / 28) - 2) * 28
                 myHeaderVisina = Me.dgvKasaUgo.Height - myVisinaReda
             End If
 
