@@ -265,7 +265,7 @@ Partial Public Class frmKasaUgo_1024
             Dim Skrojena_Slika As String = read_opt(1, 211)
 
 
-            Dim zivotinjski As String = ""
+            Dim vidljivePozicije As String = ""
 
             Dim sirinaDugme As Integer = 0
             Dim visinaDugme As Integer = 0
@@ -274,18 +274,18 @@ Partial Public Class frmKasaUgo_1024
                 ' numbers only (",1," never hits ",11,"). "2" shows every other slot of each
                 ' 15-slot row, 7 per row, as 131 px buttons about two 63 px slots wide. "3" also
                 ' keeps only every other row, with buttons 96 px tall, about two 46 px rows.
-                zivotinjski = ",1,3,5,7,9,11,13,16,18,20,22,24,26,28,31,33,35,37,39,41,43,46,48,50,52,54,56,58,61,63,65,67,69,71,73,76,78,80,82,84,86,88,91,93,95,97,99,101,103,106,108,110,112,114,116,118,121,123,125,127,129,131,133,"
+                vidljivePozicije = ",1,3,5,7,9,11,13,16,18,20,22,24,26,28,31,33,35,37,39,41,43,46,48,50,52,54,56,58,61,63,65,67,69,71,73,76,78,80,82,84,86,88,91,93,95,97,99,101,103,106,108,110,112,114,116,118,121,123,125,127,129,131,133,"
                 sirinaDugme = 131
                 visinaDugme = 46
             ElseIf Skrojena_Slika = "3" Then
-                zivotinjski = ",1,3,5,7,9,11,13,31,33,35,37,39,41,43,61,63,65,67,69,71,73,91,93,95,97,99,101,103,"
+                vidljivePozicije = ",1,3,5,7,9,11,13,31,33,35,37,39,41,43,61,63,65,67,69,71,73,91,93,95,97,99,101,103,"
                 sirinaDugme = 131
                 visinaDugme = 96
             Else
                 ' Any other value shows all 135 positions at single size.
-                zivotinjski = ","
+                vidljivePozicije = ","
                 For i = 1 To 135
-                    zivotinjski = zivotinjski & i.ToString() & ","
+                    vidljivePozicije = vidljivePozicije & i.ToString() & ","
                 Next
                 sirinaDugme = 63
                 visinaDugme = 46
@@ -295,7 +295,7 @@ Partial Public Class frmKasaUgo_1024
             For i = 0 To dtFav.Rows.Count() - 1
                 ' Pozicija is 0-based and the list is 1-based, hence the +1. Listed positions not
                 ' in the list are hidden. Slots with no returned row are not touched here.
-                If InStr(zivotinjski, "," & (dtFav.Rows(i)("Pozicija") + 1) & ",") > 0 Then
+                If InStr(vidljivePozicije, "," & (dtFav.Rows(i)("Pozicija") + 1) & ",") > 0 Then
                     Dim resources As System.ComponentModel.ComponentResourceManager = _
                         New System.ComponentModel.ComponentResourceManager(GetType(frmMenu_1024))
                     Dim blend1 As New CButtonLib.cBlendItems()
