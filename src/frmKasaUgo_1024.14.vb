@@ -325,10 +325,10 @@ Partial Public Class frmKasaUgo_1024
                     mButtonFavorit(dtFav.Rows(i)("Pozicija")).Corners.UpperRight = CType(5, Short)
                     mButtonFavorit(dtFav.Rows(i)("Pozicija")).FillType = CButtonLib.CButton.eFillType.GradientLinear
                     mButtonFavorit(dtFav.Rows(i)("Pozicija")).FillTypeLinear = System.Drawing.Drawing2D.LinearGradientMode.Vertical
-                    mButtonFavorit(dtFav.Rows(i)("Pozicija")).FocalPoints.CenterPtX = CType(0.6190476!, Single)
-                    mButtonFavorit(dtFav.Rows(i)("Pozicija")).FocalPoints.CenterPtY = CType(0.6086956!, Single)
-                    mButtonFavorit(dtFav.Rows(i)("Pozicija")).FocalPoints.FocusPtX = CType(0.0!, Single)
-                    mButtonFavorit(dtFav.Rows(i)("Pozicija")).FocalPoints.FocusPtY = CType(0.0!, Single)
+                    mButtonFavorit(dtFav.Rows(i)("Pozicija")).FocalPoints.CenterPtX = 0.6190476!
+                    mButtonFavorit(dtFav.Rows(i)("Pozicija")).FocalPoints.CenterPtY = 0.6086956!
+                    mButtonFavorit(dtFav.Rows(i)("Pozicija")).FocalPoints.FocusPtX = 0.0!
+                    mButtonFavorit(dtFav.Rows(i)("Pozicija")).FocalPoints.FocusPtY = 0.0!
                     mButtonFavorit(dtFav.Rows(i)("Pozicija")).Font = oFont
                     mButtonFavorit(dtFav.Rows(i)("Pozicija")).ForeColor = System.Drawing.Color.FromArgb(dtFav.Rows(i)("boja_teksta"))
                     mButtonFavorit(dtFav.Rows(i)("Pozicija")).Image = Nothing
