@@ -93,15 +93,15 @@ Partial Public Class frmBrzeTipke_1024
         Dim CheckGrupa As String = ""
         Dim CheckTeam As String = ""
 
-        Dim BK As Integer = NađiPoziciju()
-        Dim L As Integer = NađiLayer()
+        Dim pos As Integer = NađiPoziciju()
+        Dim layer As Integer = NađiLayer()
 
         Try
             ' Only rows with Mali=1 for this site and till are read. The MT and BrKase settings
             ' fall back to "0" when unset. Only the first matching row is used.
             oDS = SelectResult("Select * from Favoriti where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and " &
                                    "Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Mali=1 and " &
-                                   "Layer=" & L & " and Pozicija=" & BK, False, Nothing)
+                                   "Layer=" & layer & " and Pozicija=" & pos, False, Nothing)
             If oDS.Rows.Count > 0 Then
 
                 ' Colours are stored as packed ARGB integers and restored with Color.FromArgb.
