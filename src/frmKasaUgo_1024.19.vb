@@ -98,8 +98,7 @@ Partial Public Class frmKasaUgo_1024
         ' The card is cleared even when nothing was charged.
         lbl_loyalty_card.Text = ""
 
-        Dim cont As String = lblIznos.Text
-        PosDisp("", cont, "", "", My.Resources.GOTOVINA0, False)
+        PosDisp("", lblIznos.Text, "", "", My.Resources.GOTOVINA0, False)
         ' After the sale the screen either returns to login, stays on this form with the table
         ' redrawn (BezStolova), or opens the graphic or list table view. fnParking is reset on
         ' every path.
@@ -171,8 +170,7 @@ Partial Public Class frmKasaUgo_1024
             If dgvKasaUgo.Rows.Count = 0 Then Exit Sub 'Nema stavki
             ' Here the customer display is updated before printing, while the cash path updates it
             ' after the charge.
-            Dim cont As String = lblIznos.Text
-            PosDisp("", cont, "", "", My.Resources.GOTOVINA0, False)
+            PosDisp("", lblIznos.Text, "", "", My.Resources.GOTOVINA0, False)
             myStol = lblStol.Text
             myBrojNarudzbe = lblNarudzba.Text
             myKopija = False
