@@ -73,8 +73,7 @@ Partial Public Class frmKasaUgo_1024
         ' its earlier value.
         If TR.Rows.Count > 0 Then mPorez2 = IIf(TR.Rows(0)("Dostava") = True, "2", "1")
 
-        Dim pomocno_vrijeme_postavljanje As DateTime = DateTime.Now
-        modPCKasa.zapamceno_vrijeme = pomocno_vrijeme_postavljanje
+        modPCKasa.zapamceno_vrijeme = DateTime.Now
 
         'postoji nova verzija? Provjera nove verzije svakog dana
 
