@@ -27,35 +27,35 @@ Partial Public Class frmKasaUgo_1024
             Exit Sub
         End If
 
-        Dim cmdProverava As SqlCommand
-        cmdProverava = New SqlCommand("", myConnection, mTransaction)
+        Dim cmdUpdate As SqlCommand
+        cmdUpdate = New SqlCommand("", myConnection, mTransaction)
         ' i stays 0, so the parameter is "@ImgByteA0". Its name is spliced into each UPDATE text,
         ' so both tables get the same image bytes.
-        Dim x As New SqlParameter("@ImgByteA" & i, SqlDbType.Image)
-        Dim foo As MemoryStream = New MemoryStream()
-        img.Save(foo, System.Drawing.Imaging.ImageFormat.Jpeg)
-        Dim data() As Byte = foo.ToArray()
-        x.Value = data
-        cmdProverava.Parameters.Add(x)
+        Dim imgParam As New SqlParameter("@ImgByteA" & i, SqlDbType.Image)
+        Dim jpegStream As MemoryStream = New MemoryStream()
+        img.Save(jpegStream, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Dim data() As Byte = jpegStream.ToArray()
+        imgParam.Value = data
+        cmdUpdate.Parameters.Add(imgParam)
         If dgvKasaUgo.SelectedRows.Count > 0 Then
-            cmdProverava.Parameters.AddWithValue("@ID", dgvKasaUgo.SelectedRows(0).Cells("ID").Value)
-            cmdProverava.CommandText = "Update Narudzbe set FAX_J=1, Fax = " & x.ParameterName & " where ID=@ID"
-            cmdProverava.ExecuteNonQuery()
+            cmdUpdate.Parameters.AddWithValue("@ID", dgvKasaUgo.SelectedRows(0).Cells("ID").Value)
+            cmdUpdate.CommandText = "Update Narudzbe set FAX_J=1, Fax = " & imgParam.ParameterName & " where ID=@ID"
+            cmdUpdate.ExecuteNonQuery()
             ' Only the exact value "1" enables the kitchen copy. A missing setting defaults to
             ' "0".
             If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                cmdProverava.CommandText = "Update NarudzbeCook set FAX_J=1, Fax = " & x.ParameterName & " where ID=@ID"
-                cmdProverava.ExecuteNonQuery()
+                cmdUpdate.CommandText = "Update NarudzbeCook set FAX_J=1, Fax = " & imgParam.ParameterName & " where ID=@ID"
+                cmdUpdate.ExecuteNonQuery()
             End If
 
         Else
             ' RowCount is at least 1 here, so the last index is valid.
-            cmdProverava.Parameters.AddWithValue("@ID", dgvKasaUgo.Rows(dgvKasaUgo.RowCount - 1).Cells("ID").Value)
-            cmdProverava.CommandText = "Update Narudzbe set FAX_J=1, Fax = " & x.ParameterName & " where ID=@ID"
-            cmdProverava.ExecuteNonQuery()
+            cmdUpdate.Parameters.AddWithValue("@ID", dgvKasaUgo.Rows(dgvKasaUgo.RowCount - 1).Cells("ID").Value)
+            cmdUpdate.CommandText = "Update Narudzbe set FAX_J=1, Fax = " & imgParam.ParameterName & " where ID=@ID"
+            cmdUpdate.ExecuteNonQuery()
             If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                cmdProverava.CommandText = "Update NarudzbeCook set FAX_J=1, Fax = " & x.ParameterName & " where ID=@ID"
-                cmdProverava.ExecuteNonQuery()
+                cmdUpdate.CommandText = "Update NarudzbeCook set FAX_J=1, Fax = " & imgParam.ParameterName & " where ID=@ID"
+                cmdUpdate.ExecuteNonQuery()
             End If
 
         End If
