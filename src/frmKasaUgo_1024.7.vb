@@ -187,13 +187,10 @@ Partial Public Class frmKasaUgo_1024
 
                     ' A balance exactly equal to the bill counts as enough.
                     If pr_iznos <= pr_saldo_now Then
-                        Dim ovdjekjekjekjetest As Boolean
                         ' The charge runs only when update_kolicina_za_naplatu returns True.
                         ' Otherwise nothing is charged, but the flow still moves on to the next
                         ' screen.
-                        ovdjekjekjekjetest = update_kolicina_za_naplatu()
-
-                        If ovdjekjekjekjetest = True Then
+                        If update_kolicina_za_naplatu() = True Then
                             naplati_sve(-1, CInt(lblStol.Text), "", False, False, dtPREPAIDrn, RC_NUM_Maestro, CInt(btn_podstol_all.Tag), CInt(myMT), CInt(myKasa), myID, lbl_loyalty_card.Text, "1", -1, 0L, False, 0D, False, False)
                         End If
                     Else
@@ -288,10 +285,7 @@ Partial Public Class frmKasaUgo_1024
                             lblIznos.Text = Format(dt.Rows(0).Item("Izn"), "#,##0.00")
 
 
-                            Dim ovdjekjekjekjetest As Boolean
-                            ovdjekjekjekjetest = update_kolicina_za_naplatu()
-
-                            If ovdjekjekjekjetest = True Then
+                            If update_kolicina_za_naplatu() = True Then
                                 naplati_sve(neimasredstava, CInt(lblStol.Text), "", False, False, dtPREPAIDrn, RC_NUM_Maestro, CInt(btn_podstol_all.Tag), CInt(myMT), CInt(myKasa), myID, lbl_loyalty_card.Text, "1", -1, 0L, False, 0D, False, False)
                             End If
 
