@@ -65,9 +65,8 @@ Partial Public Class frmKasaUgo_1024
                 Try
                     ' The delete and insert keep one name per mt, kasa, podbroj, stol and podstol.
                     ' Apostrophes are doubled so the name stays inside its SQL literal.
-                    Dim sql2 = "delete from podstolovi_naziv where mt=" & myMT & " and kasa=" & myKasa & " and podbroj=" & myPodBrKase & " and stol=" & CInt(lblStol.Text) & " and podstol=" & _podstol &
+                    cmd.CommandText = "delete from podstolovi_naziv where mt=" & myMT & " and kasa=" & myKasa & " and podbroj=" & myPodBrKase & " and stol=" & CInt(lblStol.Text) & " and podstol=" & _podstol &
                       "; insert into podstolovi_naziv (mt,kasa,podbroj,stol,podstol,naziv) values (" & myMT & "," & myKasa & "," & myPodBrKase & "," & CInt(lblStol.Text) & "," & _podstol & ",'" & Replace(naziv_podstola, "'", "''") & "')"
-                    cmd.CommandText = sql2
 
                     cmd.ExecuteNonQuery()
 
@@ -113,7 +112,7 @@ Partial Public Class frmKasaUgo_1024
                 ' there. The second copies it to this table as order 1, keeping stol_old and
                 ' stamping vip_time. The negated copy gets max_br+1, so the second SELECT still
                 ' matches only the original rows.
-                Dim sql As String = "INSERT INTO Narudzbe (mt,Kasa,Stol,BrojNarudzbe,BrStavke,Vrijeme,Operater,Tanjur,IDArtikla,Naziv,Kolicina,Cijena,Vrsta,Printer,PDV,PP, 
+                cmd.CommandText = "INSERT INTO Narudzbe (mt,Kasa,Stol,BrojNarudzbe,BrStavke,Vrijeme,Operater,Tanjur,IDArtikla,Naziv,Kolicina,Cijena,Vrsta,Printer,PDV,PP, 
 Ispisano,OmanFax,Fax_J,OpcijaIDGrupe1,OpcijaID1,OpcijaIDGrupe2,OpcijaID2,OpcijaIDGrupe3,OpcijaID3,OpcijaIDGrupe4, 
 OpcijaID4,OpcijaIDGrupe5,OpcijaID5,IDRacuna,UpdateID,Stolica,Ambalaza,Status,Fax,Dostava,VrstaCijene,NazivAkcije, 
 ID_HH,Popust,IDVeza,VrijemeKucanja,Predracun,Opis1,Opis2,Opis3,Opis4,Opis5,RBNar,IDKonobar,MalaPorcija,MenuPrilozi, 
@@ -140,7 +139,6 @@ ZendalioCombo,AndroidStatus,orderman_snr,ArtikliBON,ArtikliPOVRAT,gantner_id,pod
 za_naplatu," & old_stol & ",getdate() 
 FROM Narudzbe 
 WHERE Stol=" & old_stol & " and BrojNarudzbe=" & max_br
-                cmd.CommandText = sql
 
                 Try
                     cmd.ExecuteNonQuery()
