@@ -59,7 +59,7 @@ Partial Public Class frmKasaUgo_1024
         LogoutTimer()
         Dim data_for_print As DataTable = Nothing
 
-        Dim naznaka As String = ""
+        Dim sqlUpit As String = ""
         Dim Cijena_IzTransakcije As Decimal = 0
         Dim CijenaZaPrikaz As Decimal = 0
         Dim naziv As String = "", ID As Long = 0
@@ -428,13 +428,13 @@ Partial Public Class frmKasaUgo_1024
         ' concatenated, so a non-numeric value throws here.
         dtNarudzbe = SelectResult("Select ID,Cijena from Narudzbe where MT=" & 0 + GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & 0 + GetSetting(myEXEname, "Param", "BrKase", "0") & " and Stol=" & 0 + lblStol.Text & " and BrojNarudzbe=" & 0 + lblNarudzba.Text & " and Stolica=" & 0 + lblStolica.Text & " order by BrStavke DESC", False, Nothing)
 
-        Dim myRB0 As New SqlCommand("", myConnection, mTransaction)
+        Dim cmdNarudzba As New SqlCommand("", myConnection, mTransaction)
         ' The command is created first and the transaction is attached to it afterwards. Every
-        ' write up to Commit goes through myRB0 inside this transaction. Each failure path rolls
+        ' write up to Commit goes through cmdNarudzba inside this transaction. Each failure path rolls
         ' back and sets mTransaction to Nothing.
         mTransaction = myConnection.BeginTransaction(IsolationLevel.ReadUncommitted)
 
-        myRB0.Transaction = mTransaction
+        cmdNarudzba.Transaction = mTransaction
 
         Try
             If fnPolPol Then
@@ -449,12 +449,12 @@ Partial Public Class frmKasaUgo_1024
                         Else
                             ' Decimals render with the current culture, so a comma is swapped for
                             ' a dot before the value goes into SQL text: 12,50 becomes 12.50.
-                            naznaka = "UPDATE Narudzbe SET Cijena=" & Replace(CijenaOriginalna, ",", ".") & " where ID=" & dtNarudzbe.Rows(0)("ID")
-                            myRB0.CommandText = naznaka
-                            myRB0.ExecuteNonQuery()
-                            naznaka = "UPDATE NarudzbeCook SET" & " Cijena=" & Replace(CijenaOriginalna, ",", ".") & " where ID=" & dtNarudzbe.Rows(0)("ID")
-                            myRB0.CommandText = naznaka
-                            myRB0.ExecuteNonQuery()
+                            sqlUpit = "UPDATE Narudzbe SET Cijena=" & Replace(CijenaOriginalna, ",", ".") & " where ID=" & dtNarudzbe.Rows(0)("ID")
+                            cmdNarudzba.CommandText = sqlUpit
+                            cmdNarudzba.ExecuteNonQuery()
+                            sqlUpit = "UPDATE NarudzbeCook SET" & " Cijena=" & Replace(CijenaOriginalna, ",", ".") & " where ID=" & dtNarudzbe.Rows(0)("ID")
+                            cmdNarudzba.CommandText = sqlUpit
+                            cmdNarudzba.ExecuteNonQuery()
                             CijenaNarudzbe = CijenaOriginalna
                         End If
                     Else
@@ -479,14 +479,14 @@ Partial Public Class frmKasaUgo_1024
                 KolicinaStavke = Decimal.Parse(Replace(txtKol.Text, ",", "."), NumberStyles.Number, CultureInfo.InvariantCulture)
             End If
             If Bon Or Povrat Then KolicinaStavke = -KolicinaStavke
-            ' The parameter stays in myRB0.Parameters, so the NarudzbeCook insert below reuses the
+            ' The parameter stays in cmdNarudzba.Parameters, so the NarudzbeCook insert below reuses the
             ' same @Kolicina.
-            myRB0.Parameters.AddWithValue("@Kolicina", KolicinaStavke)
+            cmdNarudzba.Parameters.AddWithValue("@Kolicina", KolicinaStavke)
             ' This batch inserts the line and returns its identity through SCOPE_IDENTITY. NoviID
             ' then keys the gantner_narudzbe, NarudzbeCook and NarudzbeMenu rows. Ispisano is 1
             ' only when the table is being opened. Quotes are stripped from Naziv rather than
             ' doubled.
-            naznaka = "INSERT INTO Narudzbe (" & _
+            sqlUpit = "INSERT INTO Narudzbe (" & _
             "Stol,BrStavke,Stolica,BrojNarudzbe,Vrijeme,Operater,Tanjur,IDArtikla,Naziv,Kolicina,Cijena,Vrsta,Printer,PDV,PP,Ispisano,OmanFax,Fax_J,OpcijaIDGrupe1,OpcijaID1,OpcijaIDGrupe2,OpcijaID2,OpcijaIDGrupe3,OpcijaID3,OpcijaIDGrupe4,OpcijaID4,OpcijaIDGrupe5,OpcijaID5,MT,Kasa,Ambalaza,Dostava,VrstaCijene,NazivAkcije,ID_HH,Popust,VrijemeKucanja,Opis1,Opis2,Opis3,Opis4,Opis5,IDKonobar,DubravicaCombo,ArtikliBON,ArtikliPOVRAT,gantner_id,podstol" & _
             ") " & _
             "VALUES (" & lblStol.Text & "," & BrStavke & "," & lblStolica.Text & "," & lblNarudzba.Text & "," & _
@@ -502,12 +502,12 @@ Partial Public Class frmKasaUgo_1024
                         ",0," & btn_podstol_all.Tag & ") ; " & _
                         "SELECT ID FROM Narudzbe WHERE (ID = SCOPE_IDENTITY())"
 
-            myRB0.CommandText = naznaka
-            NoviID = myRB0.ExecuteScalar
+            cmdNarudzba.CommandText = sqlUpit
+            NoviID = cmdNarudzba.ExecuteScalar
         Catch ex As Exception
             mTransaction.Rollback()
             mTransaction = Nothing
-            moj_msgbox(My.Resources.GREŠKA_PRI_INSERTU_PODATAKA_NA & " " & naznaka, My.Resources.NARUDZBA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            moj_msgbox(My.Resources.GREŠKA_PRI_INSERTU_PODATAKA_NA & " " & sqlUpit, My.Resources.NARUDZBA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Exit Sub
         End Try
 
@@ -517,9 +517,9 @@ Partial Public Class frmKasaUgo_1024
                     ' One gantner_narudzbe row is written per slot from min to max, in the same
                     ' transaction as the order line.
                     For i As Integer = gantner_min_kol To gantner_max_kol
-                        naznaka = "insert into gantner_narudzbe (IDNarudzbe,gantner_medij,postpaid) VALUES (" & NoviID & ",'" & Replace(gantneri(i - 1), "'", "''") & "'," & IIf(gantner_postpaid, 1, 0) & ")"
-                        myRB0.CommandText = naznaka
-                        myRB0.ExecuteNonQuery()
+                        sqlUpit = "insert into gantner_narudzbe (IDNarudzbe,gantner_medij,postpaid) VALUES (" & NoviID & ",'" & Replace(gantneri(i - 1), "'", "''") & "'," & IIf(gantner_postpaid, 1, 0) & ")"
+                        cmdNarudzba.CommandText = sqlUpit
+                        cmdNarudzba.ExecuteNonQuery()
                     Next
                 Catch ex As Exception
                     mTransaction.Rollback()
@@ -532,9 +532,9 @@ Partial Public Class frmKasaUgo_1024
                 ' article does not require a medium.
                 If gantner_narudzba_s_medija And gantner_overdraft Then
                     Try
-                        naznaka = "insert into gantner_narudzbe (IDNarudzbe,gantner_medij,postpaid) VALUES (" & NoviID & ",'" & Replace(gantner_medij, "'", "''") & "',1)"
-                        myRB0.CommandText = naznaka
-                        myRB0.ExecuteNonQuery()
+                        sqlUpit = "insert into gantner_narudzbe (IDNarudzbe,gantner_medij,postpaid) VALUES (" & NoviID & ",'" & Replace(gantner_medij, "'", "''") & "',1)"
+                        cmdNarudzba.CommandText = sqlUpit
+                        cmdNarudzba.ExecuteNonQuery()
                     Catch ex As Exception
                         mTransaction.Rollback()
                         mTransaction = Nothing
@@ -548,7 +548,7 @@ Partial Public Class frmKasaUgo_1024
         Try
             ' With NarudzbeCook enabled, the line is mirrored there under the same ID.
             If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                naznaka = "INSERT INTO NarudzbeCook (" & _
+                sqlUpit = "INSERT INTO NarudzbeCook (" & _
              "ID,Stol,BrStavke,Stolica,BrojNarudzbe,Vrijeme,Operater,Tanjur,IDArtikla,Naziv,Kolicina,Cijena,Vrsta,Printer,PDV,PP,Ispisano,OmanFax,Fax_J,OpcijaIDGrupe1,OpcijaID1,OpcijaIDGrupe2,OpcijaID2,OpcijaIDGrupe3,OpcijaID3,OpcijaIDGrupe4,OpcijaID4,OpcijaIDGrupe5,OpcijaID5,MT,Kasa,Ambalaza,Dostava,VrijemeKucanja,IDKonobar,ArtikliBON,ArtikliPOVRAT) VALUES (" & _
             NoviID & "," & lblStol.Text & "," & BrStavke & "," & lblStolica.Text & "," & lblNarudzba.Text & "," & _
             "'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'," & myID & "," & _
@@ -560,8 +560,8 @@ Partial Public Class frmKasaUgo_1024
             IIf(OtvaranjeStola, 1, 0) & ",'',0," & dtPLU.Rows(0)("Opcija1") & "," & Opcija1 & "," & dtPLU.Rows(0)("Opcija2") & "," & Opcija2 & "," & dtPLU.Rows(0)("Opcija3") & "," & Opcija3 & "," & dtPLU.Rows(0)("Opcija4") & "," & Opcija4 & "," & dtPLU.Rows(0)("Opcija5") & "," & Opcija5 & "," & GetSetting(myEXEname, "Param", "MT", "0") & "," & GetSetting(myEXEname, "Param", "BrKase", "0") & "," & Replace(dtPLU.Rows(0)("Ambalaza"), ",", ".") & "," & IIf(mDostava, 1, 0) & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'," & _
             myID & "," & IIf(dtPLU.Rows(0)("ArtikliBON"), 1, 0) & "," & IIf(dtPLU.Rows(0)("ArtikliPOVRAT"), 1, 0) & ")"
 
-                myRB0.CommandText = naznaka
-                myRB0.ExecuteNonQuery()
+                cmdNarudzba.CommandText = sqlUpit
+                cmdNarudzba.ExecuteNonQuery()
             End If
         Catch ex As Exception
             mTransaction.Rollback()
@@ -577,7 +577,7 @@ Partial Public Class frmKasaUgo_1024
             ' quantity. Quantities are negated for vouchers and returns.
             Try
             For i As Integer = 0 To MenuArtikl.Rows.Count - 1
-                naznaka = "INSERT INTO NarudzbeMenu(MT,Kasa,Stol,BrojNarudzbe,BrStavkeNarudzbe,BrStavkeMenu,IDMenu,IDArtikla,Kolicina,Grupa,PDVID,PPID,ID) VALUES(" _
+                sqlUpit = "INSERT INTO NarudzbeMenu(MT,Kasa,Stol,BrojNarudzbe,BrStavkeNarudzbe,BrStavkeMenu,IDMenu,IDArtikla,Kolicina,Grupa,PDVID,PPID,ID) VALUES(" _
                     & GetSetting(myEXEname, "Param", "MT", "0") & "," _
                     & GetSetting(myEXEname, "Param", "BrKase", "0") & "," _
                     & lblStol.Text & "," & lblNarudzba.Text & "," & BrStavke & "," & i + 1 & "," & MenuArtikl.Rows(i)("IDMenu") & "," & MenuArtikl.Rows(i)("IDArtikla") & "," & _
@@ -586,10 +586,10 @@ Partial Public Class frmKasaUgo_1024
                                      , IIf(OtvaranjeStola, Replace(Kolicina, ",", ".") _
                                      , Replace(MenuArtikl.Rows(i)("Kolicina"), ",", "."))) & "," & _
                     MenuArtikl.Rows(i)("Grupa") & "," & MenuArtikl.Rows(i)("PDVID") & "," & MenuArtikl.Rows(i)("PPID") & "," & NoviID & ")"
-                myRB0.CommandText = naznaka
-                myRB0.ExecuteNonQuery()
+                cmdNarudzba.CommandText = sqlUpit
+                cmdNarudzba.ExecuteNonQuery()
                 If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                    naznaka = "INSERT INTO NarudzbeMenuCook(MT,Kasa,Stol,BrojNarudzbe,BrStavkeNarudzbe,BrStavkeMenu,IDMenu,IDArtikla,Kolicina,Grupa,PDVID,PPID,ID) VALUES(" _
+                    sqlUpit = "INSERT INTO NarudzbeMenuCook(MT,Kasa,Stol,BrojNarudzbe,BrStavkeNarudzbe,BrStavkeMenu,IDMenu,IDArtikla,Kolicina,Grupa,PDVID,PPID,ID) VALUES(" _
                         & GetSetting(myEXEname, "Param", "MT", "0") & "," _
                         & GetSetting(myEXEname, "Param", "BrKase", "0") & "," _
                         & lblStol.Text & "," & lblNarudzba.Text & "," & BrStavke & "," & i + 1 & "," & MenuArtikl.Rows(i)("IDMenu") & "," & MenuArtikl.Rows(i)("IDArtikla") & "," & _
@@ -598,15 +598,15 @@ Partial Public Class frmKasaUgo_1024
                                          , IIf(OtvaranjeStola, Replace(Kolicina, ",", ".") _
                                          , Replace(MenuArtikl.Rows(i)("Kolicina"), ",", "."))) & "," & _
                         MenuArtikl.Rows(i)("Grupa") & "," & MenuArtikl.Rows(i)("PDVID") & "," & MenuArtikl.Rows(i)("PPID") & "," & NoviID & ")"
-                    myRB0.CommandText = naznaka
+                    cmdNarudzba.CommandText = sqlUpit
 
-                    myRB0.ExecuteNonQuery()
+                    cmdNarudzba.ExecuteNonQuery()
                 End If
             Next
             Catch ex As Exception
                 mTransaction.Rollback()
                 mTransaction = Nothing
-                moj_msgbox(My.Resources.GREŠKA_PRI_INSERTU_PODATAKA_NA & " " & naznaka, My.Resources.NARUDZBA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                moj_msgbox(My.Resources.GREŠKA_PRI_INSERTU_PODATAKA_NA & " " & sqlUpit, My.Resources.NARUDZBA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End Try
         End If
