@@ -182,7 +182,7 @@ Partial Public Class frmArtikliTrg
                     "Kalo=0, " &
                     "JMJ=" & cboJMJ.SelectedValue & ", " &
                     "UserLast='" & Replace(My.User.Name, "'", "''") & "', " &
-                    "DatumLast='" & Format(Convert.ToDateTime(DateTime.Now), "yyyy-MM-dd HH:mm:ss") & "', " &
+                    "DatumLast='" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "', " &
                     "IDArtiklaVanjski=" & nudIDArtiklaVanjski.Value & ", " &
                     "IDOdjelVanjski=" & nudIDOdjelaVanjski.Value & ", " &
                     "Uskladjenje=0, " &
