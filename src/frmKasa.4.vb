@@ -122,7 +122,7 @@ Partial Public Class frmKasa
                        Replace(Convert.ToDecimal(txtPrKolicina.Text), ",", ".") & "," & Replace(Convert.ToDecimal(nudPR_NC.Value), ",", ".") & "," & _
                        Replace(Convert.ToDecimal(lblPrMPC.Text), ",", ".") & "," & Replace(Convert.ToDecimal(lblPrPopust.Text), ",", ".") & "," & _
                        Replace(Convert.ToDecimal(nudPR_Ambalaza.Value), ",", ".") & ",'" & Replace(lblPR_Naziv.Text, "'", "''") & "'," _
-                       & Replace(Math.Round(CDec(Convert.ToDecimal(txtPrKolicina.Text) * Convert.ToDecimal(lblPrMPC.Text)), 2, MidpointRounding.AwayFromZero) * (1 - (Convert.ToDecimal(lblPrPopust.Text) / 100)), ",", ".") & "," & Replace(Convert.ToDecimal(lblPrMPC.Text), ",", ".") & ")"
+                       & Replace(Math.Round(Convert.ToDecimal(txtPrKolicina.Text) * Convert.ToDecimal(lblPrMPC.Text), 2, MidpointRounding.AwayFromZero) * (1 - (Convert.ToDecimal(lblPrPopust.Text) / 100)), ",", ".") & "," & Replace(Convert.ToDecimal(lblPrMPC.Text), ",", ".") & ")"
 
             cmd.CommandText = SQL
 
