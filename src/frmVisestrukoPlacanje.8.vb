@@ -383,7 +383,7 @@ Partial Public Class frmVisestrukoPlacanje
             ' The amount is turned into a percentage of the till total. For example, 25 off 200
             ' gives 12.5. Focus then moves to the percentage field, whose GotFocus loads this
             ' value and whose LostFocus applies it.
-            mIzracunaniPopust = CDec(nudPopustRacunIznos.Value / CDec(frmKasa.lblIznosRacuna.Text)) * 100
+            mIzracunaniPopust = nudPopustRacunIznos.Value / CDec(frmKasa.lblIznosRacuna.Text) * 100
         Else
             mIzracunaniPopust = 0
         End If
