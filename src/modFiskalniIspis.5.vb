@@ -57,9 +57,9 @@ Partial Module modFiskalniIspis
                             Dim mDatum As Date = DatumZBO()
                             ' Right keeps only the last 3 characters, so a longer setting is
                             ' cut from the left before padding.
-                            Dim mGodina As String = Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).ToString.PadLeft(3, "0")
-                            Dim mGodina2 As String = Mid(Year(mDatum), 3, 2).ToString.PadLeft(2, "0")
-                            Dim mMestoTroska As String = Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).ToString.PadLeft(3, "0")
+                            Dim mMT As String = Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).ToString.PadLeft(3, "0")
+                            Dim mGodina As String = Mid(Year(mDatum), 3, 2).ToString.PadLeft(2, "0")
+                            Dim mBrKase As String = Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).ToString.PadLeft(3, "0")
                             Dim mZadnjiZ As String = (Zadnji_Z(Year(mDatum)) + 1).ToString.PadLeft(3, "0")
                             ' Non-digit characters in the reply make CLng throw, which ends in
                             ' the Catch and returns False.
@@ -69,7 +69,7 @@ Partial Module modFiskalniIspis
                             ' "12", year 2024, BrKase "5", Zadnji_Z = 41, reply ending "1234"
                             ' gives "012"+"24"+"005"+"042"+"0001234", so CLng yields
                             ' 12240050420001234 and the leading zero is dropped.
-                            Dim noviID As Long = CLng(mGodina + mGodina2 + mMestoTroska + mZadnjiZ + mCounter)
+                            Dim noviID As Long = CLng(mMT + mGodina + mBrKase + mZadnjiZ + mCounter)
 
                             ' IDOrg stored here is the value that FiskalniIspisFiskalniRacun_6
                             ' matches against StornoVezaID when it prints a refund of this
