@@ -409,7 +409,7 @@ Partial Public Class frmKasa
 
 
     Public Sub ProcessSerialData(ByVal Buffer As String)
-        Dim iix As Integer = 0
+        Dim zadnjiEtx As Integer = 0
 
         Dim mKg As String = ""
 
@@ -420,7 +420,7 @@ Partial Public Class frmKasa
         ' readings are dropped here.
         If Not COMPort.IsOpen Then Exit Sub
 
-        iix = 0
+        zadnjiEtx = 0
         mKg = ""
 
         If GetSetting(myEXEname, "Param", "ModelVage", "0") = "1" Then
@@ -431,12 +431,12 @@ Partial Public Class frmKasa
 
             mBuff = Buffer
             For svaka = 1 To Len(mBuff)
-                If Mid(mBuff, svaka, 1) = vbEtx Then iix = svaka
+                If Mid(mBuff, svaka, 1) = vbEtx Then zadnjiEtx = svaka
             Next
 
             ' The weight is the 9 characters that start 14 before the last ETX. It is scaled down
             ' by 10000 and rounded to 3 decimals, so "000012500" gives 1.25.
-            mKg = Mid(mBuff, iix - 14, 9)
+            mKg = Mid(mBuff, zadnjiEtx - 14, 9)
 
             lblOdvagaSVage.Text = Math.Round(Convert.ToDecimal(mKg) / 10000, 3)
             Buffer = ""
