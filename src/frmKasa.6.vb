@@ -32,8 +32,8 @@ Partial Public Class frmKasa
             Dim PTable As DataTable
             Dim DodatniRedak As Integer
             Dim RateTable As DataTable
-            Dim Stringic As String = ""
-            Dim myComm As SqlCommand = New SqlCommand(Stringic, myConnection, mTransaction)
+            Dim strSQL As String = ""
+            Dim myComm As SqlCommand = New SqlCommand(strSQL, myConnection, mTransaction)
             Dim VirmanizacijaPotrebna As Boolean = False
             Dim PlacanjeEvidentirano As Boolean = False
             PrijaviOdjaviDjelatnika(myID, True, False, DateTime.MinValue)
@@ -79,14 +79,14 @@ Partial Public Class frmKasa
                                 Return
                             End Try
                             Try
-                                Stringic = "UPDATE RacuniG set BrojR1=" & DodatniRedak & ", Kupac=" & nudIDPartnera.Value & " WHERE ID=" & nudIDRacuna.Value
-                                myComm.CommandText = Stringic
+                                strSQL = "UPDATE RacuniG set BrojR1=" & DodatniRedak & ", Kupac=" & nudIDPartnera.Value & " WHERE ID=" & nudIDRacuna.Value
+                                myComm.CommandText = strSQL
                                 myComm.ExecuteNonQuery()
                                 ' The amount goes through Decimal, and a decimal comma is swapped
                                 ' for a point so the SQL literal parses. For example, 12,50
                                 ' becomes 12.50.
-                                Stringic = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos) VALUES (" & nudIDRacuna.Value & "," & mTablePlacanja.Rows(RedniBroj)("ID") & "," & Replace(Convert.ToDecimal(mTablePlacanja.Rows(RedniBroj)("Iznos")), ",", ".") & ")"
-                                myComm.CommandText = Stringic
+                                strSQL = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos) VALUES (" & nudIDRacuna.Value & "," & mTablePlacanja.Rows(RedniBroj)("ID") & "," & Replace(Convert.ToDecimal(mTablePlacanja.Rows(RedniBroj)("Iznos")), ",", ".") & ")"
+                                myComm.CommandText = strSQL
                                 myComm.ExecuteNonQuery()
                             Catch ex As Exception
                                 mTransaction.Rollback()
@@ -95,8 +95,8 @@ Partial Public Class frmKasa
                                 Return
                             End Try
                         ElseIf mTablePlacanja.Rows(RedniBroj)("BrojPotvrde") <> 0 And mTablePlacanja.Rows(RedniBroj)("BrojRata") = "00" Then
-                            Stringic = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum,Sifra,BrojKartice,BrojPotvrde,BrojOdobrenja,BrojRata,Odgoda) VALUES (" & nudIDRacuna.Value & "," & mTablePlacanja.Rows(RedniBroj)("ID") & "," & Replace(mTablePlacanja.Rows(RedniBroj)("Iznos"), ",", ".") & ",'',@Sifra,@BrojKartice,@BrojPotvrde,@BrojOdobrenja,@BrojRata,@Odgoda)"
-                            myComm.CommandText = Stringic
+                            strSQL = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum,Sifra,BrojKartice,BrojPotvrde,BrojOdobrenja,BrojRata,Odgoda) VALUES (" & nudIDRacuna.Value & "," & mTablePlacanja.Rows(RedniBroj)("ID") & "," & Replace(mTablePlacanja.Rows(RedniBroj)("Iznos"), ",", ".") & ",'',@Sifra,@BrojKartice,@BrojPotvrde,@BrojOdobrenja,@BrojRata,@Odgoda)"
+                            myComm.CommandText = strSQL
                             PostaviParametrePlacanja(myComm, mTablePlacanja.Rows(RedniBroj), "" & mTablePlacanja.Rows(RedniBroj)("BrojRata"))
                             myComm.ExecuteNonQuery()
                         ElseIf mTablePlacanja.Rows(RedniBroj)("BrojPotvrde") <> 0 And mTablePlacanja.Rows(RedniBroj)("BrojRata") <> "00" Then
@@ -106,22 +106,22 @@ Partial Public Class frmKasa
                             ' labelled like "3/06" for the third of "06".
                             RateTable = Rate(mTablePlacanja.Rows(RedniBroj)("Iznos"), mTablePlacanja.Rows(RedniBroj)("BrojRata"))
                             If IsNothing(RateTable) Then
-                                Stringic = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum,Sifra,BrojKartice,BrojPotvrde,BrojOdobrenja,BrojRata,Odgoda) VALUES (" & nudIDRacuna.Value & "," & mTablePlacanja.Rows(RedniBroj)("ID") & "," & Replace(mTablePlacanja.Rows(RedniBroj)("Iznos"), ",", ".") & ",'',@Sifra,@BrojKartice,@BrojPotvrde,@BrojOdobrenja,@BrojRata,@Odgoda)"
-                                myComm.CommandText = Stringic
+                                strSQL = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum,Sifra,BrojKartice,BrojPotvrde,BrojOdobrenja,BrojRata,Odgoda) VALUES (" & nudIDRacuna.Value & "," & mTablePlacanja.Rows(RedniBroj)("ID") & "," & Replace(mTablePlacanja.Rows(RedniBroj)("Iznos"), ",", ".") & ",'',@Sifra,@BrojKartice,@BrojPotvrde,@BrojOdobrenja,@BrojRata,@Odgoda)"
+                                myComm.CommandText = strSQL
                                 PostaviParametrePlacanja(myComm, mTablePlacanja.Rows(RedniBroj), "" & mTablePlacanja.Rows(RedniBroj)("BrojRata"))
                                 myComm.ExecuteNonQuery()
                             Else
                                 For Ratalica As Integer = 0 To RateTable.Rows.Count - 1
-                                    Stringic = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum,Sifra,BrojKartice,BrojPotvrde,BrojOdobrenja,BrojRata,Odgoda) VALUES (" & nudIDRacuna.Value & "," & mTablePlacanja.Rows(RedniBroj)("ID") & "," & Replace(RateTable.Rows(Ratalica)("IznosRate"), ",", ".") & ",'" & Format(RateTable.Rows(Ratalica)("DatumDospijeca"), "yyyy-MM-dd") & "',@Sifra,@BrojKartice,@BrojPotvrde,@BrojOdobrenja,@BrojRata,@Odgoda)"
-                                    myComm.CommandText = Stringic
+                                    strSQL = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum,Sifra,BrojKartice,BrojPotvrde,BrojOdobrenja,BrojRata,Odgoda) VALUES (" & nudIDRacuna.Value & "," & mTablePlacanja.Rows(RedniBroj)("ID") & "," & Replace(RateTable.Rows(Ratalica)("IznosRate"), ",", ".") & ",'" & Format(RateTable.Rows(Ratalica)("DatumDospijeca"), "yyyy-MM-dd") & "',@Sifra,@BrojKartice,@BrojPotvrde,@BrojOdobrenja,@BrojRata,@Odgoda)"
+                                    myComm.CommandText = strSQL
                                     PostaviParametrePlacanja(myComm, mTablePlacanja.Rows(RedniBroj), Ratalica + 1 & "/" & mTablePlacanja.Rows(RedniBroj)("BrojRata"))
                                     myComm.ExecuteNonQuery()
                                 Next
                             End If
                         Else
                             ''ostali nacini placanja
-                            Stringic = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum,Sifra) VALUES (" & nudIDRacuna.Value & "," & mTablePlacanja.Rows(RedniBroj)("ID") & "," & Replace(mTablePlacanja.Rows(RedniBroj)("Iznos"), ",", ".") & ",'" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "',@Sifra)"
-                            myComm.CommandText = Stringic
+                            strSQL = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum,Sifra) VALUES (" & nudIDRacuna.Value & "," & mTablePlacanja.Rows(RedniBroj)("ID") & "," & Replace(mTablePlacanja.Rows(RedniBroj)("Iznos"), ",", ".") & ",'" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "',@Sifra)"
+                            myComm.CommandText = strSQL
                             ' The same command is reused for every row, so parameters left from an
                             ' earlier card row must be removed.
                             myComm.Parameters.Clear()
@@ -133,8 +133,8 @@ Partial Public Class frmKasa
                 ' With no payment selected, a placeholder row with IDPlacanja 0 and amount 0 is
                 ' stored. Tax and the receipt discount are then not recalculated.
                 If Not PlacanjeEvidentirano Then ''ako nema evidentiranog plačanja stavka 
-                    Stringic = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum,Sifra) VALUES (" & nudIDRacuna.Value & ",0,0,'" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "','')"
-                    myComm.CommandText = Stringic
+                    strSQL = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum,Sifra) VALUES (" & nudIDRacuna.Value & ",0,0,'" & Format(DateTime.Now, "yyyy-MM-dd HH:mm:ss") & "','')"
+                    myComm.CommandText = strSQL
                     myComm.ExecuteNonQuery()
                 Else
                     Dim PorezRacuna As DataTable
@@ -144,12 +144,12 @@ Partial Public Class frmKasa
                         ' discount, the SUSPDV flag and the no-tax button. They are then written
                         ' to the RacuniPorezi row with the same BrStavke.
                         PorezRacuna = mIzracunajFinParametre(PTable.Rows(I)("Kolicina"), PTable.Rows(I)("UkIznos"), PTable.Rows(I)("Ambalaza"), StopaPoreza(PTable.Rows(I)("Porez")), 0, PTable.Rows(I)("Popust"), nudPopustCijeliRacun.Value, IIf(mSUSPDV <> False, True, False), IIf(btnBezPoreza.Tag <> "0", True, False), True)
-                        Stringic = "UPDATE RacuniPorezi SET Osnovica=" & Replace(PorezRacuna.Rows(0)("Osnovica"), ",", ".") & ", IznosPoreza=" & Replace(PorezRacuna.Rows(0)("IznosPDV"), ",", ".") & " where ID=" & nudIDRacuna.Value & " and BrStavke=" & PTable.Rows(I)("BrStavke")
-                        myComm.CommandText = Stringic
+                        strSQL = "UPDATE RacuniPorezi SET Osnovica=" & Replace(PorezRacuna.Rows(0)("Osnovica"), ",", ".") & ", IznosPoreza=" & Replace(PorezRacuna.Rows(0)("IznosPDV"), ",", ".") & " where ID=" & nudIDRacuna.Value & " and BrStavke=" & PTable.Rows(I)("BrStavke")
+                        myComm.CommandText = strSQL
                         myComm.ExecuteNonQuery()
                     Next
-                    Stringic = "UPDATE RacuniG SET Popust=" & Replace(nudPopustCijeliRacun.Value, ",", ".") & " WHERE ID=" & nudIDRacuna.Value
-                    myComm.CommandText = Stringic
+                    strSQL = "UPDATE RacuniG SET Popust=" & Replace(nudPopustCijeliRacun.Value, ",", ".") & " WHERE ID=" & nudIDRacuna.Value
+                    myComm.CommandText = strSQL
                     myComm.ExecuteNonQuery()
                 End If
                 ' Payments, tax and discount are committed before the customer prompt,
@@ -169,8 +169,8 @@ Partial Public Class frmKasa
                                 If Blank.Rows(0)("Kupac") = 0 Then
                                     mIDKupac = frmFindKupac.FindKupac(False, False)
                                     If mIDKupac <> 0 Then
-                                        Stringic = "UPDATE RacuniG SET Kupac=" & mIDKupac & " where ID=" & nudIDRacuna.Value
-                                        myComm.CommandText = Stringic
+                                        strSQL = "UPDATE RacuniG SET Kupac=" & mIDKupac & " where ID=" & nudIDRacuna.Value
+                                        myComm.CommandText = strSQL
                                         myComm.ExecuteNonQuery()
                                     End If
                                 End If
@@ -238,8 +238,8 @@ Partial Public Class frmKasa
                                 End If
                             End If
                             If myFiskalizirano Then
-                                Stringic = "UPDATE RacuniG SET ParagonBrRacun=@ParagonBrRacun WHERE ID=" & nudIDRacuna.Value
-                                myComm.CommandText = Stringic
+                                strSQL = "UPDATE RacuniG SET ParagonBrRacun=@ParagonBrRacun WHERE ID=" & nudIDRacuna.Value
+                                myComm.CommandText = strSQL
                                 myComm.Parameters.Clear()
                                 myComm.Parameters.AddWithValue("@ParagonBrRacun", "" & myParagonBlokRacun)
                                 myComm.ExecuteNonQuery()
@@ -261,8 +261,8 @@ Partial Public Class frmKasa
                             Try
                                 If GetSetting(myEXEname, "Param", "Drzava", "0") = "0" Then
                                     If myFiskalizirano Then
-                                        Stringic = "UPDATE RacuniG SET ZKI='" & stZKI & "' where ID=" & nudIDRacuna.Value
-                                        myComm.CommandText = Stringic
+                                        strSQL = "UPDATE RacuniG SET ZKI='" & stZKI & "' where ID=" & nudIDRacuna.Value
+                                        myComm.CommandText = strSQL
                                         myComm.ExecuteNonQuery()
                                     End If
                                 End If
