@@ -321,30 +321,30 @@ Partial Module modFiskalniIspis
                 ' an update throws, the file stays in SALJI and the function returns False.
                 ' Running it twice on the same bill restores the original signs.
                 If mReklamacija Then
-                    Dim tec As String = ""
+                    Dim strSQL As String = ""
                     ' The updates join the caller's connection and mTransaction, so they commit or
                     ' roll back with the caller's work. A timeout of 0 means they never time out.
                     Dim myCmd As New SqlCommand("", myConnection, mTransaction)
                     myCmd.CommandTimeout = 0
 
-                    tec = "UPDATE RacuniS SET Kolicina=Kolicina * -1,Iznos=Iznos * -1,UkIznos=UkIznos * -1 where ID=" & IDRacuna
-                    myCmd.CommandText = tec
+                    strSQL = "UPDATE RacuniS SET Kolicina=Kolicina * -1,Iznos=Iznos * -1,UkIznos=UkIznos * -1 where ID=" & IDRacuna
+                    myCmd.CommandText = strSQL
                     myCmd.ExecuteNonQuery()
 
-                    tec = "UPDATE RacuniP SET Iznos=Iznos * -1 where ID=" & IDRacuna
-                    myCmd.CommandText = tec
+                    strSQL = "UPDATE RacuniP SET Iznos=Iznos * -1 where ID=" & IDRacuna
+                    myCmd.CommandText = strSQL
                     myCmd.ExecuteNonQuery()
 
-                    tec = "UPDATE RacuniPorezi SET Osnovica=Osnovica * -1,IznosPoreza=IznosPoreza * -1 where ID=" & IDRacuna
-                    myCmd.CommandText = tec
+                    strSQL = "UPDATE RacuniPorezi SET Osnovica=Osnovica * -1,IznosPoreza=IznosPoreza * -1 where ID=" & IDRacuna
+                    myCmd.CommandText = strSQL
                     myCmd.ExecuteNonQuery()
 
-                    tec = "UPDATE RacuniN SET Kolicina=Kolicina * -1 where ID=" & IDRacuna
-                    myCmd.CommandText = tec
+                    strSQL = "UPDATE RacuniN SET Kolicina=Kolicina * -1 where ID=" & IDRacuna
+                    myCmd.CommandText = strSQL
                     myCmd.ExecuteNonQuery()
 
-                    tec = "UPDATE RacuniMenu SET Kolicina=Kolicina * -1 where ID=" & IDRacuna
-                    myCmd.CommandText = tec
+                    strSQL = "UPDATE RacuniMenu SET Kolicina=Kolicina * -1 where ID=" & IDRacuna
+                    myCmd.CommandText = strSQL
                     myCmd.ExecuteNonQuery()
                 End If
             End If
