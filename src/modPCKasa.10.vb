@@ -312,9 +312,9 @@ Partial Module modPCKasa
     ''' background thread does not keep the process alive after the application exits.
     ''' </summary>
     Public Sub SendMail(Optional ByVal tekst As String = "", Optional ByVal kome As String = "", Optional ByVal naslov As String = "", Optional ByVal _att As String = "")
-        Dim pozadinskiMail As New c()
-        pozadinskiMail.u = kome : pozadinskiMail.w = tekst : pozadinskiMail.s = _att : pozadinskiMail.v = naslov
-        Dim thr = New Threading.Thread(AddressOf pozadinskiMail.x)
+        Dim pozadinskiMail As New MailUPozadini()
+        pozadinskiMail.Kome = kome : pozadinskiMail.Tekst = tekst : pozadinskiMail.Prilog = _att : pozadinskiMail.Naslov = naslov
+        Dim thr = New Threading.Thread(AddressOf pozadinskiMail.Posalji)
         With thr
             .IsBackground = True
             .Start()
