@@ -22,7 +22,7 @@ Partial Module modPOSIspisi
         Dim Opis5 As String = ""
         Dim BrStavkica As Integer = 0
         Dim Linija As Integer = 0
-        Dim kepurina As String = ""
+        Dim NeoporNapomena As String = ""
         Dim StraniNaziv As String = ""
         Dim nazivakcije As String = ""
         Dim filter As String = ""
@@ -236,26 +236,26 @@ Partial Module modPOSIspisi
 
 
 
-                    ' A missing VrstaPoreza 0 row leaves category and kepurina empty. A tax id
+                    ' A missing VrstaPoreza 0 row leaves category and NeoporNapomena empty. A tax id
                     ' with no porezipdv row gives "?". BezPoreza blanks both even when a row
                     ' exists.
                     If Not IsNothing(poreziPDV) Then
                         If poreziPDV.Rows.Count > 0 Then
                             If BezPoreza Then
                                 kategorijap = ""
-                                kepurina = ""
+                                NeoporNapomena = ""
                             Else
                                 kategorijap = poreziPDV.Rows(0).Item("Kategorija")
-                                kepurina = poreziPDV.Rows(0).Item("neopornapomena")
+                                NeoporNapomena = poreziPDV.Rows(0).Item("neopornapomena")
                             End If
 
                         Else
                             kategorijap = "?"
-                            kepurina = ""
+                            NeoporNapomena = ""
                         End If
                     Else
                         kategorijap = ""
-                        kepurina = ""
+                        NeoporNapomena = ""
                     End If
 
                     ' The porezipp category is appended, or "?" when the article has none. A
@@ -283,7 +283,7 @@ Partial Module modPOSIspisi
                     Dim VPC As Decimal = KomadiTemp.Rows(0).Item("VPC")
                     Dim VPV As Decimal = KomadiTemp.Rows(0).Item("VPV")
 
-                    ' In this mode only the name, the quantity and the kepurina lines are printed,
+                    ' In this mode only the name, the quantity and the NeoporNapomena lines are printed,
                     ' with no prices, category or discount. The name is cut and padded to 30
                     ' characters. Here slip and non-slip printers get the same output.
                     If GetSetting(myEXEname, "Param", "NeIspisujCijeneVirman", "0") = "1" Then
@@ -292,9 +292,9 @@ Partial Module modPOSIspisi
                         If IsNothing(myPrinter.ESCslip) Then
                             p.Write(Ispis)
                             POSDesno(Format(Stavke.Rows(i).Item("Kolicina"), "#,##0.000").ToString)
-                            ' kepurina is split to the printer width. Pieces that are Nothing or
-                            ' empty are skipped, so an empty kepurina adds no blank lines.
-                            Dim pparray() As String = SplitLinesWIN(kepurina, p, p.Width)
+                            ' NeoporNapomena is split to the printer width. Pieces that are Nothing or
+                            ' empty are skipped, so an empty NeoporNapomena adds no blank lines.
+                            Dim pparray() As String = SplitLinesWIN(NeoporNapomena, p, p.Width)
                             For j As Integer = 0 To pparray.Length - 1
                                 If Not IsNothing(pparray(j)) Then
                                     If Len(pparray(j)) > 0 Then
@@ -305,7 +305,7 @@ Partial Module modPOSIspisi
                         Else
                             p.Write(Ispis)
                             POSDesno(Format(Stavke.Rows(i).Item("Kolicina"), "#,##0.000").ToString)
-                            Dim pparray() As String = SplitLinesWIN(kepurina, p, p.Width)
+                            Dim pparray() As String = SplitLinesWIN(NeoporNapomena, p, p.Width)
                             For j As Integer = 0 To pparray.Length - 1
                                 If Not IsNothing(pparray(j)) Then
                                     If Len(pparray(j)) > 0 Then
@@ -325,7 +325,7 @@ Partial Module modPOSIspisi
                             p.Print(Ispis)
 
 
-                            Dim pparray() As String = SplitLinesWIN(kepurina, p, p.Width)
+                            Dim pparray() As String = SplitLinesWIN(NeoporNapomena, p, p.Width)
                             For j As Integer = 0 To pparray.Length - 1
                                 If Not IsNothing(pparray(j)) Then
                                     If Len(pparray(j)) > 0 Then
@@ -518,19 +518,19 @@ Partial Module modPOSIspisi
                             If PDV.Rows.Count > 0 Then
                                 If BezPoreza Then
                                     kategorijap = ""
-                                    kepurina = ""
+                                    NeoporNapomena = ""
                                 Else
                                     kategorijap = PDV.Rows(0).Item("Kategorija")
-                                    kepurina = PDV.Rows(0).Item("neopornapomena")
+                                    NeoporNapomena = PDV.Rows(0).Item("neopornapomena")
                                 End If
 
                             Else
                                 kategorijap = "?"
-                                kepurina = ""
+                                NeoporNapomena = ""
                             End If
                         Else
                             kategorijap = ""
-                            kepurina = ""
+                            NeoporNapomena = ""
                         End If
 
                         PDV = SelectResult("select kategorija from porezipp inner join artikli on porezipp.id=artikli.pp where artikli.id=" & Stavke.Rows(i).Item("IDArtikla"))
@@ -557,7 +557,7 @@ Partial Module modPOSIspisi
                             If IsNothing(myPrinter.ESCslip) Then
                                 p.Write(Ispis)
                                 POSDesno(Format(Stavke.Rows(i).Item("Kolicina"), "#,##0.000").ToString)
-                                Dim pparray() As String = SplitLinesWIN(kepurina, p, p.Width)
+                                Dim pparray() As String = SplitLinesWIN(NeoporNapomena, p, p.Width)
                                 For j As Integer = 0 To pparray.Length - 1
                                     If Not IsNothing(pparray(j)) Then
                                         If Len(pparray(j)) > 0 Then
@@ -572,7 +572,7 @@ Partial Module modPOSIspisi
                             'Ispis artikala prije završetka
                             If IsNothing(myPrinter.ESCslip) Then
                                 p.Print(Ispis)
-                                Dim pparray() As String = SplitLinesWIN(kepurina, p, p.Width)
+                                Dim pparray() As String = SplitLinesWIN(NeoporNapomena, p, p.Width)
                                 For j As Integer = 0 To pparray.Length - 1
                                     If Not IsNothing(pparray(j)) Then
                                         If Len(pparray(j)) > 0 Then
