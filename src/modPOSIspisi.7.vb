@@ -28,8 +28,8 @@ Partial Module modPOSIspisi
         'prilagodavanje ispisa stavki na bazu gastro
         Dim dtGastro As DataTable
         Dim UslovIspitajNulu As String
-        Dim hhh As String = ""
-        Dim jjj As String = ""
+        Dim OznakePoreza As String = ""
+        Dim NazivStavke As String = ""
 
         IspisStavke = ""
         NazivStraniArtikla = ""
@@ -112,7 +112,7 @@ Partial Module modPOSIspisi
                                 Exit For
                             End If
                         Next
-                        ' hhh holds the VAT category first. It is empty when the article has no
+                        ' OznakePoreza holds the VAT category first. It is empty when the article has no
                         ' VAT row or the bill is tax-exempt, and "?" when the rate ID has no row
                         ' in porezipdv. The consumption-tax category from porezipp follows, or "?"
                         ' when the article has none. The layout reserves 2 characters for these
@@ -120,36 +120,36 @@ Partial Module modPOSIspisi
                         If Not IsNothing(dtPorezID) Then
                             If dtPorezID.Rows.Count > 0 Then
                                 If OslobodjenoPoreza Then
-                                    hhh = ""
+                                    OznakePoreza = ""
                                 Else
-                                    hhh = dtPorezID.Rows(0).Item("Kategorija")
+                                    OznakePoreza = dtPorezID.Rows(0).Item("Kategorija")
                                 End If
                             Else
-                                hhh = "?"
+                                OznakePoreza = "?"
                             End If
                         Else
-                            hhh = ""
+                            OznakePoreza = ""
                         End If
                         ' The consumption-tax mark is added even when OslobodjenoPoreza blanked
                         ' the VAT mark.
                         dtPorezID = SelectResult("select kategorija from porezipp inner join artikli on porezipp.id=artikli.pp where artikli.id=" & dtT.Rows(i).Item("IDArtikla"), False, Nothing)
                         If dtPorezID.Rows.Count <> 0 Then
-                            hhh = hhh & dtPorezID.Rows(0).Item("Kategorija")
+                            OznakePoreza = OznakePoreza & dtPorezID.Rows(0).Item("Kategorija")
                         Else
-                            hhh = hhh + "?"
+                            OznakePoreza = OznakePoreza + "?"
                         End If
                         dtPorezID = Nothing
 
                         ' The name is cut to one printer line, but the options appended below can
                         ' still run past it.
-                        jjj = Mid(CStr(dtT.Rows(i).Item("NazivArtikla")), 1, myPrinter.ZnakovaUredu).ToString()
+                        NazivStavke = Mid(CStr(dtT.Rows(i).Item("NazivArtikla")), 1, myPrinter.ZnakovaUredu).ToString()
 
                         'ISPIS OPCIJA KOD KLASIČNOG RAČUNA
 
                         If GetSetting(myEXEname, "Param", "IspisOpcija", "0") <> "0" Then
 
                             'IspisOpcije = 1 - ispis u 1 red
-                            If GetSetting(myEXEname, "Param", "IspisOpcija", "0") = "2" Then jjj = jjj & vbLf
+                            If GetSetting(myEXEname, "Param", "IspisOpcija", "0") = "2" Then NazivStavke = NazivStavke & vbLf
 
                             ' With IspisOpcija set to "2", the vbLf added above puts the options
                             ' on their own line. The first option found is joined with "-" and
@@ -157,36 +157,36 @@ Partial Module modPOSIspisi
                             ' option starts with ",".
                             dtGastro = SelectResult("SELECT NazivOpcije from OpcijeArtiklaGastro where IDGrupe=" & dtT.Rows(i).Item("OpcijaIDGrupe1") & " and IDOpcije = " & dtT.Rows(i).Item("OpcijaID1"), False, Nothing)
                             If dtGastro.Rows.Count > 0 Then
-                                jjj = jjj & "-" & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
+                                NazivStavke = NazivStavke & "-" & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
                             End If
 
                             dtGastro = SelectResult("SELECT NazivOpcije from OpcijeArtiklaGastro where IDGrupe=" & dtT.Rows(i).Item("OpcijaIDGrupe2") & " and IDOpcije = " & dtT.Rows(i).Item("OpcijaID2"), False, Nothing)
                             If dtGastro.Rows.Count > 0 Then
-                                jjj = jjj & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
+                                NazivStavke = NazivStavke & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
                             End If
 
                             dtGastro = SelectResult("SELECT NazivOpcije from OpcijeArtiklaGastro where IDGrupe=" & dtT.Rows(i).Item("OpcijaIDGrupe3") & " and IDOpcije = " & dtT.Rows(i).Item("OpcijaID3"), False, Nothing)
                             If dtGastro.Rows.Count > 0 Then
-                                jjj = jjj & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
+                                NazivStavke = NazivStavke & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
                             End If
 
                             dtGastro = SelectResult("SELECT NazivOpcije from OpcijeArtiklaGastro where IDGrupe=" & dtT.Rows(i).Item("OpcijaIDGrupe4") & " and IDOpcije = " & dtT.Rows(i).Item("OpcijaID4"), False, Nothing)
                             If dtGastro.Rows.Count > 0 Then
-                                jjj = jjj & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
+                                NazivStavke = NazivStavke & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
                             End If
 
                             dtGastro = SelectResult("SELECT NazivOpcije from OpcijeArtiklaGastro where IDGrupe=" & dtT.Rows(i).Item("OpcijaIDGrupe5") & " and IDOpcije = " & dtT.Rows(i).Item("OpcijaID5"), False, Nothing)
                             If dtGastro.Rows.Count > 0 Then
-                                jjj = jjj & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
+                                NazivStavke = NazivStavke & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
                             End If
 
                         Else
-                            jjj = Mid(CStr(dtT.Rows(i).Item("NazivArtikla")), 1, myPrinter.ZnakovaUredu).ToString()
+                            NazivStavke = Mid(CStr(dtT.Rows(i).Item("NazivArtikla")), 1, myPrinter.ZnakovaUredu).ToString()
                         End If
 
                         ' On slips the name is not written here; it goes into the combined line
                         ' further down.
-                        If IsNothing(myPrinter.ESCslip) Then IspisStavke = IspisStavke & jjj & vbLf
+                        If IsNothing(myPrinter.ESCslip) Then IspisStavke = IspisStavke & NazivStavke & vbLf
 
                         If GetSetting(myEXEname, "Param", "NaRacunuIspisujStraniNazivArtikla", "0") = "1" Then
 
@@ -292,7 +292,7 @@ Partial Module modPOSIspisi
                                     ' 40 leaves 14 characters for the right-aligned total. The
                                     ' total is Kolicina * MPC before discount, and the discount
                                     ' follows on its own line.
-                                    IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & hhh.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 26) & vbLf
+                                    IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & OznakePoreza.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 26) & vbLf
 
                                     If dtT.Rows(i).Item("Popust") <> 0 Then
                                         ' The discount line is 8 spaces, a sign, the percentage
@@ -303,7 +303,7 @@ Partial Module modPOSIspisi
                                     End If
 
                                 Else
-                                    IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & hhh.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 26) & vbLf
+                                    IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & OznakePoreza.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 26) & vbLf
 
                                     If dtT.Rows(i).Item("Popust") <> 0 Then
                                         ' The discount amount is rebuilt from the net amount:
@@ -324,7 +324,7 @@ Partial Module modPOSIspisi
                                     ' Narrow rolls shrink the quantity to 7 and use single spaces:
                                     ' 7 + 3 + 8 + 1 + 2 = 21. Example: ZnakovaUredu 32 leaves 11
                                     ' characters for the total.
-                                    IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(7) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & " " & hhh.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 21) & vbLf
+                                    IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(7) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & " " & OznakePoreza.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 21) & vbLf
 
                                     If dtT.Rows(i).Item("Popust") <> 0 Then
                                         IspisStavke = IspisStavke & "        " & IIf(dtT.Rows(i).Item("Popust") < 0, "+", "-") & Format(Math.Abs(dtT.Rows(i).Item("Popust")), "#,##0.00").PadLeft(6, " ") & "%" & Format(-dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 16, " ") & vbLf
@@ -332,7 +332,7 @@ Partial Module modPOSIspisi
 
 
                                 Else
-                                    IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(7) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & " " & hhh.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 21) & vbLf
+                                    IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(7) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & " " & OznakePoreza.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 21) & vbLf
 
                                     If dtT.Rows(i).Item("Popust") <> 0 Then
                                         IspisStavke = IspisStavke & "        " & IIf(dtT.Rows(i).Item("Popust") < 0, "+", "-") & Format(Math.Abs(dtT.Rows(i).Item("Popust")), "#,##0.00").PadLeft(6, " ") & "%" & Format(-dtT.Rows(i).Item("Iznos") / (1 - dtT.Rows(i).Item("Popust") / 100) * dtT.Rows(i).Item("Popust") / 100, "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 16, " ") & vbLf
@@ -351,7 +351,7 @@ Partial Module modPOSIspisi
                                 ' gets a negative width and throws, and the Catch returns an empty
                                 ' string for the whole bill. Example: ZnakovaUredu 80 leaves 13
                                 ' characters for the total.
-                                IspisStavke = IspisStavke & Mid(jjj, 1, 40).ToString().PadRight(40, " ") & " " & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & hhh.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 41 - 26) & vbLf
+                                IspisStavke = IspisStavke & Mid(NazivStavke, 1, 40).ToString().PadRight(40, " ") & " " & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & OznakePoreza.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 41 - 26) & vbLf
                                 ' On slips the foreign name and the promotion name were not
                                 ' written earlier, so they follow the item line here.
                                 IspisStavke = IspisStavke & IIf(NazivStraniArtikla <> "", Mid(NazivStraniArtikla, 1, myPrinter.ZnakovaUredu) & vbLf, "")
@@ -360,7 +360,7 @@ Partial Module modPOSIspisi
                                     IspisStavke = IspisStavke & "        " & IIf(dtT.Rows(i).Item("Popust") < 0, "+", "-") & Format(Math.Abs(dtT.Rows(i).Item("Popust")), "#,##0.00").PadLeft(6, " ") & "%" & Format(-dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 16, " ") & vbLf
                                 End If
                             Else
-                                IspisStavke = IspisStavke & Mid(jjj, 1, 40).ToString().PadRight(40, " ") & " " & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & hhh.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 41 - 26) & vbLf
+                                IspisStavke = IspisStavke & Mid(NazivStavke, 1, 40).ToString().PadRight(40, " ") & " " & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & OznakePoreza.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 41 - 26) & vbLf
                                 IspisStavke = IspisStavke & IIf(NazivStraniArtikla <> "", Mid(NazivStraniArtikla, 1, myPrinter.ZnakovaUredu) & vbLf, "")
                                 IspisStavke = IspisStavke & IIf(NazivAkcije <> "", Mid(NazivAkcije, 1, myPrinter.ZnakovaUredu) & vbLf, "")
                                 If dtT.Rows(i).Item("Popust") <> 0 Then
@@ -395,66 +395,66 @@ Partial Module modPOSIspisi
 
                                 If dtPorezID.Rows.Count > 0 Then
                                     If OslobodjenoPoreza Then
-                                        hhh = ""
+                                        OznakePoreza = ""
                                     Else
-                                        hhh = dtPorezID.Rows(0).Item("Kategorija")
+                                        OznakePoreza = dtPorezID.Rows(0).Item("Kategorija")
                                     End If
                                 Else
-                                    hhh = "?"
+                                    OznakePoreza = "?"
                                 End If
 
                             Else
-                                hhh = ""
+                                OznakePoreza = ""
                             End If
 
                             dtPorezID = SelectResult("select kategorija from porezipp inner join artikli on porezipp.id=artikli.pp where artikli.id=" & dtT.Rows(i).Item("IDArtikla"), False, Nothing)
 
                             If dtPorezID.Rows.Count <> 0 Then
-                                hhh = hhh & dtPorezID.Rows(0).Item("Kategorija")
+                                OznakePoreza = OznakePoreza & dtPorezID.Rows(0).Item("Kategorija")
                             Else
-                                hhh = hhh + "?"
+                                OznakePoreza = OznakePoreza + "?"
                             End If
 
                             dtPorezID = Nothing
 
-                            jjj = Mid(CStr(dtT.Rows(i).Item("NazivArtikla")), 1, myPrinter.ZnakovaUredu).ToString()
+                            NazivStavke = Mid(CStr(dtT.Rows(i).Item("NazivArtikla")), 1, myPrinter.ZnakovaUredu).ToString()
 
                             'ISPIS OPCIJA KOD KLASIČNOG RAČUNA
 
                             If GetSetting(myEXEname, "Param", "IspisOpcija", "0") <> "0" Then
 
                                 'IspisOpcije = 1 - ispis u 1 red
-                                If GetSetting(myEXEname, "Param", "IspisOpcija", "0") = "2" Then jjj = jjj & vbLf
+                                If GetSetting(myEXEname, "Param", "IspisOpcija", "0") = "2" Then NazivStavke = NazivStavke & vbLf
 
                                 dtGastro = SelectResult("SELECT NazivOpcije from OpcijeArtiklaGastro where IDGrupe=" & dtT.Rows(i).Item("OpcijaIDGrupe1") & " and IDOpcije = " & dtT.Rows(i).Item("OpcijaID1"), False, Nothing)
                                 If dtGastro.Rows.Count > 0 Then
-                                    jjj = jjj & "-" & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
+                                    NazivStavke = NazivStavke & "-" & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
                                 End If
 
                                 dtGastro = SelectResult("SELECT NazivOpcije from OpcijeArtiklaGastro where IDGrupe=" & dtT.Rows(i).Item("OpcijaIDGrupe2") & " and IDOpcije = " & dtT.Rows(i).Item("OpcijaID2"), False, Nothing)
                                 If dtGastro.Rows.Count > 0 Then
-                                    jjj = jjj & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
+                                    NazivStavke = NazivStavke & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
                                 End If
 
                                 dtGastro = SelectResult("SELECT NazivOpcije from OpcijeArtiklaGastro where IDGrupe=" & dtT.Rows(i).Item("OpcijaIDGrupe3") & " and IDOpcije = " & dtT.Rows(i).Item("OpcijaID3"), False, Nothing)
                                 If dtGastro.Rows.Count > 0 Then
-                                    jjj = jjj & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
+                                    NazivStavke = NazivStavke & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
                                 End If
 
                                 dtGastro = SelectResult("SELECT NazivOpcije from OpcijeArtiklaGastro where IDGrupe=" & dtT.Rows(i).Item("OpcijaIDGrupe4") & " and IDOpcije = " & dtT.Rows(i).Item("OpcijaID4"), False, Nothing)
                                 If dtGastro.Rows.Count > 0 Then
-                                    jjj = jjj & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
+                                    NazivStavke = NazivStavke & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
                                 End If
 
                                 dtGastro = SelectResult("SELECT NazivOpcije from OpcijeArtiklaGastro where IDGrupe=" & dtT.Rows(i).Item("OpcijaIDGrupe5") & " and IDOpcije = " & dtT.Rows(i).Item("OpcijaID5"), False, Nothing)
                                 If dtGastro.Rows.Count > 0 Then
-                                    jjj = jjj & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
+                                    NazivStavke = NazivStavke & "," & Trim(dtGastro.Rows(0).Item("NazivOpcije"))
                                 End If
                             Else
-                                jjj = Mid(CStr(dtT.Rows(i).Item("NazivArtikla")), 1, myPrinter.ZnakovaUredu).ToString()
+                                NazivStavke = Mid(CStr(dtT.Rows(i).Item("NazivArtikla")), 1, myPrinter.ZnakovaUredu).ToString()
                             End If
 
-                            If IsNothing(myPrinter.ESCslip) Then IspisStavke = IspisStavke & jjj & vbLf
+                            If IsNothing(myPrinter.ESCslip) Then IspisStavke = IspisStavke & NazivStavke & vbLf
 
                             If GetSetting(myEXEname, "Param", "NaRacunuIspisujStraniNazivArtikla", "0") = "1" Then
 
@@ -542,14 +542,14 @@ Partial Module modPOSIspisi
 
                                 If myPrinter.ZnakovaUredu >= 40 Then
                                     If dtT.Rows(i).Item("Popust") = 100 Then
-                                        IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & hhh.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 26) & vbLf
+                                        IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & OznakePoreza.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 26) & vbLf
 
                                         If dtT.Rows(i).Item("Popust") <> 0 Then
                                             IspisStavke = IspisStavke & "        " & IIf(dtT.Rows(i).Item("Popust") < 0, "+", "-") & Format(Math.Abs(dtT.Rows(i).Item("Popust")), "#,##0.00").PadLeft(6, " ") & "%" & Format(-dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 16, " ") & vbLf
                                         End If
 
                                     Else
-                                        IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & hhh.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 26) & vbLf
+                                        IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & OznakePoreza.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 26) & vbLf
 
                                         If dtT.Rows(i).Item("Popust") <> 0 Then
                                             IspisStavke = IspisStavke & "        " & IIf(dtT.Rows(i).Item("Popust") < 0, "+", "-") & Format(Math.Abs(dtT.Rows(i).Item("Popust")), "#,##0.00").PadLeft(6, " ") & "%" & Format(-dtT.Rows(i).Item("Iznos") / (1 - dtT.Rows(i).Item("Popust") / 100) * dtT.Rows(i).Item("Popust") / 100, "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 16, " ") & vbLf
@@ -559,7 +559,7 @@ Partial Module modPOSIspisi
                                 Else
                                     If dtT.Rows(i).Item("Popust") = 100 Then
 
-                                        IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(7) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & " " & hhh.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 21) & vbLf
+                                        IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(7) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & " " & OznakePoreza.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 21) & vbLf
 
                                         If dtT.Rows(i).Item("Popust") <> 0 Then
                                             IspisStavke = IspisStavke & "        " & IIf(dtT.Rows(i).Item("Popust") < 0, "+", "-") & Format(Math.Abs(dtT.Rows(i).Item("Popust")), "#,##0.00").PadLeft(6, " ") & "%" & Format(-dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 16, " ") & vbLf
@@ -567,7 +567,7 @@ Partial Module modPOSIspisi
 
                                     Else
 
-                                        IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(7) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & " " & hhh.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 21) & vbLf
+                                        IspisStavke = IspisStavke & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(7) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & " " & OznakePoreza.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 21) & vbLf
 
                                         If dtT.Rows(i).Item("Popust") <> 0 Then
                                             IspisStavke = IspisStavke & "        " & IIf(dtT.Rows(i).Item("Popust") < 0, "+", "-") & Format(Math.Abs(dtT.Rows(i).Item("Popust")), "#,##0.00").PadLeft(6, " ") & "%" & Format(-dtT.Rows(i).Item("Iznos") / (1 - dtT.Rows(i).Item("Popust") / 100) * dtT.Rows(i).Item("Popust") / 100, "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 16, " ") & vbLf
@@ -578,14 +578,14 @@ Partial Module modPOSIspisi
 
                             Else
                                 If dtT.Rows(i).Item("Popust") = 100 Then
-                                    IspisStavke = IspisStavke & Mid(jjj, 1, 40).ToString().PadRight(40, " ") & " " & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & hhh.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 41 - 26) & vbLf
+                                    IspisStavke = IspisStavke & Mid(NazivStavke, 1, 40).ToString().PadRight(40, " ") & " " & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & OznakePoreza.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 41 - 26) & vbLf
                                     IspisStavke = IspisStavke & IIf(NazivStraniArtikla <> "", Mid(NazivStraniArtikla, 1, myPrinter.ZnakovaUredu) & vbLf, "")
                                     IspisStavke = IspisStavke & IIf(NazivAkcije <> "", Mid(NazivAkcije, 1, myPrinter.ZnakovaUredu) & vbLf, "")
                                     If dtT.Rows(i).Item("Popust") <> 0 Then
                                         IspisStavke = IspisStavke & "        " & IIf(dtT.Rows(i).Item("Popust") < 0, "+", "-") & Format(Math.Abs(dtT.Rows(i).Item("Popust")), "#,##0.00").PadLeft(6, " ") & "%" & Format(-dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 16, " ") & vbLf
                                     End If
                                 Else
-                                    IspisStavke = IspisStavke & Mid(jjj, 1, 40).ToString().PadRight(40, " ") & " " & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & hhh.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 41 - 26) & vbLf
+                                    IspisStavke = IspisStavke & Mid(NazivStavke, 1, 40).ToString().PadRight(40, " ") & " " & Format(dtT.Rows(i).Item("Kolicina"), "#,##0.000").ToString().PadLeft(10) & " x " & Format(dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(8) & "   " & OznakePoreza.ToString().PadRight(2) & Format(dtT.Rows(i).Item("Kolicina") * dtT.Rows(i).Item("MPC"), "#,##0.00").ToString().PadLeft(myPrinter.ZnakovaUredu - 41 - 26) & vbLf
                                     IspisStavke = IspisStavke & IIf(NazivStraniArtikla <> "", Mid(NazivStraniArtikla, 1, myPrinter.ZnakovaUredu) & vbLf, "")
                                     IspisStavke = IspisStavke & IIf(NazivAkcije <> "", Mid(NazivAkcije, 1, myPrinter.ZnakovaUredu) & vbLf, "")
                                     If dtT.Rows(i).Item("Popust") <> 0 Then
