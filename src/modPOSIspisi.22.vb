@@ -525,16 +525,16 @@ Partial Module modPOSIspisi
             Dim spojenaUsluga As Boolean = False
             Dim spojenaOdjela As Long = 0
             Dim spojenaIznOdjela As Decimal = 0
-            Dim gusti As Boolean = False
+            Dim IspisiEAN As Boolean = False
 
             ' The Sort 4 query returns department totals with no EAN column, so barcode printing
             ' must stay off there. Reading Item("EAN") on that table would throw and the whole
             ' report would become an empty string.
             If Sort <> 4 Then
                 If GetSetting(myEXEname, "Param", "IspisiEANNaObracunu", "0") = "1" Then
-                    gusti = True
+                    IspisiEAN = True
                 Else
-                    gusti = False
+                    IspisiEAN = False
                 End If
             End If
 
@@ -594,7 +594,7 @@ Partial Module modPOSIspisi
                     ' the rest for the amount. For example, 42 columns gives 20 + 10 + 12. The
                     ' amount column width is ZnakovaUredu - 30, so both widths must change
                     ' together.
-                    If gusti = True And Sort <> 4 Then
+                    If IspisiEAN = True And Sort <> 4 Then
                         Dim EAN As String = ""
                         If IsDBNull(dtArtikli.Rows(i).Item("EAN")) Then EAN = "" Else EAN = dtArtikli.Rows(i).Item("EAN")
                         ' A barcode longer than 4 characters goes on its own line under the item.
@@ -631,7 +631,7 @@ Partial Module modPOSIspisi
                     ' format has no group separator so that 1234.5 prints as "1234.500", exactly 8
                     ' characters. Below 20 columns PadLeft gets a negative width and throws, which
                     ' empties the report.
-                    If gusti = True And Sort <> 4 Then
+                    If IspisiEAN = True And Sort <> 4 Then
                         Dim EAN As String = ""
                         If IsDBNull(dtArtikli.Rows(i).Item("EAN")) Then EAN = "" Else EAN = dtArtikli.Rows(i).Item("EAN")
                         If Len(EAN) > 4 Then
@@ -690,9 +690,9 @@ Partial Module modPOSIspisi
             ' Barcode printing is read again because the hotel query always has an EAN column,
             ' even when the main list used Sort 4.
             If GetSetting(myEXEname, "Param", "IspisiEANNaObracunu", "0") = "1" Then
-                gusti = True
+                IspisiEAN = True
             Else
-                gusti = False
+                IspisiEAN = False
             End If
 
             ' Hotel rows are always grouped by department, whatever Sort is, and they rely on the
@@ -722,7 +722,7 @@ Partial Module modPOSIspisi
 
                 'PRODUENI NAZIV
                 If myPrinter.ZnakovaUredu >= 40 Then
-                    If gusti = True Then
+                    If IspisiEAN = True Then
                         Dim EAN As String = ""
                         If IsDBNull(dtMinibar.Rows(i).Item("EAN")) Then EAN = "" Else EAN = dtMinibar.Rows(i).Item("EAN")
                         If Len(EAN) > 4 Then
@@ -742,7 +742,7 @@ Partial Module modPOSIspisi
                                         & Format(dtMinibar.Rows(i).Item("Izn"), "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 30) & vbNewLine
                     End If
                 Else
-                    If gusti = True Then
+                    If IspisiEAN = True Then
                         Dim EAN As String = ""
                         If IsDBNull(dtMinibar.Rows(i).Item("EAN")) Then EAN = "" Else EAN = dtMinibar.Rows(i).Item("EAN")
                         If Len(EAN) > 4 Then
