@@ -21,7 +21,7 @@ Partial Module modPOSIspisi
         Dim OIB As String = ""
         Dim BrojUgovora As String = ""
         Dim Drzava As String = ""
-        Dim Bananas As Boolean = False
+        Dim IspisObicnogRacuna As Boolean = False
         Dim IspisiUgovorniIznos As Boolean = False
         Dim RacunZaFirmu As Boolean = False
         Dim NijeUSusPDV As Boolean = False
@@ -193,7 +193,7 @@ Partial Module modPOSIspisi
 
             ' Only the first payment row decides the kind of document, because the query above
             ' returns one row per payment. Vrsta 3 sets IspisiUgovorniIznos and reads the customer
-            ' from Adresar. Every other case sets Bananas, so exactly one of the two print
+            ' from Adresar. Every other case sets IspisObicnogRacuna, so exactly one of the two print
             ' branches below runs.
             If tmpData.Rows(0).Item("Kupac") <> 0 Then
                 If tmpData.Rows(0).Item("Vrsta") = 3 Then
@@ -217,7 +217,7 @@ Partial Module modPOSIspisi
 
 
                     RacunZaFirmu = True
-                    Bananas = True
+                    IspisObicnogRacuna = True
                     IDKupca = tmpData.Rows(0).Item("Kupac")
                     ' Non-contract customers come from AdresarEvidencijski of this sale's shop. If
                     ' the row is missing, the customer fields stay blank but RacunZaFirmu stays
@@ -234,9 +234,9 @@ Partial Module modPOSIspisi
                 End If
             Else
                 ' No customer: the retail invoice without a company block, still printed through
-                ' the Bananas branch.
+                ' the IspisObicnogRacuna branch.
                 RacunZaFirmu = False
-                Bananas = True
+                IspisObicnogRacuna = True
             End If
 
             If mZakljuceni = False Then
@@ -442,7 +442,7 @@ Partial Module modPOSIspisi
                 End If
             End If
 
-            If Bananas = True Then
+            If IspisObicnogRacuna = True Then
                 Dim myDocument As New rptRacuniKopija
                 myDocument.Subreports("subrptplacanjenaracunu").SetDataSource(tmpData1)
                 myDocument.Subreports("subrptporezi").SetDataSource(tmpData2)
