@@ -117,22 +117,22 @@ Partial Module modPOSIspisi
                                     p.Print("  Loyalty bonus")
                                 ElseIf LoyalityMojCaffe = True Then
                                     p.Print("  Loyalty program: www.mojcaffe.com")
-                                    Dim Twaters As String
+                                    Dim BikKod As String
                                     Dim xx As Integer
-                                    Twaters = ""
+                                    BikKod = ""
                                     For xx = 1 To Len(Odgovor)
-                                        Twaters = Twaters & Mid(Odgovor, xx, 1)
+                                        BikKod = BikKod & Mid(Odgovor, xx, 1)
                                         ' Appends a dash after every fourth character, since
                                         ' integer and real division agree only for multiples of 4.
                                         ' Example: "ABCDEFGH" prints as "ABCD-EFGH-", so a length
                                         ' that is a multiple of 4 ends with a dash.
-                                        If xx \ 4 = xx / 4 Then Twaters = Twaters & "-"
+                                        If xx \ 4 = xx / 4 Then BikKod = BikKod & "-"
                                     Next xx
                                     ' Enlarged and bold only for the code line, then restored by
                                     ' the same step.
                                     p.FontSize = p.FontSize + 2
                                     p.FontBold = True
-                                    p.Print("  BIK: " & Twaters)
+                                    p.Print("  BIK: " & BikKod)
                                     p.FontSize = p.FontSize - 2
                                     p.FontBold = False
                                 End If
