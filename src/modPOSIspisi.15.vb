@@ -60,7 +60,7 @@ Partial Module modPOSIspisi
             dS2 = Nothing
 
             ' A dashed rule is used when adjustment lines follow, and a double rule when none do.
-            If CDec(Povećanje) <> 0 Or CDec(Postotak) <> 0 Then
+            If Povećanje <> 0 Or Postotak <> 0 Then
                 For i As Integer = 1 To myPrinter.ZnakovaUredu
                     mTekst = mTekst & "-"
                 Next
@@ -74,13 +74,13 @@ Partial Module modPOSIspisi
 
             ' A negative item sum is printed as a surcharge in absolute value. The padding leaves
             ' 18 characters for the label.
-            If CDec(Povećanje) < 0 Then
+            If Povećanje < 0 Then
                 mTekst = mTekst & My.Resources.POVEĆANJE_STAVAKA & Format(Math.Abs(Povećanje), "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 18) & vbLf
                 For i As Integer = 1 To myPrinter.ZnakovaUredu
                     mTekst = mTekst & "="
                 Next
                 mTekst = mTekst & vbLf
-            ElseIf CDec(Povećanje) > 0 Then
+            ElseIf Povećanje > 0 Then
                 mTekst = mTekst & My.Resources.POPUST_STAVAKA & Format(Povećanje, "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 18) & vbLf
                 For i As Integer = 1 To myPrinter.ZnakovaUredu
                     mTekst = mTekst & "="
@@ -90,7 +90,7 @@ Partial Module modPOSIspisi
 
             ' The subtotal appears only when both item-level and bill-level adjustments exist. It
             ' shows the amount after item discounts and before the bill discount.
-            If (CDec(Povećanje) < 0 Or CDec(Povećanje) > 0) And (CDec(Postotak) < 0 Or CDec(Postotak) > 0) Then
+            If (Povećanje < 0 Or Povećanje > 0) And (Postotak < 0 Or Postotak > 0) Then
                 mTekst = mTekst & My.Resources.MEĐUZBROJ & Format(Math.Abs(dS.Rows(0).Item("Iznos")), "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 10) & vbLf
                 For i As Integer = 1 To myPrinter.ZnakovaUredu
                     mTekst = mTekst & "="
@@ -100,13 +100,13 @@ Partial Module modPOSIspisi
 
             ' A negative header Popust yields a negative Postotak, which is printed as a bill
             ' surcharge. The padding leaves 17 characters for the label.
-            If CDec(Postotak) < 0 Then
+            If Postotak < 0 Then
                 mTekst = mTekst & My.Resources.POVEĆANJE_RAČUNA & Format(Math.Abs(Postotak), "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 17) & vbLf
                 For i As Integer = 1 To myPrinter.ZnakovaUredu
                     mTekst = mTekst & "="
                 Next
                 mTekst = mTekst & vbLf
-            ElseIf CDec(Postotak) > 0 Then
+            ElseIf Postotak > 0 Then
                 mTekst = mTekst & My.Resources.POPUST_RAČUNA & Format(Postotak, "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 17) & vbLf
                 For i As Integer = 1 To myPrinter.ZnakovaUredu
                     mTekst = mTekst & "="
