@@ -313,7 +313,7 @@ Partial Module modPOSIspisi
             Dim dimensions As Double = 570
             ' Every image is scaled to about 475 dots wide (570 / 1.2). For example, a
             ' 265-pixel-wide image gives a scale of about 1.79.
-            Dim scale As Double = CDbl(dimensions / CDbl((bm.Width * 1.2)))
+            Dim scale As Double = dimensions / (bm.Width * 1.2)
             ' ll_width holds the scaled height and ll_height the scaled width. The loops therefore
             ' fill dots row by row, with the scaled width per row.
             Dim ll_width As Integer = CInt((bm.Height * scale))
