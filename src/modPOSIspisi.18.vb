@@ -354,7 +354,6 @@ Partial Module modPOSIspisi
 
     Private Function Kreiraj2DBarcode(BarcodeData As String) As Image
         Dim orgBM As Image = Nothing
-        Dim img As Image = Nothing
         Try
 
             Dim qrEncoder = New Gma.QrCodeNet.Encoding.QrEncoder(Gma.QrCodeNet.Encoding.ErrorCorrectionLevel.H)
@@ -369,16 +368,13 @@ Partial Module modPOSIspisi
 
             ' The image is scaled to a fixed 150x150 whatever the module count, so longer data
             ' gives smaller modules. Any failure returns Nothing.
-            img = New Bitmap(orgBM, New Size(New Point(150, 150)))
-            Return img
+            Return New Bitmap(orgBM, New Size(New Point(150, 150)))
         Catch ex As Exception
             Return Nothing
         End Try
     End Function
 
     Public Function KrajIspisa() As String
-
-        Dim Pomak As String
 
         Dim Tekst As String = ""
 
@@ -396,17 +392,13 @@ Partial Module modPOSIspisi
                 Next
             End If
 
-            Pomak = Tekst & vbLf
-
-            Return Pomak
+            Return Tekst & vbLf
 
         Catch ex As Exception
             ' If building the cut sequence fails, the feeds collected so far are still returned
             ' with a trailing line feed.
             Poruka(My.Resources.ESC_SEKVENCA_ZA_NOŽ_NIJE_POSTA0)
-            Pomak = Tekst & vbLf
-
-            Return Pomak
+            Return Tekst & vbLf
 
         End Try
 
