@@ -169,9 +169,9 @@ Partial Module modPOSIspisi
                         ' Reads Rows(0) without a row check, so the item must still exist in
                         ' Artikli. Otherwise the outer Catch ends the listing.
                         If GetSetting(myEXEname, "Param", "NaRacunuIspisujStraniNazivArtikla", "0") = "1" Then
-                            Dim Drenaza As DataTable = SelectResult("Select StraniNaziv from Artikli where ID=" & ds.Rows(i).Item("IDArtikla"), False, Nothing)
-                            If Len(Drenaza.Rows(0).Item("StraniNaziv")) <> 0 Then
-                                STamp = Mid(Drenaza.Rows(0).Item("StraniNaziv"), 1, myPrinter.ZnakovaUredu).ToString
+                            Dim dtStraniNaziv As DataTable = SelectResult("Select StraniNaziv from Artikli where ID=" & ds.Rows(i).Item("IDArtikla"), False, Nothing)
+                            If Len(dtStraniNaziv.Rows(0).Item("StraniNaziv")) <> 0 Then
+                                STamp = Mid(dtStraniNaziv.Rows(0).Item("StraniNaziv"), 1, myPrinter.ZnakovaUredu).ToString
                                 If IsNothing(myPrinter.ESCslip) Then
                                     p.Print(STamp)
                                 End If
@@ -389,9 +389,9 @@ Partial Module modPOSIspisi
                                 p.Print(s)
                             End If
                             If GetSetting(myEXEname, "Param", "NaRacunuIspisujStraniNazivArtikla", "0") = "1" Then
-                                Dim Drenaza4 As DataTable = SelectResult("Select StraniNaziv from Artikli where ID=" & ds.Rows(i).Item("IDArtikla"), False, Nothing)
-                                If Len(Drenaza4.Rows(0).Item("StraniNaziv")) <> 0 Then
-                                    STamp = Mid(Drenaza4.Rows(0).Item("StraniNaziv"), 1, myPrinter.ZnakovaUredu).ToString
+                                Dim dtStraniNaziv As DataTable = SelectResult("Select StraniNaziv from Artikli where ID=" & ds.Rows(i).Item("IDArtikla"), False, Nothing)
+                                If Len(dtStraniNaziv.Rows(0).Item("StraniNaziv")) <> 0 Then
+                                    STamp = Mid(dtStraniNaziv.Rows(0).Item("StraniNaziv"), 1, myPrinter.ZnakovaUredu).ToString
                                     If IsNothing(myPrinter.ESCslip) Then
                                         p.Print(STamp)
                                     End If
