@@ -248,18 +248,18 @@ Partial Module modPOSIspisi
         br = New BinaryWriter(mem)
 
         ' ESC @ resets the printer, which also clears any bold or other mode set earlier.
-        br.Write(CChar(ChrW(27)))
-        br.Write(CChar(ChrW(64)))
+        br.Write(ChrW(27))
+        br.Write(ChrW(64))
         ' ESC 3 24 sets the line spacing to 24 dots so consecutive stripes touch without gaps.
-        br.Write(CChar(ChrW(27)))
-        br.Write(CChar(ChrW(51)))
+        br.Write(ChrW(27))
+        br.Write(ChrW(51))
         br.Write(CByte(24))
 
         While row < mBit.Height
-            br.Write(CChar(ChrW(27)))
+            br.Write(ChrW(27))
             ' ESC * 33 selects 24-dot double-density mode. The next two bytes give the column
             ' count, low byte first.
-            br.Write(CChar(ChrW(42)))
+            br.Write(ChrW(42))
             br.Write(CByte(33))
             br.Write(mNewWidth(0))
             br.Write(mNewWidth(1))
@@ -287,12 +287,12 @@ Partial Module modPOSIspisi
             Next col
 
             row += 24
-            br.Write(CChar(ChrW(10)))
+            br.Write(ChrW(10))
         End While
 
         ' Sets line spacing to 30 dots for the text that follows.
-        br.Write(CChar(ChrW(27)))
-        br.Write(CChar(ChrW(51)))
+        br.Write(ChrW(27))
+        br.Write(ChrW(51))
         br.Write(CByte(30))
 
         br.Flush()
