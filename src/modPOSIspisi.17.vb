@@ -230,7 +230,7 @@ Partial Module modPOSIspisi
         Dim mNewWidth As Byte()
         Dim mBit As BitmapData
         Dim mDots As BitArray
-        Dim actk As Integer
+        Dim dotIndex As Integer
         Dim row As Integer
         Dim br As BinaryWriter
         Dim mem As System.IO.MemoryStream
@@ -271,12 +271,12 @@ Partial Module modPOSIspisi
                     For YB As Integer = 0 To 7
                         ' row is always a multiple of 24, so this reads dot row row + XB*8 + YB of
                         ' column col.
-                        actk = ((row \ 8 + XB) * 8 + YB) * mBit.Width + col
+                        dotIndex = ((row \ 8 + XB) * 8 + YB) * mBit.Width + col
                         Dim Dot As Boolean = False
 
                         ' Rows past the bottom of the image in the last stripe print blank.
-                        If actk < mDots.Length Then
-                            Dot = mDots(actk)
+                        If dotIndex < mDots.Length Then
+                            Dot = mDots(dotIndex)
                         End If
 
                         _byte = _byte Or CByte(If(Dot, 1 << (7 - YB), 0))
