@@ -15,7 +15,7 @@ Partial Module modPOSIspisi
         End If
         Dim DatT As DataTable = Nothing
         Dim Ispis As String = ""
-        Dim NeOpOsnovica As String = ""
+        Dim NeoporNapomena As String = ""
         Dim TxtNaziv As String = ""
         Dim StraniNaziv As String = ""
         Dim NazivAkcije As String = ""
@@ -319,18 +319,18 @@ Partial Module modPOSIspisi
                         If KatPP.Rows.Count > 0 Then
                             If BezPoreza Then
                                 Kateg = ""
-                                NeOpOsnovica = ""
+                                NeoporNapomena = ""
                             Else
                                 Kateg = KatPP.Rows(0).Item("Kategorija")
-                                NeOpOsnovica = KatPP.Rows(0).Item("neopornapomena")
+                                NeoporNapomena = KatPP.Rows(0).Item("neopornapomena")
                             End If
                         Else
                             Kateg = "?"
-                            NeOpOsnovica = ""
+                            NeoporNapomena = ""
                         End If
                     Else
                         Kateg = ""
-                        NeOpOsnovica = ""
+                        NeoporNapomena = ""
                     End If
 
                     ' The PP category, or "?" when the article has none, is appended even under
@@ -368,8 +368,8 @@ Partial Module modPOSIspisi
                             ' 10 quantity) whatever ZnakovaUredu is.
                             Ispis = Ispis & TxtNaziv & _
                               "  " & Format((DatT.Rows(Slog).Item("Kolicina")), "#,##0.000").ToString.PadLeft(10) & vbLf
-                            If Len(NeOpOsnovica) > 0 Then
-                                Ispis = Ispis & NeOpOsnovica & vbLf
+                            If Len(NeoporNapomena) > 0 Then
+                                Ispis = Ispis & NeoporNapomena & vbLf
                             End If
                         Else
                             ' Slip layout without prices: a 40-column name, two spaces, then the
@@ -378,8 +378,8 @@ Partial Module modPOSIspisi
                             ' PadLeft throw.
                             Ispis = Ispis & Mid(TxtNaziv, 1, 40).PadRight(40, " ") & _
                              "  " & Format((DatT.Rows(Slog).Item("Kolicina")), "#,##0.000").ToString.PadLeft(myPrinter.ZnakovaUredu - 10 - 42) & vbLf
-                            If Len(NeOpOsnovica) > 0 Then
-                                Ispis = Ispis & NeOpOsnovica & vbLf
+                            If Len(NeoporNapomena) > 0 Then
+                                Ispis = Ispis & NeoporNapomena & vbLf
                             End If
                         End If
 
@@ -392,8 +392,8 @@ Partial Module modPOSIspisi
                         ' two follow it. The descriptions are not printed on slips at all.
                         If IsNothing(myPrinter.ESCslip) Then
                             Ispis = Ispis & TxtNaziv & vbLf
-                            If Len(NeOpOsnovica) > 0 Then
-                                Ispis = Ispis & NeOpOsnovica & vbLf
+                            If Len(NeoporNapomena) > 0 Then
+                                Ispis = Ispis & NeoporNapomena & vbLf
                             End If
                         End If
 
@@ -540,18 +540,18 @@ Partial Module modPOSIspisi
                             If KatPDV.Rows.Count > 0 Then
                                 If BezPoreza Then
                                     Kateg = ""
-                                    NeOpOsnovica = ""
+                                    NeoporNapomena = ""
                                 Else
                                     Kateg = KatPDV.Rows(0).Item("Kategorija")
-                                    NeOpOsnovica = KatPDV.Rows(0).Item("neopornapomena")
+                                    NeoporNapomena = KatPDV.Rows(0).Item("neopornapomena")
                                 End If
                             Else
                                 Kateg = "?"
-                                NeOpOsnovica = ""
+                                NeoporNapomena = ""
                             End If
                         Else
                             Kateg = ""
-                            NeOpOsnovica = ""
+                            NeoporNapomena = ""
                         End If
 
                         KatPDV = SelectResult("select kategorija from porezipp inner join artikli on porezipp.id=artikli.pp where artikli.id=" & DatT.Rows(Slog).Item("IDArtikla"), False, Nothing)
@@ -582,14 +582,14 @@ Partial Module modPOSIspisi
                             If IsNothing(myPrinter.ESCslip) Then
                                 Ispis = Ispis & TxtNaziv & _
                             "  " & Format((DatT.Rows(Slog).Item("Kolicina")), "#,##0.000").ToString.PadLeft(10) & vbLf
-                                If Len(NeOpOsnovica) > 0 Then
-                                    Ispis = Ispis & NeOpOsnovica & vbLf
+                                If Len(NeoporNapomena) > 0 Then
+                                    Ispis = Ispis & NeoporNapomena & vbLf
                                 End If
                             Else
                                 Ispis = Ispis & Mid(TxtNaziv, 1, 40).PadRight(40, " ") & _
                                  "  " & Format((DatT.Rows(Slog).Item("Kolicina")), "#,##0.000").ToString.PadLeft(myPrinter.ZnakovaUredu - 10 - 42) & vbLf
-                                If Len(NeOpOsnovica) > 0 Then
-                                    Ispis = Ispis & NeOpOsnovica & vbLf
+                                If Len(NeoporNapomena) > 0 Then
+                                    Ispis = Ispis & NeoporNapomena & vbLf
                                 End If
                             End If
 
@@ -597,8 +597,8 @@ Partial Module modPOSIspisi
                             TxtNaziv = Mid((DatT.Rows(Slog).Item("NazivArtikla")), 1, myPrinter.ZnakovaUredu).ToString
                             If IsNothing(myPrinter.ESCslip) Then
                                 Ispis = Ispis & TxtNaziv & vbLf
-                                If Len(NeOpOsnovica) > 0 Then
-                                    Ispis = Ispis & NeOpOsnovica & vbLf
+                                If Len(NeoporNapomena) > 0 Then
+                                    Ispis = Ispis & NeoporNapomena & vbLf
                                 End If
                             End If
 
