@@ -66,7 +66,7 @@ Partial Module modPOSIspisi
         Dim PlacanjeRows As DataTable = Nothing
         Dim IDOrg As Int64 = 0
         Dim Virman, R1B As Boolean : Virman = False : R1B = False
-        Dim OZNAPRze, OZNSOBe As String : OZNAPRze = "" : OZNSOBe = ""
+        Dim ImeOperatera, OperaterOpsirno As String : ImeOperatera = "" : OperaterOpsirno = ""
         Dim BrRacuna As String = ""
         Dim naknadno As Boolean = False
         Dim izlaz As String = ""
@@ -84,11 +84,11 @@ Partial Module modPOSIspisi
         ' missing row throws.
         Operateri = SelectResult("Select ImeOperatera,ImeOper,PrezimeOper from Operateri where ID=" & RacunRows.Rows(0)("Operater"))
         If Operateri.Rows.Count > 0 Then
-            OZNAPRze = Operateri.Rows(0)("ImeOperatera")
-            OZNSOBe = Operateri.Rows(0)("ImeOper") & " " & Operateri.Rows(0)("PrezimeOper")
+            ImeOperatera = Operateri.Rows(0)("ImeOperatera")
+            OperaterOpsirno = Operateri.Rows(0)("ImeOper") & " " & Operateri.Rows(0)("PrezimeOper")
         Else
-            OZNAPRze = "???"
-            OZNSOBe = "???"
+            ImeOperatera = "???"
+            OperaterOpsirno = "???"
         End If
 
         If Len(RacunRows.Rows(0)("ParagonBrRacun")) > 0 Then
@@ -114,7 +114,7 @@ Partial Module modPOSIspisi
         ' runs for them, whatever IspisCR returns.
         If Not KontrolnaTraka Then
             If Virman And (read_opt(1, 2) = "1" Or read_opt(1, 3) = "1") Then
-                If IspisCR(IDRačuna, OslobodjenoPoreza, Zakljuceni, Kopija, OZNSOBe) Then myPrinter.ZnakovaUredu = ZnakovaUreduPrije : Exit Sub
+                If IspisCR(IDRačuna, OslobodjenoPoreza, Zakljuceni, Kopija, OperaterOpsirno) Then myPrinter.ZnakovaUredu = ZnakovaUreduPrije : Exit Sub
                 myPrinter.ZnakovaUredu = ZnakovaUreduPrije
                 Exit Sub
             End If
@@ -300,7 +300,7 @@ Partial Module modPOSIspisi
                 ' receipts the operator name is added as well.
                 If PlacanjaRows.Rows(0)("Vrsta") = 2 Or PlacanjaRows.Rows(0)("Vrsta") = 3 Then
                     If (Virman Or VratiIDR) Then
-                        izlaz = izlaz & POSIspis(Trailer(True, True, OZNSOBe, True, IDRačuna), True)
+                        izlaz = izlaz & POSIspis(Trailer(True, True, OperaterOpsirno, True, IDRačuna), True)
                     Else
                         izlaz = izlaz & POSIspis(Trailer(True, False, "", False, IDRačuna), True)
                     End If
