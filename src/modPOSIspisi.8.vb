@@ -38,7 +38,7 @@ Partial Module modPOSIspisi
         Dim Opis1 As String = "" : Dim Opis2 As String = "" : Dim Opis3 As String = "" : Dim Opis4 As String = "" : Dim Opis5 As String = ""
         Dim BarCode As String
         Dim StrUkVeza As String = ""
-        Dim STamp As String = ""
+        Dim StraniNaziv As String = ""
 
         If GetSetting(myEXEname, "Param", "NeIspisujStavkeSNula", "0") = "1" Then
             StrUkVeza = " and H_Stavke.Iznos <> 0 "
@@ -85,7 +85,7 @@ Partial Module modPOSIspisi
                 p.Print(DetaljnoStavkeTekst)
             Else
                 For i = 0 To ds.Rows.Count - 1
-                    STamp = ""
+                    StraniNaziv = ""
                     NazivAkcije = ""
 
                     If ds1.Rows(0).Item("Iznos") = 0 Then
@@ -171,9 +171,9 @@ Partial Module modPOSIspisi
                         If GetSetting(myEXEname, "Param", "NaRacunuIspisujStraniNazivArtikla", "0") = "1" Then
                             Dim dtStraniNaziv As DataTable = SelectResult("Select StraniNaziv from Artikli where ID=" & ds.Rows(i).Item("IDArtikla"), False, Nothing)
                             If Len(dtStraniNaziv.Rows(0).Item("StraniNaziv")) <> 0 Then
-                                STamp = Mid(dtStraniNaziv.Rows(0).Item("StraniNaziv"), 1, myPrinter.ZnakovaUredu).ToString
+                                StraniNaziv = Mid(dtStraniNaziv.Rows(0).Item("StraniNaziv"), 1, myPrinter.ZnakovaUredu).ToString
                                 If IsNothing(myPrinter.ESCslip) Then
-                                    p.Print(STamp)
+                                    p.Print(StraniNaziv)
                                 End If
                             End If
                         End If
@@ -304,7 +304,7 @@ Partial Module modPOSIspisi
                             p.Write(stopaPDV.ToString())
                             If ds.Rows(i).Item("Popust") = 100 Then
                                 POSDesno(Format(ds.Rows(i).Item("Kolicina") * ds.Rows(i).Item("MPC"), "#,##0.00").ToString)
-                                If STamp <> "" Then p.Print(STamp)
+                                If StraniNaziv <> "" Then p.Print(StraniNaziv)
                                 If NazivAkcije <> "" Then p.Print(NazivAkcije)
                                 If ds.Rows(i).Item("Popust") <> 0 Then
                                     p.CurrentX = 1000
@@ -313,7 +313,7 @@ Partial Module modPOSIspisi
                                 End If
                             Else
                                 POSDesno(Format(ds.Rows(i).Item("Kolicina") * ds.Rows(i).Item("MPC"), "#,##0.00").ToString)
-                                If STamp <> "" Then p.Print(STamp)
+                                If StraniNaziv <> "" Then p.Print(StraniNaziv)
                                 If NazivAkcije <> "" Then p.Print(NazivAkcije)
                                 If ds.Rows(i).Item("Popust") <> 0 Then
                                     p.CurrentX = 1000
@@ -391,9 +391,9 @@ Partial Module modPOSIspisi
                             If GetSetting(myEXEname, "Param", "NaRacunuIspisujStraniNazivArtikla", "0") = "1" Then
                                 Dim dtStraniNaziv As DataTable = SelectResult("Select StraniNaziv from Artikli where ID=" & ds.Rows(i).Item("IDArtikla"), False, Nothing)
                                 If Len(dtStraniNaziv.Rows(0).Item("StraniNaziv")) <> 0 Then
-                                    STamp = Mid(dtStraniNaziv.Rows(0).Item("StraniNaziv"), 1, myPrinter.ZnakovaUredu).ToString
+                                    StraniNaziv = Mid(dtStraniNaziv.Rows(0).Item("StraniNaziv"), 1, myPrinter.ZnakovaUredu).ToString
                                     If IsNothing(myPrinter.ESCslip) Then
-                                        p.Print(STamp)
+                                        p.Print(StraniNaziv)
                                     End If
                                 End If
                             End If
@@ -498,7 +498,7 @@ Partial Module modPOSIspisi
                                 p.Write(stopaPDV.ToString())
                                 If ds.Rows(i).Item("Popust") = 100 Then
                                     POSDesno(Format(ds.Rows(i).Item("Kolicina") * ds.Rows(i).Item("MPC"), "#,##0.00").ToString)
-                                    If STamp <> "" Then p.Print(STamp)
+                                    If StraniNaziv <> "" Then p.Print(StraniNaziv)
                                     If NazivAkcije <> "" Then p.Print(NazivAkcije)
                                     If ds.Rows(i).Item("Popust") <> 0 Then
                                         p.CurrentX = 1000
@@ -507,7 +507,7 @@ Partial Module modPOSIspisi
                                     End If
                                 Else
                                     POSDesno(Format(ds.Rows(i).Item("Kolicina") * ds.Rows(i).Item("MPC"), "#,##0.00").ToString)
-                                    If STamp <> "" Then p.Print(STamp)
+                                    If StraniNaziv <> "" Then p.Print(StraniNaziv)
                                     If NazivAkcije <> "" Then p.Print(NazivAkcije)
                                     If ds.Rows(i).Item("Popust") <> 0 Then
                                         p.CurrentX = 1000
