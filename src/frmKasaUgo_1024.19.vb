@@ -245,7 +245,7 @@ Partial Public Class frmKasaUgo_1024
     ''' recolours all four from whichever tab is checked. The checked tab gets light back and dark
     ''' text, the others the reverse.
     ''' </summary>
-    Private Sub rbLayer1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbLayer1.CheckedChanged, rbLayer2.CheckedChanged, rbLayer3.CheckedChanged, rbLayer4.CheckedChanged
+    Private Sub rbLayer_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbLayer1.CheckedChanged, rbLayer2.CheckedChanged, rbLayer3.CheckedChanged, rbLayer4.CheckedChanged
         If rbLayer1.Checked = True Then
             rbLayer1.BackColor = Color.FromArgb(255, 255, 192)
             rbLayer1.ForeColor = Color.FromArgb(64, 0, 0)

@@ -113,7 +113,7 @@ Partial Public Class frmKasaUgo_1024
         End If
     End Sub
 
-    Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEAN.LostFocus
+    Private Sub txtEAN_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEAN.LostFocus
         ' This keeps the keyboard and scanner input going to the code field.
         txtEAN.Focus()
     End Sub

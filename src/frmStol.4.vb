@@ -318,7 +318,7 @@ Partial Class frmStol
         Seconds = 0
         cekaj_dugi_klik = True
     End Sub
-    Private Sub dg1_clic(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles dg1.Click
+    Private Sub dg1_Click(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles dg1.Click
         cekaj_dugi_klik = False
         ' frm_saldo_stola is the default form instance. Checking OpenForms first avoids creating a
         ' new instance only to close it.
