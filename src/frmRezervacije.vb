@@ -114,21 +114,21 @@ Public Class frmRezervacije
     Private Sub btnStranka_Click(sender As Object, e As EventArgs) Handles btnStranka.Click
         frmTipkovnicaFunk.chkSlobodniNaziv.Checked = True
         frmTipkovnicaFunk.chkKupacVirman.Checked = False
-        Dim bfKRK As Long = 0
-        Dim bfKRK1 As String = ""
+        Dim idStranke As Long = 0
+        Dim unos As String = ""
 
-        bfKRK1 = frmTipkovnicaFunk.ABC(False, False, False, False, False, True, False, False, False)
+        unos = frmTipkovnicaFunk.ABC(False, False, False, False, False, True, False, False, False)
 
         ' The keyboard returns Nothing or "0" for cancel. Otherwise a leading "1" marks the rest
         ' as a client ID, looked up for the MT stored in settings (default "0"), and any other
         ' prefix marks free text.
-        If IsNothing(bfKRK1) Or bfKRK1 = "0" Then
+        If IsNothing(unos) Or unos = "0" Then
             txtNaziv.Clear()
             nudStranka.Value = 0
         Else
-            If Mid(bfKRK1, 1, 1) = "1" Then
-                bfKRK = CLng(Mid(bfKRK1, 2))
-                nudStranka.Value = bfKRK
+            If Mid(unos, 1, 1) = "1" Then
+                idStranke = CLng(Mid(unos, 2))
+                nudStranka.Value = idStranke
                 If nudStranka.Value > 0 Then
                     Dim dt As DataTable = SelectResult("Select Naziv from AdresarEvidencijski where ID =" & nudStranka.Value & " and MT=" & GetSetting(myEXEname, "Param", "MT", "0"), False, Nothing)
                     If dt.Rows.Count > 0 Then
@@ -137,7 +137,7 @@ Public Class frmRezervacije
                     dt = Nothing
                 End If
             Else
-                txtNaziv.Text = Mid(bfKRK1, 2)
+                txtNaziv.Text = Mid(unos, 2)
             End If
         End If
     End Sub
@@ -145,10 +145,10 @@ Public Class frmRezervacije
     Private Sub btnNapomena_Click(sender As Object, e As EventArgs) Handles btnNapomena.Click
         frmTipkovnicaFunk.chkSlobodniNaziv.Checked = True
 
-        Dim bfKRK1 As String = ""
-        bfKRK1 = frmTipkovnicaFunk.ABC(False, False, False, False, False, False, False, True, False)
+        Dim unos As String = ""
+        unos = frmTipkovnicaFunk.ABC(False, False, False, False, False, False, False, True, False)
 
-        If IsNothing(bfKRK1) Or bfKRK1 = "0" Then
+        If IsNothing(unos) Or unos = "0" Then
             txtNapomena.Clear()
             Exit Sub
         End If
@@ -156,11 +156,11 @@ Public Class frmRezervacije
         ' Text after "ł" is taken minus its last two characters. For example, "3abłxyzQQ" (length
         ' 9, "ł" at 4) gives Mid(s, 5, 3) = "xyz". Each pick is appended with a comma and a new
         ' line, so notes accumulate.
-        If Mid(bfKRK1, 1, 1) = "3" Then
-            Dim iUK As Integer = InStr(bfKRK1, "ł")
-            txtNapomena.Text &= Mid(bfKRK1, iUK + 1, Len(bfKRK1) - (2 + iUK)) & "," & vbNewLine
+        If Mid(unos, 1, 1) = "3" Then
+            Dim pozicijaOdvojnika As Integer = InStr(unos, "ł")
+            txtNapomena.Text &= Mid(unos, pozicijaOdvojnika + 1, Len(unos) - (2 + pozicijaOdvojnika)) & "," & vbNewLine
         Else
-            txtNapomena.Text &= Mid(bfKRK1, 2) & "," & vbNewLine
+            txtNapomena.Text &= Mid(unos, 2) & "," & vbNewLine
         End If
 
     End Sub
