@@ -223,13 +223,13 @@ Module modPrepaidLoyalty
 
                             ' Closes the busy form before the modal question is shown.
                             If Application.OpenForms().OfType(Of frmRadim).Any Then frmRadim.Close()
-                            Dim jjjj As MsgBoxResult = moj_msgbox("Uključiti " & info_resp.CardSpecialDiscountDesc.ToString.ToUpper & " ?", "Poseban popust", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+                            Dim odgovor As MsgBoxResult = moj_msgbox("Uključiti " & info_resp.CardSpecialDiscountDesc.ToString.ToUpper & " ?", "Poseban popust", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                             ' Yes stores 1 and keeps the discount. No stores 0 and Cancel stores
                             ' -1, and both clear the discount in this reply.
-                            If jjjj = MsgBoxResult.No Then
+                            If odgovor = MsgBoxResult.No Then
                                 info_resp.CardSpecialDiscount = 0
                                 _ukljuciti_poseban_popust = 0
-                            ElseIf jjjj = MsgBoxResult.Yes Then
+                            ElseIf odgovor = MsgBoxResult.Yes Then
                                 _ukljuciti_poseban_popust = 1
                             Else
                                 info_resp.CardSpecialDiscount = 0
