@@ -62,7 +62,7 @@ Public Class frmPredajStol
         ' IIf evaluates both branches, so lblStol.Text must parse as an integer and DefStol must
         ' be numeric even when only one branch is used. When all tables are ticked, the filter is
         ' every table below DefStol (999 by default).
-        Dim myms2 As String = IIf(chk_prebaci_sve_stolove.Checked = True, " and stol < " & CInt(GetSetting(myEXEname, "Param", "DefStol", "999")), " and Stol=" & CType(Me.lblStol.Text, Integer))
+        Dim uvjetStola As String = IIf(chk_prebaci_sve_stolove.Checked = True, " and stol < " & CInt(GetSetting(myEXEname, "Param", "DefStol", "999")), " and Stol=" & CType(Me.lblStol.Text, Integer))
 
         If chk_prebaci_sve_stolove.Checked = True Then
             ' The warning appears only for the move-all case. Answering No leaves before any login
@@ -81,7 +81,7 @@ Public Class frmPredajStol
                 sqlComm.CommandText = "UPDATE Narudzbe SET " & _
                                       "Operater = " & myID & _
                                       " WHERE MT=" & CInt(GetSetting(myEXEname, "Param", "MT", "0")) & _
-                                      " and Kasa=" & CInt(GetSetting(myEXEname, "Param", "BrKase", "0")) & myms2 & _
+                                      " and Kasa=" & CInt(GetSetting(myEXEname, "Param", "BrKase", "0")) & uvjetStola & _
                                       IIf(chk_prebaci_sve_stolove.Checked = True, " and Operater=" & CInt(Me.nudIDOperatera.Value), "")
 
                 sqlComm.ExecuteNonQuery()
@@ -91,7 +91,7 @@ Public Class frmPredajStol
                     sqlComm.CommandText = "UPDATE NarudzbeCook SET " & _
                                           "Operater = " & myID & _
                                           " WHERE MT=" & CInt(GetSetting(myEXEname, "Param", "MT", "0")) & _
-                                          " and Kasa=" & CInt(GetSetting(myEXEname, "Param", "BrKase", "0")) & myms2 & _
+                                          " and Kasa=" & CInt(GetSetting(myEXEname, "Param", "BrKase", "0")) & uvjetStola & _
                                           IIf(chk_prebaci_sve_stolove.Checked = True, " and Operater=" & CInt(Me.nudIDOperatera.Value), "")
                     sqlComm.ExecuteNonQuery()
                 End If
@@ -101,7 +101,7 @@ Public Class frmPredajStol
                 ' and order pair once.
                 Dim myDT As DataTable = SelectResult(" Select Stol,BrojNarudzbe from Narudzbe where MT=" & CInt(GetSetting(myEXEname, "Param", "MT", "0")) & _
                                                      " and Kasa=" & CInt(GetSetting(myEXEname, "Param", "BrKase", "0")) & _
-                                                     myms2 & IIf(chk_prebaci_sve_stolove.Checked = True, " and Operater=" & myID, "") & " and Ispisano=0 group by Stol,BrojNarudzbe", False, Nothing)
+                                                     uvjetStola & IIf(chk_prebaci_sve_stolove.Checked = True, " and Operater=" & myID, "") & " and Ispisano=0 group by Stol,BrojNarudzbe", False, Nothing)
 
                 For i As Integer = 0 To myDT.Rows.Count - 1
 
