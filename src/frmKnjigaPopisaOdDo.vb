@@ -57,7 +57,7 @@ Public Class frmKnjigaPopisaOdDo
         Dim Saldo As Decimal
         Dim dtDonos As DataTable
         Dim dtPrenos As DataTable
-        Dim dtBuke As DataTable
+        Dim dtStavke As DataTable
         Dim ex As Exception
         connetionString = ""
         ' A table with no rows at all and one with no central row get different messages.
@@ -140,9 +140,9 @@ Public Class frmKnjigaPopisaOdDo
             ' as a number.
             cmd.CommandText = " Select RB,Datum,NazivDokumenta,BrojDokumenta,Zaduzenje,Razduzenje,Saldo from KnjigaPopisa " & _
                               " where MT = @MT And Godina = " & Year(DatumZBO()) & " and Datum between @Od and @Do order by Datum, RB "
-            dtBuke = New DataTable
+            dtStavke = New DataTable
             reader = cmd.ExecuteReader
-            dtBuke.Load(reader)
+            dtStavke.Load(reader)
             reader.Close()
             reader = Nothing
             ' The connection is closed before any window is shown, so it is not held while the
@@ -151,14 +151,14 @@ Public Class frmKnjigaPopisaOdDo
                 cnn.Close()
             End If
             ' With no entries, only the busy message is cleared and this dialog stays open.
-            If dtBuke.Rows.Count = 0 Then
+            If dtStavke.Rows.Count = 0 Then
                 poruka_radim(True, "", "")
                 Exit Sub
             End If
             frmKnjigaPopisa.lblNazivMT.Text = NazivMT
             frmKnjigaPopisa.lblDonos.Text = Donos
             frmKnjigaPopisa.lblSaldo.Text = Saldo
-            frmKnjigaPopisa.dgv.DataSource = dtBuke
+            frmKnjigaPopisa.dgv.DataSource = dtStavke
             poruka_radim(True, "", "")
             frmKnjigaPopisa.Show()
             Close()
