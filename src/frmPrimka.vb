@@ -532,14 +532,14 @@ Public Class frmPrimka
 
 
     Private Sub btnIspis_Click(sender As System.Object, e As System.EventArgs) Handles btnIspis.Click
-        Dim mUopće = moj_msgbox(My.Resources.ISPIS_NA_A4, My.Resources.ODABIR_ISPISA, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+        Dim odgovor = moj_msgbox(My.Resources.ISPIS_NA_A4, My.Resources.ODABIR_ISPISA, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
         Dim IspisA4 As Boolean
 
         ' 6 and 7 are the Yes and No results of the message box. Cancel or any other result aborts
         ' printing.
-        If mUopće = 6 Then
+        If odgovor = 6 Then
             IspisA4 = True
-        ElseIf mUopće = 7 Then
+        ElseIf odgovor = 7 Then
             IspisA4 = False
         Else
             Exit Sub
