@@ -77,13 +77,13 @@ Public Class frmCjenik
             Ispis = Ispis & POSIspis(ZaglavljeFirme(-1L, False, False, False, False), True, "")
             Ispis = Ispis & POS_Sredina("CJENIK", False, myPrinter.ZnakovaUredu, False, False) & Chr(10)
             Ispis = Ispis & "".PadRight(myPrinter.ZnakovaUredu, "="c) & Chr(10)
-            Ispis = Ispis & My.Resources.MT0 & GetSetting(myEXEname, "Param", "MT", "0").ToString.PadRight(5) & My.Resources.Datum & Format(Now, "dd.MM.yyyy") & Chr(10)
+            Ispis = Ispis & My.Resources.MT0 & GetSetting(myEXEname, "Param", "MT", "0").PadRight(5) & My.Resources.Datum & Format(Now, "dd.MM.yyyy") & Chr(10)
             If cboOdjel.SelectedIndex > 0 Then Ispis = Ispis & cboOdjel.Text & Chr(10)
             Ispis = Ispis & "".PadRight(myPrinter.ZnakovaUredu, "="c) & Chr(10)
             Dim sirina As Integer = myPrinter.ZnakovaUredu - 12
             For i As Integer = 0 To dgvCjenik.RowCount - 1
                 Ispis = Ispis & Mid(Convert.ToString(dgvCjenik.Rows(i).Cells("Naziv").Value), 1, sirina).PadRight(sirina, " "c) &
-                        Format(dgvCjenik.Rows(i).Cells("MPC1").Value, "#,##0.00").ToString.PadLeft(12) & Chr(10)
+                        Format(dgvCjenik.Rows(i).Cells("MPC1").Value, "#,##0.00").PadLeft(12) & Chr(10)
             Next
             Ispis = Ispis & "".PadRight(myPrinter.ZnakovaUredu, "="c) & Chr(10) & Chr(10)
             Ispis = Ispis & POSIspis(KrajIspisa(), True, "")
