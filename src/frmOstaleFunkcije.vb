@@ -304,7 +304,7 @@ Public Class frmOstaleFunkcije
             'Napomena:
             'Pazite na broj znakova-ovisi o vrsti papira!!!
 
-            p.Print(My.Resources.Kasa & GetSetting(myEXEname, "Param", "BrKase", "0").ToString.PadRight(5))
+            p.Print(My.Resources.Kasa & GetSetting(myEXEname, "Param", "BrKase", "0").PadRight(5))
 
             p.Print(My.Resources.Datum_ispisa0 & Strings.Format(Now, "dd.MM.yyyy HH:mm:ss"))
 
