@@ -282,7 +282,7 @@ Public Class frmPeriodOdDo
 
             ' The column layout is fixed at 20 + 1 + 10 + 1 + 10 = 42 characters whatever
             ' ZnakovaUredu is. Only the separator lines follow the printer width.
-            ispis_val = ispis_val & My.Resources.NAZIV_ARTIKLA.ToString.PadRight(20, " ") & " " & My.Resources.KOLIČINA1.ToString.PadLeft(10) & " " & My.Resources.CIJENA.ToString.PadLeft(10) & vbLf
+            ispis_val = ispis_val & My.Resources.NAZIV_ARTIKLA.PadRight(20, " ") & " " & My.Resources.KOLIČINA1.PadLeft(10) & " " & My.Resources.CIJENA.PadLeft(10) & vbLf
 
             For x As Integer = 1 To myPrinter.ZnakovaUredu
                 ispis_val = ispis_val + "="
@@ -307,7 +307,7 @@ Public Class frmPeriodOdDo
                         ' Sum returns NULL when nothing matches, so DBNull is printed as 0. The
                         ' amount is padded to ZnakovaUredu - 8 columns, leaving 8 for the label; a
                         ' 40-column printer gives a 32-character field.
-                        ispis_val = ispis_val + My.Resources.UKUPNO0 & Format(IIf(IsDBNull(pomDT.Rows(0).Item("Iznos")), 0, pomDT.Rows(0).Item("Iznos")), "#,##0.00").ToString.PadLeft(10, " ").PadLeft(myPrinter.ZnakovaUredu - 8) & vbLf
+                        ispis_val = ispis_val + My.Resources.UKUPNO0 & Format(IIf(IsDBNull(pomDT.Rows(0).Item("Iznos")), 0, pomDT.Rows(0).Item("Iznos")), "#,##0.00").PadLeft(10, " ").PadLeft(myPrinter.ZnakovaUredu - 8) & vbLf
                         For x As Integer = 1 To myPrinter.ZnakovaUredu
                             ispis_val = ispis_val + "-"
                         Next
@@ -315,11 +315,11 @@ Public Class frmPeriodOdDo
 
                     ' Article names are cut to 20 characters so the quantity and price columns
                     ' stay aligned.
-                    ispis_val = ispis_val & Mid(dt.Rows(i).Item("NazivArtikla"), 1, 20).ToString.PadRight(20, " ") & " " & Format(dt.Rows(i).Item("Kolicina"), "#,##0.000").ToString.PadLeft(10) & " " & Format(dt.Rows(i).Item("MPC"), "#,##0.00").ToString.PadLeft(10) & vbLf
+                    ispis_val = ispis_val & Mid(dt.Rows(i).Item("NazivArtikla"), 1, 20).PadRight(20, " ") & " " & Format(dt.Rows(i).Item("Kolicina"), "#,##0.000").PadLeft(10) & " " & Format(dt.Rows(i).Item("MPC"), "#,##0.00").PadLeft(10) & vbLf
                     ukupno = ukupno + dt.Rows(i).Item("Iznos")
                     pomoc_id = dt.Rows(i).Item("Operater")
                 Else
-                    ispis_val = ispis_val & Mid(dt.Rows(i).Item("NazivArtikla"), 1, 20).ToString.PadRight(20, " ") & " " & Format(dt.Rows(i).Item("Kolicina"), "#,##0.000").ToString.PadLeft(10) & " " & Format(dt.Rows(i).Item("MPC"), "#,##0.00").ToString.PadLeft(10) & vbLf
+                    ispis_val = ispis_val & Mid(dt.Rows(i).Item("NazivArtikla"), 1, 20).PadRight(20, " ") & " " & Format(dt.Rows(i).Item("Kolicina"), "#,##0.000").PadLeft(10) & " " & Format(dt.Rows(i).Item("MPC"), "#,##0.00").PadLeft(10) & vbLf
                     ukupno = ukupno + dt.Rows(i).Item("Iznos")
                 End If
             Next
@@ -330,7 +330,7 @@ Public Class frmPeriodOdDo
             ispis_val = ispis_val + vbLf
             ' This works like the operator total but leaves 11 columns for the label; a 40-column
             ' printer gives a 29-character field.
-            ispis_val = ispis_val + My.Resources.SVEUKUPNO & Format(ukupno, "#,##0.00").ToString.PadLeft(10, " ").PadLeft(myPrinter.ZnakovaUredu - 11) & vbLf
+            ispis_val = ispis_val + My.Resources.SVEUKUPNO & Format(ukupno, "#,##0.00").PadLeft(10, " ").PadLeft(myPrinter.ZnakovaUredu - 11) & vbLf
             ispis_val = ispis_val & POSIspis(Trailer(True, False, "", False, 0), True, "")
             ispis_val = ispis_val & POSIspis(KrajIspisa(), True, "")
             ' The whole receipt is built as one string and sent in a single call, so a failure
