@@ -13,7 +13,7 @@ Module mod_sqlbackup
 
         ' INFORMATION_SCHEMA.TABLES also lists views, so they are exported as well.
         Dim dt As DataTable = SelectResult("SELECT * FROM INFORMATION_SCHEMA.TABLES", False, Nothing)
-        Dim vrijeme As String = Format(Date.Now(), "yyyymmddHHmmss").ToString
+        Dim vrijeme As String = Format(Date.Now(), "yyyymmddHHmmss")
 
         For i As Integer = 0 To dt.Rows.Count - 1
 
