@@ -109,21 +109,21 @@ Public Class frmPredajStol
                     myBrojNarudzbe = myDT.Rows(i)("BrojNarudzbe")
                     myKopija = False  'prvi put ispisuje upozorenje
                     myImeOperatera = myName
-                    Dim ukupno_brojka As Integer = CInt(GetSetting(myEXEname, "Param", "BrojPrimjerakaNarudzbe", "1"))
+                    Dim brojPrimjeraka As Integer = CInt(GetSetting(myEXEname, "Param", "BrojPrimjerakaNarudzbe", "1"))
 
-                    For brojka As Integer = 1 To ukupno_brojka
+                    For primjerak As Integer = 1 To brojPrimjeraka
                         ' With BrojPrimjerakaNarudzbe = 3, pass 1 prints the original and passes 2
                         ' and 3 are copies. Only pass 3 sends True in the flag argument. A value
                         ' of 0 prints nothing and logs nothing.
-                        If brojka > 1 Then myKopija = True Else myKopija = False
+                        If primjerak > 1 Then myKopija = True Else myKopija = False
                         If GetSetting(myEXEname, "Param", "NarudzbeRAWIspis", "0") = "1" Then
-                            If brojka = ukupno_brojka Then
+                            If primjerak = brojPrimjeraka Then
                                 PrintNarudzbeRAW(0, 0, True, False, False)
                             Else
                                 PrintNarudzbeRAW(0, 0, False, False, False)
                             End If
                         Else
-                            If brojka = ukupno_brojka Then
+                            If primjerak = brojPrimjeraka Then
                                 ' Uses the global myMT and myKasa, not the MT and BrKase settings
                                 ' used in the filter.
                                 PrintNarudzbe(myMT, myKasa, myStol, 0, True, False, "", False)
