@@ -546,12 +546,12 @@ Public Class frmDefiniranjePlacanja_1024
     ''' </summary>
     Private Sub btnBrisi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrisi.Click
 
-        Dim CustomersCommand As SqlCommand
+        Dim cmdBrisanje As SqlCommand
         Dim SQLquery As String
         Dim selradio As Integer
         Try
             SQLquery = ""
-            CustomersCommand = New SqlCommand("", myConnection, mTransaction)
+            cmdBrisanje = New SqlCommand("", myConnection, mTransaction)
 
             If rbPlacanje1.Checked = True Then
                 selradio = 1
@@ -576,11 +576,11 @@ Public Class frmDefiniranjePlacanja_1024
 
             SQLquery = "Delete from TipkePlacanja WHERE MT = @MT AND Kasa = @Kasa and BrTipke=@BrTipke"
 
-            CustomersCommand.CommandText = SQLquery
-            CustomersCommand.Parameters.AddWithValue("@MT", GetSetting(myEXEname, "Param", "MT", "0"))
-            CustomersCommand.Parameters.AddWithValue("@Kasa", GetSetting(myEXEname, "Param", "BrKase", "0"))
-            CustomersCommand.Parameters.AddWithValue("@BrTipke", selradio)
-            CustomersCommand.ExecuteNonQuery()
+            cmdBrisanje.CommandText = SQLquery
+            cmdBrisanje.Parameters.AddWithValue("@MT", GetSetting(myEXEname, "Param", "MT", "0"))
+            cmdBrisanje.Parameters.AddWithValue("@Kasa", GetSetting(myEXEname, "Param", "BrKase", "0"))
+            cmdBrisanje.Parameters.AddWithValue("@BrTipke", selradio)
+            cmdBrisanje.ExecuteNonQuery()
 
             Poruka(My.Resources.PODACI_USPJEŠNO_OBRISANI)
             My.Application.DoEvents()
@@ -618,10 +618,10 @@ Public Class frmDefiniranjePlacanja_1024
             My.Application.DoEvents()
             Exit Sub
         End If
-        Dim str As Long
+        Dim rezultatDijaloga As Long
         OpenFileDialog1.Filter = My.Resources.slike_jpg_gif_jpg_gif
-        str = OpenFileDialog1.ShowDialog()
-        If str = DialogResult.OK Then
+        rezultatDijaloga = OpenFileDialog1.ShowDialog()
+        If rezultatDijaloga = DialogResult.OK Then
             If OpenFileDialog1.CheckFileExists And OpenFileDialog1.CheckPathExists Then
                 lblSlika.Text = OpenFileDialog1.FileName
                 ' A Bitmap built from a file path keeps that file locked while the Bitmap lives.
@@ -640,7 +640,7 @@ Public Class frmDefiniranjePlacanja_1024
         Dim strUpdate As String = ""
         Dim ImageData() As Byte = Nothing 'the full file (by all the bytes)
         Dim cmdUpdate As SqlCommand
-        Dim IdentityParam As SqlParameter = New SqlParameter("@ImageData", SqlDbType.Image) 'image parameter
+        Dim ImageParam As SqlParameter = New SqlParameter("@ImageData", SqlDbType.Image) 'image parameter
         If Len(lblSlika.Text) > 0 Then
             strUpdate = "Update VrstePlacanja set Slika = @ImageData where ID=" & IDPlacanja
             ImageData = System.IO.File.ReadAllBytes(lblSlika.Text) 'load the full file
@@ -649,8 +649,8 @@ Public Class frmDefiniranjePlacanja_1024
         End If
         cmdUpdate = New SqlCommand(strUpdate, myConnection, mTransaction)
 
-        IdentityParam.Value = ImageData 'set the parameter
-        cmdUpdate.Parameters.Add(IdentityParam) 'add the parameter to the query
+        ImageParam.Value = ImageData 'set the parameter
+        cmdUpdate.Parameters.Add(ImageParam) 'add the parameter to the query
         Try
             cmdUpdate.ExecuteNonQuery() 'execute
         Catch ex As Exception
