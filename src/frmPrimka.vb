@@ -197,7 +197,7 @@ Public Class frmPrimka
             ' The header row is written only with the first line. Afterwards nudIDPrimke holds its
             ' ID, so later lines attach to the same header.
             If nudIDPrimke.Value = 0 Then
-                Dim MT = GetSetting(myEXEname, "Param", "MT", "1").ToString.PadLeft(5, "0")
+                Dim MT = GetSetting(myEXEname, "Param", "MT", "1").PadLeft(5, "0")
                 ' Mid takes the 3rd and 4th characters of the year's text. For a four-digit year
                 ' such as 2024 this gives "24".
                 Dim Godina = Mid(nudGodina.Value, 3, 2).PadLeft(2, "0")
