@@ -353,7 +353,7 @@ Public Class frmPrimka
         If GetSetting(myEXEname, "Param", "NacinRada", "1") = "0" Then
             nudIDArtikla.Value = frmFindPLU.FindPLU(9, 96, 93, "", 999)
         Else
-            nudIDArtikla.Value = frmFindPLU.FindPLUUGO(2, 3, 999, "", 999, False)
+            nudIDArtikla.Value = frmFindPLU.FindPLUUGO(ePlu_Tip.PLUSirovine, 3, 999, "", 999, False)
         End If
 
         nudArtikl.Value = nudIDArtikla.Value
