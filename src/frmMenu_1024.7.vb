@@ -59,17 +59,14 @@ Partial Public Class frmMenu_1024
                 dgvNarudzba.ClearSelection()
                 Exit Sub
             End If
-            'PDA-1024-032
             If provjeri_multiplikator(dgvNarudzba.SelectedRows(0).Cells("IDArtikla").Value, Kolicinu) = False Then
                 Poruka(My.Resources.NEDOZVOLJENA_KOLIČINA)
                 Exit Sub
             End If
-            'PDA-1024-032
             'Provjera zalihe ukoliko je kolicina veća pri promjeni kolicine sa nižeg brja na veći.
             If ImaNaZalihi(Kolicinu - StaraKolicina, dgvNarudzba.SelectedRows(0).Cells("IDArtikla").Value) = False Then
                 Exit Sub
             End If
-            'PDA-1024-032
             RazlikaKolicina = StaraKolicina - Kolicinu
 
             ' The second statement gives every row linked to this one through IDVeza the same new
@@ -125,17 +122,14 @@ Partial Public Class frmMenu_1024
                 dgvNarudzba.ClearSelection()
                 Exit Sub
             End If
-            'PDA-1024-032
             If provjeri_multiplikator(dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("IDArtikla").Value, Kolicinu) = False Then
                 Poruka(My.Resources.NEDOZVOLJENA_KOLIČINA)
                 Exit Sub
             End If
-            'PDA-1024-032
             'Provjera zalihe ukoliko je kolicina veća pri promjeni kolicine sa nižeg brja na veći.
             If ImaNaZalihi(Kolicinu - StaraKolicina, dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("IDArtikla").Value) = False Then
                 Exit Sub
             End If
-            'PDA-1024-032
             RazlikaKolicina = StaraKolicina - Kolicinu
 
             myCommand.CommandText = "Update Narudzbe set Kolicina=@Kolicina where ID=@ID;" & _
