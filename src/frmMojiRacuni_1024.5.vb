@@ -67,7 +67,6 @@ Partial Public Class frmMojiRacuni_1024
 
         Try
 
-            'AV20180105, task 74186
             Dim MaxIDStavke As Long
             ' The highest item number offsets every copied row. With items 1 to 3 the negated
             ' copies become 4 to 6, so they never collide with the originals on (ID, BrStavke).
