@@ -202,9 +202,9 @@ Partial Public Class frmMenu_1024
                 ' The first button, at stupac 0 and redak 1, lands at (35, 195) on wide screens
                 ' and at (35, 140) on narrower ones. redak starts at 1, so the top band stays
                 ' free.
-                MyControlArray.AddNewButton(65 * stupac + 35, 105 * redak + 90, 65, CInt(100), Naziv, CInt(mTable.Rows(50 * Layer + ei).Item("ID")), CInt(mTable.Rows(50 * Layer + ei).Item("Boja")))
+                MyControlArray.AddNewButton(65 * stupac + 35, 105 * redak + 90, 65, 100, Naziv, CInt(mTable.Rows(50 * Layer + ei).Item("ID")), CInt(mTable.Rows(50 * Layer + ei).Item("Boja")))
             Else
-                MyControlArray.AddNewButton(50 * stupac + 35, 75 * redak + 65, 50, CInt(73), Naziv, CInt(mTable.Rows(50 * Layer + ei).Item("ID")), CInt(mTable.Rows(50 * Layer + ei).Item("Boja")))
+                MyControlArray.AddNewButton(50 * stupac + 35, 75 * redak + 65, 50, 73, Naziv, CInt(mTable.Rows(50 * Layer + ei).Item("ID")), CInt(mTable.Rows(50 * Layer + ei).Item("Boja")))
             End If
             ' Item(ei) is the button just added, because the array was emptied before the loop and
             ' gets one button per pass.
