@@ -363,7 +363,7 @@ Partial Public Class frmMenu_1024
             myCommand.Parameters.Clear()
             ' Apostrophes are removed from the name even though it is passed as a parameter. This
             ' keeps it equal to the NarudzbeCook copy, where the name is written inline.
-            myCommand.Parameters.AddWithValue("@Naziv", CStr(Replace(menu.Rows(0).Item("Naziv"), "'", "")))
+            myCommand.Parameters.AddWithValue("@Naziv", Replace(menu.Rows(0).Item("Naziv"), "'", ""))
             myCommand.Parameters.AddWithValue("@NazivAkcije", CStr(ispravna_cijena_array(4)))
             myCommand.Parameters.AddWithValue("@Opis1", Opis1)
             myCommand.Parameters.AddWithValue("@Opis2", Opis2)
