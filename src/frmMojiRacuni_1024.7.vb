@@ -53,11 +53,11 @@ Partial Public Class frmMojiRacuni_1024
 
             ' Working mode "0" checks permission 216 and every other mode checks 236.
             If GetSetting(myEXEname, "Param", "NacinRada", "1") = "0" Then
-                If Not DozvolaOK(216, myID) Then
+                If Not DozvolaOK(Dozvola.FiskR_U, myID) Then
                     Exit Sub
                 End If
             Else
-                If Not DozvolaOK(236, myID) Then
+                If Not DozvolaOK(Dozvola.FiskR_U_O, myID) Then
                     Exit Sub
                 End If
             End If
