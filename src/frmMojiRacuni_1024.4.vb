@@ -208,9 +208,9 @@ Partial Public Class frmMojiRacuni_1024
 
         'Provjera prava pristupa za ispis ra?una bez fiskalizacije
         If GetSetting(myEXEname, "Param", "NacinRada", "1") = "0" Then 'N?
-            If Not DozvolaOK(215, myID, True) Then Exit Sub
+            If Not DozvolaOK(Dozvola.KopijaFiskR, myID, True) Then Exit Sub
         Else 'NE N?
-            If Not DozvolaOK(235, myID, True) Then Exit Sub
+            If Not DozvolaOK(Dozvola.KopijaFiskR_O, myID, True) Then Exit Sub
         End If
 
         ' 1 Jan 2000 marks a fiscal day that is not open. The first assignment is always
