@@ -29,8 +29,7 @@ Partial Public Class frmMojiRacuniZaklj_1024
     End Sub
 
     Private Sub btnVirman_Click(sender As Object, e As EventArgs) Handles btnVirman.Click
-        Dim MT As Boolean = MTZatvoreno(CLng(GetSetting(myEXEname, "Param", "MT", "1")))
-        If MT = True Then
+        If MTZatvoreno(CLng(GetSetting(myEXEname, "Param", "MT", "1"))) = True Then
             moj_msgbox(My.Resources.OPREZ & vbCrLf & vbCrLf &
                        My.Resources.POSLOVNICA_JE_ZATVORENA,
                        My.Resources.PROVJERA_POSLOVNICE,
