@@ -273,7 +273,7 @@ Partial Public Class frmMenu_1024
     ''' </summary>
     Public Sub SrediGrid()
         Dim i As Integer
-        Dim joj As Boolean
+        Dim PrikaziTanjur As Boolean
 
         Me.dgvNarudzba.CurrentCell = Nothing
         Me.dgvNarudzba.Height = Me.dgvNarudzba.RowCount * Me.dgvNarudzba.RowTemplate.Height + Me.dgvNarudzba.ColumnHeadersHeight
@@ -289,15 +289,15 @@ Partial Public Class frmMenu_1024
         '####################################
         ' Sredivanje širine naziv stupca
         '############
-        joj = False
+        PrikaziTanjur = False
         For i = 0 To Me.dgvNarudzba.RowCount - 1
             ' The Tanjur column appears only when some row has a value above 1.
             If Me.dgvNarudzba.Rows(i).Cells("Tanjur").Value > 1 Then
-                joj = True
+                PrikaziTanjur = True
                 Exit For
             End If
         Next i
-        If joj = True Then
+        If PrikaziTanjur = True Then
 
             Me.dgvNarudzba.Columns("Tanjur").Visible = True
 
