@@ -15,10 +15,10 @@ Partial Public Class frmMenu_1024
 
         If dgvNarudzba.Rows.Count = 0 Then Exit Sub
 
-        Dim Stormp As String = "" 'Za spremanje u tabelu NarudzbeKolicinaCook
+        Dim UpisKolicinaCook As String = "" 'Za spremanje u tabelu NarudzbeKolicinaCook
         Dim myCommand As New SqlClient.SqlCommand("", myConnection, mTransaction)
         Dim Kolicinu As Decimal = 0
-        Dim ASS As Boolean = False
+        Dim RedOdabran As Boolean = False
         Dim StaraKolicina As Decimal = 0
         Dim RazlikaKolicina As Decimal = 0
         Dim bezBON As Boolean = False
@@ -27,12 +27,12 @@ Partial Public Class frmMenu_1024
         ' If no row is selected, the last row of the order is used instead.
         For j = 0 To dgvNarudzba.Rows.Count - 1
             If dgvNarudzba.Rows(j).Selected Then
-                ASS = True
+                RedOdabran = True
                 Exit For
             End If
         Next
 
-        If ASS Then
+        If RedOdabran Then
             bezBON = CType(dgvNarudzba.SelectedRows(0).Cells("ArtikliBON").Value, Boolean)
             bezPOV = CType(dgvNarudzba.SelectedRows(0).Cells("ArtikliPOVRAT").Value, Boolean)
 
@@ -92,13 +92,13 @@ Partial Public Class frmMenu_1024
                 myCommand.ExecuteNonQuery()
 
                 'Storno normalne stavke-ovdje dodajemo u tabelu NarudzbeKolicinaCook zapis
-                Stormp = " INSERT INTO NarudzbeKolicinaCook (ID,StaraKolicina,NovaKolicina,Vrijeme) Values ( @ID,@StaraKolicina,@Kolicina,@Vrijeme)" ' i vrijeme jer smjer dolje prema gore a porud ID raste dolje prema gore
+                UpisKolicinaCook = " INSERT INTO NarudzbeKolicinaCook (ID,StaraKolicina,NovaKolicina,Vrijeme) Values ( @ID,@StaraKolicina,@Kolicina,@Vrijeme)" ' i vrijeme jer smjer dolje prema gore a porud ID raste dolje prema gore
                 ' These two are added on top of @ID and @Kolicina, so the insert records the old
                 ' quantity, the new quantity and the time together.
                 myCommand.Parameters.AddWithValue("@StaraKolicina", StaraKolicina)
                 ' The time is stored as text to the second.
                 myCommand.Parameters.AddWithValue("@Vrijeme", Format(Date.Now, "yyyy-MM-dd HH:mm:ss"))
-                myCommand.CommandText = Stormp
+                myCommand.CommandText = UpisKolicinaCook
                 myCommand.ExecuteNonQuery()
                 'Storno normalne stavke-ovdje dodajemo u tabelu NarudzbeKolicinaCook zapis
             End If
@@ -146,16 +146,16 @@ Partial Public Class frmMenu_1024
                 myCommand.ExecuteNonQuery()
 
                 'Storno normalne stavke-ovdje dodajemo u tabelu NarudzbeKolicinaCook zapis
-                Stormp = " INSERT INTO NarudzbeKolicinaCook (ID,StaraKolicina,NovaKolicina,Vrijeme) Values ( @ID,@StaraKolicina,@Kolicina,@Vrijeme)" ' i vrijeme jer smjer dolje prema gore a porud ID raste dolje prema gore
+                UpisKolicinaCook = " INSERT INTO NarudzbeKolicinaCook (ID,StaraKolicina,NovaKolicina,Vrijeme) Values ( @ID,@StaraKolicina,@Kolicina,@Vrijeme)" ' i vrijeme jer smjer dolje prema gore a porud ID raste dolje prema gore
                 myCommand.Parameters.AddWithValue("@StaraKolicina", StaraKolicina)
                 myCommand.Parameters.AddWithValue("@Vrijeme", Format(Date.Now, "yyyy-MM-dd HH:mm:ss"))
-                myCommand.CommandText = Stormp
+                myCommand.CommandText = UpisKolicinaCook
                 myCommand.ExecuteNonQuery()
                 'Storno normalne stavke-ovdje dodajemo u tabelu NarudzbeKolicinaCook zapis
             End If
         End If
 
-        If Not ASS Then
+        If Not RedOdabran Then
             ' The customer display shows the unit price and price times quantity to two decimals,
             ' for example 2.50 × 3 gives "7.50". The name is cut or padded to exactly 20
             ' characters.
