@@ -37,7 +37,7 @@ Partial Public Class frmMenu_1024
         Dim tmp As DataTable
         Dim Dt As DataTable = Nothing
         Dim SQLc As SqlCommand
-        Dim Grade As Boolean = False
+        Dim RedOdabran As Boolean = False
         Dim idHrane As Long
 
         Dim i As Integer 'va ponude dodavanje 30.11.2011
@@ -47,14 +47,14 @@ Partial Public Class frmMenu_1024
         For i = 0 To dgvNarudzba.Rows.Count - 1 'ovo u slucaju da se ne selekuje none vec da se selekuju samo artikli
             ' One selected row is enough. When none are selected, the last row is the target.
             If dgvNarudzba.Rows(i).Selected = True Then
-                Grade = True
+                RedOdabran = True
                 Exit For
             End If
         Next
 
         idHrane = 0
 
-        If Grade Then
+        If RedOdabran Then
             ' Reads whether the article is food and which of its five option slots are configured.
             ' The same row as the order line is used.
             tmp = SelectResult("Select Hrana,Opcija1,Opcija2,Opcija3,Opcija4,Opcija5 from Artikli where ID=" & CLng(dgvNarudzba.SelectedRows(0).Cells("IDartikla").Value), False, Nothing)
@@ -86,7 +86,7 @@ Partial Public Class frmMenu_1024
         ' An empty table means the options were cleared. All ten option columns are reset in one
         ' statement rather than slot by slot.
         If (Dt.Rows.Count = 0) Then
-            If Grade Then  'resenje 
+            If RedOdabran Then  'resenje 
                 ' ID is the order line key in Narudzbe. It is not the IDArtikla article key used
                 ' for the Artikli lookup.
                 SQLc.CommandText = "Update Narudzbe set OpcijaIDGrupe1=0, OpcijaID1=0, OpcijaIDGrupe2=0, OpcijaID2=0, OpcijaIDGrupe3=0, OpcijaID3=0, OpcijaIDGrupe4=0, OpcijaID4=0, OpcijaIDGrupe5=0, OpcijaID5=0  where ID=" & CLng(dgvNarudzba.SelectedRows(0).Cells("ID").Value)
@@ -112,7 +112,7 @@ Partial Public Class frmMenu_1024
             ' Dt row k goes into slot k+1 as a group and option pair. Dt must have IDGrupe and
             ' IDOpcije columns that convert to Long. Only slots up to Dt.Rows.Count are written,
             ' and higher slots are reset to 0 with slot 1. Rows after the fifth are ignored.
-            If Grade Then  'resem
+            If RedOdabran Then  'resem
                 ' With three rows in Dt, slots 1 to 3 are written and the Exit Sub before slot 4
                 ' ends the method.
                 SQLc.CommandText = "Update Narudzbe set OpcijaIDGrupe1=" & CLng(Dt.Rows(0).Item("IDGrupe")) & ", " &
