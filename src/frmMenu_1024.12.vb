@@ -221,18 +221,18 @@ Partial Public Class frmMenu_1024
         If dgvNarudzba.RowCount = 0 Then Exit Sub
 
         If dgvNarudzba.RowCount > 0 Then
-            Dim PostojiBrojStola0 As Boolean = False
+            Dim postojiDrugaNarudzba As Boolean = False
             ' The label holds the current order number. If any row belongs to a different order,
             ' permission 225 must pass before anything is deleted. Rows of the current order alone
             ' need no permission.
-            Dim BrojStola As Integer = CInt(lblNarudzba.Text)
+            Dim trenutnaNarudzba As Integer = CInt(lblNarudzba.Text)
             For i = 0 To dgvNarudzba.RowCount - 1
-                If BrojStola <> dgvNarudzba.Rows(i).Cells("BrojNarudzbe").Value Then
-                    PostojiBrojStola0 = True
+                If trenutnaNarudzba <> dgvNarudzba.Rows(i).Cells("BrojNarudzbe").Value Then
+                    postojiDrugaNarudzba = True
                     Exit For
                 End If
             Next
-            If PostojiBrojStola0 Then
+            If postojiDrugaNarudzba Then
                 If Not DozvolaOK(225, myID, True) Then Exit Sub
             End If
         End If
