@@ -340,17 +340,17 @@ Partial Public Class frmRacunSplit_1024
 
     Private Function update_kolicina_za_naplatu_split(Optional ByVal cijeneBezPoreza As Boolean = False) As Boolean
         Try
-            Dim etsacmd As SqlCommand
-            etsacmd = New SqlCommand("", myConnection)
+            Dim cmdZaNaplatu As SqlCommand
+            cmdZaNaplatu = New SqlCommand("", myConnection)
             ' The whole table is cleared to zero first and then only the grid rows are set. Items
             ' left out of the split therefore carry za_naplatu=0 and are not charged.
-            etsacmd.CommandText = "update Narudzbe set za_naplatu=0 where mt=" & myMT & " and kasa=" & myKasa & " and stol=" & CInt(lblStol.Text)
-            etsacmd.ExecuteNonQuery()
+            cmdZaNaplatu.CommandText = "update Narudzbe set za_naplatu=0 where mt=" & myMT & " and kasa=" & myKasa & " and stol=" & CInt(lblStol.Text)
+            cmdZaNaplatu.ExecuteNonQuery()
             For x As Integer = 0 To dgvZaNaplatu.RowCount - 1
                 ' The grid quantity is written as a SQL literal with its decimal comma swapped for
                 ' a dot, so 1,5 becomes 1.5.
-                etsacmd.CommandText = "update Narudzbe set za_naplatu=" & Replace(dgvZaNaplatu.Rows(x).Cells("kolicina1").Value, ",", ".") & " where ID=" & dgvZaNaplatu.Rows(x).Cells("ID1").Value
-                etsacmd.ExecuteNonQuery()
+                cmdZaNaplatu.CommandText = "update Narudzbe set za_naplatu=" & Replace(dgvZaNaplatu.Rows(x).Cells("kolicina1").Value, ",", ".") & " where ID=" & dgvZaNaplatu.Rows(x).Cells("ID1").Value
+                cmdZaNaplatu.ExecuteNonQuery()
                 ' An exempt bill of the pay keys is charged at the line amounts SkiniPorez put on screen
                 ' (the several-payments path computes them itself from the line's own price).
                 If cijeneBezPoreza Then
