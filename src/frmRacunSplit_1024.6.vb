@@ -20,7 +20,7 @@ Partial Public Class frmRacunSplit_1024
         Dim x, k
         Dim l As Integer
         Dim s As Integer
-        Dim bingo As Integer = 0
+        Dim IspisanoRedaka As Integer = 0
         Dim tmp1 As DataTable
         Dim trow As DataRow
         Dim slip_template As DataTable
@@ -33,11 +33,11 @@ Partial Public Class frmRacunSplit_1024
         tmp1 = Nothing
 
         For l = 0 To slip_template.Rows.Count - 1
-            ' bingo counts the lines already emitted. Line breaks are added until it reaches this
+            ' IspisanoRedaka counts the lines already emitted. Line breaks are added until it reaches this
             ' row's red, and the column counter restarts at 1.
-            If slip_template.Rows(l).Item("red") <> bingo Then
-                For j = bingo To slip_template.Rows(l).Item("red") - 1
-                    bingo = bingo + 1
+            If slip_template.Rows(l).Item("red") <> IspisanoRedaka Then
+                For j = IspisanoRedaka To slip_template.Rows(l).Item("red") - 1
+                    IspisanoRedaka = IspisanoRedaka + 1
                     sb.Append(vbCrLf)
                 Next
                 i = 1
@@ -156,7 +156,7 @@ Partial Public Class frmRacunSplit_1024
                         Next
 
                         sb.Append(vbCrLf)
-                        bingo = bingo + 2
+                        IspisanoRedaka = IspisanoRedaka + 2
                         i = 1
                     End If
                     For k = 1 To slip_template.Rows(l).Item("kolona") - 1
@@ -165,7 +165,7 @@ Partial Public Class frmRacunSplit_1024
                     Next
                     'NOVO ISPISIVANJE PO FORMATU
                     sb.Append(Mid(CStr(tmp1.Rows(s).Item("nazivartikla")), 1, 30).ToString.PadRight(30, " ") & Format(tmp1.Rows(s).Item("kol"), "#,##0.000").ToString.PadLeft(6, " ") & Format(tmp1.Rows(s).Item("mpc"), "#,##0.00").ToString.PadLeft(10, " ") & Format(tmp1.Rows(s).Item("popust"), "#,##0.00").ToString.PadLeft(6, " ") & Format(tmp1.Rows(s).Item("iznos"), "#,##0.00").ToString.PadLeft(12, " ") & vbCrLf)
-                    bingo = bingo + 1
+                    IspisanoRedaka = IspisanoRedaka + 1
                     System.Threading.Thread.Sleep(700)
                     ' A page break follows every broj_redova item lines, since s / n equals s \ n
                     ' only when s is a multiple of n. With broj_redova 10 it breaks at s = 10 and
@@ -176,9 +176,9 @@ Partial Public Class frmRacunSplit_1024
                         ' throws.
                         dTemplate = modPCKasa.SelectResult("select red,kolona, tekst_ispred from slip_template where oznaka = 'NASTAVAK'", False, Nothing)
 
-                        For x = bingo - 1 To dTemplate.Rows(0).Item("red") - 1
+                        For x = IspisanoRedaka - 1 To dTemplate.Rows(0).Item("red") - 1
                             sb.Append(vbCrLf)
-                            bingo = bingo + 1
+                            IspisanoRedaka = IspisanoRedaka + 1
                         Next
 
                         For x = 1 To dTemplate.Rows(0).Item("kolona") - 1
@@ -196,13 +196,13 @@ Partial Public Class frmRacunSplit_1024
                         ' Every new page starts with the slip-mode command again, as at the start.
                         modRawIspis2.POSIspis(ESC2String(myPrinter.ESCslip), False, "")
 
-                        ' A continuation page restarts at the STAVKE line, so bingo is reset to
+                        ' A continuation page restarts at the STAVKE line, so IspisanoRedaka is reset to
                         ' that line number.
                         For x = 1 To kol
 
                             sb.Append(vbCrLf)
                         Next
-                        bingo = kol
+                        IspisanoRedaka = kol
                         i = 1
                         sb.Append(" " & "    Naziv                       Kol    Cijena  Popust  Iznos" & vbCrLf)
 
@@ -210,7 +210,7 @@ Partial Public Class frmRacunSplit_1024
                             sb.Append("=")
                         Next
                         sb.Append(vbCrLf)
-                        bingo = bingo + 2
+                        IspisanoRedaka = IspisanoRedaka + 2
                     End If
 
                 Next
