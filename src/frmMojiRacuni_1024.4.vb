@@ -236,19 +236,19 @@ Partial Public Class frmMojiRacuni_1024
 
                 Try
 
-                    Dim xyz As String
+                    Dim naredbaPrinteru As String
                     ' One line carrying the receipt number is appended to the send file. The
                     ' printer program then reads that file.
-                    Using stacionarna_prodajna_mjesta As StreamWriter = New StreamWriter(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\" & GetSetting(myEXEname, "Param", "FiskalnaDatSend", ""), True)
+                    Using datotekaSlanja As StreamWriter = New StreamWriter(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\SALJI\" & GetSetting(myEXEname, "Param", "FiskalnaDatSend", ""), True)
 
-                        xyz = ""
+                        naredbaPrinteru = ""
 
-                        xyz = "D,1,______,_,__;1;1;" & dgvGlave.SelectedRows(0).Cells("Broj").Value
-                        stacionarna_prodajna_mjesta.Write(xyz & vbCrLf)
+                        naredbaPrinteru = "D,1,______,_,__;1;1;" & dgvGlave.SelectedRows(0).Cells("Broj").Value
+                        datotekaSlanja.Write(naredbaPrinteru & vbCrLf)
 
-                        stacionarna_prodajna_mjesta.Flush()
+                        datotekaSlanja.Flush()
 
-                        stacionarna_prodajna_mjesta.Close()
+                        datotekaSlanja.Close()
                     End Using
 
 
