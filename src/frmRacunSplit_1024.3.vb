@@ -100,8 +100,8 @@ Partial Public Class frmRacunSplit_1024
                     If Tabela.Rows(0).Item("SkupljaBodove") = True Then
 
                         Dim BodovaZaSkinuti As Integer = 0
-                        Dim iznNaKarto As Integer = 0
-                        Dim iznNaKarto1 As Integer = 0
+                        Dim MinPotrosnja As Integer = 0
+                        Dim BodUlaz As Integer = 0
                         Dim Izlaz As Integer = 0
                         Dim KorisnickaPoruka As String = ""
                         Dim Bodovi As Integer = 0
@@ -117,11 +117,11 @@ Partial Public Class frmRacunSplit_1024
                             Exit Sub
                         End If
 
-                        iznNaKarto1 = TabelaPostavke.Rows(0).Item("BodUlaz")
+                        BodUlaz = TabelaPostavke.Rows(0).Item("BodUlaz")
 
                         TabelaBodovi = SelectResult("Select LoyalityBodovi.UkupnoBodova from LoyalityBodovi where LoyalityBodovi.MT = " & nudMT.Value & " and LoyalityBodovi.Kartica='" & Strings.Replace(Kartica, "'", "''") & "'", False, Nothing)
 
-                        iznNaKarto = TabelaPostavke.Rows(0).Item("MinPotrosnja")
+                        MinPotrosnja = TabelaPostavke.Rows(0).Item("MinPotrosnja")
                         Izlaz = TabelaPostavke.Rows(0).Item("BodIzlaz")
                         ' This is the number of points needed to cover the whole bill. Example:
                         ' 12.50 × 10 gives 125. It is stored in an Integer, so a value beyond
@@ -133,14 +133,14 @@ Partial Public Class frmRacunSplit_1024
                             ' the bill divided by BodUlaz. Example: 100 / 5 gives 20.
                             ' Convert.ToInt64 rounds halves to even, so 2.5 gives 2. A BodUlaz of
                             ' zero throws DivideByZeroException.
-                            Bodovi = Convert.ToInt64(Iznos / iznNaKarto1)
+                            Bodovi = Convert.ToInt64(Iznos / BodUlaz)
                         Else
                             Bodovi = TabelaBodovi.Rows(0).Item("UkupnoBodova")
                         End If
 
                         ' The balance must be strictly greater than MinPotrosnja; a balance equal
                         ' to it cannot be redeemed.
-                        If Bodovi > iznNaKarto Then    '----------da li ima dovoljno bodova da bi se saldo mogao iskoristiti
+                        If Bodovi > MinPotrosnja Then    '----------da li ima dovoljno bodova da bi se saldo mogao iskoristiti
 
                             KorisnickaPoruka = "Korisnik je sakupio " & Bodovi & " bod(a)(ova)"
                             Poruka = Tabela.Rows(0).Item("NazivKorisnika") & vbNewLine & Tabela.Rows(0).Item("AdresaKorisnika") & vbNewLine & Tabela.Rows(0).Item("PTT") & ", " & Tabela.Rows(0).Item("Grad") & vbNewLine & Tabela.Rows(0).Item("EmailKorisnika") & vbNewLine & Format(Tabela.Rows(0).Item("VrijediDo"), "dd.MM.yyyy") & vbNewLine & Tabela.Rows(0).Item("Napomena")
@@ -171,22 +171,22 @@ Partial Public Class frmRacunSplit_1024
         ' -1 means nothing is redeemed, and the labels stay unchanged.
         If BodovaZaSkinuti = -1 Then Exit Sub
 
-        Dim Iz12 As Decimal = 0
-        Dim bodKostaju As Decimal = 0
+        Dim IznosRacuna As Decimal = 0
+        Dim PostotakPopusta As Decimal = 0
         Dim myupita As String = ""
 
         Dim cmdUpit As New SqlCommand(myupita, myConnection, mTransaction)
 
         Dim T1 As DataTable = Nothing
         Try
-            Iz12 = Convert.ToDecimal(lblIznos.Text)
+            IznosRacuna = Convert.ToDecimal(lblIznos.Text)
             ' Integer "/" yields a Double here, so the result is the redeemed value as a percent
             ' of the bill. Example: 125 points at BodIzlaz 10 is 12.5, and on a bill of 50 that is
             ' 25. A zero BodIzlaz or total gives Infinity or NaN, and Convert.ToDecimal then
             ' throws into the catch.
-            bodKostaju = Convert.ToDecimal(BodovaZaSkinuti / BodIzlaz / Iz12 * 100)
+            PostotakPopusta = Convert.ToDecimal(BodovaZaSkinuti / BodIzlaz / IznosRacuna * 100)
 
-            lblBodoviPopust.Text = bodKostaju
+            lblBodoviPopust.Text = PostotakPopusta
             lblBodovi.Text = BodovaZaSkinuti
 
         Catch ex As Exception
