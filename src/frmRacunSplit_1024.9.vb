@@ -42,9 +42,9 @@ Partial Public Class frmRacunSplit_1024
             Dim DodatniPopust As Decimal
             Dim sql As String
             Dim sqlcommnd As SqlCommand
-            Dim provjero As Boolean
+            Dim PopustPronaden As Boolean
             Dim newdtIznos As DataTable
-            Dim provjero1 As DataTable
+            Dim dtStavka As DataTable
 
             Dim ArtiklPonuda As Integer
 
@@ -55,9 +55,9 @@ Partial Public Class frmRacunSplit_1024
             DodatniPopustOD = 0
             DodatniPopustDO = 0
             DodatniPopust = 0
-            provjero = False
+            PopustPronaden = False
             newdtIznos = Nothing
-            provjero1 = Nothing
+            dtStavka = Nothing
             sql = ""
             sqlcommnd = New SqlCommand("", modPCKasa.myConnection, modPCKasa.mTransaction)
 
@@ -76,11 +76,11 @@ Partial Public Class frmRacunSplit_1024
 
                     If CijenaNetoNaUnos >= DodatniPopustOD And CijenaNetoNaUnos <= DodatniPopustDO Then
                         DodatniPopust = CDec(newdtIznos.Rows(i)("Popust"))
-                        provjero = True
+                        PopustPronaden = True
                     End If
                 Next
 
-                If provjero = True Then
+                If PopustPronaden = True Then
                     For ArtiklPonuda = 0 To dgvZaNaplatu.RowCount - 1
                         If dgvZaNaplatu.Rows(ArtiklPonuda).Cells("ArtikliBON1").Value = False Then
                             ' Overwrites any existing Popust instead of adding to it. The comma is
@@ -90,10 +90,10 @@ Partial Public Class frmRacunSplit_1024
                             sqlcommnd.CommandText = sql
                             sqlcommnd.ExecuteNonQuery()
 
-                            provjero1 = modPCKasa.SelectResult("Select Cijena, Popust from Narudzbe where ID = " & dgvZaNaplatu.Rows(ArtiklPonuda).Cells("ID1").Value, False, Nothing)
+                            dtStavka = modPCKasa.SelectResult("Select Cijena, Popust from Narudzbe where ID = " & dgvZaNaplatu.Rows(ArtiklPonuda).Cells("ID1").Value, False, Nothing)
                             ' Price is re-read from Narudzbe so the grid shows the stored
                             ' discount. For 2 x 10.00 at Popust 5 this gives 20 - 1 = 19.
-                            dgvZaNaplatu.Rows(ArtiklPonuda).Cells("Cijena1").Value = dgvZaNaplatu.Rows(ArtiklPonuda).Cells("Kolicina1").Value * provjero1.Rows(0)("Cijena") - ((dgvZaNaplatu.Rows(ArtiklPonuda).Cells("Kolicina1").Value * provjero1.Rows(0)("Cijena")) * provjero1.Rows(0)("Popust")) / 100
+                            dgvZaNaplatu.Rows(ArtiklPonuda).Cells("Cijena1").Value = dgvZaNaplatu.Rows(ArtiklPonuda).Cells("Kolicina1").Value * dtStavka.Rows(0)("Cijena") - ((dgvZaNaplatu.Rows(ArtiklPonuda).Cells("Kolicina1").Value * dtStavka.Rows(0)("Cijena")) * dtStavka.Rows(0)("Popust")) / 100
 
                         End If
                     Next
@@ -126,23 +126,23 @@ Partial Public Class frmRacunSplit_1024
                 Dim DodatniPopustDO As Decimal
                 Dim DodatniPopust As Decimal
                 Dim DodatniPopustPostojeciPopust As Decimal
-                Dim provjero As Boolean
+                Dim PopustPronaden As Boolean
                 Dim BrojDana As Integer
                 Dim newdtIznos As DataTable
                 Dim newdtIznosHostorij As DataTable
                 Dim newdtIznosHostorijVrsta As Integer
-                Dim provjero1 As DataTable
+                Dim dtStavka As DataTable
                 Dim Ukupno As Decimal
                 Dim i As Integer
                 Dim ArtiklPonuda As Integer
 
                 BrojDana = 0
-                provjero = False
+                PopustPronaden = False
                 DodatniPopustOD = 0
                 DodatniPopustDO = 0
                 DodatniPopust = 0
                 Ukupno = 0
-                provjero1 = Nothing
+                dtStavka = Nothing
                 DodatniPopustPostojeciPopust = 0
 
                 ' Single quotes are doubled so the card number stays inside the SQL literal.
@@ -249,11 +249,11 @@ Partial Public Class frmRacunSplit_1024
                             If Ukupno >= DodatniPopustOD And Ukupno <= DodatniPopustDO Then
                                 DodatniPopust = CDec(newdtIznosHostorij.Rows(i)("Popust"))
                                 newdtIznosHostorijVrsta = CInt(newdtIznosHostorij.Rows(i)("VrstaPopusta"))
-                                provjero = True
+                                PopustPronaden = True
                             End If
                         Next
 
-                        If provjero = True Then
+                        If PopustPronaden = True Then
                             For ArtiklPonuda = 0 To dgvZaNaplatu.RowCount - 1
                                 If dgvZaNaplatu.Rows(ArtiklPonuda).Cells("ArtikliBON1").Value = False Then
                                     ' Type 0 replaces the row's discount.
@@ -265,9 +265,9 @@ Partial Public Class frmRacunSplit_1024
                                         ' Reset on every row, so a cap applied to one row does not
                                         ' carry over to the next.
                                         Dim DodatniPopustStavka As Decimal = DodatniPopust
-                                        provjero1 = modPCKasa.SelectResult("Select Cijena, Popust from Narudzbe where ID = " & dgvZaNaplatu.Rows(ArtiklPonuda).Cells("ID1").Value, False, Nothing)
-                                        If provjero1.Rows.Count > 0 Then
-                                            DodatniPopustPostojeciPopust = CDec(provjero1.Rows(0)("Popust"))
+                                        dtStavka = modPCKasa.SelectResult("Select Cijena, Popust from Narudzbe where ID = " & dgvZaNaplatu.Rows(ArtiklPonuda).Cells("ID1").Value, False, Nothing)
+                                        If dtStavka.Rows.Count > 0 Then
+                                            DodatniPopustPostojeciPopust = CDec(dtStavka.Rows(0)("Popust"))
                                             ' Caps the combined discount at 100. With an existing
                                             ' 30 and a new 80, only 70 is added. If the row is not
                                             ' found, the full DodatniPopust is added.
@@ -287,8 +287,8 @@ Partial Public Class frmRacunSplit_1024
                                         sqlcmd.CommandText = sql
                                         sqlcmd.ExecuteNonQuery()
                                     End If
-                                    provjero1 = modPCKasa.SelectResult("Select Cijena, Popust from Narudzbe where ID = " & dgvZaNaplatu.Rows(ArtiklPonuda).Cells("ID1").Value, False, Nothing)
-                                    dgvZaNaplatu.Rows(ArtiklPonuda).Cells("Cijena1").Value = dgvZaNaplatu.Rows(ArtiklPonuda).Cells("Kolicina1").Value * provjero1.Rows(0)("Cijena") - ((dgvZaNaplatu.Rows(ArtiklPonuda).Cells("Kolicina1").Value * provjero1.Rows(0)("Cijena")) * provjero1.Rows(0)("Popust")) / 100
+                                    dtStavka = modPCKasa.SelectResult("Select Cijena, Popust from Narudzbe where ID = " & dgvZaNaplatu.Rows(ArtiklPonuda).Cells("ID1").Value, False, Nothing)
+                                    dgvZaNaplatu.Rows(ArtiklPonuda).Cells("Cijena1").Value = dgvZaNaplatu.Rows(ArtiklPonuda).Cells("Kolicina1").Value * dtStavka.Rows(0)("Cijena") - ((dgvZaNaplatu.Rows(ArtiklPonuda).Cells("Kolicina1").Value * dtStavka.Rows(0)("Cijena")) * dtStavka.Rows(0)("Popust")) / 100
                                     ' Runs after each row's price rewrite whenever the tag is not
                                     ' "0".
                                     If Me.btnOslobođenoPoreza.Tag <> "0" Then SkiniPorez()
