@@ -18,9 +18,9 @@ Partial Public Class frmMenu_1024
 
         ' Every statement runs on the shared connection within mTransaction.
         Dim vCmd As New SqlClient.SqlCommand("", myConnection, mTransaction)
-        Dim vPor As Long = 0
+        Dim IDStavkeNarudzbe As Long = 0
         Dim dtPor As DataTable = Nothing
-        Dim VezneS As Integer = 0
+        Dim BrojVezanihStavki As Integer = 0
         Try
 
             Dim dt, dtStar, dtVeza, dtPorInfo As DataTable
@@ -43,12 +43,12 @@ Partial Public Class frmMenu_1024
 
             For IP1 As Integer = 0 To dt.Rows.Count - 1
 
-                vPor = dt.Rows(IP1)("ID")
+                IDStavkeNarudzbe = dt.Rows(IP1)("ID")
 
                 ' Linked lines must be counted before the delete below; afterwards the count would
                 ' be zero and the renumbering would be too small.
-                dtPor = modPCKasa.SelectResult("Select Count(*) as Uk from Narudzbe where IDVeza=" & vPor, False, Nothing)
-                VezneS = dtPor.Rows(0)("Uk")
+                dtPor = modPCKasa.SelectResult("Select Count(*) as Uk from Narudzbe where IDVeza=" & IDStavkeNarudzbe, False, Nothing)
+                BrojVezanihStavki = dtPor.Rows(0)("Uk")
 
                 ' One batch removes the line and every line linked to it through IDVeza, using the
                 ' same @ID.
@@ -62,12 +62,12 @@ Partial Public Class frmMenu_1024
                 vCmd.ExecuteNonQuery()
 
                 If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                    ' The kitchen ticket shares the order line's ID, so vPor identifies it.
+                    ' The kitchen ticket shares the order line's ID, so IDStavkeNarudzbe identifies it.
                     sSQL = "Update NarudzbeCook SET Status = 99, VrijemeBrisanja=@VrijemeBrisanja where ID=@ID"
                     vCmd.CommandText = sSQL
                     vCmd.Parameters.Clear()
                     vCmd.Parameters.AddWithValue("@VrijemeBrisanja", Format(Date.Now, "yyyy-MM-dd HH:mm:ss"))
-                    vCmd.Parameters.AddWithValue("@ID", vPor)
+                    vCmd.Parameters.AddWithValue("@ID", IDStavkeNarudzbe)
                     vCmd.ExecuteNonQuery()
                 End If
 
@@ -82,7 +82,7 @@ Partial Public Class frmMenu_1024
                 'izmjena 2017_4_21 command fix problema sa redoslijedom artikla na tjestencinama - tako sto brise 0
                 vCmd.CommandText = sSQL
                 vCmd.Parameters.Clear()
-                vCmd.Parameters.AddWithValue("@VezneS", VezneS)
+                vCmd.Parameters.AddWithValue("@VezneS", BrojVezanihStavki)
                 vCmd.Parameters.AddWithValue("@MT", dt.Rows(IP1)("MT"))
                 vCmd.Parameters.AddWithValue("@Kasa", dt.Rows(IP1)("Kasa"))
                 vCmd.Parameters.AddWithValue("@Stol", dt.Rows(IP1)("Stol"))
