@@ -65,13 +65,13 @@ Partial Public Class frmMojiRacuni_1024
         ' StornoPrepaid returns "OK" on success and "" when card entry was cancelled, which exits
         ' silently. Any other text is an error to show.
         If dvGlave.Rows(0).Item("PrepaidKartica") <> "" Then
-            Dim mm As String = ""
-            mm = StornoPrepaid(dvGlave.Rows(0)("PrepaidKartica"))
-            If mm <> "OK" Then
-                If mm = "" Then
+            Dim rezultatProvjere As String = ""
+            rezultatProvjere = StornoPrepaid(dvGlave.Rows(0)("PrepaidKartica"))
+            If rezultatProvjere <> "OK" Then
+                If rezultatProvjere = "" Then
                     Exit Sub
                 End If
-                moj_msgbox(My.Resources.GREŠKA3 & vbCrLf & vbCrLf & mm, My.Resources.GREŠKA_STORNO, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                moj_msgbox(My.Resources.GREŠKA3 & vbCrLf & vbCrLf & rezultatProvjere, My.Resources.GREŠKA_STORNO, MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End If
             PrepaidStatus = True
@@ -117,18 +117,18 @@ Partial Public Class frmMojiRacuni_1024
 
         If PrepaidStatus Then
             Try
-                Dim dst As DataTable
-                dst = Nothing
+                Dim dtPlacanja As DataTable
+                dtPlacanja = Nothing
                 ' All payment rows are summed. For payments of 30 and 20 with highest Vrsta 6,
                 ' both amount arguments become -50. Otherwise the fourth argument is 0 and only
                 ' the last one is -50.
-                dst = SelectResult("Select max(VrstePlacanja.Vrsta) Vrsta, SUM(Iznos) as Izn from RacuniP inner join VrstePlacanja on RacuniP.idplacanja=VrstePlacanja.id  where RacuniP.ID = " & CLng(dgvGlave.SelectedRows(0).Cells("ID").Value), False, Nothing)
+                dtPlacanja = SelectResult("Select max(VrstePlacanja.Vrsta) Vrsta, SUM(Iznos) as Izn from RacuniP inner join VrstePlacanja on RacuniP.idplacanja=VrstePlacanja.id  where RacuniP.ID = " & CLng(dgvGlave.SelectedRows(0).Cells("ID").Value), False, Nothing)
                 If dvGlave.Rows(0).Item("PrepaidKartica") <> "" Then
                     poruka_radim(False, My.Resources.SLANJE_PODATAKA_NA_LOYALTY_SER, "")
                     ' DoEvents lets the progress message paint before the blocking loyalty call.
                     My.Application.DoEvents()
 
-                    dd_loy = mod_gg_loyalty.prepaid_transakcija(dvGlave.Rows(0)("PrepaidKartica"), 1, myName, IIf(dst.Rows(0).Item("Vrsta") = 6, -dst.Rows(0).Item("Izn"), 0), dvGlave.Rows(0).Item("ZKI"), dvGlave.Rows(0)("JIR"), False, -dst.Rows(0).Item("Izn"))
+                    dd_loy = mod_gg_loyalty.prepaid_transakcija(dvGlave.Rows(0)("PrepaidKartica"), 1, myName, IIf(dtPlacanja.Rows(0).Item("Vrsta") = 6, -dtPlacanja.Rows(0).Item("Izn"), 0), dvGlave.Rows(0).Item("ZKI"), dvGlave.Rows(0)("JIR"), False, -dtPlacanja.Rows(0).Item("Izn"))
                     ' A Nothing result stops here, so the local Storno runs only after the loyalty
                     ' reversal returned data. That data is passed on as dd_loy.
                     If IsNothing(dd_loy) Then
