@@ -14,20 +14,20 @@ Partial Public Class frmMenu_1024
 
         ' Runs on the shared connection inside mTransaction, so these updates commit or roll back
         ' with it.
-        Dim sqlSignal As New SqlCommand("", myConnection, mTransaction)
+        Dim cmdStavka As New SqlCommand("", myConnection, mTransaction)
         If fnPolPol = True Then
 
             ' Undo puts the item back on seat 0 with a whole quantity of 1.
-            sqlSignal.CommandText = "Update Narudzbe set Stolica=0, Kolicina=1 where id=@ID"
-            sqlSignal.Parameters.Clear()
-            sqlSignal.Parameters.AddWithValue("@ID", dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
-            sqlSignal.ExecuteNonQuery()
+            cmdStavka.CommandText = "Update Narudzbe set Stolica=0, Kolicina=1 where id=@ID"
+            cmdStavka.Parameters.Clear()
+            cmdStavka.Parameters.AddWithValue("@ID", dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
+            cmdStavka.ExecuteNonQuery()
 
             If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                sqlSignal.CommandText = "Update NarudzbeCook set Stolica=0, Kolicina=1 where id=@ID"
-                sqlSignal.Parameters.Clear()
-                sqlSignal.Parameters.AddWithValue("@ID", dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
-                sqlSignal.ExecuteNonQuery()
+                cmdStavka.CommandText = "Update NarudzbeCook set Stolica=0, Kolicina=1 where id=@ID"
+                cmdStavka.Parameters.Clear()
+                cmdStavka.Parameters.AddWithValue("@ID", dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
+                cmdStavka.ExecuteNonQuery()
             End If
 
             fnPolPol = False
@@ -46,19 +46,19 @@ Partial Public Class frmMenu_1024
             ' The split item takes a new seat one above the highest in this order; for example,
             ' highest seat 2 gives seat 3.
             lblStolica.Text = mTable.Rows(0).Item("Stolac") + 1
-            sqlSignal.CommandText = "Update Narudzbe set Stolica=@Stolica, Kolicina=0.5 where id=@ID"
-            sqlSignal.Parameters.Clear()
-            sqlSignal.Parameters.AddWithValue("@Stolica", lblStolica.Text)
-            sqlSignal.Parameters.AddWithValue("@ID", dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
-            sqlSignal.ExecuteNonQuery()
+            cmdStavka.CommandText = "Update Narudzbe set Stolica=@Stolica, Kolicina=0.5 where id=@ID"
+            cmdStavka.Parameters.Clear()
+            cmdStavka.Parameters.AddWithValue("@Stolica", lblStolica.Text)
+            cmdStavka.Parameters.AddWithValue("@ID", dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
+            cmdStavka.ExecuteNonQuery()
 
             ' The kitchen copy is updated only when the NarudzbeCook setting is "1".
             If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                sqlSignal.CommandText = "Update NarudzbeCook set Stolica=@Stolica, Kolicina=0.5 where id=@ID"
-                sqlSignal.Parameters.Clear()
-                sqlSignal.Parameters.AddWithValue("@Stolica", lblStolica.Text)
-                sqlSignal.Parameters.AddWithValue("@ID", dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
-                sqlSignal.ExecuteNonQuery()
+                cmdStavka.CommandText = "Update NarudzbeCook set Stolica=@Stolica, Kolicina=0.5 where id=@ID"
+                cmdStavka.Parameters.Clear()
+                cmdStavka.Parameters.AddWithValue("@Stolica", lblStolica.Text)
+                cmdStavka.Parameters.AddWithValue("@ID", dgvNarudzba.Rows(dgvNarudzba.Rows.Count - 1).Cells("ID").Value)
+                cmdStavka.ExecuteNonQuery()
             End If
 
             ' Quantity and delete buttons stay hidden while the split is active.
