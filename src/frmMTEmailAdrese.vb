@@ -244,13 +244,13 @@ Public Class frmMTEmailAdrese
 
             My.Application.DoEvents()
 
-            Dim meil As New MailMessage
+            Dim mail As New MailMessage
             Dim smtp As New SmtpClient(GetSetting(myEXEname, "Param", "SmtpServer", "mail.posmail.example"))
-            meil.From = New MailAddress("slanje_prometa@posmail.example", "Demo grupa EMAIL PROVIDER", System.Text.Encoding.UTF8)
+            mail.From = New MailAddress("slanje_prometa@posmail.example", "Demo grupa EMAIL PROVIDER", System.Text.Encoding.UTF8)
             ' An address that MailAddress cannot parse throws here, and the error is shown below.
-            meil.To.Add(sTo)
-            meil.Subject = mNazivKorisnika & ", TESTIRANJE, MT: " & GetSetting(myEXEname, "Param", "MT", "0") & ", Blagajna: " & GetSetting(myEXEname, "Param", "BrKase", "0")
-            meil.Body = mNazivKorisnika & vbNewLine &
+            mail.To.Add(sTo)
+            mail.Subject = mNazivKorisnika & ", TESTIRANJE, MT: " & GetSetting(myEXEname, "Param", "MT", "0") & ", Blagajna: " & GetSetting(myEXEname, "Param", "BrKase", "0")
+            mail.Body = mNazivKorisnika & vbNewLine &
                             My.Resources.MT0 & GetSetting(myEXEname, "Param", "MT", "0") & vbNewLine &
                             My.Resources.Blagajna & GetSetting(myEXEname, "Param", "BrKase", "0") & vbNewLine &
                             My.Resources.Datum & Format(Now, "dd.MM.yyyy HH:mm:ss") & vbNewLine &
@@ -263,7 +263,7 @@ Public Class frmMTEmailAdrese
             smtp.Credentials = New System.Net.NetworkCredential("slanje_prometa@posmail.example", "<SMTP_PASSWORD>")
             smtp.EnableSsl = True
 
-            smtp.Send(meil)
+            smtp.Send(mail)
 
             Call poruka_radim(True, "", "")
 
