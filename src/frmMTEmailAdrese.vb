@@ -223,8 +223,7 @@ Public Class frmMTEmailAdrese
         Else
 
             Dim oRegEx As New Regex("[\w-]+@([\w-]+\.)+[\w-]+")
-            Dim oMatch As Match = oRegEx.Match(pstrEMail)
-            ValidateEMail = oMatch.Success
+            ValidateEMail = oRegEx.Match(pstrEMail).Success
         End If
     End Function
 
