@@ -354,7 +354,7 @@ Public Class frmMojiRacuni_Detalji_1024
     ''' </summary>
     Private Sub PromjenaPlacanjaGotovo()
 
-        Dim mConn As New SqlCommand("", myConnection, mTransaction)
+        Dim mCmd As New SqlCommand("", myConnection, mTransaction)
         Dim mSQL, mZKI As String
 
         Dim mID, mIDRacuna, mIDRacunaP As Long
@@ -388,7 +388,7 @@ Public Class frmMojiRacuni_Detalji_1024
         ' The command was created before this transaction existed, so it has to be attached
         ' explicitly. Without that, the inserts below would not run inside the transaction.
         mTransaction = myConnection.BeginTransaction
-        mConn.Transaction = mTransaction
+        mCmd.Transaction = mTransaction
 
         Try
             ' The next number is MAX plus 1 per MT, Kasa and year.
@@ -445,9 +445,9 @@ Public Class frmMojiRacuni_Detalji_1024
                                          IIf(mDT.Rows(0).Item("BezPoreza") = True, 1, 0) & "," & GetSetting(myEXEname, "Param", "SankSkladiste", 0) & ",'" & mZKI & "','" & Replace(mDT.Rows(0).Item("ParagonBrRacun") & "", "'", "''") & "'," & mDT.Rows(0).Item("IDOrg") & ",'" & Replace(mDT.Rows(0).Item("NazivStola") & "", "'", "''") & "'," & IIf(mDT.Rows(0).Item("USusPDV") = True, 1, 0) & ",'" & Replace(mDT.Rows(0).Item("IDPoziva") & "", "'", "''") & "'," & mDT.Rows(0).Item("LoyalityRucnoID") & "," &
                                          mDT.Rows(0).Item("PDVOslID") & "," & IIf(mDT.Rows(0).Item("Orderman") = True, 1, 0) & ",'" & Replace(mDT.Rows(0).Item("Kupac2") & "", "'", "''") & "'," & IIf(mDT.Rows(0).Item("PDV2Dostava") = True, 1, 0) & ",(SELECT Dostava FROM RacuniG WHERE ID=" & nudIDRacuna.Value & "),(SELECT Dostavljac FROM RacuniG WHERE ID=" & nudIDRacuna.Value & ")); " & "SELECT ID FROM RacuniG WHERE (ID = SCOPE_IDENTITY())"
 
-            mConn.CommandText = mSQL
+            mCmd.CommandText = mSQL
             ' The batch ends with SELECT SCOPE_IDENTITY, so the scalar is the new receipt's ID.
-            mIDRacuna = mConn.ExecuteScalar
+            mIDRacuna = mCmd.ExecuteScalar
 
             mDT = SelectResult("Select * from RacuniS where ID=" & nudIDRacuna.Value, False, Nothing)
             For mBrStavke = 0 To mDT.Rows.Count - 1
@@ -455,8 +455,8 @@ Public Class frmMojiRacuni_Detalji_1024
                 ' copy BrStavke. Replacing "," with "." turns the culture's decimal comma into an
                 ' SQL decimal point.
                 mSQL = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,UkIznos,PDVStopa,PPStopa,IDOper,MalaPorcija) VALUES (" & mIDRacuna & "," & mDT.Rows(mBrStavke).Item("BrStavke") & "," & mDT.Rows(mBrStavke).Item("IDArtikla") & "," & mDT.Rows(mBrStavke).Item("Vrsta") & "," & Replace(0 + mDT.Rows(mBrStavke).Item("Kolicina"), ",", ".") & "," & Replace(mDT.Rows(mBrStavke).Item("NC"), ",", ".") & "," & Replace(0 + mDT.Rows(mBrStavke).Item("MPC"), ",", ".") & "," & Replace(mDT.Rows(mBrStavke).Item("Popust"), ",", ".") & "," & Replace(0 + mDT.Rows(mBrStavke).Item("Ambalaza"), ",", ".") & ",'" & Replace(mDT.Rows(mBrStavke).Item("NazivArtikla"), "'", " ") & "'," & Replace(0 + mDT.Rows(mBrStavke).Item("Iznos"), ",", ".") & "," & mDT.Rows(mBrStavke).Item("VrstaCijene") & ",'" & Replace(mDT.Rows(mBrStavke).Item("NazivAkcije") & "", "'", "''") & "'," & Replace(mDT.Rows(mBrStavke).Item("UkIznos"), ",", ".") & "," & Replace(mDT.Rows(mBrStavke).Item("PDVStopa"), ",", ".") & "," & Replace(mDT.Rows(mBrStavke).Item("PPStopa"), ",", ".") & "," & mDT.Rows(mBrStavke).Item("IDOper") & "," & IIf(mDT.Rows(mBrStavke).Item("MalaPorcija") = True, 1, 0) & ")"
-                mConn.CommandText = mSQL
-                mConn.ExecuteNonQuery()
+                mCmd.CommandText = mSQL
+                mCmd.ExecuteNonQuery()
             Next
 
             Dim mIznos As Decimal
@@ -473,8 +473,8 @@ Public Class frmMojiRacuni_Detalji_1024
                 ' blank are dropped from the new receipt.
                 If mIznos > 0 Then
                     mSQL = "INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum) VALUES (" & mIDRacuna & "," & dgvPlacanja.Rows(mBrStavke).Cells("ID").Value & "," & Replace(mIznos, ",", ".") & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "')"
-                    mConn.CommandText = mSQL
-                    mConn.ExecuteNonQuery()
+                    mCmd.CommandText = mSQL
+                    mCmd.ExecuteNonQuery()
                 End If
             Next
 
@@ -482,22 +482,22 @@ Public Class frmMojiRacuni_Detalji_1024
             mDT = SelectResult("Select * from RacuniPorezi where ID=" & nudIDRacuna.Value, False, Nothing)
             For mBrStavke = 0 To mDT.Rows.Count - 1
                 mSQL = "INSERT INTO RacuniPorezi (ID,BrStavke,VrstaPoreza,PorezID,Osnovica,Stopa,IznosPoreza,Neoporezivo,NeoporNapomena) VALUES (" & mIDRacuna & "," & mDT.Rows(mBrStavke).Item("BrStavke") & "," & mDT.Rows(mBrStavke).Item("VrstaPoreza") & "," & mDT.Rows(mBrStavke).Item("PorezID") & "," & Replace(mDT.Rows(mBrStavke).Item("Osnovica"), ",", ".") & "," & Replace(mDT.Rows(mBrStavke).Item("Stopa"), ",", ".") & "," & Replace(0 + mDT.Rows(mBrStavke).Item("IznosPoreza"), ",", ".") & "," & IIf(mDT.Rows(mBrStavke).Item("Neoporezivo") = True, 1, 0) & ",'" & Replace(mDT.Rows(mBrStavke).Item("NeoporNapomena") & "", "'", "''") & "')"
-                mConn.CommandText = mSQL
-                mConn.ExecuteNonQuery()
+                mCmd.CommandText = mSQL
+                mCmd.ExecuteNonQuery()
             Next
 
             mDT = SelectResult("Select * from RacuniN where ID=" & nudIDRacuna.Value, False, Nothing)
             For mBrStavke = 0 To mDT.Rows.Count - 1
                 mSQL = "INSERT Into RacuniN (ID,Brstavke,Kolicina,IDArtikla,IDSastojka,Normativ,NC) VALUES (" & mIDRacuna & "," & mDT.Rows(mBrStavke).Item("BrStavke") & "," & Replace(0 + mDT.Rows(mBrStavke).Item("Kolicina"), ",", ".") & "," & mDT.Rows(mBrStavke).Item("IDArtikla") & "," & mDT.Rows(mBrStavke).Item("IDSastojka") & "," & Replace(0 + mDT.Rows(mBrStavke).Item("Normativ"), ",", ".") & "," & Replace(mDT.Rows(mBrStavke).Item("NC"), ",", ".") & ")"
-                mConn.CommandText = mSQL
-                mConn.ExecuteNonQuery()
+                mCmd.CommandText = mSQL
+                mCmd.ExecuteNonQuery()
             Next
 
             mDT = SelectResult("Select * from RacuniMenu where ID=" & nudIDRacuna.Value, False, Nothing)
             For mBrStavke = 0 To mDT.Rows.Count - 1
                 mSQL = "INSERT INTO RacuniMenu (ID,BrStavke,RBMenu,MenuGrupa,IDMenu,IDArtikla,Kolicina,PDVID,PPID) values(" & mIDRacuna & "," & mDT.Rows(mBrStavke).Item("BrStavke") & "," & mDT.Rows(mBrStavke).Item("RBMenu") & "," & mDT.Rows(mBrStavke).Item("MenuGrupa") & "," & mDT.Rows(mBrStavke).Item("IDMenu") & "," & mDT.Rows(mBrStavke).Item("IDArtikla") & "," & Replace(mDT.Rows(mBrStavke).Item("Kolicina"), ",", ".") & "," & mDT.Rows(mBrStavke).Item("PDVID") & "," & mDT.Rows(mBrStavke).Item("PPID") & ")"
-                mConn.CommandText = mSQL
-                mConn.ExecuteNonQuery()
+                mCmd.CommandText = mSQL
+                mCmd.ExecuteNonQuery()
             Next
 
             mDT = SelectResult("Select * from RacuniIdent where ID=" & nudIDRacuna.Value, False, Nothing)
@@ -505,8 +505,8 @@ Public Class frmMojiRacuni_Detalji_1024
                 mSQL = "INSERT INTO RacuniIdent (ID,BrStavke,IDArtikla,IDGrupe,NazivGrupe,IdentID,NazivIdent) " &
                        "VALUES (" & mIDRacuna & "," & mDT.Rows(mBrStavke).Item("BrStavke") & "," & mDT.Rows(mBrStavke).Item("IDArtikla") & "," & mDT.Rows(mBrStavke).Item("IDGrupe") & ",'" & Replace(mDT.Rows(mBrStavke).Item("NazivGrupe"), "'", "''") & "'," &
                               mDT.Rows(mBrStavke).Item("IdentID") & ",'" & Replace(mDT.Rows(mBrStavke).Item("NazivIdent"), "'", "''") & "')"
-                mConn.CommandText = mSQL
-                mConn.ExecuteNonQuery()
+                mCmd.CommandText = mSQL
+                mCmd.ExecuteNonQuery()
             Next
 
             ' The commit comes before fiscalization and printing. Both of those look the new
@@ -557,7 +557,7 @@ Public Class frmMojiRacuni_Detalji_1024
     Private Sub Storno(ByVal mIDRacuna As Long, Optional ByVal SlanjeUPU As Boolean = True)
 
         Dim mDT As DataTable, mDT2 As DataTable
-        Dim mConn As New SqlCommand("", myConnection, mTransaction)
+        Dim mCmd As New SqlCommand("", myConnection, mTransaction)
         Dim mSQL, mZKI As String
         Dim mID, mIDStorno, mIDSast, mIDRacunaP As Long
         Dim mBrojRacuna As Long = 0
@@ -583,7 +583,7 @@ Public Class frmMojiRacuni_Detalji_1024
         ' As in PromjenaPlacanjaGotovo, the command must be pointed at the transaction opened
         ' here.
         mTransaction = myConnection.BeginTransaction
-        mConn.Transaction = mTransaction
+        mCmd.Transaction = mTransaction
 
         ' The storno takes the next receipt number here. The replacement issued afterwards in
         ' PromjenaPlacanjaGotovo therefore gets the number after it, for example 124 for the
@@ -632,8 +632,8 @@ Public Class frmMojiRacuni_Detalji_1024
             ' Marks the original as cancelled with its payment total and links it to the storno
             ' through the storno's 18-digit number.
             mSQL = "Update Racunig set Storno=" & Replace(0 + lblIznosP.Text, ",", ".") & ",StornoVezaID=" & mKasa & ", RazlogStorna='PROMJENA VRSTE PLAĆANJA' where ID=" & mIDRacuna
-            mConn.CommandText = mSQL
-            mConn.ExecuteNonQuery()
+            mCmd.CommandText = mSQL
+            mCmd.ExecuteNonQuery()
 
             ' With StornoTeretiIzdavateljaRacuna "0" the current user (myID) is recorded as
             ' operator. Otherwise the original's Operater column is kept. IDOperStorno is always
@@ -649,23 +649,23 @@ Public Class frmMojiRacuni_Detalji_1024
                 " from RacuniG " &
                 " WHERE ID=" & mIDRacuna & ";" & "SELECT ID FROM RacuniG WHERE (ID = SCOPE_IDENTITY())"
 
-            mConn.CommandText = mSQL
-            mIDStorno = mConn.ExecuteScalar
+            mCmd.CommandText = mSQL
+            mIDStorno = mCmd.ExecuteScalar
 
             ' Quantity and Iznos are negated so the storno cancels the original line by line.
             mSQL = "INSERT INTO RacuniS (ID,BrStavke,IDArtikla,Vrsta,Kolicina,NC,MPC,Popust,Ambalaza,OpcijaIDGrupe1,OpcijaID1,OpcijaIDGrupe2,OpcijaID2,OpcijaIDGrupe3,OpcijaID3,OpcijaIDGrupe4,OpcijaID4,OpcijaIDGrupe5,OpcijaID5,NazivArtikla,Iznos,VrstaCijene,NazivAkcije,ID_HH,UkIznos ) " & _
                 "SELECT " & mIDStorno & ",BrStavke,IDArtikla,Vrsta,-Kolicina,NC,MPC,Popust,Ambalaza,OpcijaIDGrupe1,OpcijaID1,OpcijaIDGrupe2,OpcijaID2,OpcijaIDGrupe3,OpcijaID3,OpcijaIDGrupe4,OpcijaID4,OpcijaIDGrupe5,OpcijaID5,NazivArtikla,-Iznos,VrstaCijene,NazivAkcije,ID_HH,UkIznos" & _
                 " from RacuniS" & _
                 " WHERE ID=" & mIDRacuna
-            mConn.CommandText = mSQL
-            mConn.ExecuteNonQuery()
+            mCmd.CommandText = mSQL
+            mCmd.ExecuteNonQuery()
 
             mSQL = "INSERT INTO RacuniPorezi(ID,BrStavke,VrstaPoreza,PorezID,Osnovica,Stopa,IznosPoreza)" & _
                 " Select " & mIDStorno & ",BrStavke,VrstaPoreza,PorezID,-Osnovica,Stopa,-IznosPoreza" & _
                 " From RacuniPorezi" & _
                 " WHERE ID=" & mIDRacuna
-            mConn.CommandText = mSQL
-            mConn.ExecuteNonQuery()
+            mCmd.CommandText = mSQL
+            mCmd.ExecuteNonQuery()
 
             ' Only Kolicina is negated. Normativ stays as it is, so Kolicina times Normativ
             ' reverses the ingredient totals.
@@ -673,15 +673,15 @@ Public Class frmMojiRacuni_Detalji_1024
                 " Select " & mIDStorno & ",BrStavke,-Kolicina,IDArtikla,IDSastojka,Normativ,NC" & _
                 " From RacuniN" & _
                 " WHERE ID=" & mIDRacuna
-            mConn.CommandText = mSQL
-            mConn.ExecuteNonQuery()
+            mCmd.CommandText = mSQL
+            mCmd.ExecuteNonQuery()
 
             mSQL = "INSERT INTO RacuniMenu (ID,BrStavke,RBMenu,MenuGrupa,IDMenu,IDArtikla,Kolicina,PDVID,PPID)" & _
               " Select " & mIDStorno & ",BrStavke,RBMenu,MenuGrupa,IDMenu,IDArtikla,-Kolicina,PDVID,PPID" & _
               " From RacuniMenu" & _
               " WHERE ID=" & mIDRacuna
-            mConn.CommandText = mSQL
-            mConn.ExecuteNonQuery()
+            mCmd.CommandText = mSQL
+            mCmd.ExecuteNonQuery()
 
             ' Payment amounts are negated, and the card details are copied unchanged so the storno
             ' refers to the same transactions.
@@ -689,15 +689,15 @@ Public Class frmMojiRacuni_Detalji_1024
               " Select " & mIDStorno & ",IDPlacanja,-Iznos,Datum,Sifra,BrojKartice,BrojPotvrde,BrojOdobrenja,BrojRata,Odgoda" & _
               " From RacuniP" & _
               " WHERE ID=" & mIDRacuna
-            mConn.CommandText = mSQL
-            mConn.ExecuteNonQuery()
+            mCmd.CommandText = mSQL
+            mCmd.ExecuteNonQuery()
 
             mSQL = "INSERT INTO RacuniIdent (ID,BrStavke,IDArtikla,IDGrupe,NazivGrupe,IdentID,NazivIdent)" &
               " Select " & mIDStorno & ",BrStavke,IDArtikla,IDGrupe,NazivGrupe,IdentID,NazivIdent" & _
               " From RacuniIdent" & _
               " WHERE ID=" & mIDRacuna
-            mConn.CommandText = mSQL
-            mConn.ExecuteNonQuery()
+            mCmd.CommandText = mSQL
+            mCmd.ExecuteNonQuery()
 
             mTransaction.Commit()
             mTransaction = Nothing
