@@ -462,8 +462,7 @@ Public Class frmMojiRacuni_Detalji_1024
             Dim mIznos As Decimal
             For mBrStavke = 0 To dgvPlacanja.Rows.Count - 1
                 mIznos = 0
-                Dim mpom0 As Boolean = IsDBNull(dgvPlacanja.Rows(mBrStavke).Cells("IznosP").Value)
-                If mpom0 Then
+                If IsDBNull(dgvPlacanja.Rows(mBrStavke).Cells("IznosP").Value) Then
                     mIznos = 0
                 Else
                     mIznos = dgvPlacanja.Rows(mBrStavke).Cells("IznosP").Value
