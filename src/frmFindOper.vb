@@ -49,12 +49,12 @@ Public Class frmFindOper
         dgvOper.Columns(1).Width = 768
     End Sub
 
-    Private Sub dgvPlacanja_DoubleClick(sender As Object, e As EventArgs) Handles dgvOper.DoubleClick
+    Private Sub dgvOper_DoubleClick(sender As Object, e As EventArgs) Handles dgvOper.DoubleClick
         mbCancel = False
         Me.Close()
     End Sub
 
-    Private Sub dgvPlacanja_KeyDown(sender As Object, e As KeyEventArgs) Handles dgvOper.KeyDown
+    Private Sub dgvOper_KeyDown(sender As Object, e As KeyEventArgs) Handles dgvOper.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' Suppressing Enter stops the grid moving to the next row, so the highlighted operator
             ' is returned.
