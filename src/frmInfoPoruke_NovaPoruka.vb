@@ -356,11 +356,11 @@ Public Class frmInfoPoruke_NovaPoruka
         End If
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnNaslov.Click
+    Private Sub btnNaslov_Click(sender As Object, e As EventArgs) Handles btnNaslov.Click
         txtNaslov.Text = frmTipkovnica.ABC(False, False, False, False, False, "")
     End Sub
 
-    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles btnPoruka.Click
+    Private Sub btnPoruka_Click(sender As Object, e As EventArgs) Handles btnPoruka.Click
         txtPoruka.Text = frmTipkovnica.ABC(False, False, False, False, True, "")
     End Sub
 
