@@ -5,7 +5,7 @@ Public Class frmFindRazloziStornoRacuna
     ''' </summary>
     Public mbCancel As Boolean
 
-    Private Sub frnFindRazloziStornoRacuna_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmFindRazloziStornoRacuna_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then 'pritisnuta enter
             ' KeyPreview is on, so the form sees Enter first. Suppressing it keeps the focused
             ' control from acting on it.
@@ -21,7 +21,7 @@ Public Class frmFindRazloziStornoRacuna
         End If
     End Sub
 
-    Private Sub frnFindRazloziStornoRacuna_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFindRazloziStornoRacuna_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A stored value of "0" switches to the light colour scheme. Only direct children of group
         ' boxes are recoloured.
         If GetSetting(myEXEname, "Param", "NacinRada", "1") = "0" Then
