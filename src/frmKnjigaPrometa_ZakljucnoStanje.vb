@@ -85,14 +85,14 @@ Public Class frmKnjigaPrometa_ZakljucnoStanje
         Dim Vrsta As Integer
 
 
-        Dim Sign As String
+        Dim NaziviOdjela As String
         Dim dt As DataTable = Nothing
         Dim dt1 As DataTable = Nothing
 
         Dim Dat As DateTime
         Dim DatO As DateTime
 
-        Dim Razmak As String
+        Dim UvjetOdjela As String
 
         Try
             poruka_radim(False, "", "")
@@ -117,31 +117,31 @@ Public Class frmKnjigaPrometa_ZakljucnoStanje
             Dat = txtOd.Text
             DatO = txtDo.Text
 
-            Sign = ""
-            Razmak = ""
-            Dim NextKomaEtst(0) As String
-            NextKomaEtst = Split(lblOdjel.Text, ",")
+            NaziviOdjela = ""
+            UvjetOdjela = ""
+            Dim OdjeliID(0) As String
+            OdjeliID = Split(lblOdjel.Text, ",")
             ' Split always returns at least one element, so only "0" selects all departments. For
             ' "3,7" the label becomes the two department names joined by a comma. A non-numeric ID
             ' or a missing department row throws into the Catch below.
-            If NextKomaEtst.Count() > 0 And lblOdjel.Text <> "0" Then
-                Razmak = " and ("
-                For i = 0 To NextKomaEtst.Count() - 1
-                    Razmak = Razmak & " Artikli.Odjel = " & NextKomaEtst(i)
-                    dt1 = SelectResult("Select Naziv from Odjeli where ID=" & CLng(NextKomaEtst(i)), False, Nothing)
-                    If i = NextKomaEtst.Count() - 1 Then
-                        Razmak = Razmak & " ) "
-                        Sign = Sign & dt1.Rows(0).Item("Naziv")
+            If OdjeliID.Count() > 0 And lblOdjel.Text <> "0" Then
+                UvjetOdjela = " and ("
+                For i = 0 To OdjeliID.Count() - 1
+                    UvjetOdjela = UvjetOdjela & " Artikli.Odjel = " & OdjeliID(i)
+                    dt1 = SelectResult("Select Naziv from Odjeli where ID=" & CLng(OdjeliID(i)), False, Nothing)
+                    If i = OdjeliID.Count() - 1 Then
+                        UvjetOdjela = UvjetOdjela & " ) "
+                        NaziviOdjela = NaziviOdjela & dt1.Rows(0).Item("Naziv")
                     Else
-                        Razmak = Razmak & " or"
-                        Sign = Sign & dt1.Rows(0).Item("Naziv") & ","
+                        UvjetOdjela = UvjetOdjela & " or"
+                        NaziviOdjela = NaziviOdjela & dt1.Rows(0).Item("Naziv") & ","
                     End If
                 Next
             Else
-                Razmak = ""
-                Sign = My.Resources.SVI_ODJELI_GRUPE_PROIZVODA
+                UvjetOdjela = ""
+                NaziviOdjela = My.Resources.SVI_ODJELI_GRUPE_PROIZVODA
             End If
-            lblOdjelNaziv.Text = Sign
+            lblOdjelNaziv.Text = NaziviOdjela
             Vrsta = 3
             ' No tick on either box is treated as both and both are ticked again. Vrsta is 3 for
             ' both, 1 for food only and 2 for drink only.
