@@ -206,13 +206,13 @@ Public Class frmAutorizacijaInputVIPStol
                     Return -1
                 End If
 
-                Dim OutdoorTable As New DataTable
-                OutdoorTable = SelectResult("Select VIPStol from Operateri where ID=" & dt1.Rows(0)("ID"), False, Nothing)
-                If OutdoorTable.Rows.Count = 0 Then
+                Dim dtVIPStol As New DataTable
+                dtVIPStol = SelectResult("Select VIPStol from Operateri where ID=" & dt1.Rows(0)("ID"), False, Nothing)
+                If dtVIPStol.Rows.Count = 0 Then
                     Return 0
                 End If
                 ' A NULL VIPStol makes CInt throw, and the Catch then returns -1.
-                Return CInt(OutdoorTable.Rows(0)("VIPStol"))
+                Return CInt(dtVIPStol.Rows(0)("VIPStol"))
             Catch ex As Exception
                 dt1 = Nothing
                 moj_msgbox(My.Resources.GREŠKA_PRI_AUTORIZACIJI & vbCrLf & vbCrLf & ex.Message, _
