@@ -21,7 +21,7 @@ Public Class frmNovaUplataIsplata
         If moj_msgbox(My.Resources.JESTE_LI_SIGURNI0, My.Resources.NOVA_VRSTA_UPLATE_ISPLATE, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = MsgBoxResult.No Then Exit Sub
         Try
             Dim mySQL As String = ""
-            Dim myCommamd As New SqlCommand("", myConnection, mTransaction)
+            Dim myCommand As New SqlCommand("", myConnection, mTransaction)
 
             Dim ID As Long = 0
             ' A non-numeric setting throws here and ends in the error message below.
@@ -43,10 +43,10 @@ Public Class frmNovaUplataIsplata
             mySQL = ("INSERT INTO VrsteUplataIsplata (ID,MT,Kasa,Broj,Opis,Uplata,Isplata,ObaveznaIdentifikacija,Aktivno,Loyality,IDLoyalityConn,DatumOrg,UserOrg) " _
                    & "Values ( " & ID & "," & MT & "," & KASA & "," & BROJ & ",@Opis," _
                    & IIf(myUplata, 1, 0) & "," & IIf(myUplata = False, 1, 0) & ",0,1,0,0,'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "',@UserOrg)")
-            myCommamd.CommandText = mySQL
-            myCommamd.Parameters.AddWithValue("@Opis", txtOpis.Text)
-            myCommamd.Parameters.AddWithValue("@UserOrg", myUserName & "")
-            myCommamd.ExecuteNonQuery()
+            myCommand.CommandText = mySQL
+            myCommand.Parameters.AddWithValue("@Opis", txtOpis.Text)
+            myCommand.Parameters.AddWithValue("@UserOrg", myUserName & "")
+            myCommand.ExecuteNonQuery()
 
             ' The list is refreshed before this form closes.
             frmUplateIsplate.PrikaziUplateIsplate(myUplata)
