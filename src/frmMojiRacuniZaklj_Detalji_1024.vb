@@ -241,7 +241,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
 
         ' The setting string "0" or "1" converts to a Boolean. Comparing it with 0 below tests for
         ' False.
-        Dim rucni_cm As Boolean = GetSetting(myEXEname, "Param", "ResetBrojaRacuna", "0")
+        Dim mResetirajBrojRacuna As Boolean = GetSetting(myEXEname, "Param", "ResetBrojaRacuna", "0")
         Dim DatumPrometa1 As Date = modPCKasa.DatumZBO
         Dim BrojZBO1 As Long = ZBO(Year(modPCKasa.DatumZBO), GetSetting(myEXEname, "Param", "MT", "0"), GetSetting(myEXEname, "Param", "BrKase", "0"))
         Dim zki As String = ""
@@ -276,7 +276,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
                 BrojRacuna = sSQLGlo.Rows(0)("Broj") + 1
             End If
 
-            If (BrojRacuna = 1 And rucni_cm = 0) Or (BrojRacuna = 1 And myFiskalizirano = True) Or (BrojRacuna = 1 And GetSetting(myEXEname, "Param", "Drzava", "0") = "2") Then
+            If (BrojRacuna = 1 And mResetirajBrojRacuna = 0) Or (BrojRacuna = 1 And myFiskalizirano = True) Or (BrojRacuna = 1 And GetSetting(myEXEname, "Param", "Drzava", "0") = "2") Then
                 sqlstr = "SELECT MAX(BrRacuna) AS Broj FROM MprGlava WHERE (MT = " & GetSetting(myEXEname, "Param", "MT", "0") & ") AND (Kasa = " & GetSetting(myEXEname, "Param", "BrKase", "0") & ") and (Godina=" & Year(DatumPrometa1) & ")"
                 sSQLGlo = SelectResult(sqlstr)
                 sSQLGlo = SelectResult(sqlstr)
@@ -466,8 +466,8 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
 
 
         Dim DatumPrometa1 As Date = modPCKasa.DatumZBO
-        Dim rucni_cm As Boolean = GetSetting(myEXEname, "Param", "ResetBrojaRacuna", "0")
-        Dim BrojRacuna1 As Long = modPCKasa.Zadnji_Z(Year(DatumPrometa1)) + 1
+        Dim mResetirajBrojRacuna As Boolean = GetSetting(myEXEname, "Param", "ResetBrojaRacuna", "0")
+        Dim BrojZ As Long = modPCKasa.Zadnji_Z(Year(DatumPrometa1)) + 1
         Dim mGodina As Integer = Year(DatumPrometa1)
         Dim BrojZBO1 As Long = ZBO(Year(DatumPrometa1), GetSetting(myEXEname, "Param", "MT", "0"), GetSetting(myEXEname, "Param", "BrKase", "1"))
         Dim DateNow As DateTime = DateTime.Now
@@ -486,7 +486,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
                 BrojRacuna = sSQLGlo.Rows(0)("Broj") + 1
             End If
 
-            If (BrojRacuna = 1 And rucni_cm = 0) Or (BrojRacuna = 1 And myFiskalizirano = True) Or (BrojRacuna = 1 And GetSetting(myEXEname, "Param", "Drzava", "0") = "2") Then
+            If (BrojRacuna = 1 And mResetirajBrojRacuna = 0) Or (BrojRacuna = 1 And myFiskalizirano = True) Or (BrojRacuna = 1 And GetSetting(myEXEname, "Param", "Drzava", "0") = "2") Then
                 sqlstr = "SELECT MAX(BrRacuna) AS Broj FROM MprGlava WHERE (MT = " & GetSetting(myEXEname, "Param", "MT", "0") & ") AND (Kasa = " & GetSetting(myEXEname, "Param", "BrKase", "0") & ") and (Godina=" & mGodina & ")"
                 sSQLGlo = SelectResult(sqlstr)
                 If IsDBNull(sSQLGlo.Rows(0)("Broj")) Then
@@ -495,9 +495,9 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
                     BrojRacuna = sSQLGlo.Rows(0)("Broj") + 1
                 End If
             End If
-            ' Same composite ID as for the new receipt. BrojRacuna1 already holds the last Z + 1,
+            ' Same composite ID as for the new receipt. BrojZ already holds the last Z + 1,
             ' so it is padded here without adding 1.
-            Dim Id1 As Long = CLng(Strings.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).ToString.PadLeft(3, "0") & Mid(mGodina, 3, 2).ToString.PadLeft(2, "0") & Strings.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).ToString.PadLeft(3, "0") & BrojRacuna1.ToString.PadLeft(3, "0") & Strings.Right(BrojRacuna, 7).ToString.PadLeft(7, "0") & "")
+            Dim Id1 As Long = CLng(Strings.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).ToString.PadLeft(3, "0") & Mid(mGodina, 3, 2).ToString.PadLeft(2, "0") & Strings.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).ToString.PadLeft(3, "0") & BrojZ.ToString.PadLeft(3, "0") & Strings.Right(BrojRacuna, 7).ToString.PadLeft(7, "0") & "")
 
             If GetSetting(myEXEname, "Param", "Drzava", "0") = "0" Then
                 If SlanjeUPU = True Then
@@ -535,7 +535,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
                                 " SELECT " & mGodina & "," & _
                                             GetSetting(myEXEname, "Param", "MT", "0") & "," & _
                                             GetSetting(myEXEname, "Param", "BrKase", "0") & "," & _
-                                            BrojRacuna1 & "," & _
+                                            BrojZ & "," & _
                                             BrojRacuna & ",'" & _
                                             Format(DatumPrometa1, "yyyy-MM-dd ") & _
                                             Format(DateNow, "HH:mm:ss") & "','" & _
