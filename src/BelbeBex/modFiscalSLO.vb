@@ -9,7 +9,7 @@ Module modFiscalSLO
     ''' </summary>
     Function FiscalRacunSLO(ID As Long, Zakljuceni As Boolean) As Boolean
 
-        Dim mRNO As String = ""
+        Dim mSQL As String = ""
         ' Runs on the shared connection inside mTransaction; commit or rollback is up to the
         ' caller.
         Dim cmd1 As New SqlCommand("", myConnection, mTransaction)
@@ -27,24 +27,24 @@ Module modFiscalSLO
             If myarrProvjera.Count > 1 Then
                 If myarrProvjera(1) = "OK" AndAlso myarrProvjera.Count > 2 Then
                     If Not (Zakljuceni) Then
-                        mRNO = "UPDATE RacuniG SET ZKI=@ZKI, JIR=@JIR where ID=@ID"
+                        mSQL = "UPDATE RacuniG SET ZKI=@ZKI, JIR=@JIR where ID=@ID"
                     Else
-                        mRNO = "UPDATE MPRGlava SET ZKI=@ZKI, JIR=@JIR where ID=@ID"
+                        mSQL = "UPDATE MPRGlava SET ZKI=@ZKI, JIR=@JIR where ID=@ID"
                     End If
                     cmd1.Parameters.AddWithValue("@JIR", myarrProvjera(2))
                 Else
                     ' When the status is not OK or no JIR is returned, only ZKI is written and JIR
                     ' keeps its old value.
                     If Not (Zakljuceni) Then
-                        mRNO = "UPDATE RacuniG SET ZKI=@ZKI where ID=@ID"
+                        mSQL = "UPDATE RacuniG SET ZKI=@ZKI where ID=@ID"
                     Else
-                        mRNO = "UPDATE MPRGlava SET ZKI=@ZKI where ID=@ID"
+                        mSQL = "UPDATE MPRGlava SET ZKI=@ZKI where ID=@ID"
                     End If
                 End If
 
                 cmd1.Parameters.AddWithValue("@ZKI", myarrProvjera(0))
                 cmd1.Parameters.AddWithValue("@ID", ID)
-                cmd1.CommandText = mRNO
+                cmd1.CommandText = mSQL
                 cmd1.ExecuteNonQuery()
             Else
                 Return False
