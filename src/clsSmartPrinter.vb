@@ -60,13 +60,13 @@ Public Class clsSmartPrinter
 
         Dim tmp_font As New Font("Arial Narrow", 20, FontStyle.Bold, GraphicsUnit.Point)
         args.Graphics.DrawString("K O N Z U M A C I J A", tmp_font, Brushes.Black, 0, top_line)
-        top_line += args.Graphics.MeasureString("K O N Z U M A C I J A".ToString(), tmp_font).Height
+        top_line += args.Graphics.MeasureString("K O N Z U M A C I J A", tmp_font).Height
 
-        Dim tmp_str2 As String = ("DATUM: " & Format(DatumZBO(), "dd.MM.yyyy")).ToString
+        Dim tmp_str2 As String = "DATUM: " & Format(DatumZBO(), "dd.MM.yyyy")
         tmp_font.Dispose()
         tmp_font = New Font("Arial Narrow", 20, FontStyle.Bold, GraphicsUnit.Point)
         args.Graphics.DrawString(tmp_str2, tmp_font, Brushes.Black, 0, top_line)
-        top_line += args.Graphics.MeasureString(tmp_str2.ToString(), tmp_font).Height
+        top_line += args.Graphics.MeasureString(tmp_str2, tmp_font).Height
         args.Graphics.DrawLine(tmp_pen, New Point(0, CInt(top_line)), New Point(500, CInt(top_line)))
         top_line += 10
 
