@@ -14,7 +14,6 @@ Public Class frmMojiRacuniZakljOdabir
         End If
     End Sub
     Private Sub btnDatum_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDatum.Click
-        Dim dtz As DataTable
         ' A new date reloads the grid, so OK stays off until a row is clicked.
         btnOK.Enabled = False
         txtDatum.Text = frmKolicina.NumDatum(False, My.Resources.DATUM0, False, 0D, False, False)
@@ -24,10 +23,9 @@ Public Class frmMojiRacuniZakljOdabir
         ' Grouping by Z lists each closing number once for the chosen day. The range runs from
         ' 00:00:00 to 23:59:59 of that date. Non-numeric MT or register text becomes 0 through
         ' Val.
-        dtz = SelectResult("Select Z from MPRGlava where MT=" & CLng(Val(lblMT.Text)) & " and Kasa=" & CLng(Val(lblKasa.Text)) & " and Datum between '" & _
+        dgvZ.DataSource = SelectResult("Select Z from MPRGlava where MT=" & CLng(Val(lblMT.Text)) & " and Kasa=" & CLng(Val(lblKasa.Text)) & " and Datum between '" & _
         (Format(Convert.ToDateTime(txtDatum.Text), "yyyy-MM-dd 00:00:00")) & "' and '" & _
         (Format(Convert.ToDateTime(txtDatum.Text), "yyyy-MM-dd 23:59:59")) & "' Group by Z  Order by Z", False, Nothing)
-        dgvZ.DataSource = dtz
         ' Clears the grid's default first-row selection, so only a click selects a closing.
         dgvZ.ClearSelection()
     End Sub
