@@ -97,10 +97,7 @@ Module mod_gg_statistika
 
                 Dim myComm As New SqlClient.SqlCommand("", If(Use_New_Connection, mySql, myConnection))
 
-                Dim str As String
-                str = "UPDATE MPRGlava SET Statistika = 1 WHERE ID = @ID"
-
-                myComm.CommandText = str
+                myComm.CommandText = "UPDATE MPRGlava SET Statistika = 1 WHERE ID = @ID"
                 myComm.Parameters.AddWithValue("@ID", dt.Rows(i)("ID"))
                 myComm.ExecuteNonQuery()
 
