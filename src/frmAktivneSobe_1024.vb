@@ -113,9 +113,7 @@ Public Class frmAktivneSobe_1024
             tableHotel.Rows.Add(myDataRowTemp)
             dtSoba = tableHotel
         Else
-            Dim tbl As New DataTable
-
-            dtSoba = tbl
+            dtSoba = New DataTable
         End If
 
         Close()
