@@ -17,8 +17,6 @@ Public Class frmUpgradeApp
     ''' </summary>
     Public Sub PokreniWyUpdate(ByVal LokacijaUpdate As String, ByVal mUser As String, ByVal mPwd As String, ByVal mDomain As String, ByVal Domena As Boolean)
         'using for build SecureString object with character
-        Dim mDomena As String = mDomain
-        Dim mKorisnik As String = mUser
         ' ProcessStartInfo.Password takes a SecureString, so the password is copied into one
         ' character by character. An empty password gives an empty SecureString.
         Dim ssPwd As New Security.SecureString()
@@ -33,8 +31,8 @@ Public Class frmUpgradeApp
 
         Try
             If Domena = True Then
-                pInfo.Domain = mDomena
-                pInfo.UserName = mKorisnik
+                pInfo.Domain = mDomain
+                pInfo.UserName = mUser
                 pInfo.Password = ssPwd
                 pInfo.FileName = "wyUpdate.exe"
                 pInfo.Arguments = "/skipinfo -updatepath=""" & LokacijaUpdate & If(LokacijaUpdate.EndsWith("\"), "\", "") & """"
