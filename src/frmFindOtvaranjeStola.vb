@@ -104,7 +104,7 @@ Public Class frmFindOtvaranjeStola
     End Sub
 
     Private Sub dgv_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv.CellContentClick
-        Dim mTastatura As Integer
+        Dim mBrojOsoba As Integer
 
         ' Indexes follow the AddRange order: 0 plus, 1 kolicina, 2 minus.
         If e.ColumnIndex = 0 Then
@@ -121,8 +121,8 @@ Public Class frmFindOtvaranjeStola
         End If
         If e.ColumnIndex = 1 Then
             ' The keypad value replaces the quantity.
-            mTastatura = frmFindTastNum.FindTastNum("BROJ OSOBA")
-            dgv.SelectedRows(0).Cells("kolicina").Value = mTastatura
+            mBrojOsoba = frmFindTastNum.FindTastNum("BROJ OSOBA")
+            dgv.SelectedRows(0).Cells("kolicina").Value = mBrojOsoba
         End If
 
 
