@@ -63,19 +63,19 @@ Public Class frmKontrolnaTraka
         Try
             Dim aTable As DataTable
             Dim sSql As String = ""
-            Dim bRacunId As Boolean = False
+            Dim bZakljuceni As Boolean = False
             ' The end bound gets 23:59:59 so receipts from any time on the closing day fall inside
             ' BETWEEN, whose bounds are inclusive. Store and register numbers come from the
             ' settings and default to 0 when unset.
             sSql = "SELECT * from MprGlava WHERE MT=" & CLng(GetSetting(myEXEname, "Param", "MT", "0")) & " and Kasa=" & CLng(GetSetting(myEXEname, "Param", "BrKase", "0")) & " AND (Datum between '" & Format(CDate(txtOd.Text), "yyyy-MM-dd") & "' AND '" & Format(CDate(txtDo.Text), "yyyy-MM-dd 23:59:59") & "') order by MPRGlava.ID"
 
             aTable = SelectResult(sSql, False, Nothing)
-            bRacunId = True
+            bZakljuceni = True
 
-            ' When MprGlava has nothing for the period, RacuniG is read instead. bRacunId tells
+            ' When MprGlava has nothing for the period, RacuniG is read instead. bZakljuceni tells
             ' IspisRačuna which of the two tables the ID came from.
             If aTable.Rows.Count = 0 Then
-                bRacunId = False 'MP
+                bZakljuceni = False 'MP
                 sSql = "SELECT * from RacuniG WHERE MT=" & CLng(GetSetting(myEXEname, "Param", "MT", "0")) & " and Kasa=" & CLng(GetSetting(myEXEname, "Param", "BrKase", "0")) & " AND (Datum between '" & Format(CDate(txtOd.Text), "yyyy-MM-dd") & "' AND '" & Format(CDate(txtDo.Text), "yyyy-MM-dd 23:59:59") & "') order by RacuniG.ID"
                 aTable = SelectResult(sSql, False, Nothing)
             End If
@@ -97,9 +97,9 @@ Public Class frmKontrolnaTraka
                 ' The last receipt is printed with two flags that differ from every earlier one,
                 ' so any change here must keep the last-row branch apart.
                 If iCount = aTable.Rows.Count - 1 Then
-                    IspisRačuna(aTable.Rows(iCount)("ID"), IIf(GetSetting(myEXEname, "Param", "StolNaRacunu", "1") = "1", True, False), False, False, False, bRacunId, False, True, "", IIf(aTable.Rows(iCount)("Dostava"), True, False), IIf(aTable.Rows(iCount)("BezPoreza"), True, False), False, chkExportToFile.Checked, True, False, Nothing, False, False)
+                    IspisRačuna(aTable.Rows(iCount)("ID"), IIf(GetSetting(myEXEname, "Param", "StolNaRacunu", "1") = "1", True, False), False, False, False, bZakljuceni, False, True, "", IIf(aTable.Rows(iCount)("Dostava"), True, False), IIf(aTable.Rows(iCount)("BezPoreza"), True, False), False, chkExportToFile.Checked, True, False, Nothing, False, False)
                 Else
-                    IspisRačuna(aTable.Rows(iCount)("ID"), IIf(GetSetting(myEXEname, "Param", "StolNaRacunu", "1") = "1", True, False), False, False, True, bRacunId, False, True, "", IIf(aTable.Rows(iCount)("Dostava"), True, False), IIf(aTable.Rows(iCount)("BezPoreza"), True, False), False, chkExportToFile.Checked, False, False, Nothing, False, False)
+                    IspisRačuna(aTable.Rows(iCount)("ID"), IIf(GetSetting(myEXEname, "Param", "StolNaRacunu", "1") = "1", True, False), False, False, True, bZakljuceni, False, True, "", IIf(aTable.Rows(iCount)("Dostava"), True, False), IIf(aTable.Rows(iCount)("BezPoreza"), True, False), False, chkExportToFile.Checked, False, False, Nothing, False, False)
                 End If
 
                 If chkExportToFile.Checked = False Then
