@@ -784,7 +784,7 @@ Module modUcitajIzCenta
                 Dim mVP() As Object
                 Dim tmpPotrosnja As String = ""
                 Dim tmpZabrana As String = ""
-                Dim vanjskiID As Integer
+                Dim IDPlacanja As Integer
 
                 'vidi koje su vrste placanja 
                 If IsDBNull(dtNewDBF.Rows(i)("Dop_tip_pl")) = False Then
@@ -793,9 +793,9 @@ Module modUcitajIzCenta
                     For z As Integer = 0 To mVP.Length - 1
                         ' Elements are not trimmed, so " B" is looked up with its space. Codes
                         ' that map to -1 are left out of the stored list.
-                        vanjskiID = IDVrstePlacanja(mVP(z))
-                        If vanjskiID <> -1 Then
-                            tmpPotrosnja = tmpPotrosnja & "," & vanjskiID
+                        IDPlacanja = IDVrstePlacanja(mVP(z))
+                        If IDPlacanja <> -1 Then
+                            tmpPotrosnja = tmpPotrosnja & "," & IDPlacanja
                         End If
                     Next
                 End If
@@ -806,9 +806,9 @@ Module modUcitajIzCenta
                 If IsDBNull(dtNewDBF.Rows(i)("Zab_tip_pl")) = False Then
                     mVP = Split(dtNewDBF.Rows(i)("Zab_tip_pl"), ",")
                     For z As Integer = 0 To mVP.Length - 1
-                        vanjskiID = IDVrstePlacanja(mVP(z))
-                        If vanjskiID <> -1 Then
-                            tmpZabrana = tmpZabrana & "," & vanjskiID
+                        IDPlacanja = IDVrstePlacanja(mVP(z))
+                        If IDPlacanja <> -1 Then
+                            tmpZabrana = tmpZabrana & "," & IDPlacanja
                         End If
                     Next
                 End If
