@@ -1070,8 +1070,7 @@ Partial Public Class frmLoginUGO
         While Not abortThread
             Try
                 ' ReadTo returns the text before Chr(3) and drops that character.
-                Dim input As String = SerialPort1.ReadTo(Chr(3))
-                updateStatus("Received: " & input)
+                updateStatus("Received: " & SerialPort1.ReadTo(Chr(3)))
             Catch ex As TimeoutException
                 ' We'll get a timeout every time we hit end of the data 
                 ' stream, so we just need to catch the exception and 
