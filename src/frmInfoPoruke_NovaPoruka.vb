@@ -125,17 +125,17 @@ Public Class frmInfoPoruke_NovaPoruka
         Try
             If nudID.Value = 0 Then
                 'Nova poruka
-                Dim BrojacZaOdabranaMtKuda As Boolean = False
-                Dim NadjenoJeMtKuda As Integer
-                For NadjenoJeMtKuda = 0 To dgv.RowCount - 1
+                Dim ImaOdabranoMtKuda As Boolean = False
+                Dim RedMtKuda As Integer
+                For RedMtKuda = 0 To dgv.RowCount - 1
                     ' At least one ticked location is required. Otherwise nothing is written and
                     ' the form stays open.
-                    If dgv.Rows(NadjenoJeMtKuda).Cells("Odabir").Value = True Then
-                        BrojacZaOdabranaMtKuda = True
+                    If dgv.Rows(RedMtKuda).Cells("Odabir").Value = True Then
+                        ImaOdabranoMtKuda = True
                         Exit For
                     End If
                 Next
-                If BrojacZaOdabranaMtKuda = False Then
+                If ImaOdabranoMtKuda = False Then
                     moj_msgbox("Nema odredišta poruke ! - Poruka nije kreirana", "IPoruke", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     Exit Sub
                 End If
