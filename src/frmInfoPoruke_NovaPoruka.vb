@@ -312,7 +312,7 @@ Public Class frmInfoPoruke_NovaPoruka
                 mt_data = Nothing
                 Exit Sub
             Else
-                ispis &= ("Kasa: " & GetSetting(myEXEname, "Param", "BrKase", "0").ToString.PadRight(5) & "Datum: " & Format(mt_data.Rows(0)("DatumKreiranja"), "dd.MM.yyyy")).ToString.PadLeft(17) & vbLf
+                ispis &= ("Kasa: " & GetSetting(myEXEname, "Param", "BrKase", "0").PadRight(5) & "Datum: " & Format(mt_data.Rows(0)("DatumKreiranja"), "dd.MM.yyyy")).PadLeft(17) & vbLf
                 ispis &= "Broj: " & nudID.Value.ToString & vbLf
                 ' Each separator line is as wide as one printer line.
                 For i = 1 To myPrinter.ZnakovaUredu
