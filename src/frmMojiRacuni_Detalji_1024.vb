@@ -417,7 +417,7 @@ Public Class frmMojiRacuni_Detalji_1024
             ' BrKase, next Z as 3 digits, receipt number as 7 digits. For example, MT 5, Kasa 2, Z
             ' 41 and number 123 give "005" + year + "002" + "041" + "0000123". Eighteen digits
             ' still fit in a Long.
-            mKasa = Strings.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).ToString.PadLeft(3, "0") & Strings.Mid(Year(mDatumZBO), 3, 2).ToString.PadLeft(2, "0") & Strings.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).ToString.PadLeft(3, "0") & (Zadnji_Z(Year(mDatumZBO)) + 1).ToString.PadLeft(3, "0") & Strings.Right(mBrojRacuna, 7).ToString.PadLeft(7, "0")
+            mKasa = Strings.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).PadLeft(3, "0") & Strings.Mid(Year(mDatumZBO), 3, 2).PadLeft(2, "0") & Strings.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).PadLeft(3, "0") & (Zadnji_Z(Year(mDatumZBO)) + 1).ToString.PadLeft(3, "0") & Strings.Right(mBrojRacuna, 7).PadLeft(7, "0")
             If GetSetting(myEXEname, "Param", "Drzava", "0") = "0" Then
                 If myFiskalizirano = True Then
                     ' The ZKI is computed over the displayed payment total and only when Drzava is
@@ -608,7 +608,7 @@ Public Class frmMojiRacuni_Detalji_1024
                 End If
             End If
 
-            mKasa = Strings.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).ToString.PadLeft(3, "0") & Strings.Mid(Year(mDatumZBO), 3, 2).ToString.PadLeft(2, "0") & Strings.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).ToString.PadLeft(3, "0") & mBrojZ.ToString.PadLeft(3, "0") & Strings.Right(mBrojRacuna, 7).ToString.PadLeft(7, "0")
+            mKasa = Strings.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).PadLeft(3, "0") & Strings.Mid(Year(mDatumZBO), 3, 2).PadLeft(2, "0") & Strings.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).PadLeft(3, "0") & mBrojZ.ToString.PadLeft(3, "0") & Strings.Right(mBrojRacuna, 7).PadLeft(7, "0")
 
             If GetSetting(myEXEname, "Param", "Drzava", "0") = "0" Then
                 ' With SlanjeUPU False, no ZKI is made and the storno is not fiscalized.
