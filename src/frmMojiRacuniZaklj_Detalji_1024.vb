@@ -292,7 +292,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
             ' last Z 41 and number 123 this gives "005" "24" "002" "042" "0000123", which becomes
             ' 5240020420000123 once leading zeros drop. PadLeft only pads, so a longer part
             ' lengthens the number.
-            Dim id1 As Long = CLng(Strings.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).ToString.PadLeft(3, "0") & Mid(Year(DatumPrometa1), 3, 2).ToString.PadLeft(2, "0") & Strings.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).ToString.PadLeft(3, "0") & (Zadnji_Z(Year(DatumPrometa1)) + 1).ToString.PadLeft(3, "0") & Strings.Right(BrojRacuna, 7).ToString.PadLeft(7, "0") & "")
+            Dim id1 As Long = CLng(Strings.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).PadLeft(3, "0") & Mid(Year(DatumPrometa1), 3, 2).PadLeft(2, "0") & Strings.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).PadLeft(3, "0") & (Zadnji_Z(Year(DatumPrometa1)) + 1).ToString.PadLeft(3, "0") & Strings.Right(BrojRacuna, 7).PadLeft(7, "0") & "")
 
             If GetSetting(myEXEname, "Param", "Drzava", "0") = "0" Then
                 If myFiskalizirano = True Then
@@ -497,7 +497,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
             End If
             ' Same composite ID as for the new receipt. BrojZ already holds the last Z + 1,
             ' so it is padded here without adding 1.
-            Dim Id1 As Long = CLng(Strings.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).ToString.PadLeft(3, "0") & Mid(mGodina, 3, 2).ToString.PadLeft(2, "0") & Strings.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).ToString.PadLeft(3, "0") & BrojZ.ToString.PadLeft(3, "0") & Strings.Right(BrojRacuna, 7).ToString.PadLeft(7, "0") & "")
+            Dim Id1 As Long = CLng(Strings.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).PadLeft(3, "0") & Mid(mGodina, 3, 2).PadLeft(2, "0") & Strings.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).PadLeft(3, "0") & BrojZ.ToString.PadLeft(3, "0") & Strings.Right(BrojRacuna, 7).PadLeft(7, "0") & "")
 
             If GetSetting(myEXEname, "Param", "Drzava", "0") = "0" Then
                 If SlanjeUPU = True Then
