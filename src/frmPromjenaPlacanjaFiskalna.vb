@@ -132,11 +132,11 @@ Public Class frmPromjenaPlacanjaFiskalna
             ' digits. For example, MT "12" gives "012", register "1" gives "001", Zadnji_Z 4 gives
             ' "005", and receipt 57 gives "0000057". Leading zeros are lost when the string
             ' becomes a Long. Longer MT or register values keep only their last 3 characters.
-            Dim lBroj As Long = Microsoft.VisualBasic.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).ToString.PadLeft(3, "0") _
-             & Microsoft.VisualBasic.Mid(Year(dtOpen), 3, 2).ToString.PadLeft(2, "0") _
-             & Microsoft.VisualBasic.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).ToString.PadLeft(3, "0") _
+            Dim lBroj As Long = Microsoft.VisualBasic.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).PadLeft(3, "0") _
+             & Microsoft.VisualBasic.Mid(Year(dtOpen), 3, 2).PadLeft(2, "0") _
+             & Microsoft.VisualBasic.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).PadLeft(3, "0") _
              & (Zadnji_Z(Year(dtOpen)) + 1).ToString.PadLeft(3, "0") _
-             & Microsoft.VisualBasic.Right(lBrRacuna, 7).ToString.PadLeft(7, "0")
+             & Microsoft.VisualBasic.Right(lBrRacuna, 7).PadLeft(7, "0")
             dt = SelectResult("Select * from RacuniG where ID=" & frmMojiRacuni_1024.dgvGlave.SelectedRows(0).Cells("ID").Value, False, Nothing)
 
             ' Z is stored as 0. Datum pairs the business date from DatumZBO with the current clock
@@ -342,11 +342,11 @@ Public Class frmPromjenaPlacanjaFiskalna
 
             ' This builds the same 18-digit IDOrg as in btnVirman_Click. MT, year digits,
             ' register, next Z and the receipt number are zero-padded to 3, 2, 3, 3 and 7 digits.
-            Dim lBroj As Long = Microsoft.VisualBasic.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).ToString.PadLeft(3, "0") _
-             & Microsoft.VisualBasic.Mid(Year(dtOpen), 3, 2).ToString.PadLeft(2, "0") _
-             & Microsoft.VisualBasic.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).ToString.PadLeft(3, "0") _
+            Dim lBroj As Long = Microsoft.VisualBasic.Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).PadLeft(3, "0") _
+             & Microsoft.VisualBasic.Mid(Year(dtOpen), 3, 2).PadLeft(2, "0") _
+             & Microsoft.VisualBasic.Right(GetSetting(myEXEname, "Param", "BrKase", "0"), 3).PadLeft(3, "0") _
              & (Zadnji_Z(Year(dtOpen)) + 1).ToString.PadLeft(3, "0") _
-             & Microsoft.VisualBasic.Right(lBrRacuna, 7).ToString.PadLeft(7, "0")
+             & Microsoft.VisualBasic.Right(lBrRacuna, 7).PadLeft(7, "0")
             dt = SelectResult("Select * from RacuniG where ID=" & frmMojiRacuni_1024.dgvGlave.SelectedRows(0).Cells("ID").Value, False, Nothing)
 
             sQuery = "INSERT INTO RacuniG (Godina,MT,Kasa,Z,BrRacuna,Datum,Sat,Stol,DatumRacuna,Operater,Kupac,BrojR1,Popust,ZBO, Konobar,Loyalty,Tekst,IDOrg,BezPoreza,Sank,StornoVezaID" &
