@@ -32,7 +32,7 @@ Partial Module modNarudzbeRAW
         TrenPrinter = mNarudzbe.DefaultView.ToTable(True, "Tanjur").Rows.Count
         Dim x1, x2, x3, x4, x5 As Integer
         ' An empty setting gives -1, meaning this printer has no own order type. The price check
-        ' at 262 then falls back to the global TipNarudzbe. A non-numeric value fails the
+        ' below then falls back to the global TipNarudzbe. A non-numeric value fails the
         ' conversion to Integer.
         If GetSetting(myEXEname, "Param", "TipNarudzbePrinter1", "") = "" Then x1 = -1 Else x1 = GetSetting(myEXEname, "Param", "TipNarudzbePrinter1", "")
         If GetSetting(myEXEname, "Param", "TipNarudzbePrinter2", "") = "" Then x2 = -1 Else x2 = GetSetting(myEXEname, "Param", "TipNarudzbePrinter2", "")
@@ -53,8 +53,8 @@ Partial Module modNarudzbeRAW
                 myKopija = True
                 Dim IspitajPrinter As Boolean = False
                 mTekstNaNar2 = ""
-                ' A change to a different non-zero seat clears ph, so the half-and-half banner at
-                ' 227 prints once per run of rows with the same seat.
+                ' A change to a different non-zero seat clears ph, so the half-and-half banner
+                ' below prints once per run of rows with the same seat.
                 If mNarudzbe.Rows(i2).Item("Stolica") <> 0 Then
                     If LastStolica <> mNarudzbe.Rows(i2).Item("Stolica") Then ph = False
                 End If
@@ -394,7 +394,7 @@ Partial Module modNarudzbeRAW
                     Else
                         ' The dash separator goes in only when the next row starts a new item
                         ' (IDVeza = 0), so linked rows stay in one block with their parent.
-                        ' Rows(i2 + 1) exists because the last row takes the branch at 309.
+                        ' Rows(i2 + 1) exists because the last row takes the branch above.
                         If mNarudzbe.Rows(i2 + 1).Item("IDVeza") = 0 Then
                             For i9 = 1 To myPrinter.ZnakovaUredu
                                 mTekstNaNar2 = mTekstNaNar2 & "-"
@@ -417,8 +417,8 @@ Partial Module modNarudzbeRAW
                     ' or following tickets appended for the last row.
                     POSIspis(mTekstNaNar2, False, mPrinterCM)
                     ' Resetting OdPrinter and mDoIspisa after the last row makes the next copy
-                    ' start with a full header again. It also stops the block at 55 from sending a
-                    ' second end-of-ticket, because 347 already sends one after each copy.
+                    ' start with a full header again. It also stops the printer-change block from
+                    ' sending a second end-of-ticket, because one is already sent after each copy.
                     If i2 = mNarudzbe.Rows.Count - 1 Then OdPrinter = 0 : mDoIspisa = False
                 End If
 KrajFora:
