@@ -508,7 +508,7 @@ Partial Module mod_naplata
                     ' and an empty code aborts the receipt.
                     If myFiskalizirano And VrstaPlacanjaSeFiskalizira(IDplacanja) Then
                         'FISKALIZACIJA RACUN PRODAJA
-                        mZKI = modFiskal.ZKI(mTime, R1, FiskMTOznaka(Convert.ToInt32(GetSetting(myEXEname, "Param", "MT", "0"))), CInt(kasa), CDec(Format(CDec(ukIznos), "#,##0.00")))
+                        mZKI = modFiskal.ZKI(mTime, R1, FiskMTOznaka(Convert.ToInt32(GetSetting(myEXEname, "Param", "MT", "0"))), kasa, CDec(Format(ukIznos, "#,##0.00")))
                         If mZKI = "" Then
                             mTransaction.Rollback()
                             mTransaction = Nothing
@@ -553,7 +553,7 @@ Partial Module mod_naplata
                             ' was given (IDplacanjaOrg = -1). Otherwise it is charged 0 and the
                             ' call only fetches discounts and partner data. The last argument is
                             ' always the full total.
-                            dt_d = prepaid_transakcija(BrojPrepaidKartice, 1, myName, CDec(IIf(IDplacanjaOrg = -1, CDec(ukIznos), 0)), mZKI, "-", False, CDec(ukIznos))
+                            dt_d = prepaid_transakcija(BrojPrepaidKartice, 1, myName, CDec(IIf(IDplacanjaOrg = -1, ukIznos, 0)), mZKI, "-", False, ukIznos)
                             ' A missing reply rolls back first. The line-discount reset below then
                             ' runs with no transaction, because mTransaction is already Nothing.
                             ' It clears Popust on the table's lines with price type 1 to 5 and no
@@ -932,7 +932,7 @@ Partial Module mod_naplata
                                                   & " left join (select ng.idartikla,ng.mt,ns.* from NormS ns inner join NormG ng on ns.idNorm=ng.idNorm where ng.MT=-1) ndf on mnu.IDArtikla=ndf.idartikla and not exists (select * from NormG where MT=mnu.mt and idartikla=mnu.idartikla) " _
                                                   & "where mnu.IDMenu= " & DT_Racun.Rows(0)("IDArtikla") & " and mnu.MT=" & GetSetting(myEXEname, "Param", "MT", "0") _
                                                   & " and mnu.Kasa=" & kasa _
-                                                  & " and mnu.Stol=" & CInt(stol) _
+                                                  & " and mnu.Stol=" & stol _
                                                   & " and mnu.BrojNarudzbe=" & _dt.Rows(i)("BrojNarudzbe") _
                                                   & " " _
                                                   & IIf(BrojNarudzbe = -1, "", " and mnu.BrojNarudzbe = " & BrojNarudzbe) _
@@ -1189,7 +1189,7 @@ Partial Module mod_naplata
                     ' loyalty-only path it stays Nothing.
                     If Not IsNothing(mTablePrepaid) And BrojPrepaidKartice <> "" And rnAuthCode <> "" Then
                         DtLoyaltyBeforeTrans = dt_d
-                        dt_d = prepaid_potvrda(BrojPrepaidKartice, rnAuthCode, "1", myName, CDec(IIf(IDplacanjaOrg = -1, CDec(ukIznos), 0)), mZKI, "", R1.ToString, rnPopustPrepaid, rnPopustLoyalty, rnPopustSpecial, CDec(ukIznos))
+                        dt_d = prepaid_potvrda(BrojPrepaidKartice, rnAuthCode, "1", myName, CDec(IIf(IDplacanjaOrg = -1, ukIznos, 0)), mZKI, "", R1.ToString, rnPopustPrepaid, rnPopustLoyalty, rnPopustSpecial, ukIznos)
 
                         If dt_d.Rows(0)("rez") <> "OK" Then
                             mTransaction.Rollback()
@@ -1201,7 +1201,7 @@ Partial Module mod_naplata
 
                     ElseIf LoyaltyCard <> "" Then
 
-                        dt_d = prepaid_potvrda(LoyaltyCard, rnAuthCode, "1", myName, CDec(IIf(IDplacanjaOrg = -1, CDec(ukIznos), 0)), mZKI, "", R1.ToString, rnPopustPrepaid, rnPopustLoyalty, rnPopustSpecial, CDec(ukIznos))
+                        dt_d = prepaid_potvrda(LoyaltyCard, rnAuthCode, "1", myName, CDec(IIf(IDplacanjaOrg = -1, ukIznos, 0)), mZKI, "", R1.ToString, rnPopustPrepaid, rnPopustLoyalty, rnPopustSpecial, ukIznos)
 
                         If dt_d.Rows(0)("rez") <> "OK" Then
                             mTransaction.Rollback()
