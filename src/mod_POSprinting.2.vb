@@ -303,7 +303,7 @@ Partial Module mod_POSprinting
                             ' " x " at 1200 and the tax letters at 3000. The quantity x is 1000
                             ' minus sirina_teksta of the same text, and the price x is 2500 minus
                             ' it, so longer values start further left. Amount and discount lines
-                            ' pass -999999 as x.
+                            ' pass _ravnaj_desno as x.
                             If myPrinter.ZnakovaUredu >= 40 Then
                                 crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
                                 crtaj(" x ", args, 1200, False, 10, FontStyle.Regular)
@@ -315,15 +315,15 @@ Partial Module mod_POSprinting
                                 ' the discount is that value negated. Example: 2 × 5.00 prints
                                 ' 10.00, then "-100.00%" and -10.00.
                                 If ds.Rows(i)("Popust") = 100 Then
-                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     If ds.Rows(i)("Popust") <> 0 Then
                                         crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, False, 10, FontStyle.Regular)
-                                        crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                        crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     End If
                                 Else
                                     ' The gross shown is Kolicina × MPC, while the discount amount
                                     ' below is derived from the net Iznos.
-                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     If ds.Rows(i)("Popust") <> 0 Then
                                         crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
                                         ' The discount is worked back from the net line amount.
@@ -331,7 +331,7 @@ Partial Module mod_POSprinting
                                         ' is gross × Popust/100, printed negated. Example: Iznos
                                         ' 90.00 at 10% gives 90 / 0.9 = 100, then × 0.10 = 10,
                                         ' printed as -10.00.
-                                        crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                        crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     End If
                                 End If
 
@@ -412,18 +412,18 @@ Partial Module mod_POSprinting
                                 ' Same 100% rule as the wide layout: the gross is Kolicina × MPC,
                                 ' and the discount is its negation.
                                 If ds.Rows(i)("Popust") = 100 Then
-                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     If ds.Rows(i)("Popust") <> 0 Then
                                         crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
-                                        crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                        crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     End If
                                 Else
-                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     If ds.Rows(i)("Popust") <> 0 Then
                                         crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
                                         ' Same net-to-gross derivation. Example: Iznos 45.00 at
                                         ' 10% gives 50.00 gross, printed as -5.00.
-                                        crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                        crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     End If
                                 End If
 
@@ -496,7 +496,7 @@ Partial Module mod_POSprinting
                             ' Same 100% rule; the held foreign name and promotion print between
                             ' the amount and the discount.
                             If ds.Rows(i)("Popust") = 100 Then
-                                crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
 
                                 ' In slip mode the foreign name and the promotion were held back
                                 ' above; they are drawn here, after the amount.
@@ -510,10 +510,10 @@ Partial Module mod_POSprinting
 
                                 If ds.Rows(i)("Popust") <> 0 Then
                                     crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
-                                    crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                    crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                 End If
                             Else
-                                crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
 
                                 If Not sStraniArtikalNaziv = "" Then
                                     crtaj(sStraniArtikalNaziv, args, 0, True, 10, FontStyle.Regular)
@@ -527,7 +527,7 @@ Partial Module mod_POSprinting
                                     crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
                                     ' Same derivation as above. Example: Iznos 180.00 at 10% gives
                                     ' 200.00 gross, printed as -20.00.
-                                    crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                    crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                 End If
                             End If
 
@@ -734,18 +734,18 @@ Partial Module mod_POSprinting
                                     ' Same 100% rule as the zero-total path, since Iznos / (1 - 1)
                                     ' cannot be used.
                                     If ds.Rows(i)("Popust") = 100 Then
-                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         If ds.Rows(i)("Popust") <> 0 Then
                                             crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
-                                            crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                            crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         End If
                                     Else
-                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         If ds.Rows(i)("Popust") <> 0 Then
                                             crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
                                             ' Same derivation. Example: Iznos 72.00 at 20% gives
                                             ' 90.00 gross, printed as -18.00.
-                                            crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                            crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         End If
                                     End If
 
@@ -811,18 +811,18 @@ Partial Module mod_POSprinting
 
                                     ' Same 100% rule; the discount equals minus Kolicina × MPC.
                                     If ds.Rows(i)("Popust") = 100 Then
-                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         If ds.Rows(i)("Popust") <> 0 Then
                                             crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, False, 10, FontStyle.Regular)
-                                            crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                            crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         End If
                                     Else
-                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         If ds.Rows(i)("Popust") <> 0 Then
                                             crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, False, 10, FontStyle.Regular)
                                             ' Same derivation as the wide layout, e.g. Iznos 90.00
                                             ' at 10% prints -10.00.
-                                            crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                            crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         End If
                                     End If
 
@@ -895,7 +895,7 @@ Partial Module mod_POSprinting
                                 ' Same 100% rule in the slip layout; the held foreign name and
                                 ' promotion follow the amount.
                                 If ds.Rows(i)("Popust") = 100 Then
-                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
 
                                     If Not sStraniArtikalNaziv = "" Then
                                         crtaj(sStraniArtikalNaziv, args, 0, True, 10, FontStyle.Regular)
@@ -907,10 +907,10 @@ Partial Module mod_POSprinting
 
                                     If ds.Rows(i)("Popust") <> 0 Then
                                         crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
-                                        crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                        crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     End If
                                 Else
-                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
 
                                     If Not sStraniArtikalNaziv = "" Then
                                         crtaj(sStraniArtikalNaziv, args, 0, True, 10, FontStyle.Regular)
@@ -924,7 +924,7 @@ Partial Module mod_POSprinting
                                         crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
                                         ' Same derivation. Example: Iznos 95.00 at 5% gives 100.00
                                         ' gross, printed as -5.00.
-                                        crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, -999999, True, 10, FontStyle.Regular)
+                                        crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     End If
                                 End If
 
