@@ -21,10 +21,10 @@ Partial Module mod_POSprinting
 
             ' Storno takes precedence over copy, so at most one of these two markers is printed.
             If _rn_storno Then
-                crtaj(My.Resources.S_T_O_R_N_O_R_A_Č_U_N_A, args, -888888, True, 10, FontStyle.Regular)
+                crtaj(My.Resources.S_T_O_R_N_O_R_A_Č_U_N_A, args, _ravnaj_sredina, True, 10, FontStyle.Regular)
                 _crta(args, 1)
             ElseIf _rn_kopija Then
-                crtaj(My.Resources.K_O_P_I_J_A_R_A_Č_U_N_A, args, -888888, True, 10, FontStyle.Regular)
+                crtaj(My.Resources.K_O_P_I_J_A_R_A_Č_U_N_A, args, _ravnaj_sredina, True, 10, FontStyle.Regular)
                 _crta(args, 1)
 
             End If
@@ -32,7 +32,7 @@ Partial Module mod_POSprinting
             ' The board marker is independent of the storno and copy markers and can follow either
             ' one.
             If _rn_pansionska_prehrana Then
-                crtaj(My.Resources.PANSIONSKA_PREHRANA, args, -888888, True, 10, FontStyle.Regular)
+                crtaj(My.Resources.PANSIONSKA_PREHRANA, args, _ravnaj_sredina, True, 10, FontStyle.Regular)
                 _crta(args, 1)
             End If
 
@@ -41,7 +41,7 @@ Partial Module mod_POSprinting
             ' register 2, where X is the unit's mark. And evaluates both comparisons.
             If (Racun.Rows(0)("Kupac") <> 0) And (Racun.Rows(0)("BrojR1") <> 0) Then
                 crtaj(My.Resources.Rn + Racun.Rows(0)("BrRacuna").ToString + "-" + FiskMTOznaka(Racun.Rows(0)("MT")).ToString + "-" + Racun.Rows(0)("Kasa").ToString, args, 0, False, 10, FontStyle.Regular)
-                crtaj(My.Resources.Datum + Format(Racun.Rows(0)("DatumRacuna"), "dd.MM.yyyy").ToString, args, -999999, True, 10, FontStyle.Regular)
+                crtaj(My.Resources.Datum + Format(Racun.Rows(0)("DatumRacuna"), "dd.MM.yyyy").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
             Else
 
                 ' The two branches differ only in the invoice number suffix and in the time line,
@@ -51,9 +51,9 @@ Partial Module mod_POSprinting
                         crtaj("Broj fakture :", args, 0, False, 10, FontStyle.Regular)
                         ' In this branch the invoice number ends in a fixed "-99999" where the
                         ' fiscal number ends in the register number.
-                        crtaj(Racun.Rows(0)("BrojFakture").ToString + "-" + FiskMTOznaka(Racun.Rows(0)("MT")) + "-99999", args, -999999, True, 10, FontStyle.Regular)
+                        crtaj(Racun.Rows(0)("BrojFakture").ToString + "-" + FiskMTOznaka(Racun.Rows(0)("MT")) + "-99999", args, _ravnaj_desno, True, 10, FontStyle.Regular)
                         crtaj("Fisk.oznaka :", args, 0, False, 10, FontStyle.Regular)
-                        crtaj(Racun.Rows(0)("BrRacuna").ToString + "-" + FiskMTOznaka(Racun.Rows(0)("MT")).ToString + "-" + Racun.Rows(0)("Kasa").ToString, args, -999999, True, 10, FontStyle.Regular)
+                        crtaj(Racun.Rows(0)("BrRacuna").ToString + "-" + FiskMTOznaka(Racun.Rows(0)("MT")).ToString + "-" + Racun.Rows(0)("Kasa").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
 
                     Else
                         crtaj("Fisk.oznaka :" + Racun.Rows(0)("BrRacuna").ToString + "-" + FiskMTOznaka(Racun.Rows(0)("MT")).ToString + "-" + Racun.Rows(0)("Kasa").ToString, args, 0, True, 10, FontStyle.Regular)
@@ -61,35 +61,35 @@ Partial Module mod_POSprinting
                     crtaj(My.Resources.Datum3, args, 0, False, 10, FontStyle.Regular)
                     ' The place on this line is the business unit's postcode and city from mt, not
                     ' the customer's.
-                    crtaj(Racun.Rows(0)("mojptt") & " " & Racun.Rows(0)("mojgrad") & "," & Format(Racun.Rows(0)("DatumRacuna"), "dd.MM.yyyy"), args, -999999, True, 10, FontStyle.Regular)
+                    crtaj(Racun.Rows(0)("mojptt") & " " & Racun.Rows(0)("mojgrad") & "," & Format(Racun.Rows(0)("DatumRacuna"), "dd.MM.yyyy"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                     crtaj(My.Resources.Sat0, args, 0, False, 10, FontStyle.Regular)
-                    crtaj(Racun.Rows(0)("Sat"), args, -999999, True, 10, FontStyle.Regular)
+                    crtaj(Racun.Rows(0)("Sat"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                     crtaj(My.Resources.Datum_isporuke0, args, 0, False, 10, FontStyle.Regular)
-                    crtaj(Format(Racun.Rows(0)("DatumRacuna"), "dd.MM.yyyy"), args, -999999, True, 10, FontStyle.Regular)
+                    crtaj(Format(Racun.Rows(0)("DatumRacuna"), "dd.MM.yyyy"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                     crtaj(My.Resources.Datum_dospijeća0, args, 0, False, 10, FontStyle.Regular)
                     ' The due date is the receipt date plus Odgoda days, e.g. 15 days later when
                     ' Odgoda is 15. Odgoda comes through isnull(...,0), so a receipt with no
                     ' customer gets a due date equal to its date.
-                    crtaj(Format(Racun.Rows(0)("DatumRacuna").AddDays(Racun.Rows(0)("Odgoda")), "dd.MM.yyyy"), args, -999999, True, 10, FontStyle.Regular)
+                    crtaj(Format(Racun.Rows(0)("DatumRacuna").AddDays(Racun.Rows(0)("Odgoda")), "dd.MM.yyyy"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                 Else
 
                     If Racun.Rows(0)("BrojFakture") <> 0 Then
                         crtaj("Broj fakture :", args, 0, False, 10, FontStyle.Regular)
-                        crtaj(Racun.Rows(0)("BrojFakture").ToString + "/" + Racun.Rows(0)("GodinaFakture").ToString, args, -999999, True, 10, FontStyle.Regular)
+                        crtaj(Racun.Rows(0)("BrojFakture").ToString + "/" + Racun.Rows(0)("GodinaFakture").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                         crtaj("Fisk.oznaka :", args, 0, False, 10, FontStyle.Regular)
-                        crtaj(Racun.Rows(0)("BrRacuna").ToString + "-" + FiskMTOznaka(Racun.Rows(0)("MT")).ToString + "-" + Racun.Rows(0)("Kasa").ToString, args, -999999, True, 10, FontStyle.Regular)
+                        crtaj(Racun.Rows(0)("BrRacuna").ToString + "-" + FiskMTOznaka(Racun.Rows(0)("MT")).ToString + "-" + Racun.Rows(0)("Kasa").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
 
                     Else
                         crtaj("Fisk.oznaka :" + Racun.Rows(0)("BrRacuna").ToString + "-" + FiskMTOznaka(Racun.Rows(0)("MT")).ToString + "-" + Racun.Rows(0)("Kasa").ToString, args, 0, True, 10, FontStyle.Regular)
                     End If
                     crtaj(My.Resources.Datum3, args, 0, False, 10, FontStyle.Regular)
-                    crtaj(Racun.Rows(0)("mojptt") & " " & Racun.Rows(0)("mojgrad") & "," & Format(Racun.Rows(0)("DatumRacuna"), "dd.MM.yyyy"), args, -999999, True, 10, FontStyle.Regular)
+                    crtaj(Racun.Rows(0)("mojptt") & " " & Racun.Rows(0)("mojgrad") & "," & Format(Racun.Rows(0)("DatumRacuna"), "dd.MM.yyyy"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                     crtaj(My.Resources.Sat0, args, 0, False, 16, FontStyle.Bold)
-                    crtaj(Racun.Rows(0)("Sat"), args, -999999, True, 16, FontStyle.Bold)
+                    crtaj(Racun.Rows(0)("Sat"), args, _ravnaj_desno, True, 16, FontStyle.Bold)
                     crtaj(My.Resources.Datum_isporuke0, args, 0, False, 10, FontStyle.Regular)
-                    crtaj(Format(Racun.Rows(0)("DatumRacuna"), "dd.MM.yyyy"), args, -999999, True, 10, FontStyle.Regular)
+                    crtaj(Format(Racun.Rows(0)("DatumRacuna"), "dd.MM.yyyy"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                     crtaj(My.Resources.Datum_dospijeća0, args, 0, False, 10, FontStyle.Regular)
-                    crtaj(Format(Racun.Rows(0)("DatumRacuna").AddDays(Racun.Rows(0)("Odgoda")), "dd.MM.yyyy"), args, -999999, True, 10, FontStyle.Regular)
+                    crtaj(Format(Racun.Rows(0)("DatumRacuna").AddDays(Racun.Rows(0)("Odgoda")), "dd.MM.yyyy"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
 
                 End If
 
@@ -108,9 +108,9 @@ Partial Module mod_POSprinting
 
                 End If
                 If Stolovi.Rows.Count > 0 Then
-                    crtaj(My.Resources.Veza_Rn & Stolovi.Rows(0)("BrRacuna") & "-" & FiskMTOznaka(Stolovi.Rows(0)("MT")) & "-" & Stolovi.Rows(0)("Kasa"), args, -999999, True, 10, FontStyle.Regular)
-                    crtaj(My.Resources.Fiskalni_datum0 + Format(Stolovi.Rows(0)("Datum"), "dd.MM.yyyy HH:mm:ss"), args, -999999, True, 10, FontStyle.Regular)
-                    crtaj(My.Resources.Datum_ispisa1 + Format(Stolovi.Rows(0)("DatumRacuna"), "dd.MM.yyyy"), args, -999999, True, 10, FontStyle.Regular)
+                    crtaj(My.Resources.Veza_Rn & Stolovi.Rows(0)("BrRacuna") & "-" & FiskMTOznaka(Stolovi.Rows(0)("MT")) & "-" & Stolovi.Rows(0)("Kasa"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                    crtaj(My.Resources.Fiskalni_datum0 + Format(Stolovi.Rows(0)("Datum"), "dd.MM.yyyy HH:mm:ss"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                    crtaj(My.Resources.Datum_ispisa1 + Format(Stolovi.Rows(0)("DatumRacuna"), "dd.MM.yyyy"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                 End If
             End If
             ' Blagajnik is reused as the result table for each of the card and courier queries
@@ -120,9 +120,9 @@ Partial Module mod_POSprinting
             ' depends on BlagajnikNaRacunu, which is on by default.
             If myFiskalizirano Then
                 If GetSetting(myEXEname, "Param", "IspisiSatBoldNaRacunu", "0") = "0" Then
-                    crtaj(Racun.Rows(0)("ImeOperatera").ToString, args, -999999, False, 10, FontStyle.Regular)
+                    crtaj(Racun.Rows(0)("ImeOperatera").ToString, args, _ravnaj_desno, False, 10, FontStyle.Regular)
                 Else
-                    crtaj(Racun.Rows(0)("ImeOperatera").ToString, args, -999999, True, 10, FontStyle.Regular)
+                    crtaj(Racun.Rows(0)("ImeOperatera").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                 End If
             Else
                 If GetSetting(myEXEname, "Param", "BlagajnikNaRacunu", "1") = "1" Then
@@ -136,19 +136,19 @@ Partial Module mod_POSprinting
 
 
                     If GetSetting(myEXEname, "Param", "IspisiSatBoldNaRacunu", "0") = "0" Then
-                        crtaj(Format(Convert.ToDateTime(Racun.Rows(0)("Sat")), "HH:mm:ss").ToString, args, -999999, True, 10, FontStyle.Regular)
+                        crtaj(Format(Convert.ToDateTime(Racun.Rows(0)("Sat")), "HH:mm:ss").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                     Else
                         crtaj(My.Resources.Sat0, args, 0, False, 16, FontStyle.Bold)
-                        crtaj(Racun.Rows(0)("Sat"), args, -999999, True, 16, FontStyle.Bold)
+                        crtaj(Racun.Rows(0)("Sat"), args, _ravnaj_desno, True, 16, FontStyle.Bold)
                     End If
                 Else
-                    crtaj("", args, -999999, True, 10, FontStyle.Regular)
+                    crtaj("", args, _ravnaj_desno, True, 10, FontStyle.Regular)
                 End If
             Else
 
 
                 If GetSetting(myEXEname, "Param", "SatNaRacunu", "1") = "1" Then
-                    crtaj(Format(Convert.ToDateTime(Racun.Rows(0)("Sat")), "HH:mm:ss").ToString, args, -999999, True, 10, FontStyle.Regular)
+                    crtaj(Format(Convert.ToDateTime(Racun.Rows(0)("Sat")), "HH:mm:ss").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
                 Else
                     ' Skips the time but still advances the vertical position by 10, so the lines
                     ' below land where they would with the time printed.
@@ -189,10 +189,10 @@ Partial Module mod_POSprinting
                             Stolovi = SelectResult("Select PB,Naziv,Adresa,PTT,Grad from AdresarEvidencijski where MT=" + GetSetting(myEXEname, "Param", "MT", "1") + " and ID=" & Val(Mid(Racun.Rows(0)("NazivStola"), 2)), False, Nothing)
                             If Stolovi.Rows.Count > 0 Then
                                 crtaj(My.Resources.Kupac, args, 0, True, 10, FontStyle.Regular)
-                                crtaj(Stolovi.Rows(0)("Naziv").ToString, args, -888888, True, 12, FontStyle.Bold)
-                                crtaj(Stolovi.Rows(0)("Adresa").ToString, args, -888888, True, 12, FontStyle.Bold)
-                                crtaj(Stolovi.Rows(0)("PTT").ToString + " " + Stolovi.Rows(0)("Grad").ToString, args, -888888, True, 12, FontStyle.Bold)
-                                crtaj(Stolovi.Rows(0)("PB").ToString, args, -888888, True, 12, FontStyle.Bold)
+                                crtaj(Stolovi.Rows(0)("Naziv").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
+                                crtaj(Stolovi.Rows(0)("Adresa").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
+                                crtaj(Stolovi.Rows(0)("PTT").ToString + " " + Stolovi.Rows(0)("Grad").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
+                                crtaj(Stolovi.Rows(0)("PB").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
 
                             End If
                         Else
@@ -212,38 +212,38 @@ Partial Module mod_POSprinting
                                     ' Each delivery field is printed only when it is non-empty.
                                     ' The two notes use 8 pt instead of 12 pt.
                                     If Len(dod.Rows(0)("BrojTelefona")) > 0 Then
-                                        crtaj(dod.Rows(0)("BrojTelefona").ToString, args, -888888, True, 12, FontStyle.Bold)
+                                        crtaj(dod.Rows(0)("BrojTelefona").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
                                     End If
                                     If Len(dod.Rows(0)("Naziv")) > 0 Then
-                                        crtaj(dod.Rows(0)("Naziv").ToString, args, -888888, True, 12, FontStyle.Bold)
+                                        crtaj(dod.Rows(0)("Naziv").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
                                     End If
                                     If Len(dod.Rows(0)("Adresa")) > 0 Then
-                                        crtaj(dod.Rows(0)("Adresa").ToString, args, -888888, True, 12, FontStyle.Bold)
+                                        crtaj(dod.Rows(0)("Adresa").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
                                     End If
                                     If Len(dod.Rows(0)("Grad")) > 0 Then
-                                        crtaj(dod.Rows(0)("Grad").ToString, args, -888888, True, 12, FontStyle.Bold)
+                                        crtaj(dod.Rows(0)("Grad").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
                                     End If
 
                                     If Len(dod.Rows(0)("KontaktOsoba")) > 0 Then
-                                        crtaj(dod.Rows(0)("KontaktOsoba").ToString, args, -888888, True, 12, FontStyle.Bold)
+                                        crtaj(dod.Rows(0)("KontaktOsoba").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
                                     End If
                                     If Len(dod.Rows(0)("OIB")) > 0 Then
-                                        crtaj(dod.Rows(0)("OIB").ToString, args, -888888, True, 12, FontStyle.Bold)
+                                        crtaj(dod.Rows(0)("OIB").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
                                     End If
                                     If Len(dod.Rows(0)("Email")) > 0 Then
-                                        crtaj(dod.Rows(0)("Email").ToString, args, -888888, True, 12, FontStyle.Bold)
+                                        crtaj(dod.Rows(0)("Email").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
                                     End If
                                     If Len(dod.Rows(0)("Odjel")) > 0 Then
-                                        crtaj(dod.Rows(0)("Odjel").ToString, args, -888888, True, 12, FontStyle.Bold)
+                                        crtaj(dod.Rows(0)("Odjel").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
                                     End If
                                     If Len(dod.Rows(0)("Kat")) > 0 Then
-                                        crtaj(dod.Rows(0)("Kat").ToString, args, -888888, True, 12, FontStyle.Bold)
+                                        crtaj(dod.Rows(0)("Kat").ToString, args, _ravnaj_sredina, True, 12, FontStyle.Bold)
                                     End If
                                     If Len(dod.Rows(0)("Napomena1")) > 0 Then
-                                        crtaj(dod.Rows(0)("Napomena1").ToString, args, -888888, True, 8, FontStyle.Bold)
+                                        crtaj(dod.Rows(0)("Napomena1").ToString, args, _ravnaj_sredina, True, 8, FontStyle.Bold)
                                     End If
                                     If Len(dod.Rows(0)("Napomena2")) > 0 Then
-                                        crtaj(dod.Rows(0)("Napomena2").ToString, args, -888888, True, 8, FontStyle.Bold)
+                                        crtaj(dod.Rows(0)("Napomena2").ToString, args, _ravnaj_sredina, True, 8, FontStyle.Bold)
                                     End If
 
                                 End If
