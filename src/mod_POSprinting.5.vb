@@ -91,7 +91,7 @@ Partial Module mod_POSprinting
                             If isLoyaltyBonus = True Then
                                 crtaj("  Loyalty bonus", args, 0, True, 10, FontStyle.Regular)
                             ElseIf isLoyalMojCaffe = True Then
-                                crtaj("  Loyalty program: www.mojcaffe.com", args, -888888, True, 10, FontStyle.Regular)
+                                crtaj("  Loyalty program: www.mojcaffe.com", args, _ravnaj_sredina, True, 10, FontStyle.Regular)
                                 BIK = ""
                                 For i As Integer = 1 To Len(KodZaSlanje)
                                     BIK = BIK & Mid(KodZaSlanje, i, 1)
@@ -110,11 +110,11 @@ Partial Module mod_POSprinting
                                 ' are drawn.
                                 p.PaintPicture(code, 100, p.CurrentY)
 
-                                crtaj(Loy1, args, -999999, True, 10, FontStyle.Regular)
-                                crtaj(Loy2, args, -999999, True, 10, FontStyle.Regular)
-                                crtaj(Loy3, args, -999999, True, 10, FontStyle.Regular)
-                                crtaj(Loy4, args, -999999, True, 10, FontStyle.Regular)
-                                crtaj(Loy5, args, -999999, True, 10, FontStyle.Regular)
+                                crtaj(Loy1, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                crtaj(Loy2, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                crtaj(Loy3, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                crtaj(Loy4, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                crtaj(Loy5, args, _ravnaj_desno, True, 10, FontStyle.Regular)
 
                             Else
 
