@@ -125,12 +125,12 @@ Partial Module mod_POSprinting
         Public Shared Function sirina_teksta(graphics As Graphics, text As String, font As Font) As Integer
 
             Dim sf As New StringFormat
-            Dim zdravo() As CharacterRange = {New CharacterRange(0, text.Length)}
-            Dim hladno As New RectangleF(0, 0, 1000, 1000)
+            Dim rasponi() As CharacterRange = {New CharacterRange(0, text.Length)}
+            Dim okvir As New RectangleF(0, 0, 1000, 1000)
             Dim regije(0) As Region
 
-            sf.SetMeasurableCharacterRanges(zdravo)
-            regije = graphics.MeasureCharacterRanges(text, font, hladno, sf)
+            sf.SetMeasurableCharacterRanges(rasponi)
+            regije = graphics.MeasureCharacterRanges(text, font, okvir, sf)
 
             Dim bounds As RectangleF = regije(0).GetBounds(graphics)
             Return CInt(bounds.Right)
@@ -139,12 +139,12 @@ Partial Module mod_POSprinting
         Public Shared Function visina_teksta(graphics As Graphics, text As String, font As Font) As Integer
 
             Dim sf As New StringFormat
-            Dim zdravo() As CharacterRange = {New CharacterRange(0, text.Length)}
-            Dim hladno As New RectangleF(0, 0, 1000, 1000)
+            Dim rasponi() As CharacterRange = {New CharacterRange(0, text.Length)}
+            Dim okvir As New RectangleF(0, 0, 1000, 1000)
             Dim regije(0) As Region
 
-            sf.SetMeasurableCharacterRanges(zdravo)
-            regije = graphics.MeasureCharacterRanges(text, font, hladno, sf)
+            sf.SetMeasurableCharacterRanges(rasponi)
+            regije = graphics.MeasureCharacterRanges(text, font, okvir, sf)
 
             Dim bounds As RectangleF = regije(0).GetBounds(graphics)
             Return CInt(bounds.Bottom)
