@@ -17,7 +17,7 @@ Partial Module mod_POSprinting
             Dim Stolovi As DataTable
             Dim dod As DataTable
             Dim Blagajnik As DataTable
-            Dim Carapa() As Object
+            Dim idDostave() As Object
 
             ' Storno takes precedence over copy, so at most one of these two markers is printed.
             If _rn_storno Then
@@ -199,14 +199,14 @@ Partial Module mod_POSprinting
                             If Left(Racun.Rows(0)("NazivStola"), 1) = "¤" Then
                                 ' The text after the "¤" marker must hold two comma-separated
                                 ' numbers: "¤12,3" gives ID 12 and ID2 3. Without a comma, Split
-                                ' returns one element and Carapa(1) is out of range. This New
+                                ' returns one element and idDostave(1) is out of range. This New
                                 ' Object(1) is replaced by the Split result on the next line.
-                                Carapa = New Object(1) {}
-                                Carapa = Split(Mid(Racun.Rows(0)("NazivStola"), 2), ",")
+                                idDostave = New Object(1) {}
+                                idDostave = Split(Mid(Racun.Rows(0)("NazivStola"), 2), ",")
                                 dod = Nothing
                                 ' The delivery address is limited to this unit and register, from
                                 ' the MT and BrKase settings, both defaulting to "1".
-                                dod = SelectResult("Select AdresarDostava.BrojTelefona,AdresarDostavaDodatno.Naziv, AdresarDostavaDodatno.Adresa, AdresarDostavaDodatno.Grad, AdresarDostavaDodatno.KontaktOsoba,AdresarDostavaDodatno.OIB, AdresarDostavaDodatno.Email,AdresarDostavaDodatno.Odjel,AdresarDostavaDodatno.Kat, AdresarDostavaDodatno.Napomena1,AdresarDostavaDodatno.Napomena2 from AdresarDostavaDodatno inner join AdresarDostava on AdresarDostava.ID=AdresarDostavaDodatno.ID where AdresarDostava.MT=" + GetSetting(myEXEname, "Param", "MT", "1") + " and AdresarDostava.Kasa=" + GetSetting(myEXEname, "Param", "BrKase", "1") + " and AdresarDostavaDodatno.ID=" & Val(Carapa(0)) & " and AdresarDostavaDodatno.ID2=" & Val(Carapa(1)), False, Nothing)
+                                dod = SelectResult("Select AdresarDostava.BrojTelefona,AdresarDostavaDodatno.Naziv, AdresarDostavaDodatno.Adresa, AdresarDostavaDodatno.Grad, AdresarDostavaDodatno.KontaktOsoba,AdresarDostavaDodatno.OIB, AdresarDostavaDodatno.Email,AdresarDostavaDodatno.Odjel,AdresarDostavaDodatno.Kat, AdresarDostavaDodatno.Napomena1,AdresarDostavaDodatno.Napomena2 from AdresarDostavaDodatno inner join AdresarDostava on AdresarDostava.ID=AdresarDostavaDodatno.ID where AdresarDostava.MT=" + GetSetting(myEXEname, "Param", "MT", "1") + " and AdresarDostava.Kasa=" + GetSetting(myEXEname, "Param", "BrKase", "1") + " and AdresarDostavaDodatno.ID=" & Val(idDostave(0)) & " and AdresarDostavaDodatno.ID2=" & Val(idDostave(1)), False, Nothing)
                                 If dod.Rows.Count > 0 Then
                                     crtaj(My.Resources.Adresa_dostave, args, 0, True, 10, FontStyle.Regular)
                                     ' Each delivery field is printed only when it is non-empty.
