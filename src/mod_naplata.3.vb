@@ -139,17 +139,17 @@ Partial Module mod_naplata
                 ' A fiscal register cannot print a negative quantity, so any article summing below
                 ' 0 stops the settlement.
                 If GetSetting(myEXEname, "Param", "FiskalnaBlagajna", "0") = "1" And Not KasaPrebacena Then
-                    Dim ttt As DataTable
-                    ttt = SelectResult("Select IDArtikla,Naziv,sum(za_naplatu) as Kolicina from Narudzbe where MT=" & mt _
+                    Dim KolicineArtikala As DataTable
+                    KolicineArtikala = SelectResult("Select IDArtikla,Naziv,sum(za_naplatu) as Kolicina from Narudzbe where MT=" & mt _
                                     & " and Kasa=" & kasa _
                                     & " and Stol=" & stol _
                                     & " " _
                                     & IIf(BrojNarudzbe = -1, "", " and BrojNarudzbe = " & BrojNarudzbe) _
                                     & " group by IDArtikla,naziv", Use_New_Connection, Nothing)
-                    If ttt.Rows.Count > 0 Then
-                        For i As Integer = 0 To ttt.Rows.Count - 1
-                            If ttt.Rows(i)("Kolicina") < 0 Then
-                                Throw New Exception(My.Resources.ARTIKL & ttt.Rows(i)("Naziv") & My.Resources._IMA_NEGATIVNU_KOLIČINU & vbNewLine & My.Resources.NISTE_U_MOGUĆNOSTI_ISPISATI_RA & vbNewLine & My.Resources.ZOVITE_VODITELJA)
+                    If KolicineArtikala.Rows.Count > 0 Then
+                        For i As Integer = 0 To KolicineArtikala.Rows.Count - 1
+                            If KolicineArtikala.Rows(i)("Kolicina") < 0 Then
+                                Throw New Exception(My.Resources.ARTIKL & KolicineArtikala.Rows(i)("Naziv") & My.Resources._IMA_NEGATIVNU_KOLIČINU & vbNewLine & My.Resources.NISTE_U_MOGUĆNOSTI_ISPISATI_RA & vbNewLine & My.Resources.ZOVITE_VODITELJA)
                             End If
                         Next
                     End If
@@ -1253,12 +1253,12 @@ Partial Module mod_naplata
                     ' so receipts in the next 15 minutes are not sent. A skipped call takes about
                     ' 0 s and does not move the timestamp.
                     If read_opt(1, 212, False) = "1" Then
-                        Dim vriej As DateTime = Date.Now
+                        Dim pocetakFiskalizacije As DateTime = Date.Now
                         If DateDiff(DateInterval.Minute, _privremeno_iskljucena_fiskalizacija, Date.Now()) > 15 Then
                             FiscalRacun(ig, mZKI, False, False, P1.ToString)
                         End If
 
-                        If DateDiff(DateInterval.Second, vriej, Date.Now()) > 5 Then
+                        If DateDiff(DateInterval.Second, pocetakFiskalizacije, Date.Now()) > 5 Then
                             _privremeno_iskljucena_fiskalizacija = Date.Now()
                         End If
                     Else
