@@ -37,9 +37,9 @@ Partial Module modNarudzbeRAW
             k = 1
             ' The updates below run on their own connection built from myConnection's connection
             ' string, outside mTransaction. CommandTimeout 0 means no time limit.
-            Dim NoviSon As New SqlConnection(myConnection.ConnectionString)
-            Dim naring As New SqlCommand("", NoviSon)
-            naring.CommandTimeout = 0
+            Dim novaKonekcija As New SqlConnection(myConnection.ConnectionString)
+            Dim novaKomanda As New SqlCommand("", novaKonekcija)
+            novaKomanda.CommandTimeout = 0
             ' NowTime is taken once so every row marked in this call gets the same Vrijeme.
             Dim NowTime As Date = Now
             Dim Stampaj As String = ""
@@ -49,7 +49,7 @@ Partial Module modNarudzbeRAW
             ' in the Catch. myBrojNarudzbe keeps any value passed in.
             Dim PrvoStol As Integer = myStol
             Try 'Try finansa
-                NoviSon.Open()
+                novaKonekcija.Open()
                 ' A zero argument keeps the current myStol or myBrojNarudzbe.
                 If Stol <> 0 Then myStol = Stol
                 If BrojNarudzbe <> 0 Then myBrojNarudzbe = BrojNarudzbe
@@ -61,11 +61,11 @@ Partial Module modNarudzbeRAW
                         ' number. The call state is then cleared, the call form closed and t
                         ' restarted. DoEvents lets the UI process the close before continuing.
                         If Telefon <> Nothing And DignutaSlusalica = True Then
-                            naring.CommandText = "UPDATE NarudzbeTel SET Status=2 where Status=1 and MT=" & myMT & " and Kasa=" & myKasa & " and BrojTelefona=@BrojTelefona"
-                            naring.Parameters.Clear()
-                            naring.Parameters.AddWithValue("@BrojTelefona", Telefon)
-                            naring.ExecuteNonQuery()
-                            naring.Parameters.Clear()
+                            novaKomanda.CommandText = "UPDATE NarudzbeTel SET Status=2 where Status=1 and MT=" & myMT & " and Kasa=" & myKasa & " and BrojTelefona=@BrojTelefona"
+                            novaKomanda.Parameters.Clear()
+                            novaKomanda.Parameters.AddWithValue("@BrojTelefona", Telefon)
+                            novaKomanda.ExecuteNonQuery()
+                            novaKomanda.Parameters.Clear()
                             Telefon = Nothing
                             DignutaSlusalica = False
                             frmTelPoziv.Close()
@@ -76,19 +76,19 @@ Partial Module modNarudzbeRAW
                     End If
 
                     Try 'Try update narudzbe
-                        naring.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
-                        naring.ExecuteNonQuery()
+                        novaKomanda.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
+                        novaKomanda.ExecuteNonQuery()
                         If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                            naring.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
-                            naring.ExecuteNonQuery()
+                            novaKomanda.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
+                            novaKomanda.ExecuteNonQuery()
                         End If
                     Catch ex As Exception
                         ' The connection is closed before the message is shown. Closing it again
                         ' below is allowed for a SqlConnection.
-                        NoviSon.Close()
+                        novaKonekcija.Close()
                         moj_msgbox(ex.Message, My.Resources.Ispis_narudžbe0, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                     End Try 'End Try update narudzbe
-                    NoviSon.Close()
+                    novaKonekcija.Close()
                     myStol = PrvoStol
                     Exit Sub
                 End If
@@ -123,11 +123,11 @@ Partial Module modNarudzbeRAW
                     myStol = PrvoStol
                     If GetSetting(myEXEname, "Param", "PovezanoSTelCentralom", "0") = "1" Then
                         If Telefon <> Nothing And DignutaSlusalica = True Then
-                            naring.CommandText = "UPDATE NarudzbeTel SET Status=2 where Status=1 and MT=" & myMT & " and Kasa=" & myKasa & " and BrojTelefona=@BrojTelefona"
-                            naring.Parameters.Clear()
-                            naring.Parameters.AddWithValue("@BrojTelefona", Telefon)
-                            naring.ExecuteNonQuery()
-                            naring.Parameters.Clear()
+                            novaKomanda.CommandText = "UPDATE NarudzbeTel SET Status=2 where Status=1 and MT=" & myMT & " and Kasa=" & myKasa & " and BrojTelefona=@BrojTelefona"
+                            novaKomanda.Parameters.Clear()
+                            novaKomanda.Parameters.AddWithValue("@BrojTelefona", Telefon)
+                            novaKomanda.ExecuteNonQuery()
+                            novaKomanda.Parameters.Clear()
                             Telefon = Nothing
                             DignutaSlusalica = False
                             frmTelPoziv.Close()
@@ -147,23 +147,23 @@ Partial Module modNarudzbeRAW
                                 ' below takes MT and Kasa from the stored settings rather than
                                 ' myMT and myKasa. It has no Ispisano=0 filter, so cook rows that
                                 ' were already printed get the new Vrijeme too.
-                                naring.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
-                                naring.ExecuteNonQuery()
+                                novaKomanda.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
+                                novaKomanda.ExecuteNonQuery()
                                 If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                                    naring.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
-                                    naring.ExecuteNonQuery()
+                                    novaKomanda.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
+                                    novaKomanda.ExecuteNonQuery()
                                 End If
                             Else
-                                naring.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
-                                naring.ExecuteNonQuery()
+                                novaKomanda.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
+                                novaKomanda.ExecuteNonQuery()
                                 If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                                    naring.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
-                                    naring.ExecuteNonQuery()
+                                    novaKomanda.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
+                                    novaKomanda.ExecuteNonQuery()
                                 End If
                             End If
                         End If
                     End If
-                    NoviSon.Close()
+                    novaKonekcija.Close()
                     Exit Sub
                 Else
                     ' Rows are marked printed here, before any ticket is sent. An error later in
@@ -171,18 +171,18 @@ Partial Module modNarudzbeRAW
                     ' runs in copy mode whenever ZavrsiIspis is True.
                     If ZavrsiIspis = True Then
                         If NoCook.Rows(0)("NoCook") = 1 Then
-                            naring.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
-                            naring.ExecuteNonQuery()
+                            novaKomanda.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
+                            novaKomanda.ExecuteNonQuery()
                             If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                                naring.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
-                                naring.ExecuteNonQuery()
+                                novaKomanda.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
+                                novaKomanda.ExecuteNonQuery()
                             End If
                         Else
-                            naring.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
-                            naring.ExecuteNonQuery()
+                            novaKomanda.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
+                            novaKomanda.ExecuteNonQuery()
                             If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                                naring.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
-                                naring.ExecuteNonQuery()
+                                novaKomanda.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
+                                novaKomanda.ExecuteNonQuery()
                             End If
                         End If
                     End If
@@ -712,11 +712,11 @@ Partial Module modNarudzbeRAW
                 ' An answered call is closed only after all tickets and copies have been sent.
                 If GetSetting(myEXEname, "Param", "PovezanoSTelCentralom", "0") = "1" Then
                     If Telefon <> Nothing And DignutaSlusalica = True Then
-                        naring.CommandText = "UPDATE NarudzbeTel SET Status=2 where Status=1 and MT=" & myMT & " and Kasa=" & myKasa & " and BrojTelefona=@BrojTelefona"
-                        naring.Parameters.Clear()
-                        naring.Parameters.AddWithValue("@BrojTelefona", Telefon)
-                        naring.ExecuteNonQuery()
-                        naring.Parameters.Clear()
+                        novaKomanda.CommandText = "UPDATE NarudzbeTel SET Status=2 where Status=1 and MT=" & myMT & " and Kasa=" & myKasa & " and BrojTelefona=@BrojTelefona"
+                        novaKomanda.Parameters.Clear()
+                        novaKomanda.Parameters.AddWithValue("@BrojTelefona", Telefon)
+                        novaKomanda.ExecuteNonQuery()
+                        novaKomanda.Parameters.Clear()
                         Telefon = Nothing
                         DignutaSlusalica = False
                         frmTelPoziv.Close()
@@ -728,10 +728,10 @@ Partial Module modNarudzbeRAW
                 myStol = PrvoStol
             Catch ex As Exception
                 myStol = PrvoStol
-                If NoviSon.State = ConnectionState.Open Then NoviSon.Close()
+                If novaKonekcija.State = ConnectionState.Open Then novaKonekcija.Close()
                 moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_NARUDŽBE0 & vbNewLine & ex.Message, My.Resources.ISPIS_NARUDŽBE, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             End Try
-            If NoviSon.State = ConnectionState.Open Then NoviSon.Close()
+            If novaKonekcija.State = ConnectionState.Open Then novaKonekcija.Close()
         End If
     End Sub
 End Module
