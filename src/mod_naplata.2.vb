@@ -587,28 +587,28 @@ Partial Module mod_naplata
                     End If
                 End If
 
-                Dim stropin_stavke As Integer = 0
+                Dim idPorezaStavke As Integer = 0
 
                 ' When mPorez2 is "2", the tax id comes from Artikli.Porez2 instead of the order
                 ' line's PDV.
                 If mPorez2 = "2" Then
                     Dim TableProduct As DataTable = modPCKasa.SelectResult("Select Porez2 from Artikli where ID=" & TableArtikli.Rows(0)("IDArtikla"), Use_New_Connection, Nothing)
-                    stropin_stavke = TableProduct.Rows(0)("Porez2")
+                    idPorezaStavke = TableProduct.Rows(0)("Porez2")
                 Else
-                    stropin_stavke = TableArtikli.Rows(0)("PDV")
+                    idPorezaStavke = TableArtikli.Rows(0)("PDV")
                 End If
 
                 ' Tax figures use the line's own discount, which already includes an MT band
                 ' written above, and the header Popust.
                 Dim tPorez As DataTable = modPCKasa.mIzracunajFinParametre(TableArtikli.Rows(0)("za_naplatu"), TableArtikli.Rows(0)("Cijena"), TableArtikli.Rows(0)("Ambalaza"), _
-                    StopaPoreza(stropin_stavke), StopaPP(TableArtikli.Rows(0)("PP")), TableArtikli.Rows(0)("Popust"), Popust, IIf(mSUSPDV <> 0, True, False), False, True)
+                    StopaPoreza(idPorezaStavke), StopaPP(TableArtikli.Rows(0)("PP")), TableArtikli.Rows(0)("Popust"), Popust, IIf(mSUSPDV <> 0, True, False), False, True)
 
                 'Stavka Porezi
                 If TableArtikli.Rows(0)("PP") = 0 Then
                     If mSUSPDV <> 0 Then
 
                         CMDUpis.CommandText = "INSERT INTO H_Porezi (ID,BrStavke,VrstaPoreza,PorezID,Osnovica,Stopa,IznosPoreza) VALUES (" & Id_PrimaM & _
-                            "," & r + 1 & ",0," & stropin_stavke & "," & Replace(tPorez.Rows(0)("Osnovica"), ",", ".") & "," & Replace(StopaPoreza(stropin_stavke), ",", ".") & "," & Replace(tPorez.Rows(0)("IznosPDV"), ",", ".") & ")"
+                            "," & r + 1 & ",0," & idPorezaStavke & "," & Replace(tPorez.Rows(0)("Osnovica"), ",", ".") & "," & Replace(StopaPoreza(idPorezaStavke), ",", ".") & "," & Replace(tPorez.Rows(0)("IznosPDV"), ",", ".") & ")"
                         CMDUpis.ExecuteNonQuery()
 
                     End If
@@ -616,7 +616,7 @@ Partial Module mod_naplata
                     If mSUSPDV <> 0 Then
 
                         CMDUpis.CommandText = "INSERT INTO H_Porezi (ID,BrStavke,VrstaPoreza,PorezID,Osnovica,Stopa,IznosPoreza) VALUES (" & Id_PrimaM & _
-                            "," & r + 1 & ",0," & stropin_stavke & "," & Replace(tPorez.Rows(0)("Osnovica"), ",", ".") & "," & Replace(StopaPoreza(stropin_stavke), ",", ".") & "," & Replace(tPorez.Rows(0)("IznosPDV"), ",", ".") & ")"
+                            "," & r + 1 & ",0," & idPorezaStavke & "," & Replace(tPorez.Rows(0)("Osnovica"), ",", ".") & "," & Replace(StopaPoreza(idPorezaStavke), ",", ".") & "," & Replace(tPorez.Rows(0)("IznosPDV"), ",", ".") & ")"
                         CMDUpis.ExecuteNonQuery()
 
                     End If
@@ -718,22 +718,22 @@ Partial Module mod_naplata
         LoyaltyCard = ""
         mod_gg_loyalty._ukljuciti_poseban_popust = 0
 
-        Dim mBrojPrimjerakaMisterier As Integer = 1
+        Dim mBrojPrimjeraka As Integer = 1
 
         'ispis u kasi
 
         Select Case vrsta_placanja(mIDPlacanja)
             Case 2, 4
-                mBrojPrimjerakaMisterier = GetSetting(myEXEname, "Param", "PrimjerakaKonzumacije", "1")
+                mBrojPrimjeraka = GetSetting(myEXEname, "Param", "PrimjerakaKonzumacije", "1")
             Case 3
-                mBrojPrimjerakaMisterier = GetSetting(myEXEname, "Param", "PrimjerakaVirmana", "1")
+                mBrojPrimjeraka = GetSetting(myEXEname, "Param", "PrimjerakaVirmana", "1")
             Case 1
-                mBrojPrimjerakaMisterier = GetSetting(myEXEname, "Param", "BrojPrimjerakaKredKartica", "1")
+                mBrojPrimjeraka = GetSetting(myEXEname, "Param", "BrojPrimjerakaKredKartica", "1")
             Case Else
-                mBrojPrimjerakaMisterier = GetSetting(myEXEname, "Param", "BrojPrimjerakaRacuna", "1")
+                mBrojPrimjeraka = GetSetting(myEXEname, "Param", "BrojPrimjerakaRacuna", "1")
         End Select
 
-        For p As Integer = 1 To mBrojPrimjerakaMisterier
+        For p As Integer = 1 To mBrojPrimjeraka
             IspisRacunaHotel(Id_PrimaM, IIf(GetSetting(myEXEname, "Param", "StolNaRacunu", "1") = "1", True, False), False, False, False, False, True, False, "", False, False, False, False, False, False)
         Next
 
