@@ -313,7 +313,7 @@ Partial Module modNarudzbe
 
                 'provjeravamo da li je prazan zato sto moze jedinu stavku maknuti
 
-                Dim cik As DataTable = SelectResult("Select NoCook from MT where MT=" & _mt, False, Nothing)
+                Dim rsNoCook As DataTable = SelectResult("Select NoCook from MT where MT=" & _mt, False, Nothing)
 
 
                 ' Nothing to print. Rows without a printer (Printer = 0) may still be pending and
@@ -372,7 +372,7 @@ Partial Module modNarudzbe
 
                             ' With NoCook = 1 the rows also get Status = 2; otherwise only
                             ' Ispisano and Vrijeme change.
-                            If cik.Rows(0)("NoCook") = 1 Then
+                            If rsNoCook.Rows(0)("NoCook") = 1 Then
                                 If FunkIspisNarudzbe Then
                                     If Slijed = "" Then
                                         cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " and Printer = 0 and Ispisano=0"
@@ -480,7 +480,7 @@ Partial Module modNarudzbe
                     ' already loaded, so this does not change what prints now. If a print step
                     ' below throws, nothing in this method resets Ispisano, and the rows will not
                     ' come back through the Ispisano = 0 queries.
-                    If cik.Rows(0)("NoCook") = 1 Then
+                    If rsNoCook.Rows(0)("NoCook") = 1 Then
                         If FunkIspisNarudzbe Then
                             If Slijed = "" Then
                                 ' In functional print every unprinted row of the table is marked,
@@ -650,7 +650,7 @@ Partial Module modNarudzbe
                     ' unless this MT has NoCook = 1. In the header test below, And binds tighter
                     ' than Or, so a header is opened for row 0, or when narudzbe_tanjur_stop is
                     ' "0" and no ticket is open (bzStola False).
-                    If GetSetting(myEXEname, "Param", "SamoPoruke" & tanjuri.Rows(z)("Printer").ToString(), "0") = "0" Or cik.Rows(0)("NoCook") = "1" Then
+                    If GetSetting(myEXEname, "Param", "SamoPoruke" & tanjuri.Rows(z)("Printer").ToString(), "0") = "0" Or rsNoCook.Rows(0)("NoCook") = "1" Then
 
                         'dodano 7.7.2016: gleda se cijeli tanjur ili konkretna narudžba sa više stavaka
                         'u slijedu u kojem imamo narudžbe mora se nastaviti od one koja je stopirala bez premještanja ponovo naprijed
