@@ -212,8 +212,7 @@ Partial Module mod_naplata
                         ' rollback of the bill therefore leaves the new Popust on the table's
                         ' lines. Only lines with ArtikliBON = 0 get the band discount, but the
                         ' total re-read below sums every line being billed.
-                        Dim dssds As String = "UPDATE Narudzbe SET Popust=" & Replace(Vrijednost_popusta, ",", ".") & " Where Narudzbe.MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Narudzbe.Kasa=" & kasa & " and Narudzbe.Stol = " & stol & IIf(podstol = -1, "", " and Narudzbe.podstol =" & podstol) & IIf(BrojNarudzbe = -1, "", " and Narudzbe.BrojNarudzbe = " & BrojNarudzbe) & " and Narudzbe.ArtikliBON=0"
-                        CMDUpisTemp.CommandText = dssds
+                        CMDUpisTemp.CommandText = "UPDATE Narudzbe SET Popust=" & Replace(Vrijednost_popusta, ",", ".") & " Where Narudzbe.MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Narudzbe.Kasa=" & kasa & " and Narudzbe.Stol = " & stol & IIf(podstol = -1, "", " and Narudzbe.podstol =" & podstol) & IIf(BrojNarudzbe = -1, "", " and Narudzbe.BrojNarudzbe = " & BrojNarudzbe) & " and Narudzbe.ArtikliBON=0"
                         CMDUpisTemp.ExecuteNonQuery()
                         Dim TableTempPopust As DataTable
                         TableTempPopust = modPCKasa.SelectResult("Select isnull(sum(round((za_naplatu * cijena), 2) - round(za_naplatu*cijena*popust/100,2) - round((round(za_naplatu*cijena,2) - round(za_naplatu*cijena*popust/100,2)) * " & popust_glave.ToString.Replace(",", ".") & "/100,2)),0) as Izn from Narudzbe where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & kasa & " and Stol=" & stol & IIf(podstol = -1, "", " and podstol =" & podstol) & " " & IIf(BrojNarudzbe = -1, "", " and BrojNarudzbe = " & BrojNarudzbe), Use_New_Connection, Nothing)
