@@ -145,10 +145,8 @@ Partial Module mod_naplata
         Dim mTableStavke As DataTable = Nothing
         Dim Stol_Kupac As String = ""
         Dim mDatum_Dostave As Date = Date.Now
-        Dim Hkd As String = ""
         Dim Popust As Decimal = 0
         Dim mBrojR1 As Integer = 0
-        Dim Gantner_mohr As Integer = 0
         Dim Kupac As String = ""
         Dim IDPoziva As String = ""
 
