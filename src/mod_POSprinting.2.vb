@@ -305,9 +305,9 @@ Partial Module mod_POSprinting
                             ' it, so longer values start further left. Amount and discount lines
                             ' pass _ravnaj_desno as x.
                             If myPrinter.ZnakovaUredu >= 40 Then
-                                crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
+                                crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("Kolicina"), "#,##0.000"), _font), False, 10, FontStyle.Regular)
                                 crtaj(" x ", args, 1200, False, 10, FontStyle.Regular)
-                                crtaj(Format(ds.Rows(i)("MPC"), "#,##0.000").ToString, args, 2500 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("MPC"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
+                                crtaj(Format(ds.Rows(i)("MPC"), "#,##0.000"), args, 2500 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("MPC"), "#,##0.000"), _font), False, 10, FontStyle.Regular)
                                 crtaj(sPorez.ToString, args, 3000, False, 10, FontStyle.Regular)
 
                                 ' A 100% discount cannot use the net-amount formula, because the
@@ -315,15 +315,15 @@ Partial Module mod_POSprinting
                                 ' the discount is that value negated. Example: 2 × 5.00 prints
                                 ' 10.00, then "-100.00%" and -10.00.
                                 If ds.Rows(i)("Popust") = 100 Then
-                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     If ds.Rows(i)("Popust") <> 0 Then
                                         crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, False, 10, FontStyle.Regular)
-                                        crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                        crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     End If
                                 Else
                                     ' The gross shown is Kolicina × MPC, while the discount amount
                                     ' below is derived from the net Iznos.
-                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     If ds.Rows(i)("Popust") <> 0 Then
                                         crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
                                         ' The discount is worked back from the net line amount.
@@ -331,7 +331,7 @@ Partial Module mod_POSprinting
                                         ' is gross × Popust/100, printed negated. Example: Iznos
                                         ' 90.00 at 10% gives 90 / 0.9 = 100, then × 0.10 = 10,
                                         ' printed as -10.00.
-                                        crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                        crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     End If
                                 End If
 
@@ -355,7 +355,7 @@ Partial Module mod_POSprinting
                                         For y = 0 To dsMenu.Rows.Count - 1
                                             ' Components reuse the quantity and " x " columns,
                                             ' with the component name at 1500.
-                                            crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
+                                            crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), _font), False, 10, FontStyle.Regular)
                                             crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                             crtaj(dsMenu.Rows(y)("Naziv").ToString, args, 1500, True, 10, FontStyle.Regular)
                                         Next
@@ -388,13 +388,13 @@ Partial Module mod_POSprinting
                                             ' even its quantity.
                                             If dsMenu.Rows.Count > 0 Then
                                                 POSCrtaWIN(False)
-                                                crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, _font), True, 10, FontStyle.Regular)
+                                                crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000"), _font), True, 10, FontStyle.Regular)
                                                 crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                             End If
 
 
                                             For y = 0 To dsMenu.Rows.Count - 1
-                                                crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
+                                                crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), _font), False, 10, FontStyle.Regular)
                                                 crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                                 crtaj(dsMenu.Rows(y)("Naziv").ToString, args, 1500, True, 10, FontStyle.Regular)
                                             Next
@@ -404,26 +404,26 @@ Partial Module mod_POSprinting
                                     End If
                                 End If
                             Else
-                                crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, _font), True, 10, FontStyle.Regular)
+                                crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("Kolicina"), "#,##0.000"), _font), True, 10, FontStyle.Regular)
                                 crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
-                                crtaj(Format(ds.Rows(i)("MPC"), "#,##0.00").ToString, args, 2500 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("MPC"), "#,##0.00").ToString, _font), True, 10, FontStyle.Regular)
+                                crtaj(Format(ds.Rows(i)("MPC"), "#,##0.00"), args, 2500 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("MPC"), "#,##0.00"), _font), True, 10, FontStyle.Regular)
                                 crtaj(sPorez.ToString, args, 3000, True, 10, FontStyle.Regular)
 
                                 ' Same 100% rule as the wide layout: the gross is Kolicina × MPC,
                                 ' and the discount is its negation.
                                 If ds.Rows(i)("Popust") = 100 Then
-                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     If ds.Rows(i)("Popust") <> 0 Then
                                         crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
-                                        crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                        crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     End If
                                 Else
-                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     If ds.Rows(i)("Popust") <> 0 Then
                                         crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
                                         ' Same net-to-gross derivation. Example: Iznos 45.00 at
                                         ' 10% gives 50.00 gross, printed as -5.00.
-                                        crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                        crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     End If
                                 End If
 
@@ -439,7 +439,7 @@ Partial Module mod_POSprinting
                                         End If
 
                                         For y = 0 To dsMenu.Rows.Count - 1
-                                            crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, _font), True, 10, FontStyle.Regular)
+                                            crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), _font), True, 10, FontStyle.Regular)
                                             crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                             crtaj(dsMenu.Rows(y)("Naziv").ToString, args, 1500, True, 10, FontStyle.Regular)
                                         Next
@@ -466,13 +466,13 @@ Partial Module mod_POSprinting
                                             End If
                                             If dsMenu.Rows.Count > 0 Then
                                                 POSCrtaWIN(False)
-                                                crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, _font), True, 10, FontStyle.Regular)
+                                                crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000"), _font), True, 10, FontStyle.Regular)
                                                 crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                             End If
 
 
                                             For y = 0 To dsMenu.Rows.Count - 1
-                                                crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, _font), True, 10, FontStyle.Regular)
+                                                crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), _font), True, 10, FontStyle.Regular)
                                                 crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                                 crtaj(dsMenu.Rows(y)("Naziv").ToString, args, 1500, True, 10, FontStyle.Regular)
                                             Next
@@ -487,16 +487,16 @@ Partial Module mod_POSprinting
                             ' at 4000, "x" at 5000, the price at 6000 and the tax letters at 7000,
                             ' all at fixed x with no width correction. The amount follows.
                             crtaj(sArtikalNaziv, args, 0, True, 10, FontStyle.Regular)
-                            crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, args, 4000, True, 10, FontStyle.Regular)
+                            crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000"), args, 4000, True, 10, FontStyle.Regular)
                             crtaj("x", args, 5000, True, 10, FontStyle.Regular)
-                            crtaj(Format(ds.Rows(i)("MPC"), "#,##0.00").ToString, args, 6000, True, 10, FontStyle.Regular)
+                            crtaj(Format(ds.Rows(i)("MPC"), "#,##0.00"), args, 6000, True, 10, FontStyle.Regular)
 
                             crtaj(sPorez.ToString, args, 7000, True, 10, FontStyle.Regular)
 
                             ' Same 100% rule; the held foreign name and promotion print between
                             ' the amount and the discount.
                             If ds.Rows(i)("Popust") = 100 Then
-                                crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
 
                                 ' In slip mode the foreign name and the promotion were held back
                                 ' above; they are drawn here, after the amount.
@@ -510,10 +510,10 @@ Partial Module mod_POSprinting
 
                                 If ds.Rows(i)("Popust") <> 0 Then
                                     crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
-                                    crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                    crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                 End If
                             Else
-                                crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
 
                                 If Not sStraniArtikalNaziv = "" Then
                                     crtaj(sStraniArtikalNaziv, args, 0, True, 10, FontStyle.Regular)
@@ -527,7 +527,7 @@ Partial Module mod_POSprinting
                                     crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
                                     ' Same derivation as above. Example: Iznos 180.00 at 10% gives
                                     ' 200.00 gross, printed as -20.00.
-                                    crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                    crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                 End If
                             End If
 
@@ -544,7 +544,7 @@ Partial Module mod_POSprinting
                                     End If
 
                                     For y = 0 To dsMenu.Rows.Count - 1
-                                        crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, _font), True, 10, FontStyle.Regular)
+                                        crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), _font), True, 10, FontStyle.Regular)
                                         crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                         crtaj(dsMenu.Rows(y)("Naziv").ToString, args, 1500, True, 10, FontStyle.Regular)
                                     Next
@@ -571,13 +571,13 @@ Partial Module mod_POSprinting
                                         End If
                                         If dsMenu.Rows.Count > 0 Then
                                             POSCrtaWIN(False)
-                                            crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, _font), True, 10, FontStyle.Regular)
+                                            crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000"), _font), True, 10, FontStyle.Regular)
                                             crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                         End If
 
 
                                         For y = 0 To dsMenu.Rows.Count - 1
-                                            crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, _font), True, 10, FontStyle.Regular)
+                                            crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), _font), True, 10, FontStyle.Regular)
                                             crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                             crtaj(dsMenu.Rows(y)("Naziv").ToString, args, 1500, True, 10, FontStyle.Regular)
                                         Next
@@ -726,26 +726,26 @@ Partial Module mod_POSprinting
 
                             If IsNothing(myPrinter.ESCslip) Then
                                 If myPrinter.ZnakovaUredu >= 40 Then
-                                    crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, _font), True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("Kolicina"), "#,##0.000"), _font), True, 10, FontStyle.Regular)
                                     crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
-                                    crtaj(Format(ds.Rows(i)("MPC"), "#,##0.00").ToString, args, 2500 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("MPC"), "#,##0.00").ToString, _font), True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("MPC"), "#,##0.00"), args, 2500 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("MPC"), "#,##0.00"), _font), True, 10, FontStyle.Regular)
                                     crtaj(sPorez.ToString, args, 3000, True, 10, FontStyle.Regular)
 
                                     ' Same 100% rule as the zero-total path, since Iznos / (1 - 1)
                                     ' cannot be used.
                                     If ds.Rows(i)("Popust") = 100 Then
-                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         If ds.Rows(i)("Popust") <> 0 Then
                                             crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
-                                            crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                            crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         End If
                                     Else
-                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         If ds.Rows(i)("Popust") <> 0 Then
                                             crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
                                             ' Same derivation. Example: Iznos 72.00 at 20% gives
                                             ' 90.00 gross, printed as -18.00.
-                                            crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                            crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         End If
                                     End If
 
@@ -761,7 +761,7 @@ Partial Module mod_POSprinting
                                             End If
 
                                             For y = 0 To dsMenu.Rows.Count - 1
-                                                crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, _font), True, 10, FontStyle.Regular)
+                                                crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), _font), True, 10, FontStyle.Regular)
                                                 crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                                 crtaj(dsMenu.Rows(y)("Naziv").ToString, args, 1500, True, 10, FontStyle.Regular)
                                             Next
@@ -788,13 +788,13 @@ Partial Module mod_POSprinting
                                                 End If
                                                 If dsMenu.Rows.Count > 0 Then
                                                     POSCrtaWIN(False)
-                                                    crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, _font), True, 10, FontStyle.Regular)
+                                                    crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000"), _font), True, 10, FontStyle.Regular)
                                                     crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                                 End If
 
 
                                                 For y = 0 To dsMenu.Rows.Count - 1
-                                                    crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, _font), True, 10, FontStyle.Regular)
+                                                    crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), _font), True, 10, FontStyle.Regular)
                                                     crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                                     crtaj(dsMenu.Rows(y)("Naziv").ToString, args, 1500, True, 10, FontStyle.Regular)
                                                 Next
@@ -804,25 +804,25 @@ Partial Module mod_POSprinting
                                         End If
                                     End If
                                 Else
-                                    crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("Kolicina"), "#,##0.000"), _font), False, 10, FontStyle.Regular)
                                     crtaj(" x ", args, 1200, False, 10, FontStyle.Regular)
-                                    crtaj(Format(ds.Rows(i)("MPC"), "#,##0.00").ToString, args, 2500 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("MPC"), "#,##0.00").ToString, _font), False, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("MPC"), "#,##0.00"), args, 2500 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("MPC"), "#,##0.00"), _font), False, 10, FontStyle.Regular)
                                     crtaj(sPorez.ToString, args, 3000, False, 10, FontStyle.Regular)
 
                                     ' Same 100% rule; the discount equals minus Kolicina × MPC.
                                     If ds.Rows(i)("Popust") = 100 Then
-                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         If ds.Rows(i)("Popust") <> 0 Then
                                             crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, False, 10, FontStyle.Regular)
-                                            crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                            crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         End If
                                     Else
-                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                        crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         If ds.Rows(i)("Popust") <> 0 Then
                                             crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, False, 10, FontStyle.Regular)
                                             ' Same derivation as the wide layout, e.g. Iznos 90.00
                                             ' at 10% prints -10.00.
-                                            crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                            crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                         End If
                                     End If
 
@@ -838,7 +838,7 @@ Partial Module mod_POSprinting
                                             End If
 
                                             For y = 0 To dsMenu.Rows.Count - 1
-                                                crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
+                                                crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), _font), False, 10, FontStyle.Regular)
                                                 crtaj(" x ", args, 1200, False, 10, FontStyle.Regular)
                                                 crtaj(dsMenu.Rows(y)("Naziv").ToString, args, 1500, False, 10, FontStyle.Regular)
                                             Next
@@ -865,13 +865,13 @@ Partial Module mod_POSprinting
                                                 End If
                                                 If dsMenu.Rows.Count > 0 Then
                                                     POSCrtaWIN(False)
-                                                    crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
+                                                    crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000"), _font), False, 10, FontStyle.Regular)
                                                     crtaj(" x ", args, 1200, False, 10, FontStyle.Regular)
                                                 End If
 
 
                                                 For y = 0 To dsMenu.Rows.Count - 1
-                                                    crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
+                                                    crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), _font), False, 10, FontStyle.Regular)
                                                     crtaj(" x ", args, 1200, False, 10, FontStyle.Regular)
                                                     crtaj(dsMenu.Rows(y)("Naziv").ToString, args, 1500, False, 10, FontStyle.Regular)
                                                 Next
@@ -886,16 +886,16 @@ Partial Module mod_POSprinting
                                 ' right-aligned to end near 4000 and "  x  " at 4000. The price is
                                 ' right-aligned to end near 5000, with the tax letters at 5000.
                                 crtaj(sArtikalNaziv, args, 0, False, 10, FontStyle.Regular)
-                                crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, args, 4000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
+                                crtaj(Format(ds.Rows(i)("Kolicina"), "#,##0.000"), args, 4000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("Kolicina"), "#,##0.000"), _font), False, 10, FontStyle.Regular)
                                 crtaj("  x  ", args, 4000, True, 10, FontStyle.Regular)
-                                crtaj(Format(ds.Rows(i)("MPC"), "#,##0.00").ToString, args, 5000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("MPC"), "#,##0.00").ToString, _font), False, 10, FontStyle.Regular)
+                                crtaj(Format(ds.Rows(i)("MPC"), "#,##0.00"), args, 5000 - sirina_teksta(args.Graphics, Format(ds.Rows(i)("MPC"), "#,##0.00"), _font), False, 10, FontStyle.Regular)
 
                                 crtaj(sPorez.ToString, args, 5000, True, 10, FontStyle.Regular)
 
                                 ' Same 100% rule in the slip layout; the held foreign name and
                                 ' promotion follow the amount.
                                 If ds.Rows(i)("Popust") = 100 Then
-                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
 
                                     If Not sStraniArtikalNaziv = "" Then
                                         crtaj(sStraniArtikalNaziv, args, 0, True, 10, FontStyle.Regular)
@@ -907,10 +907,10 @@ Partial Module mod_POSprinting
 
                                     If ds.Rows(i)("Popust") <> 0 Then
                                         crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
-                                        crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                        crtaj(Format(-ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     End If
                                 Else
-                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                    crtaj(Format(ds.Rows(i)("Kolicina") * ds.Rows(i)("MPC"), "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
 
                                     If Not sStraniArtikalNaziv = "" Then
                                         crtaj(sStraniArtikalNaziv, args, 0, True, 10, FontStyle.Regular)
@@ -924,7 +924,7 @@ Partial Module mod_POSprinting
                                         crtaj(IIf(ds.Rows(i)("Popust") < 0, "+", "-") & Format(Math.Abs(ds.Rows(i)("Popust")), "#,##0.00") & "%", args, 1000, True, 10, FontStyle.Regular)
                                         ' Same derivation. Example: Iznos 95.00 at 5% gives 100.00
                                         ' gross, printed as -5.00.
-                                        crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                                        crtaj(Format(-ds.Rows(i)("Iznos") / (1 - ds.Rows(i)("Popust") / 100) * ds.Rows(i)("Popust") / 100, "#,##0.00"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                                     End If
                                 End If
 
@@ -941,7 +941,7 @@ Partial Module mod_POSprinting
                                         End If
 
                                         For y = 0 To dsMenu.Rows.Count - 1
-                                            crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
+                                            crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), _font), False, 10, FontStyle.Regular)
                                             crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                             crtaj(dsMenu.Rows(y)("Naziv").ToString, args, 1500, True, 10, FontStyle.Regular)
                                         Next
@@ -968,13 +968,13 @@ Partial Module mod_POSprinting
                                             End If
                                             If dsMenu.Rows.Count > 0 Then
                                                 POSCrtaWIN(False)
-                                                crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
+                                                crtaj(Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMpr.Rows(x)("Kolicina"), "#,##0.000"), _font), False, 10, FontStyle.Regular)
                                                 crtaj(" x ", args, 1200, False, 10, FontStyle.Regular)
                                             End If
 
 
                                             For y = 0 To dsMenu.Rows.Count - 1
-                                                crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000").ToString, _font), False, 10, FontStyle.Regular)
+                                                crtaj(Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), args, 1000 - sirina_teksta(args.Graphics, Format(dsMenu.Rows(y)("Kolicina"), "#,##0.000"), _font), False, 10, FontStyle.Regular)
                                                 crtaj(" x ", args, 1200, True, 10, FontStyle.Regular)
                                                 crtaj(dsMenu.Rows(y)("Naziv").ToString, args, 1500, True, 10, FontStyle.Regular)
                                             Next
