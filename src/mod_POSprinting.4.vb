@@ -41,7 +41,7 @@ Partial Module mod_POSprinting
             ' register 2, where X is the unit's mark. And evaluates both comparisons.
             If (Racun.Rows(0)("Kupac") <> 0) And (Racun.Rows(0)("BrojR1") <> 0) Then
                 crtaj(My.Resources.Rn + Racun.Rows(0)("BrRacuna").ToString + "-" + FiskMTOznaka(Racun.Rows(0)("MT")).ToString + "-" + Racun.Rows(0)("Kasa").ToString, args, 0, False, 10, FontStyle.Regular)
-                crtaj(My.Resources.Datum + Format(Racun.Rows(0)("DatumRacuna"), "dd.MM.yyyy").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                crtaj(My.Resources.Datum + Format(Racun.Rows(0)("DatumRacuna"), "dd.MM.yyyy"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
             Else
 
                 ' The two branches differ only in the invoice number suffix and in the time line,
@@ -136,7 +136,7 @@ Partial Module mod_POSprinting
 
 
                     If GetSetting(myEXEname, "Param", "IspisiSatBoldNaRacunu", "0") = "0" Then
-                        crtaj(Format(Convert.ToDateTime(Racun.Rows(0)("Sat")), "HH:mm:ss").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                        crtaj(Format(Convert.ToDateTime(Racun.Rows(0)("Sat")), "HH:mm:ss"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                     Else
                         crtaj(My.Resources.Sat0, args, 0, False, 16, FontStyle.Bold)
                         crtaj(Racun.Rows(0)("Sat"), args, _ravnaj_desno, True, 16, FontStyle.Bold)
@@ -148,7 +148,7 @@ Partial Module mod_POSprinting
 
 
                 If GetSetting(myEXEname, "Param", "SatNaRacunu", "1") = "1" Then
-                    crtaj(Format(Convert.ToDateTime(Racun.Rows(0)("Sat")), "HH:mm:ss").ToString, args, _ravnaj_desno, True, 10, FontStyle.Regular)
+                    crtaj(Format(Convert.ToDateTime(Racun.Rows(0)("Sat")), "HH:mm:ss"), args, _ravnaj_desno, True, 10, FontStyle.Regular)
                 Else
                     ' Skips the time but still advances the vertical position by 10, so the lines
                     ' below land where they would with the time printed.
