@@ -1251,7 +1251,7 @@ Partial Module modNarudzbe
                                 ' Unit price after discount: Cijena - Cijena * Popust / 100.
                                 ' Example: 12.00 at 10% gives 10.80. "#,##0.00" uses the current
                                 ' culture's separators.
-                                Dim cijena As String = Format(tanjuri.Rows(z)("Cijena") - ((tanjuri.Rows(z)("Cijena") * tanjuri.Rows(z)("Popust")) / 100), "#,##0.00").ToString()
+                                Dim cijena As String = Format(tanjuri.Rows(z)("Cijena") - ((tanjuri.Rows(z)("Cijena") * tanjuri.Rows(z)("Popust")) / 100), "#,##0.00")
                                 prnNar.CurrentX = 1000
                                 prnNar.Print(cijena)
 
@@ -1278,7 +1278,7 @@ Partial Module modNarudzbe
                                 prnNar.Write(" x ")
 
 
-                                Dim cijena As String = Format(tanjuri.Rows(z)("Cijena") - ((tanjuri.Rows(z)("Cijena") * tanjuri.Rows(z)("Popust")) / 100), "#,##0.00").ToString()
+                                Dim cijena As String = Format(tanjuri.Rows(z)("Cijena") - ((tanjuri.Rows(z)("Cijena") * tanjuri.Rows(z)("Popust")) / 100), "#,##0.00")
                                 prnNar.CurrentX = 1000
                                 prnNar.Print(cijena)
 
