@@ -594,7 +594,7 @@ Partial Module modNarudzbe
                             prnNar.Write(" x ")
                             ' Type 7 prints the unit price after discount and the line total.
                             ' Example: Cijena 10.00, Popust 15, kolicina 2 gives 8.50 and 17.00.
-                            Dim CenaTmp As String = Format(rst.Rows(i).Item("Cijena") - (rst.Rows(i).Item("Cijena") * rst.Rows(i).Item("Popust")) / 100, "#,##0.00").ToString
+                            Dim CenaTmp As String = Format(rst.Rows(i).Item("Cijena") - (rst.Rows(i).Item("Cijena") * rst.Rows(i).Item("Popust")) / 100, "#,##0.00")
 
                             prnNar.CurrentX = 1000
                             prnNar.Print(CenaTmp)
@@ -612,7 +612,7 @@ Partial Module modNarudzbe
                             prnNar.FontSize = 12
                             prnNar.CurrentX = 700
                             prnNar.Write(" x ")
-                            Dim CenaTmp As String = Format(rst.Rows(i).Item("Cijena") - (rst.Rows(i).Item("Cijena") * rst.Rows(i).Item("Popust")) / 100, "#,##0.00").ToString
+                            Dim CenaTmp As String = Format(rst.Rows(i).Item("Cijena") - (rst.Rows(i).Item("Cijena") * rst.Rows(i).Item("Popust")) / 100, "#,##0.00")
 
                             prnNar.CurrentX = 1000
                             prnNar.Print(CenaTmp)
