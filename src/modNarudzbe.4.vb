@@ -707,7 +707,7 @@ Partial Module modNarudzbe
                         prnNar.CurrentX = 700
                         prnNar.Write(" x ")
                         Dim Cijenica As String
-                        Cijenica = Format(mdtNarudzba.Rows(a)("Cijena") - (mdtNarudzba.Rows(a)("Cijena") * mdtNarudzba.Rows(a)("Popust") / 100), "#,##0.00").ToString
+                        Cijenica = Format(mdtNarudzba.Rows(a)("Cijena") - (mdtNarudzba.Rows(a)("Cijena") * mdtNarudzba.Rows(a)("Popust") / 100), "#,##0.00")
                         prnNar.CurrentX = 1000
                         prnNar.Print(Cijenica)
 
@@ -738,7 +738,7 @@ Partial Module modNarudzbe
                         prnNar.CurrentX = 700
                         prnNar.Write(" x ")
                         Dim Cijenica As String
-                        Cijenica = Format(mdtNarudzba.Rows(a)("Cijena") - (mdtNarudzba.Rows(a)("Cijena") * mdtNarudzba.Rows(a)("Popust") / 100), "#,##0.00").ToString
+                        Cijenica = Format(mdtNarudzba.Rows(a)("Cijena") - (mdtNarudzba.Rows(a)("Cijena") * mdtNarudzba.Rows(a)("Popust") / 100), "#,##0.00")
                         prnNar.CurrentX = 1000
                         prnNar.Print(Cijenica)
 
