@@ -69,9 +69,9 @@ Partial Module modNarudzbe
 			'1234567+1234567+1234567+1234567+1234567+1234567+1234567+1234567
 			'UKUPNO SA PDV-om__________________________---------------------
 
-			mySadrzaj = mySadrzaj & Format(tbl_za_ispis.Rows(i).Item("kol"), "#,##0.00").ToString.PadLeft(6, " ") & " x " & _
+			mySadrzaj = mySadrzaj & Format(tbl_za_ispis.Rows(i).Item("kol"), "#,##0.00").PadLeft(6, " ") & " x " & _
 			 Mid(tbl_za_ispis.Rows(i).Item("NazivArtikla"), 1, 20).ToString.PadRight(20, " ") & _
-			 Format(tbl_za_ispis.Rows(i).Item("Iznos"), "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu - 29, " ") & vbLf
+			 Format(tbl_za_ispis.Rows(i).Item("Iznos"), "#,##0.00").PadLeft(myPrinter.ZnakovaUredu - 29, " ") & vbLf
 			UkupnoIznos += tbl_za_ispis.Rows(i).Item("iznos")
 		Next
 		For i As Integer = 1 To myPrinter.ZnakovaUredu
@@ -80,7 +80,7 @@ Partial Module modNarudzbe
 		mySadrzaj = mySadrzaj & vbLf
 		mySadrzaj = mySadrzaj & ESC2String(myPrinter.ESCBold)
 		' With 48 characters per line the total is padded to 48 / 2 - 8 = 16 characters.
-		mySadrzaj = mySadrzaj & "UKUPNO: " & Format(UkupnoIznos, "#,##0.00").ToString.PadLeft(myPrinter.ZnakovaUredu / 2 - 8, " ") & vbLf
+		mySadrzaj = mySadrzaj & "UKUPNO: " & Format(UkupnoIznos, "#,##0.00").PadLeft(myPrinter.ZnakovaUredu / 2 - 8, " ") & vbLf
 		' Bold is switched off after the total so the closing text prints normally.
 		mySadrzaj = mySadrzaj & ESC2String(myPrinter.ESCUnBold)
 		mySadrzaj = mySadrzaj & KrajIspisa()
