@@ -575,12 +575,12 @@ Partial Module modNarudzbeRAW
                         ' padded right to ZnakovaUredu.
                         If PrinterNarudzbe = -1 Then
                             If (GetSetting(myEXEname, "Param", "TipNarudzbe", 0) <> 3) And (GetSetting(myEXEname, "Param", "TipNarudzbe", 0) <> 4) Then
-                                Dim VRE As String = Format(tmpSelect.Rows(i)("kolicina") * tmpSelect.Rows(i)("Cijena") * (1 - tmpSelect.Rows(i)("Popust") / 100), "#,##0.00").ToString
+                                Dim VRE As String = Format(tmpSelect.Rows(i)("kolicina") * tmpSelect.Rows(i)("Cijena") * (1 - tmpSelect.Rows(i)("Popust") / 100), "#,##0.00")
                                 Stampaj = Stampaj & VRE.PadLeft(myPrinter.ZnakovaUredu, " ") & vbLf
                             End If
                         Else
                             If PrinterNarudzbe <> 3 And PrinterNarudzbe <> 4 Then
-                                Dim VRE As String = Format(tmpSelect.Rows(i)("kolicina") * tmpSelect.Rows(i)("Cijena") * (1 - tmpSelect.Rows(i)("Popust") / 100), "#,##0.00").ToString
+                                Dim VRE As String = Format(tmpSelect.Rows(i)("kolicina") * tmpSelect.Rows(i)("Cijena") * (1 - tmpSelect.Rows(i)("Popust") / 100), "#,##0.00")
                                 Stampaj = Stampaj & VRE.PadLeft(myPrinter.ZnakovaUredu, " ") & vbLf
                             End If
                         End If
