@@ -319,12 +319,12 @@ Partial Module modNarudzbeRAW
                             ' The line amount is quantity × price less the percent discount,
                             ' right-aligned to the paper width. For example, 2 × 15.00 with 10%
                             ' off gives 27.00.
-                            mKol = Format(mNarudzbe.Rows(i2).Item("kolicina") * mNarudzbe.Rows(i2).Item("Cijena") * (1 - mNarudzbe.Rows(i2).Item("Popust") / 100), "#,##0.00").ToString
+                            mKol = Format(mNarudzbe.Rows(i2).Item("kolicina") * mNarudzbe.Rows(i2).Item("Cijena") * (1 - mNarudzbe.Rows(i2).Item("Popust") / 100), "#,##0.00")
                             mTekstNaNar2 = mTekstNaNar2 & mKol.PadLeft(myPrinter.ZnakovaUredu, " ") & vbLf
                         End If
                     Else
                         If mPrinterID <> 3 And mPrinterID <> 4 Then
-                            mKol = Format(mNarudzbe.Rows(i2).Item("kolicina") * mNarudzbe.Rows(i2).Item("Cijena") * (1 - mNarudzbe.Rows(i2).Item("Popust") / 100), "#,##0.00").ToString
+                            mKol = Format(mNarudzbe.Rows(i2).Item("kolicina") * mNarudzbe.Rows(i2).Item("Cijena") * (1 - mNarudzbe.Rows(i2).Item("Popust") / 100), "#,##0.00")
                             mTekstNaNar2 = mTekstNaNar2 & mKol.PadLeft(myPrinter.ZnakovaUredu, " ") & vbLf
                         End If
                     End If
