@@ -386,13 +386,13 @@ Partial Module modNarudzbeRAW
                 '-- cijena 
                 If TipPrintera = -1 Then
                     If GetSetting(myEXEname, "Param", "TipNarudzbe", 0) <> 3 And GetSetting(myEXEname, "Param", "TipNarudzbe", 0) <> 4 Then
-                        Dim mIznos As String = Format((dt.Rows(ic)("kolicina") * dt.Rows(ic)("Cijena") * (1 - (dt.Rows(ic)("Popust") / 100))), "#,##0.00").ToString
+                        Dim mIznos As String = Format((dt.Rows(ic)("kolicina") * dt.Rows(ic)("Cijena") * (1 - (dt.Rows(ic)("Popust") / 100))), "#,##0.00")
                         Tekst = Tekst & mIznos.PadLeft(myPrinter.ZnakovaUredu, " ") & vbLf
                     End If
                 Else
                     If TipPrintera <> 3 And TipPrintera <> 4 Then
 
-                        Dim mCijena As String = Format((dt.Rows(ic)("kolicina") * dt.Rows(ic)("Cijena") * (1 - (dt.Rows(ic)("Popust") / 100))), "#,##0.00").ToString
+                        Dim mCijena As String = Format((dt.Rows(ic)("kolicina") * dt.Rows(ic)("Cijena") * (1 - (dt.Rows(ic)("Popust") / 100))), "#,##0.00")
                         Tekst = Tekst & mCijena.PadLeft(myPrinter.ZnakovaUredu, " ") & vbLf
                     End If
                 End If
