@@ -480,9 +480,9 @@ Partial Module mod_naplata
                 ' P1 is the key for RacuniG.IDOrg, racuni_popusti, racuni_nenaplaceni,
                 ' NarudzbeCook, MOL_IDOrg and the IN2 and lunch calls, so its layout must stay the
                 ' same.
-                P1 = CLng((Right(GetSetting(myEXEname, "Param", "MT", "0"), 3)).ToString.PadLeft(3, "0"c) _
-                    & (Mid(CStr(godina), 3, 2)).ToString.PadLeft(2, "0"c) _
-                    & (Right(kasa, 3)).ToString.PadLeft(3, "0"c) _
+                P1 = CLng(Right(GetSetting(myEXEname, "Param", "MT", "0"), 3).PadLeft(3, "0"c) _
+                    & Mid(CStr(godina), 3, 2).PadLeft(2, "0"c) _
+                    & Right(kasa, 3).PadLeft(3, "0"c) _
                     & zBroj.ToString.PadLeft(3, "0"c) _
                     & (Right(R1, 7)).ToString.PadLeft(7, "0"c))
                 MOL_BrRN = R1
