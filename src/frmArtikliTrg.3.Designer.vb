@@ -1,4 +1,0 @@
-Partial Class frmArtikliTrg
-    Inherits System.Windows.Forms.Form
-
-End Class
