@@ -1,4 +1,0 @@
-Partial Class frmPrinteri
-    Inherits System.Windows.Forms.Form
-
-End Class
