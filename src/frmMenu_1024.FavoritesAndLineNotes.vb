@@ -445,7 +445,7 @@ Partial Public Class frmMenu_1024
             btnSlijed.Text = "5"
         End If
     End Sub
-    Private Sub CButton1_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnFavoriti.MouseUp
+    Private Sub btnFavoriti_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnFavoriti.MouseUp
         LogoutTimer()
         ' The yellow border marks layer 1 as the active layer, matching the call to
         ' PrikažiFavorite(1) below.

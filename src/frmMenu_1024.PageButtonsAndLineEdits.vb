@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Partial Public Class frmMenu_1024
     Inherits System.Windows.Forms.Form
 
-    Private Sub CButton9_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbtnOK.MouseUp
+    Private Sub cbtnOK_MouseUp(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbtnOK.MouseUp
         Kraj(False)
     End Sub
 

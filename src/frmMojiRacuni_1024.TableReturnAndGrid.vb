@@ -99,7 +99,7 @@ Partial Public Class frmMojiRacuni_1024
 
     End Sub
 
-    Private Sub GroupBox2_Enter(sender As Object, e As EventArgs) Handles gb_glave.Enter
+    Private Sub gb_glave_Enter(sender As Object, e As EventArgs) Handles gb_glave.Enter
 
     End Sub
 
@@ -107,7 +107,7 @@ Partial Public Class frmMojiRacuni_1024
     ''' The closed-MT check runs before the column test, so a click on any content cell shows the
     ''' message while the MT is closed.
     ''' </summary>
-    Private Sub dgvGlave_CellContentClick_1(sender As Object, e As DataGridViewCellEventArgs) Handles dgvGlave.CellContentClick
+    Private Sub dgvGlave_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvGlave.CellContentClick
         Dim DatumFiskalizacije As Date
         Dim j As Integer
         Dim BrojPozivaT As DataTable

@@ -1362,7 +1362,7 @@ Public Class frmOstaleFunkcije
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btn_bh_neposlani.Click
+    Private Sub btn_bh_neposlani_Click(sender As Object, e As EventArgs) Handles btn_bh_neposlani.Click
         ' The button is shown only for FiskalnaBlagajna "1" with FiskalniPrinter 6, and the same
         ' condition is checked again here. Each MprGlava row with MOL_brojTransakcije = 0 and id
         ' above 1000000 is sent again, one at a time.

@@ -5,7 +5,7 @@ Public Class frmPolog
     ''' </summary>
     Dim UneseniIznos As String
 
-    Private Sub NumericUpDown1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudPolog.GotFocus
+    Private Sub nudPolog_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudPolog.GotFocus
         nudPolog.Select(0, Len(nudPolog.Text))
     End Sub
 
@@ -14,7 +14,7 @@ Public Class frmPolog
         If e.KeyCode = Keys.Enter Then SendKeys.Send(Chr(Keys.Tab))
     End Sub
 
-    Private Sub NumericUpDown1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPolog.ValueChanged
+    Private Sub nudPolog_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudPolog.ValueChanged
     End Sub
 
     Private Sub btnOdustani_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOdustani.Click
@@ -98,7 +98,7 @@ Public Class frmPolog
         nudPolog.Value = UneseniIznos
     End Sub
 
-    Private Sub txtBackspace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackspace.Click
+    Private Sub btnBackspace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackspace.Click
         ' Clears the whole entry, not just the last digit.
         UneseniIznos = ""
         nudPolog.Value = 0

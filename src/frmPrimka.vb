@@ -271,7 +271,7 @@ Public Class frmPrimka
     Private Sub btnBriši_Click(sender As System.Object, e As System.EventArgs)
     End Sub
 
-    Private Sub Label1_Click(sender As System.Object, e As System.EventArgs) Handles lblNazivDokumenta.Click
+    Private Sub lblNazivDokumenta_Click(sender As System.Object, e As System.EventArgs) Handles lblNazivDokumenta.Click
     End Sub
 
     Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick

@@ -34,7 +34,7 @@ Public Class frmRezervacije
     End Sub
 
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles btnTermin.Click
+    Private Sub btnTermin_Click(sender As Object, e As EventArgs) Handles btnTermin.Click
         ' The start date is the first day selected in the calendar, and the time of day comes from
         ' IzrSat on the value entered in frmKolicina.
         dtpTermin.Value = CDate(cal.SelectionStart.Date & " " & IzrSat(frmKolicina.Num(False, "Termin", False, 0D, False, False, False, -1L, -1D, False)))
@@ -93,7 +93,7 @@ Public Class frmRezervacije
         Prikaz()
     End Sub
 
-    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles btnZatvori.Click
+    Private Sub btnZatvori_Click(sender As Object, e As EventArgs) Handles btnZatvori.Click
         Close()
     End Sub
 
