@@ -43,23 +43,23 @@ Public Class frmPregledEvidencijeRadnogVremena
 
     Private Sub btnIspis_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnIspis.MouseUp
 
-        Dim s As Boolean
-        Dim mm As DialogResult
+        Dim IspisA4 As Boolean
+        Dim Odgovor As DialogResult
 
 
         ' Yes prints the A4 report, No prints on the receipt printer, and Cancel leaves without
         ' printing.
-        mm = moj_msgbox(My.Resources.ISPIS_NA_A4, My.Resources.ODABIR_ISPISA, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
-        If mm = DialogResult.Yes Then
-            s = True
-        ElseIf mm = DialogResult.No Then
-            s = False
+        Odgovor = moj_msgbox(My.Resources.ISPIS_NA_A4, My.Resources.ODABIR_ISPISA, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+        If Odgovor = DialogResult.Yes Then
+            IspisA4 = True
+        ElseIf Odgovor = DialogResult.No Then
+            IspisA4 = False
         Else
             Exit Sub
         End If
 
 
-        If s = True Then
+        If IspisA4 = True Then
 
             poruka_radim(False, "", "")
 
