@@ -357,7 +357,7 @@ Public Class frmUplateIsplate
     ''' </summary>
     Private Sub btnPlac1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnPlac1.MouseUp
         Dim i As Integer
-        Dim Prijenos As Boolean
+        Dim RedOdabran As Boolean
         Dim Iznos As Decimal
         ' Nothing to settle while the grid is empty, for example before a direction is chosen.
         If dgv.RowCount = 0 Then Exit Sub
@@ -365,13 +365,13 @@ Public Class frmUplateIsplate
         ' SelectedRows(0) below is that row.
         For i = 0 To dgv.RowCount - 1
             If dgv.Rows(i).Selected = True Then
-                Prijenos = True
+                RedOdabran = True
                 Exit For
             End If
         Next
         ' Without a selected type the operator gets a prompt naming deposit or withdrawal, and
         ' nothing is recorded.
-        If Prijenos = False Then
+        If RedOdabran = False Then
             Poruka(My.Resources.ODABERITE & IIf(mUplata = 1, My.Resources.VRSTU_UPLATE, My.Resources.VRSTU_ISPLATE))
             My.Application.DoEvents()
             Exit Sub
@@ -389,16 +389,16 @@ Public Class frmUplateIsplate
 
     Private Sub btnPlac2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnPlac2.MouseUp
         Dim i As Integer
-        Dim Prijenos As Boolean
+        Dim RedOdabran As Boolean
         Dim Iznos As Decimal
         If dgv.RowCount = 0 Then Exit Sub
         For i = 0 To dgv.RowCount - 1
             If dgv.Rows(i).Selected = True Then
-                Prijenos = True
+                RedOdabran = True
                 Exit For
             End If
         Next
-        If Prijenos = False Then
+        If RedOdabran = False Then
             Poruka(My.Resources.ODABERITE & IIf(mUplata = 1, My.Resources.VRSTU_UPLATE0, My.Resources.VRSTU_ISPLATE))
             My.Application.DoEvents()
             Exit Sub
@@ -413,16 +413,16 @@ Public Class frmUplateIsplate
 
     Private Sub btnPlac3_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnPlac3.MouseUp
         Dim i As Integer
-        Dim Prijenos As Boolean
+        Dim RedOdabran As Boolean
         Dim Iznos As Decimal
         If dgv.RowCount = 0 Then Exit Sub
         For i = 0 To dgv.RowCount - 1
             If dgv.Rows(i).Selected = True Then
-                Prijenos = True
+                RedOdabran = True
                 Exit For
             End If
         Next
-        If Prijenos = False Then
+        If RedOdabran = False Then
             Poruka(My.Resources.ODABERITE & IIf(mUplata = 1, My.Resources.VRSTU_UPLATE, My.Resources.VRSTU_ISPLATE))
             My.Application.DoEvents()
             Exit Sub
@@ -437,16 +437,16 @@ Public Class frmUplateIsplate
 
     Private Sub btnPlac4_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnPlac4.MouseUp
         Dim i As Integer
-        Dim Prijenos As Boolean
+        Dim RedOdabran As Boolean
         Dim Iznos As Decimal
         If dgv.RowCount = 0 Then Exit Sub
         For i = 0 To dgv.RowCount - 1
             If dgv.Rows(i).Selected = True Then
-                Prijenos = True
+                RedOdabran = True
                 Exit For
             End If
         Next
-        If Prijenos = False Then
+        If RedOdabran = False Then
             Poruka(My.Resources.ODABERITE & IIf(mUplata = 1, My.Resources.VRSTU_UPLATE, My.Resources.VRSTU_ISPLATE))
             My.Application.DoEvents()
             Exit Sub
@@ -461,16 +461,16 @@ Public Class frmUplateIsplate
 
     Private Sub btnPlac5_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnPlac5.MouseUp
         Dim i As Integer
-        Dim Prijenos As Boolean
+        Dim RedOdabran As Boolean
         Dim Iznos As Decimal
         If dgv.RowCount = 0 Then Exit Sub
         For i = 0 To dgv.RowCount - 1
             If dgv.Rows(i).Selected = True Then
-                Prijenos = True
+                RedOdabran = True
                 Exit For
             End If
         Next
-        If Prijenos = False Then
+        If RedOdabran = False Then
             Poruka(My.Resources.ODABERITE & IIf(mUplata = 1, My.Resources.VRSTU_UPLATE, My.Resources.VRSTU_ISPLATE))
             My.Application.DoEvents()
             Exit Sub
@@ -485,16 +485,16 @@ Public Class frmUplateIsplate
 
     Private Sub btnPlac6_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnPlac6.MouseUp
         Dim i As Integer
-        Dim Prijenos As Boolean
+        Dim RedOdabran As Boolean
         Dim Iznos As Decimal
         If dgv.RowCount = 0 Then Exit Sub
         For i = 0 To dgv.RowCount - 1
             If dgv.Rows(i).Selected = True Then
-                Prijenos = True
+                RedOdabran = True
                 Exit For
             End If
         Next
-        If Prijenos = False Then
+        If RedOdabran = False Then
             Poruka(My.Resources.ODABERITE & IIf(mUplata = 1, My.Resources.VRSTU_UPLATE, My.Resources.VRSTU_ISPLATE))
             My.Application.DoEvents()
             Exit Sub
@@ -509,16 +509,16 @@ Public Class frmUplateIsplate
 
     Private Sub btnPlac7_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnPlac7.MouseUp
         Dim i As Integer
-        Dim Prijenos As Boolean
+        Dim RedOdabran As Boolean
         Dim Iznos As Decimal
         If dgv.RowCount = 0 Then Exit Sub
         For i = 0 To dgv.RowCount - 1
             If dgv.Rows(i).Selected = True Then
-                Prijenos = True
+                RedOdabran = True
                 Exit For
             End If
         Next
-        If Prijenos = False Then
+        If RedOdabran = False Then
             Poruka(My.Resources.ODABERITE & IIf(mUplata = 1, My.Resources.VRSTU_UPLATE, My.Resources.VRSTU_ISPLATE))
             My.Application.DoEvents()
             Exit Sub
@@ -533,16 +533,16 @@ Public Class frmUplateIsplate
 
     Private Sub btnPlac8_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnPlac8.MouseUp
         Dim i As Integer
-        Dim Prijenos As Boolean
+        Dim RedOdabran As Boolean
         Dim Iznos As Decimal
         If dgv.RowCount = 0 Then Exit Sub
         For i = 0 To dgv.RowCount - 1
             If dgv.Rows(i).Selected = True Then
-                Prijenos = True
+                RedOdabran = True
                 Exit For
             End If
         Next
-        If Prijenos = False Then
+        If RedOdabran = False Then
             Poruka(My.Resources.ODABERITE & IIf(mUplata = 1, My.Resources.VRSTU_UPLATE, My.Resources.VRSTU_ISPLATE))
             My.Application.DoEvents()
             Exit Sub
@@ -557,16 +557,16 @@ Public Class frmUplateIsplate
 
     Private Sub btnPlac9_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnPlac9.MouseUp
         Dim i As Integer
-        Dim Prijenos As Boolean
+        Dim RedOdabran As Boolean
         Dim Iznos As Decimal
         If dgv.RowCount = 0 Then Exit Sub
         For i = 0 To dgv.RowCount - 1
             If dgv.Rows(i).Selected = True Then
-                Prijenos = True
+                RedOdabran = True
                 Exit For
             End If
         Next
-        If Prijenos = False Then
+        If RedOdabran = False Then
             Poruka(My.Resources.ODABERITE & IIf(mUplata = 1, My.Resources.VRSTU_UPLATE, My.Resources.VRSTU_ISPLATE))
             My.Application.DoEvents()
             Exit Sub
