@@ -39,7 +39,7 @@ Public Class frmVrstePlacanja
 
         Dim conn As SqlClient.SqlConnection = New SqlClient.SqlConnection(myConnection.ConnectionString)
         Dim cmBackup As SqlClient.SqlCommand
-        Dim bytesSlia() As Byte = Nothing
+        Dim bytesSlika() As Byte = Nothing
         Dim imageParameter As New SqlClient.SqlParameter("@ImageData", SqlDbType.Image)
 
 
@@ -47,11 +47,11 @@ Public Class frmVrstePlacanja
             upClauseString = "Update VrstePlacanja set Slika = @ImageData where ID=" & IDPlacanja
 
 
-            bytesSlia = System.IO.File.ReadAllBytes(lblSlika.Text)
+            bytesSlika = System.IO.File.ReadAllBytes(lblSlika.Text)
         End If
 
         cmBackup = New SqlClient.SqlCommand(upClauseString, myConnection, mTransaction)
-        imageParameter.Value = bytesSlia
+        imageParameter.Value = bytesSlika
         cmBackup.Parameters.Add(imageParameter)
 
         Try
