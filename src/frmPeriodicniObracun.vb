@@ -72,12 +72,12 @@ Public Class frmPeriodicniObracun
                 ' The To bound is extended to 23:59:59 so the last day counts whole; 01.03.2020 to
                 ' 02.03.2020 covers both full days. Each (Godina, Z) pair found is printed on its
                 ' own, in year then Z order.
-                Dim dtGodinei As DataTable = SelectResult(" Select Godina,Z from MprGlava where MT=" & CLng(GetSetting(myEXEname, "Param", "MT", "0")) & " and Kasa=" & CLng(GetSetting(myEXEname, "Param", "BrKase", "0")) & " AND Datum BETWEEN '" & Format(CDate(txtOd.Text), "yyyy-MM-dd 00:00:00") & "' and '" & Format(CDate(txtDo.Text), "yyyy-MM-dd 23:59:59") & "' group by Godina,Z ORDER BY Godina,Z", False, Nothing)
-                If dtGodinei.Rows.Count = 0 Then Poruka(My.Resources.NEMA_PROMETA_ZA_ODABRANI_PERIO) : Exit Sub
-                For i = 0 To dtGodinei.Rows.Count - 1
+                Dim dtGodine As DataTable = SelectResult(" Select Godina,Z from MprGlava where MT=" & CLng(GetSetting(myEXEname, "Param", "MT", "0")) & " and Kasa=" & CLng(GetSetting(myEXEname, "Param", "BrKase", "0")) & " AND Datum BETWEEN '" & Format(CDate(txtOd.Text), "yyyy-MM-dd 00:00:00") & "' and '" & Format(CDate(txtDo.Text), "yyyy-MM-dd 23:59:59") & "' group by Godina,Z ORDER BY Godina,Z", False, Nothing)
+                If dtGodine.Rows.Count = 0 Then Poruka(My.Resources.NEMA_PROMETA_ZA_ODABRANI_PERIO) : Exit Sub
+                For i = 0 To dtGodine.Rows.Count - 1
                     poruka_radim(False, "", "")
                     My.Application.DoEvents()
-                    ObracunKase(CInt(GetSetting(myEXEname, "Param", "MT", "0")), CInt(GetSetting(myEXEname, "Param", "BrKase", "0")), dtGodinei.Rows(i).Item("Z"), "01011000", "01011000", False, dtGodinei.Rows(i).Item("Godina"), False, False, "", False, chkRazdvojiVirmane.Checked)
+                    ObracunKase(CInt(GetSetting(myEXEname, "Param", "MT", "0")), CInt(GetSetting(myEXEname, "Param", "BrKase", "0")), dtGodine.Rows(i).Item("Z"), "01011000", "01011000", False, dtGodine.Rows(i).Item("Godina"), False, False, "", False, chkRazdvojiVirmane.Checked)
                     poruka_radim(True, "", "")
                 Next
             Else
