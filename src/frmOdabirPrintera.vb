@@ -85,14 +85,14 @@ Public Class frmOdabirPrintera
 
         If DataGridView1.RowCount = 0 Then Exit Sub
 
-        Dim NekiSelektrianPrinter As Boolean = False
+        Dim NekiSelektiraniPrinter As Boolean = False
         For i = 0 To DataGridView1.RowCount - 1
             If DataGridView1.Rows(i).Selected Then
-                NekiSelektrianPrinter = True
+                NekiSelektiraniPrinter = True
             End If
         Next
 
-        If NekiSelektrianPrinter Then
+        If NekiSelektiraniPrinter Then
             Odabir = DataGridView1.SelectedRows(0).Cells("Broj").Value
         End If
 
