@@ -616,13 +616,13 @@ Public Class frmKolicina
                 ' unit was toggled on. The factor stays 1 when no item was given, the key is off
                 ' or the join finds no row, so in those cases the entry comes back unchanged.
                 If GetSetting(myEXEname, "Param", "PovratINVsamoJMJ2", "0") = "1" Then 'samo u slucaju 2.fisk. komponente
-                    Return (Convert.ToDecimal(txtNum.Text) * Convert.ToDecimal(PretvaracJMJ))
+                    Return (Convert.ToDecimal(txtNum.Text) * PretvaracJMJ)
                 Else
                     If chkJMJDodatno.Checked = True Then 'ako je dodatna JMJ
                         ' Convert.ToDecimal reads the text with the current culture, so "2,5" is
                         ' 2.5 only where the comma is the decimal separator. With a factor of 0,5,
                         ' an entry of 3 returns 1,5.
-                        Return (Convert.ToDecimal(txtNum.Text) * Convert.ToDecimal(PretvaracJMJ)) ' morala sam ovako pisati jer u suprotnom pri decimalnoj tocki ne prima . vec mora biti zarez
+                        Return (Convert.ToDecimal(txtNum.Text) * PretvaracJMJ) ' morala sam ovako pisati jer u suprotnom pri decimalnoj tocki ne prima . vec mora biti zarez
                     Else
                         Return Convert.ToDecimal(txtNum.Text) 'ako nije dodatna JMJ
                     End If
