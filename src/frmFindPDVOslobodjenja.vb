@@ -94,14 +94,8 @@ Public Class frmFindPDVOslobodjenja
     ''' rows. The grid is bound before ShowDialog, so the rows exist while the form is open.
     ''' </summary>
     Function FindPDVOslobodjenja() As Integer
-        Dim dtk As DataTable
+        dgv.DataSource = SelectResult("Select ID,Naziv,Opis from PDVOslobodjenja order by ID", False, Nothing)
 
-        dtk = New DataTable
-        dtk = SelectResult("Select ID,Naziv,Opis from PDVOslobodjenja order by ID", False, Nothing)
-
-        dgv.DataSource = dtk
-
-        dtk = Nothing
         mbCancel = True
         Try
             Me.ShowDialog()
