@@ -39,7 +39,7 @@ Public Class frmLayout
     SetActive(sender)
   End Sub
   Private Sub myButton_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
-    Dim mTag As String = ""
+    Dim sSQL As String = ""
     Dim mCmdDelStol As New SqlCommand("", myConnection, mTransaction)
 
     mCmdDelStol.CommandTimeout = 0
@@ -49,8 +49,8 @@ Public Class frmLayout
       For Each c As Object In Controls
         If TypeOf c Is Button Then
           If c.text = sender.text Then
-            mTag = "Delete from PlanStolovaS where IDGlave=" & ComboBox1.SelectedValue & " and BrojStola=" & sender.text
-            mCmdDelStol.CommandText = mTag
+            sSQL = "Delete from PlanStolovaS where IDGlave=" & ComboBox1.SelectedValue & " and BrojStola=" & sender.text
+            mCmdDelStol.CommandText = sSQL
             mCmdDelStol.ExecuteNonQuery()
             c.visible = False
           End If
@@ -543,14 +543,14 @@ Public Class frmLayout
   End Sub
   Private Sub SpremiPrikaz()
 
-    Dim mTag As String = ""
+    Dim NazivPrikaza As String = ""
     Dim mIDPrikaza As Integer = 0
     Dim mCmdSpremiPrikaz As New SqlCommand("", myConnection, mTransaction)
 
     If ComboBox1.SelectedValue = 0 Then
-      mTag = InputBox(My.Resources.Unesite_naziv_novog_prikaza, My.Resources.Novi_prikaz)
-      If Len(mTag) = 0 Then Exit Sub
-      mCmdSpremiPrikaz.Parameters.AddWithValue("@Naziv", mTag)
+      NazivPrikaza = InputBox(My.Resources.Unesite_naziv_novog_prikaza, My.Resources.Novi_prikaz)
+      If Len(NazivPrikaza) = 0 Then Exit Sub
+      mCmdSpremiPrikaz.Parameters.AddWithValue("@Naziv", NazivPrikaza)
       mCmdSpremiPrikaz.CommandText = "Insert into PlanStolovaG (Naziv,UserOrg,DatumOrg,MT,BrKase,PodBrKase,Dostava) " & _
                                      " VALUES (@Naziv,'','" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'," & GetSetting(myEXEname, "Param", "MT", "0") & "," & GetSetting(myEXEname, "Param", "BrKase", "0") & "," & GetSetting(myEXEname, "Param", "PodBrKase", "1") & "," & IIf(chk_dostava.Checked, 1, 0) & "); " & _
                                      "SELECT ID,Naziv,Tlocrt,UserOrg,DatumOrg,MT,BrKase,PodBrKase from PlanStolovaG where (ID= SCOPE_IDENTITY())"
@@ -666,12 +666,12 @@ Public Class frmLayout
     If moj_msgbox(My.Resources.Jeste_li_sigurni, My.Resources.Kopiranje, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = MsgBoxResult.No Then
       Exit Sub
     End If
-    Dim mTag As String = ""
+    Dim NazivPrikaza As String = ""
     Dim mCmdKopiraj As New SqlCommand("", myConnection, mTransaction)
     Dim mIDPrikazaNew As Integer = 0
     Try
-      mTag = InputBox(My.Resources.Unesite_naziv_novog_prikaza, My.Resources.Novi_prikaz)
-      If Len(mTag) = 0 Then Exit Sub
+      NazivPrikaza = InputBox(My.Resources.Unesite_naziv_novog_prikaza, My.Resources.Novi_prikaz)
+      If Len(NazivPrikaza) = 0 Then Exit Sub
 
       ' dohvati Max br stola 
       Dim dtDohvatiMaxBr As DataTable = Nothing
@@ -684,7 +684,7 @@ Public Class frmLayout
       Dim mBrMaxStola As Integer
       mBrMaxStola = dtDohvatiMaxBr.Rows(0).Item("Br") + 1
 
-      mCmdKopiraj.Parameters.AddWithValue("@Naziv", mTag)
+      mCmdKopiraj.Parameters.AddWithValue("@Naziv", NazivPrikaza)
       ' Dostava is not in the column list, so the copy does not take the source's flag. DatumOrg
       ' and UserOrg are copied from the source.
       mCmdKopiraj.CommandText = "Insert into PlanStolovaG (Naziv,Tlocrt,DatumOrg,UserOrg,MT,BrKase,PodBrKase) " & _
