@@ -52,7 +52,7 @@ Public Class frmAdresar
         Dim id_uid As Guid
         id_uid = Nothing
 
-        Dim postavke As SmartPOS.srv_maticni_podaci.ParametarDodavanjaZapisa() = Nothing
+        Dim vraceniPodaci As SmartPOS.srv_maticni_podaci.ParametarDodavanjaZapisa() = Nothing
         Dim postavke_dt As DataTable
 
         postavke_dt = SelectResult("select baza,lozinka password from udaljeneKonekcije where Centrala=1 and iddb not in (select iddb from config)", False, Nothing)
@@ -85,7 +85,7 @@ Public Class frmAdresar
             End If
 
             If nudID.Value = 0 Then
-                postavke = smartweb.DodajZapis(postavke_dt.Rows(0).Item("baza"), New SmartPOS.srv_maticni_podaci.ZapisDodavanjaZapisa With {.NazivTablice = "Adresar", .Podaci = New SmartPOS.srv_maticni_podaci.ParametarDodavanjaZapisa() _
+                vraceniPodaci = smartweb.DodajZapis(postavke_dt.Rows(0).Item("baza"), New SmartPOS.srv_maticni_podaci.ZapisDodavanjaZapisa With {.NazivTablice = "Adresar", .Podaci = New SmartPOS.srv_maticni_podaci.ParametarDodavanjaZapisa() _
                                                {New srv_maticni_podaci.ParametarDodavanjaZapisa With {.Naziv = "pb", .Vrijednost = txtPB.Text},
                                                New srv_maticni_podaci.ParametarDodavanjaZapisa With {.Naziv = "nazivtvrtke", .Vrijednost = txtNaziv.Text},
                                                New srv_maticni_podaci.ParametarDodavanjaZapisa With {.Naziv = "adresa", .Vrijednost = txtAdresa.Text},
@@ -95,7 +95,7 @@ Public Class frmAdresar
                                                }}, {New srv_maticni_podaci.ParametarDodavanjaZapisa With {.Naziv = "id"}, New srv_maticni_podaci.ParametarDodavanjaZapisa With {.Naziv = "gg_uid"}})
             Else
 
-                postavke = smartweb.DodajZapis(postavke_dt.Rows(0).Item("baza"), New SmartPOS.srv_maticni_podaci.ZapisDodavanjaZapisa With {.NazivTablice = "Adresar", .Podaci = New SmartPOS.srv_maticni_podaci.ParametarDodavanjaZapisa() _
+                vraceniPodaci = smartweb.DodajZapis(postavke_dt.Rows(0).Item("baza"), New SmartPOS.srv_maticni_podaci.ZapisDodavanjaZapisa With {.NazivTablice = "Adresar", .Podaci = New SmartPOS.srv_maticni_podaci.ParametarDodavanjaZapisa() _
                                               {New srv_maticni_podaci.ParametarDodavanjaZapisa With {.Naziv = "gg_uid", .Vrijednost = id_uid},
                                               New srv_maticni_podaci.ParametarDodavanjaZapisa With {.Naziv = "pb", .Vrijednost = txtPB.Text},
                                               New srv_maticni_podaci.ParametarDodavanjaZapisa With {.Naziv = "nazivtvrtke", .Vrijednost = txtNaziv.Text},
@@ -109,12 +109,12 @@ Public Class frmAdresar
                 If smartweb.State = CommunicationState.Faulted Then smartweb.Abort() Else smartweb.Close()
             End Try
         End If
-        If Not IsNothing(postavke) Then
-            If postavke.Length = 0 Then
+        If Not IsNothing(vraceniPodaci) Then
+            If vraceniPodaci.Length = 0 Then
                 Throw New Exception("Nedostupna centralna baza !!!")
             End If
-            id_tvrtke = postavke(0).Vrijednost.ToString
-            id_uid = postavke(1).Vrijednost
+            id_tvrtke = vraceniPodaci(0).Vrijednost.ToString
+            id_uid = vraceniPodaci(1).Vrijednost
         End If
 
         mTransaction = myConnection.BeginTransaction(IsolationLevel.ReadCommitted)
