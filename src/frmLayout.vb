@@ -504,8 +504,6 @@ Public Class frmLayout
       Exit Sub
     End If
 
-    Dim blreturn As Boolean = False
-
 
     ' provjeri da li postoji vec taj stol
     Dim dtStol As DataTable = Nothing
