@@ -361,17 +361,17 @@ Public Class frmAzuriranjeNormativa
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        Dim b As String = ""
+        Dim UneseniDatum As String = ""
         ' The picked date is formatted as dd.MM.yyyy and converted back to Date under the current
         ' culture when assigned.
-        b = frmKolicina.NumDatum(False, My.Resources.DATUM_OD, False, 0D, False, False)
-        dtpDatumOd.Value = Format(IzrDatum(b), "dd.MM.yyyy")
+        UneseniDatum = frmKolicina.NumDatum(False, My.Resources.DATUM_OD, False, 0D, False, False)
+        dtpDatumOd.Value = Format(IzrDatum(UneseniDatum), "dd.MM.yyyy")
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim b As String = ""
-        b = frmKolicina.NumDatum(False, My.Resources.DATUM_DO, False, 0D, False, False)
-        dtpDatumDo.Value = Format(IzrDatum(b), "dd.MM.yyyy")
+        Dim UneseniDatum As String = ""
+        UneseniDatum = frmKolicina.NumDatum(False, My.Resources.DATUM_DO, False, 0D, False, False)
+        dtpDatumDo.Value = Format(IzrDatum(UneseniDatum), "dd.MM.yyyy")
     End Sub
 
     ''' <summary>
