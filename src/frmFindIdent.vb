@@ -116,12 +116,12 @@ Public Class frmFindIdent
                     End If
 
                     ' If several articles share code, group and identifier, the first row wins.
-                    Dim du As DataTable = modPCKasa.SelectResult("Select Artikli.ID from Artikli inner join Artikli_Identifikatori on Artikli.ID = Artikli_Identifikatori.IDArtikla where Artikli.Sifra = '" & Replace(Sifra, "'", "''") & "'" & " and Artikli_Identifikatori.IDGrupe = " & IDGrupe & " and Artikli_Identifikatori.IdentID = " & dgv.SelectedRows(0).Cells("IdentID").Value, False, Nothing)
+                    Dim dtArtikl As DataTable = modPCKasa.SelectResult("Select Artikli.ID from Artikli inner join Artikli_Identifikatori on Artikli.ID = Artikli_Identifikatori.IDArtikla where Artikli.Sifra = '" & Replace(Sifra, "'", "''") & "'" & " and Artikli_Identifikatori.IDGrupe = " & IDGrupe & " and Artikli_Identifikatori.IdentID = " & dgv.SelectedRows(0).Cells("IdentID").Value, False, Nothing)
 
-                    If du.Rows.Count = 0 Then
+                    If dtArtikl.Rows.Count = 0 Then
                         FindIdent = 0
                     Else
-                        FindIdent = du.Rows(0).Item("ID")
+                        FindIdent = dtArtikl.Rows(0).Item("ID")
                     End If
 
                 Else
