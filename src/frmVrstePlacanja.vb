@@ -38,7 +38,7 @@ Public Class frmVrstePlacanja
         Dim upClauseString As String = ""
 
         Dim conn As SqlClient.SqlConnection = New SqlClient.SqlConnection(myConnection.ConnectionString)
-        Dim cmBackup As SqlClient.SqlCommand
+        Dim cmdSlika As SqlClient.SqlCommand
         Dim bytesSlika() As Byte = Nothing
         Dim imageParameter As New SqlClient.SqlParameter("@ImageData", SqlDbType.Image)
 
@@ -50,13 +50,13 @@ Public Class frmVrstePlacanja
             bytesSlika = System.IO.File.ReadAllBytes(lblSlika.Text)
         End If
 
-        cmBackup = New SqlClient.SqlCommand(upClauseString, myConnection, mTransaction)
+        cmdSlika = New SqlClient.SqlCommand(upClauseString, myConnection, mTransaction)
         imageParameter.Value = bytesSlika
-        cmBackup.Parameters.Add(imageParameter)
+        cmdSlika.Parameters.Add(imageParameter)
 
         Try
             conn.Open()
-            cmBackup.ExecuteNonQuery()
+            cmdSlika.ExecuteNonQuery()
         Catch Error1Exception As Exception
             MessageBox.Show(Error1Exception.Message)
         Finally
@@ -71,13 +71,13 @@ Public Class frmVrstePlacanja
         lblSlika.Text = ""
 
         Dim conn As SqlClient.SqlConnection = New SqlClient.SqlConnection(myConnection.ConnectionString)
-        Dim cmBackup As SqlClient.SqlCommand
+        Dim cmdSlika As SqlClient.SqlCommand
 
-        cmBackup = New SqlClient.SqlCommand("Update VrstePlacanja set Slika = '' where ID=" & nudID.Value, myConnection, mTransaction)
+        cmdSlika = New SqlClient.SqlCommand("Update VrstePlacanja set Slika = '' where ID=" & nudID.Value, myConnection, mTransaction)
 
         Try
             conn.Open()
-            cmBackup.ExecuteNonQuery()
+            cmdSlika.ExecuteNonQuery()
         Catch Error1Exception As Exception
             MessageBox.Show(Error1Exception.Message)
         Finally
@@ -90,15 +90,15 @@ Public Class frmVrstePlacanja
         Dim cmd As SqlClient.SqlCommand
         Dim dtDohvat As DataTable
 
-        Dim iScriptID As String
+        Dim sSQL As String
 
         If moj_msgbox(My.Resources.Jeste_li_sigurni_da_želite_sni1, My.Resources.Vrste_plaćanja, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = MsgBoxResult.No Then
             Exit Sub
         End If
 
-        iScriptID = ""
+        sSQL = ""
 
-        cmd = New SqlClient.SqlCommand(iScriptID, myConnection, mTransaction)
+        cmd = New SqlClient.SqlCommand(sSQL, myConnection, mTransaction)
 
         dtDohvat = SelectResult("Select IDPlacanjaVanjski from VrstePlacanja where IDPlacanjaVanjski = " & nudIDPlacanjaVanjski.Value & " and ID <> " & nudID.Value, False, Nothing)
 
@@ -156,7 +156,7 @@ Public Class frmVrstePlacanja
 
         If nudID.Enabled = True Then
             Try
-                iScriptID = " INSERT INTO VrstePlacanja ( " & _
+                sSQL = " INSERT INTO VrstePlacanja ( " & _
                             "ID," &
                             "Naziv," &
                             "Popust," &
@@ -172,7 +172,7 @@ Public Class frmVrstePlacanja
                             ")  VALUES ( " & nudID.Value & ",@Naziv," & Replace(nudPopust.Value, ",", ".") & "," & IIf(chkAktivno.Checked = True, 1, 0) & "," &
                             nudIDPlacanjaVanjski.Value & "," & cboVrsta.SelectedIndex & "," & IIf(chkSlanjeUPU.Checked = True, 1, 0) & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "',@UserLast," & IIf(chkMultiPlusCard.Checked = True, 1, 0) & "," & IIf(chk_naknadno_fakturiranje.Checked = True, 1, 0) & "," & Replace(nud_mojcaffe_voucher.Value, ",", ".") & ")"
 
-                cmd.CommandText = iScriptID
+                cmd.CommandText = sSQL
                 cmd.Parameters.AddWithValue("@Naziv", txtNaziv.Text)
                 cmd.Parameters.AddWithValue("@UserLast", "" & myUserName)
                 cmd.ExecuteNonQuery()
@@ -185,7 +185,7 @@ Public Class frmVrstePlacanja
             End Try
         Else
             Try
-                iScriptID = " UPDATE VrstePlacanja  SET" & _
+                sSQL = " UPDATE VrstePlacanja  SET" & _
                             " Naziv = @Naziv," & _
                             " Popust = " & Replace(nudPopust.Value, ",", ".") & "," & _
                             " Aktivno = " & IIf(chkAktivno.Checked = True, 1, 0) & "," & _
@@ -198,7 +198,7 @@ Public Class frmVrstePlacanja
                             " naknadno_fakturiranje =" & IIf(chk_naknadno_fakturiranje.Checked = True, 1, 0) & ", " & _
                             " moj_caffe_voucher = " & Replace(nud_mojcaffe_voucher.Value, ",", ".") & " where ID = " & nudID.Value
 
-                cmd.CommandText = iScriptID
+                cmd.CommandText = sSQL
                 cmd.Parameters.AddWithValue("@Naziv", txtNaziv.Text)
                 cmd.Parameters.AddWithValue("@UserLast", "" & myUserName)
                 cmd.ExecuteNonQuery()
@@ -345,13 +345,13 @@ Public Class frmVrstePlacanja
 
         Dim conn As SqlClient.SqlConnection = New SqlClient.SqlConnection(myConnection.ConnectionString)
 
-        Dim cmBackup As SqlClient.SqlCommand
+        Dim cmdSlika As SqlClient.SqlCommand
 
-        cmBackup = New SqlClient.SqlCommand("select Slika from VrstePlacanja where ID= " & IDPlacanja, myConnection, mTransaction)
+        cmdSlika = New SqlClient.SqlCommand("select Slika from VrstePlacanja where ID= " & IDPlacanja, myConnection, mTransaction)
 
         Try
             conn.Open()
-            PictureBox1.Image = Image.FromStream(New System.IO.MemoryStream(CType(cmBackup.ExecuteScalar(), Byte())))
+            PictureBox1.Image = Image.FromStream(New System.IO.MemoryStream(CType(cmdSlika.ExecuteScalar(), Byte())))
         Catch Error1Exception As Exception
 
         Finally
