@@ -71,7 +71,7 @@ Public Class frmExportSLO_PU
         End If
 
         Dim dtRacunGlave As DataTable = Nothing
-        Dim dtRacunPostavke As DataTable = Nothing
+        Dim dtRacunStavke As DataTable = Nothing
 
         Try
             poruka_radim(False, "", "")
@@ -177,23 +177,23 @@ Public Class frmExportSLO_PU
         Try
             poruka_radim(False, "", "")
             My.Application.DoEvents()
-            dtRacunPostavke = ExportPodatakaSLO_Stavke(cboMT.SelectedValue, cboKasa.SelectedValue, Format(dtpOd.Value, "yyyy-MM-dd 00:00:00"), Format(dtpDo.Value, "yyyy-MM-dd 23:59:59"))
+            dtRacunStavke = ExportPodatakaSLO_Stavke(cboMT.SelectedValue, cboKasa.SelectedValue, Format(dtpOd.Value, "yyyy-MM-dd 00:00:00"), Format(dtpDo.Value, "yyyy-MM-dd 23:59:59"))
             poruka_radim(True, "", "")
 
             ' As with the headers, an empty result here ends the click after the header files are
             ' already written.
-            If IsNothing(dtRacunPostavke) Then
+            If IsNothing(dtRacunStavke) Then
                 moj_msgbox("NEMA PODATAKA ZA EXPORT - IZPIS RACUNI POSTAVKE.TXT", "SLO PU", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End If
-            If dtRacunPostavke.Rows.Count = 0 Then
+            If dtRacunStavke.Rows.Count = 0 Then
                 moj_msgbox("NEMA PODATAKA ZA EXPORT - IZPIS RACUNI POSTAVKE.TXT", "SLO PU", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End If
 
             prog.Visible = True
             prog.Value = 0
-            prog.Maximum = dtRacunPostavke.Rows.Count
+            prog.Maximum = dtRacunStavke.Rows.Count
 
 
             If Dir(txtLokacija.Text & "\IZPIS RACUNI POSTAVKE.TXT") <> "" Then Kill(txtLokacija.Text & "\IZPIS RACUNI POSTAVKE.TXT")
@@ -207,7 +207,7 @@ Public Class frmExportSLO_PU
                 sLinija = "Dav št;Rac st;Rac dat;PE id;Blag id;Post st;Post id;Post opis;Post kol;Post em;Post znesek;Post 9,5% DDV;Post 22% DDV;Sprem st;Post opombe"
                 SwRacunPostavke.Write(sLinija & vbCrLf)
 
-                For i As Integer = 0 To dtRacunPostavke.Rows.Count - 1
+                For i As Integer = 0 To dtRacunStavke.Rows.Count - 1
 
                     prog.Value = i
                     My.Application.DoEvents()
@@ -215,11 +215,11 @@ Public Class frmExportSLO_PU
                     ' The item's Cijena goes into the Post znesek column and its name is cut to 50
                     ' characters. Sprem st is 1 only for storno rows, and the line ends with the
                     ' empty remarks column.
-                    sLinija = mOIBKorisnika & ";" & dtRacunPostavke.Rows(i)("BrRacuna") & ";" & Format(dtRacunPostavke.Rows(i)("DatumRacuna"), "ddMMyyyy") & ";" & dtRacunPostavke.Rows(i)("MT") & ";" & dtRacunPostavke.Rows(i)("Kasa") & ";" & dtRacunPostavke.Rows(i)("BrStavke") & ";" & dtRacunPostavke.Rows(i)("IDArtikla") & ";" & Mid(dtRacunPostavke.Rows(i)("NazivArtikla"), 1, 50) & ";" & Format(dtRacunPostavke.Rows(i)("Kolicina"), "F2") & ";" & dtRacunPostavke.Rows(i)("NazivJMJ") & ";" & Format(dtRacunPostavke.Rows(i)("Cijena"), "F2") & ";" & Format(dtRacunPostavke.Rows(i)("DDV95"), "F2") & ";" & Format(dtRacunPostavke.Rows(i)("DDV22"), "F2") & ";" & IIf(dtRacunPostavke.Rows(i)("Storno") = 1, "1", "") & ";;"
+                    sLinija = mOIBKorisnika & ";" & dtRacunStavke.Rows(i)("BrRacuna") & ";" & Format(dtRacunStavke.Rows(i)("DatumRacuna"), "ddMMyyyy") & ";" & dtRacunStavke.Rows(i)("MT") & ";" & dtRacunStavke.Rows(i)("Kasa") & ";" & dtRacunStavke.Rows(i)("BrStavke") & ";" & dtRacunStavke.Rows(i)("IDArtikla") & ";" & Mid(dtRacunStavke.Rows(i)("NazivArtikla"), 1, 50) & ";" & Format(dtRacunStavke.Rows(i)("Kolicina"), "F2") & ";" & dtRacunStavke.Rows(i)("NazivJMJ") & ";" & Format(dtRacunStavke.Rows(i)("Cijena"), "F2") & ";" & Format(dtRacunStavke.Rows(i)("DDV95"), "F2") & ";" & Format(dtRacunStavke.Rows(i)("DDV22"), "F2") & ";" & IIf(dtRacunStavke.Rows(i)("Storno") = 1, "1", "") & ";;"
 
                     SwRacunPostavke.Write(sLinija & vbCrLf)
                     If i <= 9 Then sPrvihDeset = sPrvihDeset & sLinija & vbCrLf
-                    If i >= dtRacunPostavke.Rows.Count - 10 Then sZadnjihDeset = sZadnjihDeset & sLinija & vbCrLf
+                    If i >= dtRacunStavke.Rows.Count - 10 Then sZadnjihDeset = sZadnjihDeset & sLinija & vbCrLf
 
                 Next
 
@@ -235,7 +235,7 @@ Public Class frmExportSLO_PU
                 sLinija = "Meta podatki za datoteko: IZPIS RACUNI POSTAVKE.TXT" & vbCrLf & vbCrLf &
                           "Davčna številka zavezanca: " & mOIBKorisnika & vbCrLf &
                           "Podatki za obdobje: " & Format(dtpOd.Value, "dd.MM.yyyy 00:00:00") & " - " & Format(dtpDo.Value, "dd.MM.yyyy 23:59:59") & vbCrLf &
-                          "Število vrstic v datoteki: " & dtRacunPostavke.Rows.Count & vbCrLf & vbCrLf &
+                          "Število vrstic v datoteki: " & dtRacunStavke.Rows.Count & vbCrLf & vbCrLf &
                           "Prvih 10 vrstic datoteke:" & vbCrLf
                 SWRacunPostavkeMeta.Write(sLinija & vbCrLf)
 
