@@ -33,7 +33,6 @@ Public Class frmPeriodicniObracun
         Try
 
             Dim dtMPRGlava As DataTable = Nothing
-            Dim _BrojZSelected As String = ""
             ' A single settlement runs when a Z number is entered, or when only the From date is
             ' filled (10 chars) and the To date is empty; that date is then resolved to its Z
             ' below.
