@@ -7,7 +7,7 @@ Public Class frmAutorizacijaInput
 
     Private mOdustao As Boolean
 
-    Private Sub btnOdustani_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSveVrati.Click
+    Private Sub btnSveVrati_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSveVrati.Click
         mOdustao = True
     End Sub
 

@@ -87,7 +87,7 @@ Public Class frmLayout
     ' Add any initialization after the InitializeComponent() call.
     MyControlArrayTM = New clsArrayTM(Me)
   End Sub
-  Private Sub H_Top_Left_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles H_Top_Left.MouseMove
+  Private Sub H_Top_Left_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles H_Top_Left.MouseMove
     Try
 
       ' MouseMove fires even when no button is pressed. The Drag flags limit resizing to the time
@@ -107,7 +107,7 @@ Public Class frmLayout
     Catch ex As Exception
     End Try
   End Sub
-  Private Sub H_Top_Right_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles H_Top_Right.MouseMove
+  Private Sub H_Top_Right_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles H_Top_Right.MouseMove
     Try
       If Me.Drag2 = False Then Exit Sub
       H_Top_Right.Left = H_Top_Right.Left + e.X
@@ -120,7 +120,7 @@ Public Class frmLayout
     Catch ex As Exception
     End Try
   End Sub
-  Private Sub H_Bottom_Right_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles H_Bottom_Right.MouseMove
+  Private Sub H_Bottom_Right_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles H_Bottom_Right.MouseMove
     Try
       If Me.Drag3 = False Then Exit Sub
       H_Bottom_Right.Left = H_Bottom_Right.Left + e.X
@@ -132,7 +132,7 @@ Public Class frmLayout
     Catch ex As Exception
     End Try
   End Sub
-  Private Sub H_Bottom_Left_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles H_Bottom_Left.MouseMove
+  Private Sub H_Bottom_Left_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles H_Bottom_Left.MouseMove
     Try
       If Me.Drag4 = False Then Exit Sub
       H_Bottom_Left.Left = H_Bottom_Left.Left + e.X
@@ -144,7 +144,7 @@ Public Class frmLayout
     Catch ex As Exception
     End Try
   End Sub
-  Private Sub Mover_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Mover.MouseMove
+  Private Sub Mover_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Mover.MouseMove
     Try
       If Me.isMoving = False Then Exit Sub
       Mover.Left = Mover.Left + e.X
@@ -274,7 +274,7 @@ Public Class frmLayout
 
     End Try
   End Sub
-  Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTlocrt.Click
+  Private Sub btnTlocrt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTlocrt.Click
     With OpenFileDialog1
       .InitialDirectory = "C:\"
       .Filter = "PNGs|*.png"
@@ -422,7 +422,7 @@ Public Class frmLayout
     End If
 
   End Sub
-  Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUcitajStol.Click
+  Private Sub btnUcitajStol_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUcitajStol.Click
     frmUcitajStol.Show()
 
   End Sub

@@ -21,7 +21,7 @@ Public Class frmPeriodicniObracun
 
     End Sub
 
-    Private Sub ButtonZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnZ.Click
+    Private Sub btnZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnZ.Click
         ' Choosing a Z clears and disables the date fields so OK takes the single-settlement
         ' branch.
         txtOd.Text = "" : txtOd.Enabled = False
