@@ -194,7 +194,7 @@ Partial Public Class cls_SmartPrint
         If GetSetting(myEXEname, "Param", "IspisNarudzbi", "0") = "0" Then
 
             ' Runs only while a phone call is active. It moves that caller's phone orders from
-            ' Status 1 to 2, clears the call state, closes the call window and restarts t.
+            ' Status 1 to 2, clears the call state, closes the call window and restarts TimerTelCentrala.
             If GetSetting(myEXEname, "Param", "PovezanoSTelCentralom", "0") = "1" Then
                 If Telefon <> Nothing And DignutaSlusalica Then
                     mCommand.CommandText = "UPDATE NarudzbeTel SET Status=2 where Status=1 and MT=" & myMT & " and Kasa=" & myKasa & " and BrojTelefona=@BrojTelefona"
@@ -205,7 +205,7 @@ Partial Public Class cls_SmartPrint
                     DignutaSlusalica = False
                     frmTelPoziv.Close()
                     mDostava = False
-                    t.Start()
+                    TimerTelCentrala.Start()
                     My.Application.DoEvents()
                 End If
             End If

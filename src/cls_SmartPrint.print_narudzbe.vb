@@ -136,7 +136,7 @@ Partial Public Class cls_SmartPrint
                         DignutaSlusalica = False
                         frmTelPoziv.Close()
                         modPCKasa.mDostava = False
-                        t.Start()
+                        TimerTelCentrala.Start()
                         My.Application.DoEvents()
                     End If
                 End If
@@ -1107,7 +1107,7 @@ NastaviIspis:
                     DignutaSlusalica = False
                     frmTelPoziv.Close()
                     modPCKasa.mDostava = False
-                    t.Start()
+                    TimerTelCentrala.Start()
                     My.Application.DoEvents()
                 End If
             End If

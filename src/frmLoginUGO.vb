@@ -130,7 +130,7 @@ Partial Public Class frmLoginUGO
     ''' checks, reader port and big-screen logo, which all use them.
     ''' </summary>
     Private Sub frmLoginUGO_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        t.Stop()
+        TimerTelCentrala.Stop()
 
         If Application.OpenForms().OfType(Of frmSplashScreen).Any Then   'check if form is open
             frmSplashScreen.Close()   'close splash screen

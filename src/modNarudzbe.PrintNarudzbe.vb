@@ -88,7 +88,7 @@ Partial Module modNarudzbe
                             DignutaSlusalica = False
                             frmTelPoziv.Close()
                             mDostava = False
-                            t.Start()
+                            TimerTelCentrala.Start()
                             My.Application.DoEvents()
                         End If
                     End If
@@ -338,7 +338,7 @@ Partial Module modNarudzbe
                             DignutaSlusalica = False
                             frmTelPoziv.Close()
                             mDostava = False
-                            t.Start()
+                            TimerTelCentrala.Start()
                             My.Application.DoEvents()
                         End If
                     End If
@@ -1662,7 +1662,7 @@ _NastaviDalje:
                         DignutaSlusalica = False
                         frmTelPoziv.Close()
                         mDostava = False
-                        t.Start()
+                        TimerTelCentrala.Start()
                         My.Application.DoEvents()
                     End If
                 End If

@@ -58,7 +58,7 @@ Partial Module modNarudzbeRAW
                 If GetSetting(myEXEname, "Param", "IspisNarudzbi", "0") = "0" Then
                     If GetSetting(myEXEname, "Param", "PovezanoSTelCentralom", "0") = "1" Then
                         ' An answered call's NarudzbeTel rows move from Status 1 to 2 for this
-                        ' number. The call state is then cleared, the call form closed and t
+                        ' number. The call state is then cleared, the call form closed and TimerTelCentrala
                         ' restarted. DoEvents lets the UI process the close before continuing.
                         If Telefon <> Nothing And DignutaSlusalica = True Then
                             novaKomanda.CommandText = "UPDATE NarudzbeTel SET Status=2 where Status=1 and MT=" & myMT & " and Kasa=" & myKasa & " and BrojTelefona=@BrojTelefona"
@@ -70,7 +70,7 @@ Partial Module modNarudzbeRAW
                             DignutaSlusalica = False
                             frmTelPoziv.Close()
                             mDostava = False
-                            t.Start()
+                            TimerTelCentrala.Start()
                             My.Application.DoEvents()
                         End If
                     End If
@@ -132,7 +132,7 @@ Partial Module modNarudzbeRAW
                             DignutaSlusalica = False
                             frmTelPoziv.Close()
                             mDostava = False
-                            t.Start()
+                            TimerTelCentrala.Start()
                             My.Application.DoEvents()
                         End If
                     End If
@@ -721,7 +721,7 @@ Partial Module modNarudzbeRAW
                         DignutaSlusalica = False
                         frmTelPoziv.Close()
                         mDostava = False
-                        t.Start()
+                        TimerTelCentrala.Start()
                         My.Application.DoEvents()
                     End If
                 End If

@@ -2,25 +2,25 @@ Imports System.Data.SqlClient
 
 ''' <summary>
 ''' Link to the telephone central (setting PovezanoSTelCentralom = "1"). The central writes each
-''' call into NarudzbeTel; a call whose handset is lifted has Status 1. The timer t looks for such a
+''' call into NarudzbeTel; a call whose handset is lifted has Status 1. The timer TimerTelCentrala looks for such a
 ''' call of this MT and till, takes its number and call ID and opens frmTelPoziv. The order code
 ''' marks the call's rows Status 2 when its order is printed, clears Telefon and DignutaSlusalica
-''' and starts t again.
+''' and starts TimerTelCentrala again.
 ''' </summary>
 Module modTelCentrala
 
     Public Telefon As String = Nothing
     Public IDPoziva As String = ""
     Public DignutaSlusalica As Boolean = False
-    Public WithEvents t As New System.Windows.Forms.Timer With {.Interval = 1000}
+    Public WithEvents TimerTelCentrala As New System.Windows.Forms.Timer With {.Interval = 1000}
 
     Public Sub PokreniTimerTelCentrala()
         If GetSetting(myEXEname, "Param", "PovezanoSTelCentralom", "0") = "1" Then
-            t.Start()
+            TimerTelCentrala.Start()
         End If
     End Sub
 
-    Private Sub t_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles t.Tick
+    Private Sub TimerTelCentrala_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerTelCentrala.Tick
         If DignutaSlusalica Then Exit Sub
         Dim tbl As New DataTable
         Try
@@ -35,7 +35,7 @@ Module modTelCentrala
         End Try
         If tbl.Rows.Count = 0 Then Exit Sub
 
-        t.Stop()
+        TimerTelCentrala.Stop()
         Telefon = tbl.Rows(0)("BrojTelefona").ToString
         IDPoziva = tbl.Rows(0)("IDPoziva").ToString
         DignutaSlusalica = True
