@@ -20,12 +20,12 @@ Public Class frmObracun
 
             Obracun()
         ElseIf e.KeyCode = Keys.F2 Then
-            If Not DozvolaOK(251, myID, True) Then Exit Sub
+            If Not DozvolaOK(Dozvole.Periodicni_obracun_POS_PC_Kasa, myID, True) Then Exit Sub
             frmPeriodicniObracun.lblTrgovina.Text = "1"
             frmPeriodicniObracun.Show()
             Me.Close()
         ElseIf e.KeyCode = Keys.F3 Then
-            If Not DozvolaOK(253, myID, True) Then Exit Sub
+            If Not DozvolaOK(Dozvole.Kontrolna_traka, myID, True) Then Exit Sub
             frmKontrolnaTraka.lblTrgovina.Text = "1"
             frmKontrolnaTraka.Show()
             Me.Close()
@@ -158,14 +158,14 @@ Public Class frmObracun
     End Sub
 
     Private Sub btnPeriodicniObracun_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPeriodicniObracun.Click
-        If Not DozvolaOK(251, myID, True) Then Exit Sub
+        If Not DozvolaOK(Dozvole.Periodicni_obracun_POS_PC_Kasa, myID, True) Then Exit Sub
         frmPeriodicniObracun.lblTrgovina.Text = "1"
         frmPeriodicniObracun.Show()
         Me.Close()
     End Sub
 
     Private Sub btnKontrolnaTraka_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKontrolnaTraka.Click
-        If Not DozvolaOK(253, myID, True) Then Exit Sub
+        If Not DozvolaOK(Dozvole.Kontrolna_traka, myID, True) Then Exit Sub
         frmKontrolnaTraka.lblTrgovina.Text = "1"
         frmKontrolnaTraka.Show()
         Me.Close()
