@@ -93,11 +93,11 @@ Public Class frmNO_TOUCH_Izbornik
         ' Tag is set in Load: "0" when no open Z row exists for this MT, so the day can be opened,
         ' and "1" when one exists, so it can be closed.
         If btnOtvaranjeDana.Tag = "0" Then
-            If DozvolaOK(254, myID, True) = False Then Exit Sub
+            If DozvolaOK(Dozvole.Otvaranje_dana, myID, True) = False Then Exit Sub
             frmOtvaranjeDana.Show()
             Me.Close()
         Else
-            If DozvolaOK(255, myID, True) = False Then Exit Sub
+            If DozvolaOK(Dozvole.Zatvaranje_dana, myID, True) = False Then Exit Sub
             frmZatvaranjeDana.Show()
             Me.Close()
         End If
@@ -107,7 +107,7 @@ Public Class frmNO_TOUCH_Izbornik
         MedjuObracun()
     End Sub
     Sub MedjuObracun()
-        If DozvolaOK(250, myID, True) = False Then Exit Sub
+        If DozvolaOK(Dozvole.Medjuobracun_POS_PC_Kasa, myID, True) = False Then Exit Sub
         ' MT and BrKase default to 0 when the setting is absent.
         ObracunKase(CInt(0 + CDbl(GetSetting(myEXEname, "Param", "MT", "0"))), CInt(0 + CDbl(GetSetting(myEXEname, "Param", "BrKase", "0"))), 0, "01011000", "01011000", False, 0, False, False, "", False, False)
 
@@ -117,7 +117,7 @@ Public Class frmNO_TOUCH_Izbornik
         Obracun()
     End Sub
     Sub Obracun()
-        If DozvolaOK(252, myID, True) = False Then Exit Sub
+        If DozvolaOK(Dozvole.Zatvaranje_blagajnika_ZBO, myID, True) = False Then Exit Sub
         Z_Obračun(False)
     End Sub
 
