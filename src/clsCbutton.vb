@@ -22,9 +22,9 @@ Public Class clsCbutton
         If Boja <> 0 Then
             ' The end colour is the same in both branches. iPoint below places the first colour at
             ' 0 and this one at 1.
-            cBlendItems1.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb((CType((Boja), Integer))), System.Drawing.Color.FromArgb((CType((238), Integer)), (CType((232), Integer)), (CType((170), Integer)))}
+            cBlendItems1.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(Boja), System.Drawing.Color.FromArgb(238, 232, 170)}
         Else
-            cBlendItems1.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb((CType((139), Integer)), (CType((69), Integer)), (CType((19), Integer))), System.Drawing.Color.FromArgb((CType((238), Integer)), (CType((232), Integer)), (CType((170), Integer)))}
+            cBlendItems1.iColor = New System.Drawing.Color() {System.Drawing.Color.FromArgb(139, 69, 19), System.Drawing.Color.FromArgb(238, 232, 170)}
         End If
 
         cBlendItems1.iPoint = New Single() {0.0!, 1.0!}
@@ -43,8 +43,8 @@ Public Class clsCbutton
         new_button.FocalPoints.CenterPtY = 0.4716981053352356!
         new_button.FocalPoints.FocusPtX = 0.7191011309623718!
         new_button.FocalPoints.FocusPtY = 0.5283019!
-        new_button.Font = New System.Drawing.Font("Arial", CType(10.0!, Single), CType((System.Drawing.FontStyle.Bold), System.Drawing.FontStyle))
-        new_button.ForeColor = System.Drawing.Color.FromArgb((CType((64), Integer)), (CType((0), Integer)), (CType((0), Integer)))
+        new_button.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold)
+        new_button.ForeColor = System.Drawing.Color.FromArgb(64, 0, 0)
         new_button.Image = Nothing
         new_button.ImageAlign = System.Drawing.ContentAlignment.MiddleCenter
         new_button.ImageIndex = 0
