@@ -425,16 +425,16 @@ Public Class frmPlanStolova
             ' Only buttons placed directly on the form are counted. The designer's buttons sit
             ' inside GroupBox1, so this count is taken as the number of table buttons from the
             ' last draw, and that many are removed before redrawing.
-            Dim BrojevokontrolnaArray As Integer = 0
+            Dim BrojGumbaStolova As Integer = 0
             For Each ctr As System.Windows.Forms.Control In Controls
                 If TypeOf ctr Is Button Then
-                    BrojevokontrolnaArray = BrojevokontrolnaArray + 1
+                    BrojGumbaStolova = BrojGumbaStolova + 1
                     Dim staraSlikaStola As Image = ctr.BackgroundImage
                     ctr.BackgroundImage = Nothing
                     If staraSlikaStola IsNot Nothing Then staraSlikaStola.Dispose()
                 End If
             Next
-            For n As Integer = 0 To BrojevokontrolnaArray - 1
+            For n As Integer = 0 To BrojGumbaStolova - 1
                 MyControlArrayTM.Remove()
             Next
             dt = SelectResult("Select * from PlanStolovaS where idGlave=" & IDPrikaza)
