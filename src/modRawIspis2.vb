@@ -7,22 +7,22 @@ Module modRawIspis2
     ''' ZA ISPIS NA POS ISPISIVAČ -- NE ISPISUJE VREDNOSTI U BILJEŽNICU....  14.10.2008.
     ''' </summary>
     Public Function POSIspis(ByVal TekstIspisa As String, Optional ByVal NeIspisuj As Boolean = False, Optional ByVal mNazivPrintera As String = "") As String
-        Dim StatusFajla As Boolean
-        Dim StatusDjela As Boolean
+        Dim IspisUDatoteku As Boolean
+        Dim NovaDatoteka As Boolean
 
         Try
             ' The marker file is looked up in the current working directory. When it exists, the
             ' text is appended to a file instead of printed, and NeIspisuj and the character
             ' mapping are skipped.
-            StatusFajla = (Dir("IspisFile.tom") <> "")
-            If StatusFajla = True Then
+            IspisUDatoteku = (Dir("IspisFile.tom") <> "")
+            If IspisUDatoteku = True Then
                 Dim Pisi As StreamWriter
                 Try
                     MsgBox("IspisFile.tom")
-                    StatusDjela = (Dir("C:\temp\IspisTXT.txt") = "")
+                    NovaDatoteka = (Dir("C:\temp\IspisTXT.txt") = "")
                     Pisi = New StreamWriter("C:\Temp\IspisTXT.txt", True)
                     Try
-                        If StatusDjela = True Then
+                        If NovaDatoteka = True Then
                             Pisi.Write(TekstIspisa)
                         Else
                             Pisi.WriteLine(TekstIspisa)
