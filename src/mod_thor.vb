@@ -4,12 +4,12 @@ Module mod_thor
         Dim ThorFIN_ServerPort As Integer = 10000
         Dim ThorFIN_Server As String
         Dim IDPartnera As String
-        Dim MYmt As String
+        Dim FiskalnaOznakaMT As String
         Dim rsT As DataTable, iznos As Decimal
         Dim datumT As DateTime
         Dim myThorFin As GRCMidCSC.CSC
         IDPartnera = ""
-        MYmt = ""
+        FiskalnaOznakaMT = ""
         blagajna_konto = "1000"
         ThorFIN_Server = GetSetting(myEXEname, "Param", "ThorFIN_Server", "ftp.grc.hr")
 
@@ -20,7 +20,7 @@ Module mod_thor
 
 
             IDPartnera = rsT.Rows(0)("VanjskiID")
-            MYmt = rsT.Rows(0)("MTFiskalnaOznaka")
+            FiskalnaOznakaMT = rsT.Rows(0)("MTFiskalnaOznaka")
 
             rsT = SelectResult("select z.z, mprglava.mt, mprplacanja.IDPlacanja , " & _
                             "cast(CONVERT(varchar,mprglava.Datum,101)as Date) datum, " & _
@@ -42,9 +42,9 @@ Module mod_thor
                 datumT = rsT.Rows(k)("datum")
 
                 'Ako se radi o mt, a ne direktni promet, treba odtipkat konto Povećanje salda na glavnoj blagajni MT
-                Dim rsTemp14 As DataTable = SelectResult("SELECT VrstePlacanja_KontaMT.konto FROM VrstePlacanja_KontaMT INNER JOIN VrstePlacanja ON VrstePlacanja.ID = VrstePlacanja_KontaMT.IDPlacanja WHERE VrstePlacanja.Vrsta =0 and VrstePlacanja_KontaMT.MT=" & rsT.Rows(k)("mt"), False, Nothing)
-                If rsTemp14.Rows.Count > 0 Then
-                    blagajna_konto = rsTemp14.Rows(0)("konto")
+                Dim dtKontoBlagajne As DataTable = SelectResult("SELECT VrstePlacanja_KontaMT.konto FROM VrstePlacanja_KontaMT INNER JOIN VrstePlacanja ON VrstePlacanja.ID = VrstePlacanja_KontaMT.IDPlacanja WHERE VrstePlacanja.Vrsta =0 and VrstePlacanja_KontaMT.MT=" & rsT.Rows(k)("mt"), False, Nothing)
+                If dtKontoBlagajne.Rows.Count > 0 Then
+                    blagajna_konto = dtKontoBlagajne.Rows(0)("konto")
                 Else
                     blagajna_konto = "-1"
                 End If
@@ -53,7 +53,7 @@ Module mod_thor
                 Using (myThorFin)
 
                     'nastavno na B_0110001-1                NONOT0C0000000000002834.51
-                    If myThorFin.PosaljiZahtjev(String.Format("B_01{0, -10}{1, -10}{2:dd-MM-yyyy}{3, -3}{4, -15}", MYmt, blagajna_konto, datumT, IDPartnera, iznos.ToString("000000000000.00"))).StartsWith("OK") Then
+                    If myThorFin.PosaljiZahtjev(String.Format("B_01{0, -10}{1, -10}{2:dd-MM-yyyy}{3, -3}{4, -15}", FiskalnaOznakaMT, blagajna_konto, datumT, IDPartnera, iznos.ToString("000000000000.00"))).StartsWith("OK") Then
 
                         Dim cmdUpdate As New SqlClient.SqlCommand("update z set thorfin_blagajna_poslano=1 where z= @z and mt=@mt and godina=@godina", myConnection)
                         cmdUpdate.Parameters.AddWithValue("@z", rsT.Rows(k)("z"))
