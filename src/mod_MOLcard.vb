@@ -27,11 +27,11 @@ Module mod_MOLcard
         Dim Ukupni_Popust As Double = 0
 
         ' The upper bound is Rows.Count - 1, so the array has exactly one slot per row.
-        Dim tip(tablica.Rows.Count - 1) As TransactionItem
+        Dim StavkeTransakcije(tablica.Rows.Count - 1) As TransactionItem
 
         ' The loop writes items through the request's own array, so the array must be attached
         ' before the loop starts.
-        Mol_Dll.transaction_request.transactionItems = tip
+        Mol_Dll.transaction_request.transactionItems = StavkeTransakcije
 
         For ik = 0 To tablica.Rows.Count - 1
             NoviArtikl = New TransactionItem
