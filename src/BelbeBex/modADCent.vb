@@ -241,8 +241,7 @@ Module modADCent
     ''' </summary>
     Public Function byteArrayToImage(byteArrayIn As Byte()) As Image
         Dim ms As MemoryStream = New MemoryStream(byteArrayIn)
-        Dim returnImage As Image = Image.FromStream(ms)
-        Return returnImage
+        Return Image.FromStream(ms)
     End Function
 
     ''' <summary>
