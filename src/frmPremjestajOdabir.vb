@@ -211,7 +211,7 @@ Public Class frmPremjestajOdabir
     End Sub
 
     Private Sub btnIzlaz_MouseUp(sender As Object, e As MouseEventArgs) Handles btnIzlaz.MouseUp
-        Dim kolicina As Integer = 0
+        Dim StariStol As Integer = 0
         Dim bIsDostava As Boolean = False
         If lblDostava.Visible = True Then
             bIsDostava = True
@@ -221,12 +221,12 @@ Public Class frmPremjestajOdabir
 
         ' Returning goes back to the order screen for the original table, with the same delivery
         ' offset used on confirm.
-        kolicina = Convert.ToInt32(lblStariStol.Text)
+        StariStol = Convert.ToInt32(lblStariStol.Text)
         If bIsDostava = True Then
-            kolicina = kolicina + 100000
+            StariStol = StariStol + 100000
         End If
 
-        frmKasaUgo_1024.lblStol.Text = kolicina.ToString
+        frmKasaUgo_1024.lblStol.Text = StariStol.ToString
         frmKasaUgo_1024.Show()
         Me.Close()
     End Sub
