@@ -71,14 +71,14 @@ Public Class frmFindFunkTipke
             If dgv.Rows.Count = 0 Then
                 Return ""
             Else
-                Dim myID As String = ""
+                Dim OdabraneTipke As String = ""
 
                 For i As Integer = 0 To dgv.RowCount - 1
-                    If dgv.Rows(i).Cells("Odabir").Value = True Then myID = myID & "," & dgv.Rows(i).Cells("ID").Value
+                    If dgv.Rows(i).Cells("Odabir").Value = True Then OdabraneTipke = OdabraneTipke & "," & dgv.Rows(i).Cells("ID").Value
                 Next
 
                 ' Drops the leading comma, so ",3,7" becomes "3,7".
-                Return Mid(myID, 2)
+                Return Mid(OdabraneTipke, 2)
             End If
 
         Else
