@@ -26,10 +26,7 @@ Public Class frmParagonBlok
             System.Threading.Thread.Sleep(1500)
             Return
         Else
-            Dim sPitanje As String
-
-            sPitanje = My.Resources.JESTE_LI_SIGURNI0
-            If moj_msgbox(sPitanje, My.Resources.PARAGON_BLOK, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = MsgBoxResult.No Then
+            If moj_msgbox(My.Resources.JESTE_LI_SIGURNI0, My.Resources.PARAGON_BLOK, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = MsgBoxResult.No Then
                 Exit Sub
             End If
 
