@@ -19,7 +19,6 @@ Module modLoyaltyMojCaffe
         Dim mBrRacuna As Int64
         Dim mMT, mKasa As Integer
         Dim mPars As String
-        Dim mResult As String
         Try
 
             ' The amount is recomputed from RacuniS lines other than vrsta 9 as kolicina*mpc less
@@ -46,9 +45,7 @@ Module modLoyaltyMojCaffe
             ' "2025-02-07 14:07:09|125|3|2|18.50".
             mPars = Format(mDatumSat, "yyyy-MM-dd HH:mm:ss") & "|" & mBrRacuna.ToString & "|" & mMT.ToString & "|" & _
                     mKasa.ToString & "|" & Replace(mIznos.ToString, ",", ".")
-            mResult = GetPBIC(mPars)
-
-            Return mResult
+            Return GetPBIC(mPars)
         Catch ex As Exception
             Return ""
         End Try
