@@ -70,8 +70,7 @@ Public Class frmPremjestajOdabir
                 & " Order by Narudzbe.Stol"
             End If
 
-            Dim dtDostave As DataTable = SelectResult(strSql, False, Nothing)
-            dgv1.DataSource = dtDostave
+            dgv1.DataSource = SelectResult(strSql, False, Nothing)
             ' No row starts selected, so mGostOdabran stays False until the user clicks a row.
             dgv1.ClearSelection()
             txtNum.Clear()
