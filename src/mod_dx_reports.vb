@@ -35,8 +35,7 @@ Module mod_dx_reports
             ' "<AssemblyName>.rpt1". A name that already has a namespace still gets the prefix.
             ' Type.GetType with a name that is not assembly-qualified only searches the calling
             ' assembly and mscorlib.
-            Dim t As Type = Type.GetType(My.Application.Info.AssemblyName + "." + naziv_izvjestaja)
-            rpt = CType(Activator.CreateInstance(t), DevExpress.XtraReports.UI.XtraReport)
+            rpt = CType(Activator.CreateInstance(Type.GetType(My.Application.Info.AssemblyName + "." + naziv_izvjestaja)), DevExpress.XtraReports.UI.XtraReport)
         Catch ex As Exception
             rpt = Nothing
         End Try
