@@ -214,14 +214,14 @@ Module mod_MOLcard
     ''' that were not stored; the caller goes on.
     ''' </summary>
     Public Sub Spremi_Neuspjesno_Poslan_MOL_Br_RN(ByVal MOL_broj_transakcije As Integer, ByVal MOL_BrRN As Integer)
-        Dim x As String = ""
+        Dim SqlUpit As String = ""
         Dim myCommand As New SqlCommand
         myCommand.Connection = myConnection
         myCommand.Transaction = mTransaction
         myCommand.CommandTimeout = 0
         Try
-            x = "INSERT INTO MolNeuspjesnoPoslaniBrRN (BrojTransakcije,BrojRN) VALUES (" & MOL_broj_transakcije & ", " & MOL_BrRN & ")"
-            myCommand.CommandText = x
+            SqlUpit = "INSERT INTO MolNeuspjesnoPoslaniBrRN (BrojTransakcije,BrojRN) VALUES (" & MOL_broj_transakcije & ", " & MOL_BrRN & ")"
+            myCommand.CommandText = SqlUpit
             myCommand.ExecuteNonQuery()
         Catch ex As Exception
             moj_msgbox("MOL transakcija " & MOL_broj_transakcije & ", račun " & MOL_BrRN & vbLf & ex.Message, "MOL", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -231,14 +231,14 @@ Module mod_MOLcard
     ''' Deletes every stored row for this transaction, including duplicates.
     ''' </summary>
     Public Sub Izbrisi_Neuspjesno_Poslan_MOL_Br_RN(ByVal Br_Transakcije As Integer)
-        Dim x As String = ""
+        Dim SqlUpit As String = ""
         Dim myCommand As New SqlCommand
         myCommand.Connection = myConnection
         myCommand.Transaction = mTransaction
         myCommand.CommandTimeout = 0
         Try
-            x = "DELETE FROM MolNeuspjesnoPoslaniBrRN WHERE BrojTransakcije = " & Br_Transakcije
-            myCommand.CommandText = x
+            SqlUpit = "DELETE FROM MolNeuspjesnoPoslaniBrRN WHERE BrojTransakcije = " & Br_Transakcije
+            myCommand.CommandText = SqlUpit
             myCommand.ExecuteNonQuery()
         Catch ex As Exception
         End Try
