@@ -378,7 +378,7 @@ Module modPOSDisplay
                         If GetSetting(myEXEname, "Param", "POSDisplayPort", "0") = "11" Then
                             Try
                                 OpenUSBpd()
-                                Dim Muduli As String = ""
+                                Dim TekstReda As String = ""
 
                                 ' The two buffers differ only in their last byte. One is written
                                 ' before each row.
@@ -400,13 +400,13 @@ Module modPOSDisplay
 
                                 ' The second row is written first, after USBBuffer1. The first row
                                 ' follows, after USBBuffer2.
-                                Muduli = Linija2
+                                TekstReda = Linija2
                                 mWritePD(USBBuffer1, USBBuffer1.Length)
-                                mWritePD(Muduli, Muduli.Length)
+                                mWritePD(TekstReda, TekstReda.Length)
 
-                                Muduli = Poruka
+                                TekstReda = Poruka
                                 mWritePD(USBBuffer2, USBBuffer2.Length)
-                                mWritePD(Muduli, Muduli.Length)
+                                mWritePD(TekstReda, TekstReda.Length)
                                 ' If any earlier call throws, this line is skipped and the handle
                                 ' stays open until the next OpenUSBpd.
                                 CloseUSBpd()
