@@ -63,7 +63,7 @@ Module modPOSDisplay
             If (GetSetting(myEXEname, "Param", "TipPOSDisplay", "0") = "0") Then
 
                 Try
-                    Dim Poruka As String = ""
+                    Dim Linija1 As String = ""
 
                     Dim Linija2 As String = ""
 
@@ -233,7 +233,7 @@ Module modPOSDisplay
 
                         ' These are converted after counting, so the padding below matches the
                         ' digits that TockaZarezDisplay leaves.
-                        Poruka = TockaZarezDisplay(Cijena)
+                        Linija1 = TockaZarezDisplay(Cijena)
                         Linija2 = TockaZarezDisplay(Iznos)
                         Dim Linija3 As String = TockaZarezDisplay(Kolicina)
 
@@ -242,7 +242,7 @@ Module modPOSDisplay
                         ' trailing spaces. A count larger than the width adds no padding and
                         ' nothing is cut.
                         For rbrTekst = 1 To 7 - ZarezCijena
-                            Poruka += " "
+                            Linija1 += " "
                         Next
                         For rbrTekst = 1 To 7 - ZarezIznos
                             Linija2 = " " & Linija2
@@ -253,7 +253,7 @@ Module modPOSDisplay
 
                         ' 7 + "x" + 4 + " " + 7 = 20 columns. Example: price 12,50, quantity 2,
                         ' total 25,00 gives "12,50   x   2   25,00" as displayed.
-                        Poruka = Poruka & "x" & Linija3 & " " & Linija2
+                        Linija1 = Linija1 & "x" & Linija3 & " " & Linija2
 
                         ' Mid cuts and PadRight fills, so the second row is always exactly 20
                         ' characters.
@@ -292,33 +292,33 @@ Module modPOSDisplay
                             Linija2 = " " & Linija2
                         Next
 
-                        Poruka = Linija2
+                        Linija1 = Linija2
 
                         Linija2 = Mid(TekstDrugiRed, 1, 20).PadRight(20, " ")
 
                     ElseIf Cijena = "" And Iznos = "" And Kolicina = "" Then
-                        Poruka = Mid(TekstPrviRed, 1, 20).PadRight(20, " ")
+                        Linija1 = Mid(TekstPrviRed, 1, 20).PadRight(20, " ")
                         Linija2 = Mid(TekstDrugiRed, 1, 20).PadRight(20, " ")
                     End If
 
                     ' This covers argument mixes that match no layout. The device still gets two
                     ' full 20-character rows, so stale text is overwritten.
-                    If Poruka = "" Then Poruka = "                    "
+                    If Linija1 = "" Then Linija1 = "                    "
                     If Linija2 = "" Then Linija2 = "                    "
 
                     ' This runs after the code mapping above, so in the free text it only changes
                     ' letters the mapping left in place. In practice that means the USB route.
                     If GetSetting(myEXEname, "Param", "POSDisplayReplaceHRSlova", "0") = "1" Then
-                        Poruka = Replace(Poruka, "Š", "S")
-                        Poruka = Replace(Poruka, "Đ", "D")
-                        Poruka = Replace(Poruka, "Č", "C")
-                        Poruka = Replace(Poruka, "Ć", "C")
-                        Poruka = Replace(Poruka, "Ž", "Z")
-                        Poruka = Replace(Poruka, "š", "s")
-                        Poruka = Replace(Poruka, "đ", "d")
-                        Poruka = Replace(Poruka, "č", "c")
-                        Poruka = Replace(Poruka, "ć", "c")
-                        Poruka = Replace(Poruka, "ž", "z")
+                        Linija1 = Replace(Linija1, "Š", "S")
+                        Linija1 = Replace(Linija1, "Đ", "D")
+                        Linija1 = Replace(Linija1, "Č", "C")
+                        Linija1 = Replace(Linija1, "Ć", "C")
+                        Linija1 = Replace(Linija1, "Ž", "Z")
+                        Linija1 = Replace(Linija1, "š", "s")
+                        Linija1 = Replace(Linija1, "đ", "d")
+                        Linija1 = Replace(Linija1, "č", "c")
+                        Linija1 = Replace(Linija1, "ć", "c")
+                        Linija1 = Replace(Linija1, "ž", "z")
 
                         Linija2 = Replace(Linija2, "Š", "S")
                         Linija2 = Replace(Linija2, "Đ", "D")
@@ -334,7 +334,7 @@ Module modPOSDisplay
 
                     ' Runs last, so it also uppercases the ASCII replacements made just above.
                     If GetSetting(myEXEname, "Param", "POSDisplayVelikaSlova", "0") = "1" Then
-                        Poruka = UCase(Poruka)
+                        Linija1 = UCase(Linija1)
                         Linija2 = UCase(Linija2)
                     End If
 
@@ -357,10 +357,10 @@ Module modPOSDisplay
                             ' In OPOS the last argument is the text attribute: 1 blinks and 0
                             ' shows plain text.
                             If Blink Then
-                                .DisplayTextAt(1, 0, Poruka, 1)
+                                .DisplayTextAt(1, 0, Linija1, 1)
                                 .DisplayTextAt(2, 0, Linija2, 1)
                             Else
-                                .DisplayTextAt(1, 0, Poruka, 0)
+                                .DisplayTextAt(1, 0, Linija1, 0)
                                 .DisplayTextAt(2, 0, Linija2, 0)
                             End If
                             Finally
@@ -404,7 +404,7 @@ Module modPOSDisplay
                                 mWritePD(USBBuffer1, USBBuffer1.Length)
                                 mWritePD(TekstReda, TekstReda.Length)
 
-                                TekstReda = Poruka
+                                TekstReda = Linija1
                                 mWritePD(USBBuffer2, USBBuffer2.Length)
                                 mWritePD(TekstReda, TekstReda.Length)
                                 ' If any earlier call throws, this line is skipped and the handle
@@ -438,11 +438,11 @@ Module modPOSDisplay
                                 ' the text. Both rows go in one 40-character write, so the wrap to
                                 ' row two depends on each row being exactly 20.
                                 If Blink Then
-                                    port.WriteLine(Poruka & Linija2)
+                                    port.WriteLine(Linija1 & Linija2)
                                     port.WriteLine(Chr(31) + "E" & Chr(9))
                                 Else
                                     port.WriteLine(Chr(31) + "E" & Chr(0))
-                                    port.WriteLine(Poruka & Linija2)
+                                    port.WriteLine(Linija1 & Linija2)
 
                                 End If
                                 port.Close()
@@ -451,8 +451,7 @@ Module modPOSDisplay
                     End If
 
                 Catch ex As Exception
-                    ' The local Poruka string was declared inside Try and is out of scope in
-                    ' Catch. This name refers to another member, called with the resource message.
+                    ' Poruka is the shared message routine, called with the resource message.
                     ' The exception is not passed to the caller.
                     Poruka(My.Resources.GREŠKA_PRI_ISPISU_PODATAKA_NA_)
                 End Try
@@ -463,7 +462,7 @@ Module modPOSDisplay
                 If (GetSetting(myEXEname, "Param", "TipPOSDisplay", "0") = "1") Then
 
                     Try
-                        Dim Poruka As String = ""
+                        Dim Linija1 As String = ""
 
                         Dim Linija2 As String = ""
 
@@ -510,7 +509,7 @@ Module modPOSDisplay
                                 Linija1Kolicina = " " & Linija1Kolicina
                             Next
 
-                            Poruka = Linija1Cijena & " x " & Linija1Kolicina
+                            Linija1 = Linija1Cijena & " x " & Linija1Kolicina
                             Linija2 = Mid(TekstDrugiRed, 1, 20).PadRight(20, " ")
 
                         ElseIf Cijena = "" And Iznos <> "" And Kolicina = "" Then
@@ -521,29 +520,29 @@ Module modPOSDisplay
                             For rbr = 1 To 20 - Len(Linija1Iznos)
                                 Linija1Iznos = " " & Linija1Iznos
                             Next
-                            Poruka = Linija1Iznos
+                            Linija1 = Linija1Iznos
                             Linija2 = Mid(TekstDrugiRed, 1, 20).PadRight(20, " ")
 
                         ElseIf Cijena = "" And Iznos = "" And Kolicina = "" Then
-                            Poruka = Mid(TekstPrviRed, 1, 20).PadRight(20, " ")
+                            Linija1 = Mid(TekstPrviRed, 1, 20).PadRight(20, " ")
                             Linija2 = Mid(TekstDrugiRed, 1, 20).PadRight(20, " ")
 
                         End If
 
-                        If Poruka = "" Then Poruka = "                    "
+                        If Linija1 = "" Then Linija1 = "                    "
                         If Linija2 = "" Then Linija2 = "                    "
 
                         If GetSetting(myEXEname, "Param", "POSDisplayReplaceHRSlova", "0") = "1" Then
-                            Poruka = Replace(Poruka, "Š", "S")
-                            Poruka = Replace(Poruka, "Đ", "D")
-                            Poruka = Replace(Poruka, "Č", "C")
-                            Poruka = Replace(Poruka, "Ć", "C")
-                            Poruka = Replace(Poruka, "Ž", "Z")
-                            Poruka = Replace(Poruka, "š", "s")
-                            Poruka = Replace(Poruka, "đ", "d")
-                            Poruka = Replace(Poruka, "č", "c")
-                            Poruka = Replace(Poruka, "ć", "c")
-                            Poruka = Replace(Poruka, "ž", "z")
+                            Linija1 = Replace(Linija1, "Š", "S")
+                            Linija1 = Replace(Linija1, "Đ", "D")
+                            Linija1 = Replace(Linija1, "Č", "C")
+                            Linija1 = Replace(Linija1, "Ć", "C")
+                            Linija1 = Replace(Linija1, "Ž", "Z")
+                            Linija1 = Replace(Linija1, "š", "s")
+                            Linija1 = Replace(Linija1, "đ", "d")
+                            Linija1 = Replace(Linija1, "č", "c")
+                            Linija1 = Replace(Linija1, "ć", "c")
+                            Linija1 = Replace(Linija1, "ž", "z")
 
                             Linija2 = Replace(Linija2, "Š", "S")
                             Linija2 = Replace(Linija2, "Đ", "D")
@@ -559,7 +558,7 @@ Module modPOSDisplay
 
 
                         If GetSetting(myEXEname, "Param", "POSDisplayVelikaSlova", "0") = "1" Then
-                            Poruka = UCase(Poruka)
+                            Linija1 = UCase(Linija1)
                             Linija2 = UCase(Linija2)
                         End If
 
@@ -576,11 +575,11 @@ Module modPOSDisplay
                             If Blink Then
                                 ' The second row is sent before the first row here, the reverse of
                                 ' types 0 and 2.
-                                port.WriteLine(Linija2 & Poruka)
+                                port.WriteLine(Linija2 & Linija1)
                                 port.WriteLine(Chr(31) + "E" & Chr(9))
                             Else
                                 port.WriteLine(Chr(31) + "E" & Chr(0))
-                                port.WriteLine(Linija2 & Poruka)
+                                port.WriteLine(Linija2 & Linija1)
 
                             End If
 
@@ -967,7 +966,7 @@ Module modPOSDisplay
                                 End With
 
                             Catch ex As Exception
-                                ' Same out-of-scope Poruka reporting as in type 0.
+                                ' Same Poruka reporting as in type 0.
                                 Poruka(My.Resources.GREŠKA_PRI_ISPISU_PODATAKA_NA_)
                             End Try
                         End If
@@ -987,7 +986,7 @@ Module modPOSDisplay
             Try
 
 
-                Dim Poruka As String = ""
+                Dim Linija1 As String = ""
 
                 Dim Linija2 As String = ""
 
@@ -1124,12 +1123,12 @@ Module modPOSDisplay
                             ZarezKolicina = Len(Kolicina)
                         End If
 
-                        Poruka = TockaZarezDisplay(Cijena)
+                        Linija1 = TockaZarezDisplay(Cijena)
                         Linija2 = TockaZarezDisplay(Iznos)
                         Dim Linija3 As String = TockaZarezDisplay(Kolicina)
 
                         For rbrTekst = 1 To 7 - ZarezCijena
-                            Poruka += " "
+                            Linija1 += " "
                         Next
                         For rbrTekst = 1 To 7 - ZarezIznos
                             Linija2 = " " & Linija2
@@ -1138,7 +1137,7 @@ Module modPOSDisplay
                             Linija3 = " " & Linija3
                         Next
 
-                        Poruka = Poruka & "x" & Linija3 & " " & Linija2
+                        Linija1 = Linija1 & "x" & Linija3 & " " & Linija2
 
                         Linija2 = Mid(TekstDrugiRed, 1, 20).PadRight(20, " ")
 
@@ -1173,30 +1172,30 @@ Module modPOSDisplay
                             Linija2 = " " & Linija2
                         Next
 
-                        Poruka = Linija2
+                        Linija1 = Linija2
 
                         Linija2 = Mid(TekstDrugiRed, 1, 20).PadRight(20, " ")
 
                     ElseIf Cijena = "" And Iznos = "" And Kolicina = "" Then
-                        Poruka = Mid(TekstPrviRed, 1, 20).PadRight(20, " ")
+                        Linija1 = Mid(TekstPrviRed, 1, 20).PadRight(20, " ")
                         Linija2 = Mid(TekstDrugiRed, 1, 20).PadRight(20, " ")
                     End If
 
-                    If Poruka = "" Then Poruka = "                    "
+                    If Linija1 = "" Then Linija1 = "                    "
                     If Linija2 = "" Then Linija2 = "                    "
 
 
                     If GetSetting(myEXEname, "Param", "POSDisplayReplaceHRSlova", "0") = "1" Then
-                        Poruka = Replace(Poruka, "Š", "S")
-                        Poruka = Replace(Poruka, "Đ", "D")
-                        Poruka = Replace(Poruka, "Č", "C")
-                        Poruka = Replace(Poruka, "Ć", "C")
-                        Poruka = Replace(Poruka, "Ž", "Z")
-                        Poruka = Replace(Poruka, "š", "s")
-                        Poruka = Replace(Poruka, "đ", "d")
-                        Poruka = Replace(Poruka, "č", "c")
-                        Poruka = Replace(Poruka, "ć", "c")
-                        Poruka = Replace(Poruka, "ž", "z")
+                        Linija1 = Replace(Linija1, "Š", "S")
+                        Linija1 = Replace(Linija1, "Đ", "D")
+                        Linija1 = Replace(Linija1, "Č", "C")
+                        Linija1 = Replace(Linija1, "Ć", "C")
+                        Linija1 = Replace(Linija1, "Ž", "Z")
+                        Linija1 = Replace(Linija1, "š", "s")
+                        Linija1 = Replace(Linija1, "đ", "d")
+                        Linija1 = Replace(Linija1, "č", "c")
+                        Linija1 = Replace(Linija1, "ć", "c")
+                        Linija1 = Replace(Linija1, "ž", "z")
 
                         Linija2 = Replace(Linija2, "Š", "S")
                         Linija2 = Replace(Linija2, "Đ", "D")
@@ -1211,17 +1210,17 @@ Module modPOSDisplay
                     End If
 
                     If GetSetting(myEXEname, "Param", "POSDisplayVelikaSlova", "0") = "1" Then
-                        Poruka = UCase(Poruka)
+                        Linija1 = UCase(Linija1)
                         Linija2 = UCase(Linija2)
                     End If
 
                     ' Same blink order as PosDisp: text then blink on, or blink off then text.
                     If Blink Then
-                        port.WriteLine(Poruka & Linija2)
+                        port.WriteLine(Linija1 & Linija2)
                         port.WriteLine(Chr(31) + "E" & Chr(9))
                     Else
                         port.WriteLine(Chr(31) + "E" & Chr(0))
-                        port.WriteLine(Poruka & Linija2)
+                        port.WriteLine(Linija1 & Linija2)
 
                     End If
 
@@ -1229,8 +1228,8 @@ Module modPOSDisplay
                 End Using
 
             Catch ex As Exception
-                ' Errors are reported through the other Poruka member and are not passed to the
-                ' caller.
+                ' Errors are reported through the Poruka message routine and are not passed to
+                ' the caller.
                 Poruka(My.Resources.GREŠKA_PRI_ISPISU_PODATAKA_NA_)
             End Try
         End If
