@@ -65,8 +65,8 @@ Public Class frmPremjestaj_1024
     Private Sub frmPremjestaj_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The guest panel shows only when the setting is on and a guest or partner ID is nonzero.
         ' The caller must set both NumericUpDown values before the form loads.
-        Dim UnesiGostaIFrizera As Boolean = GetSetting(myEXEname, "Param", "GostSpavaKodDrugoga", "0") = "1" And (Not (nudIDGosta.Value = 0) Or Not (nudIDPartnera.Value = 0))
-        If UnesiGostaIFrizera Then
+        Dim PrikaziGostaSpavaKodDrugoga As Boolean = GetSetting(myEXEname, "Param", "GostSpavaKodDrugoga", "0") = "1" And (Not (nudIDGosta.Value = 0) Or Not (nudIDPartnera.Value = 0))
+        If PrikaziGostaSpavaKodDrugoga Then
             pnlGostSpavaKodDrugoga.Visible = True
         Else
             pnlGostSpavaKodDrugoga.Visible = False
@@ -204,10 +204,10 @@ Public Class frmPremjestaj_1024
         ' completely empty.
         If dgvNaNovomStolu.Rows.Count = 0 Then Exit Sub
 
-        Dim i, j, k, IDZ As Integer
+        Dim i, j, IDOperatera, IDZ As Integer
         Dim MasivPodataka(7) As Object
-        Dim li As Long
-        Dim bl As Boolean
+        Dim NoviID As Long
+        Dim IzvorOstaje As Boolean
         'provjera
         Dim br, x As Integer
         Dim NoviStol, StariStol As Integer
@@ -254,9 +254,9 @@ Public Class frmPremjestaj_1024
         ' Moved rows take the operator of a row already on the new table, or the current user when
         ' that table is empty.
         If dt2.Rows.Count = 0 Then
-            k = myID
+            IDOperatera = myID
         Else
-            k = dt2.Rows(0).Item("Operater")
+            IDOperatera = dt2.Rows(0).Item("Operater")
         End If
 
         ' The GostiPartneri write and both lookups above happen before this transaction starts and
@@ -274,15 +274,15 @@ Public Class frmPremjestaj_1024
                     ' Copies the source row in SQL by its ID and overrides Stol, BrojNarudzbe,
                     ' BrStavke, Operater and Kolicina. Kolicina comes from the grid, so a partial
                     ' quantity is written. The comma becomes a dot so that 0,5 is sent as 0.5.
-                    Dim s As String = " INSERT INTO [dbo].[Narudzbe] " & "([MT],[Kasa],[Stol],[BrojNarudzbe],[BrStavke],[Vrijeme],[Operater],[Tanjur],[IDArtikla],[Naziv],[Kolicina],[Cijena],[Vrsta]" & ",[Printer] ,[PDV],[PP],[Ispisano],[OmanFax],[Fax_J],[OpcijaIDGrupe1],[OpcijaID1],[OpcijaIDGrupe2],[OpcijaID2],[OpcijaIDGrupe3],[OpcijaID3] " & ",[OpcijaIDGrupe4],[OpcijaID4],[OpcijaIDGrupe5],[OpcijaID5],[IDRacuna],[UpdateID],[Stolica],[Ambalaza],[Status],[Fax],[Dostava] " & ",[VrstaCijene],[NazivAkcije],[ID_HH],[Popust],[IDVeza],[VrijemeKucanja],[Predracun],[Opis1],[Opis2],[Opis3],[Opis4],[Opis5],[RBNar],[IDKonobar]) " & "(Select MT,Kasa," & NoviStol & " as Stol," & IDZ & " as BrojNarudzbe," & i & " as BrStavke, Vrijeme," & k & " as Operater,Tanjur,IDArtikla,Naziv," & Replace(dgvNaNovomStolu.Rows(j).Cells("Kolicina1").Value, ",", ".") & " as Kolicina,Cijena,Vrsta,Printer,PDV,PP,Ispisano,OmanFax," & " Fax_J,OpcijaIDGrupe1,OpcijaID1,OpcijaIDGrupe2,OpcijaID2,OpcijaIDGrupe3,OpcijaID3,OpcijaIDGrupe4,OpcijaID4,OpcijaIDGrupe5,OpcijaID5," & " IDRacuna,UpdateID,Stolica,Ambalaza,Status,Fax,Dostava,VrstaCijene,NazivAkcije,ID_HH,Popust,IDVeza,VrijemeKucanja,Predracun," & " Opis1,Opis2,Opis3,Opis4,Opis5,RBNar,IDKonobar" & " from Narudzbe where ID=" & dgvNaNovomStolu.Rows(j).Cells("ID1").Value & "); " & "SELECT ID FROM Narudzbe WHERE (ID = SCOPE_IDENTITY())"
+                    Dim s As String = " INSERT INTO [dbo].[Narudzbe] " & "([MT],[Kasa],[Stol],[BrojNarudzbe],[BrStavke],[Vrijeme],[Operater],[Tanjur],[IDArtikla],[Naziv],[Kolicina],[Cijena],[Vrsta]" & ",[Printer] ,[PDV],[PP],[Ispisano],[OmanFax],[Fax_J],[OpcijaIDGrupe1],[OpcijaID1],[OpcijaIDGrupe2],[OpcijaID2],[OpcijaIDGrupe3],[OpcijaID3] " & ",[OpcijaIDGrupe4],[OpcijaID4],[OpcijaIDGrupe5],[OpcijaID5],[IDRacuna],[UpdateID],[Stolica],[Ambalaza],[Status],[Fax],[Dostava] " & ",[VrstaCijene],[NazivAkcije],[ID_HH],[Popust],[IDVeza],[VrijemeKucanja],[Predracun],[Opis1],[Opis2],[Opis3],[Opis4],[Opis5],[RBNar],[IDKonobar]) " & "(Select MT,Kasa," & NoviStol & " as Stol," & IDZ & " as BrojNarudzbe," & i & " as BrStavke, Vrijeme," & IDOperatera & " as Operater,Tanjur,IDArtikla,Naziv," & Replace(dgvNaNovomStolu.Rows(j).Cells("Kolicina1").Value, ",", ".") & " as Kolicina,Cijena,Vrsta,Printer,PDV,PP,Ispisano,OmanFax," & " Fax_J,OpcijaIDGrupe1,OpcijaID1,OpcijaIDGrupe2,OpcijaID2,OpcijaIDGrupe3,OpcijaID3,OpcijaIDGrupe4,OpcijaID4,OpcijaIDGrupe5,OpcijaID5," & " IDRacuna,UpdateID,Stolica,Ambalaza,Status,Fax,Dostava,VrstaCijene,NazivAkcije,ID_HH,Popust,IDVeza,VrijemeKucanja,Predracun," & " Opis1,Opis2,Opis3,Opis4,Opis5,RBNar,IDKonobar" & " from Narudzbe where ID=" & dgvNaNovomStolu.Rows(j).Cells("ID1").Value & "); " & "SELECT ID FROM Narudzbe WHERE (ID = SCOPE_IDENTITY())"
                     sqlcommand.CommandText = s
-                    ' The trailing SELECT returns the new row's ID (SCOPE_IDENTITY). li then ties
+                    ' The trailing SELECT returns the new row's ID (SCOPE_IDENTITY). NoviID then ties
                     ' the menu and cook copies to that new row.
-                    li = sqlcommand.ExecuteScalar
+                    NoviID = sqlcommand.ExecuteScalar
 
-                    ' Menu lines are keyed by the Narudzbe row ID, so the copies get li as their
+                    ' Menu lines are keyed by the Narudzbe row ID, so the copies get NoviID as their
                     ' ID.
-                    s = " INSERT INTO [dbo].[NarudzbeMenu] " & "([MT],[Kasa],[Stol],[BrojNarudzbe],[BrStavkeNarudzbe],[BrStavkeMenu],[IDMenu],[IDArtikla],[Kolicina],[Grupa],[PDVID],[PPID],[ID]) " & "(Select MT,Kasa," & NoviStol & " as Stol," & IDZ & " as BrojNarudzbe," & i & " as BrStavkeNarudzbe,BrStavkeMenu," & " IDMenu,IDArtikla,Kolicina,Grupa,PDVID,PPID," & li & " as ID from NarudzbeMenu where ID=" & dgvNaNovomStolu.Rows(j).Cells("ID1").Value & ")"
+                    s = " INSERT INTO [dbo].[NarudzbeMenu] " & "([MT],[Kasa],[Stol],[BrojNarudzbe],[BrStavkeNarudzbe],[BrStavkeMenu],[IDMenu],[IDArtikla],[Kolicina],[Grupa],[PDVID],[PPID],[ID]) " & "(Select MT,Kasa," & NoviStol & " as Stol," & IDZ & " as BrojNarudzbe," & i & " as BrStavkeNarudzbe,BrStavkeMenu," & " IDMenu,IDArtikla,Kolicina,Grupa,PDVID,PPID," & NoviID & " as ID from NarudzbeMenu where ID=" & dgvNaNovomStolu.Rows(j).Cells("ID1").Value & ")"
                     sqlcommand.CommandText = s
                     sqlcommand.ExecuteNonQuery()
 
@@ -290,11 +290,11 @@ Public Class frmPremjestaj_1024
                     ' updates below check the same setting.
                     If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
 
-                        s = " INSERT INTO [dbo].[NarudzbeCook] " & "([MT],[Kasa],[Stol],[BrojNarudzbe],[BrStavke],[Vrijeme],[Operater],[Tanjur],[IDArtikla],[Naziv],[Kolicina],[Cijena], " & "[Vrsta],[Printer],[PDV],[PP],[Ispisano],[OmanFax],[Fax_J],[OpcijaIDGrupe1],[OpcijaID1],[OpcijaIDGrupe2],[OpcijaID2], " & "[OpcijaIDGrupe3],[OpcijaID3],[OpcijaIDGrupe4],[OpcijaID4],[OpcijaIDGrupe5],[OpcijaID5],[IDRacuna],[UpdateID], " & "[Stolica],[Ambalaza],[Status],[Fax],[Dostava],[ID],[IDVeza],[VrijemePripreme],[VrijemeBrisanja],[VrijemeKucanja],[IDKonobar]) " & "(Select MT,Kasa," & NoviStol & " as Stol," & IDZ & " as BrojNarudzbe," & i & " as BrStavke,Vrijeme," & k & " as Operater,Tanjur,IDArtikla,Naziv," & Replace(dgvNaNovomStolu.Rows(j).Cells("Kolicina1").Value, ",", ".") & " as Kolicina,Cijena,Vrsta,Printer,PDV,PP,Ispisano,OmanFax," & " Fax_J,OpcijaIDGrupe1,OpcijaID1,OpcijaIDGrupe2,OpcijaID2,OpcijaIDGrupe3,OpcijaID3,OpcijaIDGrupe4,OpcijaID4,OpcijaIDGrupe5,OpcijaID5,IDRacuna,UpdateID," & " Stolica,Ambalaza,Status,Fax,Dostava," & li & " as ID,IDVeza,VrijemePripreme,VrijemeBrisanja,VrijemeKucanja,IDKonobar" & " from NarudzbeCook where ID=" & dgvNaNovomStolu.Rows(j).Cells("ID1").Value & ")"
+                        s = " INSERT INTO [dbo].[NarudzbeCook] " & "([MT],[Kasa],[Stol],[BrojNarudzbe],[BrStavke],[Vrijeme],[Operater],[Tanjur],[IDArtikla],[Naziv],[Kolicina],[Cijena], " & "[Vrsta],[Printer],[PDV],[PP],[Ispisano],[OmanFax],[Fax_J],[OpcijaIDGrupe1],[OpcijaID1],[OpcijaIDGrupe2],[OpcijaID2], " & "[OpcijaIDGrupe3],[OpcijaID3],[OpcijaIDGrupe4],[OpcijaID4],[OpcijaIDGrupe5],[OpcijaID5],[IDRacuna],[UpdateID], " & "[Stolica],[Ambalaza],[Status],[Fax],[Dostava],[ID],[IDVeza],[VrijemePripreme],[VrijemeBrisanja],[VrijemeKucanja],[IDKonobar]) " & "(Select MT,Kasa," & NoviStol & " as Stol," & IDZ & " as BrojNarudzbe," & i & " as BrStavke,Vrijeme," & IDOperatera & " as Operater,Tanjur,IDArtikla,Naziv," & Replace(dgvNaNovomStolu.Rows(j).Cells("Kolicina1").Value, ",", ".") & " as Kolicina,Cijena,Vrsta,Printer,PDV,PP,Ispisano,OmanFax," & " Fax_J,OpcijaIDGrupe1,OpcijaID1,OpcijaIDGrupe2,OpcijaID2,OpcijaIDGrupe3,OpcijaID3,OpcijaIDGrupe4,OpcijaID4,OpcijaIDGrupe5,OpcijaID5,IDRacuna,UpdateID," & " Stolica,Ambalaza,Status,Fax,Dostava," & NoviID & " as ID,IDVeza,VrijemePripreme,VrijemeBrisanja,VrijemeKucanja,IDKonobar" & " from NarudzbeCook where ID=" & dgvNaNovomStolu.Rows(j).Cells("ID1").Value & ")"
                         sqlcommand.CommandText = s
                         sqlcommand.ExecuteNonQuery()
 
-                        s = " INSERT INTO [dbo].[NarudzbeMenuCook] " & "([MT],[Kasa],[Stol],[BrojNarudzbe],[BrStavkeNarudzbe],[BrStavkeMenu],[IDMenu],[IDArtikla],[Kolicina],[Grupa],[PDVID],[PPID],[ID]) " & "(Select MT,Kasa," & NoviStol & " as Stol," & IDZ & " as BrojNarudzbe," & i & " as BrStavkeNarudzbe,BrStavkeMenu,IDMenu," & " IDArtikla,Kolicina,Grupa,PDVID,PPID," & li & " as ID from NarudzbeMenuCook where ID=" & dgvNaNovomStolu.Rows(j).Cells("ID1").Value & ")"
+                        s = " INSERT INTO [dbo].[NarudzbeMenuCook] " & "([MT],[Kasa],[Stol],[BrojNarudzbe],[BrStavkeNarudzbe],[BrStavkeMenu],[IDMenu],[IDArtikla],[Kolicina],[Grupa],[PDVID],[PPID],[ID]) " & "(Select MT,Kasa," & NoviStol & " as Stol," & IDZ & " as BrojNarudzbe," & i & " as BrStavkeNarudzbe,BrStavkeMenu,IDMenu," & " IDArtikla,Kolicina,Grupa,PDVID,PPID," & NoviID & " as ID from NarudzbeMenuCook where ID=" & dgvNaNovomStolu.Rows(j).Cells("ID1").Value & ")"
                         sqlcommand.CommandText = s
                         sqlcommand.ExecuteNonQuery()
                     End If
@@ -307,20 +307,20 @@ Public Class frmPremjestaj_1024
                     ' moved, so the source row stays. The source also stays while a later
                     ' new-table row with the same ID has yet to be copied. Otherwise the whole row
                     ' moved and the source rows are deleted.
-                    bl = False
+                    IzvorOstaje = False
                     For tl = 0 To dgvNaStolu.RowCount - 1
                         If dgvNaNovomStolu.Rows(j).Cells("ID1").Value = dgvNaStolu.Rows(tl).Cells("ID").Value Then
-                            bl = True
+                            IzvorOstaje = True
                             Exit For
                         End If
                     Next
                     For tl = j + 1 To dgvNaNovomStolu.RowCount - 1
                         If dgvNaNovomStolu.Rows(j).Cells("ID1").Value = dgvNaNovomStolu.Rows(tl).Cells("ID1").Value Then
-                            bl = True
+                            IzvorOstaje = True
                             Exit For
                         End If
                     Next
-                    If bl = False Then
+                    If IzvorOstaje = False Then
                         s = "DELETE FROM Narudzbe where ID=" & dgvNaNovomStolu.Rows(j).Cells("ID1").Value
                         sqlcommand.CommandText = s
                         sqlcommand.ExecuteNonQuery()
@@ -413,14 +413,14 @@ Public Class frmPremjestaj_1024
                 ' only for rows with Ispisano = 0.
                 If fnParking Then
                     Dim dt_3 As DataTable
-                    Dim IspisiKuverte As Integer
+                    Dim BrojPrimjerakaKonzumacije As Integer
                     s1_3 = "Select SUM(Narudzbe.Kolicina * Narudzbe.cijena)-(SUM(Narudzbe.Kolicina * Narudzbe.cijena)* Narudzbe.Popust/100) as iznos, Narudzbe.Naziv, Narudzbe.Kolicina, Narudzbe.Cijena * (1-(Narudzbe.Popust/100)) as Cijena, Operateri.ImeOperatera from Narudzbe left join Operateri on Operateri.ID = Narudzbe.Operater where Narudzbe.MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Narudzbe.Kasa = " & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Narudzbe.Stol = " & NoviStol & " and Narudzbe.Ispisano = 0 group by Narudzbe.BrojNarudzbe, Narudzbe.BrStavke, Narudzbe.Naziv, Narudzbe.Kolicina, Narudzbe.Cijena, Operateri.ImeOperatera,Narudzbe.Popust order by Narudzbe.BrojNarudzbe, Narudzbe.BrStavke"
                     dt_3 = SelectResult(s1_3, False, Nothing)
                     If dt_3.Rows.Count > 0 Then
                         ' The copy count comes from a setting; a non-numeric value throws and ends
                         ' up in the Catch after both commits.
-                        IspisiKuverte = GetSetting(myEXEname, "Param", "PrimjerakaKonzumacije", "1")
-                        For i = 1 To IspisiKuverte
+                        BrojPrimjerakaKonzumacije = GetSetting(myEXEname, "Param", "PrimjerakaKonzumacije", "1")
+                        For i = 1 To BrojPrimjerakaKonzumacije
                             ' "Administrator" is used when the join finds no operator name.
                             IspisKonzumacijeParking(dt_3, NoviStol, IIf(IsDBNull(dt_3.Rows(0).Item("ImeOperatera")), "Administrator", dt_3.Rows(0).Item("ImeOperatera")))
                         Next
