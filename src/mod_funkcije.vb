@@ -123,16 +123,16 @@ Module mod_funkcije
                             Dim inventura_tr As Boolean = False
 
 
-                            Dim dd As DataTable = Nothing
+                            Dim tblPocetnaInventura As DataTable = Nothing
                             ' An existing opening inventory (BrInventure 0, VrstaInventure 1) is
                             ' looked up per storage type, U and T. Opening stock is created only
                             ' for a type that has none, so a repeated first opening does not
                             ' duplicate it.
-                            dd = SelectResult(" Select ID from InventuraG where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Godina=" & god & " and BrInventure = 0 and VrstaInventure=1 and VrstaSkladista='U'")
-                            If dd.Rows.Count > 0 Then inventura_ul = True
+                            tblPocetnaInventura = SelectResult(" Select ID from InventuraG where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Godina=" & god & " and BrInventure = 0 and VrstaInventure=1 and VrstaSkladista='U'")
+                            If tblPocetnaInventura.Rows.Count > 0 Then inventura_ul = True
 
-                            dd = SelectResult(" Select ID from InventuraG where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Godina=" & god & " and BrInventure = 0 and VrstaInventure=1 and VrstaSkladista='T'")
-                            If dd.Rows.Count > 0 Then inventura_tr = True
+                            tblPocetnaInventura = SelectResult(" Select ID from InventuraG where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Godina=" & god & " and BrInventure = 0 and VrstaInventure=1 and VrstaSkladista='T'")
+                            If tblPocetnaInventura.Rows.Count > 0 Then inventura_tr = True
 
                             If Not tihi_obracun Then poruka_radim(False, My.Resources.KREIRAM_POČETNO_STANJE_ZA & fiskalni_datum.Year & My.Resources._GODINU_PRIČEKAJTE)
                             ' Lets the busy message paint before the long stock creation.
@@ -205,13 +205,13 @@ Module mod_funkcije
                 ' free suffix .001 to .100. For example, with .001 and .002 present it is copied
                 ' to .003. If all hundred exist, the loop ends with the counter at 101.
                 If (Dir(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\PROMET_ARHIVA\" & GetSetting(myEXEname, "Param", "MT", "0") & "_" & fiskalni_datum.Year & "_" & Z + 1 & ".txt") <> "") Then
-                    Dim brojar_ob As Integer = 1
+                    Dim SufiksArhive As Integer = 1
                     For i As Integer = 1 To 100
-                        If (Dir(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\PROMET_ARHIVA\" & GetSetting(myEXEname, "Param", "MT", "0") & "_" & fiskalni_datum.Year & "_" & Z + 1 & ".txt." & brojar_ob.ToString.PadLeft(3, "0")) = "") Then Exit For
-                        brojar_ob += 1
+                        If (Dir(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\PROMET_ARHIVA\" & GetSetting(myEXEname, "Param", "MT", "0") & "_" & fiskalni_datum.Year & "_" & Z + 1 & ".txt." & SufiksArhive.ToString.PadLeft(3, "0")) = "") Then Exit For
+                        SufiksArhive += 1
                     Next
 
-                    FileCopy(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\PROMET_ARHIVA\" & GetSetting(myEXEname, "Param", "MT", "0") & "_" & fiskalni_datum.Year & "_" & Z + 1 & ".txt", GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\PROMET_ARHIVA\" & GetSetting(myEXEname, "Param", "MT", "0") & "_" & fiskalni_datum.Year & "_" & Z + 1 & ".txt." & brojar_ob.ToString.PadLeft(3, "0"))
+                    FileCopy(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\PROMET_ARHIVA\" & GetSetting(myEXEname, "Param", "MT", "0") & "_" & fiskalni_datum.Year & "_" & Z + 1 & ".txt", GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\PROMET_ARHIVA\" & GetSetting(myEXEname, "Param", "MT", "0") & "_" & fiskalni_datum.Year & "_" & Z + 1 & ".txt." & SufiksArhive.ToString.PadLeft(3, "0"))
                     ' The original is removed after the copy so that the next step starts an empty
                     ' file.
                     Kill(GetSetting(myEXEname, "Param", "PathFiskalniPrinter", "C:\T1994") & "\PROMET_ARHIVA\" & GetSetting(myEXEname, "Param", "MT", "0") & "_" & fiskalni_datum.Year & "_" & Z + 1 & ".txt")
@@ -431,23 +431,23 @@ Module mod_funkcije
             ' pročitaj sve prijave iz radnog dana 
 
             Try
-                Dim IDOper As DataTable = Nothing
+                Dim tblPrijavljeni As DataTable = Nothing
                 Dim tbl2 As DataTable = Nothing
                 ' Finds operators still signed in on this fiscal date; an Odjava of 1900-01-01
                 ' means no sign-out yet. Each one is signed out at the time of their last receipt
                 ' in this Z. Operators without a receipt stay signed in.
-                IDOper = SelectResult("Select IDOper from PrijavaOdjavaDjelatnika where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and FiskalniDatum='" & Format(DatumZBO(), "yyyy-MM-dd") & "' and Odjava = '" & Format(DateSerial(1900, 1, 1), "yyyy-MM-dd") & "' GROUP BY IDOper ORDER BY IDOper")
-                For i As Integer = 0 To IDOper.Rows.Count - 1
+                tblPrijavljeni = SelectResult("Select IDOper from PrijavaOdjavaDjelatnika where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and FiskalniDatum='" & Format(DatumZBO(), "yyyy-MM-dd") & "' and Odjava = '" & Format(DateSerial(1900, 1, 1), "yyyy-MM-dd") & "' GROUP BY IDOper ORDER BY IDOper")
+                For i As Integer = 0 To tblPrijavljeni.Rows.Count - 1
 
                     tbl2 = SelectResult(" SELECT DatumRacuna, Sat FROM MPRGlava " & _
                                            "WHERE ID in (SELECT MAX(ID) AS ID FROM MPRGlava " & _
-                                           " WHERE Operater = " & IDOper.Rows(i).Item("IDOper") & _
+                                           " WHERE Operater = " & tblPrijavljeni.Rows(i).Item("IDOper") & _
                                            " AND MT = " & GetSetting(myEXEname, "Param", "MT", "0") & _
                                            " AND Kasa = " & GetSetting(myEXEname, "Param", "BrKase", "0") & _
                                            " AND ZBO = " & Z & _
                                            " AND Godina = " & Year(DatumZBO()) & ")")
 
-                    If tbl2.Rows.Count > 0 Then PrijaviOdjaviDjelatnika(IDOper.Rows(i).Item("IDOper"), False, True, tbl2.Rows(0).Item("DatumRacuna") & " " & tbl2.Rows(0).Item("Sat"))
+                    If tbl2.Rows.Count > 0 Then PrijaviOdjaviDjelatnika(tblPrijavljeni.Rows(i).Item("IDOper"), False, True, tbl2.Rows(0).Item("DatumRacuna") & " " & tbl2.Rows(0).Item("Sat"))
                 Next
 
             Catch ex As Exception
