@@ -99,7 +99,7 @@ Public Class frm_rezervacije_stolova
     End Sub
     Private Sub DodajStol(ByVal mXPos As Integer, ByVal mYPos As Integer, ByVal mHeight As Integer, ByVal mWidth As Integer, ByVal IDSlike As Integer, ByVal BrStola As Integer)
 
-        Dim Sloboda As Boolean = True
+        Dim StolSlobodan As Boolean = True
 
         Dim datum As Date = Date.Now()
 
@@ -107,8 +107,8 @@ Public Class frm_rezervacije_stolova
         Dim cmd As SqlCommand
 
         Dim sSQL As String
-        Dim dtSlike As DataTable
-        Dim rez1 As DataTable = Nothing
+        Dim dtRezervacije As DataTable
+        Dim dtNazivStola As DataTable = Nothing
 
         Dim NazivStola As String
 
@@ -118,11 +118,11 @@ Public Class frm_rezervacije_stolova
         NazivStola = BrStola.ToString
 
 
-        rez1 = SelectResult("Select Naziv from StoloviNaziv_Def where MT=" & myMT & " and Kasa =" & myKasa & " and Stol=" & BrStola, False, Nothing)
+        dtNazivStola = SelectResult("Select Naziv from StoloviNaziv_Def where MT=" & myMT & " and Kasa =" & myKasa & " and Stol=" & BrStola, False, Nothing)
 
 
-        If rez1.Rows.Count > 0 Then
-            NazivStola = rez1.Rows(0).Item("Naziv")
+        If dtNazivStola.Rows.Count > 0 Then
+            NazivStola = dtNazivStola.Rows(0).Item("Naziv")
 
         End If
 
@@ -132,25 +132,25 @@ Public Class frm_rezervacije_stolova
         ' right then.
         sSQL = "select * from rezervacije where Stol=" & BrStola & " and datum <= '" & Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "HH:mm") & "' and datum_do >= '" & Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "HH:mm") & "'"
 
-        dtSlike = SelectResult(sSQL, False, Nothing)
+        dtRezervacije = SelectResult(sSQL, False, Nothing)
 
         cmd = New SqlCommand("", myConnection, mTransaction)
         'ako sto nema rezervaciju za odabrani datum/vrijeme
 
-        If dtSlike.Rows.Count = 0 Then
+        If dtRezervacije.Rows.Count = 0 Then
 
-            Sloboda = True
+            StolSlobodan = True
             MyControlArrayTM.AddNewButton(mXPos, mYPos, mHeight, mWidth, "", MyControlArrayTM.Count + 1)
 
             cmd.CommandText = "select SlikaPrazan from PlanStolovaSlike where ID=" & IDSlike
 
         Else 'ako sto ima rezervaciju za odabrani datum/vrijeme
 
-            datum = dtSlike.Rows(0).Item("datum_do")
+            datum = dtRezervacije.Rows(0).Item("datum_do")
 
 
-            Sloboda = False
-            MyControlArrayTM.AddNewButton(mXPos, mYPos, mHeight, mWidth, dtSlike.Rows(0).Item("naziv") & vbLf & Strings.Format(dtSlike.Rows(0).Item("datum"), "HH:mm") & vbLf & Strings.Format(dtSlike.Rows(0).Item("datum_do"), "HH:mm"), MyControlArrayTM.Count + 1)
+            StolSlobodan = False
+            MyControlArrayTM.AddNewButton(mXPos, mYPos, mHeight, mWidth, dtRezervacije.Rows(0).Item("naziv") & vbLf & Strings.Format(dtRezervacije.Rows(0).Item("datum"), "HH:mm") & vbLf & Strings.Format(dtRezervacije.Rows(0).Item("datum_do"), "HH:mm"), MyControlArrayTM.Count + 1)
 
             cmd.CommandText = "select SlikaPun from PlanStolovaSlike where ID=" & IDSlike
 
@@ -186,17 +186,17 @@ Public Class frm_rezervacije_stolova
         ' upcoming booking.
         sSQL = "select * from rezervacije where Stol=" & BrStola & " and datum >= '" & Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "HH:mm") & "' and datum <= '" & Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "23:59") & "' order by datum"
 
-        dtSlike = SelectResult(sSQL, False, Nothing)
+        dtRezervacije = SelectResult(sSQL, False, Nothing)
 
-        If dtSlike.Rows.Count > 0 Then
+        If dtRezervacije.Rows.Count > 0 Then
 
-            MyControlArrayTM.Item(MyControlArrayTM.Count - 1).Text = dtSlike.Rows(0).Item("naziv") & vbLf & Strings.Format(dtSlike.Rows(0).Item("datum"), "HH:mm") & vbLf & Strings.Format(dtSlike.Rows(0).Item("datum_do"), "HH:mm")
+            MyControlArrayTM.Item(MyControlArrayTM.Count - 1).Text = dtRezervacije.Rows(0).Item("naziv") & vbLf & Strings.Format(dtRezervacije.Rows(0).Item("datum"), "HH:mm") & vbLf & Strings.Format(dtRezervacije.Rows(0).Item("datum_do"), "HH:mm")
 
 
             ' Yellow marks a table whose next reservation starts more than 0 and at most 60
             ' minutes after the chosen time. With 18:00 chosen, a start at 18:45 gives 45 and
             ' 19:00 gives 60, both yellow; a start at exactly 18:00 gives 0 and stays transparent.
-            If (DateDiff(DateInterval.Minute, CDate(Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "HH:mm")), dtSlike.Rows(0).Item("Datum")) <= 60 And DateDiff(DateInterval.Minute, CDate(Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "HH:mm")), dtSlike.Rows(0).Item("Datum")) > 0) Then
+            If (DateDiff(DateInterval.Minute, CDate(Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "HH:mm")), dtRezervacije.Rows(0).Item("Datum")) <= 60 And DateDiff(DateInterval.Minute, CDate(Strings.Format(mCal.SelectionRange.Start, "yyyy-MM-dd ") & Strings.Format(time_picker.Value, "HH:mm")), dtRezervacije.Rows(0).Item("Datum")) > 0) Then
 
 
                 MyControlArrayTM.Item(MyControlArrayTM.Count - 1).BackColor = Color.Yellow
