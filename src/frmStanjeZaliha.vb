@@ -185,18 +185,18 @@ Public Class frmStanjeZaliha
 
     Private Sub btnIspis_Click(sender As System.Object, e As System.EventArgs) Handles btnIspis.Click
         Dim ODGOVOR As DialogResult
-        Dim BrojKopija As Boolean
+        Dim IspisNaA4 As Boolean
         ' Yes prints the A4 report, No prints on the receipt printer, and Cancel prints nothing.
-        ' BrojKopija holds only this A4 choice.
+        ' IspisNaA4 holds only this A4 choice.
         ODGOVOR = moj_msgbox(My.Resources.ISPIS_NA_A4, My.Resources.ODABIR_ISPISA, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
         If ODGOVOR = DialogResult.Yes Then
-            BrojKopija = True
+            IspisNaA4 = True
         ElseIf ODGOVOR = DialogResult.No Then
-            BrojKopija = False
+            IspisNaA4 = False
         Else
             Exit Sub
         End If
-        If BrojKopija = True Then
+        If IspisNaA4 = True Then
             poruka_radim(False, "", "")
             My.Application.DoEvents()
             Try
