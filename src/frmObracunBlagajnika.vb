@@ -26,7 +26,7 @@ Public Class frmObracunBlagajnika
     End Sub
 
     Private Sub frmObracunBlagajnika_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim dr As DataTable
+        Dim dtVrstePlacanja As DataTable
         Dim newDataRow(3) As Object
         Dim i As Integer
 
@@ -36,10 +36,10 @@ Public Class frmObracunBlagajnika
         Next i
 
         'dohvat podataka i postavljanje prikaza datagrida
-        dr = SelectResult("Select ID, Naziv, 0 as Iznos from VrstePlacanja where aktivno=1 order by ID", False, Nothing)
-        For i = 0 To dr.Rows.Count - 1
-            newDataRow(0) = dr.Rows(i).Item("ID")
-            newDataRow(1) = dr.Rows(i).Item("Naziv")
+        dtVrstePlacanja = SelectResult("Select ID, Naziv, 0 as Iznos from VrstePlacanja where aktivno=1 order by ID", False, Nothing)
+        For i = 0 To dtVrstePlacanja.Rows.Count - 1
+            newDataRow(0) = dtVrstePlacanja.Rows(i).Item("ID")
+            newDataRow(1) = dtVrstePlacanja.Rows(i).Item("Naziv")
             ' Every amount starts at 0 whatever the query returned.
             newDataRow(2) = 0
             DataGridView1.Rows.Add(newDataRow)
@@ -164,24 +164,24 @@ Public Class frmObracunBlagajnika
     Private Function ObracunNovcanika(MT As Long, Kasa As Long, Operater As Integer) As Long
         Dim myCommand As SqlCommand
         Dim SQLS As String = ""
-        Dim dr As DataTable
+        Dim dtZadnjiRB As DataTable
         Dim KeyField, RBr As Long
         Dim i As Integer
         Dim zaglavljeUpisano As Boolean = False
 
         myCommand = New SqlCommand("", myConnection, mTransaction)
-        dr = Nothing
+        dtZadnjiRB = Nothing
         RBr = 0
         KeyField = 0
 
         Try
             ' The running number is counted separately for each MT and Kasa. The first count for a
             ' pair gets 1.
-            dr = SelectResult("Select max(RB) as RB from NovcanikG where MT=" & MT & " and Kasa=" & Kasa, False, Nothing)
-            If IsDBNull(dr.Rows(0).Item("RB")) Then
+            dtZadnjiRB = SelectResult("Select max(RB) as RB from NovcanikG where MT=" & MT & " and Kasa=" & Kasa, False, Nothing)
+            If IsDBNull(dtZadnjiRB.Rows(0).Item("RB")) Then
                 RBr = 1
             Else
-                RBr = dr.Rows(0).Item("RB") + 1
+                RBr = dtZadnjiRB.Rows(0).Item("RB") + 1
             End If
 
             ' The key is 18 digits: MT's last 3, the year's last 2, Kasa's last 3 and RBr padded
