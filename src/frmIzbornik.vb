@@ -152,7 +152,7 @@ Public Class frmIzbornik
         ElseIf e.KeyCode = Keys.F10 Then
             ProdaniArtikli()
         ElseIf e.KeyCode = Keys.B AndAlso e.Modifiers = Keys.Control Then
-            If DozvolaOK(333, myID, True) = False Then Exit Sub
+            If DozvolaOK(Dozvole.Backup_DB, myID, True) = False Then Exit Sub
             frmBackupBaze.ShowDialog()
         ElseIf e.KeyCode = Keys.R AndAlso e.Modifiers = Keys.Control Then
             If DozvolaOK(329, myID, True) = False Then Exit Sub
@@ -219,7 +219,7 @@ Public Class frmIzbornik
 
         End If
 
-        If DozvolaOK(382, myID, False) Then btnAzurirajMaticnePodatke.Visible = True Else btnAzurirajMaticnePodatke.Visible = False
+        If DozvolaOK(Dozvole.Azuriraj_maticne_podatke, myID, False) Then btnAzurirajMaticnePodatke.Visible = True Else btnAzurirajMaticnePodatke.Visible = False
 
 
         lblIDLicence.Text = "IDlicence: " & IDlicence
@@ -450,7 +450,7 @@ Public Class frmIzbornik
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        If DozvolaOK(333, myID, True) = False Then Exit Sub
+        If DozvolaOK(Dozvole.Backup_DB, myID, True) = False Then Exit Sub
 
         frmBackupBaze.ShowDialog()
 
