@@ -77,7 +77,7 @@ Public Class frmPopustTRG
             Else
                 ' Amount mode turns the partner's rebate percent into an amount, e.g. 10% of
                 ' 200.00 gives 20.00.
-                nudPopust.Value = Format(CDec(lblIznos.Text) * CDec(nudRabatPartnera.Value) / 100, "#,##0.00")
+                nudPopust.Value = Format(CDec(lblIznos.Text) * nudRabatPartnera.Value / 100, "#,##0.00")
             End If
         End If
     End Sub
@@ -91,23 +91,23 @@ Public Class frmPopustTRG
 
     Private Sub Potvrda()
         If rbPostotak.Checked = True Then
-            nudPopust1.Value = Format(CDec(nudPopust.Value), "#,##0.00000")
+            nudPopust1.Value = Format(nudPopust.Value, "#,##0.00000")
             ' Percent mode: the line price becomes total × (1 − percent/100), e.g. 200.00 at 15%
             ' gives 170.00.
-            frmKasa.lblPrIznos.Text = CDec(lblIznos.Text) * (1 - (CDec(nudPopust.Value) / 100))
+            frmKasa.lblPrIznos.Text = CDec(lblIznos.Text) * (1 - (nudPopust.Value / 100))
             frmKasa.lblPrIznos.Text = Format(CDec(frmKasa.lblPrIznos.Text), "#,##0.00")
-            frmKasa.lblPrPopust.Text = Format(CDec(nudPopust1.Value), "#,##0.00000")
+            frmKasa.lblPrPopust.Text = Format(nudPopust1.Value, "#,##0.00000")
         Else
             ' Amount mode: the percent is derived from the amount, e.g. 30.00 off 200.00 is stored
             ' as 15.00000.
             If CDec(lblIznos.Text) = 0 Then
                 nudPopust1.Value = 0
             Else
-                nudPopust1.Value = Format((CDec(nudPopust.Value) / CDec(lblIznos.Text)) * 100, "#,##0.00000")
+                nudPopust1.Value = Format((nudPopust.Value / CDec(lblIznos.Text)) * 100, "#,##0.00000")
             End If
-            frmKasa.lblPrIznos.Text = CDec(lblIznos.Text) - CDec(nudPopust.Value)
+            frmKasa.lblPrIznos.Text = CDec(lblIznos.Text) - nudPopust.Value
             frmKasa.lblPrIznos.Text = Format(CDec(frmKasa.lblPrIznos.Text), "#,##0.00")
-            frmKasa.lblPrPopust.Text = Format(CDec(nudPopust1.Value), "#,##0.00000")
+            frmKasa.lblPrPopust.Text = Format(nudPopust1.Value, "#,##0.00000")
         End If
         ' With no rows in the grid, this line alone is the receipt total. Otherwise the stored
         ' RacuniS amounts for this receipt are added, and a NULL sum means no stored amounts.
