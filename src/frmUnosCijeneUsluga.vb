@@ -24,11 +24,11 @@ Public Class frmUnosCijeneUsluga
     ''' Every exit path, including Escape, writes the entered price back to frmKasa; none cancels.
     ''' </summary>
     Private Sub Izlaz()
-        frmKasa.lblPrMPC.Text = Format(Convert.ToDecimal(nudCijena.Value), "#,##0.00")
+        frmKasa.lblPrMPC.Text = Format(nudCijena.Value, "#,##0.00")
         frmKasa.lblPrPopust.Text = "0,00"
         ' The line amount is quantity times price, e.g. 2 × 12.50 = 25.00. Non-numeric text in
         ' txtKolicina throws here.
-        frmKasa.lblPrIznos.Text = Convert.ToDecimal(frmKasa.txtKolicina.Text) * Convert.ToDecimal(nudCijena.Value)
+        frmKasa.lblPrIznos.Text = Convert.ToDecimal(frmKasa.txtKolicina.Text) * nudCijena.Value
         frmKasa.lblPrIznos.Text = Format(Convert.ToDecimal(frmKasa.lblPrIznos.Text), "#,##0.00")
         ' With an empty grid the total is this line alone. Otherwise it is the stored lines of
         ' this receipt plus this line.
