@@ -62,31 +62,31 @@ Public Class frmBackupBaze
 
 
     ''' <summary>
-    ''' Any str other than "backup" or "restore" does nothing after the server check.
+    ''' Any Radnja other than "backup" or "restore" does nothing after the server check.
     ''' </summary>
-    Sub blank(ByVal str As String)
+    Sub blank(ByVal Radnja As String)
         If lblServer.Text = "" Or lblBaza.Text = "" Then moj_msgbox(My.Resources.Server_Baza, "Msgbox", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1) : Exit Sub
-        Dim str1 As String
+        Dim DatotekaBackupa As String
         Dim dr As DialogResult
-        If str = "backup" Then
+        If Radnja = "backup" Then
             Me.SaveFileDialog1.Filter = My.Resources.backup_datoteka_bak_bak
             ' FilterIndex is 1-based, so this selects the second filter entry.
             Me.SaveFileDialog1.FilterIndex = 2
             Me.SaveFileDialog1.RestoreDirectory = True
             Me.SaveFileDialog1.FileName = lblBaza.Text
-            str1 = ""
+            DatotekaBackupa = ""
             dr = Me.SaveFileDialog1.ShowDialog()
             If (dr = DialogResult.OK) Then
-                str1 = Me.SaveFileDialog1.FileName
+                DatotekaBackupa = Me.SaveFileDialog1.FileName
                 ' Doubling "]" keeps the database name a single bracketed identifier, and doubling
                 ' "'" keeps the path one string literal, e.g. C:\O'Neil.bak becomes
                 ' 'C:\O''Neil.bak'.
-                query("backup database [" + lblBaza.Text.Replace("]", "]]") + "] to disk='" + str1.Replace("'", "''") + "'")
+                query("backup database [" + lblBaza.Text.Replace("]", "]]") + "] to disk='" + DatotekaBackupa.Replace("'", "''") + "'")
             End If
             If dr = DialogResult.OK AndAlso lblStatus.Visible AndAlso txt_email.Text <> "" Then
-                SendMail("Backup baze", txt_email.Text, "Backup " & Format(Date.Now, "dd.MM.yyyy"), str1)
+                SendMail("Backup baze", txt_email.Text, "Backup " & Format(Date.Now, "dd.MM.yyyy"), DatotekaBackupa)
             End If
-        ElseIf str = "restore" Then
+        ElseIf Radnja = "restore" Then
             Me.OpenFileDialog1.Filter = My.Resources.backup_datoteka_bak_bak
             Me.OpenFileDialog1.FilterIndex = 2
             Me.OpenFileDialog1.RestoreDirectory = True
