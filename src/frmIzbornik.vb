@@ -529,13 +529,13 @@ Public Class frmIzbornik
 
     Private Sub AzurirajMaticnePodatke()
 
-        Dim d As DataTable = SelectResult("Select * from UdaljeneKonekcije where Centrala=1", False, Nothing)
+        Dim dtCentrala As DataTable = SelectResult("Select * from UdaljeneKonekcije where Centrala=1", False, Nothing)
 
         ' Exactly one row with Centrala=1 is required. None or several rows stop the update.
-        If d.Rows.Count = 0 Then
+        If dtCentrala.Rows.Count = 0 Then
             moj_msgbox("NE POSTOJI DEFINIRANA KONEKCIJA PREMA CENTRALNOJ BAZI PODATAKA!", "NAPOMENA", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
 
-        ElseIf d.Rows.Count > 1 Then
+        ElseIf dtCentrala.Rows.Count > 1 Then
             moj_msgbox(My.Resources.U_TABLICI_UdaljeneKonekcije_PO & vbCrLf & vbCrLf & My.Resources.ZOVITE_SERVIS0 & vbCrLf & vbCrLf & My.Resources.NE_MOGU_AŽURIRATI_KALKULACIJU_, My.Resources.AŽURIRANJE_KALKULACIJE_U_CENTR, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Else
             If moj_msgbox("AŽURIRANJE MATIČNIH PODATAKA !" & vbCrLf & vbCrLf & "Vrijeme za ažuriranje matičnih podataka s centralnom bazom podataka ovisi o količini podataka te brzini i dostupnosti interneta." & vbCrLf & vbCrLf & "ŽELITE LI AŽURIRATI MATIČNE PODATKE ?", "AŽURIRANJE MATIČNIH PODATAKA", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = MsgBoxResult.No Then Exit Sub
