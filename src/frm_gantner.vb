@@ -54,9 +54,9 @@ Public Class frm_gantner
 
                 Dim gantner_id = CInt(rez.Rows(0)("gantner_id"))
                 Dim gantner_posstpaid = CBool(rez.Rows(0)("gantner_postpaid"))
-                Dim mediud_id = iow.WaitForMedium(10)
+                Dim medij = iow.WaitForMedium(10)
 
-                Dim resp = ws.SaleCreateSingle(GetSetting(myEXEname, "Param", "Ticketing_POSID", "0"), gantner_id_operatera(myID), mediud_id.MediumNumber, False, gantner_id)
+                Dim resp = ws.SaleCreateSingle(GetSetting(myEXEname, "Param", "Ticketing_POSID", "0"), gantner_id_operatera(myID), medij.MediumNumber, False, gantner_id)
 
                 ' Asks before overwriting, with No as the default button. Only Yes repeats the
                 ' sale with the overwrite flag set to True.
@@ -66,7 +66,7 @@ Public Class frm_gantner
                         gantner_registracija_medija = Nothing
                         Exit Function
                     End If
-                    resp = ws.SaleCreateSingle(GetSetting(myEXEname, "Param", "Ticketing_POSID", "0"), gantner_id_operatera(myID), mediud_id.MediumNumber, True, gantner_id)
+                    resp = ws.SaleCreateSingle(GetSetting(myEXEname, "Param", "Ticketing_POSID", "0"), gantner_id_operatera(myID), medij.MediumNumber, True, gantner_id)
                 End If
 
                 ' Only the first id of the list is returned.
@@ -143,8 +143,8 @@ Public Class frm_gantner
 
                 iow = New SmartNETGAT.IOWriterServiceClient(myBasicBinding, myIOWAddr)
 
-                Dim mediud_id = iow.WaitForMedium(10000)
-                Dim info = ws.MediumInfo(mediud_id.MediumNumber)
+                Dim medij = iow.WaitForMedium(10000)
+                Dim info = ws.MediumInfo(medij.MediumNumber)
 
                 Return info
             Catch ex As Exception
