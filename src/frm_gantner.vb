@@ -144,9 +144,7 @@ Public Class frm_gantner
                 iow = New SmartNETGAT.IOWriterServiceClient(myBasicBinding, myIOWAddr)
 
                 Dim medij = iow.WaitForMedium(10000)
-                Dim info = ws.MediumInfo(medij.MediumNumber)
-
-                Return info
+                Return ws.MediumInfo(medij.MediumNumber)
             Catch ex As Exception
                 moj_msgbox(ex.Message, My.Resources.GANTNER, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                 Return Nothing
