@@ -384,19 +384,19 @@ Module modPOSDisplay
                                 ' before each row.
                                 Dim USBBuffer1 As String = Chr(31) + "$" + Chr(0) + Chr(0)
                                 Dim USBBuffer2 As String = Chr(31) + "$" + Chr(0) + Chr(1)
-                                Dim NEW_LINE As String = Chr(27) + "H" + Chr(0)
+                                Dim Naredba As String = Chr(27) + "H" + Chr(0)
 
-                                NEW_LINE = Chr(27) + "@"
-                                mWritePD(NEW_LINE, NEW_LINE.Length) 'initialize
+                                Naredba = Chr(27) + "@"
+                                mWritePD(Naredba, Naredba.Length) 'initialize
 
-                                NEW_LINE = Chr(12)
-                                mWritePD(NEW_LINE, NEW_LINE.Length) 'clear screen
+                                Naredba = Chr(12)
+                                mWritePD(Naredba, Naredba.Length) 'clear screen
 
-                                NEW_LINE = Chr(11)
-                                mWritePD(NEW_LINE, NEW_LINE.Length) 'Home Cursor
+                                Naredba = Chr(11)
+                                mWritePD(Naredba, Naredba.Length) 'Home Cursor
 
-                                NEW_LINE = Chr(27) + Chr(82) & Chr(11)
-                                mWritePD(NEW_LINE, NEW_LINE.Length) 'Set international character set
+                                Naredba = Chr(27) + Chr(82) & Chr(11)
+                                mWritePD(Naredba, Naredba.Length) 'Set international character set
 
                                 ' The second row is written first, after USBBuffer1. The first row
                                 ' follows, after USBBuffer2.
