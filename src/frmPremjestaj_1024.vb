@@ -226,11 +226,11 @@ Public Class frmPremjestaj_1024
             StariStol += 100000
         End If
         'Postavljanje rezervacije u oznaceni stol
-        Dim KontPodaci As DataTable = SelectResult("Select * from GostiPartneri where IDGosta=" & nudIDGosta.Value, False, Nothing)
+        Dim dtGostPartner As DataTable = SelectResult("Select * from GostiPartneri where IDGosta=" & nudIDGosta.Value, False, Nothing)
         ' Links the guest to the new table. It inserts when no row exists for this guest ID and
         ' otherwise updates the table and partner. This runs whether or not the guest panel is
         ' visible.
-        If KontPodaci.Rows.Count = 0 Then
+        If dtGostPartner.Rows.Count = 0 Then
             Dim s As String
             s = " Insert into GostiPartneri (MT,Kasa,Stol,IDGosta,IDPartnera) Values ( " & GetSetting(myEXEname, "Param", "MT", "0") & "," & GetSetting(myEXEname, "Param", "BrKase", "0") & "," & NoviStol & "," & nudIDGosta.Value & "," & nudIDPartnera.Value & ")"
             sqlcommand.CommandText = s
