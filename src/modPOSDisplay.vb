@@ -119,9 +119,9 @@ Module modPOSDisplay
                         End If
                     End If
 
-                    Dim ifPravilniBrojCijena1 As String = ""
-                    Dim ifPravilniBrojIznos1 As String = ""
-                    Dim ifPravilniBrojKolicina1 As String = ""
+                    Dim CijenaBezZareza As String = ""
+                    Dim IznosBezZareza As String = ""
+                    Dim KolicinaBezZareza As String = ""
 
                     Dim ZarezCijena As Integer = 0
                     Dim ZarezIznos As Integer = 0
@@ -163,8 +163,8 @@ Module modPOSDisplay
                         ' For example, "1.234,56" becomes "123456", which gives 6. A price with no
                         ' separator at all leaves the count at 0.
                         If ZarezPostojiCijena = True And TockaPostojiCijena = True Then
-                            ifPravilniBrojCijena1 = Replace(Cijena, ",", "")
-                            ZarezCijena = Len(Replace(ifPravilniBrojCijena1, ".", ""))
+                            CijenaBezZareza = Replace(Cijena, ",", "")
+                            ZarezCijena = Len(Replace(CijenaBezZareza, ".", ""))
                         ElseIf ZarezPostojiCijena = True And TockaPostojiCijena = False Then
                             ZarezCijena = Len(Replace(Cijena, ",", ""))
                         ElseIf ZarezPostojiCijena = False And TockaPostojiCijena = True Then
@@ -189,8 +189,8 @@ Module modPOSDisplay
                         Next
 
                         If ZarezPostojiIznos = True And TockaPostojiIznos = True Then
-                            ifPravilniBrojIznos1 = Replace(Iznos, ",", "")
-                            ZarezIznos = Len(Replace(ifPravilniBrojIznos1, ".", ""))
+                            IznosBezZareza = Replace(Iznos, ",", "")
+                            ZarezIznos = Len(Replace(IznosBezZareza, ".", ""))
                         ElseIf ZarezPostojiIznos = True And TockaPostojiIznos = False Then
                             ZarezIznos = Len(Replace(Iznos, ",", ""))
                         ElseIf ZarezPostojiIznos = False And TockaPostojiIznos = True Then
@@ -219,8 +219,8 @@ Module modPOSDisplay
                         Next
 
                         If ZarezPostojiKolicina = True And TockaPostojiKolicina = True Then
-                            ifPravilniBrojKolicina1 = Replace(Kolicina, ",", "")
-                            ZarezKolicina = Len(Replace(ifPravilniBrojKolicina1, ".", ""))
+                            KolicinaBezZareza = Replace(Kolicina, ",", "")
+                            ZarezKolicina = Len(Replace(KolicinaBezZareza, ".", ""))
                         ElseIf ZarezPostojiKolicina = True And TockaPostojiKolicina = False Then
                             ZarezKolicina = Len(Replace(Kolicina, ",", ""))
                         ElseIf ZarezPostojiKolicina = False And TockaPostojiKolicina = True Then
@@ -276,8 +276,8 @@ Module modPOSDisplay
 
 
                         If ZarezPostojiCijena = True And TockaPostojiCijena = True Then
-                            ifPravilniBrojIznos1 = Replace(Iznos, ",", "")
-                            ZarezIznos = Len(Replace(ifPravilniBrojIznos1, ".", ""))
+                            IznosBezZareza = Replace(Iznos, ",", "")
+                            ZarezIznos = Len(Replace(IznosBezZareza, ".", ""))
                         ElseIf ZarezPostojiCijena = True And TockaPostojiCijena = False Then
                             ZarezIznos = Len(Replace(Iznos, ",", ""))
                         ElseIf ZarezPostojiCijena = False And TockaPostojiCijena = True Then
@@ -621,9 +621,9 @@ Module modPOSDisplay
                             TekstDrugiRed = Replace(TekstDrugiRed, "ž", Chr(96))
                             TekstDrugiRed = Replace(TekstDrugiRed, "đ", Chr(124))
 
-                            Dim ifPravilniBrojCijena1 As String = ""
-                            Dim ifPravilniBrojIznos1 As String = ""
-                            Dim ifPravilniBrojKolicina1 As String = ""
+                            Dim CijenaBezZareza As String = ""
+                            Dim IznosBezZareza As String = ""
+                            Dim KolicinaBezZareza As String = ""
 
                             Dim ZarezCijena As Integer = 0
                             Dim ZarezIznos As Integer = 0
@@ -659,8 +659,8 @@ Module modPOSDisplay
                                 Next
 
                                 If ZarezPostojiCijena = True And TockaPostojiCijena = True Then
-                                    ifPravilniBrojCijena1 = Replace(Cijena, ",", "")
-                                    ZarezCijena = Len(Replace(ifPravilniBrojCijena1, ".", ""))
+                                    CijenaBezZareza = Replace(Cijena, ",", "")
+                                    ZarezCijena = Len(Replace(CijenaBezZareza, ".", ""))
                                 ElseIf ZarezPostojiCijena = True And TockaPostojiCijena = False Then
                                     ZarezCijena = Len(Replace(Cijena, ",", ""))
                                 ElseIf ZarezPostojiCijena = False And TockaPostojiCijena = True Then
@@ -685,8 +685,8 @@ Module modPOSDisplay
                                 Next
 
                                 If ZarezPostojiIznos = True And TockaPostojiIznos = True Then
-                                    ifPravilniBrojIznos1 = Replace(Iznos, ",", "")
-                                    ZarezIznos = Len(Replace(ifPravilniBrojIznos1, ".", ""))
+                                    IznosBezZareza = Replace(Iznos, ",", "")
+                                    ZarezIznos = Len(Replace(IznosBezZareza, ".", ""))
                                 ElseIf ZarezPostojiIznos = True And TockaPostojiIznos = False Then
                                     ZarezIznos = Len(Replace(Iznos, ",", ""))
                                 ElseIf ZarezPostojiIznos = False And TockaPostojiIznos = True Then
@@ -712,8 +712,8 @@ Module modPOSDisplay
                                 Next
 
                                 If ZarezPostojiKolicina = True And TockaPostojiKolicina = True Then
-                                    ifPravilniBrojKolicina1 = Replace(Kolicina, ",", "")
-                                    ZarezKolicina = Len(Replace(ifPravilniBrojKolicina1, ".", ""))
+                                    KolicinaBezZareza = Replace(Kolicina, ",", "")
+                                    ZarezKolicina = Len(Replace(KolicinaBezZareza, ".", ""))
                                 ElseIf ZarezPostojiKolicina = True And TockaPostojiKolicina = False Then
                                     ZarezKolicina = Len(Replace(Kolicina, ",", ""))
                                 ElseIf ZarezPostojiKolicina = False And TockaPostojiKolicina = True Then
@@ -758,8 +758,8 @@ Module modPOSDisplay
 
 
                                 If ZarezPostojiCijena = True And TockaPostojiCijena = True Then
-                                    ifPravilniBrojIznos1 = Replace(Iznos, ",", "")
-                                    ZarezIznos = Len(Replace(ifPravilniBrojIznos1, ".", ""))
+                                    IznosBezZareza = Replace(Iznos, ",", "")
+                                    ZarezIznos = Len(Replace(IznosBezZareza, ".", ""))
                                 ElseIf ZarezPostojiCijena = True And TockaPostojiCijena = False Then
                                     ZarezIznos = Len(Replace(Iznos, ",", ""))
                                 ElseIf ZarezPostojiCijena = False And TockaPostojiCijena = True Then
@@ -1012,9 +1012,9 @@ Module modPOSDisplay
                 TekstDrugiRed = Replace(TekstDrugiRed, "ž", Chr(96))
                 TekstDrugiRed = Replace(TekstDrugiRed, "đ", Chr(124))
 
-                Dim ifPravilniBrojCijena1 As String = ""
-                Dim ifPravilniBrojIznos1 As String = ""
-                Dim ifPravilniBrojKolicina1 As String = ""
+                Dim CijenaBezZareza As String = ""
+                Dim IznosBezZareza As String = ""
+                Dim KolicinaBezZareza As String = ""
 
                 Dim ZarezCijena As Integer = 0
                 Dim ZarezIznos As Integer = 0
@@ -1061,8 +1061,8 @@ Module modPOSDisplay
                         Next
 
                         If ZarezPostojiCijena = True And TockaPostojiCijena = True Then
-                            ifPravilniBrojCijena1 = Replace(Cijena, ",", "")
-                            ZarezCijena = Len(Replace(ifPravilniBrojCijena1, ".", ""))
+                            CijenaBezZareza = Replace(Cijena, ",", "")
+                            ZarezCijena = Len(Replace(CijenaBezZareza, ".", ""))
                         ElseIf ZarezPostojiCijena = True And TockaPostojiCijena = False Then
                             ZarezCijena = Len(Replace(Cijena, ",", ""))
                         ElseIf ZarezPostojiCijena = False And TockaPostojiCijena = True Then
@@ -1087,8 +1087,8 @@ Module modPOSDisplay
                         Next
 
                         If ZarezPostojiIznos = True And TockaPostojiIznos = True Then
-                            ifPravilniBrojIznos1 = Replace(Iznos, ",", "")
-                            ZarezIznos = Len(Replace(ifPravilniBrojIznos1, ".", ""))
+                            IznosBezZareza = Replace(Iznos, ",", "")
+                            ZarezIznos = Len(Replace(IznosBezZareza, ".", ""))
                         ElseIf ZarezPostojiIznos = True And TockaPostojiIznos = False Then
                             ZarezIznos = Len(Replace(Iznos, ",", ""))
                         ElseIf ZarezPostojiIznos = False And TockaPostojiIznos = True Then
@@ -1113,8 +1113,8 @@ Module modPOSDisplay
                         Next
 
                         If ZarezPostojiKolicina = True And TockaPostojiKolicina = True Then
-                            ifPravilniBrojKolicina1 = Replace(Kolicina, ",", "")
-                            ZarezKolicina = Len(Replace(ifPravilniBrojKolicina1, ".", ""))
+                            KolicinaBezZareza = Replace(Kolicina, ",", "")
+                            ZarezKolicina = Len(Replace(KolicinaBezZareza, ".", ""))
                         ElseIf ZarezPostojiKolicina = True And TockaPostojiKolicina = False Then
                             ZarezKolicina = Len(Replace(Kolicina, ",", ""))
                         ElseIf ZarezPostojiKolicina = False And TockaPostojiKolicina = True Then
@@ -1158,8 +1158,8 @@ Module modPOSDisplay
 
 
                         If ZarezPostojiCijena = True And TockaPostojiCijena = True Then
-                            ifPravilniBrojIznos1 = Replace(Iznos, ",", "")
-                            ZarezIznos = Len(Replace(ifPravilniBrojIznos1, ".", ""))
+                            IznosBezZareza = Replace(Iznos, ",", "")
+                            ZarezIznos = Len(Replace(IznosBezZareza, ".", ""))
                         ElseIf ZarezPostojiCijena = True And TockaPostojiCijena = False Then
                             ZarezIznos = Len(Replace(Iznos, ",", ""))
                         ElseIf ZarezPostojiCijena = False And TockaPostojiCijena = True Then
