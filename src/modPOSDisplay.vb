@@ -123,9 +123,9 @@ Module modPOSDisplay
                     Dim IznosBezZareza As String = ""
                     Dim KolicinaBezZareza As String = ""
 
-                    Dim ZarezCijena As Integer = 0
-                    Dim ZarezIznos As Integer = 0
-                    Dim ZarezKolicina As Integer = 0
+                    Dim ZnamenkeCijena As Integer = 0
+                    Dim ZnamenkeIznos As Integer = 0
+                    Dim ZnamenkeKolicina As Integer = 0
 
                     Dim rbrZarez As Integer = 0
                     Dim rbrTocka As Integer = 0
@@ -164,11 +164,11 @@ Module modPOSDisplay
                         ' separator at all leaves the count at 0.
                         If ZarezPostojiCijena = True And TockaPostojiCijena = True Then
                             CijenaBezZareza = Replace(Cijena, ",", "")
-                            ZarezCijena = Len(Replace(CijenaBezZareza, ".", ""))
+                            ZnamenkeCijena = Len(Replace(CijenaBezZareza, ".", ""))
                         ElseIf ZarezPostojiCijena = True And TockaPostojiCijena = False Then
-                            ZarezCijena = Len(Replace(Cijena, ",", ""))
+                            ZnamenkeCijena = Len(Replace(Cijena, ",", ""))
                         ElseIf ZarezPostojiCijena = False And TockaPostojiCijena = True Then
-                            ZarezCijena = Len(Replace(Cijena, ".", ""))
+                            ZnamenkeCijena = Len(Replace(Cijena, ".", ""))
                         End If
                         ZarezPostojiCijena = False
                         TockaPostojiCijena = False
@@ -190,11 +190,11 @@ Module modPOSDisplay
 
                         If ZarezPostojiIznos = True And TockaPostojiIznos = True Then
                             IznosBezZareza = Replace(Iznos, ",", "")
-                            ZarezIznos = Len(Replace(IznosBezZareza, ".", ""))
+                            ZnamenkeIznos = Len(Replace(IznosBezZareza, ".", ""))
                         ElseIf ZarezPostojiIznos = True And TockaPostojiIznos = False Then
-                            ZarezIznos = Len(Replace(Iznos, ",", ""))
+                            ZnamenkeIznos = Len(Replace(Iznos, ",", ""))
                         ElseIf ZarezPostojiIznos = False And TockaPostojiIznos = True Then
-                            ZarezIznos = Len(Replace(Iznos, ".", ""))
+                            ZnamenkeIznos = Len(Replace(Iznos, ".", ""))
                         End If
                         ZarezPostojiIznos = False
                         TockaPostojiIznos = False
@@ -220,15 +220,15 @@ Module modPOSDisplay
 
                         If ZarezPostojiKolicina = True And TockaPostojiKolicina = True Then
                             KolicinaBezZareza = Replace(Kolicina, ",", "")
-                            ZarezKolicina = Len(Replace(KolicinaBezZareza, ".", ""))
+                            ZnamenkeKolicina = Len(Replace(KolicinaBezZareza, ".", ""))
                         ElseIf ZarezPostojiKolicina = True And TockaPostojiKolicina = False Then
-                            ZarezKolicina = Len(Replace(Kolicina, ",", ""))
+                            ZnamenkeKolicina = Len(Replace(Kolicina, ",", ""))
                         ElseIf ZarezPostojiKolicina = False And TockaPostojiKolicina = True Then
-                            ZarezKolicina = Len(Replace(Kolicina, ".", ""))
+                            ZnamenkeKolicina = Len(Replace(Kolicina, ".", ""))
                         ElseIf ZarezPostojiKolicina = False And TockaPostojiKolicina = False Then
                             ' Unlike price and total, a quantity with no separator is counted by
                             ' its full length. For example, "2" gives 1.
-                            ZarezKolicina = Len(Kolicina)
+                            ZnamenkeKolicina = Len(Kolicina)
                         End If
 
                         ' These are converted after counting, so the padding below matches the
@@ -241,13 +241,13 @@ Module modPOSDisplay
                         ' total right-aligned in 7. For example, price "12,50" (4 digits) gets 3
                         ' trailing spaces. A count larger than the width adds no padding and
                         ' nothing is cut.
-                        For rbrTekst = 1 To 7 - ZarezCijena
+                        For rbrTekst = 1 To 7 - ZnamenkeCijena
                             Linija1 += " "
                         Next
-                        For rbrTekst = 1 To 7 - ZarezIznos
+                        For rbrTekst = 1 To 7 - ZnamenkeIznos
                             Linija2 = " " & Linija2
                         Next
-                        For rbrTekst = 1 To 4 - ZarezKolicina
+                        For rbrTekst = 1 To 4 - ZnamenkeKolicina
                             Linija3 = " " & Linija3
                         Next
 
@@ -277,18 +277,18 @@ Module modPOSDisplay
 
                         If ZarezPostojiCijena = True And TockaPostojiCijena = True Then
                             IznosBezZareza = Replace(Iznos, ",", "")
-                            ZarezIznos = Len(Replace(IznosBezZareza, ".", ""))
+                            ZnamenkeIznos = Len(Replace(IznosBezZareza, ".", ""))
                         ElseIf ZarezPostojiCijena = True And TockaPostojiCijena = False Then
-                            ZarezIznos = Len(Replace(Iznos, ",", ""))
+                            ZnamenkeIznos = Len(Replace(Iznos, ",", ""))
                         ElseIf ZarezPostojiCijena = False And TockaPostojiCijena = True Then
-                            ZarezIznos = Len(Replace(Iznos, ".", ""))
+                            ZnamenkeIznos = Len(Replace(Iznos, ".", ""))
                         End If
 
                         Linija2 = TockaZarezDisplay(Iznos)
 
                         ' Right-aligns the total across the full 20 columns. For example, "25,00"
                         ' (4 digits) gets 16 leading spaces.
-                        For rbrTekst = 1 To 20 - ZarezIznos
+                        For rbrTekst = 1 To 20 - ZnamenkeIznos
                             Linija2 = " " & Linija2
                         Next
 
@@ -625,9 +625,9 @@ Module modPOSDisplay
                             Dim IznosBezZareza As String = ""
                             Dim KolicinaBezZareza As String = ""
 
-                            Dim ZarezCijena As Integer = 0
-                            Dim ZarezIznos As Integer = 0
-                            Dim ZarezKolicina As Integer = 0
+                            Dim ZnamenkeCijena As Integer = 0
+                            Dim ZnamenkeIznos As Integer = 0
+                            Dim ZnamenkeKolicina As Integer = 0
 
                             Dim rbrZarez As Integer = 0
                             Dim rbrTocka As Integer = 0
@@ -660,11 +660,11 @@ Module modPOSDisplay
 
                                 If ZarezPostojiCijena = True And TockaPostojiCijena = True Then
                                     CijenaBezZareza = Replace(Cijena, ",", "")
-                                    ZarezCijena = Len(Replace(CijenaBezZareza, ".", ""))
+                                    ZnamenkeCijena = Len(Replace(CijenaBezZareza, ".", ""))
                                 ElseIf ZarezPostojiCijena = True And TockaPostojiCijena = False Then
-                                    ZarezCijena = Len(Replace(Cijena, ",", ""))
+                                    ZnamenkeCijena = Len(Replace(Cijena, ",", ""))
                                 ElseIf ZarezPostojiCijena = False And TockaPostojiCijena = True Then
-                                    ZarezCijena = Len(Replace(Cijena, ".", ""))
+                                    ZnamenkeCijena = Len(Replace(Cijena, ".", ""))
                                 End If
                                 ZarezPostojiCijena = False
                                 TockaPostojiCijena = False
@@ -686,11 +686,11 @@ Module modPOSDisplay
 
                                 If ZarezPostojiIznos = True And TockaPostojiIznos = True Then
                                     IznosBezZareza = Replace(Iznos, ",", "")
-                                    ZarezIznos = Len(Replace(IznosBezZareza, ".", ""))
+                                    ZnamenkeIznos = Len(Replace(IznosBezZareza, ".", ""))
                                 ElseIf ZarezPostojiIznos = True And TockaPostojiIznos = False Then
-                                    ZarezIznos = Len(Replace(Iznos, ",", ""))
+                                    ZnamenkeIznos = Len(Replace(Iznos, ",", ""))
                                 ElseIf ZarezPostojiIznos = False And TockaPostojiIznos = True Then
-                                    ZarezIznos = Len(Replace(Iznos, ".", ""))
+                                    ZnamenkeIznos = Len(Replace(Iznos, ".", ""))
                                 End If
                                 ZarezPostojiIznos = False
                                 TockaPostojiIznos = False
@@ -713,26 +713,26 @@ Module modPOSDisplay
 
                                 If ZarezPostojiKolicina = True And TockaPostojiKolicina = True Then
                                     KolicinaBezZareza = Replace(Kolicina, ",", "")
-                                    ZarezKolicina = Len(Replace(KolicinaBezZareza, ".", ""))
+                                    ZnamenkeKolicina = Len(Replace(KolicinaBezZareza, ".", ""))
                                 ElseIf ZarezPostojiKolicina = True And TockaPostojiKolicina = False Then
-                                    ZarezKolicina = Len(Replace(Kolicina, ",", ""))
+                                    ZnamenkeKolicina = Len(Replace(Kolicina, ",", ""))
                                 ElseIf ZarezPostojiKolicina = False And TockaPostojiKolicina = True Then
-                                    ZarezKolicina = Len(Replace(Kolicina, ".", ""))
+                                    ZnamenkeKolicina = Len(Replace(Kolicina, ".", ""))
                                 ElseIf ZarezPostojiKolicina = False And TockaPostojiKolicina = False Then
-                                    ZarezKolicina = Len(Kolicina)
+                                    ZnamenkeKolicina = Len(Kolicina)
                                 End If
 
                                 Linija1 = TockaZarezDisplay(Cijena)
                                 Linija2 = TockaZarezDisplay(Iznos)
                                 Dim Linija3 As String = TockaZarezDisplay(Kolicina)
 
-                                For rbrTekst = 1 To 7 - ZarezCijena
+                                For rbrTekst = 1 To 7 - ZnamenkeCijena
                                     Linija1 += " "
                                 Next
-                                For rbrTekst = 1 To 7 - ZarezIznos
+                                For rbrTekst = 1 To 7 - ZnamenkeIznos
                                     Linija2 = " " & Linija2
                                 Next
-                                For rbrTekst = 1 To 4 - ZarezKolicina
+                                For rbrTekst = 1 To 4 - ZnamenkeKolicina
                                     Linija3 = " " & Linija3
                                 Next
 
@@ -759,16 +759,16 @@ Module modPOSDisplay
 
                                 If ZarezPostojiCijena = True And TockaPostojiCijena = True Then
                                     IznosBezZareza = Replace(Iznos, ",", "")
-                                    ZarezIznos = Len(Replace(IznosBezZareza, ".", ""))
+                                    ZnamenkeIznos = Len(Replace(IznosBezZareza, ".", ""))
                                 ElseIf ZarezPostojiCijena = True And TockaPostojiCijena = False Then
-                                    ZarezIznos = Len(Replace(Iznos, ",", ""))
+                                    ZnamenkeIznos = Len(Replace(Iznos, ",", ""))
                                 ElseIf ZarezPostojiCijena = False And TockaPostojiCijena = True Then
-                                    ZarezIznos = Len(Replace(Iznos, ".", ""))
+                                    ZnamenkeIznos = Len(Replace(Iznos, ".", ""))
                                 End If
 
                                 Linija2 = TockaZarezDisplay(Iznos)
 
-                                For rbrTekst = 1 To 20 - ZarezIznos
+                                For rbrTekst = 1 To 20 - ZnamenkeIznos
                                     Linija2 = " " & Linija2
                                 Next
 
@@ -1016,9 +1016,9 @@ Module modPOSDisplay
                 Dim IznosBezZareza As String = ""
                 Dim KolicinaBezZareza As String = ""
 
-                Dim ZarezCijena As Integer = 0
-                Dim ZarezIznos As Integer = 0
-                Dim ZarezKolicina As Integer = 0
+                Dim ZnamenkeCijena As Integer = 0
+                Dim ZnamenkeIznos As Integer = 0
+                Dim ZnamenkeKolicina As Integer = 0
 
                 Dim rbrZarez As Integer = 0
                 Dim rbrTocka As Integer = 0
@@ -1062,11 +1062,11 @@ Module modPOSDisplay
 
                         If ZarezPostojiCijena = True And TockaPostojiCijena = True Then
                             CijenaBezZareza = Replace(Cijena, ",", "")
-                            ZarezCijena = Len(Replace(CijenaBezZareza, ".", ""))
+                            ZnamenkeCijena = Len(Replace(CijenaBezZareza, ".", ""))
                         ElseIf ZarezPostojiCijena = True And TockaPostojiCijena = False Then
-                            ZarezCijena = Len(Replace(Cijena, ",", ""))
+                            ZnamenkeCijena = Len(Replace(Cijena, ",", ""))
                         ElseIf ZarezPostojiCijena = False And TockaPostojiCijena = True Then
-                            ZarezCijena = Len(Replace(Cijena, ".", ""))
+                            ZnamenkeCijena = Len(Replace(Cijena, ".", ""))
                         End If
                         ZarezPostojiCijena = False
                         TockaPostojiCijena = False
@@ -1088,11 +1088,11 @@ Module modPOSDisplay
 
                         If ZarezPostojiIznos = True And TockaPostojiIznos = True Then
                             IznosBezZareza = Replace(Iznos, ",", "")
-                            ZarezIznos = Len(Replace(IznosBezZareza, ".", ""))
+                            ZnamenkeIznos = Len(Replace(IznosBezZareza, ".", ""))
                         ElseIf ZarezPostojiIznos = True And TockaPostojiIznos = False Then
-                            ZarezIznos = Len(Replace(Iznos, ",", ""))
+                            ZnamenkeIznos = Len(Replace(Iznos, ",", ""))
                         ElseIf ZarezPostojiIznos = False And TockaPostojiIznos = True Then
-                            ZarezIznos = Len(Replace(Iznos, ".", ""))
+                            ZnamenkeIznos = Len(Replace(Iznos, ".", ""))
                         End If
                         ZarezPostojiIznos = False
                         TockaPostojiIznos = False
@@ -1114,26 +1114,26 @@ Module modPOSDisplay
 
                         If ZarezPostojiKolicina = True And TockaPostojiKolicina = True Then
                             KolicinaBezZareza = Replace(Kolicina, ",", "")
-                            ZarezKolicina = Len(Replace(KolicinaBezZareza, ".", ""))
+                            ZnamenkeKolicina = Len(Replace(KolicinaBezZareza, ".", ""))
                         ElseIf ZarezPostojiKolicina = True And TockaPostojiKolicina = False Then
-                            ZarezKolicina = Len(Replace(Kolicina, ",", ""))
+                            ZnamenkeKolicina = Len(Replace(Kolicina, ",", ""))
                         ElseIf ZarezPostojiKolicina = False And TockaPostojiKolicina = True Then
-                            ZarezKolicina = Len(Replace(Kolicina, ".", ""))
+                            ZnamenkeKolicina = Len(Replace(Kolicina, ".", ""))
                         ElseIf ZarezPostojiKolicina = False And TockaPostojiKolicina = False Then
-                            ZarezKolicina = Len(Kolicina)
+                            ZnamenkeKolicina = Len(Kolicina)
                         End If
 
                         Linija1 = TockaZarezDisplay(Cijena)
                         Linija2 = TockaZarezDisplay(Iznos)
                         Dim Linija3 As String = TockaZarezDisplay(Kolicina)
 
-                        For rbrTekst = 1 To 7 - ZarezCijena
+                        For rbrTekst = 1 To 7 - ZnamenkeCijena
                             Linija1 += " "
                         Next
-                        For rbrTekst = 1 To 7 - ZarezIznos
+                        For rbrTekst = 1 To 7 - ZnamenkeIznos
                             Linija2 = " " & Linija2
                         Next
-                        For rbrTekst = 1 To 4 - ZarezKolicina
+                        For rbrTekst = 1 To 4 - ZnamenkeKolicina
                             Linija3 = " " & Linija3
                         Next
 
@@ -1159,16 +1159,16 @@ Module modPOSDisplay
 
                         If ZarezPostojiCijena = True And TockaPostojiCijena = True Then
                             IznosBezZareza = Replace(Iznos, ",", "")
-                            ZarezIznos = Len(Replace(IznosBezZareza, ".", ""))
+                            ZnamenkeIznos = Len(Replace(IznosBezZareza, ".", ""))
                         ElseIf ZarezPostojiCijena = True And TockaPostojiCijena = False Then
-                            ZarezIznos = Len(Replace(Iznos, ",", ""))
+                            ZnamenkeIznos = Len(Replace(Iznos, ",", ""))
                         ElseIf ZarezPostojiCijena = False And TockaPostojiCijena = True Then
-                            ZarezIznos = Len(Replace(Iznos, ".", ""))
+                            ZnamenkeIznos = Len(Replace(Iznos, ".", ""))
                         End If
 
                         Linija2 = TockaZarezDisplay(Iznos)
 
-                        For rbrTekst = 1 To 20 - ZarezIznos
+                        For rbrTekst = 1 To 20 - ZnamenkeIznos
                             Linija2 = " " & Linija2
                         Next
 
