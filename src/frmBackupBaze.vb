@@ -64,7 +64,7 @@ Public Class frmBackupBaze
     ''' <summary>
     ''' Any Radnja other than "backup" or "restore" does nothing after the server check.
     ''' </summary>
-    Sub blank(ByVal Radnja As String)
+    Sub BackupIliRestore(ByVal Radnja As String)
         If lblServer.Text = "" Or lblBaza.Text = "" Then moj_msgbox(My.Resources.Server_Baza, "Msgbox", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1) : Exit Sub
         Dim DatotekaBackupa As String
         Dim dr As DialogResult
@@ -98,11 +98,11 @@ Public Class frmBackupBaze
     End Sub
 
     Private Sub btnBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackup.Click
-        blank("backup")
+        BackupIliRestore("backup")
     End Sub
 
     Private Sub btnrestore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRestore.Click
-        blank("restore")
+        BackupIliRestore("restore")
     End Sub
 
     Private Sub btnIzlaz_Click(sender As Object, e As EventArgs) Handles btnIzlaz.Click
