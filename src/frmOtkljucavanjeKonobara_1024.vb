@@ -35,7 +35,7 @@ Public Class frmOtkljucavanjeKonobara_1024
                     ' are cleared before adding them again.
                     cmdGroup.Parameters.Clear()
                     cmdGroup.Parameters.AddWithValue("@DatumOtklj", Format(Date.Now, "yyyy-MM-dd HH:mm:ss"))
-                    cmdGroup.Parameters.AddWithValue("@UserOtklj", CStr(myUserName))
+                    cmdGroup.Parameters.AddWithValue("@UserOtklj", myUserName)
                     ' MT and Kasa come from saved settings, default "0", so only this store's
                     ' register is unlocked.
                     cmdGroup.Parameters.AddWithValue("@MT", GetSetting(myEXEname, "Param", "MT", "0"))
