@@ -44,7 +44,7 @@ Module modProtel
                 ' The VB upper bound makes this ReceiveBufferSize + 1 bytes. Unused bytes stay
                 ' zero and are removed below.
                 bytea = New [Byte](myclientsocket.ReceiveBufferSize) {}
-                tcpstream.Read(bytea, 0, CInt(myclientsocket.ReceiveBufferSize))
+                tcpstream.Read(bytea, 0, myclientsocket.ReceiveBufferSize)
                 porukaraw = System.Text.Encoding.UTF8.GetString(ConvertLatin1ToUtf8(bytea))
                 myclientsocket.Close()
                 ' The search ignores case. If "<Body>" is missing, the position is 0 and Mid
