@@ -174,7 +174,6 @@ Module modProtel
     'otvara konekciju i vraća info o gostima u jednoj sobi odnosno tablu gosti
     Public Function ProtelCheckRoom(ByVal brojsobe As String, ByVal protelTCP As String, ByVal protelTCPport As Integer, ByVal mTransakcija As Long, ByVal Kasa As Integer) As DataTable
         Dim brloop As Integer = 0
-        Dim gosttable As DataTable
 
         Dim protelmsgB As String 'body
         Dim protelmsgH As String 'header
@@ -201,8 +200,7 @@ Module modProtel
             Else
                 ' ProtelReadBody can itself return Nothing, on an Errortext reply or malformed
                 ' XML.
-                gosttable = ProtelReadBody(rezPoruka)
-                Return gosttable
+                Return ProtelReadBody(rezPoruka)
             End If
         Else
             Return Nothing
