@@ -369,8 +369,8 @@ Module modProtel
     End Function
 
     Function ConvertUtf8ToLatin1(ByVal bytes() As Byte) As Byte()
-        Dim srcEncoding As Encoding = System.Text.Encoding.GetEncoding("ISO-8859-1")
-        Return System.Text.Encoding.Convert(System.Text.Encoding.UTF8, srcEncoding, bytes)
+        Dim dstEncoding As Encoding = System.Text.Encoding.GetEncoding("ISO-8859-1")
+        Return System.Text.Encoding.Convert(System.Text.Encoding.UTF8, dstEncoding, bytes)
     End Function
 
     Function ConvertLatin1ToUtf8(ByVal bytes() As Byte) As Byte()
