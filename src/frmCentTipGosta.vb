@@ -52,20 +52,20 @@ Public Class frmCentTipGosta
     End Sub
 
     Private Sub btnOdaberi_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles btnOdaberi.MouseUp
-        Dim iplag As Boolean
+        Dim Odabrano As Boolean
         Dim i As Integer
 
         If dgv.RowCount = 0 Then
             Exit Sub
         Else
-            iplag = False
+            Odabrano = False
             For i = 0 To dgv.RowCount - 1
                 If dgv.Rows(i).Selected Then ' do we have a selection
-                    iplag = True
+                    Odabrano = True
                     Exit For
                 End If
             Next
-            If iplag = False Then
+            If Odabrano = False Then
                 Poruka(My.Resources.ODABERITE_TIP_GOSTA)
                 My.Application.DoEvents()
             Else
