@@ -62,7 +62,7 @@ Public Class frmFindOdjeli
     End Sub
 
     Public Function FindOdjeli() As String
-        Dim sStr As String = ""
+        Dim OdabraniOdjeli As String = ""
         Dim dt As New DataTable
         ' The aliases ID1 and Naziv1 must match the DataPropertyName of the grid columns.
         dt = modPCKasa.SelectResult("Select ID as ID1, Naziv as Naziv1 from Odjeli order by ID", False, Nothing)
@@ -85,20 +85,20 @@ Public Class frmFindOdjeli
             For i = 0 To dgvOdjeli.RowCount - 1
 
                 If dgvOdjeli.Rows(i).Cells("OdabirOdjeli").Value = True Then
-                    If sStr = "" Then
-                        sStr = sStr & dgvOdjeli.Rows(i).Cells("ID1").Value
+                    If OdabraniOdjeli = "" Then
+                        OdabraniOdjeli = OdabraniOdjeli & dgvOdjeli.Rows(i).Cells("ID1").Value
                     Else
-                        sStr = sStr & "," & dgvOdjeli.Rows(i).Cells("ID1").Value
+                        OdabraniOdjeli = OdabraniOdjeli & "," & dgvOdjeli.Rows(i).Cells("ID1").Value
                     End If
                 End If
             Next
         Else
-            sStr = ""
+            OdabraniOdjeli = ""
 
         End If
         Me.Close()
 Tu:
-        FindOdjeli = sStr
+        FindOdjeli = OdabraniOdjeli
     End Function
 
     Private Sub chkOznaciSve_CheckedChanged(sender As Object, e As EventArgs) Handles chkOznaciSve.CheckedChanged
