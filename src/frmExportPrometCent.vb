@@ -259,43 +259,43 @@ Public Class frmExportPrometCent
                 End If
 
                 'privremeno
-                Dim Razloga As String = "X"
+                Dim FiskNacinPlacanja As String = "X"
                 ' More than one payment row gives O. A single payment maps Vrsta 0 to G and 1 to
                 ' K. Vrsta 2 gives O and Vrsta 3 gives T, but only when SlanjeUPU is set;
                 ' otherwise X. Any other Vrsta, or no rows, gives X.
                 Dim dtPlacanja As DataTable = SelectResult(" Select VrstePlacanja.Vrsta,VrstePlacanja.SlanjeUPU from VrstePlacanja inner join MPRPlacanja on VrstePlacanja.ID=MPRPlacanja.IDPlacanja where MPRPlacanja.ID=" & dt.Rows(i)("ID"), False, Nothing)
                 If dtPlacanja.Rows.Count > 0 Then
                     If dtPlacanja.Rows.Count > 1 Then
-                        Razloga = "O"
+                        FiskNacinPlacanja = "O"
                     ElseIf dtPlacanja.Rows(0)("Vrsta") = "0" Then
-                        Razloga = "G"
+                        FiskNacinPlacanja = "G"
                     ElseIf dtPlacanja.Rows(0)("Vrsta") = "1" Then
-                        Razloga = "K"
+                        FiskNacinPlacanja = "K"
                     ElseIf dtPlacanja.Rows(0)("Vrsta") = "2" Then
                         If dtPlacanja.Rows(0)("SlanjeUPU") = True Then
-                            Razloga = "O"
+                            FiskNacinPlacanja = "O"
                         Else
-                            Razloga = "X"
+                            FiskNacinPlacanja = "X"
                         End If
                     ElseIf dtPlacanja.Rows(0)("Vrsta") = "3" Then
                         If dtPlacanja.Rows(0)("SlanjeUPU") = True Then
-                            Razloga = "T"
+                            FiskNacinPlacanja = "T"
                         Else
-                            Razloga = "X"
+                            FiskNacinPlacanja = "X"
                         End If
                     Else
-                        Razloga = "X"
+                        FiskNacinPlacanja = "X"
                     End If
                 End If
 
 
                 ' Dates, times and numbers are written into the SQL text; only the ? slots are
                 ' bound. POPUST has its comma replaced by a dot because Decimal-to-string follows
-                ' the current culture. Example: 12,5 becomes 12.5. The payment code from Razloga
-                ' goes to FISK_NAC_P, and RAZL_OSL_P is left empty.
+                ' the current culture. Example: 12,5 becomes 12.5. The payment code from
+                ' FiskNacinPlacanja goes to FISK_NAC_P, and RAZL_OSL_P is left empty.
                 sql = "INSERT INTO RENRACU.DBF ( PROD_MJES,BROJ_RN,BROJ_STOLA,OTVOREN,DATUM,VRIJEME,KONOBAR,TIP_GOSTA,JEZIK,OBR_POREZ,RAZL_OSL_P,STORNO,POPUST,FISK_NAC_P,ZKI,JIR,BROJ_RN_F,OZN_POSL_P,BR_NAPL_UR,BROJ_ISP) " _
                       & " VALUES ( ?,?,?,'Z','" & Format(dt.Rows(i)("DatumRacuna"), "yyyy-MM-dd") & "','" _
-                      & Format(Convert.ToDateTime(dt.Rows(i)("Sat")), "HH:mm:ss") & "',?,?,'1','" & OBR_POREZ & "','','" & Storno & "'," & Strings.Replace(Popust, ",", ".") & ",'" & Razloga _
+                      & Format(Convert.ToDateTime(dt.Rows(i)("Sat")), "HH:mm:ss") & "',?,?,'1','" & OBR_POREZ & "','','" & Storno & "'," & Strings.Replace(Popust, ",", ".") & ",'" & FiskNacinPlacanja _
                       & "',?,?,?,?,?,1)"
 
                 ' OleDb binds by position, so these ten values must follow the order of the ?
