@@ -594,7 +594,7 @@ Public Class frmExportPrometCent
     ''' Runs the external tool with the source file and the target file as its two arguments,
     ''' hidden, and waits for it to finish. Only a missing tool or a failed launch returns False.
     ''' </summary>
-    Private Function Kriptiraj(ByVal mFile As String, ByVal mFileName As String) As Boolean
+    Private Function Kriptiraj(ByVal mIzvornaDatoteka As String, ByVal mKriptiranaDatoteka As String) As Boolean
 
         If Dir("C:\Smart\Cript\SCR.EXE") = "" Then
             moj_msgbox(My.Resources.NEDOSTAJE_APLIKACIJA_ZA_KRIPTI, "SmartPOS", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -603,10 +603,10 @@ Public Class frmExportPrometCent
         Try
             ' Because Shell waits here, the caller can delete the source file as soon as this
             ' returns.
-            Shell("C:\Smart\Cript\SCR.EXE """ + mFile + """ """ + mFileName + """", AppWinStyle.Hide, True)
+            Shell("C:\Smart\Cript\SCR.EXE """ + mIzvornaDatoteka + """ """ + mKriptiranaDatoteka + """", AppWinStyle.Hide, True)
             Return True
         Catch ex As Exception
-            moj_msgbox(My.Resources.GREŠKA_PRI_DEKRIPTIRANJU_DATOT + mFile + " !" + vbNewLine + ex.Message, My.Resources.DEKRIPTIRANJE, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            moj_msgbox(My.Resources.GREŠKA_PRI_DEKRIPTIRANJU_DATOT + mIzvornaDatoteka + " !" + vbNewLine + ex.Message, My.Resources.DEKRIPTIRANJE, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Return False
         End Try
 
