@@ -113,21 +113,21 @@ Public Class frmInventura
         ' Any other length cannot be a scale label.
         If Len(txtEAN.Text) <> 13 Then Exit Function
         Dim dTbl As DataTable, i As Integer
-        Dim iVln As Integer, ZS As Integer
+        Dim DuljinaFlaga As Integer, ZS As Integer
         dTbl = SelectResult("Select * from Vaga order by Flag DESC", False, Nothing)
         If dTbl.Rows.Count > 0 Then
 
             For i = 0 To dTbl.Rows.Count - 1
 
                 If dTbl.Rows(i).Item("Flag") = Mid(txtEAN.Text, 1, Len(dTbl.Rows(i).Item("Flag"))) Then
-                    iVln = Len(dTbl.Rows(i).Item("Flag"))
+                    DuljinaFlaga = Len(dTbl.Rows(i).Item("Flag"))
                     ZS = dTbl.Rows(i).Item("ZnamSifre")
                     ' Weight in thousandths: with a 2-character Flag and ZnamSifre 5, characters 8
                     ' to 12 are taken, so "01234" gives 1.234.
-                    nudKolicinaZbirno.Value = Convert.ToInt64(Mid(txtEAN.Text, iVln + ZS + 1, 12 - iVln - ZS)) / 1000
+                    nudKolicinaZbirno.Value = Convert.ToInt64(Mid(txtEAN.Text, DuljinaFlaga + ZS + 1, 12 - DuljinaFlaga - ZS)) / 1000
                     ' Adding 0 turns the code into a number and back into text, dropping leading
                     ' zeros, so "00123" is looked up as "123".
-                    If IsNumeric(txtEAN.Text) Then txtEAN.Text = 0 + Mid(txtEAN.Text, iVln + 1, ZS)
+                    If IsNumeric(txtEAN.Text) Then txtEAN.Text = 0 + Mid(txtEAN.Text, DuljinaFlaga + 1, ZS)
                     NađiArtikl_Vaga = NađiArtikl_EAN()
                     ' If the code without the Flag is not found, it is tried again with the Flag
                     ' in front.
@@ -143,14 +143,14 @@ Public Class frmInventura
     End Function
 
     Private Sub NovaStavka()
-        Dim NS As System.Data.SqlClient.SqlCommand
+        Dim cmd As System.Data.SqlClient.SqlCommand
         Dim dTbl As DataTable
         Dim Upit As String = ""
         If nudIDArtikla.Value <> 0 Then
 
             'Upis od task-a
             Try
-                NS = New SqlClient.SqlCommand(Upit, myConnection, mTransaction)
+                cmd = New SqlClient.SqlCommand(Upit, myConnection, mTransaction)
                 ' A row is written only when this store, till, list and RB are not used yet.
                 dTbl = SelectResult("Select * from TMP_InventuraSKase where MT=" & nudMT.Value & " AND Kasa=" & nudBrKase.Value & " and RB=" & nudRB.Value & " and BrListe=" & nudBrListe.Value, False, Nothing)
                 If dTbl.Rows.Count = 0 Then
@@ -161,8 +161,8 @@ Public Class frmInventura
                 Else
                     Upit = ""
                 End If
-                NS.CommandText = Upit
-                If Upit <> "" Then NS.ExecuteNonQuery()
+                cmd.CommandText = Upit
+                If Upit <> "" Then cmd.ExecuteNonQuery()
 
                 dTbl = SelectResult("SELECT MT,RB,Naziv,KolicinaZbirno as KolZbir,Kolicina as Kol ,KolicinaZbirno*Kolicina as UkKol, MPC,IDArtikla, KalkulacijaOK, EAN,Kasa,BrListe  from TMP_InventuraSKase WHERE MT=" & nudMT.Value & " AND Kasa=" & nudBrKase.Value & " AND BrListe=" & nudBrListe.Value & " ORDER BY RB", False, Nothing)
                 dgvInvKasa.DataSource = dTbl
