@@ -21,12 +21,12 @@ Public Class clsPostavkeRadaMT
     Private mSmartComm As Boolean
 
     Public Sub New(ByVal pMT As Long)
-        Dim dtkl As DataTable
+        Dim dtIDDB As DataTable
         ' More than one distinct IDDB in UdaljeneKonekcije means several databases are in use.
         ' With one or none, the settings below fall back to single-database defaults.
-        dtkl = SelectResult("select distinct IDDB from UdaljeneKonekcije", False, Nothing)
+        dtIDDB = SelectResult("select distinct IDDB from UdaljeneKonekcije", False, Nothing)
         
-        Dim indexI As Integer = dtkl.Rows.Count
+        Dim BrojBaza As Integer = dtIDDB.Rows.Count
 
         ' Each remote-connection column comes first from this MT's row marked MTGlavnaDB=1, then
         ' from the row marked Centrala=1, and otherwise is an empty string or 0. The central row
@@ -62,7 +62,7 @@ Public Class clsPostavkeRadaMT
                 mBrkase = tblMT.Rows(0)("Brkase")
                 ' Several databases: permissions and connections are read from the row rather than
                 ' defaulted.
-                If indexI > 1 Then
+                If BrojBaza > 1 Then
                     If tblUdNTMT.Rows.Count>0 Then
                         ' An empty IDDB_MT falls back to the main database id. That is why
                         ' mIDDB_glavnedb must be set before this line.
