@@ -34,16 +34,16 @@ Public Class frmPregledUplataIsplata
     End Sub
 
     Private Sub frmPregledUplataIsplata_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Dim myButtonFillBlendUplata As New CButtonLib.cBlendItems
-        Dim myButtonFillBlendIsplata As New CButtonLib.cBlendItems
+        Dim myButtonFillBlendNeaktivan As New CButtonLib.cBlendItems
+        Dim myButtonFillBlendAktivan As New CButtonLib.cBlendItems
 
-        With myButtonFillBlendUplata
+        With myButtonFillBlendNeaktivan
             .iColor = {System.Drawing.Color.FromArgb(64, 0, 0),
                        System.Drawing.Color.FromArgb(238, 232, 170)}
             .iPoint = {0.0F, 1.0F}
         End With
 
-        With myButtonFillBlendIsplata
+        With myButtonFillBlendAktivan
             .iColor = {System.Drawing.Color.FromArgb(64, 0, 0),
                        System.Drawing.Color.FromArgb(255, 0, 0)}
             .iPoint = {0.0F, 1.0F}
@@ -52,9 +52,9 @@ Public Class frmPregledUplataIsplata
 
         ' The red blend marks the active filter. On load it is btnSve, since all entries are
         ' shown. Both other buttons share one blend instance.
-        Me.btnUplata.ColorFillBlend = myButtonFillBlendUplata
-        Me.btnIsplata.ColorFillBlend = myButtonFillBlendUplata
-        Me.btnSve.ColorFillBlend = myButtonFillBlendIsplata
+        Me.btnUplata.ColorFillBlend = myButtonFillBlendNeaktivan
+        Me.btnIsplata.ColorFillBlend = myButtonFillBlendNeaktivan
+        Me.btnSve.ColorFillBlend = myButtonFillBlendAktivan
 
         Prikazi(0)
     End Sub
@@ -135,25 +135,25 @@ Public Class frmPregledUplataIsplata
 
     Private Sub btnUplata_MouseUp(sender As Object, e As MouseEventArgs) Handles btnUplata.MouseUp
 
-        Dim myButtonFillBlendUplata As New CButtonLib.cBlendItems
-        Dim myButtonFillBlendIsplata As New CButtonLib.cBlendItems
+        Dim myButtonFillBlendNeaktivan As New CButtonLib.cBlendItems
+        Dim myButtonFillBlendAktivan As New CButtonLib.cBlendItems
 
-        With myButtonFillBlendUplata
+        With myButtonFillBlendNeaktivan
             .iColor = {System.Drawing.Color.FromArgb(64, 0, 0),
                        System.Drawing.Color.FromArgb(238, 232, 170)}
             .iPoint = {0.0F, 1.0F}
         End With
 
-        With myButtonFillBlendIsplata
+        With myButtonFillBlendAktivan
             .iColor = {System.Drawing.Color.FromArgb(64, 0, 0),
                        System.Drawing.Color.FromArgb(255, 0, 0)}
             .iPoint = {0.0F, 1.0F}
         End With
 
 
-        Me.btnUplata.ColorFillBlend = myButtonFillBlendIsplata
-        Me.btnIsplata.ColorFillBlend = myButtonFillBlendUplata
-        Me.btnSve.ColorFillBlend = myButtonFillBlendUplata
+        Me.btnUplata.ColorFillBlend = myButtonFillBlendAktivan
+        Me.btnIsplata.ColorFillBlend = myButtonFillBlendNeaktivan
+        Me.btnSve.ColorFillBlend = myButtonFillBlendNeaktivan
 
 
         Prikazi(1)
@@ -164,25 +164,25 @@ Public Class frmPregledUplataIsplata
     End Sub
 
     Private Sub btnIsplata_MouseUp(sender As Object, e As MouseEventArgs) Handles btnIsplata.MouseUp
-        Dim myButtonFillBlendUplata As New CButtonLib.cBlendItems
-        Dim myButtonFillBlendIsplata As New CButtonLib.cBlendItems
+        Dim myButtonFillBlendNeaktivan As New CButtonLib.cBlendItems
+        Dim myButtonFillBlendAktivan As New CButtonLib.cBlendItems
 
-        With myButtonFillBlendUplata
+        With myButtonFillBlendNeaktivan
             .iColor = {System.Drawing.Color.FromArgb(64, 0, 0),
                        System.Drawing.Color.FromArgb(238, 232, 170)}
             .iPoint = {0.0F, 1.0F}
         End With
 
-        With myButtonFillBlendIsplata
+        With myButtonFillBlendAktivan
             .iColor = {System.Drawing.Color.FromArgb(64, 0, 0),
                        System.Drawing.Color.FromArgb(255, 0, 0)}
             .iPoint = {0.0F, 1.0F}
         End With
 
 
-        Me.btnUplata.ColorFillBlend = myButtonFillBlendUplata
-        Me.btnIsplata.ColorFillBlend = myButtonFillBlendIsplata
-        Me.btnSve.ColorFillBlend = myButtonFillBlendUplata
+        Me.btnUplata.ColorFillBlend = myButtonFillBlendNeaktivan
+        Me.btnIsplata.ColorFillBlend = myButtonFillBlendAktivan
+        Me.btnSve.ColorFillBlend = myButtonFillBlendNeaktivan
 
         Prikazi(2)
     End Sub
@@ -252,24 +252,24 @@ Public Class frmPregledUplataIsplata
     End Sub
 
     Private Sub btnSve_MouseUp(sender As Object, e As MouseEventArgs) Handles btnSve.MouseUp
-        Dim myButtonFillBlendUplata As New CButtonLib.cBlendItems
-        Dim myButtonFillBlendIsplata As New CButtonLib.cBlendItems
+        Dim myButtonFillBlendNeaktivan As New CButtonLib.cBlendItems
+        Dim myButtonFillBlendAktivan As New CButtonLib.cBlendItems
 
-        With myButtonFillBlendUplata
+        With myButtonFillBlendNeaktivan
             .iColor = {System.Drawing.Color.FromArgb(64, 0, 0),
                        System.Drawing.Color.FromArgb(238, 232, 170)}
             .iPoint = {0.0F, 1.0F}
         End With
 
-        With myButtonFillBlendIsplata
+        With myButtonFillBlendAktivan
             .iColor = {System.Drawing.Color.FromArgb(64, 0, 0),
                        System.Drawing.Color.FromArgb(255, 0, 0)}
             .iPoint = {0.0F, 1.0F}
         End With
 
-        Me.btnUplata.ColorFillBlend = myButtonFillBlendUplata
-        Me.btnIsplata.ColorFillBlend = myButtonFillBlendUplata
-        Me.btnSve.ColorFillBlend = myButtonFillBlendIsplata
+        Me.btnUplata.ColorFillBlend = myButtonFillBlendNeaktivan
+        Me.btnIsplata.ColorFillBlend = myButtonFillBlendNeaktivan
+        Me.btnSve.ColorFillBlend = myButtonFillBlendAktivan
 
         Prikazi(0)
     End Sub
