@@ -77,18 +77,18 @@ Public Class frmPregledUplataIsplata
                 strWhere = " and ui.Uplata=0"
             End If
 
-            Dim dtabNab As System.Data.DataTable
+            Dim dtUplateIsplate As System.Data.DataTable
             ' The inner join drops entries whose type has no VrsteUplataIsplata row. The CASE
             ' label is later compared to "UPLATA" when reversing, so the two must match. Newest
             ' number first.
-            dtabNab = SelectResult(" Select ui.ID,case when ui.Uplata=1 then 'UPLATA' else 'ISPLATA' end as UplataIsplata ,ui.Broj,ui.Datum, vui.Opis,ui.Napomena,ui.IznosUplata,ui.IznosIsplata,ui.Storno " &
+            dtUplateIsplate = SelectResult(" Select ui.ID,case when ui.Uplata=1 then 'UPLATA' else 'ISPLATA' end as UplataIsplata ,ui.Broj,ui.Datum, vui.Opis,ui.Napomena,ui.IznosUplata,ui.IznosIsplata,ui.Storno " &
                                    "from UplateIsplate ui inner join VrsteUplataIsplata vui on vui.ID=ui.IDUplateIsplate " &
                                    "where ui.MT=" & MT & " and ui.Kasa='BLAG" & Kasa & "' and ui.Z=" & Z & " and ui.Godina=" & Godina & strWhere & " order by ui.Broj desc", False, Nothing)
 
-            dgv.DataSource = dtabNab
+            dgv.DataSource = dtUplateIsplate
 
 
-            Dim dta1 As System.Data.DataTable
+            Dim dtUkupno As System.Data.DataTable
             Dim vreUplata As Decimal
             Dim vreIsplata As Decimal
             Dim vreSaldo As Decimal
@@ -96,15 +96,15 @@ Public Class frmPregledUplataIsplata
             ' The totals use the same strWhere as the grid, so they follow the filter. Reversed
             ' entries are not excluded from the sums. Ukupno is the plain sum of both amount
             ' columns over the filtered rows.
-            dta1 = SelectResult("Select SUM(ui.IznosUplata) as IznosUplata, SUM(ui.IznosIsplata) as IznosIsplata, " &
+            dtUkupno = SelectResult("Select SUM(ui.IznosUplata) as IznosUplata, SUM(ui.IznosIsplata) as IznosIsplata, " &
                                     "SUM(ui.IznosUplata+ui.IznosIsplata) as Ukupno from UplateIsplate ui " &
                                      "where ui.MT=" & MT & " and ui.Kasa='BLAG" & Kasa & "' and ui.Z=" & Z & " and ui.Godina=" & Godina & strWhere, False, Nothing)
-            If (dta1.Rows.Count > 0) Then
+            If (dtUkupno.Rows.Count > 0) Then
 
                 ' SUM over no rows yields NULL, so a shift with no entries shows 0.
-                vreUplata = If(IsDBNull(dta1.Rows(0).Item("IznosUplata")), 0D, CDec(dta1.Rows(0).Item("IznosUplata")))
-                vreIsplata = If(IsDBNull(dta1.Rows(0).Item("IznosIsplata")), 0D, CDec(dta1.Rows(0).Item("IznosIsplata")))
-                vreSaldo = If(IsDBNull(dta1.Rows(0).Item("Ukupno")), 0D, CDec(dta1.Rows(0).Item("Ukupno")))
+                vreUplata = If(IsDBNull(dtUkupno.Rows(0).Item("IznosUplata")), 0D, CDec(dtUkupno.Rows(0).Item("IznosUplata")))
+                vreIsplata = If(IsDBNull(dtUkupno.Rows(0).Item("IznosIsplata")), 0D, CDec(dtUkupno.Rows(0).Item("IznosIsplata")))
+                vreSaldo = If(IsDBNull(dtUkupno.Rows(0).Item("Ukupno")), 0D, CDec(dtUkupno.Rows(0).Item("Ukupno")))
 
                 lblUplata.Text = Format(vreUplata, "#,##0.00")
                 lblIsplata.Text = Format(vreIsplata, "#,##0.00")
