@@ -502,7 +502,7 @@ Public Class frmStanjeSankaUnos
         Dim Tekst As String = ""
 
         Dim cmd As New SqlClient.SqlCommand("", myConnection, mTransaction)
-        Dim IDPopsa As Long = 0
+        Dim IDPopisa As Long = 0
 
         Dim Table As DataTable = Nothing
         Try
@@ -513,17 +513,17 @@ Public Class frmStanjeSankaUnos
                 ' 2024, till 3, sank 7 and number 15 give "000122400300070015", which becomes
                 ' 122400300070015. PadLeft never shortens a string, so a value wider than its slot
                 ' makes the ID longer and shifts the fields after it.
-                IDPopsa = lblMT.Text.PadLeft(5, "0") & Mid(Year(Date.Now), 3, 2) & lblBrKase.Text.PadLeft(3, "0") & lblSank.Text.PadLeft(4, "0") & lblBroj.Text.PadLeft(4, "0")
+                IDPopisa = lblMT.Text.PadLeft(5, "0") & Mid(Year(Date.Now), 3, 2) & lblBrKase.Text.PadLeft(3, "0") & lblSank.Text.PadLeft(4, "0") & lblBroj.Text.PadLeft(4, "0")
                 ' The ID above uses the number shown in the label before this refresh. The Broj
                 ' column in the INSERT below uses the refreshed value.
                 lblBroj.Text = ZadnjiBrojInvSanka()
                 Tekst = "INSERT INTO InventuraSankSKaseG (ID,MT,BrKase,Sank,Broj,Godina,Napomena,Zakljuceno,DatumOperatera,DatumPrveStavke,DatumZadnjeStavke,SmartCommStatus) Values ( " & _
-                         IDPopsa & "," & lblMT.Text & "," & lblBrKase.Text & "," & lblSank.Text & "," & lblBroj.Text & "," & Year(Date.Now) & ",'" & Replace(lblNapomena.Text, "'", "''") & "',0,'" & Format(Convert.ToDateTime(btnDatum.Text), "yyyy-MM-dd ") & Format(Date.Now, "HH:mm:ss") & "','" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "','" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "',0)"
+                         IDPopisa & "," & lblMT.Text & "," & lblBrKase.Text & "," & lblSank.Text & "," & lblBroj.Text & "," & Year(Date.Now) & ",'" & Replace(lblNapomena.Text, "'", "''") & "',0,'" & Format(Convert.ToDateTime(btnDatum.Text), "yyyy-MM-dd ") & Format(Date.Now, "HH:mm:ss") & "','" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "','" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "',0)"
                 cmd.CommandText = Tekst
                 cmd.ExecuteNonQuery()
                 ' Once the header exists, later saves skip this block and attach their rows to the
                 ' same ID.
-                nudIDDok.Value = IDPopsa
+                nudIDDok.Value = IDPopisa
             End If
 
             Table = SelectResult("Select * from InventuraSankSKaseS where ID=" & nudIDDok.Value & " and IDArtikla=" & IDArtikla, False, Nothing)
