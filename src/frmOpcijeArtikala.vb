@@ -22,9 +22,7 @@ Public Class frmOpcijeArtikala
 
     Private Sub UcitajGrupe()
         Try
-            Dim mDataTable As DataTable
-            mDataTable = modPCKasa.SelectResult("Select IDGrupe, NazivGrupe from GrupeGastroArtikala order by IDGrupe", False, Nothing)
-            dgvGrupe.DataSource = mDataTable
+            dgvGrupe.DataSource = modPCKasa.SelectResult("Select IDGrupe, NazivGrupe from GrupeGastroArtikala order by IDGrupe", False, Nothing)
             ' With no row selected, nothing loads until a row is clicked.
             dgvGrupe.ClearSelection()
         Catch ex As Exception
@@ -35,11 +33,9 @@ Public Class frmOpcijeArtikala
 
     Private Sub UcitajOpcije(mBrojGrupe As Long)
         Try
-            Dim mDataTable As DataTable
             ' IDGrupe1 matches the DataPropertyName of the options grid column, which is kept
             ' apart from the IDGrupe column of the groups grid.
-            mDataTable = modPCKasa.SelectResult("Select IDGrupe as IDGrupe1,IDOpcije,NazivOpcije from OpcijeArtiklaGastro WHERE IDGrupe = " & mBrojGrupe & " order by IDGrupe, IDOpcije ", False, Nothing)
-            dgvOpcije.DataSource = mDataTable
+            dgvOpcije.DataSource = modPCKasa.SelectResult("Select IDGrupe as IDGrupe1,IDOpcije,NazivOpcije from OpcijeArtiklaGastro WHERE IDGrupe = " & mBrojGrupe & " order by IDGrupe, IDOpcije ", False, Nothing)
             dgvOpcije.ClearSelection()
         Catch ex As Exception
             moj_msgbox(My.Resources.GREŠKA_PRI_UČITAVANJU_OPCIJA_G & vbNewLine & vbNewLine & ex.Message, My.Resources.OPCIJE, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
