@@ -16,7 +16,7 @@ Public Class frmOdabirOpcijaGastroArtikala
     ''' </summary>
     Function OpcijeGastroArtikala() As Integer
 
-        Dim iOdabranaOpcija As Integer
+        Dim iOdabranaGrupa As Integer
         Dim dt As DataTable
 
         Try
@@ -39,16 +39,16 @@ Public Class frmOdabirOpcijaGastroArtikala
         If mbCancel = False Then
             If Me.dgvGrupe.Rows.Count = 0 Then Exit Function
 
-            iOdabranaOpcija = Me.dgvGrupe.SelectedRows(0).Cells("IDGrupe").Value
+            iOdabranaGrupa = Me.dgvGrupe.SelectedRows(0).Cells("IDGrupe").Value
 
 
         Else
-            iOdabranaOpcija = 0
+            iOdabranaGrupa = 0
         End If
 
 
         Me.Close()
-        Return iOdabranaOpcija
+        Return iOdabranaGrupa
 
     End Function
 
