@@ -12,13 +12,10 @@ Public Class frmCentTipGosta
     End Sub
 
     Public Function TipGosta() As Integer
-        Dim dtUser As DataTable
-
         Try
             ' These column names must match the grid columns' DataPropertyName and the "Sifra"
             ' lookup below.
-            dtUser = SelectResult("Select Sifra, Naziv from TipGosta order by Sifra", False, Nothing)
-            dgv.DataSource = dtUser
+            dgv.DataSource = SelectResult("Select Sifra, Naziv from TipGosta order by Sifra", False, Nothing)
         Catch ex As Exception
             moj_msgbox(My.Resources.GREŠKA_PRI_UČITAVANJU_TIPA_GOS & vbCrLf & ex.Message, My.Resources.TIP_GOSTA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
