@@ -17,11 +17,9 @@ Public Class frmOdabirOpcijaGastroArtikala
     Function OpcijeGastroArtikala() As Integer
 
         Dim iOdabranaGrupa As Integer
-        Dim dt As DataTable
 
         Try
-            dt = SelectResult("Select IDGrupe, NazivGrupe from GrupeGastroArtikala order by IDGrupe", False, Nothing)
-            dgvGrupe.DataSource = dt
+            dgvGrupe.DataSource = SelectResult("Select IDGrupe, NazivGrupe from GrupeGastroArtikala order by IDGrupe", False, Nothing)
 
         Catch ex As Exception
 
@@ -85,7 +83,6 @@ Public Class frmOdabirOpcijaGastroArtikala
 
     Private Sub dgvGrupe_Click(sender As Object, e As EventArgs) Handles dgvGrupe.Click
 
-        Dim dt As DataTable
         Dim iGrupa As Integer
 
         Try
@@ -93,8 +90,7 @@ Public Class frmOdabirOpcijaGastroArtikala
             iGrupa = Me.dgvGrupe.SelectedRows(0).Cells("IDGrupe").Value
             ' The aliases must match the DataPropertyName of the option grid's columns, or those
             ' columns stay empty.
-            dt = SelectResult("Select IDGrupe as IDGrupe1, IDOpcije as IDOpcije1, NazivOpcije as NazivOpcije1 from OpcijeArtiklaGastro where IDGrupe = " & iGrupa & " order by IDGrupe, IDOpcije ", False, Nothing)
-            dgvOpcije.DataSource = dt
+            dgvOpcije.DataSource = SelectResult("Select IDGrupe as IDGrupe1, IDOpcije as IDOpcije1, NazivOpcije as NazivOpcije1 from OpcijeArtiklaGastro where IDGrupe = " & iGrupa & " order by IDGrupe, IDOpcije ", False, Nothing)
         Catch ex As Exception
 
         End Try
