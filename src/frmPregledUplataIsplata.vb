@@ -196,15 +196,15 @@ Public Class frmPregledUplataIsplata
         ' cashier picked one.
         If (dgv.RowCount = 0) Then Exit Sub
 
-        Dim bRED As Boolean = False
+        Dim bOdabranRed As Boolean = False
         For i As Int32 = 0 To dgv.RowCount - 1
             If dgv.Rows(i).Selected = True Then
-                bRED = True
+                bOdabranRed = True
                 Exit For
             End If
         Next
 
-        If bRED = False Then
+        If bOdabranRed = False Then
             Poruka(My.Resources.ODABERITE_DOKUMENT_UPLATE_ISPL)
             My.Application.DoEvents()
             Exit Sub
@@ -231,15 +231,15 @@ Public Class frmPregledUplataIsplata
     Private Sub btnKopija_ClickButtonArea(ByVal Sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnKopija.ClickButtonArea
         If (dgv.RowCount = 0) Then Exit Sub
 
-        Dim bRED As Boolean = False
+        Dim bOdabranRed As Boolean = False
         For i As Int32 = 0 To dgv.RowCount - 1
             If dgv.Rows(i).Selected = True Then
-                bRED = True
+                bOdabranRed = True
                 Exit For
             End If
         Next
 
-        If bRED = False Then
+        If bOdabranRed = False Then
             Poruka(My.Resources.ODABERITE_DOKUMENT_UPLATE_ISPL)
             My.Application.DoEvents()
             Exit Sub
