@@ -647,10 +647,10 @@ Public Class frmStanjeSankaUnos
         Dim bZakljuceno As Boolean = False
         Dim Table As DataTable = Nothing
         Try
-            Dim MT As String = ""
+            Dim NazivMT As String = ""
             Dim tblMT As DataTable = Nothing
             tblMT = SelectResult("Select NazivMT from MT where MT=" & lblMT.Text, False, Nothing)
-            If tblMT.Rows.Count > 0 Then MT = tblMT.Rows(0).Item("NazivMT")
+            If tblMT.Rows.Count > 0 Then NazivMT = tblMT.Rows(0).Item("NazivMT")
 
 
             Table = SelectResult("Select DatumZaklj,Zakljuceno from InventuraSankSKaseG where ID=" & nudIDDok.Value, False, Nothing)
@@ -679,7 +679,7 @@ Public Class frmStanjeSankaUnos
                 Dim DD As New rptStanjePodsankova
                 DD.SetDataSource(Table)
                 frmCR.CrystalReportViewer1.ReportSource = DD
-                DD.SetParameterValue("MT", MT)
+                DD.SetParameterValue("MT", NazivMT)
                 DD.SetParameterValue("NazivKorisnika", mNazivKorisnika)
                 DD.SetParameterValue("AdresaKorisnika", mAdresaKorisnika)
                 DD.SetParameterValue("Tel", mTelefon)
@@ -694,7 +694,7 @@ Public Class frmStanjeSankaUnos
                          My.Computer.Name + ", " + My.User.Name + ", " + Format(Now, "dd.MM.yyyy HH:mm:ss"))
 
 
-                DD.SetParameterValue("MT", MT)
+                DD.SetParameterValue("MT", NazivMT)
                 DD.SetParameterValue("BrKase", lblBrKase.Text)
                 DD.SetParameterValue("Podsank", lblSank.Text)
                 DD.SetParameterValue("BrDokumenta", lblBroj.Text)
