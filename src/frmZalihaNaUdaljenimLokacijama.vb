@@ -80,7 +80,7 @@ Public Class frmZalihaNaUdaljenimLokacijama
             txtEAN.Focus()
             Exit Sub
         End If
-        Dim intUsedConnecntion As Integer = 0
+        Dim intUsedConnection As Integer = 0
         Dim dt_URKone As DataTable = Nothing
         Dim dtResult As DataTable
         Dim dcMT, dcZaliha As DataColumn
@@ -108,10 +108,10 @@ Public Class frmZalihaNaUdaljenimLokacijama
                 str = "Data Source=" & dt_URKone.Rows(ik).Item("Server") & IIf(dt_URKone.Rows(ik).Item("Port") = 0, "", "," & dt_URKone.Rows(ik).Item("Port")) & ";Initial Catalog=" & dt_URKone.Rows(ik).Item("Baza") &
              ";Persist Security Info=True;User ID=" & dt_URKone.Rows(ik).Item("KorisnickoIme") & ";Password=" & dt_URKone.Rows(ik).Item("Lozinka") & ";Connect Timeout=10"
                 cn1.ConnectionString = str
-                intUsedConnecntion = 0
+                intUsedConnection = 0
                 If clsTrySQLConnect.QuickOpen(cn1, 5) Then
                     CanConnect = True
-                    intUsedConnecntion = 1
+                    intUsedConnection = 1
                 Else
                     str = "Data Source=" & dt_URKone.Rows(ik).Item("Server2") & IIf(dt_URKone.Rows(ik).Item("Port2") = 0, "", "," & dt_URKone.Rows(ik).Item("Port2")) & ";Initial Catalog=" & dt_URKone.Rows(ik).Item("Baza") &
              ";Persist Security Info=True;User ID=" & dt_URKone.Rows(ik).Item("KorisnickoIme") & ";Password=" & dt_URKone.Rows(ik).Item("Lozinka") & ";Connect Timeout=10"
@@ -119,7 +119,7 @@ Public Class frmZalihaNaUdaljenimLokacijama
                     cn2.ConnectionString = str
                     If clsTrySQLConnect.QuickOpen(cn2, 5) Then
                         CanConnect = True
-                        intUsedConnecntion = 2
+                        intUsedConnection = 2
                     Else
                         CanConnect = False
                         If cn1.State = ConnectionState.Open Then cn1.Close()
@@ -133,7 +133,7 @@ Public Class frmZalihaNaUdaljenimLokacijama
                 End If
 
                 Dim strCommand As String = ""
-                Dim cmd1 As New SqlCommand("", IIf(intUsedConnecntion = 1, cn1, cn2))
+                Dim cmd1 As New SqlCommand("", IIf(intUsedConnection = 1, cn1, cn2))
                 cmd1.CommandTimeout = 0 'disable timeouts
                 Dim dtStanje As New DataTable
                 Dim dt_TEMP_VRST As DataTable = Nothing
