@@ -494,8 +494,8 @@ Public Class frmPovrat
         ' Set while loading and cleared at the end, also after an error.
         mPovratPrikazan = True
 
-        Dim dtTemp As DataTable = Nothing
-        Dim dtTmp As DataTable = Nothing
+        Dim dtDokument As DataTable = Nothing
+        Dim dtArtikli As DataTable = Nothing
         Dim dtPovrat As DataTable = Nothing
         Dim dt As New DataTable("dtTmp")
         Dim col As DataColumn = New DataColumn("IDArtikla", GetType(Int64))
@@ -504,8 +504,8 @@ Public Class frmPovrat
         dt.Columns.Add(col)
         Try
             If TRGPovrat Then
-                dtTemp = SelectResult("Select ID, BrojPovrata from PovratG where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " And Godina = " & Year(DatumZBO) & " and VrstaSkladista='T' and Zakljuceno=0", False, Nothing)
-                If dtTemp.Rows.Count = 0 Then
+                dtDokument = SelectResult("Select ID, BrojPovrata from PovratG where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " And Godina = " & Year(DatumZBO) & " and VrstaSkladista='T' and Zakljuceno=0", False, Nothing)
+                If dtDokument.Rows.Count = 0 Then
                     btnKreiraj.Enabled = True
                     btnBrisi.Enabled = False
                     nudBrojDok.Value = 0
@@ -518,14 +518,14 @@ Public Class frmPovrat
                 Else
                     btnKreiraj.Enabled = False
                     btnBrisi.Enabled = True
-                    nudIDTrg.Value = dtTemp.Rows(0)("ID")
-                    nudBrojDok.Value = dtTemp.Rows(0)("BrojPovrata")
+                    nudIDTrg.Value = dtDokument.Rows(0)("ID")
+                    nudBrojDok.Value = dtDokument.Rows(0)("BrojPovrata")
                     ' Trade lists articles with Vrsta 9. Catering lists every Vrsta other than 0
                     ' and 9, so the two lists never share an article.
-                    dtTmp = SelectResult("Select ID as IDArtikla, Naziv as NazivArtikla from Artikli where Aktivan=1 and Odjel = " & frmOdjeliDokumenti.PostaviOdjele(True, False) & " and Vrsta = 9 order by Naziv", False, Nothing)
-                    dgvPovrat.DataSource = dtTmp
+                    dtArtikli = SelectResult("Select ID as IDArtikla, Naziv as NazivArtikla from Artikli where Aktivan=1 and Odjel = " & frmOdjeliDokumenti.PostaviOdjele(True, False) & " and Vrsta = 9 order by Naziv", False, Nothing)
+                    dgvPovrat.DataSource = dtArtikli
                     dgvPovrat.ClearSelection()
-                    dtPovrat = SelectResult("Select Artikli.ID, Artikli.Naziv as NazivArtikla, PovratS.Kolicina as KolicinaUk, PovratS.KolicinaNesukladno from PovratS left join Artikli on PovratS.IDArtikla=Artikli.ID where IDGlave=" & dtTemp.Rows(0)("ID") & " order by Artikli.Naziv ", False, Nothing)
+                    dtPovrat = SelectResult("Select Artikli.ID, Artikli.Naziv as NazivArtikla, PovratS.Kolicina as KolicinaUk, PovratS.KolicinaNesukladno from PovratS left join Artikli on PovratS.IDArtikla=Artikli.ID where IDGlave=" & dtDokument.Rows(0)("ID") & " order by Artikli.Naziv ", False, Nothing)
                     If dtPovrat.Rows.Count <> 0 Then
 
                         ' Saved items whose article is not in the active list are not shown. They
@@ -547,16 +547,16 @@ Public Class frmPovrat
                         Next
 
                     End If
-                    dtTmp = Nothing
+                    dtArtikli = Nothing
                     dtPovrat = Nothing
 
-                    dtTemp = Nothing
+                    dtDokument = Nothing
                 End If
 
             Else
                 If TRGPovrat = False Then
-                    dtTemp = SelectResult("Select ID, BrojPovrata from PovratG where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " And Godina = " & Year(DatumZBO) & " and VrstaSkladista='U' and Zakljuceno=0", False, Nothing)
-                    If dtTemp.Rows.Count = 0 Then
+                    dtDokument = SelectResult("Select ID, BrojPovrata from PovratG where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " And Godina = " & Year(DatumZBO) & " and VrstaSkladista='U' and Zakljuceno=0", False, Nothing)
+                    If dtDokument.Rows.Count = 0 Then
                         btnKreiraj.Enabled = True
                         btnBrisi.Enabled = False
                         nudBrojDok.Value = 0
@@ -567,12 +567,12 @@ Public Class frmPovrat
                     Else
                         btnKreiraj.Enabled = False
                         btnBrisi.Enabled = True
-                        nudIDUgo.Value = dtTemp.Rows(0)("ID")
-                        nudBrojDok.Value = dtTemp.Rows(0)("BrojPovrata")
-                        dtTmp = SelectResult("Select ID as IDArtikla, Naziv as NazivArtikla from Artikli where Aktivan=1 and Odjel = " & frmOdjeliDokumenti.PostaviOdjele(False, False) & " and Vrsta <> 0 and Vrsta <> 9 order by Naziv", False, Nothing)
-                        dgvPovrat.DataSource = dtTmp
+                        nudIDUgo.Value = dtDokument.Rows(0)("ID")
+                        nudBrojDok.Value = dtDokument.Rows(0)("BrojPovrata")
+                        dtArtikli = SelectResult("Select ID as IDArtikla, Naziv as NazivArtikla from Artikli where Aktivan=1 and Odjel = " & frmOdjeliDokumenti.PostaviOdjele(False, False) & " and Vrsta <> 0 and Vrsta <> 9 order by Naziv", False, Nothing)
+                        dgvPovrat.DataSource = dtArtikli
                         dgvPovrat.ClearSelection()
-                        dtPovrat = SelectResult("Select Artikli.ID, Artikli.Naziv as NazivArtikla, PovratS.Kolicina as KolicinaUk, PovratS.KolicinaNesukladno from PovratS left join Artikli on PovratS.IDArtikla=Artikli.ID where IDGlave=" & dtTemp.Rows(0)("ID") & " order by Artikli.Naziv ", False, Nothing)
+                        dtPovrat = SelectResult("Select Artikli.ID, Artikli.Naziv as NazivArtikla, PovratS.Kolicina as KolicinaUk, PovratS.KolicinaNesukladno from PovratS left join Artikli on PovratS.IDArtikla=Artikli.ID where IDGlave=" & dtDokument.Rows(0)("ID") & " order by Artikli.Naziv ", False, Nothing)
                         If dtPovrat.Rows.Count <> 0 Then
 
                             For i As Integer = 0 To dtPovrat.Rows.Count - 1
@@ -589,10 +589,10 @@ Public Class frmPovrat
                                 Next
                             Next
                         End If
-                        dtTmp = Nothing
+                        dtArtikli = Nothing
                         dtPovrat = Nothing
 
-                        dtTemp = Nothing
+                        dtDokument = Nothing
                     End If
                 End If
             End If
@@ -600,9 +600,9 @@ Public Class frmPovrat
             mPovratPrikazan = False
         Catch ex As Exception
             dt = Nothing
-            dtTmp = Nothing
+            dtArtikli = Nothing
             dtPovrat = Nothing
-            dtTemp = Nothing
+            dtDokument = Nothing
             mPovratPrikazan = False
             moj_msgbox(My.Resources.GREŠKA_PRI_PRIKAZU_POVRATA, My.Resources.POVRAT, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
