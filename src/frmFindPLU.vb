@@ -144,7 +144,7 @@ Else
     ''' KeyPreview is set on the form, so these keys act whichever control has focus. Enter picks,
     ''' Escape cancels, and F5, F6 and F7 jump to the name, barcode and code boxes.
     ''' </summary>
-    Private Sub frmFind_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmFindPLU_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Return Then
             e.SuppressKeyPress = True
             mbCancel = False
@@ -532,15 +532,15 @@ Else
         Grid()
     End Sub
 
-    Private Sub Label1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lblPretragaNaziv.Click
+    Private Sub lblPretragaNaziv_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lblPretragaNaziv.Click
         txtInput.Text = frmTipkovnica.ABC(False, False, False, False, False, "")
     End Sub
 
-    Private Sub Label3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lblPretragaEAN.Click
+    Private Sub lblPretragaEAN_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lblPretragaEAN.Click
         Me.txtInputEAN.Text = frmKolicina.Num(False, "EAN", False, 0D, False, True, False, -1L, -1D, False)
     End Sub
 
-    Private Sub Label4_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lblPretragaSifra.Click
+    Private Sub lblPretragaSifra_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lblPretragaSifra.Click
         Me.txtInputSifra.Text = frmKolicina.Num(False, "EAN", False, 0D, False, True, False, -1L, -1D, False)
     End Sub
 

@@ -292,7 +292,7 @@ Public Class frmMTPrijava
 
     End Sub
 
-    Private Sub frmMT_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMTPrijava_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' NacinRada "0" switches to the light colour scheme; any other value keeps the dark
         ' colours set in the designer.
         If GetSetting(myEXEname, "Param", "NacinRada", "1") = "0" Then

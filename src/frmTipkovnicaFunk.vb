@@ -191,19 +191,19 @@ Public Class frmTipkovnicaFunk
         End If
     End Sub
 
-    Private Sub CheckBox10_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCapsLock.CheckedChanged
+    Private Sub chkCapsLock_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCapsLock.CheckedChanged
         ' Caps Lock switches to the upper layer without setting chkShiftCtrl, so it stays on
         ' across key presses. Any Layer(2) call from a one-shot modifier clears it.
         If chkCapsLock.Checked = True Then Layer(1) Else Layer(2)
     End Sub
 
 
-    Private Sub frmTipkovnica_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmTipkovnicaFunk_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         CloseMySerialPort()
     End Sub
 
 
-    Private Sub frmTipkovnica_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmTipkovnicaFunk_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         If e.KeyCode = Windows.Forms.Keys.Escape Then
             ' KeyPreview is on, so Escape reaches the form even while TextBox1 has focus.
@@ -212,7 +212,7 @@ Public Class frmTipkovnicaFunk
         End If
     End Sub
 
-    Private Sub frmTipkovnica_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmTipkovnicaFunk_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         If GetSetting(myEXEname, "Param", "NacinRada", "1") = "0" Then
             Me.BackColor = Color.LightSteelBlue
@@ -261,7 +261,7 @@ Public Class frmTipkovnicaFunk
         End If
     End Sub
 
-    Private Sub CheckBox6_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAltGr.CheckedChanged
+    Private Sub chkAltGr_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAltGr.CheckedChanged
         If chkAltGr.Checked Then
             ' AltGr shows the symbol layer as a one-shot, ended by the next key's Layer(2).
             chkShiftCtrl.Checked = True
@@ -676,7 +676,7 @@ Public Class frmTipkovnicaFunk
         End If
     End Sub
 
-    Private Sub CheckBox5_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkAlt.CheckedChanged
+    Private Sub chkAlt_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkAlt.CheckedChanged
         ' Alt does the same as Ctrl: it copies chkAltGr into chkShiftCtrl and leaves the labels
         ' alone.
         If chkAltGr.Checked Then
