@@ -73,7 +73,7 @@ Public Class frmAdresar
             smartweb.ClientCredentials.UserName.UserName = mOIBKorisnika
             smartweb.ClientCredentials.UserName.Password = postavke_dt.Rows(0).Item("password")
 
-            smartweb.ClientCredentials.ServiceCertificate.Authentication.CertificateValidationMode = ServiceModel.Security.X509CertificateValidationMode.None
+            smartweb.ClientCredentials.ServiceCertificate.Authentication.CertificateValidationMode = ServiceModel.Security.X509CertificateValidationMode.ChainTrust
 
             smartweb.InnerChannel.OperationTimeout = New System.TimeSpan(0, 15, 0)
 
