@@ -54,7 +54,7 @@ Partial Module modPCKasa
             ' a separate connection opened here and closed before returning. Otherwise it uses
             ' mSQLConn, or myConnection when that is Nothing, and leaves the connection open.
             If (mOIBKorisnika = "33727422099" And konekcija2 = True) Then
-                mSQLConn = New SqlClient.SqlConnection("Data Source=central.example,41433;Initial Catalog=PosDB-Central;Persist Security Info=True;User ID=sa;Password=<password>;Connect Timeout=100")
+                mSQLConn = New SqlClient.SqlConnection(My.Settings.PosDBCentralConnectionString)
                 mSQLConn.Open()
                 vlastitaKonekcija = True
             End If

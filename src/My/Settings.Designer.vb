@@ -110,6 +110,16 @@ Namespace My
                 Return CType(Me("RenveRiaConnectionString"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString), _
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=central.example,41433;Initial Catalog=PosDB-Central;Persist Security Info=True;User ID=sa;Password=<password>;Connect Timeout=100")> _
+        Public ReadOnly Property PosDBCentralConnectionString() As String
+            Get
+                Return CType(Me("PosDBCentralConnectionString"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
