@@ -433,7 +433,7 @@ Partial Module modPCKasa
         Dim SQLConnection As SqlConnection
         Try
             If mOIBKorisnika = "33727422099" And konekcija2 Then
-                mSQLConn = New SqlConnection("Data Source=central.example,41433;Initial Catalog=CentralDB;Persist Security Info=True;User ID=sa;Password=<password>;Connect Timeout=100")
+                mSQLConn = New SqlConnection(My.Settings.CentralDBConnectionString)
             End If
             cmd = New SqlCommand
             table = New DataTable("mTable")

@@ -120,6 +120,16 @@ Namespace My
                 Return CType(Me("PosDBCentralConnectionString"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString), _
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=central.example,41433;Initial Catalog=CentralDB;Persist Security Info=True;User ID=sa;Password=<password>;Connect Timeout=100")> _
+        Public ReadOnly Property CentralDBConnectionString() As String
+            Get
+                Return CType(Me("CentralDBConnectionString"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
