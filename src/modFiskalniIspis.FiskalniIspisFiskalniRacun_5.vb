@@ -446,6 +446,7 @@ Partial Module modFiskalniIspis
             Else
                 status = pr.StampatiPresjekStanja
             End If
+            Return status.VrstaOdgovora = Tring.Fiscal.Driver.VrsteOdgovora.ODGOVOR_OK
         End If
     End Function
 End Module

@@ -29,6 +29,7 @@ Partial Module modFiskalniIspis
                 Dim odDatum As New Date(mOdDatuma.Year, mOdDatuma.Month, mOdDatuma.Day)
                 Dim doDatum As New Date(mDoDatuma.Year, mDoDatuma.Month, mDoDatuma.Day)
                 odgovor = pr.StampatiPeriodicniIzvjestaj(odDatum, doDatum)
+                Return odgovor.VrstaOdgovora = VrsteOdgovora.ODGOVOR_OK
             End If
         Catch ex As Exception
             moj_msgbox(ex.Message, "Greška", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)

@@ -149,6 +149,16 @@ Public Class FiskalTests
     End Sub
 
     <Fact>
+    Public Sub Tring_fiscal_printer_prints_the_periodic_and_interim_reports_and_says_so()
+        Using d As New Dialogs()
+            Assert.True(modFiskalniIspis.FiskalniIspisPeriodicniObracunPoDatumu_6(Date.Today, Date.Today))
+            Assert.True(modFiskalniIspis.FiskalniIspisObracun_6("2"))
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Single(Directory.GetFiles(db.Spool, "Tring-*-PeriodicniIzvjestaj.txt"))
+    End Sub
+
+    <Fact>
     Public Sub Without_a_usable_certificate_the_receipt_is_refused_and_the_order_stays_on_the_table()
         modPCKasa.myCertPwd = "kriva-lozinka"
         k.Narudzba(776, "JC Kava", 1, 1.8D)
