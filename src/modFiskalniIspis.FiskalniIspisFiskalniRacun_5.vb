@@ -120,10 +120,10 @@ Partial Module modFiskalniIspis
             ' the next check never reads an earlier command's reply.
             Shell(FPP + " " + mParam)
 
-            If System.IO.File.Exists(System.IO.Path.GetFullPath(FPP) + "\output.txt") Then
+            If System.IO.File.Exists(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt") Then
                 Dim reader As System.IO.StreamReader
                 Dim line As String
-                reader = New System.IO.StreamReader(System.IO.Path.GetFullPath(FPP) + "\output.txt")
+                reader = New System.IO.StreamReader(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
                 line = reader.ReadLine
 
                 ' An empty or missing reply is not treated as an error.
@@ -131,19 +131,20 @@ Partial Module modFiskalniIspis
                     If line.Contains("ERR") Then
                         MessageBox.Show("Nema komunikacije s printerom !")
                         reader.Close() : reader.Dispose()
-                        Kill(System.IO.Path.GetFullPath(FPP) + "\output.txt")
+                        Kill(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
+                        poruka_radim(True, "", "")
                         Return False
                     End If
                 End If
                 reader.Close() : reader.Dispose()
-                Kill(System.IO.Path.GetFullPath(FPP) + "\output.txt")
+                Kill(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
             End If
 
             mParam = "DATETIME"
             Shell(FPP + " " + mParam)
             Dim errExist As Boolean = False
-            If System.IO.File.Exists(System.IO.Path.GetFullPath(FPP) + "\output.txt") Then
-                Dim reader As System.IO.StreamReader = New System.IO.StreamReader(System.IO.Path.GetFullPath(FPP) + "\output.txt")
+            If System.IO.File.Exists(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt") Then
+                Dim reader As System.IO.StreamReader = New System.IO.StreamReader(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
                 Dim line As String
                 line = reader.ReadLine
 
@@ -160,14 +161,14 @@ Partial Module modFiskalniIspis
                     Shell(FPP + " " + mParam)
                 End If
                 reader.Close() : reader.Dispose()
-                Kill(System.IO.Path.GetFullPath(FPP) + "\output.txt")
+                Kill(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
             End If
 
             mParam = "COP"
             Shell(FPP + " " + mParam)
             Dim licencirani As Boolean = True
-            If System.IO.File.Exists(System.IO.Path.GetFullPath(FPP) + "\output.txt") Then
-                Dim reader As System.IO.StreamReader = New System.IO.StreamReader(System.IO.Path.GetFullPath(FPP) + "\output.txt")
+            If System.IO.File.Exists(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt") Then
+                Dim reader As System.IO.StreamReader = New System.IO.StreamReader(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
                 Dim line As String
                 line = reader.ReadLine
 
@@ -185,7 +186,7 @@ Partial Module modFiskalniIspis
                     Shell(FPP + " " + mParam)
                 End If
                 reader.Close() : reader.Dispose()
-                Kill(System.IO.Path.GetFullPath(FPP) + "\output.txt")
+                Kill(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
             End If
 
             Dim stopo1 As String, stopo2 As String, stopo3 As String, porezSlovo As String
@@ -197,8 +198,8 @@ Partial Module modFiskalniIspis
             mParam = "VAT"
             Shell(FPP + " " + mParam)
             Dim licencirano As Boolean = True
-            If System.IO.File.Exists(System.IO.Path.GetFullPath(FPP) + "\output.txt") Then
-                Dim reader As System.IO.StreamReader = New System.IO.StreamReader(System.IO.Path.GetFullPath(FPP) + "\output.txt")
+            If System.IO.File.Exists(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt") Then
+                Dim reader As System.IO.StreamReader = New System.IO.StreamReader(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
                 Dim line As String
                 line = reader.ReadLine
 
@@ -213,7 +214,7 @@ Partial Module modFiskalniIspis
                     Shell(FPP + " " + mParam)
                 End If
                 reader.Close() : reader.Dispose()
-                Kill(System.IO.Path.GetFullPath(FPP) + "\output.txt")
+                Kill(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
             End If
 
             ' A storno stops after the clock, currency and VAT setup, so it prints nothing.

@@ -17,8 +17,8 @@ Partial Module modFiskalniIspis
 
             ' Before the new query runs, a reply already in output.txt is checked. For a sale,
             ' an ERR reply deletes the file and fails the check. A refund ignores it.
-            If File.Exists(Path.GetFullPath(mPutanja) + "\output.txt") Then
-                Dim protok As StreamReader = New StreamReader(Path.GetFullPath(mPutanja) + "\output.txt", System.Text.Encoding.Default)
+            If File.Exists(Path.GetDirectoryName(Path.GetFullPath(mPutanja)) + "\output.txt") Then
+                Dim protok As StreamReader = New StreamReader(Path.GetDirectoryName(Path.GetFullPath(mPutanja)) + "\output.txt", System.Text.Encoding.Default)
 
                 Dim s As String
                 Using (protok)
@@ -29,7 +29,7 @@ Partial Module modFiskalniIspis
                     If mStorno = False Then
                         If s.Contains("ERR") Then
                             protok.Close()
-                            Kill(Path.GetFullPath(mPutanja) + "\output.txt")
+                            Kill(Path.GetDirectoryName(Path.GetFullPath(mPutanja)) + "\output.txt")
                             Return False
                         End If
                     End If
@@ -43,8 +43,8 @@ Partial Module modFiskalniIspis
             ' to exit.
             Shell(mPutanja & " " & variable, AppWinStyle.MinimizedFocus, False)
 
-            If File.Exists(Path.GetFullPath(mPutanja) + "\output.txt") Then
-                Dim protok As StreamReader = New StreamReader(Path.GetFullPath(mPutanja) + "\output.txt", System.Text.Encoding.Default)
+            If File.Exists(Path.GetDirectoryName(Path.GetFullPath(mPutanja)) + "\output.txt") Then
+                Dim protok As StreamReader = New StreamReader(Path.GetDirectoryName(Path.GetFullPath(mPutanja)) + "\output.txt", System.Text.Encoding.Default)
 
                 Dim s As String
                 Using (protok)

@@ -149,6 +149,35 @@ Public Class FiskalTests
     End Sub
 
     <Fact>
+    Public Sub Receipt_is_not_sent_to_the_fiscal_printer_of_type_5_when_its_program_answers_an_error()
+        Dim id = Plati(783, "JC Tost 783", 1, 3D)
+        ' The fiscal printer of type 5: its program answers each command in output.txt beside it,
+        ' here that the printer does not answer.
+        Dim mapa = Path.Combine(db.DataDir, "fp783")
+        Directory.CreateDirectory(Path.Combine(mapa, "SALJI"))
+        Dim program = Path.Combine(mapa, "fp5.sh")
+        File.WriteAllText(program, "#!/bin/sh" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x """ & program & """").WaitForExit()
+        File.WriteAllText(Path.Combine(mapa, "output.txt"), "ERR 1" & vbLf)
+        k.Postavi("IOSA", "JC783")
+        k.Postavi("FiskalnaDatSend", "racun.inp")
+        k.Postavi("PathFiskalniPrinter", mapa)
+        k.Postavi("FiskalniPrinterProgram", program)
+        ' The company's registration number, as the company data screen stores it.
+        db.Exec("UPDATE Config SET MB='0777777'")
+        Try
+            Using d As New Dialogs()
+                Assert.False(modFiskalniIspis.FiskalniIspisFiskalniRacun_5(id, False))
+                Assert.Equal({"Nema komunikacije s printerom !"}, d.Messages)
+            End Using
+        Finally
+            db.Exec("UPDATE Config SET MB=NULL")
+        End Try
+        Assert.False(File.Exists(Path.Combine(mapa, "SALJI", "stavkeRO.txt")))
+        Assert.Empty(Application.OpenForms.OfType(Of pnl_radim)())
+    End Sub
+
+    <Fact>
     Public Sub Tring_fiscal_printer_prints_the_periodic_and_interim_reports_and_says_so()
         Using d As New Dialogs()
             Assert.True(modFiskalniIspis.FiskalniIspisPeriodicniObracunPoDatumu_6(Date.Today, Date.Today))
