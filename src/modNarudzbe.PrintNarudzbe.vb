@@ -1491,6 +1491,8 @@ _NastaviDalje:
                 If Not myKopija Then AzurirajBrojcanik(True, False, False)
 
                 If FunkIspisNarudzbe Then
+                    ' Each call below prints every row of its printer, so a printer's copies are
+                    ' printed at its first row and its count or flag is then cleared.
                     For brP = 0 To tanjuri.Rows.Count - 1
 
 
@@ -1499,30 +1501,35 @@ _NastaviDalje:
                             If brKop > 1 Then
 
                                 Call IspisiKopijePoPrinteru(_mt, _kasa, myStol, myBrojNarudzbe, 1, brKop, Slijed)
+                                brKop = 1
                             End If
                         ElseIf tanjuri.Rows(brP)("Printer") = 2 Then
 
                             If brKop2 > 1 Then
 
                                 Call IspisiKopijePoPrinteru(_mt, _kasa, myStol, myBrojNarudzbe, 2, brKop2, Slijed)
+                                brKop2 = 1
                             End If
                         ElseIf tanjuri.Rows(brP)("Printer") = 3 Then
 
                             If brKop3 > 1 Then
 
                                 Call IspisiKopijePoPrinteru(_mt, _kasa, myStol, myBrojNarudzbe, 3, brKop3, Slijed)
+                                brKop3 = 1
                             End If
                         ElseIf tanjuri.Rows(brP)("Printer") = 4 Then
 
                             If brKop4 > 1 Then
 
                                 Call IspisiKopijePoPrinteru(_mt, _kasa, myStol, myBrojNarudzbe, 4, brKop4, Slijed)
+                                brKop4 = 1
                             End If
                         ElseIf tanjuri.Rows(brP)("Printer") = 5 Then
 
                             If brKop5 > 1 Then
 
                                 Call IspisiKopijePoPrinteru(_mt, _kasa, myStol, myBrojNarudzbe, 5, brKop5, Slijed)
+                                brKop5 = 1
                             End If
 
                         End If
@@ -1536,30 +1543,35 @@ _NastaviDalje:
                             If zaRacun Then
 
                                 Call IspisiKopijeNaPrinterZaRacune(_mt, _kasa, myStol, myBrojNarudzbe, 1, Slijed, False)
+                                zaRacun = False
                             End If
                         ElseIf tanjuri.Rows(bfP)("Printer") = 2 Then
 
                             If zaRacun2 Then
 
                                 Call IspisiKopijeNaPrinterZaRacune(_mt, _kasa, myStol, myBrojNarudzbe, 2, Slijed, False)
+                                zaRacun2 = False
                             End If
                         ElseIf tanjuri.Rows(bfP)("Printer") = 3 Then
 
                             If zaRacun3 Then
 
                                 Call IspisiKopijeNaPrinterZaRacune(_mt, _kasa, myStol, myBrojNarudzbe, 3, Slijed, False)
+                                zaRacun3 = False
                             End If
                         ElseIf tanjuri.Rows(bfP)("Printer") = 4 Then
 
                             If zaRacun4 Then
 
                                 Call IspisiKopijeNaPrinterZaRacune(_mt, _kasa, myStol, myBrojNarudzbe, 4, Slijed, False)
+                                zaRacun4 = False
                             End If
                         ElseIf tanjuri.Rows(bfP)("Printer") = 5 Then
 
                             If zaRacun5 Then
 
                                 Call IspisiKopijeNaPrinterZaRacune(_mt, _kasa, myStol, myBrojNarudzbe, 5, Slijed, False)
+                                zaRacun5 = False
                             End If
 
                         End If

@@ -653,6 +653,28 @@ Public Class TablesTests
     End Sub
 
     <Fact>
+    Public Sub Ticket_key_prints_the_set_number_of_copies_for_a_printer_with_several_lines()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Gulas 759", 11D), b = Artikl("JT Kruh 759", 1D)
+        SaveSetting(modPCKasa.myEXEname, "Param", "BrKopijaPrinter1", "2")
+        Try
+            Using d As New Dialogs()
+                Assert.True(OtvoriStol(759))
+                Kucaj(a)
+                Kucaj(b)
+                Klik(FunkTipka(31))
+                Assert.Empty(d.Messages)
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "BrKopijaPrinter1", "1")
+        End Try
+        ' The ticket and one copy, each with both lines.
+        Assert.Equal(2, Spool("JT Gulas 759").Length)
+        Assert.Equal(2, Spool("JT Kruh 759").Length)
+        Zatvori()
+    End Sub
+
+    <Fact>
     Public Sub Items_summed_show_one_line_per_article_and_price()
         Prijava("7301", "JT Konobar")
         Dim a = Artikl("JT Cevapi 756", 8D), b = Artikl("JT Lepinja 756", 1D)
