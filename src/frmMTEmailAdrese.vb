@@ -60,6 +60,10 @@ Public Class frmMTEmailAdrese
                 ' If the selected address is no longer in the table, the edit becomes a plain
                 ' insert.
                 If _ds.Rows.Count > 0 Then
+                    ' The delete and insert share one transaction, so an insert refused on the key
+                    ' rolls the delete back and the old address stays.
+                    mTransaction = myConnection.BeginTransaction()
+                    command.Transaction = mTransaction
                     sSQL = " DELETE FROM MT_Email where MT=@MT and EmailAdresa=@StaraEmailAdresa"
                     ' A Nothing cell value becomes an empty string here.
                     command.Parameters.AddWithValue("@StaraEmailAdresa", If(sEmailAdresa, ""))
@@ -75,6 +79,8 @@ Public Class frmMTEmailAdrese
                     command.Parameters.AddWithValue("@DatumLast", Format(Date.Now, "yyyy-MM-dd HH:mm:ss"))
                     command.CommandText = sSQL
                     command.ExecuteNonQuery()
+                    mTransaction.Commit()
+                    mTransaction = Nothing
                 Else
                     sSQL = " INSERT INTO MT_Email (MT,EmailAdresa,VrstaDokumenta,UserOrg,DatumOrg) " _
                         & "Values (@MT,@EmailAdresa,1,@UserOrg,@DatumOrg)"
@@ -100,6 +106,8 @@ Public Class frmMTEmailAdrese
             btnTest.Visible = False
 
         Catch ex As Exception
+            If mTransaction IsNot Nothing Then mTransaction.Rollback()
+            mTransaction = Nothing
             Call moj_msgbox(My.Resources.GREŠKA_PRI_SPREMANJU_E_MAIL_AD & vbNewLine & vbNewLine & ex.Message, My.Resources.POSTAVKE_E_MAIL_ADRESA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try
     End Sub

@@ -69,6 +69,12 @@ Public Class AdminTests
             f.txtEmailAdresa.Text = "voditelj@admin.example"
             f.btnSpremi.PerformClick()
             Assert.Empty(d.Messages)
+
+            ' An address edited to one already in the list is refused and the picked one stays.
+            KlikRed(f.dgv, f.dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("EmailAdresa").Value) = "voditelj@admin.example"))
+            f.txtEmailAdresa.Text = "blagajna@admin.example"
+            f.btnSpremi.PerformClick()
+            Assert.Single(d.Messages)
         End Using
         Assert.Equal(2, CInt(db.Exec("SELECT COUNT(*) FROM MT_Email WHERE MT=55")))
         Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM MT_Email WHERE MT=55 AND EmailAdresa='voditelj@admin.example'")))
