@@ -182,7 +182,7 @@ Public Class frmRezervacije
                 nudID.Value = cmd.ExecuteScalar
             Else
                 If moj_msgbox(My.Resources.Resources.Jeste_li_sigurni, My.Resources.Resources.SPREMANJE_PROMJENA, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = MsgBoxResult.No Then Exit Sub
-                cmd = New SqlCommand("UPDATE Rezervacije Set Datum = '" & Format(cal.SelectionStart, "yyyy-MM-dd ") & Format(dtpTermin.Value, "HH:mm") & "',Naziv = @Naziv, Napomena = @Napomena, Stranka = " & nudStranka.Value & ", Stol=" & moj_stol & ", datum_do='" & Format(cal.SelectionEnd, "yyyy-MM-dd ") & Format(dtpTerminDo.Value, "HH:mm") & "'  where ID=" & nudID.Value, myConnection, mTransaction)
+                cmd = New SqlCommand("UPDATE Rezervacije Set Datum = '" & Format(cal.SelectionStart, "yyyy-MM-dd ") & Format(dtpTermin.Value, "HH:mm") & "',Naziv = @Naziv, Napomena = @Napomena, Stranka = " & nudStranka.Value & IIf(moj_stol = -1, "", ", Stol=" & moj_stol) & ", datum_do='" & Format(cal.SelectionEnd, "yyyy-MM-dd ") & Format(dtpTerminDo.Value, "HH:mm") & "'  where ID=" & nudID.Value, myConnection, mTransaction)
                 cmd.Parameters.AddWithValue("@Naziv", txtNaziv.Text)
                 cmd.Parameters.AddWithValue("@Napomena", txtNapomena.Text)
                 cmd.ExecuteNonQuery()
@@ -309,7 +309,8 @@ Public Class frmRezervacije
     End Sub
 
     Private Sub btnSviStolovi_Click(sender As Object, e As EventArgs) Handles btnSviStolovi.Click
-        ' The label and Tag are left as they are. Until the form reopens, saves store Stol = -1.
+        ' The label and Tag are left as they are. Until the form reopens, new bookings store
+        ' Stol = -1, and an edited booking keeps its own table.
         moj_stol = -1
         Prikaz()
     End Sub

@@ -495,11 +495,18 @@ Public Class TablesTests
             Assert.True(OtvoriStol(754))
             Using r As New Odgovor(Of frmRezervacije)(Sub(f)
                                                           vidljivo.AddRange(f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(x) CStr(x.Cells("Naziv").Value)))
+                                                          ' A booking edited from that list keeps its table.
+                                                          f.DataGridView1.ClearSelection()
+                                                          f.DataGridView1.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells("Naziv").Value).Contains("JT Horvat")).Selected = True
+                                                          GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.DataGridView1, {EventArgs.Empty})
+                                                          f.txtNapomena.Text = "JT terasa"
+                                                          f.btnSpremi.PerformClick()
                                                           f.btnZatvori.PerformClick()
                                                       End Sub)
                 Klik(FunkTipka(22))
             End Using
             Assert.Contains(vidljivo, Function(x) x.Contains("JT Horvat"))
+            Assert.Equal(753, CInt(db.Exec("SELECT Stol FROM Rezervacije WHERE Naziv='JT Horvat' AND Napomena='JT terasa'")))
         End Using
         Zatvori()
     End Sub
