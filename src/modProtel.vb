@@ -37,21 +37,26 @@ Module modProtel
                 ' header's Content-length (a character count) matches the byte count.
                 Dim porukas As Byte() = ConvertUtf8ToLatin1(System.Text.Encoding.UTF8.GetBytes(ProtelMsgH & ProtelMsgB))
                 tcpstream.Write(porukas, 0, porukas.Length)
-                ' The reply is read with a single Read after a fixed one-second wait. Only what
-                ' has arrived by then (at most ReceiveBufferSize bytes, within the 1000 ms
-                ' ReceiveTimeout) is parsed.
+                ' After a fixed one-second wait the reply is read until its closing </Body> is in
+                ' or the server closes the connection; each Read waits at most the 1000 ms
+                ' ReceiveTimeout.
                 Threading.Thread.Sleep(1000)
-                ' The VB upper bound makes this ReceiveBufferSize + 1 bytes. Unused bytes stay
-                ' zero and are removed below.
+                ' The VB upper bound makes this ReceiveBufferSize + 1 bytes. Only the bytes each
+                ' Read returns are kept.
                 bytea = New [Byte](myclientsocket.ReceiveBufferSize) {}
-                tcpstream.Read(bytea, 0, myclientsocket.ReceiveBufferSize)
-                porukaraw = System.Text.Encoding.UTF8.GetString(ConvertLatin1ToUtf8(bytea))
+                Dim primljeno As New IO.MemoryStream
+                Dim procitano As Integer
+                Do
+                    procitano = tcpstream.Read(bytea, 0, myclientsocket.ReceiveBufferSize)
+                    primljeno.Write(bytea, 0, procitano)
+                    porukaraw = System.Text.Encoding.UTF8.GetString(ConvertLatin1ToUtf8(primljeno.ToArray()))
+                Loop Until procitano = 0 OrElse InStr(porukaraw, "</Body>", CompareMethod.Text) > 0
                 myclientsocket.Close()
                 ' The search ignores case. If "<Body>" is missing, the position is 0 and Mid
                 ' throws, so the Catch returns "protelerror" with its message.
                 pozicija = InStr(porukaraw, "<Body>", CompareMethod.Text)
                 poruka = Mid(porukaraw, pozicija)
-                ' CRLF and zero padding are stripped, so only the XML from <Body> on reaches
+                ' CRLF and NUL characters are stripped, so only the XML from <Body> on reaches
                 ' ProtelReadBody.
                 poruka = Replace(poruka, vbCrLf, "", 1, -1, CompareMethod.Binary)
                 poruka = Replace(poruka, Chr(0), "", 1, -1, CompareMethod.Binary)
