@@ -251,6 +251,10 @@ Partial Public Class frmKasa
 
     Private Sub BezPorezaTRG()
         txtEAN.Select()
+        ' The permission to finish a receipt is checked first, so a refusal leaves the receipt as it was.
+        If DozvolaOK(205, myID, True) = False Then
+            Exit Sub
+        End If
         Dim ImaOslobodjenja As Integer = 0
         ' Tag "1" means the receipt is to be closed without tax; each press toggles it.
         Select Case btnBezPoreza.Tag
@@ -286,11 +290,6 @@ Partial Public Class frmKasa
         Call SkiniPorezTRG(ImaOslobodjenja)
         txtEAN.Select()
 
-        ' Tax has already been removed before this permission check, so a refusal here leaves the
-        ' receipt without tax.
-        If DozvolaOK(205, myID, True) = False Then
-            Exit Sub
-        End If
         ' A receipt with a total of zero cannot be closed; the button is switched back off.
         If Convert.ToDecimal(lblIznosRacuna.Text) = 0 Then
             Poruka(My.Resources.RAČUN_S_IZNOSOM_NULA_NE_MOŽE_S)
