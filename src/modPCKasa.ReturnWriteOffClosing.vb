@@ -2,7 +2,8 @@ Partial Module modPCKasa
     ''' <summary>
     ''' Closes (Storno False) or cancels (Storno True) one return document. TrgDok turns on the
     ''' missing-price check and the cash-register correction. Konsignacija only changes the
-    ''' correction codes. Returns False if the header is missing or anything throws, True otherwise.
+    ''' correction codes. Returns False if the header is missing, an article lacks a retail price or
+    ''' anything throws, True otherwise.
     ''' </summary>
     Public Function ZakljuciPovrat(ByVal mIDPovrata As Long, ByVal Storno As Boolean, ByVal TrgDok As Boolean, ByVal Konsignacija As Boolean) As Boolean
         Dim mTSQL As String = ""
@@ -94,7 +95,7 @@ Partial Module modPCKasa
                         Next
                     End If
                     ' If even one article lacks a price, the list is shown and the function
-                    ' returns True. The header stays unchanged and no correction is booked.
+                    ' returns False. The header stays unchanged and no correction is booked.
                     If mBrojBezCijene > 0 Then
                         poruka_radim(True, "", "")
                         My.Application.DoEvents()
@@ -114,7 +115,7 @@ Partial Module modPCKasa
                             .mDatumDokBezKalk = mDatum
                             .ShowDialog()
                         End With
-                        Return True
+                        Return False
                     End If
                 End If
             End If
@@ -274,7 +275,7 @@ Partial Module modPCKasa
                         Next
                     End If
                     ' As with returns, any article without a price leaves the write-off unchanged
-                    ' while still returning True.
+                    ' and returns False.
                     If mBrojBezCijene > 0 Then
                         poruka_radim(True, "", "")
                         My.Application.DoEvents()
@@ -293,7 +294,7 @@ Partial Module modPCKasa
                             .mDatumDokBezKalk = mDatum
                             .ShowDialog()
                         End With
-                        Return True
+                        Return False
                     End If
                 End If
             End If

@@ -490,6 +490,31 @@ Public Class StockDocumentsTests
     End Sub
 
     <Fact>
+    Public Sub Return_and_write_off_with_an_article_without_a_retail_price_are_not_closed()
+        ' An article with no calculation and no price at the till; the documents are of outlet 627,
+        ' so the other tests' returns and write-offs of outlet 1 don't take them up.
+        Dim sir = Artikl("JM Sir 500g", 9, "3850000062071")
+        db.Exec("INSERT INTO Z (Datum,MT,Otvoreno,Z,Godina,DatumOtvaranja) VALUES (@p0,627,1,1,@p1,@p0)", Date.Today, Date.Today.Year)
+        db.Exec("INSERT INTO PovratG (MT,Godina,BrojPovrata,Datum,Zakljuceno,VrstaSkladista) VALUES (627,@p0,6271,@p1,0,'T')", Date.Today.Year, Date.Today)
+        Dim povrat = CLng(db.Exec("SELECT MAX(ID) FROM PovratG WHERE BrojPovrata=6271"))
+        db.Exec("INSERT INTO PovratS (IDGlave,IDArtikla,BrStavke,Kolicina,MPC) VALUES (@p0,@p1,1,2,4)", povrat, sir)
+        db.Exec("INSERT INTO OtpisG (MT,Godina,BrojOtpisa,Datum,Zakljuceno,VrstaSkladista) VALUES (627,@p0,6271,@p1,0,'T')", Date.Today.Year, Date.Today)
+        Dim otpis = CLng(db.Exec("SELECT MAX(ID) FROM OtpisG WHERE BrojOtpisa=6271"))
+        db.Exec("INSERT INTO OtpisS (IDGlave,IDArtikla,BrStavke,Kolicina,MPC) VALUES (@p0,@p1,1,1,4)", otpis, sir)
+        ' Each closing lists the article on the missing-calculation screen and reports that nothing was closed.
+        Using d As New Dialogs(), l As New Kad(Of frmArtikliBezKalkulacije)(Sub(f) f.Close())
+            Assert.False(modPCKasa.ZakljuciPovrat(povrat, False, True, False))
+            Assert.True(l.Odradjeno)
+        End Using
+        Using d As New Dialogs(), l As New Kad(Of frmArtikliBezKalkulacije)(Sub(f) f.Close())
+            Assert.False(modPCKasa.ZakljuciOtpis(otpis, False, True))
+            Assert.True(l.Odradjeno)
+        End Using
+        Assert.Equal(0, CInt(db.Exec("SELECT Zakljuceno FROM PovratG WHERE ID=@p0", povrat)))
+        Assert.Equal(0, CInt(db.Exec("SELECT Zakljuceno FROM OtpisG WHERE ID=@p0", otpis)))
+    End Sub
+
+    <Fact>
     Public Sub Return_slip_prints_the_line_and_totals_of_an_article_without_a_unit_coefficient()
         ' An article whose secondary-unit coefficient is empty (NULL), as the head office's data can give it.
         Dim kava = Artikl("JM Kava 250g", 9, "3850000062091")
