@@ -63,6 +63,8 @@ Partial Module modPCKasa
                 Else
                     qry = "Update Narudzbe set Kolicina=1 where MT=" & mt & " and Kasa=" & kasa & " and Stol=" & stol & " and BrojNarudzbe=" & brojnarudzbe & " and BrStavke=" & BrStavke
                 End If
+                Dim myCommand As New SqlClient.SqlCommand(qry, myConnection, mTransaction)
+                myCommand.ExecuteNonQuery()
             End If
             Return True
         End If

@@ -1035,6 +1035,17 @@ Public Class TablesTests
     End Sub
 
     <Fact>
+    Public Sub Half_portion_of_the_last_line_is_set_and_taken_back_on_its_order()
+        Dim a = Artikl("JT Pizza 768", 12D)
+        db.Exec("INSERT INTO Artikli_Dodatno (IDArtikla,DnevnaPonuda,PolaPola) VALUES (@p0,0,1)", a)
+        db.Exec("INSERT INTO Narudzbe (MT,Kasa,Stol,BrojNarudzbe,BrStavke,IDArtikla,Naziv,Kolicina,Cijena,Ispisano,Predracun) VALUES (1,1,768,1,1,@p0,'JT Pizza 768',1,12,0,0)", a)
+        Assert.True(modPCKasa.PolaPolaOK(1, 1, 768, 1, True))
+        Assert.Equal(0.5D, Kolicina(768, a))
+        Assert.True(modPCKasa.PolaPolaOK(1, 1, 768, 1, False))
+        Assert.Equal(1D, Kolicina(768, a))
+    End Sub
+
+    <Fact>
     Public Sub Small_portion_key_lowers_the_lines_price_and_the_options_key_stores_the_chosen_option()
         Prijava("7301", "JT Konobar")
         Dim a = Artikl("JT Odrezak 767", 15D), b = Artikl("JT Riza 767", 10D)
