@@ -91,6 +91,8 @@ Partial Public Class frmKontrolaRacuna
                                   "inner join VrstePlacanja on MPRPlacanja.IDPlacanja = VrstePlacanja.ID where MPRPlacanja.ID = " & mIDRacuna & " group by MPRPlacanja.IDPlacanja,VrstePlacanja.Vrsta", False, Nothing)
                 If dt.Rows.Count = 0 Then
                     moj_msgbox("U tablici MPRPlacanja nema vrste plaćanja !", "GREŠKA PLAĆANJA", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                    mTransaction.Rollback()
+                    mTransaction = Nothing
                     Exit Function
                 End If
 
@@ -469,6 +471,8 @@ Partial Public Class frmKontrolaRacuna
                                   "inner join VrstePlacanja on RacuniP.IDPlacanja = VrstePlacanja.ID where RacuniP.ID = " & mIDRacuna & " group by RacuniP.IDPlacanja,VrstePlacanja.Vrsta", False, Nothing)
                 If dt.Rows.Count = 0 Then
                     moj_msgbox("U tablici RacuniP nema vrste plaćanja !", "GREŠKA PLAĆANJA", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                    mTransaction.Rollback()
+                    mTransaction = Nothing
                     Exit Function
                 End If
 
@@ -784,6 +788,8 @@ Partial Public Class frmKontrolaRacuna
                 ' returned, so split payments are never rewritten or reprinted here.
                 If dt.Rows.Count > 1 Then
                     KreirajNoviRacun = True
+                    mTransaction.Rollback()
+                    mTransaction = Nothing
                     Exit Function
                 End If
                 ' mIznos is not rounded, so a difference in any decimal triggers the update. With
@@ -948,6 +954,8 @@ Partial Public Class frmKontrolaRacuna
                 ' More than one payment row leaves the receipt untouched and returns True.
                 If dt.Rows.Count > 1 Then
                     KreirajNoviRacun = True
+                    mTransaction.Rollback()
+                    mTransaction = Nothing
                     Exit Function
                 End If
                 ' Unrounded comparison; with at most one payment row, that row is set to the item

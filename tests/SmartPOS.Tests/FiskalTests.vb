@@ -8,7 +8,7 @@ Imports SmartPOS
 ''' stand-in (FiskalService) and printed with its ZKI and JIR; a receipt paid while the service is
 ''' down, or before the register was fiscalised, is sent later by the resend job; copies and storno
 ''' from my receipts; the fiscalisation screen's connection test. Own numbers: MT 77, till 7,
-''' operator 7701, payment types 771-773, tables 770-780, articles named "JC ...".
+''' operator 7701, payment types 771-775, tables 770-783, articles named "JC ...".
 ''' </summary>
 <Collection("Program")>
 Public Class FiskalTests
@@ -382,6 +382,35 @@ Public Class FiskalTests
             m.Close()
         End Using
         Assert.Equal(3, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=@p0 AND Stol=779", k.MT)))
+    End Sub
+
+    <Fact>
+    Public Sub Receipt_control_leaves_a_wrong_receipt_paid_two_ways_and_the_till_goes_on_selling()
+        db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,SlanjeUPU,DatumLast,UserLast) VALUES (774,'JC Virman 774',3,1,0,0,@p0,'jc')", Now)
+        db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,SlanjeUPU,DatumLast,UserLast) VALUES (775,'JC Cek 775',4,1,0,0,@p0,'jc')", Now)
+        Dim id = Plati(782, "JC Salata", 1, 4.8D)
+        ' Paid 2,00 by transfer and 3,00 by cheque: the payments don't match the line (4,80).
+        db.Exec("UPDATE RacuniP SET IDPlacanja=774, Iznos=2 WHERE ID=@p0", id)
+        db.Exec("INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum) VALUES (@p0,775,3,@p1)", id, Now)
+        db.Exec("UPDATE Operateri SET OIB='77000000033' WHERE KratkaSifra=7701")
+        Using d As New Dialogs(DialogResult.Yes),
+              p = Kada(Of frmKontrolaRacuna)(Function(f) f.dgv.DataSource IsNot Nothing,
+                                              Sub(f)
+                                                  Dim red = f.dgv.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = id)
+                                                  red.Selected = True
+                                                  GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.dgv, {EventArgs.Empty})
+                                                  Klik(f.btnOK)
+                                                  f.Close()
+                                              End Sub)
+            F.frmOstaleFunkcije.Show()
+            F.frmOstaleFunkcije.btnKontrolaRacuna.PerformClick()
+            Console.WriteLine(String.Join(" | ", d.Messages))
+        End Using
+        F.frmKontrolaRacuna.Dispose()
+        ' The receipt is cancelled; split payments are not rewritten, and the next sale is booked.
+        Assert.Equal(-5D, CDec(db.Exec("SELECT SUM(RacuniP.Iznos) FROM RacuniP INNER JOIN RacuniG ON RacuniG.ID=RacuniP.ID WHERE RacuniG.MT=@p0 AND RacuniG.Stol=782 AND RacuniP.Iznos<0", k.MT)))
+        Dim sljedeci = Plati(783, "JC Desert 783", 1, 2D)
+        Assert.Equal(2D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", sljedeci)))
     End Sub
 
     <Fact>
