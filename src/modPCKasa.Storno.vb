@@ -351,7 +351,7 @@ Partial Module modPCKasa
             End If
 
         Catch exc As Exception
-            mTransaction.Rollback()
+            If mTransaction IsNot Nothing Then mTransaction.Rollback()
             mTransaction = Nothing
             moj_msgbox(exc.Message, My.Resources.Resources.Greška, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try

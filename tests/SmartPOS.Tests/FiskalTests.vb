@@ -385,6 +385,22 @@ Public Class FiskalTests
     End Sub
 
     <Fact>
+    Public Sub Storno_of_a_receipt_of_a_settled_day_is_booked_and_printed()
+        Plati(781, "JC Pita", 2, 1.5D)
+        Using d As New Dialogs(DialogResult.Yes)
+            modPCKasa.Z_Obračun(True)
+        End Using
+        Dim id = CLng(db.Exec("SELECT MAX(ID) FROM MprGlava WHERE MT=@p0 AND Stol=781", k.MT))
+        Using d As New Dialogs(DialogResult.Yes)
+            modPCKasa.Storno(id, 3D, False, "", Nothing, True)
+            Console.WriteLine(String.Join(" | ", d.Messages))
+        End Using
+        Dim storno = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=@p0 AND Stol=781", k.MT))
+        Assert.Equal(-3D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", storno)))
+        Assert.NotEqual(0L, CLng(db.Exec("SELECT StornoVezaID FROM MprGlava WHERE ID=@p0", id)))
+    End Sub
+
+    <Fact>
     Public Sub Receipt_control_leaves_a_wrong_receipt_paid_two_ways_and_the_till_goes_on_selling()
         db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,SlanjeUPU,DatumLast,UserLast) VALUES (774,'JC Virman 774',3,1,0,0,@p0,'jc')", Now)
         db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,SlanjeUPU,DatumLast,UserLast) VALUES (775,'JC Cek 775',4,1,0,0,@p0,'jc')", Now)
