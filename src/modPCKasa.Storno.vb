@@ -312,7 +312,9 @@ Partial Module modPCKasa
                         End If
                     End If
                 Else
-                    TableVrstaPlacanja = SelectResult("Select RacuniG.Dostava, RacuniG.BezPoreza, VrstePlacanja.Vrsta from RacuniG inner join RacuniP on RacuniG.ID = RacuniP.ID LEFT Join VrstePlacanja on RacuniP.IDPlacanja = VrstePlacanja.ID where RacuniG.ID = " & mIDRacuna)
+                    ' Read from the cancellation just written, which carries the original's
+                    ' delivery, tax and payment types whichever tables the original is in.
+                    TableVrstaPlacanja = SelectResult("Select RacuniG.Dostava, RacuniG.BezPoreza, VrstePlacanja.Vrsta from RacuniG inner join RacuniP on RacuniG.ID = RacuniP.ID LEFT Join VrstePlacanja on RacuniP.IDPlacanja = VrstePlacanja.ID where RacuniG.ID = " & NoviIDRacuna)
                     If GetSetting(myEXEname, "Param", "IspisRacunaA4", "0") = "1" Then
                         If TableVrstaPlacanja.Rows(0)("Vrsta") = 3 Then
                             modPOSIspisi.IspisRačuna(NoviIDRacuna, IIf(GetSetting(myEXEname, "Param", "StolNaRacunu", "1") = "1", True, False), True, False, False, False, True, False, "", TableVrstaPlacanja.Rows(0)("Dostava"), TableVrstaPlacanja.Rows(0)("BezPoreza"))

@@ -394,10 +394,15 @@ Public Class FiskalTests
         Using d As New Dialogs(DialogResult.Yes)
             modPCKasa.Storno(id, 3D, False, "", Nothing, True)
             Console.WriteLine(String.Join(" | ", d.Messages))
+            Assert.Empty(d.Messages)
         End Using
         Dim storno = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=@p0 AND Stol=781", k.MT))
         Assert.Equal(-3D, CDec(db.Exec("SELECT SUM(Iznos) FROM RacuniP WHERE ID=@p0", storno)))
         Assert.NotEqual(0L, CLng(db.Exec("SELECT StornoVezaID FROM MprGlava WHERE ID=@p0", id)))
+        ' The cancellation is printed with its own ZKI and the negative amount.
+        Dim ispis = k.Ispis(CStr(db.Exec("SELECT ZKI FROM RacuniG WHERE ID=@p0", storno)))
+        Assert.NotNull(ispis)
+        Assert.Contains("-3,00", ispis)
     End Sub
 
     <Fact>
