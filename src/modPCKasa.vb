@@ -181,6 +181,9 @@ Partial Module modPCKasa
             ' Catch below handles it before anything is voided or inserted.
             Uk = Rs1.Rows(0)("uk")
             Storno(ID, Uk, False, "Vraćeno na stol", Nothing, False)
+            ' The void is committed by Storno; the items go back to the table as one unit.
+            mTransaction = myConnection.BeginTransaction
+            myCommand.Transaction = mTransaction
 
             ' The new order rows are tagged with the receipt ID in IDRacuna so the later steps can
             ' find them. All of them go in as order 1, with tax, excise and printer set to 0 until
@@ -219,7 +222,11 @@ Partial Module modPCKasa
             sSQL = "UPDATE Narudzbe SET IDRacuna=0 where IDRacuna=" + ID.ToString
             myCommand.CommandText = sSQL
             myCommand.ExecuteNonQuery()
+            mTransaction.Commit()
+            mTransaction = Nothing
         Catch ex As Exception
+            If mTransaction IsNot Nothing Then mTransaction.Rollback()
+            mTransaction = Nothing
             ' Closes the busy panel, if one is open, before the error box is shown.
             If Application.OpenForms().OfType(Of pnl_radim).Any Then
                 poruka_radim(True, "", "")

@@ -814,6 +814,33 @@ Public Class TablesTests
     End Sub
 
     <Fact>
+    Public Sub Bill_whose_article_lost_its_excise_code_is_not_half_returned_to_a_table()
+        Using k As New Kasa88(db)
+            k.Prijava("7321", 226, 379)
+            Dim a = k.ArtiklUgo("JT Pivo 762", 4D), b = k.ArtiklUgo("JT Kikiriki 762", 2D)
+            db.Exec("INSERT INTO EAN (EAN,IDArtikla) VALUES (@p0,@p1)", "JT" & a, a)
+            db.Exec("INSERT INTO EAN (EAN,IDArtikla) VALUES (@p0,@p1)", "JT" & b, b)
+            Using d As New Dialogs(DialogResult.Yes)
+                Kasa88.Stol(762)
+                Kucaj(a)
+                Kucaj(b)
+                Kasa88.Klik(Kasa88.FunkTipka(F.frmKasaUgo_1024, 7))
+                Application.DoEvents()
+            End Using
+            Dim id = CLng(db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=88 AND Stol=762"))
+            ' The head office's data has since left the beer without an excise code (NULL).
+            db.Exec("UPDATE Artikli SET PP=NULL WHERE ID=@p0", a)
+            Using d As New Dialogs()
+                modPCKasa.VratiNaStol(id, 775)
+                Assert.Single(d.Messages)
+            End Using
+            ' The failure is reported and no line is left on the table without its tax and printer.
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=775")))
+        End Using
+        Zatvori()
+    End Sub
+
+    <Fact>
     Public Sub Order_parked_from_the_default_table_goes_to_the_table_typed_and_the_consumption_slip_is_printed()
         Prijava("7301", "JT Konobar")
         Dim a = Artikl("JT Kola 763", 3D), b = Artikl("JT Tost 763", 4.5D)
