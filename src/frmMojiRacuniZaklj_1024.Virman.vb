@@ -54,7 +54,7 @@ Partial Public Class frmMojiRacuniZaklj_1024
             ' Any receipt not paid with Vrsta 3 is reversed first. A Vrsta 3 receipt is later only
             ' reassigned to the customer.
             If Not vrPlacanja = 3 Then
-                Call Storno(IDGlave, Iznos, False, "", Nothing, False)
+                Call Storno(IDGlave, Iznos, False, "", Nothing, True)
             End If
 
             Try
