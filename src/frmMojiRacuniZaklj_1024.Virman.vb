@@ -51,11 +51,6 @@ Partial Public Class frmMojiRacuniZaklj_1024
             Dim IDVplac As Long = dohvati.Rows(0).Item("ID")
             dohvati = SelectResult("Select Vrsta from VrstePlacanja where ID=" & IDPlac, False, Nothing)
             Dim vrPlacanja As Integer = dohvati.Rows(0).Item("Vrsta")
-            ' Any receipt not paid with Vrsta 3 is reversed first. A Vrsta 3 receipt is later only
-            ' reassigned to the customer.
-            If Not vrPlacanja = 3 Then
-                Call Storno(IDGlave, Iznos, False, "", Nothing, True)
-            End If
 
             Try
                 ' The next invoice number is the highest BrRacuna for this MT, till and year plus
@@ -170,8 +165,8 @@ Partial Public Class frmMojiRacuniZaklj_1024
                         Exit Sub
                     End If
                 Else
-                    ' The transaction opens only here. The reversal and the Vrsta 3 customer
-                    ' update above run outside it, so a rollback does not undo them.
+                    ' The transaction opens only here. The Vrsta 3 customer update above runs
+                    ' outside it, so a rollback does not undo it.
                     mTransaction = myConnection.BeginTransaction
                     ' The insert command was created with the earlier mTransaction value, so it
                     ' must be pointed at the new transaction before any insert runs.
@@ -191,6 +186,8 @@ Partial Public Class frmMojiRacuniZaklj_1024
                     If myFiskalizirano = True And VrstaPlacanjaSeFiskalizira(IDPlac) = True Then
                         ZKI = modFiskal.ZKI(mDatum, IDDok, FiskMTOznaka(Convert.ToInt32(GetSetting(myEXEname, "Param", "MT", "0"))), Convert.ToInt32(GetSetting(myEXEname, "Param", "BrKase", "0")), Format(Convert.ToDecimal(Iznos), "#,##0.00"))
                         If ZKI = "" Then
+                            mTransaction.Rollback()
+                            mTransaction = Nothing
                             moj_msgbox(My.Resources.ZKI_NIJE_GENERIRAN + vbNewLine + vbNewLine + My.Resources.NIJE_MOGUĆE_ISPISATI_RAČUN, My.Resources.PAŽNJA2, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Exit Sub
                         End If
@@ -284,6 +281,11 @@ Partial Public Class frmMojiRacuniZaklj_1024
                 ' whatever happens to them.
                 mTransaction.Commit()
                 mTransaction = Nothing
+                ' The receipt is reversed only once its invoice is stored, so a refusal or a failed
+                ' insert above leaves it standing. A Vrsta 3 receipt was only reassigned above.
+                If Not vrPlacanja = 3 Then
+                    Call Storno(IDGlave, Iznos, False, "", Nothing, True)
+                End If
 
                 ' Only Drzava "0" passes the ZKI and MojBroj to fiscalization. Drzava "2" uses
                 ' FiscalRacunSLO, and other values skip fiscalization.
@@ -328,7 +330,7 @@ Partial Public Class frmMojiRacuniZaklj_1024
 
                 Prikaz()
             Catch ex As Exception
-                mTransaction.Rollback()
+                If mTransaction IsNot Nothing Then mTransaction.Rollback()
                 mTransaction = Nothing
                 moj_msgbox(ex.Message, My.Resources.Greška, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             End Try
