@@ -46,8 +46,6 @@ Partial Public Class frmMojiRacuniZaklj_1024
         IDKupca = frmFindKupac.FindKupac(False, False)
         If IDKupca = 0 Then Exit Sub
 
-        Storno(myIDR1, Iznos, False, "", , False)
-
         myRes = SelectResult("Select Operater from MPRGlava where ID=" & myIDR1)
         If myRes.Rows.Count > 0 Then
             Operater = myRes.Rows(0).Item("Operater")
@@ -110,6 +108,8 @@ Partial Public Class frmMojiRacuniZaklj_1024
                 If myFiskalizirano = True Then
                     ZKI = modFiskal.ZKI(Dat, NewIDRacMT, modPCKasa.FiskMTOznaka(Convert.ToInt32(GetSetting(myEXEname, "Param", "MT", "0"))), Convert.ToInt32(GetSetting(myEXEname, "Param", "BrKase", "0")), CType(Format(Convert.ToDecimal(Iznos), "#,##0.00"), Decimal))
                     If ZKI = "" Then
+                        mTransaction.Rollback()
+                        mTransaction = Nothing
                         moj_msgbox(My.Resources.ZKI_NIJE_GENERIRAN + vbCrLf + vbCrLf + My.Resources.NIJE_MOGUĆE_ISPISATI_RAČUN, My.Resources.PAŽNJA2, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Exit Sub
                     End If
@@ -260,6 +260,8 @@ Partial Public Class frmMojiRacuniZaklj_1024
 
             mTransaction.Commit()
             mTransaction = Nothing
+            ' The settled receipt is cancelled only once its replacement is stored.
+            Storno(myIDR1, Iznos, False, "", , True)
 
             If myFiskalizirano = True Then
                 myParagonBlok = False
@@ -304,7 +306,7 @@ Partial Public Class frmMojiRacuniZaklj_1024
             Prikaz()
 
         Catch ex As Exception
-            mTransaction.Rollback()
+            If mTransaction IsNot Nothing Then mTransaction.Rollback()
             mTransaction = Nothing
             moj_msgbox(ex.Message, My.Resources.Greška, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
