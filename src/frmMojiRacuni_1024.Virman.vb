@@ -73,10 +73,6 @@ Partial Public Class frmMojiRacuni_1024
         End If
         lIDVrstePlacanja = CLng(myResult.Rows(0).Item("ID"))
 
-        ' Storno runs before BeginTransaction, so the Rollback in the Catch below does not cover
-        ' the void of the original receipt.
-        Storno(ID1, dgvGlave.SelectedRows(0).Cells("Iznos").Value, False, My.Resources.PROMJENA_VRSTE_PLAĆANJA_U_VIRM, Nothing, False)
-
         ' The command was created before this transaction existed, so it must be rebound.
         ' SqlClient refuses to execute a command on a connection with an open transaction unless
         ' the command's Transaction is set.
@@ -158,6 +154,8 @@ Partial Public Class frmMojiRacuni_1024
                 If myFiskalizirano = True And VrstaPlacanjaSeFiskalizira(lIDVrstePlacanja) Then
                     lZKI = ZKI(myDatum, myBroj, FiskMTOznaka(Convert.ToInt32(GetSetting(myEXEname, "Param", "MT", "0"))), Convert.ToInt32(GetSetting(myEXEname, "Param", "BrKase", "0")), Format(Convert.ToDecimal(dgvGlave.SelectedRows(0).Cells("Iznos").Value), "#,##0.00"))
                     If lZKI = "" Then
+                        mTransaction.Rollback()
+                        mTransaction = Nothing
                         moj_msgbox(My.Resources.ZKI_NIJE_GENERIRAN & vbCrLf & vbCrLf & My.Resources.NIJE_MOGUĆE_ISPISATI_RAČUN, My.Resources.PAŽNJA2, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                         Exit Sub
                     End If
@@ -240,6 +238,9 @@ Partial Public Class frmMojiRacuni_1024
             ' reaches the Catch with mTransaction set to Nothing, so the new invoice stays.
             mTransaction.Commit()
             mTransaction = Nothing
+            ' The original is voided only once the invoice is stored, so an empty ZKI or a failed
+            ' insert above leaves it standing.
+            Storno(ID1, dgvGlave.SelectedRows(0).Cells("Iznos").Value, False, My.Resources.PROMJENA_VRSTE_PLAĆANJA_U_VIRM, Nothing, False)
 
 
             ' The payment type is Vrsta 3 here. Drzava "0" sends the ZKI and myBrRac, "2" uses

@@ -331,6 +331,17 @@ Public Class FiskalTests
         Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=@p0 AND Stol=777", k.MT)))
 
         db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,SlanjeUPU,DatumLast,UserLast) VALUES (772,'JC Virman',3,1,0,1,@p0,'jc')", Now)
+        ' Without a usable certificate: refused with its message, the receipt stands uncancelled.
+        Dim lozinka = modPCKasa.myCertPwd
+        modPCKasa.myCertPwd = "kriva-lozinka"
+        Using d As New Dialogs(DialogResult.Yes), p As New Kad(Of frmFindKupac)(odaberi)
+            MojiRacuni(id).btnVirman.PerformClick()
+            F.frmMojiRacuni_1024.Close()
+            Assert.Contains(d.Messages, Function(m) m.StartsWith("ZKI nije generiran"))
+        End Using
+        modPCKasa.myCertPwd = lozinka
+        Assert.Equal(0D, CDec(db.Exec("SELECT Storno FROM RacuniG WHERE ID=@p0", id)))
+        Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=@p0 AND Stol=777", k.MT)))
         Using d As New Dialogs(DialogResult.Yes), p As New Kad(Of frmFindKupac)(odaberi)
             MojiRacuni(id).btnVirman.PerformClick()
             F.frmMojiRacuni_1024.Close()
