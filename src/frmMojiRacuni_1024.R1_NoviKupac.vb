@@ -56,9 +56,6 @@ Partial Public Class frmMojiRacuni_1024
         ' original receipt is left unchanged.
         mZ = frmFindKupac.FindKupac(False, False)
         If mZ = 0 Then Exit Sub
-        ' Storno cancels the original before BeginTransaction below, so the Catch rollback covers
-        ' only the copy inserts that follow, not the cancellation.
-        Storno(racunID, iznosRacuna, False, "", Nothing, False)
 
         ' The original operator goes into both Operater and Konobar. If the header is not found, 0
         ' is written.
@@ -128,6 +125,8 @@ Partial Public Class frmMojiRacuni_1024
                     ' with. An empty result stops the method before anything is inserted.
                     ZKIString = ZKI(SankDatumRacuna, novibrracuna, FiskMTOznaka(Convert.ToInt32(GetSetting(myEXEname, "Param", "MT", "0"))), Convert.ToInt32(GetSetting(myEXEname, "Param", "BrKase", "0")), Format(Convert.ToDecimal(iznosRacuna), "#,##0.00"))
                     If ZKIString = "" Then
+                        mTransaction.Rollback()
+                        mTransaction = Nothing
                         moj_msgbox(My.Resources.ZKI_NIJE_GENERIRAN & vbNewLine & vbNewLine & My.Resources.NIJE_MOGUĆE_ISPISATI_RAČUN, My.Resources.PAŽNJA2, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                         Exit Sub
                     End If
@@ -294,6 +293,9 @@ Partial Public Class frmMojiRacuni_1024
             ' rolls back the new header together with any children already written.
             mTransaction.Commit()
             mTransaction = Nothing
+            ' Storno cancels the original only once the new receipt is stored, so an empty ZKI or a
+            ' failed insert above leaves the original standing.
+            Storno(racunID, iznosRacuna, False, "", Nothing, False)
 
 
             ' Fiscalization and printing run after the commit, so the new receipt already exists
@@ -343,7 +345,7 @@ Partial Public Class frmMojiRacuni_1024
 
             Prikaz()
         Catch ex As Exception
-            mTransaction.Rollback()
+            If mTransaction IsNot Nothing Then mTransaction.Rollback()
             mTransaction = Nothing
             moj_msgbox(ex.Message, My.Resources.Greška, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End Try

@@ -505,6 +505,27 @@ Public Class FiskalTests
         Dim ispis = k.Ispis("JC Obrt Jure")
         Assert.Contains("77000000041", ispis)
         Assert.Contains("25,00", ispis)
+        ' Another company for the R1: cancelled and issued anew, not while the ZKI can't be made.
+        db.Exec("INSERT INTO AdresarEvidencijski (MB,PB,Naziv,Adresa,PTT,Grad,MT,UserOrg,DatumOrg,Aktivno) VALUES ('','77000000058','JC Obrt Ante','Savska 18','10000','Zagreb',@p0,'jc',@p1,1)", k.MT, Now)
+        Dim drugi = CLng(db.Exec("SELECT MAX(ID) FROM AdresarEvidencijski WHERE Naziv='JC Obrt Ante'"))
+        Dim lozinka = modPCKasa.myCertPwd
+        For Each cert In {"kriva-lozinka", lozinka}
+            modPCKasa.myCertPwd = cert
+            Using d As New Dialogs(DialogResult.Yes),
+                  p As New Kad(Of frmFindKupac)(Sub(f)
+                                                    f.dgvKupci.ClearSelection()
+                                                    f.dgvKupci.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = drugi).Selected = True
+                                                    f.btnOdaberi_Click(f.btnOdaberi, EventArgs.Empty)
+                                                End Sub)
+                MojiRacuni(r1).btnR1.PerformClick()
+                F.frmMojiRacuni_1024.Close()
+                Console.WriteLine(String.Join(" | ", d.Messages))
+                If cert <> lozinka Then Assert.Contains(d.Messages, Function(m) m.StartsWith("ZKI nije generiran"))
+            End Using
+            If cert <> lozinka Then Assert.Equal(0D, CDec(db.Exec("SELECT Storno FROM RacuniG WHERE ID=@p0", r1)))
+        Next
+        Assert.Equal(25D, CDec(db.Exec("SELECT Storno FROM RacuniG WHERE ID=@p0", r1)))
+        Assert.Equal(25D, CDec(db.Exec("SELECT SUM(RacuniP.Iznos) FROM RacuniP INNER JOIN RacuniG ON RacuniG.ID=RacuniP.ID WHERE RacuniG.MT=@p0 AND RacuniG.Stol=770 AND RacuniG.Kupac=@p1", k.MT, drugi)))
     End Sub
 
     Private Shared ReadOnly Property F As Global.SmartPOS.My.MyProject.MyForms
