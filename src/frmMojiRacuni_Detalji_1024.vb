@@ -7,6 +7,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports System.Data.OracleClient
 
 Public Class frmMojiRacuni_Detalji_1024
+    Private StornoUspjesno As Boolean = False
 
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
 
@@ -384,6 +385,7 @@ Public Class frmMojiRacuni_Detalji_1024
             mOperater = mDT.Rows(0).Item("Operater")
         End If
         Call Storno(nudIDRacuna.Value, True)
+        If StornoUspjesno = False Then Exit Sub
 
         ' The command was created before this transaction existed, so it has to be attached
         ' explicitly. Without that, the inserts below would not run inside the transaction.
@@ -581,6 +583,7 @@ Public Class frmMojiRacuni_Detalji_1024
 
         ' As in PromjenaPlacanjaGotovo, the command must be pointed at the transaction opened
         ' here.
+        StornoUspjesno = False
         mTransaction = myConnection.BeginTransaction
         mCmd.Transaction = mTransaction
 
@@ -700,6 +703,7 @@ Public Class frmMojiRacuni_Detalji_1024
 
             mTransaction.Commit()
             mTransaction = Nothing
+            StornoUspjesno = True
 
             If SlanjeUPU = True Then
                 If myFiskalizirano = True Then
