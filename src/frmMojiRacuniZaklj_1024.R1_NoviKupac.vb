@@ -79,17 +79,23 @@ Partial Public Class frmMojiRacuniZaklj_1024
 
             myRes = SelectResult("Select MPRPlacanja.IDPlacanja,VrstePlacanja.Vrsta from MPRPlacanja inner join VrstePlacanja on MPRPlacanja.IDPlacanja = VrstePlacanja.ID where MPRPlacanja.ID = " & myIDR1 & " group by MPRPlacanja.IDPlacanja,VrstePlacanja.Vrsta")
             If myRes.Rows.Count = 0 Then
+                mTransaction.Rollback()
+                mTransaction = Nothing
                 moj_msgbox(My.Resources.U_tablici_MPRPlacanja_nema_vrs, My.Resources.GREŠKA_PLAĆANJA, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
 
             For i = 0 To myRes.Rows.Count - 1
                 If myRes.Rows(i)("Vrsta") = 3 Then
+                    mTransaction.Rollback()
+                    mTransaction = Nothing
                     moj_msgbox(My.Resources.RAČUN_JE_NAPLAĆEN_NA_VIRMAN + vbCrLf + vbCrLf + My.Resources.UKOLIKO_ŽELITE_MIJENJATI_PARTN, My.Resources.ISPIS_RAČUNA, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
 
                 If myRes.Rows(i)("Vrsta") = 2 Or myRes.Rows(i)("Vrsta") = 4 Or myRes.Rows(i)("Vrsta") = 5 Then
+                    mTransaction.Rollback()
+                    mTransaction = Nothing
                     moj_msgbox(My.Resources.ZA_VRSTE_PLAĆANJA + vbCrLf + vbCrLf + My.Resources.REPREZENTACIJA + vbCrLf + My.Resources.HOTEL + vbCrLf + My.Resources.PANSIONSKA_PREHRANA + vbCrLf + vbCrLf + My.Resources.NE_MOŽETE_ISPISATI_R_1_RAČUN, My.Resources.ISPIS_RAČUNA, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
 
