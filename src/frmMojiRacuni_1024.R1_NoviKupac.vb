@@ -93,6 +93,8 @@ Partial Public Class frmMojiRacuni_1024
             podaci = SelectResult("Select RacuniP.IDPlacanja,VrstePlacanja.Vrsta from RacuniP inner join VrstePlacanja on RacuniP.IDPlacanja = VrstePlacanja.ID where RacuniP.ID = " & racunID & " group by RacuniP.IDPlacanja,VrstePlacanja.Vrsta", False, Nothing)
 
             If podaci.Rows.Count = 0 Then
+                mTransaction.Rollback()
+                mTransaction = Nothing
                 moj_msgbox(My.Resources.U_tablici_RacuniP_nema_vrste_p, My.Resources.GREŠKA_PLAĆANJA, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End If
@@ -101,11 +103,15 @@ Partial Public Class frmMojiRacuni_1024
                 ' A payment row of kind 3 stops the re-issue. Kinds 2, 4 and 5 stop it with a
                 ' separate message.
                 If podaci.Rows(i).Item("Vrsta") = 3 Then
+                    mTransaction.Rollback()
+                    mTransaction = Nothing
                     moj_msgbox(My.Resources.RAČUN_JE_NAPLAĆEN_NA_VIRMAN & vbNewLine & vbNewLine & My.Resources.UKOLIKO_ŽELITE_MIJENJATI_PARTN, My.Resources.ISPIS_RAČUNA, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
                     Exit Sub
                 End If
 
                 If podaci.Rows(i).Item("Vrsta") = 2 Or podaci.Rows(i).Item("Vrsta") = 4 Or podaci.Rows(i).Item("Vrsta") = 5 Then
+                    mTransaction.Rollback()
+                    mTransaction = Nothing
                     moj_msgbox(My.Resources.ZA_VRSTE_PLAĆANJA & vbNewLine & vbNewLine & My.Resources.REPREZENTACIJA & vbNewLine & My.Resources.HOTEL & vbNewLine & My.Resources.PANSIONSKA_PREHRANA & vbNewLine & vbNewLine & My.Resources.NE_MOŽETE_ISPISATI_R_1_RAČUN, My.Resources.ISPIS_RAČUNA, MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
                     Exit Sub
                 End If
