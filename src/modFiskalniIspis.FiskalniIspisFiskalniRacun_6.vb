@@ -39,9 +39,8 @@ Partial Module modFiskalniIspis
 
             Dim variable As String = "LASTID"
 
-            ' Shell with Wait set to False returns at once instead of waiting for the program
-            ' to exit.
-            Shell(mPutanja & " " & variable, AppWinStyle.MinimizedFocus, False)
+            ' Shell waits for the program to exit, so output.txt below holds its reply.
+            Shell(mPutanja & " " & variable, AppWinStyle.MinimizedFocus, True)
 
             If File.Exists(Path.GetDirectoryName(Path.GetFullPath(mPutanja)) + "\output.txt") Then
                 Dim protok As StreamReader = New StreamReader(Path.GetDirectoryName(Path.GetFullPath(mPutanja)) + "\output.txt", System.Text.Encoding.Default)

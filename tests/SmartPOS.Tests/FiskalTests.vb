@@ -8,7 +8,7 @@ Imports SmartPOS
 ''' stand-in (FiskalService) and printed with its ZKI and JIR; a receipt paid while the service is
 ''' down, or before the register was fiscalised, is sent later by the resend job; copies and storno
 ''' from my receipts; the fiscalisation screen's connection test. Own numbers: MT 77, till 7,
-''' operator 7701, payment types 771-775, tables 770-783, articles named "JC ...".
+''' operator 7701, payment types 771-775, tables 770-783 and 789, articles named "JC ...".
 ''' </summary>
 <Collection("Program")>
 Public Class FiskalTests
@@ -175,6 +175,31 @@ Public Class FiskalTests
         End Try
         Assert.False(File.Exists(Path.Combine(mapa, "SALJI", "stavkeRO.txt")))
         Assert.Empty(Application.OpenForms.OfType(Of pnl_radim)())
+    End Sub
+
+    <Fact>
+    Public Sub Receipt_printed_on_the_fiscal_printer_of_type_5_is_numbered_as_its_program_answers()
+        Dim id = Plati(789, "JC Tost 789", 1, 3D)
+        ' The type 5 program answers LASTID, the number of the last fiscal document, a moment later.
+        Dim mapa = Path.Combine(db.DataDir, "fp789")
+        Directory.CreateDirectory(Path.Combine(mapa, "SALJI"))
+        Dim program = Path.Combine(mapa, "fp5.sh")
+        File.WriteAllText(program, "#!/bin/sh" & vbLf & "[ ""$1"" = LASTID ] && sleep 1 && echo 789 > ""$(dirname ""$0"")/output.txt""" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x """ & program & """").WaitForExit()
+        k.Postavi("IOSA", "JC789")
+        k.Postavi("FiskalnaDatSend", "racun.inp")
+        k.Postavi("PathFiskalniPrinter", mapa)
+        k.Postavi("FiskalniPrinterProgram", program)
+        db.Exec("UPDATE Config SET MB='0777777'")
+        Try
+            Using d As New Dialogs()
+                Assert.True(modFiskalniIspis.FiskalniIspisFiskalniRacun_5(id, False))
+                Assert.Empty(d.Messages)
+            End Using
+        Finally
+            db.Exec("UPDATE Config SET MB=NULL")
+        End Try
+        Assert.Equal(789, CInt(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", id)))
     End Sub
 
     <Fact>
