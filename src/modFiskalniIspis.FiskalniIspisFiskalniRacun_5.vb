@@ -118,7 +118,7 @@ Partial Module modFiskalniIspis
             mParam = "PRINTER"
             ' Each command's reply is read from output.txt and the file is deleted afterwards, so
             ' the next check never reads an earlier command's reply.
-            Shell(FPP + " " + mParam)
+            Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
 
             If System.IO.File.Exists(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt") Then
                 Dim reader As System.IO.StreamReader
@@ -141,7 +141,7 @@ Partial Module modFiskalniIspis
             End If
 
             mParam = "DATETIME"
-            Shell(FPP + " " + mParam)
+            Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
             Dim errExist As Boolean = False
             If System.IO.File.Exists(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt") Then
                 Dim reader As System.IO.StreamReader = New System.IO.StreamReader(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
@@ -158,14 +158,14 @@ Partial Module modFiskalniIspis
                 ' time in dd/MM/yyyy HH:mm:ss format.
                 If errExist = True Then
                     mParam = "DATETIME " & DateTime.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) + " " + DateTime.Now.ToString("HH:mm:ss")
-                    Shell(FPP + " " + mParam)
+                    Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
                 End If
                 reader.Close() : reader.Dispose()
                 Kill(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
             End If
 
             mParam = "COP"
-            Shell(FPP + " " + mParam)
+            Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
             Dim licencirani As Boolean = True
             If System.IO.File.Exists(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt") Then
                 Dim reader As System.IO.StreamReader = New System.IO.StreamReader(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
@@ -183,7 +183,7 @@ Partial Module modFiskalniIspis
                 If licencirani = True Then
 
                     mParam = "COP 0 2 LEI 1"
-                    Shell(FPP + " " + mParam)
+                    Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
                 End If
                 reader.Close() : reader.Dispose()
                 Kill(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
@@ -196,7 +196,7 @@ Partial Module modFiskalniIspis
             porezSlovo = "A"
 
             mParam = "VAT"
-            Shell(FPP + " " + mParam)
+            Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
             Dim licencirano As Boolean = True
             If System.IO.File.Exists(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt") Then
                 Dim reader As System.IO.StreamReader = New System.IO.StreamReader(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
@@ -211,7 +211,7 @@ Partial Module modFiskalniIspis
 
                 If licencirano = True Then
                     mParam = "VAT " & stopo1 & " " & stopo2 & " " & stopo3
-                    Shell(FPP + " " + mParam)
+                    Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
                 End If
                 reader.Close() : reader.Dispose()
                 Kill(System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(FPP)) + "\output.txt")
@@ -223,34 +223,34 @@ Partial Module modFiskalniIspis
                 ' Header options 0-4 come from the HEA settings, 5 is sent empty, and 6-9 come
                 ' from the till row.
                 mParam = "HFOPT 0 " & mFR1
-                Shell(FPP + " " + mParam)
+                Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
                 mParam = "HFOPT 1 " & mFR2
-                Shell(FPP + " " + mParam)
+                Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
                 mParam = "HFOPT 2 " & mFR3
-                Shell(FPP + " " + mParam)
+                Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
 
 
                 mParam = "HFOPT 3 " & mFR4
-                Shell(FPP + " " + mParam)
+                Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
 
                 mParam = "HFOPT 4 " & mFR5
-                Shell(FPP + " " + mParam)
+                Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
 
                 mParam = "HFOPT 5 "
-                Shell(FPP + " " + mParam)
+                Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
 
 
                 mParam = "HFOPT 6 " & OPoz1
-                Shell(FPP + " " + mParam)
+                Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
 
                 mParam = "HFOPT 7 " & OPoz2
-                Shell(FPP + " " + mParam)
+                Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
 
                 mParam = "HFOPT 8 " & OPoz3
-                Shell(FPP + " " + mParam)
+                Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
 
                 mParam = "HFOPT 9 " & OPoz4
-                Shell(FPP + " " + mParam)
+                Shell(FPP + " " + mParam, AppWinStyle.MinimizedFocus, True)
 
                 ' Customer data is printed only when the receipt has both a customer and a nonzero
                 ' BrojR1.
@@ -314,7 +314,7 @@ Partial Module modFiskalniIspis
                         ts.Write(mParam)
                     End Using
                     Shell(FPP + " " + "TXT " + GetSetting(myEXEname, "Param", "PathFiskalniPrinter",
-                                              "C:\T1994") + "\SALJI\kupacRO.txt")
+                                              "C:\T1994") + "\SALJI\kupacRO.txt", AppWinStyle.MinimizedFocus, True)
                 Else
                     tblKupacInfoDat = False
 
@@ -402,7 +402,7 @@ Partial Module modFiskalniIspis
                 ' The item and payment files are sent together in one REC command.
                 Shell(FPP + " " + "REC " + GetSetting(myEXEname, "Param", "PathFiskalniPrinter",
                                               "C:\T1994") + "\SALJI\stavkeRO.txt " + GetSetting(myEXEname, "Param", "PathFiskalniPrinter",
-                                             "C:\T1994") + "\SALJI\nacin_placanjaRO.txt")
+                                             "C:\T1994") + "\SALJI\nacin_placanjaRO.txt", AppWinStyle.MinimizedFocus, True)
                 ' A failed fiscal number update only shows a message. The function still returns
                 ' True because the receipt was already sent.
                 If Not ProvjeraFiskalnogOdgovora_5(IDRacuna, False) Then

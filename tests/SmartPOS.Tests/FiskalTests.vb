@@ -152,13 +152,12 @@ Public Class FiskalTests
     Public Sub Receipt_is_not_sent_to_the_fiscal_printer_of_type_5_when_its_program_answers_an_error()
         Dim id = Plati(783, "JC Tost 783", 1, 3D)
         ' The fiscal printer of type 5: its program answers each command in output.txt beside it,
-        ' here that the printer does not answer.
+        ' a moment later, here that the printer does not answer.
         Dim mapa = Path.Combine(db.DataDir, "fp783")
         Directory.CreateDirectory(Path.Combine(mapa, "SALJI"))
         Dim program = Path.Combine(mapa, "fp5.sh")
-        File.WriteAllText(program, "#!/bin/sh" & vbLf)
+        File.WriteAllText(program, "#!/bin/sh" & vbLf & "sleep 1 && echo ERR 1 > ""$(dirname ""$0"")/output.txt""" & vbLf)
         Diagnostics.Process.Start("chmod", "+x """ & program & """").WaitForExit()
-        File.WriteAllText(Path.Combine(mapa, "output.txt"), "ERR 1" & vbLf)
         k.Postavi("IOSA", "JC783")
         k.Postavi("FiskalnaDatSend", "racun.inp")
         k.Postavi("PathFiskalniPrinter", mapa)
