@@ -150,9 +150,8 @@ Partial Module modPOSIspisi
 
         Try
             ' The return value only tells whether a matching payment was found. It stays False if
-            ' an exception happens before that check. Once the check passes it is True, even if a
-            ' later step throws or the line query returns no rows, because the Catch does not
-            ' reset it.
+            ' an exception happens before that check. Once the check passes it is True, even if the
+            ' line query returns no rows; an exception shows the error and returns False.
             IspisCR = False
             If Zakljuceni = True Then
                 ' The same closed or open choice is repeated for every later query, so all data
@@ -766,6 +765,8 @@ Partial Module modPOSIspisi
             poruka_radim(True, String.Empty, String.Empty)
         Catch ex As Exception
             poruka_radim(True, String.Empty, String.Empty)
+            moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_DOKUMENTA & vbCrLf & ex.Message, My.Resources.ISPIS_DOKUMENTA, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
+            IspisCR = False
         End Try
     End Function
 
