@@ -112,7 +112,8 @@ Partial Public Class cls_SmartPrint
 
             End Using
         Catch ex As Exception
-            ' Any failure ends the call silently and the counter update is then skipped.
+            ' Any failure is shown and ends the call; the counter update is then skipped.
+            moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_NARUDŽBE0 & vbCrLf & ex.Message, My.Resources.ISPIS_NARUDŽBE, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Exit Sub
         Finally
             RemoveHandler prnt.PrintPage, AddressOf print_narudzbe
@@ -135,6 +136,7 @@ Partial Public Class cls_SmartPrint
 
             End Using
         Catch ex As Exception
+            moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_NARUDŽBE0 & vbCrLf & ex.Message, My.Resources.ISPIS_NARUDŽBE, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Exit Sub
         Finally
             RemoveHandler prnt.PrintPage, AddressOf print_narudzbe_iz_store_racuna
