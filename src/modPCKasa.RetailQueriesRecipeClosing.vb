@@ -272,9 +272,8 @@ Partial Module modPCKasa
             ' The date part comes from the fiscal day or from the recipe's own Datum. The time
             ' part is always the current clock time.
             Dim mDate As Date = IIf(mFiskalniDan, mDatumBlagajna & " " & Format(Date.Now, "HH:mm:ss"), Format(DTblSel.Rows(0)("Datum"), "yyyy-MM-dd") & " " & Format(Date.Now, "HH:mm:ss"))
-            ' The transaction covers only the header update and is committed before any ledger
-            ' posting. After Commit, mTransaction is Nothing, so a later failure in SrediKP leaves
-            ' the recipe closed or cancelled without a rollback.
+            ' The transaction covers the header update and the ledger posting and is committed
+            ' after both, so a failure in either rolls the header update back.
             mTransaction = myConnection.BeginTransaction
             cmkk.Transaction = mTransaction
             If Storno = False Then
@@ -289,8 +288,6 @@ Partial Module modPCKasa
             cmkk.Parameters.AddWithValue("@UserName", My.User.Name)
             cmkk.CommandText = query
             cmkk.ExecuteNonQuery()
-            mTransaction.Commit()
-            mTransaction = Nothing
             If TrgDok = True Then
                 If Storno = False Then
                     ' The date just written in DatumZaklj is read back, so the ledger entry
@@ -307,7 +304,7 @@ Partial Module modPCKasa
                             myIznosN = IIf(IsDBNull(mNetoDT.Rows(0)("IznosN")), 0, mNetoDT.Rows(0)("IznosN"))
                             ' Type 21 posts the retail value of the produced items (IznosS) and of
                             ' the ingredients used (IznosN).
-                            SrediKP(mGlavaDTSel.Rows(0)("MT"), mGlavaDTSel.Rows(0)("Godina"), mGlavaDTSel.Rows(0)("DatumZaklj"), mGlavaDTSel.Rows(0)("BrojProizvodnje"), 21, mIDSas, myIznosS, myIznosN)
+                            If SrediKP(mGlavaDTSel.Rows(0)("MT"), mGlavaDTSel.Rows(0)("Godina"), mGlavaDTSel.Rows(0)("DatumZaklj"), mGlavaDTSel.Rows(0)("BrojProizvodnje"), 21, mIDSas, myIznosS, myIznosN) = False Then Throw New Exception(My.Resources.Ažuriranje_knjige_popisa)
                         End If
                     End If
                 Else
@@ -324,11 +321,13 @@ Partial Module modPCKasa
                             ' A cancellation posts type 22 with both amounts negated, so it
                             ' offsets the type-21 entry. For example, 150.00 at closing becomes
                             ' −150.00.
-                            SrediKP(mGlavaDTSel.Rows(0)("MT"), mGlavaDTSel.Rows(0)("Godina"), mGlavaDTSel.Rows(0)("DatumZaklj"), mGlavaDTSel.Rows(0)("BrojProizvodnje"), 22, mIDSas, -myIznosS, -myIznosN)
+                            If SrediKP(mGlavaDTSel.Rows(0)("MT"), mGlavaDTSel.Rows(0)("Godina"), mGlavaDTSel.Rows(0)("DatumZaklj"), mGlavaDTSel.Rows(0)("BrojProizvodnje"), 22, mIDSas, -myIznosS, -myIznosN) = False Then Throw New Exception(My.Resources.Ažuriranje_knjige_popisa)
                         End If
                     End If
                 End If
             End If
+            mTransaction.Commit()
+            mTransaction = Nothing
             If Storno = False Then
                 Poruka(My.Resources.SASTAVNICA_USPJEŠNO_ZAKLJUČENA)
                 ' DoEvents lets the form repaint after the message before control returns.

@@ -668,6 +668,22 @@ Public Class StockDocumentsTests
     End Sub
 
     <Fact>
+    Public Sub Recipe_whose_ledger_entry_fails_stays_open()
+        ' A recipe from head office whose produced article came without a retail price, so its ledger value can't be summed.
+        Dim pita = Artikl("JM Pita od jabuka", 9, "3850000062061")
+        If CInt(db.Exec("SELECT COUNT(*) FROM Z WHERE MT=1 AND Otvoreno=1")) = 0 Then
+            db.Exec("INSERT INTO Z (Datum,MT,Otvoreno,Z,Godina,DatumOtvaranja) VALUES (@p0,1,1,1,@p1,@p0)", Date.Today, Date.Today.Year)
+        End If
+        db.Exec("INSERT INTO ProizvodnjaG (ID,MT,Godina,Datum,BrojProizvodnje,Zakljuceno,Storno) VALUES (6200061,1,@p0,@p1,61,0,0)", Date.Today.Year, Date.Today)
+        db.Exec("INSERT INTO ProizvodnjaS (IDGlave,IDArtikla,Kolicina,MPC,BrStavke) VALUES (6200061,@p0,4,NULL,1)", pita)
+        Using d As New Dialogs(DialogResult.OK)
+            Assert.False(modPCKasa.ZakljuciSastavnicu(6200061, False, True, 1))
+            Assert.Single(d.Messages)
+        End Using
+        Assert.Equal(0, CInt(db.Exec("SELECT Zakljuceno FROM ProizvodnjaG WHERE ID=6200061")))
+    End Sub
+
+    <Fact>
     Public Sub Inventory_book_keeps_a_later_stock_count_as_the_balance_when_an_earlier_receipt_is_posted_again()
         Dim godina = Date.Today.Year
         Using d As New Dialogs(DialogResult.Yes)
