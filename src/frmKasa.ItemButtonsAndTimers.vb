@@ -133,7 +133,10 @@ Partial Public Class frmKasa
                 myCommand.CommandText = "DELETE FROM RacuniS WHERE ID=" & nudIDRacuna.Value & " and BrStavke=" & mBrStavke & _
                     ";" & "UPDATE RacuniS set BrStavke=BrStavke-1 where ID=" & _
                     nudIDRacuna.Value & " and BrStavke >" & dgvKasa.SelectedRows(0).Cells("BrStavke").Value & ";" & "UPDATE RacuniPorezi set BrStavke=BrStavke-1 " & _
-                     "where ID=" & nudIDRacuna.Value & " and BrStavke >" & dgvKasa.SelectedRows(0).Cells("BrStavke").Value
+                     "where ID=" & nudIDRacuna.Value & " and BrStavke >" & dgvKasa.SelectedRows(0).Cells("BrStavke").Value & ";" & _
+                     "UPDATE RacuniIdent set BrStavke=BrStavke-1 where ID=@ID and BrStavke >@BrStavke"
+                myCommand.Parameters.AddWithValue("@ID", nudIDRacuna.Value)
+                myCommand.Parameters.AddWithValue("@BrStavke", dgvKasa.SelectedRows(0).Cells("BrStavke").Value)
 
                 myCommand.ExecuteNonQuery()
 
