@@ -118,14 +118,11 @@ Public Class frmIzbornik
 
     Private Sub frmIzbornik_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.F1 Then
-            If DozvolaOK(199, myID, True) = False Then Exit Sub
-            Polog()
+            btnOtvaranje_Click(sender, e)
         ElseIf e.KeyCode = Keys.F2 Then
-            If DozvolaOK(200, myID, True) = False Then Exit Sub
-            Prodaja()
+            btnProdaja_Click(sender, e)
         ElseIf e.KeyCode = Keys.F3 Then
-            If DozvolaOK(210, myID, True) = False Then Exit Sub
-            Zatvaranje()
+            btnZatvaranje_Click(sender, e)
         ElseIf e.KeyCode = Keys.F4 Then
             Promjena()
 
@@ -137,7 +134,7 @@ Public Class frmIzbornik
             frmPregledRacunaOdabir.Show()
             Me.Close()
         ElseIf e.KeyCode = Keys.F8 Then
-            Otvaranje_ZatvaranjeDana()
+            btnOtvaranjeDana_Click(sender, e)
         ElseIf e.KeyCode = Keys.F9 Then
             If DozvolaOK(217, myID, True) = False Then Exit Sub
             Inventura()
@@ -146,11 +143,11 @@ Public Class frmIzbornik
         ElseIf e.KeyCode = Keys.F6 Then
             PovratPoreza() 'povrat poreza
         ElseIf e.KeyCode = Keys.F11 Then
-            frmMaticniPodaciTRG.ShowDialog()
+            btnMaticniPodaci_Click(sender, e)
         ElseIf e.KeyCode = Keys.F12 Then
-            frmPristigliPodaci.ShowDialog()
+            btnPodaci1_Click(sender, e)
         ElseIf e.KeyCode = Keys.F10 Then
-            ProdaniArtikli()
+            btnProdaniArtikli_Click(sender, e)
         ElseIf e.KeyCode = Keys.B AndAlso e.Modifiers = Keys.Control Then
             If DozvolaOK(Dozvole.Backup_DB, myID, True) = False Then Exit Sub
             frmBackupBaze.ShowDialog()
