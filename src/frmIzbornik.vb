@@ -136,12 +136,11 @@ Public Class frmIzbornik
         ElseIf e.KeyCode = Keys.F8 Then
             btnOtvaranjeDana_Click(sender, e)
         ElseIf e.KeyCode = Keys.F9 Then
-            If DozvolaOK(217, myID, True) = False Then Exit Sub
-            Inventura()
+            btnInventura_Click(sender, e)
         ElseIf e.KeyCode = Keys.F5 Then
             Kraj()
         ElseIf e.KeyCode = Keys.F6 Then
-            PovratPoreza() 'povrat poreza
+            Button2_Click(sender, e) 'povrat poreza
         ElseIf e.KeyCode = Keys.F11 Then
             btnMaticniPodaci_Click(sender, e)
         ElseIf e.KeyCode = Keys.F12 Then
