@@ -180,22 +180,23 @@ Partial Public Class frmMT
         If cn.State = ConnectionState.Open Then cn.Close()
         ' With no row, the controls keep their designer defaults and nudID keeps myMT.
         If dtMT.Rows.Count > 0 Then
-            ' Each column is converted implicitly. A DBNull value raises InvalidCastException. A
-            ' number outside a NumericUpDown's Minimum/Maximum raises ArgumentOutOfRangeException.
-            ' Either way, the remaining fields are left unfilled.
+            ' NULL in the name, address, town, country, phone and fax columns, PTT or Vrsta reads as
+            ' empty; the other columns are converted implicitly. A number outside a NumericUpDown's
+            ' Minimum/Maximum raises ArgumentOutOfRangeException and the remaining fields are left
+            ' unfilled.
             Me.nudID.Value = dtMT.Rows(0)("MT")
-            Me.txtNaziv.Text = dtMT.Rows(0)("NazivMT")
+            Me.txtNaziv.Text = "" & dtMT.Rows(0)("NazivMT")
             Me.nudIDMTVanjski.Value = dtMT.Rows(0)("IDMTVanjski")
-            Me.txtAdresa.Text = dtMT.Rows(0)("Adresa")
-            Me.nudPTT.Value = dtMT.Rows(0)("PTT")
-            Me.txtGrad.Text = dtMT.Rows(0)("Grad")
-            Me.txtDrzava.Text = dtMT.Rows(0)("Drzava")
-            Me.txtTel1.Text = dtMT.Rows(0)("Tel1")
-            Me.txtTel2.Text = dtMT.Rows(0)("Tel2")
-            Me.txtFax.Text = dtMT.Rows(0)("Fax")
+            Me.txtAdresa.Text = "" & dtMT.Rows(0)("Adresa")
+            Me.nudPTT.Value = Val("" & dtMT.Rows(0)("PTT"))
+            Me.txtGrad.Text = "" & dtMT.Rows(0)("Grad")
+            Me.txtDrzava.Text = "" & dtMT.Rows(0)("Drzava")
+            Me.txtTel1.Text = "" & dtMT.Rows(0)("Tel1")
+            Me.txtTel2.Text = "" & dtMT.Rows(0)("Tel2")
+            Me.txtFax.Text = "" & dtMT.Rows(0)("Fax")
             ' Vrsta is 1-based in the table and the combo index is 0-based. For example, Vrsta 3
-            ' selects index 2, and Vrsta 0 gives -1, which clears the selection.
-            Me.cboVrsta.SelectedIndex = dtMT.Rows(0)("Vrsta") - 1
+            ' selects index 2, and Vrsta 0 or NULL gives -1, which clears the selection.
+            Me.cboVrsta.SelectedIndex = Val("" & dtMT.Rows(0)("Vrsta")) - 1
             Me.txtKucniBroj.Text = dtMT.Rows(0)("KucniBroj")
             Me.txtDodatakKucnomBroju.Text = dtMT.Rows(0)("DodatakKucniBroj")
             Me.txtOpcina.Text = dtMT.Rows(0)("Opcina")

@@ -607,6 +607,11 @@ Public Class MasterDataTests
             Assert.Equal("6161", GetSetting(modPCKasa.myEXEname, "Param", "MT"))
             Assert.True(Forme.frmOstaleFunkcije.Visible)
             Assert.DoesNotContain(d.Messages, Function(m) m.Contains(Global.SmartPOS.My.Resources.NEDOSTAJE_SmartPOS_tom))
+            ' Opened again with the optional second phone and fax left empty (NULL) in its row.
+            db.Exec("UPDATE MT SET Tel2=NULL, Fax=NULL WHERE MT=6161")
+            Forme.frmMT.Show()
+            Assert.Equal("JMC1", Forme.frmMT.txtFiskalnaOznaka.Text)
+            Forme.frmMT.Close()
             Forme.frmOstaleFunkcije.Close()
         End Using
         modNarudzbe.myMT = 0
