@@ -92,7 +92,11 @@ Public Class frmBackupBaze
             Me.OpenFileDialog1.RestoreDirectory = True
             dr = OpenFileDialog1.ShowDialog
             If (dr = DialogResult.OK) Then
+                ' The server restores only a database that no session is using, so the shared
+                ' connection waits in master during the restore and then goes back to the database.
+                myConnection.ChangeDatabase("master")
                 query("RESTORE DATABASE [" + lblBaza.Text.Replace("]", "]]") + "] FROM disk='" + OpenFileDialog1.FileName.Replace("'", "''") + "'")
+                myConnection.ChangeDatabase(lblBaza.Text)
             End If
         End If
     End Sub
