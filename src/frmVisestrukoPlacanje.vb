@@ -70,6 +70,9 @@ Partial Public Class frmVisestrukoPlacanje
         Try
             Me.Invoke(New EventHandler(AddressOf SerialData))
         Catch exs As Exception
+            ' An error of SerialData, which runs on the form's thread, comes back here on the
+            ' port's thread; it is shown on the form's thread while the form still has one.
+            If IsHandleCreated Then BeginInvoke(New MethodInvoker(Sub() moj_msgbox(My.Resources.GREŠKI_PRI_EFT_NAPLATI & vbCrLf & exs.Message, My.Resources.EFT_NAPLATA, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)))
         End Try
     End Sub
 
