@@ -169,7 +169,8 @@ Public Class frmIzbornik
 
         ElseIf e.KeyCode = Keys.S AndAlso e.Modifiers = Keys.Control Then
 
-            If lblInternetStatus.Tag = "1" Then
+            ' As on its button, the internet status counts only while it is checked (Timer1_Tick).
+            If lblInternetStatus.Tag = "1" Or GetSetting(myEXEname, "Param", "ProvjeravajDostupnostInterneta", "0") <> "1" Then
                 frmNeposlaniFiskalniRacuni.ShowDialog()
             Else
                 moj_msgbox("KONEKCIJA NA INTERNET NIJE MOGUĆA !", "PAŽNJA!", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
