@@ -130,10 +130,10 @@ Partial Public Class frmMojiRacuniZaklj_1024
                      & GetSetting(myEXEname, "Param", "BrKase", "0") & "," _
                      & Zadnji_Z(Year(myZBO)) + 1 & "," _
                      & NewIDRacMT & ",'" _
-                     & Format(myZBO, "yyyy-MM-dd ") & Format(Now, "HH:mm:ss") & "','" _
-                     & Format(Now, "HH:mm:ss") & "'," _
+                     & Format(myZBO, "yyyy-MM-dd ") & Format(Dat, "HH:mm:ss") & "','" _
+                     & Format(Dat, "HH:mm:ss") & "'," _
                      & myRes.Rows(0).Item("Stol") & ",'" _
-                     & Format(Now.Date, "yyyy-MM-dd") & "'," _
+                     & Format(Dat, "yyyy-MM-dd") & "'," _
                      & Operater & "," _
                      & IDKupca & "," _
                      & IDKup_Asp & "," _
