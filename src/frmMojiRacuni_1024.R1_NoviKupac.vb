@@ -43,8 +43,8 @@ Partial Public Class frmMojiRacuni_1024
         mDelete = False
 
         Dim ZKIString As String = ""
-        ' This timestamp feeds the ZKI only. The Datum column combines mDatRac's date with the
-        ' time at insert.
+        ' This timestamp feeds the ZKI and is stored as the receipt's time (Sat, DatumRacuna and the
+        ' time of Datum, whose date is mDatRac's), so the fiscalised time is the one signed.
         Dim SankDatumRacuna As DateTime = DateTime.Now
 
         Dim racunID As Long = CLng(dgvGlave.SelectedRows(0).Cells("ID").Value)
@@ -151,10 +151,10 @@ Partial Public Class frmMojiRacuni_1024
                                     GetSetting(myEXEname, "Param", "BrKase", "0") & "," & _
                                     Zadnji_Z(Year(mDatRac)) + 1 & "," & _
                                     novibrracuna & "," & _
-                                   "'" & Format(mDatRac, "yyyy-MM-dd ") & Format(DateTime.Now, "HH:mm:ss") & "','" & _
-                                         Format(DateTime.Now, "HH:mm:ss") & "'," & _
+                                   "'" & Format(mDatRac, "yyyy-MM-dd ") & Format(SankDatumRacuna, "HH:mm:ss") & "','" & _
+                                         Format(SankDatumRacuna, "HH:mm:ss") & "'," & _
                                    podaci.Rows(0).Item("Stol") & ",'" & _
-                                         Format(DateTime.Now.Date, "yyyy-MM-dd") & "'," & _
+                                         Format(SankDatumRacuna, "yyyy-MM-dd") & "'," & _
                                    mOperater & "," & _
                                    mZ & "," & _
                                    mLoyalty & "," & _

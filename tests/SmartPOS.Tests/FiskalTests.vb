@@ -537,6 +537,7 @@ Public Class FiskalTests
             modPCKasa.myCertPwd = cert
             Using d As New Dialogs(DialogResult.Yes),
                   p As New Kad(Of frmFindKupac)(Sub(f)
+                                                    Threading.Thread.Sleep(1100)
                                                     f.dgvKupci.ClearSelection()
                                                     f.dgvKupci.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = drugi).Selected = True
                                                     f.btnOdaberi_Click(f.btnOdaberi, EventArgs.Empty)
@@ -550,6 +551,9 @@ Public Class FiskalTests
         Next
         Assert.Equal(25D, CDec(db.Exec("SELECT Storno FROM RacuniG WHERE ID=@p0", r1)))
         Assert.Equal(25D, CDec(db.Exec("SELECT SUM(RacuniP.Iznos) FROM RacuniP INNER JOIN RacuniG ON RacuniG.ID=RacuniP.ID WHERE RacuniG.MT=@p0 AND RacuniG.Stol=770 AND RacuniG.Kupac=@p1", k.MT, drugi)))
+        ' The company chosen a second after the re-issue began: the receipt is fiscalised with the time its ZKI was signed with.
+        Dim rz = modPCKasa.SelectResult("SELECT ZKI, DatumRacuna, Sat, BrRacuna FROM RacuniG WHERE ID=" & db.Exec("SELECT MAX(ID) FROM RacuniG WHERE MT=@p0 AND Stol=770 AND Kupac=@p1", k.MT, drugi), False, Nothing).Rows(0)
+        Assert.Equal(modFiskal.ZKI(CDate(Format(rz("DatumRacuna"), "yyyy-MM-dd") & " " & rz("Sat")), rz("BrRacuna"), modPCKasa.FiskMTOznaka(k.MT), Blagajna.Kasa, 25D), CStr(rz("ZKI")))
     End Sub
 
     Private Shared ReadOnly Property F As Global.SmartPOS.My.MyProject.MyForms
