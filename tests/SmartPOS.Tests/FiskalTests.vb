@@ -342,6 +342,7 @@ Public Class FiskalTests
         db.Exec("INSERT INTO Adresar (NazivTvrtke,PB,Adresa,Grad,Kupac,Aktivan) VALUES ('JC Firma d.o.o.','77000000025','Vukovarska 7','Zagreb',1,1)")
         Dim kupac = CLng(db.Exec("SELECT MAX(ID) FROM Adresar WHERE NazivTvrtke='JC Firma d.o.o.'"))
         Dim odaberi = Sub(f As frmFindKupac)
+                          Threading.Thread.Sleep(1100)
                           f.dgvKupci.ClearSelection()
                           f.dgvKupci.Rows.Cast(Of DataGridViewRow)().First(Function(x) CLng(x.Cells("ID").Value) = kupac).Selected = True
                           f.btnOdaberi_Click(f.btnOdaberi, EventArgs.Empty)
@@ -381,6 +382,9 @@ Public Class FiskalTests
         Dim ispis = k.Ispis("JC Firma d.o.o.")
         Assert.Contains("17,00", ispis)
         Assert.Contains("JC Pizza", ispis)
+        ' The customer chosen a second after the change began: the invoice is fiscalised with the time its ZKI was signed with.
+        Dim rz = modPCKasa.SelectResult("SELECT ZKI, DatumRacuna, Sat, BrRacuna FROM RacuniG WHERE ID=" & r("ID"), False, Nothing).Rows(0)
+        Assert.Equal(modFiskal.ZKI(CDate(Format(rz("DatumRacuna"), "yyyy-MM-dd") & " " & rz("Sat")), rz("BrRacuna"), modPCKasa.FiskMTOznaka(k.MT), Blagajna.Kasa, 17D), CStr(rz("ZKI")))
     End Sub
 
     <Fact>
