@@ -421,6 +421,9 @@ Public Class FiskalTests
             m.Close()
         End Using
         Assert.Equal(3, CInt(db.Exec("SELECT COUNT(*) FROM RacuniG WHERE MT=@p0 AND Stol=779", k.MT)))
+        ' The new receipt is fiscalised with the time its ZKI was signed with, whatever the storno before it took.
+        Dim rz = modPCKasa.SelectResult("SELECT ZKI, DatumRacuna, Sat, BrRacuna FROM RacuniG WHERE ID=" & r("ID"), False, Nothing).Rows(0)
+        Assert.Equal(modFiskal.ZKI(CDate(Format(rz("DatumRacuna"), "yyyy-MM-dd") & " " & rz("Sat")), rz("BrRacuna"), modPCKasa.FiskMTOznaka(k.MT), Blagajna.Kasa, 0.8D), CStr(rz("ZKI")))
     End Sub
 
     <Fact>
