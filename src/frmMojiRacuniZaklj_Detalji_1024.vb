@@ -315,7 +315,7 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
             ' Header copied from the original MPRGlava row. BrojR1 is forced to 0, and both
             ' Operater and Konobar take the original operator. StornoVezaID points to the original
             ' ID, and the new ID comes back from SCOPE_IDENTITY in the same batch. Datum combines
-            ' the business date DatumZBO with the current clock time.
+            ' the business date DatumZBO with the clock time DateNow that the ZKI was made with.
             sqlstr = "INSERT INTO RacuniG (Godina,MT,Kasa,Z,BrRacuna,Datum,Sat,Stol,DatumRacuna,Operater,Kupac,BrojR1,Popust,ZBO, " & _
                      "Konobar,Loyalty,Tekst,IDOrg,BezPoreza,Sank,ZKI,ParagonBrRacun,StornoVezaID,NazivStola,USusPDV,IDPoziva,LoyalityRucnoID,PDVOslID,Orderman,Dostava,Dostavljac" & _
                       ") " & _
@@ -324,10 +324,10 @@ Public Class frmMojiRacuniZaklj_Detalji_1024
                       GetSetting(myEXEname, "Param", "BrKase", "0") & "," & _
                       Zadnji_Z(Year(DatumPrometa1)) + 1 & "," & _
                       BrojRacuna & ",'" & _
-                      Format(DatumPrometa1, "yyyy-MM-dd ") & Format(System.DateTime.Now, "HH:mm:ss") & "','" & _
-                      Format(System.DateTime.Now, "HH:mm:ss") & "'," & _
+                      Format(DatumPrometa1, "yyyy-MM-dd ") & Format(DateNow, "HH:mm:ss") & "','" & _
+                      Format(DateNow, "HH:mm:ss") & "'," & _
                       dt.Rows(0)("Stol") & ",'" & _
-                     Format(System.DateTime.Now.Date, "yyyy-MM-dd") & "'," & _
+                     Format(DateNow, "yyyy-MM-dd") & "'," & _
                      OpercaID & "," & dt.Rows(0)("Kupac") & ",0," & _
                      Replace(dt.Rows(0)("Popust"), ",", ".") & "," & _
                      BrojZBO1 & "," & _
