@@ -78,6 +78,8 @@ Partial Module modFiskalniIspis
                             MyComm.Parameters.AddWithValue("@BrRacuna", s)
                             MyComm.ExecuteNonQuery()
 
+                        Else
+                            Return False
                         End If
                     End If
 

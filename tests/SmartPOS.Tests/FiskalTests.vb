@@ -199,6 +199,18 @@ Public Class FiskalTests
             db.Exec("UPDATE Config SET MB=NULL")
         End Try
         Assert.Equal(789, CInt(db.Exec("SELECT BrRacuna FROM RacuniG WHERE ID=@p0", id)))
+        ' Its answer to LASTID is an error: the receipt keeps no fiscal number, and the till says so.
+        File.WriteAllText(program, "#!/bin/sh" & vbLf & "[ ""$1"" = LASTID ] && echo ERR 7 > ""$(dirname ""$0"")/output.txt""" & vbLf)
+        db.Exec("UPDATE Config SET MB='0777777'")
+        Try
+            Using d As New Dialogs()
+                Assert.True(modFiskalniIspis.FiskalniIspisFiskalniRacun_5(id, False))
+            End Using
+        Finally
+            db.Exec("UPDATE Config SET MB=NULL")
+        End Try
+        Assert.Equal("GREŠKA PRI AŽURIRANJU FISKALNOG BROJA RAČUNA", F.frmPoruka.lblPoruka.Text)
+        F.frmPoruka.Close()
     End Sub
 
     <Fact>
