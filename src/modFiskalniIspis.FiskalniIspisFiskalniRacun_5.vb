@@ -330,7 +330,7 @@ Partial Module modFiskalniIspis
                     ' The column order of this header must match the field order written for each
                     ' item below.
                     mParam = """PRODNAME"",""VAT"",""PRICESIGN"",""UNITPRICE"",""QTY"",""ROADTAX"",""DISCSIGN"",""DISCOUNT"""
-                    ts.Write(mParam)
+                    ts.Write(mParam + vbCrLf)
 
 
                     For i As Integer = 0 To tblR.Rows.Count - 1
@@ -357,7 +357,7 @@ Partial Module modFiskalniIspis
                         mParam = mParam + "-,"
                         mParam = mParam + Replace(tblR.Rows(i)("Popust"), ",", ".") + ","
 
-                        ts.Write(mParam)
+                        ts.Write(mParam + vbCrLf)
 
                     Next
                 End Using

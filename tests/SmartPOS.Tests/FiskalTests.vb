@@ -211,6 +211,8 @@ Public Class FiskalTests
         End Try
         Assert.Equal("GREŠKA PRI AŽURIRANJU FISKALNOG BROJA RAČUNA", F.frmPoruka.lblPoruka.Text)
         F.frmPoruka.Close()
+        ' The item file it was sent: its header, then each item on a line of its own.
+        Assert.Equal({"""PRODNAME"",""VAT"",""PRICESIGN"",""UNITPRICE"",""QTY"",""ROADTAX"",""DISCSIGN"",""DISCOUNT""", "JC Tost 789,A,+,3.0000,1.0000,0.00,-,0.00,"}, File.ReadAllLines(Path.Combine(mapa, "SALJI", "stavkeRO.txt")))
     End Sub
 
     <Fact>
