@@ -371,7 +371,7 @@ Partial Module modFiskalniIspis
                 Using ts As New StreamWriter(GetSetting(myEXEname, "Param", "PathFiskalniPrinter",
                                               "C:\T1994") + "\SALJI\nacin_placanjaRO.txt", True)
                     mParam = """DESCR1"",""DESCR2"",""PAYTYPE"",""AMOUNTSIGN"",""AMOUNT"""
-                    ts.Write(mParam)
+                    ts.Write(mParam + vbCrLf)
 
 
                     mParam = ""
@@ -383,17 +383,17 @@ Partial Module modFiskalniIspis
                             mParam = mParam + tblP.Rows(i)("Naziv").ToString + ","
                             mParam = mParam + "P," 'paytype
                             mParam = mParam + "+,"
-                            mParam = mParam + Replace(tblP.Rows(i)("Iznos"), ",", ".") + ","
+                            mParam = mParam + Replace(tblP.Rows(i)("Iznos"), ",", ".") + "," + vbCrLf
                         ElseIf tblP.Rows(i)("Vrsta").ToString = 1 Then
                             mParam = mParam + "Plaćanje karticom,"
                             mParam = mParam + "Kartica: " + tblP.Rows(i)("Naziv").ToString + ","
                             mParam = mParam + "N," 'paytype
-                            mParam = mParam + Replace(tblP.Rows(i)("Iznos"), ",", ".") + ","
+                            mParam = mParam + Replace(tblP.Rows(i)("Iznos"), ",", ".") + "," + vbCrLf
                         ElseIf tblP.Rows(i)("Vrsta").ToString = 3 Then
                             mParam = mParam + "Virmansko plaćanje,"
                             mParam = mParam + tblP.Rows(i)("Naziv").ToString + ","
                             mParam = mParam + "I," 'paytype
-                            mParam = mParam + Replace(tblP.Rows(i)("Iznos"), ",", ".") + ","
+                            mParam = mParam + Replace(tblP.Rows(i)("Iznos"), ",", ".") + "," + vbCrLf
                         End If
                     Next
 

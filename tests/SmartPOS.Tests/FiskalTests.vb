@@ -213,6 +213,8 @@ Public Class FiskalTests
         F.frmPoruka.Close()
         ' The item file it was sent: its header, then each item on a line of its own.
         Assert.Equal({"""PRODNAME"",""VAT"",""PRICESIGN"",""UNITPRICE"",""QTY"",""ROADTAX"",""DISCSIGN"",""DISCOUNT""", "JC Tost 789,A,+,3.0000,1.0000,0.00,-,0.00,"}, File.ReadAllLines(Path.Combine(mapa, "SALJI", "stavkeRO.txt")))
+        ' And its payment file: the header, then each payment on a line of its own.
+        Assert.Equal({"""DESCR1"",""DESCR2"",""PAYTYPE"",""AMOUNTSIGN"",""AMOUNT""", "Gotovinsko plaćanje,JC Gotovina,P,+,3.0000,"}, File.ReadAllLines(Path.Combine(mapa, "SALJI", "nacin_placanjaRO.txt")))
     End Sub
 
     <Fact>
