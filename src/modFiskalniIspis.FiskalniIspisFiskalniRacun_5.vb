@@ -388,11 +388,13 @@ Partial Module modFiskalniIspis
                             mParam = mParam + "Plaćanje karticom,"
                             mParam = mParam + "Kartica: " + tblP.Rows(i)("Naziv").ToString + ","
                             mParam = mParam + "N," 'paytype
+                            mParam = mParam + "+,"
                             mParam = mParam + Replace(tblP.Rows(i)("Iznos"), ",", ".") + "," + vbCrLf
                         ElseIf tblP.Rows(i)("Vrsta").ToString = 3 Then
                             mParam = mParam + "Virmansko plaćanje,"
                             mParam = mParam + tblP.Rows(i)("Naziv").ToString + ","
                             mParam = mParam + "I," 'paytype
+                            mParam = mParam + "+,"
                             mParam = mParam + Replace(tblP.Rows(i)("Iznos"), ",", ".") + "," + vbCrLf
                         End If
                     Next

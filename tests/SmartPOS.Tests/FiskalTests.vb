@@ -215,6 +215,21 @@ Public Class FiskalTests
         Assert.Equal({"""PRODNAME"",""VAT"",""PRICESIGN"",""UNITPRICE"",""QTY"",""ROADTAX"",""DISCSIGN"",""DISCOUNT""", "JC Tost 789,A,+,3.0000,1.0000,0.00,-,0.00,"}, File.ReadAllLines(Path.Combine(mapa, "SALJI", "stavkeRO.txt")))
         ' And its payment file: the header, then each payment on a line of its own.
         Assert.Equal({"""DESCR1"",""DESCR2"",""PAYTYPE"",""AMOUNTSIGN"",""AMOUNT""", "Gotovinsko plaćanje,JC Gotovina,P,+,3.0000,"}, File.ReadAllLines(Path.Combine(mapa, "SALJI", "nacin_placanjaRO.txt")))
+        ' Paid in part by card: the card payment's amount has its sign before it, as the cash one.
+        db.Exec("INSERT INTO VrstePlacanja (ID,Naziv,Vrsta,Aktivno,Popust,SlanjeUPU,DatumLast,UserLast) VALUES (776,'JC Kartice 776',1,1,0,1,@p0,'jc')", Now)
+        db.Exec("UPDATE RacuniP SET Iznos=2 WHERE ID=@p0", id)
+        db.Exec("INSERT INTO RacuniP (ID,IDPlacanja,Iznos,Datum) VALUES (@p0,776,1,@p1)", id, Now)
+        File.Delete(Path.Combine(mapa, "output.txt"))
+        db.Exec("UPDATE Config SET MB='0777777'")
+        Try
+            Using d As New Dialogs()
+                Assert.True(modFiskalniIspis.FiskalniIspisFiskalniRacun_5(id, False))
+            End Using
+        Finally
+            db.Exec("UPDATE Config SET MB=NULL")
+        End Try
+        F.frmPoruka.Close()
+        Assert.Contains("Plaćanje karticom,Kartica: JC Kartice 776,N,+,1.0000,", File.ReadAllLines(Path.Combine(mapa, "SALJI", "nacin_placanjaRO.txt")))
     End Sub
 
     <Fact>
