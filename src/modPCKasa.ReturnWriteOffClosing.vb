@@ -141,7 +141,7 @@ Partial Module modPCKasa
                         ' Iznos is the retail value of all lines, e.g. 3 × 10.00 + 2 × 5.50 =
                         ' 41.00.
                         mZBKorekt2 = SelectResult("Select sum(kolicina*mpc) as Iznos from PovratS where IDGlave=" & mIDPovrata, False, Nothing)
-                        If mZBKorekt2.Rows.Count = 0 Then
+                        If mZBKorekt2.Rows.Count = 0 OrElse IsDBNull(mZBKorekt2.Rows(0)("Iznos")) Then
                             mIznosKP = 0
                         Else
                             mIznosKP = mZBKorekt2.Rows(0)("Iznos")
@@ -156,7 +156,7 @@ Partial Module modPCKasa
                     mZBKorekt1 = SelectResult("Select MT,Godina,DatumZaklj,BrojPovrata from PovratG where ID=" & mIDPovrata, False, Nothing)
                     If mZBKorekt1.Rows.Count > 0 Then
                         mZBKorekt2 = SelectResult("Select sum(kolicina*mpc) as Iznos from PovratS where IDGlave=" & mIDPovrata, False, Nothing)
-                        If mZBKorekt2.Rows.Count = 0 Then
+                        If mZBKorekt2.Rows.Count = 0 OrElse IsDBNull(mZBKorekt2.Rows(0)("Iznos")) Then
                             mIznosKP = 0
                         Else
                             mIznosKP = mZBKorekt2.Rows(0)("Iznos")
@@ -312,7 +312,7 @@ Partial Module modPCKasa
                     mZBKorekt1 = SelectResult("Select MT,Godina,DatumZaklj,BrojOtpisa from OtpisG where ID=" & mIDOtpisa, False, Nothing)
                     If mZBKorekt1.Rows.Count > 0 Then
                         mZBKorekt2 = SelectResult("Select sum(kolicina*mpc) as Iznos from OtpisS where IDGlave=" & mIDOtpisa, False, Nothing)
-                        If mZBKorekt2.Rows.Count = 0 Then
+                        If mZBKorekt2.Rows.Count = 0 OrElse IsDBNull(mZBKorekt2.Rows(0)("Iznos")) Then
                             mIznosKP = 0
                         Else
                             mIznosKP = mZBKorekt2.Rows(0)("Iznos")
@@ -324,7 +324,7 @@ Partial Module modPCKasa
                     mZBKorekt1 = SelectResult("Select MT,Godina,DatumZaklj,BrojOtpisa from OtpisG where ID=" & mIDOtpisa, False, Nothing)
                     If mZBKorekt1.Rows.Count > 0 Then
                         mZBKorekt2 = SelectResult("Select sum(kolicina*mpc) as Iznos from OtpisS where IDGlave=" & mIDOtpisa, False, Nothing)
-                        If mZBKorekt2.Rows.Count = 0 Then
+                        If mZBKorekt2.Rows.Count = 0 OrElse IsDBNull(mZBKorekt2.Rows(0)("Iznos")) Then
                             mIznosKP = 0
                         Else
                             mIznosKP = mZBKorekt2.Rows(0)("Iznos")

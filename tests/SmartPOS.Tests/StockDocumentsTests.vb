@@ -512,6 +512,18 @@ Public Class StockDocumentsTests
         End Using
         Assert.Equal(0, CInt(db.Exec("SELECT Zakljuceno FROM PovratG WHERE ID=@p0", povrat)))
         Assert.Equal(0, CInt(db.Exec("SELECT Zakljuceno FROM OtpisG WHERE ID=@p0", otpis)))
+        ' Their lines moved to an article priced here, but with no retail price of their own (NULL),
+        ' as they can come from head office: both are closed, with no value to correct.
+        Dim mlijeko = Artikl("JM Mlijeko 1L", 9, "3850000062072")
+        db.Exec("INSERT INTO KalkulacijeG (MT, Godina, Broj, Zakljuceno, Storno, SmartCommStatus, RealDatumZaklj, VrijediOd) VALUES (627, @p0, 6272, 1, 0, 2, @p1, @p1)", Date.Today.Year, Date.Today.AddDays(-1))
+        db.Exec("INSERT INTO KalkulacijeS (ID, IDArtikla, NC, MPC) SELECT MAX(ID), @p0, 1, 1.2 FROM KalkulacijeG WHERE MT=627", mlijeko)
+        db.Exec("UPDATE PovratS SET IDArtikla=@p0, MPC=NULL WHERE IDGlave=@p1", mlijeko, povrat)
+        db.Exec("UPDATE OtpisS SET IDArtikla=@p0, MPC=NULL WHERE IDGlave=@p1", mlijeko, otpis)
+        Using d As New Dialogs()
+            Assert.True(modPCKasa.ZakljuciPovrat(povrat, False, True, False))
+            Assert.True(modPCKasa.ZakljuciOtpis(otpis, False, True))
+            Assert.Empty(d.Messages)
+        End Using
     End Sub
 
     <Fact>
