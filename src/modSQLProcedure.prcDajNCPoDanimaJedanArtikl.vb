@@ -652,7 +652,7 @@ Partial Module modSQLProcedure
         vbLf & "ambalaza_inventar " & _
         vbLf & "INNER JOIN dbo.IzdatniceG  ON dbo.ambalaza_inventar.id_dokumenta  = dbo.IzdatniceG.ID " & _
         vbLf & "INNER JOIN dbo.Artikli ON ambalaza_inventar.id_artikla=artikli.id " & _
-        vbLf & "where MT= @MT and vrsta_dokumenta= 1 " & _
+        vbLf & "where MT= @MT and vrsta_dokumenta= 6 " & _
         vbLf & "and Zakljuceno=1 " & _
         vbLf & "AND DatumZaklj between @DatumInvT and @dateEnd AND vrsta =9 AND ambalaza_inventar.id_artikla= @idartikla " & _
         vbLf & "Group By ambalaza_inventar.id_artikla ,IzdatniceG.DatumZaklj " & _
@@ -664,7 +664,7 @@ Partial Module modSQLProcedure
         vbLf & "ambalaza_inventar " & _
         vbLf & "INNER JOIN dbo.IzdatniceG ON dbo.ambalaza_inventar.id_dokumenta  = dbo.IzdatniceG.ID " & _
         vbLf & "INNER JOIN dbo.Artikli ON ambalaza_inventar.id_artikla=artikli.id " & _
-        vbLf & "where MT= @MT and vrsta_dokumenta= 1 " & _
+        vbLf & "where MT= @MT and vrsta_dokumenta= 6 " & _
         vbLf & "and Zakljuceno=1 and Storno=1 " & _
         vbLf & "AND DatumStorno between @DatumInvT and @dateEnd AND vrsta =9  AND ambalaza_inventar.id_artikla= @idartikla " & _
         vbLf & "Group By ambalaza_inventar.id_artikla ,IzdatniceG.DatumStorno " & _

@@ -329,6 +329,23 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub Purchase_prices_by_day_of_one_article_take_the_packaging_of_issue_slips()
+        ' DajNCpoDanima for one packaging article: 10 at 2,00 on a closed issue slip, 4 on another
+        ' one that was cancelled
+        db.Exec("INSERT INTO Artikli (Naziv, NazivKasa, Sifra, Vrsta, Odjel, Porez, Aktivan, Ambalaza, JMJ) VALUES ('I44D Gajba', 'I44D Gajba', 'I44D Gajba', 9, 0, 1, 1, 0, 1)")
+        Dim art = CLng(db.Exec("SELECT MAX(ID) FROM Artikli WHERE Sifra='I44D Gajba'"))
+        db.Exec("INSERT INTO IzdatniceG (id, mt, godina, broj, datum, zakljuceno, storno, datumzaklj) VALUES (14410000000001, 1441, 2030, 1, '2030-02-01', 1, 0, '2030-02-01')")
+        db.Exec("INSERT INTO IzdatniceG (id, mt, godina, broj, datum, zakljuceno, storno, datumzaklj, datumstorno) VALUES (14410000000002, 1441, 2030, 2, '2030-02-02', 1, 1, '2030-02-02', '2030-02-03')")
+        db.Exec("INSERT INTO ambalaza_inventar (vrsta_dokumenta, id_dokumenta, id_artikla, vrsta_artikla, ulaz, izlaz, nc) VALUES (6, 14410000000001, @p0, 9, 10, 0, 2)", art)
+        db.Exec("INSERT INTO ambalaza_inventar (vrsta_dokumenta, id_dokumenta, id_artikla, vrsta_artikla, ulaz, izlaz, nc) VALUES (6, 14410000000002, @p0, 9, 4, 0, 2)", art)
+        Dim p = {New SqlParameter("@MT", 1441), New SqlParameter("@dateStart", New DateTime(2030, 1, 1)), New SqlParameter("@dateEnd", New DateTime(2030, 3, 1, 23, 59, 59)),
+                 New SqlParameter("@idartikla", art), New SqlParameter("@vrstaArtikla", 100), New SqlParameter("@tip_nc", 2)}
+        Dim t = modPCKasa.SelectFromSP("DajNCpoDanima", p, Nothing, False)
+        Assert.Equal(10D, t.Rows.Cast(Of DataRow).Sum(Function(r) CDec(r("UkUlaz"))))
+        Assert.Equal(2D, CDec(t.Rows(0)("nc")))
+    End Sub
+
+    <Fact>
     Public Sub Last_change_of_one_location_leaves_the_other_locations_dates()
         db.Exec("INSERT INTO ZadnjaPromjena (MT, datum, datumDo) VALUES (1156, '2030-05-10', '2030-05-10')")
         db.Exec("INSERT INTO ZadnjaPromjena (MT, datum, datumDo) VALUES (1157, '2030-05-10', '2030-05-10')")
