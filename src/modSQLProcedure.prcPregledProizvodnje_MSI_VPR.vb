@@ -430,7 +430,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=MedjusklS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and Ulaz=0 and Otpremno= @MT " & vbLf & _
                 "and Zakljuceno=1 " & vbLf & _
-                "and DatumZaklj <= @dateStart " & vbLf & _
+                "and DatumZaklj < @dateStart " & vbLf & _
                 "Group By MedjusklS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "--MSI STORNO " & vbLf & _
@@ -440,7 +440,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=MedjusklS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and Ulaz=0 and Otpremno= @MT " & vbLf & _
                 "and Zakljuceno=1 and Storno=1 " & vbLf & _
-                "and DatumStorno  <= @dateStart " & vbLf & _
+                "and DatumStorno  < @dateStart " & vbLf & _
                 "Group By MedjusklS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "--OTPREMNICE " & vbLf & _
@@ -450,7 +450,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=OtpremnicaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
                 "and Zakljuceno=1 " & vbLf & _
-                "and DatumZaklj <= @dateStart " & vbLf & _
+                "and DatumZaklj < @dateStart " & vbLf & _
                 "Group By OtpremnicaS.IDArtikla " & vbLf & _
                 "union all " & vbLf & _
                 "--OTPREMNICE STORNO " & vbLf & _
@@ -460,7 +460,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=OtpremnicaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
                 "and Zakljuceno=1 and Storno=1 " & vbLf & _
-                "and DatumStorno  <= @dateStart " & vbLf & _
+                "and DatumStorno  < @dateStart " & vbLf & _
                 "Group By OtpremnicaS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "--OTPREMNICE NORMATIVI " & vbLf & _
@@ -470,7 +470,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=OtpremnicaN.IDSastojka " & vbLf & _
                 "WHERE MT= @MT and Artikli.Vrsta in (3,93) " & vbLf & _
                 "and Zakljuceno=1 " & vbLf & _
-                "and DatumZaklj <= @dateStart " & vbLf & _
+                "and DatumZaklj < @dateStart " & vbLf & _
                 "Group By OtpremnicaN.IDSastojka,dbo.OtpremnicaG.DatumZaklj " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "SELECT IDSastojka, SUM(Kolicina*NormativNetto) as Uk " & vbLf & _
@@ -479,7 +479,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=OtpremnicaN.IDSastojka " & vbLf & _
                 "WHERE MT= @MT and Artikli.Vrsta in (3,93) " & vbLf & _
                 "and Zakljuceno=1 AND storno=1 " & vbLf & _
-                "and DatumStorno  <= @dateStart " & vbLf & _
+                "and DatumStorno  < @dateStart " & vbLf & _
                 "Group By OtpremnicaN.IDSastojka ,dbo.OtpremnicaG.DatumStorno " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "--PROIZVODNJA stavke " & vbLf & _
@@ -489,7 +489,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=ProizvodnjaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.vrsta in (3,93) and MT= @MT " & vbLf & _
                 "and Zakljuceno=1 " & vbLf & _
-                "and DatumZaklj <= @dateStart " & vbLf & _
+                "and DatumZaklj < @dateStart " & vbLf & _
                 "Group By ProizvodnjaS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "--PROIZVODNJA stavke STORNO " & vbLf & _
@@ -499,7 +499,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=ProizvodnjaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.vrsta in (3,93) and MT= @MT " & vbLf & _
                 "and Zakljuceno=1 and Storno=1 " & vbLf & _
-                "and DatumStorno  <= @dateStart " & vbLf & _
+                "and DatumStorno  < @dateStart " & vbLf & _
                 "Group By ProizvodnjaS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "-- PROIZVODNJA normativi " & vbLf & _
@@ -509,7 +509,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=ProizvodnjaN.IDSastojka " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
                 "and Zakljuceno=1 " & vbLf & _
-                "and DatumZaklj <= @dateStart " & vbLf & _
+                "and DatumZaklj < @dateStart " & vbLf & _
                 "Group By ProizvodnjaN.IDSastojka " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "-- PROIZVODNJA normativi STORNO " & vbLf & _
@@ -519,7 +519,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=ProizvodnjaN.IDSastojka " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
                 "and Zakljuceno=1 and Storno=1 " & vbLf & _
-                "and DatumStorno <= @dateStart " & vbLf & _
+                "and DatumStorno < @dateStart " & vbLf & _
                 "Group By ProizvodnjaN.IDSastojka " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "-- H_ normativi " & vbLf & _
@@ -1094,7 +1094,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=MedjusklS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and Ulaz=0 and Otpremno= @MT " & vbLf & _
                 "and Zakljuceno=1 " & vbLf & _
-                "and DatumZaklj <= @dateStart and IDArtikla=@idartikla " & vbLf & _
+                "and DatumZaklj < @dateStart and IDArtikla=@idartikla " & vbLf & _
                 "Group By MedjusklS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "--MSI STORNO " & vbLf & _
@@ -1104,7 +1104,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=MedjusklS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and Ulaz=0 and Otpremno= @MT " & vbLf & _
                 "and Zakljuceno=1 and Storno=1 " & vbLf & _
-                "and DatumStorno  <= @dateStart and IDArtikla=@idartikla " & vbLf & _
+                "and DatumStorno  < @dateStart and IDArtikla=@idartikla " & vbLf & _
                 "Group By MedjusklS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "--OTPREMNICE " & vbLf & _
@@ -1114,7 +1114,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=OtpremnicaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
                 "and Zakljuceno=1 " & vbLf & _
-                "and DatumZaklj <= @dateStart and IDArtikla=@idartikla " & vbLf & _
+                "and DatumZaklj < @dateStart and IDArtikla=@idartikla " & vbLf & _
                 "Group By OtpremnicaS.IDArtikla " & vbLf & _
                 "union all " & vbLf & _
                 "--OTPREMNICE STORNO " & vbLf & _
@@ -1124,7 +1124,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=OtpremnicaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
                 "and Zakljuceno=1 and Storno=1 " & vbLf & _
-                "and DatumStorno  <= @dateStart and IDArtikla=@idartikla " & vbLf & _
+                "and DatumStorno  < @dateStart and IDArtikla=@idartikla " & vbLf & _
                 "Group By OtpremnicaS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "--OTPREMNICE NORMATIVI " & vbLf & _
@@ -1134,7 +1134,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=OtpremnicaN.IDSastojka " & vbLf & _
                 "WHERE MT= @MT and Artikli.Vrsta in (3,93) " & vbLf & _
                 "and Zakljuceno=1 " & vbLf & _
-                "and DatumZaklj <= @dateStart and IDSastojka=@idartikla " & vbLf & _
+                "and DatumZaklj < @dateStart and IDSastojka=@idartikla " & vbLf & _
                 "Group By OtpremnicaN.IDSastojka,dbo.OtpremnicaG.DatumZaklj " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "SELECT IDSastojka, SUM(Kolicina*NormativNetto) as Uk " & vbLf & _
@@ -1143,7 +1143,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=OtpremnicaN.IDSastojka " & vbLf & _
                 "WHERE MT= @MT and Artikli.Vrsta in (3,93) " & vbLf & _
                 "and Zakljuceno=1 AND storno=1 " & vbLf & _
-                "and DatumStorno  <= @dateStart and IDSastojka=@idartikla " & vbLf & _
+                "and DatumStorno  < @dateStart and IDSastojka=@idartikla " & vbLf & _
                 "Group By OtpremnicaN.IDSastojka ,dbo.OtpremnicaG.DatumStorno " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "--PROIZVODNJA stavke " & vbLf & _
@@ -1153,7 +1153,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=ProizvodnjaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.vrsta in (3,93) and MT= @MT " & vbLf & _
                 "and Zakljuceno=1 " & vbLf & _
-                "and DatumZaklj <= @dateStart and IDArtikla=@idartikla " & vbLf & _
+                "and DatumZaklj < @dateStart and IDArtikla=@idartikla " & vbLf & _
                 "Group By ProizvodnjaS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "--PROIZVODNJA stavke STORNO " & vbLf & _
@@ -1163,7 +1163,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=ProizvodnjaS.IDArtikla " & vbLf & _
                 "WHERE Artikli.vrsta in (3,93) and MT= @MT " & vbLf & _
                 "and Zakljuceno=1 and Storno=1 " & vbLf & _
-                "and DatumStorno  <= @dateStart and IDArtikla=@idartikla " & vbLf & _
+                "and DatumStorno  < @dateStart and IDArtikla=@idartikla " & vbLf & _
                 "Group By ProizvodnjaS.IDArtikla " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "-- PROIZVODNJA normativi " & vbLf & _
@@ -1173,7 +1173,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=ProizvodnjaN.IDSastojka " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
                 "and Zakljuceno=1 " & vbLf & _
-                "and DatumZaklj <= @dateStart and IDSastojka=@idartikla " & vbLf & _
+                "and DatumZaklj < @dateStart and IDSastojka=@idartikla " & vbLf & _
                 "Group By ProizvodnjaN.IDSastojka " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "-- PROIZVODNJA normativi STORNO " & vbLf & _
@@ -1183,7 +1183,7 @@ Partial Module modSQLProcedure
                 "left join Artikli on Artikli.id=ProizvodnjaN.IDSastojka " & vbLf & _
                 "WHERE Artikli.Vrsta in (3,93) and MT= @MT " & vbLf & _
                 "and Zakljuceno=1 and Storno=1 " & vbLf & _
-                "and DatumStorno <= @dateStart and IDSastojka=@idartikla " & vbLf & _
+                "and DatumStorno < @dateStart and IDSastojka=@idartikla " & vbLf & _
                 "Group By ProizvodnjaN.IDSastojka " & vbLf & _
                 "UNION ALL " & vbLf & _
                 "-- H_ normativi " & vbLf & _

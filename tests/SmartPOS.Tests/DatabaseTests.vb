@@ -326,6 +326,16 @@ Public Class DatabaseTests
         Assert.Equal(-4D, CDec(red("VPR")))
         Assert.Equal(16D, CDec(red("StanjeDatumDo")))
         Assert.Equal(0D, CDec(red("Razlika")))
+        ' a delivery note of 3 on the first day is one of the period's, not also in the stock at its
+        ' start, for all articles and for this one
+        Dim art2 = Artikl1156("G6 Krafna")
+        Otpremnica1156(art2, 3D, "2030-03-01")
+        For Each id In {0L, art2}
+            p = {New SqlParameter("@MT", 1156), New SqlParameter("@dateStart", New DateTime(2030, 3, 1)), New SqlParameter("@dateEnd", New DateTime(2030, 3, 31, 23, 59, 59)), New SqlParameter("@idartikla", id)}
+            red = modPCKasa.SelectFromSP("PregledProizvodnje_MSI_VPR", p, Nothing, False).Rows.Cast(Of DataRow).Single(Function(r) CLng(r("IDArtikla")) = art2)
+            Assert.Equal(20D, CDec(red("StanjeDatumOd")))
+            Assert.Equal(0D, CDec(red("Razlika")))
+        Next
     End Sub
 
     <Fact>
