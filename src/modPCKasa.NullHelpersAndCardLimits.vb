@@ -314,6 +314,7 @@ Partial Module modPCKasa
         Tekst = Replace(Tekst, "-", "")
         If Not IsNumeric(Tekst) Then
             CheckDigit = 0
+            Return CheckDigit
         End If
 
         Dim suma As Double = 0
