@@ -250,6 +250,8 @@ Partial Module modPCKasa
         Catch ex As Exception
             If conString.State = ConnectionState.Open Then conString.Close()
             Return False
+        Finally
+            conString.Close()
         End Try
 
 
