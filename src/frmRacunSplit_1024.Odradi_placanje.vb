@@ -58,17 +58,20 @@ Partial Public Class frmRacunSplit_1024
         Dim ispis_mol_slipa As Boolean = False
         Dim MolKartica As Boolean = MOL_Kartica(k.Tag)
         If IsNothing(MolKartica) Then Exit Sub
-        If MolKartica Then
-            ' The MOL card is charged before the guest-type and loyalty checks. Any Exit Sub after
-            ' this skips the transaction-number and slip steps at the end.
-            If Not (Plati_MOL_Karticom(Napuni_Artikle_Za_MOL(Convert.ToInt16(lblStol.Text)), M_Fiskal)) Then
-                Exit Sub
-            End If
+        ' The MOL card is charged only where the bill is charged below, after the guest-type,
+        ' loyalty and identification checks; a refused charge leaves the bill unpaid.
+        Dim Plati_MOL = Function() As Boolean
+                            If MolKartica Then
+                                If Not (Plati_MOL_Karticom(Napuni_Artikle_Za_MOL(Convert.ToInt16(lblStol.Text)), M_Fiskal)) Then
+                                    Return False
+                                End If
 
-            BrTransFisk = M_Fiskal.AuthorizationDocInfo.authorTransactionId
+                                BrTransFisk = M_Fiskal.AuthorizationDocInfo.authorTransactionId
 
-            ispis_mol_slipa = True
-        End If
+                                ispis_mol_slipa = True
+                            End If
+                            Return True
+                        End Function
 
         Dim LoyalityGameWorld As String = ""
         Dim MOLLoyalityBrojKartice As String = ""
@@ -78,6 +81,7 @@ Partial Public Class frmRacunSplit_1024
             If btnCentTipGosta.Tag = 1 Then
                 ' hraniteljska
                 CentNaplata()
+                If Not Plati_MOL() Then Exit Sub
                 If update_kolicina_za_naplatu_split(bezPoreza) Then
                     naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), False, Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                 End If
@@ -139,6 +143,7 @@ Partial Public Class frmRacunSplit_1024
                     End If
                     If dgvZaNaplatu.RowCount = 0 Then Exit Sub
                 End If
+                If Not Plati_MOL() Then Exit Sub
                 If update_kolicina_za_naplatu_split(bezPoreza) Then
                     naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                 End If
@@ -254,6 +259,7 @@ Partial Public Class frmRacunSplit_1024
 
             If GetSetting(myEXEname, "Param", "LoyalityGameWorld", "0") = "0" Then
                 If rd.Rows(0)("ObaveznaIdentifikacija") = False Then
+                    If Not Plati_MOL() Then Exit Sub
                     If update_kolicina_za_naplatu_split(bezPoreza) Then
                         naplati_sve(k.Tag, lblStol.Text, , IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                     End If
@@ -267,6 +273,7 @@ Partial Public Class frmRacunSplit_1024
                     Else
                         LoyalityGameWorld = btnLoyality.Tag
                     End If
+                    If Not Plati_MOL() Then Exit Sub
                     If update_kolicina_za_naplatu_split(bezPoreza) Then
                         naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                     End If
@@ -279,11 +286,13 @@ Partial Public Class frmRacunSplit_1024
                         LoyalityGameWorld = btnLoyality.Tag
                     End If
 
+                    If Not Plati_MOL() Then Exit Sub
                     If update_kolicina_za_naplatu_split(bezPoreza) Then
                         naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                     End If
                 End If
             Else
+                If Not Plati_MOL() Then Exit Sub
                 If update_kolicina_za_naplatu_split(bezPoreza) Then
                     naplati_sve(k.Tag, lblStol.Text, LoyalityGameWorld, IIf(btnR1.Tag = "0", False, True), , Nothing, , , myMT, myKasa, myID, btnLoyality.Tag, porez2, bez_poreza:=bezPoreza)
                 End If

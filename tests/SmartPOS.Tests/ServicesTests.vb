@@ -193,6 +193,30 @@ Public Class ServicesTests
             Assert.Equal(2, mol_txt.Where(Function(l) l = "SetReceiptNumber 1001 rn " & br).Count())
             Assert.Contains(mol_txt, Function(l) l.StartsWith("TransactionReversal 1002 of 1001 7005550000123456 29.00"))
             Assert.Contains("SetReceiptNumber 999 rn 5 NEPOZNATA", mol_txt)
+
+            ' A guest type (Cent) that may not pay on the MOL key: refused with its message, the card not charged.
+            db.Exec("DELETE FROM TipGosta WHERE Sifra='6'")
+            db.Exec("INSERT INTO TipGosta (Sifra,Naziv,Tip_cijene,Pov_cijene,Unos_ukup,Def_iznos,Potr_kart,Dop_tip_pl,Zab_tip_pl) VALUES ('6','JS Bez MOL-a',1,0,'N',0,'0','','951')")
+            k.Narudzba(952, ulje, "JS Motorno ulje", 1, 12.5D)
+            SaveSetting(modPCKasa.myEXEname, "Param", "Cent", "1")
+            Try
+                Using d As New Dialogs(DialogResult.Yes), t As New Kad(Of frmCentTipGosta)(Sub(f)
+                                                                                               f.dgv.ClearSelection()
+                                                                                               f.dgv.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells("Sifra").Value) = "6").Selected = True
+                                                                                               Kasa88.Klik(f.btnOdaberi)
+                                                                                           End Sub)
+                    Kasa88.Stol(952)
+                    Kasa88.Klik(Forme.frmKasaUgo_1024.btnRacun)
+                    Application.DoEvents()
+                    Kasa88.Klik(Forme.frmRacunSplit_1024.btnSveDodaj)
+                    Kasa88.Klik(Forme.frmRacunSplit_1024.btnCentTipGosta)
+                    Kasa88.Klik(Forme.frmRacunSplit_1024.btnPlacanje3)
+                    Assert.Contains(Global.SmartPOS.My.Resources.TIP_GOSTA_NEMA_OVLASTI_ZA_OVU_, d.Messages)
+                End Using
+            Finally
+                SaveSetting(modPCKasa.myEXEname, "Param", "Cent", "0")
+            End Try
+            Assert.Equal("7005550000123456;100.00;JS VOZAC;27-12", File.ReadAllText(kartica))
         End Using
     End Sub
     ''' <summary>Pays table stol on the bill screen's key 3 (a payment type with an EFT name: the multiple-payment screen), in cash there.</summary>
