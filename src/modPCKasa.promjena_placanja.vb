@@ -3,7 +3,8 @@ Partial Module modPCKasa
 
     ''' <summary>
     ''' Replaces the payment of an issued receipt by copying it under a new receipt number with the
-    ''' chosen payment type. The original is cancelled first only when storniraj_originalni is True.
+    ''' chosen payment type. The original is cancelled, once the copy is stored, only when
+    ''' storniraj_originalni is True.
     ''' _iznos is passed only to Storno.
     ''' </summary>
     Public Sub promjena_placanja(ByVal _stari_id_racuna As Long, ByVal storniraj_originalni As Boolean, ByVal _iznos As Decimal)
@@ -45,9 +46,6 @@ Partial Module modPCKasa
             If idKupac = 0 Then Exit Sub
         End If
 
-        'Prvo Storno Originalni racun
-        If storniraj_originalni = True Then Storno(_stari_id_racuna, _iznos, False, "", Nothing, False)
-
         ' Omogucava upis u bazu. Ukoliko prekine operator greskom ne mora da vadi ponovo Z-izvjestaj 
         Dim mySelectCommand As New SqlClient.SqlCommand("", myConnection, mTransaction)
 
@@ -69,8 +67,6 @@ Partial Module modPCKasa
         setZeroCounter = False
 
 
-        ' The transaction starts after Storno, so a rollback below does not undo the cancellation
-        ' of the original.
         mTransaction = myConnection.BeginTransaction
         mySelectCommand.Transaction = mTransaction
 
@@ -222,6 +218,9 @@ Partial Module modPCKasa
             ' saved.
             mTransaction.Commit()
             mTransaction = Nothing
+            ' The original is cancelled only once its replacement is stored, so a failed insert or
+            ' an early exit above leaves it standing.
+            If storniraj_originalni = True Then Storno(_stari_id_racuna, _iznos, False, "", Nothing, False)
 
             ' When KasaPrebacena is True, or fiscal mode is off, the receipt goes to the normal
             ' printer instead.
