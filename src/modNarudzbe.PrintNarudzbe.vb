@@ -473,98 +473,6 @@ Partial Module modNarudzbe
 
 
                 ' normalni posao
-                If ZavrsiIspis Then
-
-
-                    ' Rows are marked printed here, before any ticket is produced. tanjuri is
-                    ' already loaded, so this does not change what prints now. If a print step
-                    ' below throws, nothing in this method resets Ispisano, and the rows will not
-                    ' come back through the Ispisano = 0 queries.
-                    If rsNoCook.Rows(0)("NoCook") = 1 Then
-                        If FunkIspisNarudzbe Then
-                            If Slijed = "" Then
-                                ' In functional print every unprinted row of the table is marked,
-                                ' including rows with no printer and rows of other orders.
-                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0"
-                            Else
-                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0 and Tanjur in (" + Slijed + ")"
-                            End If
-                        Else
-                            If Slijed = "" Then
-                                ' For one order every row of myBrojNarudzbe is marked, already
-                                ' printed or not, so Vrijeme of earlier items is overwritten too.
-                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
-                            Else
-                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & " and Tanjur in (" + Slijed + ")"
-                            End If
-                        End If
-                        Dim strNarUpd As String = cmdN.CommandText
-                        'koristi se when mora ispisati samo stavke sa printera koji ima defiran no cook
-                        If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-
-                            'posebna update naudžba ako je NO_COOK na printeru
-                            If FunkIspisNarudzbe Then
-                                If Slijed = "" Then
-                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0)"
-                                Else
-                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0 and Tanjur in (" + Slijed + "))"
-                                End If
-                            Else
-                                If Slijed = "" Then
-                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
-                                Else
-                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & " and Tanjur in (" + Slijed + "))"
-                                End If
-
-                            End If
-
-                            cmdN.ExecuteNonQuery()
-                        End If
-                        cmdN.CommandText = strNarUpd
-                        cmdN.ExecuteNonQuery()
-
-                    Else
-                        If FunkIspisNarudzbe Then
-                            If Slijed = "" Then
-                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0"
-                            Else
-                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0 and Tanjur in (" + Slijed + ")"
-                            End If
-                        Else
-                            If Slijed = "" Then
-                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
-                            Else
-                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & " and Tanjur in (" + Slijed + ")"
-                            End If
-
-                        End If
-                        Dim strNarUpd As String = cmdN.CommandText
-                        'koristi se when mora ispisati samo stavke sa printera koji ima defiran no cook
-                        If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-
-                            'posebna update naudžba ako je NO_COOK na printeru
-                            If FunkIspisNarudzbe Then
-                                If Slijed = "" Then
-                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0)"
-                                Else
-                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0 and Tanjur in (" + Slijed + "))"
-                                End If
-
-                            Else
-                                If Slijed = "" Then
-                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
-                                Else
-                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & " and Tanjur in (" + Slijed + "))"
-                                End If
-
-                            End If
-                            cmdN.ExecuteNonQuery()
-
-                        End If
-                        cmdN.CommandText = strNarUpd
-                        cmdN.ExecuteNonQuery()
-                    End If
-                End If
 
                 Dim bzPrinter As Integer = 0
                 Dim sBrTanjura As Integer = 0
@@ -635,6 +543,7 @@ Partial Module modNarudzbe
                 ' bzStola is True while a ticket is open on prnNar and False once it has been
                 ' ended or its printer could not be used.
                 Dim bzStola As Boolean = False
+                Dim BezPrintera As String = ""
                 For z = 0 To tanjuri.Rows.Count - 1
 
                     Dim oznaka_stola As String = ""
@@ -674,6 +583,7 @@ Partial Module modNarudzbe
                                     If IsNothing(prnNar) Then
 
                                         moj_msgbox(My.Resources.PRINTER_ZA_NARUDŽBE_NIJE_POSTA, "!!!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                        BezPrintera &= " and isnull(Printer,0) <> 1"
 
                                         GoTo _NastaviDalje
                                     Else
@@ -687,6 +597,7 @@ Partial Module modNarudzbe
                                     If IsNothing(prnNar) Then
 
                                         moj_msgbox(My.Resources.PRINTER_ZA_NARUDŽBE_NIJE_POSTA0, "!!!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                        BezPrintera &= " and isnull(Printer,0) <> 2"
 
                                         GoTo _NastaviDalje
                                     Else
@@ -700,6 +611,7 @@ Partial Module modNarudzbe
                                     If IsNothing(prnNar) Then
 
                                         moj_msgbox(My.Resources.PRINTER_ZA_NARUDŽBE_NIJE_POSTA1, "!!!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                        BezPrintera &= " and isnull(Printer,0) <> 3"
 
                                         GoTo _NastaviDalje
                                     Else
@@ -713,6 +625,7 @@ Partial Module modNarudzbe
                                     If IsNothing(prnNar) Then
 
                                         moj_msgbox(My.Resources.PRINTER_ZA_NARUDŽBE_NIJE_POSTA2, "!!!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                        BezPrintera &= " and isnull(Printer,0) <> 4"
 
                                         GoTo _NastaviDalje
                                     Else
@@ -726,6 +639,7 @@ Partial Module modNarudzbe
                                     If IsNothing(prnNar) Then
 
                                         moj_msgbox(My.Resources.PRINTER_ZA_NARUDŽBE_NIJE_POSTA3, "!!!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                        BezPrintera &= " and isnull(Printer,0) <> 5"
 
                                         GoTo _NastaviDalje
                                     Else
@@ -1485,6 +1399,98 @@ _NastaviDalje:
 
                 Next
 
+                If ZavrsiIspis Then
+
+
+                    ' Rows are marked printed only after their tickets were produced, so a print
+                    ' step that throws above leaves them for the Ispisano = 0 queries of the next
+                    ' print, and rows of a printer that is not set (BezPrintera) stay unprinted.
+                    If rsNoCook.Rows(0)("NoCook") = 1 Then
+                        If FunkIspisNarudzbe Then
+                            If Slijed = "" Then
+                                ' In functional print every unprinted row of the table is marked,
+                                ' including rows with no printer and rows of other orders.
+                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0"
+                            Else
+                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0 and Tanjur in (" + Slijed + ")"
+                            End If
+                        Else
+                            If Slijed = "" Then
+                                ' For one order every row of myBrojNarudzbe is marked, already
+                                ' printed or not, so Vrijeme of earlier items is overwritten too.
+                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
+                            Else
+                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & " and Tanjur in (" + Slijed + ")"
+                            End If
+                        End If
+                        Dim strNarUpd As String = cmdN.CommandText & BezPrintera
+                        'koristi se when mora ispisati samo stavke sa printera koji ima defiran no cook
+                        If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
+
+                            'posebna update naudžba ako je NO_COOK na printeru
+                            If FunkIspisNarudzbe Then
+                                If Slijed = "" Then
+                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0)"
+                                Else
+                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0 and Tanjur in (" + Slijed + "))"
+                                End If
+                            Else
+                                If Slijed = "" Then
+                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
+                                Else
+                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & " and Tanjur in (" + Slijed + "))"
+                                End If
+
+                            End If
+
+                            cmdN.ExecuteNonQuery()
+                        End If
+                        cmdN.CommandText = strNarUpd
+                        cmdN.ExecuteNonQuery()
+
+                    Else
+                        If FunkIspisNarudzbe Then
+                            If Slijed = "" Then
+                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0"
+                            Else
+                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0 and Tanjur in (" + Slijed + ")"
+                            End If
+                        Else
+                            If Slijed = "" Then
+                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
+                            Else
+                                cmdN.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & " and Tanjur in (" + Slijed + ")"
+                            End If
+
+                        End If
+                        Dim strNarUpd As String = cmdN.CommandText & BezPrintera
+                        'koristi se when mora ispisati samo stavke sa printera koji ima defiran no cook
+                        If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
+
+                            'posebna update naudžba ako je NO_COOK na printeru
+                            If FunkIspisNarudzbe Then
+                                If Slijed = "" Then
+                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0)"
+                                Else
+                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And Ispisano=0 and Tanjur in (" + Slijed + "))"
+                                End If
+
+                            Else
+                                If Slijed = "" Then
+                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
+                                Else
+                                    cmdN.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(vr, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & " and Tanjur in (" + Slijed + "))"
+                                End If
+
+                            End If
+                            cmdN.ExecuteNonQuery()
+
+                        End If
+                        cmdN.CommandText = strNarUpd
+                        cmdN.ExecuteNonQuery()
+                    End If
+                End If
+
                 ' The counter is advanced only after the loop, so every ticket of this call prints
                 ' the same sequence number (UkNarudzbi + 1). It runs even if every row was skipped
                 ' for a missing printer. Copies never advance it.
@@ -1680,8 +1686,8 @@ _NastaviDalje:
                 End If
 
             Catch ex As Exception
-                ' On any failure the message carries the exception text. Rows already marked
-                ' printed above stay marked.
+                ' On any failure the message carries the exception text. A failure before the
+                ' marking after the loop leaves the rows unprinted.
                 SamoInit()
                 moj_msgbox(My.Resources.GREŠKA_PRI_ISPISU_NARUDŽBE0 & vbCrLf & ex.Message(), My.Resources.ISPIS_NARUDŽBE, MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
 

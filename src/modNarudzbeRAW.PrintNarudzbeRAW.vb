@@ -165,27 +165,6 @@ Partial Module modNarudzbeRAW
                     End If
                     novaKonekcija.Close()
                     Exit Sub
-                Else
-                    ' Rows are marked printed here, before any ticket is sent. An error later in
-                    ' the loop still leaves them with Ispisano=1 and Vrijeme=NowTime. This also
-                    ' runs in copy mode whenever ZavrsiIspis is True.
-                    If ZavrsiIspis = True Then
-                        If NoCook.Rows(0)("NoCook") = 1 Then
-                            novaKomanda.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
-                            novaKomanda.ExecuteNonQuery()
-                            If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                                novaKomanda.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
-                                novaKomanda.ExecuteNonQuery()
-                            End If
-                        Else
-                            novaKomanda.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
-                            novaKomanda.ExecuteNonQuery()
-                            If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
-                                novaKomanda.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
-                                novaKomanda.ExecuteNonQuery()
-                            End If
-                        End If
-                    End If
                 End If
                 Dim y, l As Integer 'Projde kroz sve stavke da ima prinetra
                 y = 0
@@ -249,6 +228,7 @@ Partial Module modNarudzbeRAW
                 Dim LokacijaStola4 As String = GetSetting(myEXEname, "Param", "LokacijaStola4", "")
                 Dim LokacijaStola5 As String = GetSetting(myEXEname, "Param", "LokacijaStola5", "")
                 Dim PrinterNarudzbe As Integer
+                Dim BezPrintera As String = ""
                 For i = 0 To tmpSelect.Rows.Count - 1
                     Dim NazivStola As String = ""
                     NazivStola = modPCKasa.NazivStola(tmpSelect.Rows(i)("Stol"))
@@ -279,6 +259,7 @@ Partial Module modNarudzbeRAW
                                 p = p1
                                 If IsNothing(p) Then
                                     moj_msgbox(My.Resources.PRINTER_ZA_NARUDŽBE_NIJE_POSTA, "!!!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                    BezPrintera &= " and isnull(Printer,0) <> 1"
                                     ' Continue For skips the y assignment below. Every following
                                     ' row for the same missing printer enters this block again,
                                     ' shows the message again and is not printed.
@@ -293,6 +274,7 @@ Partial Module modNarudzbeRAW
                                 p = p2
                                 If IsNothing(p) Then
                                     moj_msgbox(My.Resources.PRINTER_ZA_NARUDŽBE_NIJE_POSTA0, "!!!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                    BezPrintera &= " and isnull(Printer,0) <> 2"
                                     Continue For
                                 Else
                                     Printer = p2.DeviceName
@@ -304,6 +286,7 @@ Partial Module modNarudzbeRAW
                                 p = p3
                                 If IsNothing(p) Then
                                     moj_msgbox(My.Resources.PRINTER_ZA_NARUDŽBE_NIJE_POSTA1, "!!!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                    BezPrintera &= " and isnull(Printer,0) <> 3"
                                     Continue For
                                 Else
                                     Printer = p3.DeviceName
@@ -315,6 +298,7 @@ Partial Module modNarudzbeRAW
                                 p = p4
                                 If IsNothing(p) Then
                                     moj_msgbox(My.Resources.PRINTER_ZA_NARUDŽBE_NIJE_POSTA2, "!!!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                    BezPrintera &= " and isnull(Printer,0) <> 4"
                                     Continue For
                                 Else
                                     Printer = p4.DeviceName
@@ -326,6 +310,7 @@ Partial Module modNarudzbeRAW
                                 p = p5
                                 If IsNothing(p) Then
                                     moj_msgbox(My.Resources.PRINTER_ZA_NARUDŽBE_NIJE_POSTA3, "!!!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                                    BezPrintera &= " and isnull(Printer,0) <> 5"
                                     Continue For
                                 Else
                                     Printer = p5.DeviceName
@@ -689,6 +674,28 @@ Partial Module modNarudzbeRAW
                 If Printer <> "" Then
                     Stampaj = POSIspis(KrajIspisa(), True, "")
                     POSIspis(Stampaj, False, Printer)
+                End If
+
+                ' Rows are marked printed only after their tickets were sent, so an error in
+                ' the loop leaves them unprinted for the next send, and rows of a printer
+                ' that is not set (BezPrintera) stay unprinted. This also runs in copy mode
+                ' whenever ZavrsiIspis is True.
+                If ZavrsiIspis = True Then
+                    If NoCook.Rows(0)("NoCook") = 1 Then
+                        novaKomanda.CommandText = "UPDATE Narudzbe set Ispisano=1, Status=2, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & BezPrintera
+                        novaKomanda.ExecuteNonQuery()
+                        If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
+                            novaKomanda.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Status=2, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where ID in ( select ID from Narudzbe where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
+                            novaKomanda.ExecuteNonQuery()
+                        End If
+                    Else
+                        novaKomanda.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & BezPrintera
+                        novaKomanda.ExecuteNonQuery()
+                        If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then
+                            novaKomanda.CommandText = "UPDATE NarudzbeCook set Ispisano=1, Vrijeme='" & Format(NowTime, "yyyy-MM-dd HH:mm:ss") & "' where Ispisano=0 and ID IN (Select ID from Narudzbe where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe & ")"
+                            novaKomanda.ExecuteNonQuery()
+                        End If
+                    End If
                 End If
 
                 'Dodatni ispisi kopija

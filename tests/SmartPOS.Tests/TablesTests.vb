@@ -635,6 +635,33 @@ Public Class TablesTests
     End Sub
 
     <Fact>
+    Public Sub Line_for_a_kitchen_printer_that_is_not_set_stays_unsent_in_either_ticket_mode()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Gulas 783", 11D), b = Artikl("JT Sok 783", 3D, 3)
+        db.Exec("INSERT INTO POSPrinteri (NazivPrintera,ZnakovaUredu,ESCBold,ESCUnBold,EscNoz,EscLadica,Feed,Init,ESCSlika,ESCslip,ESCkontrolna,ESCSlipKrajPapira) VALUES ('JT POS 784',40,'27,69,1','27,69,0','29,86,0','27,112,0',3,'','','','','')")
+        db.Exec("UPDATE Kase SET POSPrinterID=(SELECT MAX(IDPrintera) FROM POSPrinteri WHERE NazivPrintera='JT POS 784') WHERE MT=1 AND BrKase=1")
+        modPCKasa.InitKase(1)
+        ' Printer 3 has no printer set; table 784 prints raw tickets.
+        For Each stol In {783, 784}
+            SaveSetting(modPCKasa.myEXEname, "Param", "NarudzbeRAWIspis", If(stol = 784, "1", "0"))
+            Try
+                Using d As New Dialogs()
+                    Assert.True(OtvoriStol(stol))
+                    Kucaj(a)
+                    Kucaj(b)
+                    Klik(F.frmKasaUgo_1024.btnKraj)
+                    Assert.NotEmpty(d.Messages)
+                End Using
+            Finally
+                SaveSetting(modPCKasa.myEXEname, "Param", "NarudzbeRAWIspis", "0")
+            End Try
+            Assert.Equal(1, CInt(db.Exec("SELECT Ispisano FROM Narudzbe WHERE Stol=@p0 AND IDArtikla=@p1", stol, a)))
+            Assert.Equal(0, CInt(db.Exec("SELECT Ispisano FROM Narudzbe WHERE Stol=@p0 AND IDArtikla=@p1", stol, b)))
+        Next
+        Zatvori()
+    End Sub
+
+    <Fact>
     Public Sub Ticket_by_course_sends_only_the_chosen_course_to_the_kitchen()
         Prijava("7301", "JT Konobar")
         Dim predjelo = Artikl("JT Prsut 755", 12D), glavno = Artikl("JT Janjetina 755", 25D)
