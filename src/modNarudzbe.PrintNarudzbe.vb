@@ -1652,8 +1652,8 @@ _NastaviDalje:
 
                 ' A control ticket (printer 0, last argument True) is printed only for tables
                 ' whose plan entry is marked Dostava. "-" in PrinterKontrolneNarudzbe means none
-                ' is configured.
-                If Not GetSetting(myEXEname, "Param", "PrinterKontrolneNarudzbe", "-") = "-" Then
+                ' is configured. Functional print has already printed it above.
+                If Not FunkIspisNarudzbe And Not GetSetting(myEXEname, "Param", "PrinterKontrolneNarudzbe", "-") = "-" Then
 
                     sqlSelect = "Select Dostava from PlanStolovaG inner join PlanStolovaS on PlanStolovaG.ID=PlanStolovaS.IDGlave where mt=" & _mt & " and BrKase=" & _kasa & " and BrojStola=" & myStol
                     Dim sDost As DataTable = SelectResult(SqlSelect, False, Nothing)

@@ -709,6 +709,29 @@ Public Class TablesTests
     End Sub
 
     <Fact>
+    Public Sub Ticket_key_on_a_delivery_table_prints_one_control_ticket()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Pizza 785", 9D)
+        db.Exec("INSERT INTO PlanStolovaG (Naziv,MT,BrKase,PodBrKase,Dostava) VALUES ('JT Dostava 785',1,1,1,1)")
+        db.Exec("INSERT INTO PlanStolovaS (IDGlave,BrojStola) SELECT MAX(ID),785 FROM PlanStolovaG WHERE Naziv='JT Dostava 785'")
+        Environment.SetEnvironmentVariable("SMARTPOS_PRINTERS", Environment.GetEnvironmentVariable("SMARTPOS_PRINTERS") & ";JT Kontrola")
+        SaveSetting(modPCKasa.myEXEname, "Param", "PrinterKontrolneNarudzbe", "JT Kontrola")
+        modPCKasa.InitPrintera()
+        Try
+            Using d As New Dialogs()
+                Assert.True(OtvoriStol(785))
+                Kucaj(a)
+                Klik(FunkTipka(31))
+                Assert.Empty(d.Messages)
+            End Using
+        Finally
+            SaveSetting(modPCKasa.myEXEname, "Param", "PrinterKontrolneNarudzbe", "-")
+        End Try
+        Assert.Single(Spool("JT Pizza 785").Where(Function(x) File.ReadAllText(x).Contains("JT Kontrola")))
+        Zatvori()
+    End Sub
+
+    <Fact>
     Public Sub Items_summed_show_one_line_per_article_and_price()
         Prijava("7301", "JT Konobar")
         Dim a = Artikl("JT Cevapi 756", 8D), b = Artikl("JT Lepinja 756", 1D)
