@@ -8,7 +8,7 @@ Partial Module modPOSIspisi
     ''' tables (MprStavke, MPRPorezi, MprMenu) over the open-bill ones (RacuniS, RacuniPorezi,
     ''' RacuniMenu). BrStavke 99999 means all items; any other value prints only that item. Every
     ''' line ends with vbLf. The result is "" when printing is handed to IspisStavkeRačunaWIN or
-    ''' when anything fails.
+    ''' when anything fails, which is shown.
     ''' </summary>
     Public Function IspisStavkeRačuna(IDRačuna As Long, Optional BrStavke As Integer = 99999, Optional Zbirno As Boolean = False, Optional Zakljuceni As Boolean = False, Optional DetaljnoStavkeTekst As String = "", Optional OslobodjenoPoreza As Boolean = False, Optional SlipPrinter As Boolean = False) As String
         ' GetSetting reads the Visual Basic registry settings of this program. "0" hands printing
@@ -48,7 +48,8 @@ Partial Module modPOSIspisi
         Try
             ' IspisStavkiNaRacunuOrderBy "1" orders by item number, "2" by Artikli.Hrana ascending
             ' and "3" descending. In grouped mode "1" and "2" both order by Hrana. Any other value
-            ' leaves MyRstStavke as Nothing; the loop then throws and the Catch returns "".
+            ' leaves MyRstStavke as Nothing; the loop then throws, and the Catch shows the error and
+            ' returns "".
             If BrStavke = 99999 Then
                 ' Grouped mode sums Kolicina and Iznos per article. Rows that differ in price,
                 ' discount, price kind, promotion, options or descriptions stay apart, so one
@@ -889,8 +890,9 @@ Partial Module modPOSIspisi
             End If
             MyRstStavke = Nothing
         Catch ex As Exception
-            ' Any error discards all text built so far, so the caller receives "" rather than a
-            ' partial list.
+            ' Any error is shown and discards all text built so far, so the caller receives ""
+            ' rather than a partial list.
+            moj_msgbox(ex.Message, My.Resources.Ispis_stavke_računa, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             IspisStavkeRačuna = ""
         End Try
 

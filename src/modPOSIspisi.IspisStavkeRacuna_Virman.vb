@@ -3,8 +3,7 @@ Partial Module modPOSIspisi
     ''' Builds the raw printer text for a bill's item lines. BrStavke = 99999 (the default) selects
     ''' all lines; any other value selects only that line. Zbirno merges lines per article.
     ''' Zakljuceni reads MprStavke/MPRPorezi/MPRGlava instead of RacuniS/RacuniPorezi/RacuniG.
-    ''' BezPoreza drops the VAT part of the category. Any exception returns "", so an empty result
-    ''' does not tell a failure from an empty bill.
+    ''' BezPoreza drops the VAT part of the category. Any exception is shown and returns "".
     ''' </summary>
     Public Function IspisStavkeRačuna_Virman(ByVal IDRačuna As Int64, Optional ByVal BrStavke As Integer = 99999, Optional ByVal Zbirno As Boolean = False, Optional ByVal Zakljuceni As Boolean = False, Optional ByVal BezPoreza As Boolean = False) As String
         ' With RacuniRAWIspis = "0" the lines are handled by IspisStavkeRačuna_VirmanWIN and this
@@ -63,7 +62,7 @@ Partial Module modPOSIspisi
                                 ' Only IspisStavkiNaRacunuOrderBy values 1, 2 and 3 set DatT.
                                 ' Values 1 and 2 both order by Artikli.Hrana ascending; 3 orders
                                 ' descending. Any other value leaves DatT as Nothing, and the
-                                ' exception in the loop makes the function return "".
+                                ' exception in the loop is shown and the function returns "".
                                 If GetSetting(myEXEname, "Param", "IspisStavkiNaRacunuOrderBy", "1") = "1" Then
                                     ' Grouping keys include price, discount, UkIznos, price type
                                     ' and descriptions, so lines of one article merge only when
@@ -728,6 +727,7 @@ Partial Module modPOSIspisi
             ' Every item line ends in vbLf. The result is "" when DatT has no rows.
             Return Ispis
         Catch ex As Exception
+            moj_msgbox(ex.Message, My.Resources.Ispis_stavke_računa, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Return ""
         End Try
     End Function
