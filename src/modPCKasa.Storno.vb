@@ -49,12 +49,12 @@ Partial Module modPCKasa
             Dim MOL_BrojTransakcije As Integer = MOL_TableRacuniGlava.Rows(0)("MOL_BrojTransakcije")
             Dim tableRacuni As DataTable = Nothing
             If ZakljuceniRacuni Then
-                tableRacuni = SelectResult("SELECT SUM(UkIznos) as suma FROM MPRStavke WHERE ID = " & mIDRacuna)
+                tableRacuni = SelectResult("SELECT SUM(UkIznos*Kolicina) as suma FROM MPRStavke WHERE ID = " & mIDRacuna)
             Else
-                tableRacuni = SelectResult("SELECT SUM(UkIznos) as suma FROM RacuniS WHERE ID = " & mIDRacuna)
+                tableRacuni = SelectResult("SELECT SUM(UkIznos*Kolicina) as suma FROM RacuniS WHERE ID = " & mIDRacuna)
             End If
-            ' This is set ahead of the reversal call, from the line totals of the original
-            ' receipt.
+            ' This is set ahead of the reversal call, from the original receipt's unit prices
+            ' (UkIznos) times quantities, as the sale's amount was.
             MOL_Iznos_transakcije = Convert.ToDouble(tableRacuni.Rows(0)("suma"))
             If Not Storniraj_MOL_Karticom(MOL_BrRN, MOLKasa, MOL_BrojTransakcije, MOLauthTransaction) Then
                 Exit Sub

@@ -179,6 +179,8 @@ Public Class ServicesTests
             End Using
             Assert.Equal("7005550000123456;100.00;JS VOZAC;27-12", File.ReadAllText(kartica))
             Assert.Contains("STORNO/REFUND", Ispis("KARTICNO TERECENJE"))
+            ' The refund slip shows the amount given back: 2 x 12.50 + 4.00.
+            Assert.Matches("IZNOS/AMOUNT \(Kn\): +29\n", Ispis("STORNO/REFUND"))
 
             ' Receipt numbers left unsent: the known transaction's goes, the unknown one's stays.
             db.Exec("INSERT INTO MolNeuspjesnoPoslaniBrRN (BrojTransakcije,BrojRN) VALUES (1001,@p0)", br)
