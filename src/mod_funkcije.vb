@@ -474,8 +474,8 @@ Module mod_funkcije
             ' reopen the day.
             myCmd.Transaction.Commit()
 
-            ' No filter here, so every UreIre row for all MTs is marked as sent.
-            sql_naredba = "UPDATE UreIre SET Poslano=1"
+            ' Only this MT's UreIre rows are marked as sent.
+            sql_naredba = "UPDATE UreIre SET Poslano=1 WHERE MT=" & GetSetting(myEXEname, "Param", "MT", "0")
             myCmd.CommandText = sql_naredba
             myCmd.ExecuteNonQuery()
 
