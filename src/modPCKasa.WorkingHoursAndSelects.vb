@@ -81,6 +81,7 @@ Partial Module modPCKasa
 
             tbl = Nothing
             tbl = SelectFromSP("AzurirajNC", param, Nothing, False)
+            If IsNothing(tbl) Then Throw New Exception(My.Resources.GREŠKA_PRI_AŽURIRANJU_NC_A)
 
             If tihi_obracun = False Then
                 poruka_radim(True, "", "")
@@ -497,8 +498,9 @@ Partial Module modPCKasa
 
             Dim tbl As DataTable = Nothing
             ' The result table is not used. Errors inside the procedure call come back as Nothing,
-            ' not as an exception.
+            ' which is turned into an exception here.
             tbl = SelectFromSP("ZakljuciAzbarPromet", param, Nothing, False)
+            If IsNothing(tbl) Then Throw New Exception("ZakljuciAzbarPromet")
 
         Catch ex As Exception
             If System.Windows.Forms.Application.OpenForms.OfType(Of pnl_radim).Any = True Then

@@ -437,6 +437,17 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub Azbar_closing_that_fails_on_the_server_shows_its_error()
+        ' A pour on till 1 of location 1173, which has no receipt and no open day: the server
+        ' refuses its closing row (no Z and no fiscal date).
+        db.Exec("INSERT INTO AzbarSN (MT, Kasa, Port, Datum, IDArtikla, azNlu, azSize, Status, Istoceno) VALUES (1173, 1, 1, '2031-03-10', 1, 1, 1, 'OK', 1)")
+        Using d As New Dialogs()
+            modPCKasa.ZakljuciAzbarPromet(1173, 1)
+            Assert.Contains(d.Messages, Function(m) m.StartsWith("Greška pri zaključenju azbar p"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Price_change_report_leaves_the_stock_of_manual_records_outside_its_period()
         ' DajArtikleZPC for March: a manual price-change record closed in January keeps the stock
         ' and the old price it was stored with
