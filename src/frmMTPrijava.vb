@@ -11,7 +11,7 @@ Public Class frmMTPrijava
 
     ''' <summary>
     ''' Returns True only after the INSERT or UPDATE ran and MT was saved in the settings; a cancel,
-    ''' a failed check, a No answer or an error all give False.
+    ''' a No answer or an error all give False.
     ''' </summary>
     Public Function PrijavaMT() As Boolean
         ' An exception raised while the dialog is shown is caught here, and the call ends with
@@ -22,29 +22,10 @@ Public Class frmMTPrijava
         Catch ex As Exception
             Return False
         End Try
-        ' mbCancel is only False after btnPrijaviMT was pressed, so any other way of closing the
-        ' dialog skips the checks and the save.
+        ' mbCancel is only False after btnPrijaviMT was pressed with a name and an address, so any
+        ' other way of closing the dialog skips the save.
         If Not mbCancel Then
             Try
-                ' The name and address checks run after the dialog has closed; a blank field ends
-                ' the call without writing anything.
-                If Len(txtNaziv.Text) = 0 Then
-                    Poruka(My.Resources.OBAVEZNO_UNESITE_NAZIV_MJESTA_)
-                    ' DoEvents lets pending painting finish before the thread is blocked for 1.5
-                    ' seconds.
-                    My.Application.DoEvents()
-                    Threading.Thread.Sleep(1500)
-                    txtNaziv.Focus()
-                    ' Return Nothing in a Boolean function returns False.
-                    Return Nothing
-                End If
-                If Len(txtAdresa.Text) = 0 Then
-                    Poruka(My.Resources.OBAVEZNO_UNESITE_ADRESU)
-                    My.Application.DoEvents()
-                    Threading.Thread.Sleep(1500)
-                    txtAdresa.Focus()
-                    Return Nothing
-                End If
                 ' Only an explicit No stops the save here; any other result lets it continue.
                 If moj_msgbox(My.Resources.JESTE_LI_SIGURNI0, My.Resources.POTVRDA_FISKALIZACIJE, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = MsgBoxResult.No Then
                     Return Nothing
@@ -171,6 +152,24 @@ Public Class frmMTPrijava
         End If
     End Function
     Private Sub btnPrijaviMT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrijaviMT.Click
+        ' The name and address checks run while the dialog is still open; a blank field keeps it
+        ' open with what was entered.
+        If Len(txtNaziv.Text) = 0 Then
+            Poruka(My.Resources.OBAVEZNO_UNESITE_NAZIV_MJESTA_)
+            ' DoEvents lets pending painting finish before the thread is blocked for 1.5
+            ' seconds.
+            My.Application.DoEvents()
+            Threading.Thread.Sleep(1500)
+            txtNaziv.Focus()
+            Exit Sub
+        End If
+        If Len(txtAdresa.Text) = 0 Then
+            Poruka(My.Resources.OBAVEZNO_UNESITE_ADRESU)
+            My.Application.DoEvents()
+            Threading.Thread.Sleep(1500)
+            txtAdresa.Focus()
+            Exit Sub
+        End If
         ' Reset on every press, so an earlier Cancel on the same form instance does not carry
         ' over.
         mbCancel = False
@@ -455,7 +454,7 @@ Public Class frmMTPrijava
     End Sub
     Private Sub chkOstaliTipovi_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOstaliTipovi.CheckedChanged
         ' The checkbox only changes the caption; the text is still stored in the Adresa column
-        ' either way, and the address check in PrijavaMT still applies.
+        ' either way, and the address check on btnPrijaviMT still applies.
         If chkOstaliTipovi.Checked Then
             lblAdresa.Text = My.Resources.Opis
         Else

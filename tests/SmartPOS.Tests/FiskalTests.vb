@@ -328,18 +328,25 @@ Public Class FiskalTests
         If novi Then File.WriteAllText(tom, "127.0.0.1@SmartPOS@sa@test")
         File.WriteAllText(Path.Combine(db.DataDir, "SmartPOS.tom"), "127.0.0.1@SmartPOS@sa@test")
         Dim mt As Decimal = -1
+        Dim naziv As Kad(Of frmMTPrijava) = Nothing
+        Dim adresa As String = ""
         Try
             Using d As New Dialogs(DialogResult.Yes),
                   p As New Kad(Of frmMTPrijava)(Sub(f)
                                                     mt = f.nudID.Value
-                                                    f.txtNaziv.Text = "JC Caffe Bar"
                                                     f.txtAdresa.Text = "Ilica"
                                                     f.txtKucniBroj.Text = "77"
                                                     f.nudPTT.Value = 10000
                                                     f.txtGrad.Text = "Zagreb"
                                                     f.txtOpcina.Text = "Zagreb"
                                                     f.txtDrzava.Text = "Hrvatska"
+                                                    ' The name left blank: the dialog asks for it, keeping what was entered.
                                                     f.btnPrijaviMT.PerformClick()
+                                                    naziv = New Kad(Of frmMTPrijava)(Sub(g)
+                                                                                         adresa = g.txtAdresa.Text
+                                                                                         g.txtNaziv.Text = "JC Caffe Bar"
+                                                                                         g.btnPrijaviMT.PerformClick()
+                                                                                     End Sub)
                                                 End Sub),
                   s As New Kad(Of frmFiskalizacija)(Sub(f)
                                                         f.btnFiskaliziraj.PerformClick()
@@ -349,14 +356,17 @@ Public Class FiskalTests
                 F.frmOstaleFunkcije.btnFiskalizacija.PerformClick()
                 Console.WriteLine(String.Join(" | ", d.Messages))
                 Assert.True(p.Odradjeno)
+                Assert.True(naziv.Odradjeno, "the dialog was not there again to fill the name in")
             End Using
         Finally
+            If naziv IsNot Nothing Then naziv.Dispose()
             If novi Then File.Delete(tom)
             ' Dialogs closed, not disposed: disposed here, not by the finalizer after the display is gone.
             F.frmMTPrijava.Dispose()
             F.frmFiskalizacija.Dispose()
         End Try
         Assert.Equal(CDec(k.MT), mt)
+        Assert.Equal("Ilica", adresa)
         Assert.Equal(CStr(k.MT), GetSetting(modPCKasa.myEXEname, "Param", "MT", ""))
         Assert.Equal("Ilica", CStr(db.Exec("SELECT Adresa FROM MT WHERE MT=@p0", k.MT)))
         Dim zahtjev = ZadnjiZahtjev()
