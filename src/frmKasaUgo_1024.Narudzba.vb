@@ -210,6 +210,7 @@ Partial Public Class frmKasaUgo_1024
         gantner_min_kol = 1
         gantner_max_kol = 1
         Dim gantneri() As Object = Nothing
+        Dim gantner_brisi As New List(Of Integer)
 
         Try
             Dim dtGantner As DataTable
@@ -321,15 +322,15 @@ Partial Public Class frmKasaUgo_1024
 
                                         ' If the medium already carries this article, the operator
                                         ' may overwrite it. The existing service transaction is
-                                        ' deleted first, and a refusal or a failed delete abandons
-                                        ' the order.
+                                        ' deleted only when the order line is saved; a refusal, or a
+                                        ' failed delete then, abandons the order.
                                         For j As Integer = 0 To response.Items.Count - 1
                                             If gantner_find_id_artikla(response.Items(j).ProductId) = IDArtikla Then
                                                 If moj_msgbox(My.Resources.Medij_je_već_aktiviran & vbLf & vbLf & My.Resources.Želite_li_prebrisati_medij_s_n, My.Resources.OPREZ0, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = MsgBoxResult.No Then
                                                     Exit Sub
                                                 End If
 
-                                                If gantner_brisi_transakciju(gantner_find_sale_id(response.Items(j).ProductId, waitForMedium_response.MediumNumber)) = False Then Exit Sub
+                                                gantner_brisi.Add(gantner_find_sale_id(response.Items(j).ProductId, waitForMedium_response.MediumNumber))
 
                                                 Exit For
                                             End If
@@ -610,6 +611,18 @@ Partial Public Class frmKasaUgo_1024
                 Exit Sub
             End Try
         End If
+        Try
+            ' The service transactions the operator agreed to overwrite are deleted last, so an
+            ' order abandoned earlier keeps them.
+            For Each id_transakcije As Integer In gantner_brisi
+                If gantner_brisi_transakciju(id_transakcije) = False Then mTransaction.Rollback() : mTransaction = Nothing : Exit Sub
+            Next
+        Catch ex As Exception
+            mTransaction.Rollback()
+            mTransaction = Nothing
+            Poruka("Greška " + ex.Message)
+            Exit Sub
+        End Try
         ' Nothing is visible to other readers as committed until every insert above has succeeded.
         mTransaction.Commit()
 

@@ -370,6 +370,80 @@ Public Class ServicesTests
             Assert.Contains("SaleSettle JS-W1 sale 2 product 9562 overtime 95", log)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' A wristband article sold at the till (medium required, not postpaid) on a wristband that
+    ''' already carries it: the operator agrees to overwrite, and its sale in the access system is
+    ''' deleted only with the new order line; a wristband already on the table's order is refused
+    ''' and keeps its sale.
+    ''' </summary>
+    <Fact>
+    Public Sub Gantner_wristband_sale_is_overwritten_only_when_the_order_line_is_saved()
+        Using k As New Kasa88(db), g As New Usluga("Gantner", "127.0.0.1"),
+              p1 As New Postavka("SNACFacadeServiceClient", "http://127.0.0.1:" & g.Port & "/SNACFacadeService"),
+              p2 As New Postavka("IOWriterServiceClient", "http://127.0.0.1:" & g.Port & "/IOWriterService"),
+              p3 As New Postavka("snac_gantner", "1"), ui As New BezKontekstaUI()
+            k.Prijava("9544")
+            Dim karta = k.ArtiklUgo("JS Dnevna karta", 10D)
+            db.Exec("INSERT INTO Artikli_Dodatno (IDArtikla,gantner_id,gantner_postpaid,obavezna_registracija_medija,gantner_min_kol,gantner_max_kol,gantner_id_prekoracenja,multiplikator_kolicine,OtvoreniOpis) VALUES (@p0,9571,0,1,1,1,0,1,0)", karta)
+            db.Exec("INSERT INTO EAN (EAN,IDArtikla) VALUES ('JS9571',@p0)", karta)
+            ' The wristband carries the article (sale 1) and is on table 962's order already.
+            File.WriteAllText(Path.Combine(db.Spool, "Gantner_reader.txt"), "JS-W2" & vbLf & "9571;JS Dnevna karta;0;0")
+            k.Narudzba(962, karta, "JS Dnevna karta", 1, 10D)
+            db.Exec("INSERT INTO gantner_narudzbe (IDNarudzbe,gantner_medij,postpaid) SELECT MAX(ID),'JS-W2',0 FROM Narudzbe WHERE MT=88 AND Stol=962")
+            Dim log = Path.Combine(db.Spool, "Gantner.txt")
+            ' The order screen's clients take the addresses of the program's configuration (app.config), ports 8000 and 8001.
+            Using s1 As New Prosljedi(8000, g.Port), s2 As New Prosljedi(8001, g.Port)
+                For Each stol In {962, 963}
+                    Using d As New Dialogs(DialogResult.Yes)
+                        Kasa88.Stol(stol)
+                        Forme.frmKasaUgo_1024.txtEAN.Text = "JS9571"
+                        Kasa88.Tipka(Forme.frmKasaUgo_1024.txtEAN, Keys.Enter)
+                        Application.DoEvents()
+                    End Using
+                    Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=@p0", stol)))
+                    Dim obrisana = File.ReadAllLines(log).Contains("SaleDelete 1 JS-W2")
+                    Assert.True(obrisana = (stol = 963), "table " & stol & ", wristband sale deleted: " & obrisana)
+                Next
+            End Using
+            Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM gantner_narudzbe INNER JOIN Narudzbe ON gantner_narudzbe.IDNarudzbe=Narudzbe.ID WHERE MT=88 AND Stol=963 AND gantner_medij='JS-W2'")))
+        End Using
+    End Sub
+End Class
+
+''' <summary>Passes the connections made to 127.0.0.1:od on to 127.0.0.1:na (a stand-in on its free port), both ways.</summary>
+Friend Class Prosljedi
+    Implements IDisposable
+    Private ReadOnly l As Net.Sockets.TcpListener
+
+    Public Sub New(od As Integer, na As Integer)
+        l = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, od)
+        l.Start()
+        Dim t As New Threading.Thread(Sub()
+                                          Try
+                                              Do
+                                                  Dim c = l.AcceptTcpClient()
+                                                  Dim s As New Net.Sockets.TcpClient("127.0.0.1", na)
+                                                  Threading.Tasks.Task.Run(Sub() Kopiraj(c, s))
+                                                  Threading.Tasks.Task.Run(Sub() Kopiraj(s, c))
+                                              Loop
+                                          Catch
+                                          End Try
+                                      End Sub) With {.IsBackground = True}
+        t.Start()
+    End Sub
+
+    Private Shared Sub Kopiraj(iz As Net.Sockets.TcpClient, u As Net.Sockets.TcpClient)
+        Try
+            iz.GetStream().CopyTo(u.GetStream())
+            u.Client.Shutdown(Net.Sockets.SocketShutdown.Send)
+        Catch
+        End Try
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        l.Stop()
+    End Sub
 End Class
 
 ''' <summary>
