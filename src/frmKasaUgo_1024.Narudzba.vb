@@ -245,6 +245,8 @@ Partial Public Class frmKasaUgo_1024
                             Try
                                 gantner_wcf_io_writer_client = New SmartNETGAT.IOWriterServiceClient
                                 gantner_wcf_client = New SmartNET_web_service.SNACFacadeServiceClient
+                                gantner_wcf_io_writer_client.Endpoint.Address = New System.ServiceModel.EndpointAddress(GetSetting(myEXEname, "Param", "IOWriterServiceClient", ""))
+                                gantner_wcf_client.Endpoint.Address = New System.ServiceModel.EndpointAddress(GetSetting(myEXEname, "Param", "SNACFacadeServiceClient", ""))
                                 Dim response As SmartNET_web_service.MediumInfoDTO
 
                                 ' There are three cases. Without a passed medium and not postpaid,

@@ -392,59 +392,22 @@ Public Class ServicesTests
             k.Narudzba(962, karta, "JS Dnevna karta", 1, 10D)
             db.Exec("INSERT INTO gantner_narudzbe (IDNarudzbe,gantner_medij,postpaid) SELECT MAX(ID),'JS-W2',0 FROM Narudzbe WHERE MT=88 AND Stol=962")
             Dim log = Path.Combine(db.Spool, "Gantner.txt")
-            ' The order screen's clients take the addresses of the program's configuration (app.config), ports 8000 and 8001.
-            Using s1 As New Prosljedi(8000, g.Port), s2 As New Prosljedi(8001, g.Port)
-                For Each stol In {962, 963}
-                    Using d As New Dialogs(DialogResult.Yes)
-                        Kasa88.Stol(stol)
-                        Forme.frmKasaUgo_1024.txtEAN.Text = "JS9571"
-                        Kasa88.Tipka(Forme.frmKasaUgo_1024.txtEAN, Keys.Enter)
-                        Application.DoEvents()
-                    End Using
-                    Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=@p0", stol)))
-                    Dim obrisana = File.ReadAllLines(log).Contains("SaleDelete 1 JS-W2")
-                    Assert.True(obrisana = (stol = 963), "table " & stol & ", wristband sale deleted: " & obrisana)
-                Next
-            End Using
+            For Each stol In {962, 963}
+                Using d As New Dialogs(DialogResult.Yes)
+                    Kasa88.Stol(stol)
+                    Forme.frmKasaUgo_1024.txtEAN.Text = "JS9571"
+                    Kasa88.Tipka(Forme.frmKasaUgo_1024.txtEAN, Keys.Enter)
+                    Application.DoEvents()
+                End Using
+                Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE MT=88 AND Stol=@p0", stol)))
+                Dim obrisana = File.ReadAllLines(log).Contains("SaleDelete 1 JS-W2")
+                Assert.True(obrisana = (stol = 963), "table " & stol & ", wristband sale deleted: " & obrisana)
+            Next
             Assert.Equal(1, CInt(db.Exec("SELECT COUNT(*) FROM gantner_narudzbe INNER JOIN Narudzbe ON gantner_narudzbe.IDNarudzbe=Narudzbe.ID WHERE MT=88 AND Stol=963 AND gantner_medij='JS-W2'")))
         End Using
     End Sub
 End Class
 
-''' <summary>Passes the connections made to 127.0.0.1:od on to 127.0.0.1:na (a stand-in on its free port), both ways.</summary>
-Friend Class Prosljedi
-    Implements IDisposable
-    Private ReadOnly l As Net.Sockets.TcpListener
-
-    Public Sub New(od As Integer, na As Integer)
-        l = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, od)
-        l.Start()
-        Dim t As New Threading.Thread(Sub()
-                                          Try
-                                              Do
-                                                  Dim c = l.AcceptTcpClient()
-                                                  Dim s As New Net.Sockets.TcpClient("127.0.0.1", na)
-                                                  Threading.Tasks.Task.Run(Sub() Kopiraj(c, s))
-                                                  Threading.Tasks.Task.Run(Sub() Kopiraj(s, c))
-                                              Loop
-                                          Catch
-                                          End Try
-                                      End Sub) With {.IsBackground = True}
-        t.Start()
-    End Sub
-
-    Private Shared Sub Kopiraj(iz As Net.Sockets.TcpClient, u As Net.Sockets.TcpClient)
-        Try
-            iz.GetStream().CopyTo(u.GetStream())
-            u.Client.Shutdown(Net.Sockets.SocketShutdown.Send)
-        Catch
-        End Try
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        l.Stop()
-    End Sub
-End Class
 
 ''' <summary>
 ''' Takes the Windows Forms synchronization context off the test's thread while in use. Mono's HTTP
