@@ -76,14 +76,14 @@ Partial Public Class frmKasaUgo_1024
             cmd.Parameters.AddWithValue("@Kasa", "BLAG" & mKasaInt)
             cmd.Parameters.AddWithValue("@Godina", Year(DatumZBO()))
             Dim NoviBroj As Long = CLng(cmd.ExecuteScalar()) + 1
-            Dim NoviID As Long = CLng(mMT.ToString.PadLeft(5, "0") & mKasaInt.ToString.PadLeft(3, "0") & Mid(Date.Now.Year, 3, 2) & mZ.ToString.PadLeft(3, "0") & NoviBroj.ToString.PadLeft(5, "0"))
+            Dim NoviID As Long = CLng(mMT.ToString.PadLeft(5, "0") & mKasaInt.ToString.PadLeft(3, "0") & Mid(Year(DatumZBO()), 3, 2) & mZ.ToString.PadLeft(3, "0") & NoviBroj.ToString.PadLeft(5, "0"))
 
             cmd.CommandText = "INSERT INTO UplateIsplate (ID,MT,Kasa,Z,Datum,Godina,Broj,Operater,Uplata,IDUplateIsplate,Napomena,IDKartice,ImeOsobe,IDVrstePlacanja,IznosUplata,IznosIsplata,ZKI,JIR,Storno,StornoVezaID,OperaterStorno,RazlogStorna) " &
                               "VALUES (@ID,@MT,@Kasa,@Z,@Datum,@Godina2,@Broj,@Operater,@Uplata,0,@Napomena,@Kartica,@Ime,@Placanje,@IznosUplata,@IznosIsplata,'','',0,0,0,'')"
             cmd.Parameters.AddWithValue("@ID", NoviID)
             cmd.Parameters.AddWithValue("@Z", mZ)
             cmd.Parameters.AddWithValue("@Datum", Date.Now)
-            cmd.Parameters.AddWithValue("@Godina2", Date.Now.Year)
+            cmd.Parameters.AddWithValue("@Godina2", Year(DatumZBO()))
             cmd.Parameters.AddWithValue("@Broj", NoviBroj)
             cmd.Parameters.AddWithValue("@Operater", myID)
             cmd.Parameters.AddWithValue("@Uplata", Iznos > 0)

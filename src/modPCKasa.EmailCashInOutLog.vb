@@ -120,11 +120,11 @@ Partial Module modPCKasa
 
                     ZadnjiRbr = SelectResult(" Select isnull(MAX(Broj),0) as Broj from UplateIsplate where MT=" & MTuplisp & " and Kasa='BLAG" & BrKAseUplisp & "' and Godina=" & Year(DatumZBO()), False, Nothing)
                     NewBrojMT = ZadnjiRbr.Rows(0)("Broj") + 1
-                    NewID = MTuplisp.ToString.PadLeft(5, "0") & BrKAseUplisp.ToString.PadLeft(3, "0") & Mid(Date.Now.Year, 3, 2) & BrojZ.ToString.PadLeft(3, "0") & NewBrojMT.ToString.PadLeft(5, "0")
+                    NewID = MTuplisp.ToString.PadLeft(5, "0") & BrKAseUplisp.ToString.PadLeft(3, "0") & Mid(Year(DatumZBO()), 3, 2) & BrojZ.ToString.PadLeft(3, "0") & NewBrojMT.ToString.PadLeft(5, "0")
 
 
                     sqlS = "INSERT INTO UplateIsplate (ID,MT,Kasa,Z,Datum,Godina,Broj,Operater,Uplata,IDUplateIsplate,Napomena, IDKartice,ImeOsobe,IDVrstePlacanja,IznosUplata,IznosIsplata,ZKI,JIR,Storno,StornoVezaID,OperaterStorno,RazlogStorna) " _
-                        & "Values ( " & NewID & "," & MTuplisp & ",'BLAG" & BrKAseUplisp & "'," & BrojZ & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'," & Date.Now.Year & "," & NewBrojMT & "," & myID & "," & IIf(Uplata = True, 1, 0) & "," & IDUplateIsplate & ",'" & Replace(NapomenaUplisp, "'", "''") & "','" & _
+                        & "Values ( " & NewID & "," & MTuplisp & ",'BLAG" & BrKAseUplisp & "'," & BrojZ & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'," & Year(DatumZBO()) & "," & NewBrojMT & "," & myID & "," & IIf(Uplata = True, 1, 0) & "," & IDUplateIsplate & ",'" & Replace(NapomenaUplisp, "'", "''") & "','" & _
                         IzdanoUplisp & "','" & Replace(PrimljenoUplisp, "'", "''") & "'," & IDVrstePlacanja & "," & IIf(Uplata = True, Replace(IznosUplataIsplate, ",", "."), 0) & "," & IIf(Uplata = False, Replace(IznosUplataIsplate, ",", "."), 0) & ",'','',0,0,0,'')"
 
                     Komanda.CommandText = sqlS
@@ -145,10 +145,10 @@ Partial Module modPCKasa
 
                 ZadnjiRbr = SelectResult(" Select isnull(MAX(Broj),0) as Broj from UplateIsplate where MT=" & MTuplisp & " and Kasa='BLAG" & BrKAseUplisp & "' and Godina=" & Year(DatumZBO()), False, Nothing)
                 NewBrojMT = ZadnjiRbr.Rows(0)("Broj") + 1
-                NewID = MTuplisp.ToString.PadLeft(5, "0") & BrKAseUplisp.ToString.PadLeft(3, "0") & Mid(Date.Now.Year, 3, 2) & BrojZ.ToString.PadLeft(3, "0") & NewBrojMT.ToString.PadLeft(5, "0")
+                NewID = MTuplisp.ToString.PadLeft(5, "0") & BrKAseUplisp.ToString.PadLeft(3, "0") & Mid(Year(DatumZBO()), 3, 2) & BrojZ.ToString.PadLeft(3, "0") & NewBrojMT.ToString.PadLeft(5, "0")
 
                 sqlS = "INSERT INTO UplateIsplate (ID,MT,Kasa,Z,Datum,Godina,Broj,Operater,Uplata,IDUplateIsplate,Napomena, IDKartice,ImeOsobe,IDVrstePlacanja,IznosUplata,IznosIsplata,ZKI,JIR,Storno,StornoVezaID,OperaterStorno,RazlogStorna) " _
-                       & "Values ( " & NewID & "," & MTuplisp & ",'BLAG" & BrKAseUplisp & "'," & BrojZ & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'," & Date.Now.Year & "," & NewBrojMT & "," & myID & "," & IIf(Uplata = True, 1, 0) & "," & IDUplateIsplate & ",'" & Replace(NapomenaUplisp, "'", "''") & "','" & _
+                       & "Values ( " & NewID & "," & MTuplisp & ",'BLAG" & BrKAseUplisp & "'," & BrojZ & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'," & Year(DatumZBO()) & "," & NewBrojMT & "," & myID & "," & IIf(Uplata = True, 1, 0) & "," & IDUplateIsplate & ",'" & Replace(NapomenaUplisp, "'", "''") & "','" & _
                        IzdanoUplisp & "','" & Replace(PrimljenoUplisp, "'", "''") & "'," & IDVrstePlacanja & "," & IIf(Uplata = True, Replace(IznosUplataIsplate, ",", "."), 0) & "," & IIf(Uplata = False, Replace(IznosUplataIsplate, ",", "."), 0) & ",'','',1," & StornoVezaID & "," & myID & ",'');" & _
                        " UPDATE UplateIsplate SET StornoVezaID=" & NewID & " where ID=" & StornoVezaID
 
