@@ -33,7 +33,7 @@ Partial Module modPCKasa
                                    & "Select VrstePlacanja.Naziv, MPRPlacanja.IDPlacanja, sum(Iznos) as Netto from MPRPlacanja " _
                                    & " LEFT JOIN VrstePlacanja ON MPRPlacanja.IDPlacanja=VrstePlacanja.ID " _
                                    & " where MPRPlacanja.ID IN (Select ID from MprGlava where MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " AND Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") _
-                                   & " AND Z=" & zaPromet & " AND Godina=" & Date.Now.Year & ") " _
+                                   & " AND Z=" & zaPromet & " AND Godina=" & Year(DatumZBO()) & ") " _
                                    & " GROUP BY MPRPlacanja.IDPlacanja, VrstePlacanja.Naziv " _
                                    & "UNION ALL " _
                                    & "Select VrstePlacanja.Naziv, MPRPlacanja.IDPlacanja, sum(Iznos) as Netto from MPRPlacanja " _
@@ -41,7 +41,7 @@ Partial Module modPCKasa
                                    & "inner join MPRK on MPRK.IDRacuna=MPRPlacanja.ID " _
                                    & " inner join MPRGlava on MPRGlava.ID=MPRK.IDRacuna " _
                                    & "where MPRGlava.MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " AND Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0") _
-                                   & " AND Z=" & zaPromet & " AND Godina=" & Date.Now.Year _
+                                   & " AND Z=" & zaPromet & " AND Godina=" & Year(DatumZBO()) _
                                    & " GROUP BY MPRPlacanja.IDPlacanja, VrstePlacanja.Naziv" _
                                    & ")x " _
                                    & "Group by x.Naziv,x.IDPlacanja " _
@@ -56,7 +56,7 @@ Partial Module modPCKasa
 
             If ZbirInemail = "" Then Exit Sub
 
-            Dim fldat As DataTable = modPCKasa.SelectResult("select top 1 Datum from MPRGlava where Z=" & zaPromet & " and godina=" & Date.Now.Year & " and MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0"), False, Nothing)
+            Dim fldat As DataTable = modPCKasa.SelectResult("select top 1 Datum from MPRGlava where Z=" & zaPromet & " and godina=" & Year(DatumZBO()) & " and MT=" & GetSetting(myEXEname, "Param", "MT", "0") & " and Kasa=" & GetSetting(myEXEname, "Param", "BrKase", "0"), False, Nothing)
 
             If fldat.Rows.Count > 0 Then
                 FiskalniDatum = Format(fldat.Rows(0)("Datum"), "dd.MM.yyyy")

@@ -8,7 +8,7 @@ Imports SmartPOS
 ''' Settings/admin and other jobs (A1-A9, X1-X4): e-mail recipients and the program's mail (through
 ''' the mail server stand-in stubs/SmtpServer), backup mailed at Z, the label scale file, the
 ''' internet status, the test print and the notice pop-ups, through the program's own forms. Own
-''' numbers: MT 55 and 57, till 7 (Blagajna of DayCloseTests), addresses @admin.example, articles "JA ...".
+''' numbers: MT 54, 55 and 57, till 7 (Blagajna of DayCloseTests), addresses @admin.example, articles "JA ...".
 ''' </summary>
 <Collection("Program")>
 Public Class AdminTests
@@ -115,6 +115,25 @@ Public Class AdminTests
                     Assert.Contains("JA Sok", Text.Encoding.UTF8.GetString(ms.ToArray()))
                 End Using
             End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Z_report_of_a_fiscal_day_of_last_year_mails_that_days_turnover()
+        Using k As New Blagajna(db, 54), p As New Posta(db)
+            k.Postavi("EmailSlanjePrometa", "1")
+            db.Exec("INSERT INTO MT_Email (MT,EmailAdresa,VrstaDokumenta) VALUES (54,'promet@admin.example',1)")
+            ' The open fiscal day is New Year's Eve of last year while the clock is in this year.
+            Dim silvestrovo = DateSerial(Date.Today.Year - 1, 12, 31)
+            db.Exec("UPDATE Z SET Datum=@p0, Godina=@p1 WHERE MT=54 AND Otvoreno=1", silvestrovo, silvestrovo.Year)
+            modPCKasa.DatumZBO()
+            k.Narudzba(541, "JA Pivo 541", 2, 3D)
+            Using d As New Dialogs(DialogResult.Yes)
+                mod_naplata.naplati_sve(Blagajna.Gotovina, 541)
+                modPCKasa.Z_Obračun(True)
+            End Using
+            Dim promet = p.Cekaj("Promet za fiskalni datum: " & Format(silvestrovo, "dd.MM.yyyy"))
+            Assert.Contains("JC Gotovina: 6", promet)
         End Using
     End Sub
 
