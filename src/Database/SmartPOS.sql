@@ -1034,6 +1034,7 @@ CREATE TABLE [dbo].[Narudzbe](
     [VrijemeKucanja] [datetime] NULL,
     [Predracun] [int] NOT NULL CONSTRAINT [DF_Narudzbe_Predracun] DEFAULT ((0)),
     [DubravicaCombo] [nvarchar](100) NULL,
+    [MenuPrilozi] [nvarchar](100) NULL,
     CONSTRAINT [PK_Narudzbe] PRIMARY KEY CLUSTERED ([ID] ASC)
 ) ON [PRIMARY]
 GO
