@@ -84,10 +84,10 @@ Public Class TablesTests
         End Sub
     End Class
 
-    ''' <summary>An option of this till (app_opcije), as the options screen stores it.</summary>
-    Private Sub Opcija(broj As Integer, vrijednost As String)
-        mod_app_options.read_opt(1, broj, False)
-        db.Exec("UPDATE app_opcije SET Opcija=@p0 WHERE Aplikacija=1 AND MT=1 AND Kasa=1 AND Podbr=1 AND BrOpcije=@p1", vrijednost, broj)
+    ''' <summary>An option of this till (app_opcije, of Aplikacija 1 unless given), as the options screen stores it.</summary>
+    Private Sub Opcija(broj As Integer, vrijednost As String, Optional aplikacija As Integer = 1)
+        mod_app_options.read_opt(aplikacija, broj, False)
+        db.Exec("UPDATE app_opcije SET Opcija=@p0 WHERE Aplikacija=@p2 AND MT=1 AND Kasa=1 AND Podbr=1 AND BrOpcije=@p1", vrijednost, broj, aplikacija)
     End Sub
 
     ''' <summary>Every control of type T on a form, nested ones included.</summary>
@@ -918,6 +918,28 @@ Public Class TablesTests
         Dim slip = File.ReadAllText(Spool(Global.SmartPOS.My.Resources.Resources._POTVRDA_KONZUMACIJE.Trim()).Single())
         Assert.Contains("JT Kola 763", slip)
         Assert.Contains("10.50", slip.Replace(",", "."))
+        Zatvori()
+    End Sub
+
+    <Fact>
+    Public Sub Ticket_with_equal_lines_merged_sends_the_menu_lines_too()
+        Prijava("7301", "JT Konobar")
+        Dim a = Artikl("JT Gulas 797", 11D), m = Artikl("JT Menu 797", 15D)
+        Opcija(1, "1", 3)
+        Try
+            Using d As New Dialogs()
+                Assert.True(OtvoriStol(797))
+                Kucaj(a, 2)
+                Kucaj(m)
+                db.Exec("UPDATE Narudzbe SET Vrsta=4 WHERE Stol=797 AND IDArtikla=@p0", m)
+                Klik(F.frmKasaUgo_1024.btnKraj)
+                Assert.Empty(d.Messages)
+            End Using
+        Finally
+            Opcija(1, "0", 3)
+        End Try
+        Assert.Contains("JT Menu 797", File.ReadAllText(Spool("JT Gulas 797").Single()))
+        Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE Stol=797 AND Ispisano=0")))
         Zatvori()
     End Sub
 
