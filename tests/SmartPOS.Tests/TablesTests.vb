@@ -185,6 +185,12 @@ Public Class TablesTests
             Klik(F.frmMenu_1024.cbtnOK)
             Assert.Equal(2D, Kolicina(731, pivo))
             Assert.Equal("25.00", F.frmKasaUgo_1024.lblIznos.Text.Replace(",", "."))
+            ' A drawing on the line, as the handwriting key stores it (JPEG bytes).
+            Dim slika As New MemoryStream()
+            Using bm As New Drawing.Bitmap(8, 8)
+                bm.Save(slika, Drawing.Imaging.ImageFormat.Jpeg)
+            End Using
+            db.Exec("UPDATE Narudzbe SET Fax_J=1, Fax=@p0 WHERE Stol=731", slika.ToArray())
 
             Klik(F.frmKasaUgo_1024.btnKraj)
             Assert.Empty(d.Messages)
