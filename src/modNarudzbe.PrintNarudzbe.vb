@@ -29,8 +29,9 @@ Partial Module modNarudzbe
                     ' The command joins the shared connection and transaction, so these updates
                     ' commit or roll back with whatever mTransaction does outside this method.
                     Dim cmd As New SqlClient.SqlCommand("", myConnection, mTransaction)
-                    ' BrojNarudzbe is not applied in this branch. The update uses the current
-                    ' myBrojNarudzbe and myStol.
+                    ' As in the normal print, a BrojNarudzbe other than 0 replaces myBrojNarudzbe.
+                    ' The update uses myBrojNarudzbe and the current myStol.
+                    If BrojNarudzbe <> 0 Then myBrojNarudzbe = BrojNarudzbe
                     cmd.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & _mt & " and Kasa=" & _kasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
                     cmd.ExecuteNonQuery()
 

@@ -16,8 +16,10 @@ Partial Module modNarudzbeRAW
             If GetSetting(myEXEname, "Param", "RucniIspisNarPostaviIspisano", "0") = "1" Then
                 Try
                     Dim ins As New SqlCommand("", myConnection, mTransaction)
-                    ' The Stol and BrojNarudzbe arguments are not applied in this branch, so the
-                    ' update targets the current myStol and myBrojNarudzbe.
+                    ' The Stol argument is not applied in this branch, so the update targets the
+                    ' current myStol; a BrojNarudzbe other than 0 replaces myBrojNarudzbe, as in
+                    ' the normal print.
+                    If BrojNarudzbe <> 0 Then myBrojNarudzbe = BrojNarudzbe
                     ins.CommandText = "UPDATE Narudzbe set Ispisano=1, Vrijeme='" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "' where MT=" & myMT & " and Kasa=" & myKasa & " and Stol=" & myStol & " And BrojNarudzbe=" & myBrojNarudzbe
                     ins.ExecuteNonQuery()
                     If GetSetting(myEXEname, "Param", "NarudzbeCook", "0") = "1" Then

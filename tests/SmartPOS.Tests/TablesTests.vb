@@ -925,6 +925,28 @@ Public Class TablesTests
         Assert.Contains("JT Kola 763", slip)
         Assert.Contains("10.50", slip.Replace(",", "."))
         Zatvori()
+        ' More orders parked on that table while orders are only marked printed (ticket, then raw): each new order is the one marked.
+        For Each raw In {"0", "1"}
+            For Each s In {"BezStolova=1", "RucniIspisNarudzbe=1", "RucniIspisNarPostaviIspisano=1", "NarudzbeRAWIspis=" & raw}
+                SaveSetting(modPCKasa.myEXEname, "Param", s.Split("="c)(0), s.Split("="c)(1))
+            Next
+            Try
+                Using d As New Dialogs()
+                    Assert.True(OtvoriStol(999))
+                    Kucaj(b)
+                    Klik(FunkTipka(15))
+                    F.frmStol.txtStol.Text = "763"
+                    Klik(F.frmStol.btnPotvrdaStola)
+                    Assert.Empty(d.Messages)
+                End Using
+            Finally
+                For Each s In {"BezStolova", "RucniIspisNarudzbe", "RucniIspisNarPostaviIspisano", "NarudzbeRAWIspis"}
+                    SaveSetting(modPCKasa.myEXEname, "Param", s, "0")
+                Next
+            End Try
+            Assert.Equal(0, CInt(db.Exec("SELECT COUNT(*) FROM Narudzbe WHERE Stol=763 AND Ispisano=0")))
+            Zatvori()
+        Next
     End Sub
 
     <Fact>
